@@ -1,0 +1,530 @@
+Imports System.Web.UI.WebControls
+
+Partial Public Class 基022F4画
+    Inherits System.Web.UI.Page
+    '
+    '未入力チェック
+    '
+    Private Function Data_Check() As Boolean
+
+        ' The result defaults to False and is set to True only after the whole check has run.
+        Data_Check = False
+
+        Dim chkClass As New ClsCheck
+        chkClass.Open()
+
+        ' The key values are copied onto chkClass before any check runs. This is the prefecture,
+        ' insurer, year-month, year and division, and the routines below work against that one
+        ' report.
+        chkClass.gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ = gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ
+        chkClass.gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ = gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ
+        chkClass.gﾈﾝｹﾞﾂ = gﾈﾝｹﾞﾂ
+        chkClass.gﾈﾝﾄﾞ = gﾈﾝﾄﾞ
+        chkClass.gdiv = gdiv
+
+        ' xTextBox holds the first input box found in error; Nothing means none has been found
+        ' yet.
+        Dim xTextBox As TextBox = Nothing
+
+        Try
+            '入力チェック
+            K091MK.Text = ""
+            K091AMK.Text = ""
+            K091BMK.Text = ""
+            K091CMK.Text = ""
+            K092MK.Text = ""
+            K092AMK.Text = ""
+            K092BMK.Text = ""
+            K092CMK.Text = ""
+            K094MK.Text = ""
+            K094AMK.Text = ""
+            K094BMK.Text = ""
+            K094CMK.Text = ""
+            K095MK.Text = ""
+            K095AMK.Text = ""
+            K095BMK.Text = ""
+            K095CMK.Text = ""
+            K097MK.Text = ""
+            K097AMK.Text = ""
+            K097BMK.Text = ""
+            K097CMK.Text = ""
+            K098MK.Text = ""
+            K098AMK.Text = ""
+            K098BMK.Text = ""
+            K098CMK.Text = ""
+            K112MK.Text = ""
+            K112AMK.Text = ""
+            K112BMK.Text = ""
+            K112CMK.Text = ""
+            K115MK.Text = ""
+            K115AMK.Text = ""
+            K115BMK.Text = ""
+            K115CMK.Text = ""
+            K118MK.Text = ""
+            K118AMK.Text = ""
+            K118BMK.Text = ""
+            K118CMK.Text = ""
+            K172MK.Text = ""
+            K172AMK.Text = ""
+            K172BMK.Text = ""
+            K172CMK.Text = ""
+            K175MK.Text = ""
+            K175AMK.Text = ""
+            K175BMK.Text = ""
+            K175CMK.Text = ""
+            K178MK.Text = ""
+            K178AMK.Text = ""
+            K178BMK.Text = ""
+            K178CMK.Text = ""
+
+            xTextBox = Nothing
+
+            ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
+            'エラーワークテーブル削除
+            chkClass.ERRW削()
+
+            ' The four check routines are each called with 0 and run in sequence on the same
+            ' chkClass instance.
+            chkClass.基022F4CHK3(0)
+            chkClass.基022F4CHK4(0)
+            chkClass.基022F4CHK5(0)
+            chkClass.基022F4CHK6(0)
+
+            chkClass.ERR作(50)
+
+            ' Each lookup passes an error code, the names CHERR and ERRCD, and the filter 正誤='×'.
+            ' The mark label and the input box in each block must stay paired with the code passed
+            ' here.
+            If chkClass.Exist(1, "K1F4127", "CHERR", "ERRCD", "正誤='×' ") Then
+                K091MK.Text = "ERR"
+                ' Every block follows the same rule: the ERR mark is always set, but xTextBox is
+                ' taken only while still Nothing. When several fields fail, all of them are
+                ' marked, but only the earliest one in this sequence receives focus.
+                If IsNothing(xTextBox) = True Then xTextBox = H09101
+            End If
+            If chkClass.Exist(1, "K1F4129", "CHERR", "ERRCD", "正誤='×' ") Then
+                K091AMK.Text = "ERR"
+                If IsNothing(xTextBox) = True Then xTextBox = H09102
+            End If
+            If chkClass.Exist(1, "K1F4131", "CHERR", "ERRCD", "正誤='×' ") Then
+                K091BMK.Text = "ERR"
+                If IsNothing(xTextBox) = True Then xTextBox = H09103
+            End If
+            If chkClass.Exist(1, "K1F4133", "CHERR", "ERRCD", "正誤='×' ") Then
+                K091CMK.Text = "ERR"
+                If IsNothing(xTextBox) = True Then xTextBox = H09104
+            End If
+            If chkClass.Exist(1, "K1F4141", "CHERR", "ERRCD", "正誤='×' ") Then
+                K092MK.Text = "ERR"
+                If IsNothing(xTextBox) = True Then xTextBox = H09201
+            End If
+            ' The checks are interleaved across the 092, 112 and 172 rows, then 095/115/175 and
+            ' 098/118/178. The first control assigned is the one that gets focus, so focus follows
+            ' this call order and not column order. Reordering these blocks changes which field
+            ' the user lands on.
+            If chkClass.Exist(1, "K1F4142", "CHERR", "ERRCD", "正誤='×' ") Then
+                K112MK.Text = "ERR"
+                If IsNothing(xTextBox) = True Then xTextBox = H11201
+            End If
+            If chkClass.Exist(1, "K1F4277", "CHERR", "ERRCD", "正誤='×' ") Then
+                K172MK.Text = "ERR"
+                If IsNothing(xTextBox) = True Then xTextBox = H17201
+            End If
+            If chkClass.Exist(1, "K1F4145", "CHERR", "ERRCD", "正誤='×' ") Then
+                K092AMK.Text = "ERR"
+                If IsNothing(xTextBox) = True Then xTextBox = H09202
+            End If
+            If chkClass.Exist(1, "K1F4146", "CHERR", "ERRCD", "正誤='×' ") Then
+                K112AMK.Text = "ERR"
+                If IsNothing(xTextBox) = True Then xTextBox = H11202
+            End If
+            If chkClass.Exist(1, "K1F4279", "CHERR", "ERRCD", "正誤='×' ") Then
+                K172AMK.Text = "ERR"
+                If IsNothing(xTextBox) = True Then xTextBox = H17202
+            End If
+            If chkClass.Exist(1, "K1F4149", "CHERR", "ERRCD", "正誤='×' ") Then
+                K092BMK.Text = "ERR"
+                If IsNothing(xTextBox) = True Then xTextBox = H09203
+            End If
+            If chkClass.Exist(1, "K1F4150", "CHERR", "ERRCD", "正誤='×' ") Then
+                K112BMK.Text = "ERR"
+                If IsNothing(xTextBox) = True Then xTextBox = H11203
+            End If
+            If chkClass.Exist(1, "K1F4281", "CHERR", "ERRCD", "正誤='×' ") Then
+                K172BMK.Text = "ERR"
+                If IsNothing(xTextBox) = True Then xTextBox = H17203
+            End If
+            If chkClass.Exist(1, "K1F4153", "CHERR", "ERRCD", "正誤='×' ") Then
+                K092CMK.Text = "ERR"
+                If IsNothing(xTextBox) = True Then xTextBox = H09204
+            End If
+            If chkClass.Exist(1, "K1F4154", "CHERR", "ERRCD", "正誤='×' ") Then
+                K112CMK.Text = "ERR"
+                If IsNothing(xTextBox) = True Then xTextBox = H11204
+            End If
+            If chkClass.Exist(1, "K1F4283", "CHERR", "ERRCD", "正誤='×' ") Then
+                K172CMK.Text = "ERR"
+                If IsNothing(xTextBox) = True Then xTextBox = H17204
+            End If
+            If chkClass.Exist(1, "K1F4169", "CHERR", "ERRCD", "正誤='×' ") Then
+                K094MK.Text = "ERR"
+                If IsNothing(xTextBox) = True Then xTextBox = H09401
+            End If
+            If chkClass.Exist(1, "K1F4171", "CHERR", "ERRCD", "正誤='×' ") Then
+                K094AMK.Text = "ERR"
+                If IsNothing(xTextBox) = True Then xTextBox = H09402
+            End If
+            If chkClass.Exist(1, "K1F4173", "CHERR", "ERRCD", "正誤='×' ") Then
+                K094BMK.Text = "ERR"
+                If IsNothing(xTextBox) = True Then xTextBox = H09403
+            End If
+            If chkClass.Exist(1, "K1F4175", "CHERR", "ERRCD", "正誤='×' ") Then
+                K094CMK.Text = "ERR"
+                If IsNothing(xTextBox) = True Then xTextBox = H09404
+            End If
+            If chkClass.Exist(1, "K1F4183", "CHERR", "ERRCD", "正誤='×' ") Then
+                K095MK.Text = "ERR"
+                If IsNothing(xTextBox) = True Then xTextBox = H09501
+            End If
+            If chkClass.Exist(1, "K1F4184", "CHERR", "ERRCD", "正誤='×' ") Then
+                K115MK.Text = "ERR"
+                If IsNothing(xTextBox) = True Then xTextBox = H11501
+            End If
+            If chkClass.Exist(1, "K1F4285", "CHERR", "ERRCD", "正誤='×' ") Then
+                K175MK.Text = "ERR"
+                If IsNothing(xTextBox) = True Then xTextBox = H17501
+            End If
+            If chkClass.Exist(1, "K1F4187", "CHERR", "ERRCD", "正誤='×' ") Then
+                K095AMK.Text = "ERR"
+                If IsNothing(xTextBox) = True Then xTextBox = H09502
+            End If
+            If chkClass.Exist(1, "K1F4188", "CHERR", "ERRCD", "正誤='×' ") Then
+                K115AMK.Text = "ERR"
+                If IsNothing(xTextBox) = True Then xTextBox = H11502
+            End If
+            If chkClass.Exist(1, "K1F4287", "CHERR", "ERRCD", "正誤='×' ") Then
+                K175AMK.Text = "ERR"
+                If IsNothing(xTextBox) = True Then xTextBox = H17502
+            End If
+            If chkClass.Exist(1, "K1F4191", "CHERR", "ERRCD", "正誤='×' ") Then
+                K095BMK.Text = "ERR"
+                If IsNothing(xTextBox) = True Then xTextBox = H09503
+            End If
+            If chkClass.Exist(1, "K1F4192", "CHERR", "ERRCD", "正誤='×' ") Then
+                K115BMK.Text = "ERR"
+                If IsNothing(xTextBox) = True Then xTextBox = H11503
+            End If
+            If chkClass.Exist(1, "K1F4289", "CHERR", "ERRCD", "正誤='×' ") Then
+                K175BMK.Text = "ERR"
+                If IsNothing(xTextBox) = True Then xTextBox = H17503
+            End If
+            If chkClass.Exist(1, "K1F4195", "CHERR", "ERRCD", "正誤='×' ") Then
+                K095CMK.Text = "ERR"
+                If IsNothing(xTextBox) = True Then xTextBox = H09504
+            End If
+            If chkClass.Exist(1, "K1F4196", "CHERR", "ERRCD", "正誤='×' ") Then
+                K115CMK.Text = "ERR"
+                If IsNothing(xTextBox) = True Then xTextBox = H11504
+            End If
+            If chkClass.Exist(1, "K1F4291", "CHERR", "ERRCD", "正誤='×' ") Then
+                K175CMK.Text = "ERR"
+                If IsNothing(xTextBox) = True Then xTextBox = H17504
+            End If
+            If chkClass.Exist(1, "K1F4211", "CHERR", "ERRCD", "正誤='×' ") Then
+                K097MK.Text = "ERR"
+                If IsNothing(xTextBox) = True Then xTextBox = H09701
+            End If
+            If chkClass.Exist(1, "K1F4213", "CHERR", "ERRCD", "正誤='×' ") Then
+                K097AMK.Text = "ERR"
+                If IsNothing(xTextBox) = True Then xTextBox = H09702
+            End If
+            If chkClass.Exist(1, "K1F4215", "CHERR", "ERRCD", "正誤='×' ") Then
+                K097BMK.Text = "ERR"
+                If IsNothing(xTextBox) = True Then xTextBox = H09703
+            End If
+            If chkClass.Exist(1, "K1F4217", "CHERR", "ERRCD", "正誤='×' ") Then
+                K097CMK.Text = "ERR"
+                If IsNothing(xTextBox) = True Then xTextBox = H09704
+            End If
+            If chkClass.Exist(1, "K1F4225", "CHERR", "ERRCD", "正誤='×' ") Then
+                K098MK.Text = "ERR"
+                If IsNothing(xTextBox) = True Then xTextBox = H09801
+            End If
+            If chkClass.Exist(1, "K1F4226", "CHERR", "ERRCD", "正誤='×' ") Then
+                K118MK.Text = "ERR"
+                If IsNothing(xTextBox) = True Then xTextBox = H11801
+            End If
+            If chkClass.Exist(1, "K1F4293", "CHERR", "ERRCD", "正誤='×' ") Then
+                K178MK.Text = "ERR"
+                If IsNothing(xTextBox) = True Then xTextBox = H17801
+            End If
+            If chkClass.Exist(1, "K1F4229", "CHERR", "ERRCD", "正誤='×' ") Then
+                K098AMK.Text = "ERR"
+                If IsNothing(xTextBox) = True Then xTextBox = H09802
+            End If
+            If chkClass.Exist(1, "K1F4230", "CHERR", "ERRCD", "正誤='×' ") Then
+                K118AMK.Text = "ERR"
+                If IsNothing(xTextBox) = True Then xTextBox = H11802
+            End If
+            If chkClass.Exist(1, "K1F4295", "CHERR", "ERRCD", "正誤='×' ") Then
+                K178AMK.Text = "ERR"
+                If IsNothing(xTextBox) = True Then xTextBox = H17802
+            End If
+            If chkClass.Exist(1, "K1F4233", "CHERR", "ERRCD", "正誤='×' ") Then
+                K098BMK.Text = "ERR"
+                If IsNothing(xTextBox) = True Then xTextBox = H09803
+            End If
+            If chkClass.Exist(1, "K1F4234", "CHERR", "ERRCD", "正誤='×' ") Then
+                K118BMK.Text = "ERR"
+                If IsNothing(xTextBox) = True Then xTextBox = H11803
+            End If
+            If chkClass.Exist(1, "K1F4297", "CHERR", "ERRCD", "正誤='×' ") Then
+                K178BMK.Text = "ERR"
+                If IsNothing(xTextBox) = True Then xTextBox = H17803
+            End If
+            If chkClass.Exist(1, "K1F4237", "CHERR", "ERRCD", "正誤='×' ") Then
+                K098CMK.Text = "ERR"
+                If IsNothing(xTextBox) = True Then xTextBox = H09804
+            End If
+            If chkClass.Exist(1, "K1F4238", "CHERR", "ERRCD", "正誤='×' ") Then
+                K118CMK.Text = "ERR"
+                If IsNothing(xTextBox) = True Then xTextBox = H11804
+            End If
+            If chkClass.Exist(1, "K1F4299", "CHERR", "ERRCD", "正誤='×' ") Then
+                K178CMK.Text = "ERR"
+                If IsNothing(xTextBox) = True Then xTextBox = H17804
+            End If
+
+            ' When no check failed, xTextBox is still Nothing and focus is left unchanged.
+            If xTextBox IsNot Nothing Then
+                xTextBox.Focus()
+            End If
+
+            ' pm is marked with "K" and stored in session before the print window is opened. This
+            ' ensures the value is already in session when KPRINT.aspx is requested with P=ERR1.
+            pm.gskbn1 = "K"
+            Session("Param") = pm
+
+            ' Data_Check returns True whenever it gets this far, whether or not any field was
+            ' marked, so True means the check ran, not that the figures passed. Display and focus
+            ' are already set above, so the error list opens on every successful run.
+            Window_Open("KPRINT.aspx?P=ERR1", "エラー印刷")
+            Data_Check = True
+        Catch ex As Exception
+            JMsgBox("Data_Check", ex.Message)
+        Finally
+            ' Close runs on both the normal and the exception path, so the instance opened above
+            ' is always closed.
+            chkClass.Close()
+        End Try
+    End Function
+
+    '
+    'データセレクト
+    'SQL文生成/字段名列表
+    '
+    Private Function Sql_Select_Set() As String
+
+        ' Builds one SELECT over the three report tables for the current year, prefecture and
+        ' insurer. The result is returned as text and is not run here.
+        Dim Sql_Select_Text As String = ""
+
+        Sql_Select_Text = "select "
+        ' Every column is aliased with the prefix of its table, as in tb1_H09201 or tb2_H11201.
+        ' This keeps names distinct across the three tables and lets readers of the result find
+        ' each value by alias. Renaming an alias here means changing every place that reads it.
+        Sql_Select_Text += " tb1.年度 as tb1_年度"
+        Sql_Select_Text += ",tb1.都道府県番号 as tb1_都道府県番号"
+        Sql_Select_Text += ",tb1.保険者番号 as tb1_保険者番号"
+
+        Sql_Select_Text += ",tb1.H09201 as tb1_H09201"
+        Sql_Select_Text += ",tb1.H09501 as tb1_H09501"
+        Sql_Select_Text += ",tb1.H09801 as tb1_H09801"
+        Sql_Select_Text += ",tb1.H09101 as tb1_H09101"
+        Sql_Select_Text += ",tb1.H09301 as tb1_H09301"
+        Sql_Select_Text += ",tb1.H09401 as tb1_H09401"
+        Sql_Select_Text += ",tb1.H09601 as tb1_H09601"
+        Sql_Select_Text += ",tb1.H09701 as tb1_H09701"
+        Sql_Select_Text += ",tb1.H09901 as tb1_H09901"
+        Sql_Select_Text += ",tb1.H10001 as tb1_H10001"
+        Sql_Select_Text += ",tb1.H01001 as tb1_H01001"
+        Sql_Select_Text += ",tb1.H09202 as tb1_H09202"
+        Sql_Select_Text += ",tb1.H09502 as tb1_H09502"
+        Sql_Select_Text += ",tb1.H09802 as tb1_H09802"
+        Sql_Select_Text += ",tb1.H09102 as tb1_H09102"
+        Sql_Select_Text += ",tb1.H09302 as tb1_H09302"
+        Sql_Select_Text += ",tb1.H09402 as tb1_H09402"
+        Sql_Select_Text += ",tb1.H09602 as tb1_H09602"
+        Sql_Select_Text += ",tb1.H09702 as tb1_H09702"
+        Sql_Select_Text += ",tb1.H09902 as tb1_H09902"
+        Sql_Select_Text += ",tb1.H10002 as tb1_H10002"
+        Sql_Select_Text += ",tb1.H01002 as tb1_H01002"
+        Sql_Select_Text += ",tb1.H09203 as tb1_H09203"
+        Sql_Select_Text += ",tb1.H09503 as tb1_H09503"
+        Sql_Select_Text += ",tb1.H09803 as tb1_H09803"
+        Sql_Select_Text += ",tb1.H09103 as tb1_H09103"
+        Sql_Select_Text += ",tb1.H09303 as tb1_H09303"
+        Sql_Select_Text += ",tb1.H09403 as tb1_H09403"
+        Sql_Select_Text += ",tb1.H09603 as tb1_H09603"
+        Sql_Select_Text += ",tb1.H09703 as tb1_H09703"
+        Sql_Select_Text += ",tb1.H09903 as tb1_H09903"
+        Sql_Select_Text += ",tb1.H10003 as tb1_H10003"
+        Sql_Select_Text += ",tb1.H01003 as tb1_H01003"
+        Sql_Select_Text += ",tb1.H09204 as tb1_H09204"
+        Sql_Select_Text += ",tb1.H09504 as tb1_H09504"
+        Sql_Select_Text += ",tb1.H09804 as tb1_H09804"
+        Sql_Select_Text += ",tb1.H09104 as tb1_H09104"
+        Sql_Select_Text += ",tb1.H09304 as tb1_H09304"
+        Sql_Select_Text += ",tb1.H09404 as tb1_H09404"
+        Sql_Select_Text += ",tb1.H09604 as tb1_H09604"
+        Sql_Select_Text += ",tb1.H09704 as tb1_H09704"
+        Sql_Select_Text += ",tb1.H09904 as tb1_H09904"
+        Sql_Select_Text += ",tb1.H10004 as tb1_H10004"
+        Sql_Select_Text += ",tb1.H01004 as tb1_H01004"
+        Sql_Select_Text += ",tb1.H092I as tb1_H092I"
+        Sql_Select_Text += ",tb1.H095I as tb1_H095I"
+        Sql_Select_Text += ",tb1.H098I as tb1_H098I"
+        Sql_Select_Text += ",tb1.H091I as tb1_H091I"
+        Sql_Select_Text += ",tb1.H093I as tb1_H093I"
+        Sql_Select_Text += ",tb1.H094I as tb1_H094I"
+        Sql_Select_Text += ",tb1.H096I as tb1_H096I"
+        Sql_Select_Text += ",tb1.H097I as tb1_H097I"
+        Sql_Select_Text += ",tb1.H099I as tb1_H099I"
+        Sql_Select_Text += ",tb1.H100I as tb1_H100I"
+        Sql_Select_Text += ",tb1.省令8条 as tb1_省令8条"
+        Sql_Select_Text += ",tb2.H11201 as tb2_H11201"
+        Sql_Select_Text += ",tb2.H11501 as tb2_H11501"
+        Sql_Select_Text += ",tb2.H11801 as tb2_H11801"
+        Sql_Select_Text += ",tb2.H13201 as tb2_H13201"
+        Sql_Select_Text += ",tb2.H13501 as tb2_H13501"
+        Sql_Select_Text += ",tb2.H13801 as tb2_H13801"
+        Sql_Select_Text += ",tb2.H13101 as tb2_H13101"
+        Sql_Select_Text += ",tb2.H13301 as tb2_H13301"
+        Sql_Select_Text += ",tb2.H13401 as tb2_H13401"
+        Sql_Select_Text += ",tb2.H13601 as tb2_H13601"
+        Sql_Select_Text += ",tb2.H13701 as tb2_H13701"
+        Sql_Select_Text += ",tb2.H13901 as tb2_H13901"
+        Sql_Select_Text += ",tb2.H14001 as tb2_H14001"
+        Sql_Select_Text += ",tb2.H15201 as tb2_H15201"
+        Sql_Select_Text += ",tb2.H15501 as tb2_H15501"
+        Sql_Select_Text += ",tb2.H15801 as tb2_H15801"
+        Sql_Select_Text += ",tb2.H11202 as tb2_H11202"
+        Sql_Select_Text += ",tb2.H11502 as tb2_H11502"
+        Sql_Select_Text += ",tb2.H11802 as tb2_H11802"
+        Sql_Select_Text += ",tb2.H13202 as tb2_H13202"
+        Sql_Select_Text += ",tb2.H13502 as tb2_H13502"
+        Sql_Select_Text += ",tb2.H13802 as tb2_H13802"
+        Sql_Select_Text += ",tb2.H13102 as tb2_H13102"
+        Sql_Select_Text += ",tb2.H13302 as tb2_H13302"
+        Sql_Select_Text += ",tb2.H13402 as tb2_H13402"
+        Sql_Select_Text += ",tb2.H13602 as tb2_H13602"
+        Sql_Select_Text += ",tb2.H13702 as tb2_H13702"
+        Sql_Select_Text += ",tb2.H13902 as tb2_H13902"
+        Sql_Select_Text += ",tb2.H14002 as tb2_H14002"
+        Sql_Select_Text += ",tb2.H15202 as tb2_H15202"
+        Sql_Select_Text += ",tb2.H15502 as tb2_H15502"
+        Sql_Select_Text += ",tb2.H15802 as tb2_H15802"
+        Sql_Select_Text += ",tb2.H11203 as tb2_H11203"
+        Sql_Select_Text += ",tb2.H11503 as tb2_H11503"
+        Sql_Select_Text += ",tb2.H11803 as tb2_H11803"
+        Sql_Select_Text += ",tb2.H13203 as tb2_H13203"
+        Sql_Select_Text += ",tb2.H13503 as tb2_H13503"
+        Sql_Select_Text += ",tb2.H13803 as tb2_H13803"
+        Sql_Select_Text += ",tb2.H13103 as tb2_H13103"
+        Sql_Select_Text += ",tb2.H13303 as tb2_H13303"
+        Sql_Select_Text += ",tb2.H13403 as tb2_H13403"
+        Sql_Select_Text += ",tb2.H13603 as tb2_H13603"
+        Sql_Select_Text += ",tb2.H13703 as tb2_H13703"
+        Sql_Select_Text += ",tb2.H13903 as tb2_H13903"
+        Sql_Select_Text += ",tb2.H14003 as tb2_H14003"
+        Sql_Select_Text += ",tb2.H15203 as tb2_H15203"
+        Sql_Select_Text += ",tb2.H15503 as tb2_H15503"
+        Sql_Select_Text += ",tb2.H15803 as tb2_H15803"
+        Sql_Select_Text += ",tb2.H11204 as tb2_H11204"
+        Sql_Select_Text += ",tb2.H11504 as tb2_H11504"
+        Sql_Select_Text += ",tb2.H11804 as tb2_H11804"
+        Sql_Select_Text += ",tb2.H13204 as tb2_H13204"
+        Sql_Select_Text += ",tb2.H13504 as tb2_H13504"
+        Sql_Select_Text += ",tb2.H13804 as tb2_H13804"
+        Sql_Select_Text += ",tb2.H13104 as tb2_H13104"
+        Sql_Select_Text += ",tb2.H13304 as tb2_H13304"
+        Sql_Select_Text += ",tb2.H13404 as tb2_H13404"
+        Sql_Select_Text += ",tb2.H13604 as tb2_H13604"
+        Sql_Select_Text += ",tb2.H13704 as tb2_H13704"
+        Sql_Select_Text += ",tb2.H13904 as tb2_H13904"
+        Sql_Select_Text += ",tb2.H14004 as tb2_H14004"
+        Sql_Select_Text += ",tb2.H15204 as tb2_H15204"
+        Sql_Select_Text += ",tb2.H15504 as tb2_H15504"
+        Sql_Select_Text += ",tb2.H15804 as tb2_H15804"
+        Sql_Select_Text += ",tb2.H112I as tb2_H112I"
+        Sql_Select_Text += ",tb2.H115I as tb2_H115I"
+        Sql_Select_Text += ",tb2.H118I as tb2_H118I"
+        Sql_Select_Text += ",tb2.H135I as tb2_H135I"
+        Sql_Select_Text += ",tb2.H132I as tb2_H132I"
+        Sql_Select_Text += ",tb2.H138I as tb2_H138I"
+        Sql_Select_Text += ",tb2.H131I as tb2_H131I"
+        Sql_Select_Text += ",tb2.H133I as tb2_H133I"
+        Sql_Select_Text += ",tb2.H134I as tb2_H134I"
+        Sql_Select_Text += ",tb2.H136I as tb2_H136I"
+        Sql_Select_Text += ",tb2.H137I as tb2_H137I"
+        Sql_Select_Text += ",tb2.H139I as tb2_H139I"
+        Sql_Select_Text += ",tb2.H140I as tb2_H140I"
+        Sql_Select_Text += ",tb2.H152I as tb2_H152I"
+        Sql_Select_Text += ",tb2.H155I as tb2_H155I"
+        Sql_Select_Text += ",tb2.H158I as tb2_H158I"
+        Sql_Select_Text += ",tb3.H17201 as tb3_H17201"
+        Sql_Select_Text += ",tb3.H17501 as tb3_H17501"
+        Sql_Select_Text += ",tb3.H17801 as tb3_H17801"
+        Sql_Select_Text += ",tb3.H19201 as tb3_H19201"
+        Sql_Select_Text += ",tb3.H19501 as tb3_H19501"
+        Sql_Select_Text += ",tb3.H19801 as tb3_H19801"
+        Sql_Select_Text += ",tb3.H17202 as tb3_H17202"
+        Sql_Select_Text += ",tb3.H17502 as tb3_H17502"
+        Sql_Select_Text += ",tb3.H17802 as tb3_H17802"
+        Sql_Select_Text += ",tb3.H19202 as tb3_H19202"
+        Sql_Select_Text += ",tb3.H19502 as tb3_H19502"
+        Sql_Select_Text += ",tb3.H19802 as tb3_H19802"
+        Sql_Select_Text += ",tb3.H17203 as tb3_H17203"
+        Sql_Select_Text += ",tb3.H17503 as tb3_H17503"
+        Sql_Select_Text += ",tb3.H17803 as tb3_H17803"
+        Sql_Select_Text += ",tb3.H19203 as tb3_H19203"
+        Sql_Select_Text += ",tb3.H19503 as tb3_H19503"
+        Sql_Select_Text += ",tb3.H19803 as tb3_H19803"
+        Sql_Select_Text += ",tb3.H17204 as tb3_H17204"
+        Sql_Select_Text += ",tb3.H17504 as tb3_H17504"
+        Sql_Select_Text += ",tb3.H17804 as tb3_H17804"
+        Sql_Select_Text += ",tb3.H19204 as tb3_H19204"
+        Sql_Select_Text += ",tb3.H19504 as tb3_H19504"
+        Sql_Select_Text += ",tb3.H19804 as tb3_H19804"
+        Sql_Select_Text += ",tb3.H172I as tb3_H172I"
+        Sql_Select_Text += ",tb3.H175I as tb3_H175I"
+        Sql_Select_Text += ",tb3.H178I as tb3_H178I"
+        Sql_Select_Text += ",tb3.H192I as tb3_H192I"
+        Sql_Select_Text += ",tb3.H195I as tb3_H195I"
+        Sql_Select_Text += ",tb3.H198I as tb3_H198I"
+        ' UPDCHK exists in all three tables and is returned once per table under its own alias.
+        ' The values are never merged into one.
+        Sql_Select_Text += ",tb1.UPDCHK as tb1_UPDCHK"
+        Sql_Select_Text += ",tb2.UPDCHK as tb2_UPDCHK"
+        Sql_Select_Text += ",tb3.UPDCHK as tb3_UPDCHK"
+        Sql_Select_Text += " from 様式22HF4 as tb1"
+        ' Both joins are inner joins on the same three key columns. A row comes back only when
+        ' 様式22HF4, 様式22HF42 and 様式22HF43 all hold a row for that year, prefecture and insurer. If
+        ' any one of them is missing, the result is empty rather than partly filled.
+        Sql_Select_Text += " inner join 様式22HF42 as tb2 on tb1.年度 =  tb2.年度 and tb1.都道府県番号 =  tb2.都道府県番号 and tb1.保険者番号 =  tb2.保険者番号"
+        Sql_Select_Text += " inner join 様式22HF43 as tb3 on tb1.年度 =  tb3.年度 and tb1.都道府県番号 =  tb3.都道府県番号 and tb1.保険者番号 =  tb3.保険者番号"
+        ' 年度 is placed inside quotes while 都道府県番号 and 保険者番号 are placed bare, so the first compares
+        ' as text and the other two must format as plain numbers through ToString. For example,
+        ' with a prefecture number of 13 and an insurer number of 130001 the clause ends "都道府県番号 =
+        ' 13 and 保険者番号 = 130001". No WHERE terms are applied to tb2 or tb3 directly; they are
+        ' narrowed only through the join keys.
+        Sql_Select_Text += "  where tb1.年度 =  '" & gﾈﾝﾄﾞ & "'   and   tb1.都道府県番号 =  " & gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ.ToString & "   and   tb1.保険者番号 =  " & gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ.ToString
+        ' The statement ends with a semicolon, so anything appended after it would run as a
+        ' separate statement.
+        Sql_Select_Text += ";"
+
+        Return Sql_Select_Text
+
+    End Function
+
+End Class

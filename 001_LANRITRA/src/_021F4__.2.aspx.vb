@@ -1,0 +1,438 @@
+Imports Microsoft.Reporting.WebForms
+
+''' <summary>
+''' Renders the 基021F4続印 report as a PDF from the session selection and writes it to the response,
+''' with no page markup of its own.
+''' </summary>
+Public Class 基021F4続印
+    Inherits System.Web.UI.Page
+
+#Region " 変数 "
+    'セッション
+    Dim guserid As String
+
+    '引数渡し
+    Dim gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ As Integer
+    Dim gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ As Integer
+    Dim gﾈﾝｹﾞﾂ As Date
+    Dim gﾈﾝﾄﾞ As Date
+    Dim gdiv As Integer
+    Dim gmenu As String
+
+    Dim gikbn1 As Integer
+    Dim gikbn2 As Integer
+    Dim gikbn3 As Integer
+    Dim gskbn1 As String
+    Dim gskbn2 As String
+    Dim gskbn3 As String
+
+    Dim gchkkey As String
+    Dim gupdchk(8) As String
+
+    Dim cm As New ClsCommon
+    'interfaceパラメーター構造体
+    Dim pm As New ClsCommon.Param_Struct
+
+#End Region
+
+    ''' <summary>
+    ''' Does all its work on every request, including postbacks. The PDF bytes replace the whole
+    ''' response.
+    ''' </summary>
+    Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        ' Response.Redirect(url) ends the response by throwing ThreadAbortException. That happens
+        ' outside the Try, so nothing below runs without a Param in the session.
+        If Session("Param") Is Nothing Then
+            Response.Redirect("../KLKYO/login.aspx?mode=timeout")
+        Else
+            '   interfaceパラメーター受け取り
+            pm = CType(Session("Param"), ClsCommon.Param_Struct)
+        End If
+
+        guserid = pm.guserid
+        gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ = pm.gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ      ' 道府県コード
+        gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ = pm.gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ        ' 保険者コード
+        gﾈﾝｹﾞﾂ = pm.gﾈﾝｹﾞﾂ                        ' 対象年月
+        gﾈﾝﾄﾞ = pm.gﾈﾝﾄﾞ                          ' 対象年度
+        gdiv = pm.gdiv                              ' 区分(現役://0、退職://1)
+        gmenu = pm.gmenu
+
+        gikbn1 = pm.gikbn1                          ' 基,後期抽出条件（表示順）
+        gikbn2 = pm.gikbn2                          ' 基,後期抽出条件（表示順）
+        gikbn3 = pm.gikbn3                          ' 基,後期抽出条件（表示順）
+        gskbn1 = pm.gskbn1                          ' 基,後期抽出条件（種類）
+        gskbn2 = pm.gskbn2                          ' 基,後期抽出条件（種類）
+        gskbn3 = pm.gskbn3                          ' 基,後期抽出条件（種類）
+
+        ' Fixed-width key of 4+6+2+3+2 characters. For example, year 2015, month 2015-06,
+        ' prefecture 13, insurer 5 and div 1 give "20152015061300501". Insurer numbers of 1000 or
+        ' more, or negative values, change the width.
+        gchkkey = gﾈﾝﾄﾞ.ToString("yyyy") &
+                    gﾈﾝｹﾞﾂ.ToString("yyyyMM") &
+                    gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ.ToString("d2") &
+                    gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ.ToString("d3") &
+                    gdiv.ToString("d2")
+
+        ' Resolves the application root on disk, so the .rdlc file is read from the site root and
+        ' not from this page's folder.
+        Dim path As String = System.Web.HttpContext.Current.Server.MapPath(Request.ApplicationPath + "/")
+
+        Dim db1 As New OdbcDbIf
+        Dim ds1 As New DataSet("DataSet1")
+        Dim dsourse As New ReportDataSource
+        Dim sqlst As String
+
+        sqlst = Sql_Select_Set()
+
+        Try
+            db1.Connect("kokuho", "kokuho", "kokuho", -1)
+            ds1 = db1.ExecuteSql3(sqlst, -1)
+
+            ' Reset clears any earlier report state before the path and data source are set again.
+            ReportViewer1.Reset()
+            ReportViewer1.LocalReport.ReportPath = path + "基021F4続印.rdlc"
+            ' The data source name has to equal the dataset name the report definition declares,
+            ' or Render fails.
+            dsourse.Name = "DataSet1"
+            dsourse.Value = ds1.Tables(0)
+            ReportViewer1.LocalReport.DataSources.Add(dsourse)
+
+            ' The whole report is rendered into memory before the connection is closed. The rows
+            ' already sit in ds1, so closing afterwards loses nothing.
+            Dim bytes As Byte() = ReportViewer1.LocalReport.Render(
+                            "PDF", Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+
+            db1.Disconnect()
+            ds1.Dispose()
+            dsourse = Nothing
+
+            Response.ContentType = "Application/pdf"
+            Response.BinaryWrite(bytes)
+            ' Response.End throws ThreadAbortException, which the first Catch swallows, so a
+            ' successful download is not reported as an error.
+            Response.End()
+
+        Catch ex As System.Threading.ThreadAbortException
+            'Excelのhtml、csv処理でresponse.end()時に発生エラーのため何もしない
+        Catch ex As Exception
+            JMsgBox("Page_Load", ex.Message)
+
+        End Try
+
+    End Sub
+
+    ''' <summary>
+    ''' Builds one SELECT statement. The aliases with the tbN_, hm1_, tm1_, jm1_ and gmN_ prefixes
+    ''' are the column names the report receives. The user's values are concatenated straight into
+    ''' the text.
+    ''' </summary>
+    Private Function Sql_Select_Set() As String
+        Dim wstr As String = ""
+
+        wstr = "select "
+
+        ' 様式21HF4N
+        wstr = wstr + " tb1.年度 as tb1_年度"
+        wstr = wstr + ",tb1.都道府県番号 as tb1_都道府県番号"
+        wstr = wstr + ",tb1.保険者番号 as tb1_保険者番号"
+        wstr = wstr + ",tb1.省令8条 as tb1_省令8条"
+        wstr = wstr + ",tb1.H091I as tb1_H091I"
+        wstr = wstr + ",tb1.H092I as tb1_H092I"
+        wstr = wstr + ",tb1.H093I as tb1_H093I"
+        wstr = wstr + ",tb1.H094I as tb1_H094I"
+        wstr = wstr + ",tb1.H095I as tb1_H095I"
+        wstr = wstr + ",tb1.H096I as tb1_H096I"
+        wstr = wstr + ",tb1.H097I as tb1_H097I"
+        wstr = wstr + ",tb1.H098I as tb1_H098I"
+        wstr = wstr + ",tb1.H099I as tb1_H099I"
+        wstr = wstr + ",tb1.H100I as tb1_H100I"
+
+        wstr = wstr + ",tb1.H09101 as tb1_H09101"
+        wstr = wstr + ",tb1.H09102 as tb1_H09102"
+        wstr = wstr + ",tb1.H09103 as tb1_H09103"
+        wstr = wstr + ",tb1.H09104 as tb1_H09104"
+
+        wstr = wstr + ",tb1.H09201 as tb1_H09201"
+        wstr = wstr + ",tb1.H09202 as tb1_H09202"
+        wstr = wstr + ",tb1.H09203 as tb1_H09203"
+        wstr = wstr + ",tb1.H09204 as tb1_H09204"
+
+        wstr = wstr + ",tb1.H09301 as tb1_H09301"
+        wstr = wstr + ",tb1.H09302 as tb1_H09302"
+        wstr = wstr + ",tb1.H09303 as tb1_H09303"
+        wstr = wstr + ",tb1.H09304 as tb1_H09304"
+
+        wstr = wstr + ",tb1.H09401 as tb1_H09401"
+        wstr = wstr + ",tb1.H09402 as tb1_H09402"
+        wstr = wstr + ",tb1.H09403 as tb1_H09403"
+        wstr = wstr + ",tb1.H09404 as tb1_H09404"
+
+        wstr = wstr + ",tb1.H09501 as tb1_H09501"
+        wstr = wstr + ",tb1.H09502 as tb1_H09502"
+        wstr = wstr + ",tb1.H09503 as tb1_H09503"
+        wstr = wstr + ",tb1.H09504 as tb1_H09504"
+
+        wstr = wstr + ",tb1.H09601 as tb1_H09601"
+        wstr = wstr + ",tb1.H09602 as tb1_H09602"
+        wstr = wstr + ",tb1.H09603 as tb1_H09603"
+        wstr = wstr + ",tb1.H09604 as tb1_H09604"
+
+        wstr = wstr + ",tb1.H09701 as tb1_H09701"
+        wstr = wstr + ",tb1.H09702 as tb1_H09702"
+        wstr = wstr + ",tb1.H09703 as tb1_H09703"
+        wstr = wstr + ",tb1.H09704 as tb1_H09704"
+
+        wstr = wstr + ",tb1.H09801 as tb1_H09801"
+        wstr = wstr + ",tb1.H09802 as tb1_H09802"
+        wstr = wstr + ",tb1.H09803 as tb1_H09803"
+        wstr = wstr + ",tb1.H09804 as tb1_H09804"
+
+        wstr = wstr + ",tb1.H09901 as tb1_H09901"
+        wstr = wstr + ",tb1.H09902 as tb1_H09902"
+        wstr = wstr + ",tb1.H09903 as tb1_H09903"
+        wstr = wstr + ",tb1.H09904 as tb1_H09904"
+
+        wstr = wstr + ",tb1.H10001 as tb1_H10001"
+        wstr = wstr + ",tb1.H10002 as tb1_H10002"
+        wstr = wstr + ",tb1.H10003 as tb1_H10003"
+        wstr = wstr + ",tb1.H10004 as tb1_H10004"
+
+        wstr = wstr + ",tb1.H01001 as tb1_H01001"
+        wstr = wstr + ",tb1.H01002 as tb1_H01002"
+        wstr = wstr + ",tb1.H01003 as tb1_H01003"
+        wstr = wstr + ",tb1.H01004 as tb1_H01004"
+
+        ' 様式21HF42N
+        wstr = wstr + ",tb2.H112I as tb2_H112I"
+        wstr = wstr + ",tb2.H115I as tb2_H115I"
+        wstr = wstr + ",tb2.H118I as tb2_H118I"
+        wstr = wstr + ",tb2.H131I as tb2_H131I"
+        wstr = wstr + ",tb2.H132I as tb2_H132I"
+        wstr = wstr + ",tb2.H152I as tb2_H152I"
+        wstr = wstr + ",tb2.H133I as tb2_H133I"
+        wstr = wstr + ",tb2.H134I as tb2_H134I"
+        wstr = wstr + ",tb2.H136I as tb2_H136I"
+        wstr = wstr + ",tb2.H137I as tb2_H137I"
+        wstr = wstr + ",tb2.H139I as tb2_H139I"
+        wstr = wstr + ",tb2.H140I as tb2_H140I"
+        wstr = wstr + ",tb2.H158I as tb2_H158I"
+        wstr = wstr + ",tb2.H138I as tb2_H138I"
+        wstr = wstr + ",tb2.H135I as tb2_H135I"
+        wstr = wstr + ",tb2.H155I as tb2_H155I"
+
+        wstr = wstr + ",tb2.H11201 as tb2_H11201"
+        wstr = wstr + ",tb2.H11202 as tb2_H11202"
+        wstr = wstr + ",tb2.H11203 as tb2_H11203"
+        wstr = wstr + ",tb2.H11204 as tb2_H11204"
+
+        wstr = wstr + ",tb2.H11501 as tb2_H11501"
+        wstr = wstr + ",tb2.H11502 as tb2_H11502"
+        wstr = wstr + ",tb2.H11503 as tb2_H11503"
+        wstr = wstr + ",tb2.H11504 as tb2_H11504"
+
+        wstr = wstr + ",tb2.H11801 as tb2_H11801"
+        wstr = wstr + ",tb2.H11802 as tb2_H11802"
+        wstr = wstr + ",tb2.H11803 as tb2_H11803"
+        wstr = wstr + ",tb2.H11804 as tb2_H11804"
+
+        wstr = wstr + ",tb2.H13201 as tb2_H13201"
+        wstr = wstr + ",tb2.H13202 as tb2_H13202"
+        wstr = wstr + ",tb2.H13203 as tb2_H13203"
+        wstr = wstr + ",tb2.H13204 as tb2_H13204"
+
+        wstr = wstr + ",tb2.H15201 as tb2_H15201"
+        wstr = wstr + ",tb2.H15202 as tb2_H15202"
+        wstr = wstr + ",tb2.H15203 as tb2_H15203"
+        wstr = wstr + ",tb2.H15204 as tb2_H15204"
+
+        wstr = wstr + ",tb2.H13501 as tb2_H13501"
+        wstr = wstr + ",tb2.H13502 as tb2_H13502"
+        wstr = wstr + ",tb2.H13503 as tb2_H13503"
+        wstr = wstr + ",tb2.H13504 as tb2_H13504"
+
+        wstr = wstr + ",tb2.H15501 as tb2_H15501"
+        wstr = wstr + ",tb2.H15502 as tb2_H15502"
+        wstr = wstr + ",tb2.H15503 as tb2_H15503"
+        wstr = wstr + ",tb2.H15504 as tb2_H15504"
+
+        wstr = wstr + ",tb2.H13801 as tb2_H13801"
+        wstr = wstr + ",tb2.H13802 as tb2_H13802"
+        wstr = wstr + ",tb2.H13803 as tb2_H13803"
+        wstr = wstr + ",tb2.H13804 as tb2_H13804"
+
+        wstr = wstr + ",tb2.H15801 as tb2_H15801"
+        wstr = wstr + ",tb2.H15802 as tb2_H15802"
+        wstr = wstr + ",tb2.H15803 as tb2_H15803"
+        wstr = wstr + ",tb2.H15804 as tb2_H15804"
+
+        wstr = wstr + ",tb2.H13101 as tb2_H13101"
+        wstr = wstr + ",tb2.H13102 as tb2_H13102"
+        wstr = wstr + ",tb2.H13103 as tb2_H13103"
+        wstr = wstr + ",tb2.H13104 as tb2_H13104"
+
+        wstr = wstr + ",tb2.H13301 as tb2_H13301"
+        wstr = wstr + ",tb2.H13302 as tb2_H13302"
+        wstr = wstr + ",tb2.H13303 as tb2_H13303"
+        wstr = wstr + ",tb2.H13304 as tb2_H13304"
+
+        wstr = wstr + ",tb2.H13401 as tb2_H13401"
+        wstr = wstr + ",tb2.H13402 as tb2_H13402"
+        wstr = wstr + ",tb2.H13403 as tb2_H13403"
+        wstr = wstr + ",tb2.H13404 as tb2_H13404"
+
+        wstr = wstr + ",tb2.H13601 as tb2_H13601"
+        wstr = wstr + ",tb2.H13602 as tb2_H13602"
+        wstr = wstr + ",tb2.H13603 as tb2_H13603"
+        wstr = wstr + ",tb2.H13604 as tb2_H13604"
+
+        wstr = wstr + ",tb2.H13701 as tb2_H13701"
+        wstr = wstr + ",tb2.H13702 as tb2_H13702"
+        wstr = wstr + ",tb2.H13703 as tb2_H13703"
+        wstr = wstr + ",tb2.H13704 as tb2_H13704"
+
+        wstr = wstr + ",tb2.H13901 as tb2_H13901"
+        wstr = wstr + ",tb2.H13902 as tb2_H13902"
+        wstr = wstr + ",tb2.H13903 as tb2_H13903"
+        wstr = wstr + ",tb2.H13904 as tb2_H13904"
+
+        wstr = wstr + ",tb2.H14001 as tb2_H14001"
+        wstr = wstr + ",tb2.H14002 as tb2_H14002"
+        wstr = wstr + ",tb2.H14003 as tb2_H14003"
+        wstr = wstr + ",tb2.H14004 as tb2_H14004"
+
+        ' 様式21HF43N
+        wstr = wstr + ",tb3.H172I as tb3_H172I"
+        wstr = wstr + ",tb3.H192I as tb3_H192I"
+        wstr = wstr + ",tb3.H175I as tb3_H175I"
+        wstr = wstr + ",tb3.H178I as tb3_H178I"
+        wstr = wstr + ",tb3.H195I as tb3_H195I"
+        wstr = wstr + ",tb3.H198I as tb3_H198I"
+
+        wstr = wstr + ",tb3.H17201 as tb3_H17201"
+        wstr = wstr + ",tb3.H17202 as tb3_H17202"
+        wstr = wstr + ",tb3.H17203 as tb3_H17203"
+        wstr = wstr + ",tb3.H17204 as tb3_H17204"
+
+        wstr = wstr + ",tb3.H19201 as tb3_H19201"
+        wstr = wstr + ",tb3.H19202 as tb3_H19202"
+        wstr = wstr + ",tb3.H19203 as tb3_H19203"
+        wstr = wstr + ",tb3.H19204 as tb3_H19204"
+
+        wstr = wstr + ",tb3.H17501 as tb3_H17501"
+        wstr = wstr + ",tb3.H17502 as tb3_H17502"
+        wstr = wstr + ",tb3.H17503 as tb3_H17503"
+        wstr = wstr + ",tb3.H17504 as tb3_H17504"
+
+        wstr = wstr + ",tb3.H17801 as tb3_H17801"
+        wstr = wstr + ",tb3.H17802 as tb3_H17802"
+        wstr = wstr + ",tb3.H17803 as tb3_H17803"
+        wstr = wstr + ",tb3.H17804 as tb3_H17804"
+
+        wstr = wstr + ",tb3.H19501 as tb3_H19501"
+        wstr = wstr + ",tb3.H19502 as tb3_H19502"
+        wstr = wstr + ",tb3.H19503 as tb3_H19503"
+        wstr = wstr + ",tb3.H19504 as tb3_H19504"
+
+        wstr = wstr + ",tb3.H19801 as tb3_H19801"
+        wstr = wstr + ",tb3.H19802 as tb3_H19802"
+        wstr = wstr + ",tb3.H19803 as tb3_H19803"
+        wstr = wstr + ",tb3.H19804 as tb3_H19804"
+
+        ' 保険者マスタ（保険者名称）
+        wstr = wstr + ", hm1.TNM as hm1_TNM"
+        wstr = wstr + ", hm1.HNM as hm1_HNM"
+
+        ' 都道府県マスタ（都道府県名称）
+        wstr = wstr + ", tm1.TNM as tm1_TNM"
+
+        ' Prints the old insurer code when one exists (greater than 0), otherwise the current one,
+        ' as three digits, so 7 becomes "007". The value is NULL when no master row joins.
+        wstr = wstr + ", case when hm1.oldhcd > 0 then to_char(hm1.oldhcd,'FM000') else to_char(hm1.hcd,'FM000') end as hm1_hcd"
+
+        ' 調査状況管理ファイルチェック印刷日付
+        wstr = wstr + ", jm1.ﾁｪｯｸ日付 as jm1_ﾁｪｯｸ日付"
+
+        ' 調査状況管理ファイルチェック印刷時間
+        wstr = wstr + ", to_char(jm1.ﾁｪｯｸ時間,'HH24:MI:SS') as jm1_ﾁｪｯｸ時間"
+
+        ''件数テーブル（開始日付げんごう)結合
+        wstr = wstr + ", gm1.GENGO as gm1_GENGO"
+        wstr = wstr + ", gm1.SDATE as gm1_SDATE"
+
+        ''件数テーブル（開始日付げんごう)結合
+        wstr = wstr + ", gm2.GENGO as gm2_GENGO"
+        wstr = wstr + ", gm2.SDATE as gm2_SDATE"
+
+        ''件数テーブル（開始日付げんごう)結合
+        wstr = wstr + ", gm3.GENGO as gm3_GENGO"
+        wstr = wstr + ", gm3.SDATE as gm3_SDATE"
+
+
+        ' 翌月のデータ取得 2015/07/07
+        Dim wsdate As DateTime = IIf(gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ >= 1 And gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ <= 299 Or gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ = 0 Or gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ = 999, DateAdd("m", -3, gﾈﾝｹﾞﾂ), DateAdd("m", -2, gﾈﾝｹﾞﾂ))
+        ' The DateTime is turned into text by implicit conversion, so stuki takes the server's
+        ' current culture date format.
+        wstr = wstr + ",'" + wsdate + "' as stuki"
+
+        ' The inner joins keep only year/prefecture/insurer keys that exist in all three form
+        ' tables.
+        wstr = wstr + " from 様式21HF4N as tb1"
+        wstr = wstr + " inner join 様式21HF42N as tb2 on tb1.年度 =  tb2.年度 and tb1.都道府県番号 =  tb2.都道府県番号 and tb1.保険者番号 =  tb2.保険者番号"
+        wstr = wstr + " inner join 様式21HF43N as tb3 on tb1.年度 =  tb3.年度 and tb1.都道府県番号 =  tb3.都道府県番号 and tb1.保険者番号 =  tb3.保険者番号"
+        wstr = wstr + " left join 保険者マスタ as hm1 on hm1.TCD = tb1.都道府県番号 and  hm1.HCD = tb1.保険者番号"
+        wstr = wstr + " left join 都道府県ﾏｽﾀ as tm1 on tm1.TCD = tb1.都道府県番号"
+
+
+        ' GROUP BY collapses only rows that are equal in every listed column. Each distinct print
+        ' flag, check date or check time combination still adds its own result row. DIV='K' sits
+        ' in the ON clause, so insurers without a 'K' row still appear with NULL check columns.
+        wstr = wstr + " left join (select NENDO , TCD , HCD , DIV , 印刷Ｆ , ﾁｪｯｸ日付 , ﾁｪｯｸ時間 from 調状況Ｆ group by NENDO , TCD , HCD , DIV , 印刷Ｆ , ﾁｪｯｸ日付 , ﾁｪｯｸ時間) as jm1 on jm1.NENDO=tb1.年度 and jm1.TCD=tb1.都道府県番号 and jm1.HCD=tb1.保険者番号 and jm1.DIV='K'"
+
+        ' The era lookups compare 'yyyyMMdd' text with inclusive bounds, so SDATE and EDATE must
+        ' order correctly as such strings. No matching era gives NULL columns, and overlapping
+        ' eras duplicate rows.
+        wstr = wstr + " left join GENGO as gm1 on gm1.SDATE <= '" + gﾈﾝﾄﾞ.ToString("yyyyMMdd") + "' AND gm1.EDATE >= '" + gﾈﾝﾄﾞ.ToString("yyyyMMdd") + "'"
+
+        wstr = wstr + " left join GENGO as gm2 on gm2.SDATE <= '" + gﾈﾝｹﾞﾂ.ToString("yyyyMMdd") + "' AND gm2.EDATE >= '" + gﾈﾝｹﾞﾂ.ToString("yyyyMMdd") + "'"
+
+        wstr = wstr + " left join GENGO as gm3 on gm3.SDATE <= '" + wsdate.ToString("yyyyMMdd") + "' AND gm3.EDATE >= '" + wsdate.ToString("yyyyMMdd") + "'"
+
+        ' gikbn1 = 0 selects the single given insurer. gikbn1 = 1 selects every insurer whose
+        ' master SEL is 1. Any other value matches nothing. Every row also needs Y021FN = 1 for
+        ' that year. Both subqueries must return at most one row or the statement fails. gﾈﾝﾄﾞ is
+        ' inserted by implicit Date-to-String conversion.
+        wstr = wstr + "  where tb1.年度 =  '" & gﾈﾝﾄﾞ & "' " & _
+            " and  tb1.都道府県番号 =  " & gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ.ToString & " " & _
+           " and  ((" & _
+           " " & gikbn1.ToString & " = 0  and  tb1.保険者番号 =  " & gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ.ToString & ")" & _
+           "  or  (" & _
+           " " & gikbn1.ToString & " = 1  and   (select SEL from 保険者マスタ where " & _
+           " TCD = tb1.都道府県番号  and  HCD = tb1.保険者番号)  = 1))" & _
+           " and   (select Y021FN from 基様式選択表 where " & _
+           " NENDO =  '" & gﾈﾝﾄﾞ & "' and  TCD = tb1.都道府県番号  and" & _
+           "  HCD = tb1.保険者番号)  = 1"
+
+        ' Gives the report a stable year, prefecture, insurer order when several insurers are
+        ' selected.
+        wstr = wstr & " ORDER BY " & _
+            " tb1.年度 ASC,tb1.都道府県番号 ASC,tb1.保険者番号 ASC"
+
+        wstr = wstr + ";"
+
+        Return (wstr)
+    End Function
+
+    ''' <summary>
+    ''' Shows an alert by writing a script block into the response. The two texts go into a
+    ''' single-quoted JavaScript string exactly as they are, separated by a line break.
+    ''' </summary>
+    Private Sub JMsgBox(ByVal pMsg1 As String, ByVal pMsg2 As String)
+        Dim s As String
+        s = "<script language=javascript>"
+        s = s + "alert('" + pMsg1 + "\n" + pMsg2 + "');"
+        s = s + "</script>"
+        Response.Write(s)
+
+    End Sub
+
+End Class

@@ -1,0 +1,20 @@
+Partial Public Class 基021F4続画
+    Inherits System.Web.UI.Page
+    ''' <summary>
+    ''' Page fields start empty on every request and must be reloaded each postback.
+    ''' </summary>
+    Dim guserid As String
+    Dim gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ As Integer
+    Dim gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ As Integer
+    Dim gﾈﾝｹﾞﾂ As Date
+    Dim gﾈﾝﾄﾞ As Date
+    Dim gdiv As Integer
+    Dim gmenu As String
+    Dim gikbn1 As Integer
+    Dim gikbn2 As Integer
+    Dim gikbn3 As Integer
+    Dim gskbn1 As String
+    Dim gskbn2 As String
+    Dim gskbn3 As String
+    Dim gchkkey As String
+End Class

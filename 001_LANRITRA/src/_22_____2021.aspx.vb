@@ -1,0 +1,881 @@
+Option Strict Off
+Imports System.Data.SqlClient
+Imports Microsoft.Reporting.WebForms
+Imports iTextSharp.text
+Imports iTextSharp.text.pdf
+Imports System.Web.UI.WebControls
+
+
+Partial Public Class 基022画
+    Inherits System.Web.UI.Page
+
+    ''' <summary>
+    ''' Normalizes and checks every numeric text box on the page. Returns True only when every field
+    ''' holds a number and H041 lies between 1 and 3. Otherwise it shows one message, moves the
+    ''' focus to the first failing field and returns False. Every box is rewritten in place either
+    ''' way, so after a call each field shows either its reformatted number or 0.
+    ''' </summary>
+    Private Function Gamen_Check() As Boolean
+        ' Stays False unless the final test finds that no field failed.
+        Dim r As Boolean = False
+
+        'データチェック
+        Dim FirstObj As TextBox = Nothing
+        ' FirstFlg is set on the first failure and never cleared. FirstObj therefore keeps the
+        ' earliest failing box in the order of the blocks below. Reordering the blocks changes
+        ' which field receives the focus.
+        Dim FirstFlg As Boolean = False
+
+        '─────────────────────────────────────
+
+        H013.Text = StrConv(H013.Text, VbStrConv.Narrow) '半角に統一
+        ' Narrowing first means full-width digits typed through a Japanese input method are tested
+        ' and stored as ordinary digits. An empty box is not numeric, so a blank field counts as
+        ' an error and is set to 0.
+        If Not IsNumeric(H013.Text) Then
+            ' The bad text is replaced, not kept, so the box that gets the focus shows 0 and the
+            ' original entry is gone. With Option Strict Off the integer 0 is implicitly converted
+            ' to the text "0".
+            H013.Text = 0
+            ' Only the first failure is recorded. Later failing boxes are still reset to 0 but do
+            ' not move the focus target.
+            If FirstFlg = False Then
+                FirstFlg = True
+                FirstObj = H013
+            End If
+        Else
+            ' Rewrites the value with thousands separators and no decimals. For example, 1234567
+            ' becomes "1,234,567", -5000 becomes "-5,000" and 12.6 is rounded to "13".
+            ' Decimal.Parse reads the group separators of the current culture, so running the
+            ' check again on an already formatted field gives the same text.
+            H013.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H013.Text))
+        End If
+
+        ' Every block from here down to H118B repeats the same steps for one box: narrow, test,
+        ' then reset and record on failure or reformat on success. A new field needs its own
+        ' block, placed at the position its focus priority should have.
+        H014.Text = StrConv(H014.Text, VbStrConv.Narrow) '半角に統一
+        If Not IsNumeric(H014.Text) Then
+            H014.Text = 0
+            If FirstFlg = False Then
+                FirstFlg = True
+                FirstObj = H014
+            End If
+        Else
+            H014.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H014.Text))
+        End If
+
+        H015.Text = StrConv(H015.Text, VbStrConv.Narrow) '半角に統一
+        If Not IsNumeric(H015.Text) Then
+            H015.Text = 0
+            If FirstFlg = False Then
+                FirstFlg = True
+                FirstObj = H015
+            End If
+        Else
+            H015.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H015.Text))
+        End If
+
+        H011.Text = StrConv(H011.Text, VbStrConv.Narrow) '半角に統一
+        If Not IsNumeric(H011.Text) Then
+            H011.Text = 0
+            If FirstFlg = False Then
+                FirstFlg = True
+                FirstObj = H011
+            End If
+        Else
+            H011.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H011.Text))
+        End If
+
+        H012.Text = StrConv(H012.Text, VbStrConv.Narrow) '半角に統一
+        If Not IsNumeric(H012.Text) Then
+            H012.Text = 0
+            If FirstFlg = False Then
+                FirstFlg = True
+                FirstObj = H012
+            End If
+        Else
+            H012.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H012.Text))
+        End If
+
+        H013A.Text = StrConv(H013A.Text, VbStrConv.Narrow) '半角に統一
+        If Not IsNumeric(H013A.Text) Then
+            H013A.Text = 0
+            If FirstFlg = False Then
+                FirstFlg = True
+                FirstObj = H013A
+            End If
+        Else
+            H013A.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H013A.Text))
+        End If
+
+        H014A.Text = StrConv(H014A.Text, VbStrConv.Narrow) '半角に統一
+        If Not IsNumeric(H014A.Text) Then
+            H014A.Text = 0
+            If FirstFlg = False Then
+                FirstFlg = True
+                FirstObj = H014A
+            End If
+        Else
+            H014A.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H014A.Text))
+        End If
+
+        H015A.Text = StrConv(H015A.Text, VbStrConv.Narrow) '半角に統一
+        If Not IsNumeric(H015A.Text) Then
+            H015A.Text = 0
+            If FirstFlg = False Then
+                FirstFlg = True
+                FirstObj = H015A
+            End If
+        Else
+            H015A.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H015A.Text))
+        End If
+
+        H017.Text = StrConv(H017.Text, VbStrConv.Narrow) '半角に統一
+        If Not IsNumeric(H017.Text) Then
+            H017.Text = 0
+            If FirstFlg = False Then
+                FirstFlg = True
+                FirstObj = H017
+            End If
+        Else
+            H017.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H017.Text))
+        End If
+
+        H018.Text = StrConv(H018.Text, VbStrConv.Narrow) '半角に統一
+        If Not IsNumeric(H018.Text) Then
+            H018.Text = 0
+            If FirstFlg = False Then
+                FirstFlg = True
+                FirstObj = H018
+            End If
+        Else
+            H018.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H018.Text))
+        End If
+
+        H019.Text = StrConv(H019.Text, VbStrConv.Narrow) '半角に統一
+        If Not IsNumeric(H019.Text) Then
+            H019.Text = 0
+            If FirstFlg = False Then
+                FirstFlg = True
+                FirstObj = H019
+            End If
+        Else
+            H019.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H019.Text))
+        End If
+
+        H013B.Text = StrConv(H013B.Text, VbStrConv.Narrow) '半角に統一
+        If Not IsNumeric(H013B.Text) Then
+            H013B.Text = 0
+            If FirstFlg = False Then
+                FirstFlg = True
+                FirstObj = H013B
+            End If
+        Else
+            H013B.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H013B.Text))
+        End If
+
+        H014B.Text = StrConv(H014B.Text, VbStrConv.Narrow) '半角に統一
+        If Not IsNumeric(H014B.Text) Then
+            H014B.Text = 0
+            If FirstFlg = False Then
+                FirstFlg = True
+                FirstObj = H014B
+            End If
+        Else
+            H014B.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H014B.Text))
+        End If
+
+        H015B.Text = StrConv(H015B.Text, VbStrConv.Narrow) '半角に統一
+        If Not IsNumeric(H015B.Text) Then
+            H015B.Text = 0
+            If FirstFlg = False Then
+                FirstFlg = True
+                FirstObj = H015B
+            End If
+        Else
+            H015B.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H015B.Text))
+        End If
+
+        ' H041 is the one code field here. It must be numeric and also lie between 1 and 3, not
+        ' just be a number.
+        H041.Text = StrConv(H041.Text, VbStrConv.Narrow) '半角に統一
+        If Not IsNumeric(H041.Text) Then
+            H041.Text = 0
+            If FirstFlg = False Then
+                FirstFlg = True
+                FirstObj = H041
+            End If
+        Else
+            ' The range is tested on the raw value before rounding. So 3.4 passes and is shown as
+            ' "3", while 0.6 fails even though it would display as "1". An out-of-range number is
+            ' not reset to 0: it stays in the box, only rounded by the next line, and it still
+            ' counts as a failure.
+            If CDbl(H041.Text) < 1 Or CDbl(H041.Text) > 3 Then
+                ' A range failure goes through the same first-failure rule as a non-numeric entry.
+                ' It takes the focus only if no earlier block has already failed.
+                If FirstFlg = False Then
+                    FirstFlg = True
+                    FirstObj = H041
+                End If
+            End If
+            ' The code is written without thousands separators, and any fraction is rounded away.
+            ' For example, 2.7 becomes "3".
+            H041.Text = String.Format("{0:0}", Decimal.Parse(H041.Text))
+        End If
+
+        H023.Text = StrConv(H023.Text, VbStrConv.Narrow) '半角に統一
+        If Not IsNumeric(H023.Text) Then
+            H023.Text = 0
+            If FirstFlg = False Then
+                FirstFlg = True
+                FirstObj = H023
+            End If
+        Else
+            H023.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H023.Text))
+        End If
+
+        H024.Text = StrConv(H024.Text, VbStrConv.Narrow) '半角に統一
+        If Not IsNumeric(H024.Text) Then
+            H024.Text = 0
+            If FirstFlg = False Then
+                FirstFlg = True
+                FirstObj = H024
+            End If
+        Else
+            H024.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H024.Text))
+        End If
+
+        H025.Text = StrConv(H025.Text, VbStrConv.Narrow) '半角に統一
+        If Not IsNumeric(H025.Text) Then
+            H025.Text = 0
+            If FirstFlg = False Then
+                FirstFlg = True
+                FirstObj = H025
+            End If
+        Else
+            H025.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H025.Text))
+        End If
+
+        H023A.Text = StrConv(H023A.Text, VbStrConv.Narrow) '半角に統一
+        If Not IsNumeric(H023A.Text) Then
+            H023A.Text = 0
+            If FirstFlg = False Then
+                FirstFlg = True
+                FirstObj = H023A
+            End If
+        Else
+            H023A.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H023A.Text))
+        End If
+
+        H024A.Text = StrConv(H024A.Text, VbStrConv.Narrow) '半角に統一
+        If Not IsNumeric(H024A.Text) Then
+            H024A.Text = 0
+            If FirstFlg = False Then
+                FirstFlg = True
+                FirstObj = H024A
+            End If
+        Else
+            H024A.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H024A.Text))
+        End If
+
+        H025A.Text = StrConv(H025A.Text, VbStrConv.Narrow) '半角に統一
+        If Not IsNumeric(H025A.Text) Then
+            H025A.Text = 0
+            If FirstFlg = False Then
+                FirstFlg = True
+                FirstObj = H025A
+            End If
+        Else
+            H025A.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H025A.Text))
+        End If
+
+        H027.Text = StrConv(H027.Text, VbStrConv.Narrow) '半角に統一
+        If Not IsNumeric(H027.Text) Then
+            H027.Text = 0
+            If FirstFlg = False Then
+                FirstFlg = True
+                FirstObj = H027
+            End If
+        Else
+            H027.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H027.Text))
+        End If
+
+        H028.Text = StrConv(H028.Text, VbStrConv.Narrow) '半角に統一
+        If Not IsNumeric(H028.Text) Then
+            H028.Text = 0
+            If FirstFlg = False Then
+                FirstFlg = True
+                FirstObj = H028
+            End If
+        Else
+            H028.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H028.Text))
+        End If
+
+        H029.Text = StrConv(H029.Text, VbStrConv.Narrow) '半角に統一
+        If Not IsNumeric(H029.Text) Then
+            H029.Text = 0
+            If FirstFlg = False Then
+                FirstFlg = True
+                FirstObj = H029
+            End If
+        Else
+            H029.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H029.Text))
+        End If
+
+        H023B.Text = StrConv(H023B.Text, VbStrConv.Narrow) '半角に統一
+        If Not IsNumeric(H023B.Text) Then
+            H023B.Text = 0
+            If FirstFlg = False Then
+                FirstFlg = True
+                FirstObj = H023B
+            End If
+        Else
+            H023B.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H023B.Text))
+        End If
+
+        H024B.Text = StrConv(H024B.Text, VbStrConv.Narrow) '半角に統一
+        If Not IsNumeric(H024B.Text) Then
+            H024B.Text = 0
+            If FirstFlg = False Then
+                FirstFlg = True
+                FirstObj = H024B
+            End If
+        Else
+            H024B.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H024B.Text))
+        End If
+
+        H025B.Text = StrConv(H025B.Text, VbStrConv.Narrow) '半角に統一
+        If Not IsNumeric(H025B.Text) Then
+            H025B.Text = 0
+            If FirstFlg = False Then
+                FirstFlg = True
+                FirstObj = H025B
+            End If
+        Else
+            H025B.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H025B.Text))
+        End If
+
+        ' From H056 on, the pattern has two more leading # placeholders. Extra leading # neither
+        ' cap nor pad the integer part, so both patterns give the same text. For example,
+        ' 12345678901 becomes "12,345,678,901" under either one.
+        H056.Text = StrConv(H056.Text, VbStrConv.Narrow) '半角に統一
+        If Not IsNumeric(H056.Text) Then
+            H056.Text = 0
+            If FirstFlg = False Then
+                FirstFlg = True
+                FirstObj = H056
+            End If
+        Else
+            H056.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H056.Text))
+        End If
+
+        H057.Text = StrConv(H057.Text, VbStrConv.Narrow) '半角に統一
+        If Not IsNumeric(H057.Text) Then
+            H057.Text = 0
+            If FirstFlg = False Then
+                FirstFlg = True
+                FirstObj = H057
+            End If
+        Else
+            H057.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H057.Text))
+        End If
+
+        H058.Text = StrConv(H058.Text, VbStrConv.Narrow) '半角に統一
+        If Not IsNumeric(H058.Text) Then
+            H058.Text = 0
+            If FirstFlg = False Then
+                FirstFlg = True
+                FirstObj = H058
+            End If
+        Else
+            H058.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H058.Text))
+        End If
+
+        H059.Text = StrConv(H059.Text, VbStrConv.Narrow) '半角に統一
+        If Not IsNumeric(H059.Text) Then
+            H059.Text = 0
+            If FirstFlg = False Then
+                FirstFlg = True
+                FirstObj = H059
+            End If
+        Else
+            H059.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H059.Text))
+        End If
+
+        H060.Text = StrConv(H060.Text, VbStrConv.Narrow) '半角に統一
+        If Not IsNumeric(H060.Text) Then
+            H060.Text = 0
+            If FirstFlg = False Then
+                FirstFlg = True
+                FirstObj = H060
+            End If
+        Else
+            H060.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H060.Text))
+        End If
+
+        H071.Text = StrConv(H071.Text, VbStrConv.Narrow) '半角に統一
+        If Not IsNumeric(H071.Text) Then
+            H071.Text = 0
+            If FirstFlg = False Then
+                FirstFlg = True
+                FirstObj = H071
+            End If
+        Else
+            H071.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H071.Text))
+        End If
+
+        H078.Text = StrConv(H078.Text, VbStrConv.Narrow) '半角に統一
+        If Not IsNumeric(H078.Text) Then
+            H078.Text = 0
+            If FirstFlg = False Then
+                FirstFlg = True
+                FirstObj = H078
+            End If
+        Else
+            H078.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H078.Text))
+        End If
+
+        H079.Text = StrConv(H079.Text, VbStrConv.Narrow) '半角に統一
+        If Not IsNumeric(H079.Text) Then
+            H079.Text = 0
+            If FirstFlg = False Then
+                FirstFlg = True
+                FirstObj = H079
+            End If
+        Else
+            H079.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H079.Text))
+        End If
+
+        H080.Text = StrConv(H080.Text, VbStrConv.Narrow) '半角に統一
+        If Not IsNumeric(H080.Text) Then
+            H080.Text = 0
+            If FirstFlg = False Then
+                FirstFlg = True
+                FirstObj = H080
+            End If
+        Else
+            H080.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H080.Text))
+        End If
+
+        H081.Text = StrConv(H081.Text, VbStrConv.Narrow) '半角に統一
+        If Not IsNumeric(H081.Text) Then
+            H081.Text = 0
+            If FirstFlg = False Then
+                FirstFlg = True
+                FirstObj = H081
+            End If
+        Else
+            H081.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H081.Text))
+        End If
+
+        H088.Text = StrConv(H088.Text, VbStrConv.Narrow) '半角に統一
+        If Not IsNumeric(H088.Text) Then
+            H088.Text = 0
+            If FirstFlg = False Then
+                FirstFlg = True
+                FirstObj = H088
+            End If
+        Else
+            H088.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H088.Text))
+        End If
+
+        H089.Text = StrConv(H089.Text, VbStrConv.Narrow) '半角に統一
+        If Not IsNumeric(H089.Text) Then
+            H089.Text = 0
+            If FirstFlg = False Then
+                FirstFlg = True
+                FirstObj = H089
+            End If
+        Else
+            H089.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H089.Text))
+        End If
+
+        H090.Text = StrConv(H090.Text, VbStrConv.Narrow) '半角に統一
+        If Not IsNumeric(H090.Text) Then
+            H090.Text = 0
+            If FirstFlg = False Then
+                FirstFlg = True
+                FirstObj = H090
+            End If
+        Else
+            H090.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H090.Text))
+        End If
+
+        H081A.Text = StrConv(H081A.Text, VbStrConv.Narrow) '半角に統一
+        If Not IsNumeric(H081A.Text) Then
+            H081A.Text = 0
+            If FirstFlg = False Then
+                FirstFlg = True
+                FirstObj = H081A
+            End If
+        Else
+            H081A.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H081A.Text))
+        End If
+
+        H088A.Text = StrConv(H088A.Text, VbStrConv.Narrow) '半角に統一
+        If Not IsNumeric(H088A.Text) Then
+            H088A.Text = 0
+            If FirstFlg = False Then
+                FirstFlg = True
+                FirstObj = H088A
+            End If
+        Else
+            H088A.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H088A.Text))
+        End If
+
+        H089A.Text = StrConv(H089A.Text, VbStrConv.Narrow) '半角に統一
+        If Not IsNumeric(H089A.Text) Then
+            H089A.Text = 0
+            If FirstFlg = False Then
+                FirstFlg = True
+                FirstObj = H089A
+            End If
+        Else
+            H089A.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H089A.Text))
+        End If
+
+        H090A.Text = StrConv(H090A.Text, VbStrConv.Narrow) '半角に統一
+        If Not IsNumeric(H090A.Text) Then
+            H090A.Text = 0
+            If FirstFlg = False Then
+                FirstFlg = True
+                FirstObj = H090A
+            End If
+        Else
+            H090A.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H090A.Text))
+        End If
+
+        H081B.Text = StrConv(H081B.Text, VbStrConv.Narrow) '半角に統一
+        If Not IsNumeric(H081B.Text) Then
+            H081B.Text = 0
+            If FirstFlg = False Then
+                FirstFlg = True
+                FirstObj = H081B
+            End If
+        Else
+            H081B.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H081B.Text))
+        End If
+
+        H088B.Text = StrConv(H088B.Text, VbStrConv.Narrow) '半角に統一
+        If Not IsNumeric(H088B.Text) Then
+            H088B.Text = 0
+            If FirstFlg = False Then
+                FirstFlg = True
+                FirstObj = H088B
+            End If
+        Else
+            H088B.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H088B.Text))
+        End If
+
+        H089B.Text = StrConv(H089B.Text, VbStrConv.Narrow) '半角に統一
+        If Not IsNumeric(H089B.Text) Then
+            H089B.Text = 0
+            If FirstFlg = False Then
+                FirstFlg = True
+                FirstObj = H089B
+            End If
+        Else
+            H089B.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H089B.Text))
+        End If
+
+        H090B.Text = StrConv(H090B.Text, VbStrConv.Narrow) '半角に統一
+        If Not IsNumeric(H090B.Text) Then
+            H090B.Text = 0
+            If FirstFlg = False Then
+                FirstFlg = True
+                FirstObj = H090B
+            End If
+        Else
+            H090B.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H090B.Text))
+        End If
+
+        H091.Text = StrConv(H091.Text, VbStrConv.Narrow) '半角に統一
+        If Not IsNumeric(H091.Text) Then
+            H091.Text = 0
+            If FirstFlg = False Then
+                FirstFlg = True
+                FirstObj = H091
+            End If
+        Else
+            H091.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H091.Text))
+        End If
+
+        H092.Text = StrConv(H092.Text, VbStrConv.Narrow) '半角に統一
+        If Not IsNumeric(H092.Text) Then
+            H092.Text = 0
+            If FirstFlg = False Then
+                FirstFlg = True
+                FirstObj = H092
+            End If
+        Else
+            H092.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H092.Text))
+        End If
+
+        H092A.Text = StrConv(H092A.Text, VbStrConv.Narrow) '半角に統一
+        If Not IsNumeric(H092A.Text) Then
+            H092A.Text = 0
+            If FirstFlg = False Then
+                FirstFlg = True
+                FirstObj = H092A
+            End If
+        Else
+            H092A.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H092A.Text))
+        End If
+
+        H092B.Text = StrConv(H092B.Text, VbStrConv.Narrow) '半角に統一
+        If Not IsNumeric(H092B.Text) Then
+            H092B.Text = 0
+            If FirstFlg = False Then
+                FirstFlg = True
+                FirstObj = H092B
+            End If
+        Else
+            H092B.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H092B.Text))
+        End If
+
+        H094.Text = StrConv(H094.Text, VbStrConv.Narrow) '半角に統一
+        If Not IsNumeric(H094.Text) Then
+            H094.Text = 0
+            If FirstFlg = False Then
+                FirstFlg = True
+                FirstObj = H094
+            End If
+        Else
+            H094.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H094.Text))
+        End If
+
+        H095.Text = StrConv(H095.Text, VbStrConv.Narrow) '半角に統一
+        If Not IsNumeric(H095.Text) Then
+            H095.Text = 0
+            If FirstFlg = False Then
+                FirstFlg = True
+                FirstObj = H095
+            End If
+        Else
+            H095.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H095.Text))
+        End If
+
+        H095A.Text = StrConv(H095A.Text, VbStrConv.Narrow) '半角に統一
+        If Not IsNumeric(H095A.Text) Then
+            H095A.Text = 0
+            If FirstFlg = False Then
+                FirstFlg = True
+                FirstObj = H095A
+            End If
+        Else
+            H095A.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H095A.Text))
+        End If
+
+        H095B.Text = StrConv(H095B.Text, VbStrConv.Narrow) '半角に統一
+        If Not IsNumeric(H095B.Text) Then
+            H095B.Text = 0
+            If FirstFlg = False Then
+                FirstFlg = True
+                FirstObj = H095B
+            End If
+        Else
+            H095B.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H095B.Text))
+        End If
+
+        H097.Text = StrConv(H097.Text, VbStrConv.Narrow) '半角に統一
+        If Not IsNumeric(H097.Text) Then
+            H097.Text = 0
+            If FirstFlg = False Then
+                FirstFlg = True
+                FirstObj = H097
+            End If
+        Else
+            H097.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H097.Text))
+        End If
+
+        H098.Text = StrConv(H098.Text, VbStrConv.Narrow) '半角に統一
+        If Not IsNumeric(H098.Text) Then
+            H098.Text = 0
+            If FirstFlg = False Then
+                FirstFlg = True
+                FirstObj = H098
+            End If
+        Else
+            H098.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H098.Text))
+        End If
+
+        H098A.Text = StrConv(H098A.Text, VbStrConv.Narrow) '半角に統一
+        If Not IsNumeric(H098A.Text) Then
+            H098A.Text = 0
+            If FirstFlg = False Then
+                FirstFlg = True
+                FirstObj = H098A
+            End If
+        Else
+            H098A.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H098A.Text))
+        End If
+
+        H098B.Text = StrConv(H098B.Text, VbStrConv.Narrow) '半角に統一
+        If Not IsNumeric(H098B.Text) Then
+            H098B.Text = 0
+            If FirstFlg = False Then
+                FirstFlg = True
+                FirstObj = H098B
+            End If
+        Else
+            H098B.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H098B.Text))
+        End If
+
+        H111.Text = StrConv(H111.Text, VbStrConv.Narrow) '半角に統一
+        If Not IsNumeric(H111.Text) Then
+            H111.Text = 0
+            If FirstFlg = False Then
+                FirstFlg = True
+                FirstObj = H111
+            End If
+        Else
+            H111.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H111.Text))
+        End If
+
+        H112.Text = StrConv(H112.Text, VbStrConv.Narrow) '半角に統一
+        If Not IsNumeric(H112.Text) Then
+            H112.Text = 0
+            If FirstFlg = False Then
+                FirstFlg = True
+                FirstObj = H112
+            End If
+        Else
+            H112.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H112.Text))
+        End If
+
+        H112A.Text = StrConv(H112A.Text, VbStrConv.Narrow) '半角に統一
+        If Not IsNumeric(H112A.Text) Then
+            H112A.Text = 0
+            If FirstFlg = False Then
+                FirstFlg = True
+                FirstObj = H112A
+            End If
+        Else
+            H112A.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H112A.Text))
+        End If
+
+        H112B.Text = StrConv(H112B.Text, VbStrConv.Narrow) '半角に統一
+        If Not IsNumeric(H112B.Text) Then
+            H112B.Text = 0
+            If FirstFlg = False Then
+                FirstFlg = True
+                FirstObj = H112B
+            End If
+        Else
+            H112B.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H112B.Text))
+        End If
+
+        H114.Text = StrConv(H114.Text, VbStrConv.Narrow) '半角に統一
+        If Not IsNumeric(H114.Text) Then
+            H114.Text = 0
+            If FirstFlg = False Then
+                FirstFlg = True
+                FirstObj = H114
+            End If
+        Else
+            H114.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H114.Text))
+        End If
+
+        H115.Text = StrConv(H115.Text, VbStrConv.Narrow) '半角に統一
+        If Not IsNumeric(H115.Text) Then
+            H115.Text = 0
+            If FirstFlg = False Then
+                FirstFlg = True
+                FirstObj = H115
+            End If
+        Else
+            H115.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H115.Text))
+        End If
+
+        H115A.Text = StrConv(H115A.Text, VbStrConv.Narrow) '半角に統一
+        If Not IsNumeric(H115A.Text) Then
+            H115A.Text = 0
+            If FirstFlg = False Then
+                FirstFlg = True
+                FirstObj = H115A
+            End If
+        Else
+            H115A.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H115A.Text))
+        End If
+
+        H115B.Text = StrConv(H115B.Text, VbStrConv.Narrow) '半角に統一
+        If Not IsNumeric(H115B.Text) Then
+            H115B.Text = 0
+            If FirstFlg = False Then
+                FirstFlg = True
+                FirstObj = H115B
+            End If
+        Else
+            H115B.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H115B.Text))
+        End If
+
+        H117.Text = StrConv(H117.Text, VbStrConv.Narrow) '半角に統一
+        If Not IsNumeric(H117.Text) Then
+            H117.Text = 0
+            If FirstFlg = False Then
+                FirstFlg = True
+                FirstObj = H117
+            End If
+        Else
+            H117.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H117.Text))
+        End If
+
+        H118.Text = StrConv(H118.Text, VbStrConv.Narrow) '半角に統一
+        If Not IsNumeric(H118.Text) Then
+            H118.Text = 0
+            If FirstFlg = False Then
+                FirstFlg = True
+                FirstObj = H118
+            End If
+        Else
+            H118.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H118.Text))
+        End If
+
+        H118A.Text = StrConv(H118A.Text, VbStrConv.Narrow) '半角に統一
+        If Not IsNumeric(H118A.Text) Then
+            H118A.Text = 0
+            If FirstFlg = False Then
+                FirstFlg = True
+                FirstObj = H118A
+            End If
+        Else
+            H118A.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H118A.Text))
+        End If
+
+        H118B.Text = StrConv(H118B.Text, VbStrConv.Narrow) '半角に統一
+        If Not IsNumeric(H118B.Text) Then
+            H118B.Text = 0
+            If FirstFlg = False Then
+                FirstFlg = True
+                FirstObj = H118B
+            End If
+        Else
+            H118B.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H118B.Text))
+        End If
+
+        '─────────────────────────────────────
+        If FirstFlg = True Then
+
+            ' One message covers every failure. The user is not told which fields were wrong or
+            ' how many; only the focus shows the first of them.
+            JMsgBox("データチェック", "入力内容を確認して下さい。")
+
+            'タブ設定
+            FirstObj.Focus()
+
+            ' False is returned after all the boxes have already been rewritten, including the 0
+            ' resets. A caller that goes on to read the fields sees the replaced values, not what
+            ' was typed.
+            r = False
+        Else
+            ' Reached only when no block recorded a failure. Every box now holds its formatted
+            ' value, with separators where its pattern adds them.
+            r = True
+        End If
+
+        Return r
+
+    End Function
+
+End Class

@@ -1,0 +1,723 @@
+Option Strict On
+
+Imports System.Data.SqlClient
+Imports LANRITRA.ExclusiveControl
+Imports System.Web.UI.WebControls
+
+Partial Public Class 基023F1続画
+    Inherits System.Web.UI.Page
+
+    ''' <summary>
+    ''' Validates and normalises every numeric entry field on the page, one column at a time.
+    ''' Returns True when every field holds a number. Otherwise it resets the bad fields to 0, warns
+    ''' once, focuses the first bad field and returns False. Fields are rewritten in place on both
+    ''' outcomes, so the page text changes even when the check fails.
+    ''' </summary>
+    Private Function Gamen_Check() As Boolean
+
+        '入力チェック
+
+        Dim have_error As Boolean = False    '入力エラーがあればTrue
+        ' Set only together with have_error and only on the first failure, so it is never Nothing
+        ' once have_error is True. The order of the blocks below therefore decides which field
+        ' receives the focus.
+        Dim first_error As TextBox = Nothing 'フォーカスを設定するコントロール
+
+        '正の整数
+        '記入欄
+        H01101.Text = StrConv(H01101.Text, VbStrConv.Narrow)
+        ' The text was narrowed just above, so full-width input such as "１２３" reaches IsNumeric as
+        ' "123". A blank or whitespace-only field is not numeric and counts as an error here, so
+        ' it comes back as 0.
+        If Not IsNumeric(H01101.Text) Then
+            ' A rejected entry is overwritten with "0" rather than kept. After the warning the
+            ' user sees 0 in that field, not what was typed.
+            H01101.Text = CStr(0)
+            ' Every field is still checked after a failure, and later bad fields are reset to 0
+            ' too. Only the first one is remembered for the focus.
+            If Not have_error Then
+                have_error = True
+                first_error = H01101
+            End If
+        Else
+            ' Reformats with thousands separators and no decimals. 1234567 becomes "1,234,567", 0
+            ' stays "0", and 1234.5 is rounded to "1,235". The pattern does not cap the length, so
+            ' 12345678901 becomes "12,345,678,901". IsNumeric and Decimal.Parse both accept group
+            ' separators under the current culture, so text already formatted by an earlier pass
+            ' is accepted again and comes out unchanged.
+            H01101.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01101.Text))
+        End If
+
+
+        H01201.Text = StrConv(H01201.Text, VbStrConv.Narrow)
+        If Not IsNumeric(H01201.Text) Then
+            H01201.Text = CStr(0)
+            If Not have_error Then
+                have_error = True
+                first_error = H01201
+            End If
+        Else
+            H01201.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01201.Text))
+        End If
+
+
+        H01301.Text = StrConv(H01301.Text, VbStrConv.Narrow)
+        If Not IsNumeric(H01301.Text) Then
+            H01301.Text = CStr(0)
+            If Not have_error Then
+                have_error = True
+                first_error = H01301
+            End If
+        Else
+            H01301.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01301.Text))
+        End If
+
+
+        H01401.Text = StrConv(H01401.Text, VbStrConv.Narrow)
+        If Not IsNumeric(H01401.Text) Then
+            H01401.Text = CStr(0)
+            If Not have_error Then
+                have_error = True
+                first_error = H01401
+            End If
+        Else
+            H01401.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01401.Text))
+        End If
+
+
+        H01501.Text = StrConv(H01501.Text, VbStrConv.Narrow)
+        If Not IsNumeric(H01501.Text) Then
+            H01501.Text = CStr(0)
+            If Not have_error Then
+                have_error = True
+                first_error = H01501
+            End If
+        Else
+            H01501.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01501.Text))
+        End If
+
+        H01701.Text = StrConv(H01701.Text, VbStrConv.Narrow)
+        If Not IsNumeric(H01701.Text) Then
+            H01701.Text = CStr(0)
+            If Not have_error Then
+                have_error = True
+                first_error = H01701
+            End If
+        Else
+            H01701.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01701.Text))
+        End If
+
+        H01801.Text = StrConv(H01801.Text, VbStrConv.Narrow)
+        If Not IsNumeric(H01801.Text) Then
+            H01801.Text = CStr(0)
+            If Not have_error Then
+                have_error = True
+                first_error = H01801
+            End If
+        Else
+            H01801.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01801.Text))
+        End If
+
+        H01901.Text = StrConv(H01901.Text, VbStrConv.Narrow)
+        If Not IsNumeric(H01901.Text) Then
+            H01901.Text = CStr(0)
+            If Not have_error Then
+                have_error = True
+                first_error = H01901
+            End If
+        Else
+            H01901.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01901.Text))
+        End If
+
+        H04101.Text = StrConv(H04101.Text, VbStrConv.Narrow)
+        If Not IsNumeric(H04101.Text) Then
+            H04101.Text = CStr(0)
+            If Not have_error Then
+                have_error = True
+                first_error = H04101
+            End If
+        Else
+            ' This row uses "{0:0}", a whole number without separators. 1234 stays "1234" and 12.6
+            ' becomes "13". The same format is repeated for this row in every column, so change
+            ' all four together if the row's format changes.
+            H04101.Text = String.Format("{0:0}", Decimal.Parse(H04101.Text))
+        End If
+
+        H05301.Text = StrConv(H05301.Text, VbStrConv.Narrow)
+        If Not IsNumeric(H05301.Text) Then
+            H05301.Text = CStr(0)
+            If Not have_error Then
+                have_error = True
+                first_error = H05301
+            End If
+        Else
+            H05301.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05301.Text))
+        End If
+
+        H05401.Text = StrConv(H05401.Text, VbStrConv.Narrow)
+        If Not IsNumeric(H05401.Text) Then
+            H05401.Text = CStr(0)
+            If Not have_error Then
+                have_error = True
+                first_error = H05401
+            End If
+        Else
+            H05401.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05401.Text))
+        End If
+
+        H05501.Text = StrConv(H05501.Text, VbStrConv.Narrow)
+        If Not IsNumeric(H05501.Text) Then
+            H05501.Text = CStr(0)
+            If Not have_error Then
+                have_error = True
+                first_error = H05501
+            End If
+        Else
+            H05501.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05501.Text))
+        End If
+
+        H05701.Text = StrConv(H05701.Text, VbStrConv.Narrow)
+        If Not IsNumeric(H05701.Text) Then
+            H05701.Text = CStr(0)
+            If Not have_error Then
+                have_error = True
+                first_error = H05701
+            End If
+        Else
+            H05701.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05701.Text))
+        End If
+
+        H05801.Text = StrConv(H05801.Text, VbStrConv.Narrow)
+        If Not IsNumeric(H05801.Text) Then
+            H05801.Text = CStr(0)
+            If Not have_error Then
+                have_error = True
+                first_error = H05801
+            End If
+        Else
+            H05801.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05801.Text))
+        End If
+
+        H05901.Text = StrConv(H05901.Text, VbStrConv.Narrow)
+        If Not IsNumeric(H05901.Text) Then
+            H05901.Text = CStr(0)
+            If Not have_error Then
+                have_error = True
+                first_error = H05901
+            End If
+        Else
+            H05901.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05901.Text))
+        End If
+
+        ' Second column. Rows are checked in the same order as in the first column, and the whole
+        ' first column runs before this one. A bad field here only gets the focus when the first
+        ' column had no errors.
+        H01102.Text = StrConv(H01102.Text, VbStrConv.Narrow)
+        If Not IsNumeric(H01102.Text) Then
+            H01102.Text = CStr(0)
+            If Not have_error Then
+                have_error = True
+                first_error = H01102
+            End If
+        Else
+            H01102.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01102.Text))
+        End If
+
+
+        H01202.Text = StrConv(H01202.Text, VbStrConv.Narrow)
+        If Not IsNumeric(H01202.Text) Then
+            H01202.Text = CStr(0)
+            If Not have_error Then
+                have_error = True
+                first_error = H01202
+            End If
+        Else
+            H01202.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01202.Text))
+        End If
+
+
+        H01302.Text = StrConv(H01302.Text, VbStrConv.Narrow)
+        If Not IsNumeric(H01302.Text) Then
+            H01302.Text = CStr(0)
+            If Not have_error Then
+                have_error = True
+                first_error = H01302
+            End If
+        Else
+            H01302.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01302.Text))
+        End If
+
+
+        H01402.Text = StrConv(H01402.Text, VbStrConv.Narrow)
+        If Not IsNumeric(H01402.Text) Then
+            H01402.Text = CStr(0)
+            If Not have_error Then
+                have_error = True
+                first_error = H01402
+            End If
+        Else
+            H01402.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01402.Text))
+        End If
+
+
+        H01502.Text = StrConv(H01502.Text, VbStrConv.Narrow)
+        If Not IsNumeric(H01502.Text) Then
+            H01502.Text = CStr(0)
+            If Not have_error Then
+                have_error = True
+                first_error = H01502
+            End If
+        Else
+            H01502.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01502.Text))
+        End If
+
+        H01702.Text = StrConv(H01702.Text, VbStrConv.Narrow)
+        If Not IsNumeric(H01702.Text) Then
+            H01702.Text = CStr(0)
+            If Not have_error Then
+                have_error = True
+                first_error = H01702
+            End If
+        Else
+            H01702.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01702.Text))
+        End If
+
+        H01802.Text = StrConv(H01802.Text, VbStrConv.Narrow)
+        If Not IsNumeric(H01802.Text) Then
+            H01802.Text = CStr(0)
+            If Not have_error Then
+                have_error = True
+                first_error = H01802
+            End If
+        Else
+            H01802.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01802.Text))
+        End If
+
+        H01902.Text = StrConv(H01902.Text, VbStrConv.Narrow)
+        If Not IsNumeric(H01902.Text) Then
+            H01902.Text = CStr(0)
+            If Not have_error Then
+                have_error = True
+                first_error = H01902
+            End If
+        Else
+            H01902.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01902.Text))
+        End If
+
+        H04102.Text = StrConv(H04102.Text, VbStrConv.Narrow)
+        If Not IsNumeric(H04102.Text) Then
+            H04102.Text = CStr(0)
+            If Not have_error Then
+                have_error = True
+                first_error = H04102
+            End If
+        Else
+            H04102.Text = String.Format("{0:0}", Decimal.Parse(H04102.Text))
+        End If
+
+        H05302.Text = StrConv(H05302.Text, VbStrConv.Narrow)
+        If Not IsNumeric(H05302.Text) Then
+            H05302.Text = CStr(0)
+            If Not have_error Then
+                have_error = True
+                first_error = H05302
+            End If
+        Else
+            H05302.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05302.Text))
+        End If
+
+        H05402.Text = StrConv(H05402.Text, VbStrConv.Narrow)
+        If Not IsNumeric(H05402.Text) Then
+            H05402.Text = CStr(0)
+            If Not have_error Then
+                have_error = True
+                first_error = H05402
+            End If
+        Else
+            H05402.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05402.Text))
+        End If
+
+        H05502.Text = StrConv(H05502.Text, VbStrConv.Narrow)
+        If Not IsNumeric(H05502.Text) Then
+            H05502.Text = CStr(0)
+            If Not have_error Then
+                have_error = True
+                first_error = H05502
+            End If
+        Else
+            H05502.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05502.Text))
+        End If
+
+        H05702.Text = StrConv(H05702.Text, VbStrConv.Narrow)
+        If Not IsNumeric(H05702.Text) Then
+            H05702.Text = CStr(0)
+            If Not have_error Then
+                have_error = True
+                first_error = H05702
+            End If
+        Else
+            H05702.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05702.Text))
+        End If
+
+        H05802.Text = StrConv(H05802.Text, VbStrConv.Narrow)
+        If Not IsNumeric(H05802.Text) Then
+            H05802.Text = CStr(0)
+            If Not have_error Then
+                have_error = True
+                first_error = H05802
+            End If
+        Else
+            H05802.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05802.Text))
+        End If
+
+        H05902.Text = StrConv(H05902.Text, VbStrConv.Narrow)
+        If Not IsNumeric(H05902.Text) Then
+            H05902.Text = CStr(0)
+            If Not have_error Then
+                have_error = True
+                first_error = H05902
+            End If
+        Else
+            H05902.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05902.Text))
+        End If
+
+        '記入欄
+        H01103.Text = StrConv(H01103.Text, VbStrConv.Narrow)
+        ' Third column, same row order. Focus reaches this column only when the first two columns
+        ' were clean.
+        If Not IsNumeric(H01103.Text) Then
+            H01103.Text = CStr(0)
+            If Not have_error Then
+                have_error = True
+                first_error = H01103
+            End If
+        Else
+            H01103.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01103.Text))
+        End If
+        H01203.Text = StrConv(H01203.Text, VbStrConv.Narrow)
+        If Not IsNumeric(H01203.Text) Then
+            H01203.Text = CStr(0)
+            If Not have_error Then
+                have_error = True
+                first_error = H01203
+            End If
+        Else
+            H01203.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01203.Text))
+        End If
+        H01303.Text = StrConv(H01303.Text, VbStrConv.Narrow)
+        If Not IsNumeric(H01303.Text) Then
+            H01303.Text = CStr(0)
+            If Not have_error Then
+                have_error = True
+                first_error = H01303
+            End If
+        Else
+            H01303.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01303.Text))
+        End If
+        H01403.Text = StrConv(H01403.Text, VbStrConv.Narrow)
+        If Not IsNumeric(H01403.Text) Then
+            H01403.Text = CStr(0)
+            If Not have_error Then
+                have_error = True
+                first_error = H01403
+            End If
+        Else
+            H01403.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01403.Text))
+        End If
+        H01503.Text = StrConv(H01503.Text, VbStrConv.Narrow)
+        If Not IsNumeric(H01503.Text) Then
+            H01503.Text = CStr(0)
+            If Not have_error Then
+                have_error = True
+                first_error = H01503
+            End If
+        Else
+            H01503.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01503.Text))
+        End If
+        H01703.Text = StrConv(H01703.Text, VbStrConv.Narrow)
+        If Not IsNumeric(H01703.Text) Then
+            H01703.Text = CStr(0)
+            If Not have_error Then
+                have_error = True
+                first_error = H01703
+            End If
+        Else
+            H01703.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01703.Text))
+        End If
+        H01803.Text = StrConv(H01803.Text, VbStrConv.Narrow)
+        If Not IsNumeric(H01803.Text) Then
+            H01803.Text = CStr(0)
+            If Not have_error Then
+                have_error = True
+                first_error = H01803
+            End If
+        Else
+            H01803.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01803.Text))
+        End If
+        H01903.Text = StrConv(H01903.Text, VbStrConv.Narrow)
+        If Not IsNumeric(H01903.Text) Then
+            H01903.Text = CStr(0)
+            If Not have_error Then
+                have_error = True
+                first_error = H01903
+            End If
+        Else
+            H01903.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01903.Text))
+        End If
+        H04103.Text = StrConv(H04103.Text, VbStrConv.Narrow)
+        If Not IsNumeric(H04103.Text) Then
+            H04103.Text = CStr(0)
+            If Not have_error Then
+                have_error = True
+                first_error = H04103
+            End If
+        Else
+            H04103.Text = String.Format("{0:0}", Decimal.Parse(H04103.Text))
+        End If
+
+        H05303.Text = StrConv(H05303.Text, VbStrConv.Narrow)
+        If Not IsNumeric(H05303.Text) Then
+            H05303.Text = CStr(0)
+            If Not have_error Then
+                have_error = True
+                first_error = H05303
+            End If
+        Else
+            H05303.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05303.Text))
+        End If
+
+        H05403.Text = StrConv(H05403.Text, VbStrConv.Narrow)
+        If Not IsNumeric(H05403.Text) Then
+            H05403.Text = CStr(0)
+            If Not have_error Then
+                have_error = True
+                first_error = H05403
+            End If
+        Else
+            H05403.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05403.Text))
+        End If
+
+        H05503.Text = StrConv(H05503.Text, VbStrConv.Narrow)
+        If Not IsNumeric(H05503.Text) Then
+            H05503.Text = CStr(0)
+            If Not have_error Then
+                have_error = True
+                first_error = H05503
+            End If
+        Else
+            H05503.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05503.Text))
+        End If
+
+        H05703.Text = StrConv(H05703.Text, VbStrConv.Narrow)
+        If Not IsNumeric(H05703.Text) Then
+            H05703.Text = CStr(0)
+            If Not have_error Then
+                have_error = True
+                first_error = H05703
+            End If
+        Else
+            H05703.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05703.Text))
+        End If
+
+        H05803.Text = StrConv(H05803.Text, VbStrConv.Narrow)
+        If Not IsNumeric(H05803.Text) Then
+            H05803.Text = CStr(0)
+            If Not have_error Then
+                have_error = True
+                first_error = H05803
+            End If
+        Else
+            H05803.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05803.Text))
+        End If
+
+        H05903.Text = StrConv(H05903.Text, VbStrConv.Narrow)
+        If Not IsNumeric(H05903.Text) Then
+            H05903.Text = CStr(0)
+            If Not have_error Then
+                have_error = True
+                first_error = H05903
+            End If
+        Else
+            H05903.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05903.Text))
+        End If
+
+        '記入欄
+        H01104.Text = StrConv(H01104.Text, VbStrConv.Narrow)
+        ' Fourth column, same row order. The "{0:0}" row is again the one exception to the
+        ' separator format.
+        If Not IsNumeric(H01104.Text) Then
+            H01104.Text = CStr(0)
+            If Not have_error Then
+                have_error = True
+                first_error = H01104
+            End If
+        Else
+            H01104.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01104.Text))
+        End If
+        H01204.Text = StrConv(H01204.Text, VbStrConv.Narrow)
+        If Not IsNumeric(H01204.Text) Then
+            H01204.Text = CStr(0)
+            If Not have_error Then
+                have_error = True
+                first_error = H01204
+            End If
+        Else
+            H01204.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01204.Text))
+        End If
+        H01304.Text = StrConv(H01304.Text, VbStrConv.Narrow)
+        If Not IsNumeric(H01304.Text) Then
+            H01304.Text = CStr(0)
+            If Not have_error Then
+                have_error = True
+                first_error = H01304
+            End If
+        Else
+            H01304.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01304.Text))
+        End If
+        H01404.Text = StrConv(H01404.Text, VbStrConv.Narrow)
+        If Not IsNumeric(H01404.Text) Then
+            H01404.Text = CStr(0)
+            If Not have_error Then
+                have_error = True
+                first_error = H01404
+            End If
+        Else
+            H01404.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01404.Text))
+        End If
+        H01504.Text = StrConv(H01504.Text, VbStrConv.Narrow)
+        If Not IsNumeric(H01504.Text) Then
+            H01504.Text = CStr(0)
+            If Not have_error Then
+                have_error = True
+                first_error = H01504
+            End If
+        Else
+            H01504.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01504.Text))
+        End If
+        H01704.Text = StrConv(H01704.Text, VbStrConv.Narrow)
+        If Not IsNumeric(H01704.Text) Then
+            H01704.Text = CStr(0)
+            If Not have_error Then
+                have_error = True
+                first_error = H01704
+            End If
+        Else
+            H01704.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01704.Text))
+        End If
+        H01804.Text = StrConv(H01804.Text, VbStrConv.Narrow)
+        If Not IsNumeric(H01804.Text) Then
+            H01804.Text = CStr(0)
+            If Not have_error Then
+                have_error = True
+                first_error = H01804
+            End If
+        Else
+            H01804.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01804.Text))
+        End If
+        H01904.Text = StrConv(H01904.Text, VbStrConv.Narrow)
+        If Not IsNumeric(H01904.Text) Then
+            H01904.Text = CStr(0)
+            If Not have_error Then
+                have_error = True
+                first_error = H01904
+            End If
+        Else
+            H01904.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01904.Text))
+        End If
+        H04104.Text = StrConv(H04104.Text, VbStrConv.Narrow)
+        If Not IsNumeric(H04104.Text) Then
+            H04104.Text = CStr(0)
+            If Not have_error Then
+                have_error = True
+                first_error = H04104
+            End If
+        Else
+            H04104.Text = String.Format("{0:0}", Decimal.Parse(H04104.Text))
+        End If
+
+
+        H05304.Text = StrConv(H05304.Text, VbStrConv.Narrow)
+        If Not IsNumeric(H05304.Text) Then
+            H05304.Text = CStr(0)
+            If Not have_error Then
+                have_error = True
+                first_error = H05304
+            End If
+        Else
+            H05304.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05304.Text))
+        End If
+
+        H05404.Text = StrConv(H05404.Text, VbStrConv.Narrow)
+        If Not IsNumeric(H05404.Text) Then
+            H05404.Text = CStr(0)
+            If Not have_error Then
+                have_error = True
+                first_error = H05404
+            End If
+        Else
+            H05404.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05404.Text))
+        End If
+
+        H05504.Text = StrConv(H05504.Text, VbStrConv.Narrow)
+        If Not IsNumeric(H05504.Text) Then
+            H05504.Text = CStr(0)
+            If Not have_error Then
+                have_error = True
+                first_error = H05504
+            End If
+        Else
+            H05504.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05504.Text))
+        End If
+
+        H05704.Text = StrConv(H05704.Text, VbStrConv.Narrow)
+        If Not IsNumeric(H05704.Text) Then
+            H05704.Text = CStr(0)
+            If Not have_error Then
+                have_error = True
+                first_error = H05704
+            End If
+        Else
+            H05704.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05704.Text))
+        End If
+
+        H05804.Text = StrConv(H05804.Text, VbStrConv.Narrow)
+        If Not IsNumeric(H05804.Text) Then
+            H05804.Text = CStr(0)
+            If Not have_error Then
+                have_error = True
+                first_error = H05804
+            End If
+        Else
+            H05804.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05804.Text))
+        End If
+
+        H05904.Text = StrConv(H05904.Text, VbStrConv.Narrow)
+        If Not IsNumeric(H05904.Text) Then
+            H05904.Text = CStr(0)
+            If Not have_error Then
+                have_error = True
+                first_error = H05904
+            End If
+        Else
+            H05904.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05904.Text))
+        End If
+
+
+        'エラーがあればフォーカスを設定し、処理返す
+        If have_error Then
+            ' Shown once for the whole page, however many fields failed. The field in question is
+            ' pointed out only by the focus.
+            JMsgBox("データチェック", "入力内容を確認して下さい。")
+            ' Focus is requested on the server and takes effect in the page rendered for this
+            ' response.
+            first_error.Focus()
+            ' Every field has already been reformatted or reset to 0 by now, and returning False
+            ' does not undo those changes.
+            Return False
+        End If
+
+        '================= 正常終了 ===================
+        Return True
+    End Function
+
+End Class

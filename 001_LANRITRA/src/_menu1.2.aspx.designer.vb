@@ -1,0 +1,4 @@
+Partial Public Class 基menu1
+    Inherits System.Web.UI.Page
+
+End Class

@@ -1,0 +1,224 @@
+Imports Microsoft.Reporting.WebForms
+Imports System.Text
+Imports System.Web
+
+''' <summary>
+''' Renders the special-selection log for the session's fiscal year, prefecture and insurer, and
+''' sends it as a PDF.
+''' </summary>
+Public Class 特LOG印刷
+    Inherits System.Web.UI.Page
+
+    '-----------------------------------------------------------------------
+    '   グローバル変数宣言
+    '-----------------------------------------------------------------------
+    Private guserid As String                                               'ﾕｰｻﾞID
+
+    Private gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ As Integer
+    Private gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ As Integer
+    Private gﾈﾝｹﾞﾂ As Date                                                   '年月
+    Private gﾈﾝﾄﾞ As Date                                                   '年度
+    Private gdiv As Integer
+    Private gmenu As String
+    Private gikbn1 As Integer
+    Private gikbn2 As Integer
+    Private gikbn3 As Integer
+    Private gskbn1 As String
+    Private gskbn2 As String
+    Private gskbn3 As String
+
+    Private gchkkey As String
+    Private gupdchk(8) As String
+
+    Private cm As New ClsCommon
+    Private pm As New ClsCommon.Param_Struct
+
+
+    ''' <summary>
+    ''' Each request renders the whole report. Any failure is logged and shown as an alert, and then
+    ''' the window closes.
+    ''' </summary>
+    Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        Dim dir_path As String
+        Dim odbc As OdbcDbIf
+        Dim ds As DataSet
+        Dim reportDb As ReportDataSource
+        Dim sql As String
+        Dim isConnected As Boolean
+
+        'セッションがタイムアウトしていたら、再ログインへ移動
+        If Session("Param") Is Nothing Then
+            ' Redirect ends the request here, so the session values below are never read once the
+            ' session has expired.
+            Response.Redirect("../KLKYO/login.aspx?mode=timeout")
+        Else
+            pm = CType(Session("Param"), ClsCommon.Param_Struct)
+        End If
+
+        'グローバル変数にセッション情報を設定する
+        guserid = pm.guserid
+        gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ = pm.gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ
+        gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ = pm.gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ
+        gﾈﾝｹﾞﾂ = pm.gﾈﾝｹﾞﾂ
+        gﾈﾝﾄﾞ = pm.gﾈﾝﾄﾞ
+        gdiv = pm.gdiv
+        gmenu = pm.gmenu
+        gikbn1 = pm.gikbn1
+        gikbn2 = pm.gikbn2
+        gikbn3 = pm.gikbn3
+        gskbn1 = pm.gskbn1
+        gskbn2 = pm.gskbn2
+        gskbn3 = pm.gskbn3
+
+        ' The key is year(4) + year-month(6) + prefecture(2) + insurer(3) + division(2). For
+        ' example, fiscal 2019, month 2019/06, prefecture 5, insurer 12 and division 3 give
+        ' "20192019060501203".
+        gchkkey = gﾈﾝﾄﾞ.ToString("yyyy") + gﾈﾝｹﾞﾂ.ToString("yyyyMM") + _
+            gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ.ToString("d2") + gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ.ToString("d3") + gdiv.ToString("d2")
+
+        'レイアウトファイル物理パスの取得
+        dir_path = HttpContext.Current.Server.MapPath(Request.ApplicationPath + "/")
+        odbc = New OdbcDbIf
+        ds = New DataSet("DataSet1")
+        reportDb = New ReportDataSource
+        sql = Sql_Select_Set()
+        isConnected = False
+
+        Try
+            '帳票作成の作成
+            'DB接続
+            Call odbc.Connect("kokuho", "kokuho", "kokuho", -1)
+            ' This is set only after Connect returns, so Finally never disconnects or disposes a
+            ' connection that was not opened.
+            isConnected = True
+            'データ取得
+            ds = odbc.ExecuteSql3(sql, -1)
+
+            'データレポートの作成
+            ReportViewer1.Reset()
+            ReportViewer1.LocalReport.ReportPath = dir_path + "特LOG印刷.rdlc"
+            ' This name must match the dataset name declared in the .rdlc, or rendering fails.
+            reportDb.Name = "DataSet1"
+            reportDb.Value = ds.Tables(0)
+            ReportViewer1.LocalReport.DataSources.Add(reportDb)
+
+            'ブラウザ出力
+            Dim bytes() As Byte = ReportViewer1.LocalReport.Render("PDF", Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
+            Response.ContentType = "Application/pdf"
+            Response.BinaryWrite(bytes)
+            ' Response.End raises ThreadAbortException. The empty Catch below keeps this normal
+            ' exit from being logged as an error.
+            Response.End()
+        Catch ex As Threading.ThreadAbortException
+        Catch ex As Exception
+            Call LogWrite("特LOG印刷", System.Reflection.MethodBase.GetCurrentMethod.Name, ex)
+
+            Dim script As New StringBuilder
+            script.Append("function ExceptionClose() {")
+            script.Append(" alert('Page_Load \n印刷画面起動時にエラーが発生しました。');")
+            script.Append(" window.close();")
+            script.Append("}")
+            ' The block defines the function near the top of the form, and the startup script
+            ' calls it at the end, so the function exists before it runs.
+            ClientScript.RegisterClientScriptBlock(Me.GetType(), "ExceptionClose", script.ToString, True)
+            ClientScript.RegisterStartupScript(Me.GetType(), "ExceptionClose", "ExceptionClose();", True)
+        Finally
+            If isConnected Then
+                odbc.Disconnect()
+                ds.Dispose()
+            End If
+            ' This page leaves Session("Param") as it found it.
+            reportDb = Nothing
+        End Try
+    End Sub
+
+
+    Private Function Sql_Select_Set() As String
+        Dim sql As String = ""
+
+        '------------------------------------------------------
+        '　SQL文
+        '------------------------------------------------------
+        sql = "select "
+        sql += " tb1.NENDO as tb1_NENDO"
+        sql += ",tb1.TCD as tb1_TCD"
+        sql += ",tb1.HCD as tb1_HCD"
+        sql += ",tb1.処理日付 as tb1_処理日付"
+        sql += ",tb1.処理時刻 as tb1_処理時刻"
+        sql += ",tb1.区分 as tb1_区分"
+        sql += ",tb1.YM5 as tb1_YM5"
+        sql += ",tb1.YM3 as tb1_YM3"
+        sql += ",tb1.YM4 as tb1_YM4"
+        sql += ", hm1.TNM as hm1_TNM"
+        sql += ", hm1.HNM as hm1_HNM"
+        sql += ", tm1.TNM as tm1_TNM"
+        ' Shows the old insurer code when it is above 0, otherwise the current one, padded to
+        ' three digits. An oldhcd of 7 gives "007", and an hcd of 45 with oldhcd 0 gives "045".
+        sql += ", case when hm1.oldhcd > 0 then to_char(hm1.oldhcd,'FM000') else to_char(hm1.hcd,'FM000') end as hm1_hcd"
+        sql += ", gm1.GENGO as gm1_GENGO"
+        sql += ", gm1.SDATE as gm1_SDATE"
+        sql += ", gm2.GENGO as gm2_GENGO"
+        sql += ", gm2.SDATE as gm2_SDATE"
+        sql += ", gm3.GENGO as gm3_GENGO"
+        sql += ", gm3.SDATE as gm3_SDATE"
+
+        ' Insurer numbers 0, 1 to 299 and 999 go back three months, and all others go back two.
+        ' For the month 2019/06/01, insurer 12 gives 2019/03/01 and insurer 300 gives 2019/04/01.
+        Dim stuki As Date = IIf(((gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ >= 1 And gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ <= 299) Or (gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ = 0) Or (gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ = 999)), DateAdd("m", -3, gﾈﾝｹﾞﾂ), DateAdd("m", -2, gﾈﾝｹﾞﾂ))
+        sql = sql + ",'" + stuki + "' as stuki"
+        sql += " from 特選択表ログ as tb1"
+
+        sql += " left join 保険者マスタ as hm1 on hm1.TCD = tb1.TCD and  hm1.HCD = tb1.HCD"
+        sql += " left join 都道府県ﾏｽﾀ as tm1 on tm1.TCD = tb1.TCD"
+        ' For fiscal 2019 only, the era is looked up five months in, at 20190601, not at 20190101.
+        If gﾈﾝﾄﾞ = "2019/01/01" Then
+            sql += " left join GENGO as gm1 on gm1.SDATE <= '" & DateAdd("M", +5, gﾈﾝﾄﾞ).ToString("yyyyMMdd") & "' AND gm1.EDATE >= '" & DateAdd("M", +5, gﾈﾝﾄﾞ).ToString("yyyyMMdd") & "'"
+        Else
+            sql += " left join GENGO as gm1 on gm1.SDATE <= '" & gﾈﾝﾄﾞ.ToString("yyyyMMdd") & "' AND gm1.EDATE >= '" & gﾈﾝﾄﾞ.ToString("yyyyMMdd") & "'"
+        End If
+        ' gm2 takes the era covering the session month and gm3 the era covering stuki, so each
+        ' date on the report gets its own era. Left joins keep rows with no matching era.
+        sql += " left join GENGO as gm2 on gm2.SDATE <= '" & gﾈﾝｹﾞﾂ.ToString("yyyyMMdd") & "' AND gm2.EDATE >= '" & gﾈﾝｹﾞﾂ.ToString("yyyyMMdd") & "'"
+        sql += " left join GENGO as gm3 on gm3.SDATE <= '" & stuki.ToString("yyyyMMdd") & "' AND gm3.EDATE >= '" & stuki.ToString("yyyyMMdd") & "'"
+
+        ' Only rows for the session's fiscal year, prefecture and insurer are listed.
+        sql += "  where tb1.NENDO =  '" & gﾈﾝﾄﾞ & "'  and  tb1.TCD =  " & gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ.ToString() & "  and  tb1.HCD =  " & gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ.ToString()
+        ' Sorting by processing date and then time lists the entries in the order they were made.
+        sql += " ORDER BY  tb1.NENDO ASC,tb1.TCD ASC,tb1.HCD ASC,tb1.処理日付 ASC,tb1.処理時刻 ASC"
+        sql += ";"
+
+        Return sql
+    End Function
+
+
+    Private Sub JMsgBox(ByVal pMsg1 As String, ByVal pMsg2 As String)
+        Dim buf As String                                   ' ﾒｯｾｰｼﾞ組立て用
+
+        buf = "<script language=javascript>"
+        buf = buf & "alert('" & pMsg1 & "\n" & pMsg2 & "');"
+        buf = buf & "<" & "/script>"
+
+        Response.Write(buf)
+    End Sub
+
+    ''' <summary>
+    ''' Writes one log line with client address, browser, session id and user. The user falls back
+    ''' to Session("USERID") only when guserid is an empty string, not when it is Nothing.
+    ''' </summary>
+    Private Sub LogWrite(ByVal ClassName As String, ByVal FunctionName As String, ByVal ex As Exception)
+
+        Dim ipAddress As String = HttpContext.Current.Request.UserHostAddress
+        Dim browser As String = Request.Browser.Browser + Request.Browser.Version
+        Dim sid As String = String.Empty
+        Dim userid As String = guserid
+        Dim logFmt As String = "USERIP={0} BROWSER={1} SSID={2} USER={3} {4}_{5}  {6}: {7}"
+        '未ログイン時にnullが設定されないように対応
+        If String.Empty.Equals(userid) AndAlso Not (Session("USERID") Is Nothing) Then
+            userid = Session("USERID")
+        End If
+        If Not (Session Is Nothing) Then
+            sid = Session.SessionID
+        End If
+        cm.LogWrite(String.Format(logFmt, ipAddress, browser, sid, userid, ClassName, FunctionName, ex.Source, ex.Message))
+    End Sub
+End Class
