@@ -398,7 +398,7 @@ Public Class JCMENU2
         End If
 
         If 処理2.Checked Then
-            For Each str In (From vl In ButtonCtlIdTbl Where Not String.IsNullOrEmpty(vl))
+            For Each str As String In (From vl In ButtonCtlIdTbl Where Not String.IsNullOrEmpty(vl))
                 With CType(Me.Page.FindControl(str), Web.UI.WebControls.Button)
                     .Enabled = True
                     .ForeColor = Color.Black
@@ -428,7 +428,7 @@ Public Class JCMENU2
             g有無f1(i) = 1
         Next
 
-        For Each str In (From vl In ButtonCtlIdTbl Where Not String.IsNullOrEmpty(vl))
+        For Each str As String In (From vl In ButtonCtlIdTbl Where Not String.IsNullOrEmpty(vl))
             With CType(Me.Page.FindControl(str), Web.UI.WebControls.Button)
                 .Enabled = True
                 .ForeColor = Color.Black
@@ -442,7 +442,7 @@ Public Class JCMENU2
         End If
     End Sub
     Private Sub Prs_ボタンCtrlOff()
-        For Each str In (From vl In ButtonCtlIdTbl Where Not String.IsNullOrEmpty(vl))
+        For Each str As String In (From vl In ButtonCtlIdTbl Where Not String.IsNullOrEmpty(vl))
             With CType(Me.Page.FindControl(str), Web.UI.WebControls.Button)
                 .Enabled = False
                 .ForeColor = Color.Gray

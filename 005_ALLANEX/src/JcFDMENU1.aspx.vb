@@ -550,7 +550,7 @@ Public Class JcFDMENU1
                 '取込み済みにする
                 For wIX As Integer = 0 To KD.NETWK.Length - 1
                     If KD.NETWK(wIX).SEL = 1 Then
-                        FD.ワーク更新("保険者マスタ", "SEL", "TCD = " & KD.NETWK(wIX).TCD & " AND HCD = " & KD.NETWK(wIX).HCD, KD.NETWK(wIX).HCD, 1)
+                        FD.ワーク更新("保険者マスタ", "SEL", "TCD = " & KD.NETWK(wIX).TCD & " AND HCD = " & KD.NETWK(wIX).HCD, CInt(KD.NETWK(wIX).HCD), 1)
                     End If
                 Next
 

@@ -1,6 +1,6 @@
 Imports System.Text
 
-Module modString
+Public Module modString
     '========================================
     '=文字列操作関数(1バイト/2バイト文字対応)=
     '========================================
