@@ -54,7 +54,16 @@ Public Class ClsCommon
         Public 複保F As Integer
         Public 継続F As String
         Public 再設F As Integer
+        Public 選択F() As Integer
     End Structure
+
+    '   印刷選択 構造体定義
+    Public Structure PriSel_Struct
+        Public Sel() As Integer
+    End Structure
+
+    '   エラーログの書式: {0}=IPアドレス {1}=ブラウザ {2}=ユーザID {3}=画面 {4}=処理 {5}=Source {6}=Message
+    Public ReadOnly ErrorLogMessageFormat As String = "USERIP={0} BROWSER={1} USER={2} {3}_{4}  {5}: {6}"
 
     Public Const PROCESS_QUERY_INFOMATION As Long = 1024
     Public Const STILL_ACTIVE As Long = 259
@@ -392,6 +401,11 @@ Public Class ClsCommon
         End Try
     End Function
 
+    '   和暦（元年を 1 とする）: ClsCommon2 の同名関数で求める
+    Public Function GetWarekiR(ByVal pDate As String) As String
+        Return New ALLANEX.ClsCommon2 With {.gDsn = "kokuho"}.GetWarekiR(pDate)
+    End Function
+
     Public Function GetSeireki(ByVal pDate As String) As String
         GetSeireki = ""
         Dim nen As String
@@ -668,6 +682,25 @@ Public Class ClsCommon
         Finally
         End Try
         Return ret
+    End Function
+
+    Public Function CyouLog_Put2(pdb As Object,
+                           pId As String,
+                           pNendo1 As String,
+                           pNendo2 As String,
+                           pHnam As String,
+                           pGyomu As String,
+                           pExp As String,
+                           Optional pDel As String = "") As Boolean
+        Dim mySQL As String = "insert into 調log情報 (id, nendo1, nendo2, hnm, 業務, 動作内容, 日付, 時間, 削除flg) "
+        mySQL += "VALUES('" & Replace(pId, "'", "''") & "','" & Replace(pNendo1, "'", "''") & "','" & Replace(pNendo2, "'", "''") & "','" & Replace(pHnam, "'", "''") & "','" & Replace(pGyomu, "'", "''") & "','" & Replace(pExp, "'", "''") & "','"
+        mySQL += Now.ToString("yyyy/MM/dd") & "','" & Now.ToString("HH:mm:ss") & "','" & Replace(pDel, "'", "''") & "');"
+        Try
+            pdb.ExecuteSql(mySQL, -1)
+        Catch thr As Exception
+            Throw New Exception(System.Reflection.MethodBase.GetCurrentMethod().Name & thr.Message, thr)
+        End Try
+        Return True
     End Function
 
     Public Function ERRCD削() As Boolean
