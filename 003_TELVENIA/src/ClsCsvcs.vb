@@ -441,7 +441,7 @@ Public Class ClsCsvcs
     ''' any SQL is built.
     ''' </summary>
     Private Function ToSqlNumber(pValue As String) As String
-        Return Decimal.Parse(pValue, Globalization.NumberStyles.Integer, Globalization.CultureInfo.InvariantCulture).ToString(Globalization.CultureInfo.InvariantCulture)
+        Return Decimal.Parse(pValue, System.Globalization.NumberStyles.Integer, System.Globalization.CultureInfo.InvariantCulture).ToString(System.Globalization.CultureInfo.InvariantCulture)
     End Function
 
     ''' <summary>
