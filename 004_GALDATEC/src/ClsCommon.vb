@@ -65,6 +65,11 @@ Public Class ClsCommon
     '   エラーログの書式: {0}=IPアドレス {1}=ブラウザ {2}=ユーザID {3}=画面 {4}=処理 {5}=Source {6}=Message
     Public ReadOnly ErrorLogMessageFormat As String = "USERIP={0} BROWSER={1} USER={2} {3}_{4}  {5}: {6}"
 
+    '   接続先 DSN・ユーザ・パスワード（GanClass が使う。NanClass は同じ値を直接渡す）
+    Public ReadOnly dbname As String = "kokuho"
+    Public ReadOnly odbcuser As String = "kokuho"
+    Public ReadOnly odbcpass As String = "kokuho"
+
     Public Const PROCESS_QUERY_INFOMATION As Long = 1024
     Public Const STILL_ACTIVE As Long = 259
 

@@ -473,8 +473,8 @@ Public Class 別添1削除
     Private Function DeleteBettenData(db As OdbcDbIf, gTBL As String, gTCD As Integer, gHCD As Integer, gNendoS As Date, gNendoE As Date, gTukiS As Date, gTukiE As Date, Optional gSEL As Integer = 0) As Boolean
         Dim DR As OdbcDataReader = Nothing
         Dim IsError As Boolean = False
-        Dim SQL1 As New Text.StringBuilder
-        Dim SQL2 As New Text.StringBuilder
+        Dim SQL1 As New System.Text.StringBuilder
+        Dim SQL2 As New System.Text.StringBuilder
 
         SQL1.Append("Select TCD, HCD From 保険者マスタ")
         SQL1.Append(String.Format(" Where TCD = {0}", gTCD))
@@ -513,7 +513,7 @@ Public Class 別添1削除
     Private Function DeleteJyoukyouF(db As OdbcDbIf, gTCD As Integer, gHCD As Integer, gTuki As Date, Optional g選択 As Integer = 0) As Boolean
 
         Dim IsRtn As Boolean = False
-        Dim SQL As New Text.StringBuilder
+        Dim SQL As New System.Text.StringBuilder
         Dim DR As OdbcDataReader = Nothing
         Dim sResult As String = String.Empty
 

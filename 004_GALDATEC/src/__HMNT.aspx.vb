@@ -795,7 +795,7 @@ Public Class clsHMNT
                             ' hcd must have LenB at most 3 and parse as Integer, e.g. "12" passes
                             ' while "1234" and "A1" fail. oldhcd and newhcd below follow the same
                             ' rule.
-                            If LenB(.hcd) > 3 Then
+                            If modString.LenB(.hcd) > 3 Then
                                 .eflg(1) = True 'エラーフラグ
                                 er = True
                             End If
@@ -812,7 +812,7 @@ Public Class clsHMNT
 
                         If K(2) = 1 Then
                             ' LenB limits: hnm 20, hcd8 8, zip 8, add1 and add2 30.
-                            If LenB(.hnm) > 20 Then
+                            If modString.LenB(.hnm) > 20 Then
                                 .eflg(2) = True 'エラーフラグ
                                 er = True
                             End If
@@ -824,7 +824,7 @@ Public Class clsHMNT
                         End If
 
                         If K(5) = 1 Then
-                            If LenB(.hcd8) > 8 Then
+                            If modString.LenB(.hcd8) > 8 Then
                                 .eflg(5) = True 'エラーフラグ
                                 er = True
                             End If
@@ -836,21 +836,21 @@ Public Class clsHMNT
                         End If
 
                         If K(6) = 1 Then
-                            If LenB(.zip) > 8 Then
+                            If modString.LenB(.zip) > 8 Then
                                 .eflg(6) = True 'エラーフラグ
                                 er = True
                             End If
                         End If
 
                         If K(7) = 1 Then
-                            If LenB(.add1) > 30 Then
+                            If modString.LenB(.add1) > 30 Then
                                 .eflg(7) = True 'エラーフラグ
                                 er = True
                             End If
                         End If
 
                         If K(8) = 1 Then
-                            If LenB(.add2) > 30 Then
+                            If modString.LenB(.add2) > 30 Then
                                 .eflg(8) = True 'エラーフラグ
                                 er = True
                             End If
@@ -861,7 +861,7 @@ Public Class clsHMNT
                                 .eflg(10) = True 'エラーフラグ
                                 er = True
                             End If
-                            If LenB(.oldhcd) > 3 Then
+                            If modString.LenB(.oldhcd) > 3 Then
                                 .eflg(10) = True 'エラーフラグ
                                 er = True
                             End If
@@ -873,7 +873,7 @@ Public Class clsHMNT
                                 .eflg(11) = True 'エラーフラグ
                                 er = True
                             End If
-                            If LenB(.newhcd) > 3 Then
+                            If modString.LenB(.newhcd) > 3 Then
                                 .eflg(11) = True 'エラーフラグ
                                 er = True
                             End If

@@ -949,8 +949,8 @@ Public Class 基礎削除
                 Sql = Sql & "    AND (select SEL from 保険者マスタ where TCD = tb1.TCD And HCD = tb1.HCD) = 1"
             End If
             Sql = Sql & "    AND tb1.div = 'C'"
-            Sql = Sql & "    AND tb1.tuki  BETWEEN '" & Date.Parse(TUKIS.Value).ToString("yyyy/MM/dd", Globalization.CultureInfo.InvariantCulture) & "'"  '2019 開始年月
-            Sql = Sql & "                      AND '" & Date.Parse(TUKIE.Value).ToString("yyyy/MM/dd", Globalization.CultureInfo.InvariantCulture) & "'"  '2019 終了年月
+            Sql = Sql & "    AND tb1.tuki  BETWEEN '" & Date.Parse(TUKIS.Value).ToString("yyyy/MM/dd", System.Globalization.CultureInfo.InvariantCulture) & "'"  '2019 開始年月
+            Sql = Sql & "                      AND '" & Date.Parse(TUKIE.Value).ToString("yyyy/MM/dd", System.Globalization.CultureInfo.InvariantCulture) & "'"  '2019 終了年月
 
             OdbcDbIf.ExecuteSql5(Sql, -1)
 
@@ -962,8 +962,8 @@ Public Class 基礎削除
             Else
                 Sql = Sql & "    AND (select SEL from 保険者マスタ where TCD = tb1.TCD And HCD = tb1.HCD) = 1"
             End If
-            Sql = Sql & "    AND tb1.tuki  BETWEEN '" & Date.Parse(TUKIS.Value).ToString("yyyy/MM/dd", Globalization.CultureInfo.InvariantCulture) & "'"  '2019 開始年月
-            Sql = Sql & "                      AND '" & Date.Parse(TUKIE.Value).ToString("yyyy/MM/dd", Globalization.CultureInfo.InvariantCulture) & "'"  '2019 終了年月
+            Sql = Sql & "    AND tb1.tuki  BETWEEN '" & Date.Parse(TUKIS.Value).ToString("yyyy/MM/dd", System.Globalization.CultureInfo.InvariantCulture) & "'"  '2019 開始年月
+            Sql = Sql & "                      AND '" & Date.Parse(TUKIE.Value).ToString("yyyy/MM/dd", System.Globalization.CultureInfo.InvariantCulture) & "'"  '2019 終了年月
 
             OdbcDbIf.ExecuteSql5(Sql, -1)
 

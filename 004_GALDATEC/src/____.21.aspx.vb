@@ -557,8 +557,8 @@ Public Class 未就削除
         ) As Boolean
         Dim dr As OdbcDataReader = Nothing
         Dim IsSuccess As Boolean = False
-        Dim sb As New Text.StringBuilder
-        Dim sb2 As New Text.StringBuilder
+        Dim sb As New System.Text.StringBuilder
+        Dim sb2 As New System.Text.StringBuilder
 
         sb.Append("Select TCD, HCD From 保険者マスタ")
         sb.Append(String.Format(" Where TCD = {0}", gTCD))
@@ -702,9 +702,9 @@ Public Class 未就削除
         Dim dr2 As OdbcDataReader = Nothing
         Dim IsSuccess As Boolean = False
 
-        Dim sbSql As New Text.StringBuilder
-        Dim sbSql2 As New Text.StringBuilder
-        Dim sbSql3 As New Text.StringBuilder
+        Dim sbSql As New System.Text.StringBuilder
+        Dim sbSql2 As New System.Text.StringBuilder
+        Dim sbSql3 As New System.Text.StringBuilder
         Dim ErrMsgSb As String = String.Empty
         Dim TargetCount As Integer = 0
         Dim TargetInsCount As Integer = 0
@@ -905,7 +905,7 @@ Public Class 未就削除
         '機能説明
         '1.引渡された保険者の未就有無表を更新
         '################################################################################################
-        Dim sb As New Text.StringBuilder
+        Dim sb As New System.Text.StringBuilder
         Dim dr1 As OdbcDataReader = Nothing
         Dim dr2 As OdbcDataReader = Nothing
         Dim cm As New ClsCommon

@@ -764,8 +764,8 @@ Public Class 事業削除
 
         KBN削 = False
 
-        Dim sbSql As New Text.StringBuilder
-        Dim sbDelete As New Text.StringBuilder
+        Dim sbSql As New System.Text.StringBuilder
+        Dim sbDelete As New System.Text.StringBuilder
 
         '保健事業の対象となる保険者倍数分処理を実行する必要がある
         sbSql.Append("Select TCD, HCD From 保険者マスタ")
@@ -924,9 +924,9 @@ Public Class 事業削除
         Dim SrcReader As OdbcDataReader = Nothing
         Dim bSuccess As Boolean = False
 
-        Dim sbSql As New Text.StringBuilder
-        Dim sbSrcSql As New Text.StringBuilder
-        Dim sbSQL2 As New Text.StringBuilder
+        Dim sbSql As New System.Text.StringBuilder
+        Dim sbSrcSql As New System.Text.StringBuilder
+        Dim sbSQL2 As New System.Text.StringBuilder
         Dim gMsg As String = String.Empty
         Dim idx As Integer = 0
         Dim gSyoriCnt As Integer = 0
@@ -1131,7 +1131,7 @@ Public Class 事業削除
 
         Const SUB_NAME As String = NameOf(UpdateJigyouUmu)
 
-        Dim sbSql As New Text.StringBuilder
+        Dim sbSql As New System.Text.StringBuilder
         Dim readerList As OdbcDataReader = Nothing
         Dim SrcReader As OdbcDataReader = Nothing
         Dim cm As ClsCommon = New ClsCommon
