@@ -831,7 +831,7 @@ Public Class 未FMENU1
         If 処理.Value = "ダウンロード" Then
             処理.Value = ""
 
-            If Not IsWorkFile(Configuration.ConfigurationManager.AppSettings("WorkPath"), DWPATH.Value, DWNAME.Value) Then
+            If Not IsWorkFile(System.Configuration.ConfigurationManager.AppSettings("WorkPath"), DWPATH.Value, DWNAME.Value) Then
                 DWNAME.Value = ""
                 DWPATH.Value = ""
                 MSG_STR.Value = "出力ファイルが見つかりません。"
@@ -1045,7 +1045,7 @@ Public Class 未FMENU1
 
         Dim PATH_Work As String
         Dim PATH_Folder As String
-        PATH_Work = Configuration.ConfigurationManager.AppSettings("WorkPath")
+        PATH_Work = System.Configuration.ConfigurationManager.AppSettings("WorkPath")
         PATH_Folder = "OUT_" & WW_TCD & WW_HCD & "_" & Date.Now.ToString("yyyyMMdd") & "_" & Date.Now.ToString("HHmmss") & Date.Now.Millisecond.ToString("000")
 
         Try
@@ -1188,7 +1188,7 @@ Public Class 未FMENU1
         '***ファイル
         Dim PATH_Work As String
         Dim PATH_Folder As String
-        PATH_Work = Configuration.ConfigurationManager.AppSettings("WorkPath")
+        PATH_Work = System.Configuration.ConfigurationManager.AppSettings("WorkPath")
         PATH_Folder = "/DATA_" & WW_TCD & WW_HCD & "_" & Date.Now.ToString("yyyyMMdd") & "_" & Date.Now.ToString("HHmmss") & Date.Now.Millisecond.ToString("000")
 
         If FileUp市.FileName.Substring(FileUp市.FileName.Length - 4, 4).ToLower.Equals(".zip") Then
@@ -1239,7 +1239,7 @@ Public Class 未FMENU1
         ReDim ky.UPFILE(0)                                              ' テーブルラインクリア
         ky.UPFILE(0).Initialize()
         Dim PATH_Work As String
-        PATH_Work = Configuration.ConfigurationManager.AppSettings("UpPath")
+        PATH_Work = System.Configuration.ConfigurationManager.AppSettings("UpPath")
 
         If FileUp県.FileName.Length <> 0 Then
             Try
@@ -1308,9 +1308,9 @@ Public Class 未FMENU1
         Dim SQL_Text As String = ""
         Dim SQL_Reader As OdbcDataReader = Nothing
         Dim PATH_Kokuho As String
-        PATH_Kokuho = Configuration.ConfigurationManager.AppSettings("UpPath")
+        PATH_Kokuho = System.Configuration.ConfigurationManager.AppSettings("UpPath")
         Dim PATH_Work As String
-        PATH_Work = Configuration.ConfigurationManager.AppSettings("WorkPath")
+        PATH_Work = System.Configuration.ConfigurationManager.AppSettings("WorkPath")
 
         Dim WW_TCD As String
         Dim WW_HCD As String

@@ -2,7 +2,7 @@ Imports System.Web
 Imports System.Web.UI
 Imports System.Drawing
 Imports System.Data.Odbc
-Imports ELNORIX.ClsCommon
+Imports GALDATEC.ClsCommon
 
 Partial Public Class 未menu3
     Inherits System.Web.UI.Page
