@@ -530,7 +530,14 @@ Public Class KLMENU
     ''' 未収一覧
     ''' </summary>
     Protected Sub btnMishu_Click(sender As Object, e As ImageClickEventArgs) Handles btnMishu.Click
-
+        Dim stNendo As String = dlNendo.Items(dlNendo.SelectedIndex).Value.Substring(0, 4)
+        Response.Cookies("klparam").Value = Para_Set()
+        Response.Cookies("klparam").Expires = DateTime.Now.AddDays(1)
+        If pm.gken = "1" Then
+            Response.Redirect("/ELNORIX" & stNendo & "/未menu3.aspx", False)
+        Else
+            Response.Redirect("/ELNORIX" & stNendo & "/未menu1.aspx", False)
+        End If
     End Sub
     ''' <summary>
     ''' 三全総一覧
