@@ -1,4 +1,4 @@
-Imports CHKIB.ClsCommon
+Imports GALDATEC.ClsCommon
 
 Partial Public Class 基024F4画
     Inherits System.Web.UI.Page

@@ -281,7 +281,7 @@ Partial Public Class CSVCLASS
         strSQLk += " inner join 様式24HF013N As tb3 On tb1.年度 =  tb3.年度 And tb1.都道府県番号 =  tb3.都道府県番号 And tb1.保険者番号 =  tb3.保険者番号"
 
         'WHERE 
-        strSQLk += " where tb1.年度='" & If(pﾈﾝﾄﾞ, "").Replace("'", "''") & "'" & "  " & " and   tb1.都道府県番号=" & Val(pﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ).ToString(Globalization.CultureInfo.InvariantCulture) & "  " & " and   ((" & g選択 & "=0   and   tb1.保険者番号=" & Val(pﾎｹﾝｼｬﾊﾞﾝｺﾞｳ).ToString(Globalization.CultureInfo.InvariantCulture) & ")  or  (" & g選択 & "=1 and   (select SEL from 保険者マスタ where TCD=tb1.都道府県番号   and   HCD=tb1.保険者番号)=1)) "
+        strSQLk += " where tb1.年度='" & If(pﾈﾝﾄﾞ, "").Replace("'", "''") & "'" & "  " & " and   tb1.都道府県番号=" & Val(pﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ).ToString(System.Globalization.CultureInfo.InvariantCulture) & "  " & " and   ((" & g選択 & "=0   and   tb1.保険者番号=" & Val(pﾎｹﾝｼｬﾊﾞﾝｺﾞｳ).ToString(System.Globalization.CultureInfo.InvariantCulture) & ")  or  (" & g選択 & "=1 and   (select SEL from 保険者マスタ where TCD=tb1.都道府県番号   and   HCD=tb1.保険者番号)=1)) "
 
 
         'ORDER

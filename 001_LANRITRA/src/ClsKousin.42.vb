@@ -231,7 +231,7 @@ Partial Public Class ClsKousin
         Dim myReader As System.Data.Odbc.OdbcDataReader = Nothing
         ' This local connection hides the class-level db, so Refer3 works without db being set. It
         ' opens and closes its own connection.
-        Dim db As New LANRITRA.OdbcDbIf
+        Dim db As New OdbcDbIf
         Dim strSQL As String = ""
         Dim dtTables As New DataTable
         ' pItem is wrapped in sum(), so it must be a column or expression valid inside sum.

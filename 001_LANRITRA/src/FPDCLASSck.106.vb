@@ -30,14 +30,14 @@ Partial Public Class FPDCLASSck
         SQLSRC &= ",tb1.H060I As tb1_H060I"
         SQLSRC &= " from 様式22HF12 As tb1 "
 
-        ' The year has its apostrophes doubled. The two numbers go through ToSqlNumber, which
+        ' The year has its apostrophes doubled. The two numbers go through ToSqlNumber_106, which
         ' throws on non-numeric text before the file is opened.
         SQLSRC &= "  where " &
             "tb1.年度='" & Replace(pﾈﾝﾄﾞ, "'", "''") & "'" &
             "   and " &
-            "tb1.都道府県番号=" & ToSqlNumber(pﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ) &
+            "tb1.都道府県番号=" & ToSqlNumber_106(pﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ) &
             "   and " &
-            "tb1.保険者番号=" & ToSqlNumber(pﾎｹﾝｼｬﾊﾞﾝｺﾞｳ)
+            "tb1.保険者番号=" & ToSqlNumber_106(pﾎｹﾝｼｬﾊﾞﾝｺﾞｳ)
         SQLSRC &= " ORDER BY " &
             "年度 ASC" & " , " &
             "都道府県番号 ASC" & " , " &
@@ -147,9 +147,9 @@ Partial Public Class FPDCLASSck
         SQLSRC &= "  where " &
             "tb1.年度='" & Replace(pﾈﾝﾄﾞ, "'", "''") & "'" &
             "   and " &
-            "tb1.都道府県番号=" & ToSqlNumber(pﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ) &
+            "tb1.都道府県番号=" & ToSqlNumber_106(pﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ) &
             "   and " &
-            "tb1.保険者番号=" & ToSqlNumber(pﾎｹﾝｼｬﾊﾞﾝｺﾞｳ)
+            "tb1.保険者番号=" & ToSqlNumber_106(pﾎｹﾝｼｬﾊﾞﾝｺﾞｳ)
         SQLSRC &= " ORDER BY " &
             "年度 ASC" & " , " &
             "都道府県番号 ASC" & " , " &
@@ -237,9 +237,9 @@ Partial Public Class FPDCLASSck
         SQLSRC &= "  where " &
             "tb1.年度='" & Replace(pﾈﾝﾄﾞ, "'", "''") & "'" &
             "   and " &
-            "tb1.都道府県番号=" & ToSqlNumber(pﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ) &
+            "tb1.都道府県番号=" & ToSqlNumber_106(pﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ) &
             "   and " &
-            "tb1.保険者番号=" & ToSqlNumber(pﾎｹﾝｼｬﾊﾞﾝｺﾞｳ)
+            "tb1.保険者番号=" & ToSqlNumber_106(pﾎｹﾝｼｬﾊﾞﾝｺﾞｳ)
         SQLSRC &= " ORDER BY " &
             "年度 ASC" & " , " &
             "都道府県番号 ASC" & " , " &
@@ -326,8 +326,8 @@ Partial Public Class FPDCLASSck
                     SQL &= "DELETE FROM 様式22HF12"
                     SQL &= " WHERE "
                     SQL &= "年度 = " & "'" & ﾈﾝﾄﾞ & "'"
-                    SQL &= " AND 都道府県番号 = " & ToSqlNumber(CONTL(2, I))
-                    SQL &= " AND 保険者番号 = " & ToSqlNumber(CONTL(3, I))
+                    SQL &= " AND 都道府県番号 = " & ToSqlNumber_106(CONTL(2, I))
+                    SQL &= " AND 保険者番号 = " & ToSqlNumber_106(CONTL(3, I))
                     Dim RET As Integer = DBC.ExecuteSql5(SQL)
                 End If
             Next
@@ -353,7 +353,7 @@ Partial Public Class FPDCLASSck
                 ElseIf CONTL(2, I) = Val(gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ).ToString("00") _
                     And Exist(2, Decimal.Parse(CONTL(3, I)),
                         "様式22HF12", "保険者番号", "年度 = '" & Replace(gﾈﾝﾄﾞ, "'", "''") &
-                        "' AND 都道府県番号 = " & ToSqlNumber(CONTL(2, I))) _
+                        "' AND 都道府県番号 = " & ToSqlNumber_106(CONTL(2, I))) _
                     And CONTL(106, I) = 1 _
                     And CONTL(20, I) = 1 Then
                     SQL = ""
@@ -365,8 +365,8 @@ Partial Public Class FPDCLASSck
                     SQL &= ") Values  ("
                     ' A blank year is inserted as null.
                     SQL &= If(gﾈﾝﾄﾞ.Trim = "", "null", "'" & Replace(gﾈﾝﾄﾞ, "'", "''") & "'")
-                    SQL &= "," & ToSqlNumber(CONTL(2, I))
-                    SQL &= "," & ToSqlNumber(CONTL(3, I))
+                    SQL &= "," & ToSqlNumber_106(CONTL(2, I))
+                    SQL &= "," & ToSqlNumber_106(CONTL(3, I))
                     SQL &= ")"
                     Dim RET As Integer = DBC.ExecuteSql5(SQL)
                 End If
@@ -396,8 +396,8 @@ Partial Public Class FPDCLASSck
                     SQL &= "DELETE FROM 様式22HF12N"
                     SQL &= " WHERE "
                     SQL &= "年度 = " & "'" & ﾈﾝﾄﾞ & "'"
-                    SQL &= " AND 都道府県番号 = " & ToSqlNumber(CONTL(2, I))
-                    SQL &= " AND 保険者番号 = " & ToSqlNumber(CONTL(3, I))
+                    SQL &= " AND 都道府県番号 = " & ToSqlNumber_106(CONTL(2, I))
+                    SQL &= " AND 保険者番号 = " & ToSqlNumber_106(CONTL(3, I))
                     Dim RET As Integer = DBC.ExecuteSql5(SQL)
                 End If
             Next
@@ -421,7 +421,7 @@ Partial Public Class FPDCLASSck
                 ElseIf CONTL(2, I) = Val(gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ).ToString("00") _
                     And Exist(2, Decimal.Parse(CONTL(3, I)),
                         "様式22HF12N", "保険者番号", "年度 = '" & Replace(gﾈﾝﾄﾞ, "'", "''") &
-                        "' AND 都道府県番号 = " & ToSqlNumber(CONTL(2, I))) _
+                        "' AND 都道府県番号 = " & ToSqlNumber_106(CONTL(2, I))) _
                     And CONTL(106, I) = 1 _
                     And CONTL(24, I) = 1 Then
                     SQL = ""
@@ -432,8 +432,8 @@ Partial Public Class FPDCLASSck
                     SQL &= ",保険者番号"
                     SQL &= ") Values  ("
                     SQL &= If(gﾈﾝﾄﾞ.Trim = "", "null", "'" & Replace(gﾈﾝﾄﾞ, "'", "''") & "'")
-                    SQL &= "," & ToSqlNumber(CONTL(2, I))
-                    SQL &= "," & ToSqlNumber(CONTL(3, I))
+                    SQL &= "," & ToSqlNumber_106(CONTL(2, I))
+                    SQL &= "," & ToSqlNumber_106(CONTL(3, I))
                     SQL &= ")"
                     Dim RET As Integer = DBC.ExecuteSql5(SQL)
                 End If
@@ -463,8 +463,8 @@ Partial Public Class FPDCLASSck
                     SQL &= "DELETE FROM 様式22HF13"
                     SQL &= " WHERE "
                     SQL &= "年度 = " & "'" & ﾈﾝﾄﾞ & "'"
-                    SQL &= " AND 都道府県番号 = " & ToSqlNumber(CONTL(2, I))
-                    SQL &= " AND 保険者番号 = " & ToSqlNumber(CONTL(3, I))
+                    SQL &= " AND 都道府県番号 = " & ToSqlNumber_106(CONTL(2, I))
+                    SQL &= " AND 保険者番号 = " & ToSqlNumber_106(CONTL(3, I))
                     Dim RET As Integer = DBC.ExecuteSql5(SQL)
                 End If
             Next
@@ -479,7 +479,7 @@ Partial Public Class FPDCLASSck
     ''' point. Leading zeros are dropped, e.g. "013" -&gt; "13". Empty or non-numeric input throws
     ''' FormatException.
     ''' </summary>
-    Private Function ToSqlNumber(ByVal pValue As String) As String
+    Private Function ToSqlNumber_106(ByVal pValue As String) As String
         Return Decimal.Parse(pValue, System.Globalization.NumberStyles.Float,
                              System.Globalization.CultureInfo.InvariantCulture) _
                       .ToString(System.Globalization.CultureInfo.InvariantCulture)

@@ -13,7 +13,7 @@ Partial Public Class FPDCLASSck
                 ' An empty column 0 marks the end of the used rows.
                 If CONTL(0, n) = "" Then Exit For
                 '基本情報INSERT(単月)
-                If CONTL(2, n) = Val(gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ).ToString("00") And Exist(2, Decimal.Parse(CONTL(3, n)), "様式22HF13", "保険者番号", "年度 = '" & Replace(gﾈﾝﾄﾞ, "'", "''") & "' AND 都道府県番号 = " & 数値リテラル(CONTL(2, n))) And CONTL(106, n) = 1 And CONTL(20, n) = 1 Then
+                If CONTL(2, n) = Val(gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ).ToString("00") And Exist(2, Decimal.Parse(CONTL(3, n)), "様式22HF13", "保険者番号", "年度 = '" & Replace(gﾈﾝﾄﾞ, "'", "''") & "' AND 都道府県番号 = " & 数値リテラル_107(CONTL(2, n))) And CONTL(106, n) = 1 And CONTL(20, n) = 1 Then
                     ' Reached only when the prefecture matches after Val pads it to two digits (5
                     ' becomes "05"), Exist passes, and flags 106 and 20 are 1. And does not
                     ' short-circuit, so Exist and Decimal.Parse run for every used row.
@@ -26,8 +26,8 @@ Partial Public Class FPDCLASSck
                     SQL = SQL & ") Values  ("
                     ' A blank year is stored as null.
                     SQL = SQL & If(gﾈﾝﾄﾞ.Trim = "", "null", "'" & Replace(gﾈﾝﾄﾞ, "'", "''") & "'")
-                    SQL = SQL & "," & 数値リテラル(CONTL(2, n))
-                    SQL = SQL & "," & 数値リテラル(CONTL(3, n))
+                    SQL = SQL & "," & 数値リテラル_107(CONTL(2, n))
+                    SQL = SQL & "," & 数値リテラル_107(CONTL(3, n))
                     SQL = SQL & ")"
 
                     idx = DBC.ExecuteSql5(SQL)
@@ -69,8 +69,8 @@ Partial Public Class FPDCLASSck
                     SQL = SQL & "DELETE FROM 様式22HF13N"
                     SQL = SQL & " WHERE "
                     SQL = SQL & "年度 = '" & KYKNGS & "'"
-                    SQL = SQL & " AND 都道府県番号 = " & 数値リテラル(CONTL(2, n))
-                    SQL = SQL & " AND 保険者番号 = " & 数値リテラル(CONTL(3, n))
+                    SQL = SQL & " AND 都道府県番号 = " & 数値リテラル_107(CONTL(2, n))
+                    SQL = SQL & " AND 保険者番号 = " & 数値リテラル_107(CONTL(3, n))
                     idx = DBC.ExecuteSql5(SQL)
 
                 End If
@@ -96,7 +96,7 @@ Partial Public Class FPDCLASSck
 
                 If CONTL(0, n) = "" Then Exit For
                 '基本情報INSERT(単月)
-                If CONTL(2, n) = Val(gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ).ToString("00") And Exist(2, Decimal.Parse(CONTL(3, n)), "様式22HF13N", "保険者番号", "年度 = '" & Replace(gﾈﾝﾄﾞ, "'", "''") & "' AND 都道府県番号 = " & 数値リテラル(CONTL(2, n))) And CONTL(106, n) = 1 And CONTL(24, n) = 1 Then
+                If CONTL(2, n) = Val(gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ).ToString("00") And Exist(2, Decimal.Parse(CONTL(3, n)), "様式22HF13N", "保険者番号", "年度 = '" & Replace(gﾈﾝﾄﾞ, "'", "''") & "' AND 都道府県番号 = " & 数値リテラル_107(CONTL(2, n))) And CONTL(106, n) = 1 And CONTL(24, n) = 1 Then
                     SQL = ""
                     SQL = SQL & "Insert Into 様式22HF13N"
                     SQL = SQL & "  ("
@@ -105,8 +105,8 @@ Partial Public Class FPDCLASSck
                     SQL = SQL & ",保険者番号"
                     SQL = SQL & ") Values  ("
                     SQL = SQL & If(gﾈﾝﾄﾞ.Trim = "", "null", "'" & Replace(gﾈﾝﾄﾞ, "'", "''") & "'")
-                    SQL = SQL & "," & 数値リテラル(CONTL(2, n))
-                    SQL = SQL & "," & 数値リテラル(CONTL(3, n))
+                    SQL = SQL & "," & 数値リテラル_107(CONTL(2, n))
+                    SQL = SQL & "," & 数値リテラル_107(CONTL(3, n))
                     SQL = SQL & ")"
 
                     idx = DBC.ExecuteSql5(SQL)
@@ -121,7 +121,7 @@ Partial Public Class FPDCLASSck
 
     End Function
 
-    Private Function 数値リテラル(ByVal value As String) As String
+    Private Function 数値リテラル_107(ByVal value As String) As String
         ' Invariant culture keeps "." as the decimal point on any server. Non-numeric input throws
         ' instead of reaching the SQL text, e.g. "012" becomes "12".
         Return Decimal.Parse(value).ToString(System.Globalization.CultureInfo.InvariantCulture)

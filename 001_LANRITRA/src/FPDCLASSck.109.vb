@@ -1,7 +1,7 @@
 Option Explicit On
 Partial Public Class FPDCLASSck
 
-    Private Function SQL数値(ByVal v As String) As String
+    Private Function SQL数値_109(ByVal v As String) As String
         Return Decimal.Parse(v, System.Globalization.NumberStyles.Number Or System.Globalization.NumberStyles.AllowExponent).ToString(System.Globalization.CultureInfo.InvariantCulture)
     End Function
 
@@ -38,55 +38,55 @@ Partial Public Class FPDCLASSck
                     wSQL += "UPDATE 様式22HF1"
                     wSQL += "   SET "
                     If 入力WK(24, hl) = 25 Then
-                        wSQL += CMM & "H011I = " & SQL数値(入力WK(2, hl))
+                        wSQL += CMM & "H011I = " & SQL数値_109(入力WK(2, hl))
                         CMM = ","
                     End If
                     If 入力WK(24, hl) = 25 Then
-                        wSQL += CMM & "H012I = " & SQL数値(入力WK(3, hl))
+                        wSQL += CMM & "H012I = " & SQL数値_109(入力WK(3, hl))
                         CMM = ","
                     End If
                     If 入力WK(24, hl) = 25 Then
-                        wSQL += CMM & "H013I = " & SQL数値(入力WK(4, hl))
+                        wSQL += CMM & "H013I = " & SQL数値_109(入力WK(4, hl))
                         CMM = ","
                     End If
                     If 入力WK(24, hl) = 25 Then
-                        wSQL += CMM & "H014I = " & SQL数値(入力WK(5, hl))
+                        wSQL += CMM & "H014I = " & SQL数値_109(入力WK(5, hl))
                         CMM = ","
                     End If
                     If 入力WK(24, hl) = 25 Then
-                        wSQL += CMM & "H015I = " & SQL数値(入力WK(6, hl))
+                        wSQL += CMM & "H015I = " & SQL数値_109(入力WK(6, hl))
                         CMM = ","
                     End If
                     If 入力WK(24, hl) = 25 Then
-                        wSQL += CMM & "H016I = " & SQL数値(入力WK(7, hl))
+                        wSQL += CMM & "H016I = " & SQL数値_109(入力WK(7, hl))
                         CMM = ","
                     End If
                     If 入力WK(24, hl) = 25 Then
-                        wSQL += CMM & "H017I = " & SQL数値(入力WK(8, hl))
+                        wSQL += CMM & "H017I = " & SQL数値_109(入力WK(8, hl))
                         CMM = ","
                     End If
                     If 入力WK(24, hl) = 25 Then
-                        wSQL += CMM & "H018I = " & SQL数値(入力WK(9, hl))
+                        wSQL += CMM & "H018I = " & SQL数値_109(入力WK(9, hl))
                         CMM = ","
                     End If
                     If 入力WK(24, hl) = 25 Then
-                        wSQL += CMM & "H019I = " & SQL数値(入力WK(10, hl))
+                        wSQL += CMM & "H019I = " & SQL数値_109(入力WK(10, hl))
                         CMM = ","
                     End If
                     If 入力WK(24, hl) = 25 Then
-                        wSQL += CMM & "H020I = " & SQL数値(入力WK(11, hl))
+                        wSQL += CMM & "H020I = " & SQL数値_109(入力WK(11, hl))
                         CMM = ","
                     End If
                     If 入力WK(24, hl) = 25 Then
-                        wSQL += CMM & "H022I = " & SQL数値(入力WK(12, hl))
+                        wSQL += CMM & "H022I = " & SQL数値_109(入力WK(12, hl))
                         CMM = ","
                     End If
                     wSQL += CMM & "省令8条 = '" & ワーク参照2("CONTL", "算定省令", "NENDO=" & 西暦年 & " AND " & "TCD=" & wThcd & " AND " & "HCD=" & wHocd, 0) & "'"
                     CMM = ","
                     wSQL += " WHERE "
                     wSQL += "年度 = '" & 年度 & "'"
-                    wSQL += " AND 都道府県番号 = " & SQL数値(入力WK(22, hl))
-                    wSQL += " AND 保険者番号 = " & SQL数値(入力WK(23, hl))
+                    wSQL += " AND 都道府県番号 = " & SQL数値_109(入力WK(22, hl))
+                    wSQL += " AND 保険者番号 = " & SQL数値_109(入力WK(23, hl))
                     If 入力WK(24, hl) = 25 Then
                         DBC.ExecuteSql5(wSQL)
                     End If
@@ -96,73 +96,73 @@ Partial Public Class FPDCLASSck
                     wSQL += "UPDATE 様式22HF12"
                     wSQL += "   SET "
                     If 入力WK(24, hl) = 26 Then
-                        wSQL += CMM & "H023I = " & SQL数値(入力WK(4, hl))
+                        wSQL += CMM & "H023I = " & SQL数値_109(入力WK(4, hl))
                         CMM = ","
                     End If
                     If 入力WK(24, hl) = 26 Then
-                        wSQL += CMM & "H024I = " & SQL数値(入力WK(5, hl))
+                        wSQL += CMM & "H024I = " & SQL数値_109(入力WK(5, hl))
                         CMM = ","
                     End If
                     If 入力WK(24, hl) = 26 Then
-                        wSQL += CMM & "H025I = " & SQL数値(入力WK(6, hl))
+                        wSQL += CMM & "H025I = " & SQL数値_109(入力WK(6, hl))
                         CMM = ","
                     End If
                     If 入力WK(24, hl) = 26 Then
-                        wSQL += CMM & "H026I = " & SQL数値(入力WK(7, hl))
+                        wSQL += CMM & "H026I = " & SQL数値_109(入力WK(7, hl))
                         CMM = ","
                     End If
                     If 入力WK(24, hl) = 28 Then
-                        wSQL += CMM & "H053I = " & SQL数値(入力WK(4, hl))
+                        wSQL += CMM & "H053I = " & SQL数値_109(入力WK(4, hl))
                         CMM = ","
                     End If
                     If 入力WK(24, hl) = 28 Then
-                        wSQL += CMM & "H054I = " & SQL数値(入力WK(5, hl))
+                        wSQL += CMM & "H054I = " & SQL数値_109(入力WK(5, hl))
                         CMM = ","
                     End If
                     If 入力WK(24, hl) = 28 Then
-                        wSQL += CMM & "H055I = " & SQL数値(入力WK(6, hl))
+                        wSQL += CMM & "H055I = " & SQL数値_109(入力WK(6, hl))
                         CMM = ","
                     End If
                     If 入力WK(24, hl) = 28 Then
-                        wSQL += CMM & "H056I = " & SQL数値(入力WK(7, hl))
+                        wSQL += CMM & "H056I = " & SQL数値_109(入力WK(7, hl))
                         CMM = ","
                     End If
                     If 入力WK(24, hl) = 28 Then
-                        wSQL += CMM & "H057I = " & SQL数値(入力WK(8, hl))
+                        wSQL += CMM & "H057I = " & SQL数値_109(入力WK(8, hl))
                         CMM = ","
                     End If
                     If 入力WK(24, hl) = 28 Then
-                        wSQL += CMM & "H058I = " & SQL数値(入力WK(9, hl))
+                        wSQL += CMM & "H058I = " & SQL数値_109(入力WK(9, hl))
                         CMM = ","
                     End If
                     If 入力WK(24, hl) = 28 Then
-                        wSQL += CMM & "H059I = " & SQL数値(入力WK(10, hl))
+                        wSQL += CMM & "H059I = " & SQL数値_109(入力WK(10, hl))
                         CMM = ","
                     End If
                     If 入力WK(24, hl) = 28 Then
-                        wSQL += CMM & "H060I = " & SQL数値(入力WK(11, hl))
+                        wSQL += CMM & "H060I = " & SQL数値_109(入力WK(11, hl))
                         CMM = ","
                     End If
                     If 入力WK(24, hl) = 29 Then
-                        wSQL += CMM & "H063I = " & SQL数値(入力WK(4, hl))
+                        wSQL += CMM & "H063I = " & SQL数値_109(入力WK(4, hl))
                         CMM = ","
                     End If
                     If 入力WK(24, hl) = 29 Then
-                        wSQL += CMM & "H064I = " & SQL数値(入力WK(5, hl))
+                        wSQL += CMM & "H064I = " & SQL数値_109(入力WK(5, hl))
                         CMM = ","
                     End If
                     If 入力WK(24, hl) = 29 Then
-                        wSQL += CMM & "H065I = " & SQL数値(入力WK(6, hl))
+                        wSQL += CMM & "H065I = " & SQL数値_109(入力WK(6, hl))
                         CMM = ","
                     End If
                     If 入力WK(24, hl) = 29 Then
-                        wSQL += CMM & "H066I = " & SQL数値(入力WK(7, hl))
+                        wSQL += CMM & "H066I = " & SQL数値_109(入力WK(7, hl))
                         CMM = ","
                     End If
                     wSQL += " WHERE "
                     wSQL += "年度 = '" & 年度 & "'"
-                    wSQL += " AND 都道府県番号 = " & SQL数値(入力WK(22, hl))
-                    wSQL += " AND 保険者番号 = " & SQL数値(入力WK(23, hl))
+                    wSQL += " AND 都道府県番号 = " & SQL数値_109(入力WK(22, hl))
+                    wSQL += " AND 保険者番号 = " & SQL数値_109(入力WK(23, hl))
                     If 入力WK(24, hl) = 26 Or 入力WK(24, hl) = 28 Or 入力WK(24, hl) = 29 Then
                         DBC.ExecuteSql5(wSQL)
                     End If
@@ -172,41 +172,41 @@ Partial Public Class FPDCLASSck
                     wSQL += "UPDATE 様式22HF13"
                     wSQL += "   SET "
                     If 入力WK(24, hl) = 27 Then
-                        wSQL += CMM & "H093I = " & SQL数値(入力WK(4, hl))
+                        wSQL += CMM & "H093I = " & SQL数値_109(入力WK(4, hl))
                         CMM = ","
                     End If
                     If 入力WK(24, hl) = 27 Then
-                        wSQL += CMM & "H094I = " & SQL数値(入力WK(5, hl))
+                        wSQL += CMM & "H094I = " & SQL数値_109(入力WK(5, hl))
                         CMM = ","
                     End If
                     If 入力WK(24, hl) = 27 Then
-                        wSQL += CMM & "H095I = " & SQL数値(入力WK(6, hl))
+                        wSQL += CMM & "H095I = " & SQL数値_109(入力WK(6, hl))
                         CMM = ","
                     End If
                     If 入力WK(24, hl) = 27 Then
-                        wSQL += CMM & "H096I = " & SQL数値(入力WK(7, hl))
+                        wSQL += CMM & "H096I = " & SQL数値_109(入力WK(7, hl))
                         CMM = ","
                     End If
                     If 入力WK(24, hl) = 30 Then
-                        wSQL += CMM & "H113I = " & SQL数値(入力WK(4, hl))
+                        wSQL += CMM & "H113I = " & SQL数値_109(入力WK(4, hl))
                         CMM = ","
                     End If
                     If 入力WK(24, hl) = 30 Then
-                        wSQL += CMM & "H114I = " & SQL数値(入力WK(5, hl))
+                        wSQL += CMM & "H114I = " & SQL数値_109(入力WK(5, hl))
                         CMM = ","
                     End If
                     If 入力WK(24, hl) = 30 Then
-                        wSQL += CMM & "H115I = " & SQL数値(入力WK(6, hl))
+                        wSQL += CMM & "H115I = " & SQL数値_109(入力WK(6, hl))
                         CMM = ","
                     End If
                     If 入力WK(24, hl) = 30 Then
-                        wSQL += CMM & "H116I = " & SQL数値(入力WK(7, hl))
+                        wSQL += CMM & "H116I = " & SQL数値_109(入力WK(7, hl))
                         CMM = ","
                     End If
                     wSQL += " WHERE "
                     wSQL += "年度 = '" & 年度 & "'"
-                    wSQL += " AND 都道府県番号 = " & SQL数値(入力WK(22, hl))
-                    wSQL += " AND 保険者番号 = " & SQL数値(入力WK(23, hl))
+                    wSQL += " AND 都道府県番号 = " & SQL数値_109(入力WK(22, hl))
+                    wSQL += " AND 保険者番号 = " & SQL数値_109(入力WK(23, hl))
                     If 入力WK(24, hl) = 27 Or 入力WK(24, hl) = 30 Then
                         DBC.ExecuteSql5(wSQL)
                     End If

@@ -4,7 +4,7 @@ Partial Public Class FPDCLASSck
 
     '        メモ　入力データ配置          0  1        2        3        4   5   6   7   8   9   10   11  12
 
-    Private Function 数値項目(ByVal v As String) As String
+    Private Function 数値項目_114(ByVal v As String) As String
         Dim d As Decimal
         ' NumberStyles.Float with InvariantCulture accepts surrounding spaces, a sign, a period as
         ' decimal point and an exponent, but no thousands separators. Null or non-numeric input
@@ -54,8 +54,8 @@ Partial Public Class FPDCLASSck
                 ' columns 21 to 23 run for every row, even rows whose column 25 is not "2F5". A
                 ' non-numeric value there throws for the whole call.
                 If 入力WK(25, i) = "2F5" And (入力WK(24, i) = gNO1 Or 入力WK(24, i) = gNO2 Or 入力WK(24, i) = gNO3 Or 入力WK(24, i) = gNO4 Or 入力WK(24, i) = gNO5 Or 入力WK(24, i) = gNO6) And
-                   ワーク参照2("CONTL", "SEL", "NENDO = " + 数値項目(入力WK(21, i)) + " AND " +
-                           "TCD = " + 数値項目(入力WK(22, i)) + " AND " + "HCD = " + 数値項目(入力WK(23, i)), 0) = 1 Then
+                   ワーク参照2("CONTL", "SEL", "NENDO = " + 数値項目_114(入力WK(21, i)) + " AND " +
+                           "TCD = " + 数値項目_114(入力WK(22, i)) + " AND " + "HCD = " + 数値項目_114(入力WK(23, i)), 0) = 1 Then
 
                     ' wH is empty before the first field and a comma after it, so fields join as
                     ' "A = 1,B = 2".
@@ -77,63 +77,63 @@ Partial Public Class FPDCLASSck
                         wH = ","
                     End If
                     If 入力WK(24, i) = gNO1 Then
-                        sql &= wH & "H011" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(2, i))
+                        sql &= wH & "H011" & Val(gINDX).ToString("00") & " = " & 数値項目_114(入力WK(2, i))
                         wH = ","
                     End If
                     If 入力WK(24, i) = gNO1 Then
-                        sql &= wH & "H012" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(3, i))
+                        sql &= wH & "H012" & Val(gINDX).ToString("00") & " = " & 数値項目_114(入力WK(3, i))
                         wH = ","
                     End If
                     If 入力WK(24, i) = gNO1 Then
-                        sql &= wH & "H013" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(4, i))
+                        sql &= wH & "H013" & Val(gINDX).ToString("00") & " = " & 数値項目_114(入力WK(4, i))
                         wH = ","
                     End If
                     If 入力WK(24, i) = gNO1 Then
-                        sql &= wH & "H014" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(5, i))
+                        sql &= wH & "H014" & Val(gINDX).ToString("00") & " = " & 数値項目_114(入力WK(5, i))
                         wH = ","
                     End If
                     If 入力WK(24, i) = gNO1 Then
-                        sql &= wH & "H015" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(6, i))
+                        sql &= wH & "H015" & Val(gINDX).ToString("00") & " = " & 数値項目_114(入力WK(6, i))
                         wH = ","
                     End If
                     If 入力WK(24, i) = gNO1 Then
-                        sql &= wH & "H016" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(7, i))
+                        sql &= wH & "H016" & Val(gINDX).ToString("00") & " = " & 数値項目_114(入力WK(7, i))
                         wH = ","
                     End If
                     If 入力WK(24, i) = gNO1 Then
-                        sql &= wH & "H017" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(8, i))
+                        sql &= wH & "H017" & Val(gINDX).ToString("00") & " = " & 数値項目_114(入力WK(8, i))
                         wH = ","
                     End If
                     If 入力WK(24, i) = gNO1 Then
-                        sql &= wH & "H018" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(9, i))
+                        sql &= wH & "H018" & Val(gINDX).ToString("00") & " = " & 数値項目_114(入力WK(9, i))
                         wH = ","
                     End If
                     If 入力WK(24, i) = gNO1 Then
-                        sql &= wH & "H019" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(10, i))
+                        sql &= wH & "H019" & Val(gINDX).ToString("00") & " = " & 数値項目_114(入力WK(10, i))
                         wH = ","
                     End If
                     If 入力WK(24, i) = gNO1 Then
-                        sql &= wH & "H020" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(11, i))
+                        sql &= wH & "H020" & Val(gINDX).ToString("00") & " = " & 数値項目_114(入力WK(11, i))
                         wH = ","
                     End If
                     ' Column 12 goes to H022, and H021 is not written.
                     If 入力WK(24, i) = gNO1 Then
-                        sql &= wH & "H022" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(12, i))
+                        sql &= wH & "H022" & Val(gINDX).ToString("00") & " = " & 数値項目_114(入力WK(12, i))
                         wH = ","
                     End If
 
                     ' A gNO3 row writes column 12 to H041 here and columns 4 to 11 to 様式22HF12N
                     ' below, so it updates two tables.
                     If 入力WK(24, i) = gNO3 Then
-                        sql &= wH & "H041" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(12, i))
+                        sql &= wH & "H041" & Val(gINDX).ToString("00") & " = " & 数値項目_114(入力WK(12, i))
                         wH = ","
                     End If
 
 
                     sql += " WHERE "
                     sql += "年度 = '" & Replace(nendo, "'", "''") & "'"
-                    sql += " AND 都道府県番号 = " & 数値項目(入力WK(22, i))
-                    sql += " AND 保険者番号 = " & 数値項目(入力WK(23, i))
+                    sql += " AND 都道府県番号 = " & 数値項目_114(入力WK(22, i))
+                    sql += " AND 保険者番号 = " & 数値項目_114(入力WK(23, i))
 
                     ' Each UPDATE runs only when its SET list got at least one field. Otherwise
                     ' the statement would read "SET  WHERE" and fail.
@@ -148,74 +148,74 @@ Partial Public Class FPDCLASSck
                     sql += "UPDATE 様式22HF12N"
                     sql += "   SET "
                     If 入力WK(24, i) = gNO2 Then
-                        sql &= wH & "H023" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(4, i))
+                        sql &= wH & "H023" & Val(gINDX).ToString("00") & " = " & 数値項目_114(入力WK(4, i))
                         wH = ","
                     End If
                     If 入力WK(24, i) = gNO2 Then
-                        sql &= wH & "H024" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(5, i))
+                        sql &= wH & "H024" & Val(gINDX).ToString("00") & " = " & 数値項目_114(入力WK(5, i))
                         wH = ","
                     End If
                     If 入力WK(24, i) = gNO2 Then
-                        sql &= wH & "H025" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(6, i))
+                        sql &= wH & "H025" & Val(gINDX).ToString("00") & " = " & 数値項目_114(入力WK(6, i))
                         wH = ","
                     End If
                     If 入力WK(24, i) = gNO2 Then
-                        sql &= wH & "H026" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(7, i))
+                        sql &= wH & "H026" & Val(gINDX).ToString("00") & " = " & 数値項目_114(入力WK(7, i))
                         wH = ","
                     End If
                     If 入力WK(24, i) = gNO3 Then
-                        sql &= wH & "H053" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(4, i))
+                        sql &= wH & "H053" & Val(gINDX).ToString("00") & " = " & 数値項目_114(入力WK(4, i))
                         wH = ","
                     End If
                     If 入力WK(24, i) = gNO3 Then
-                        sql &= wH & "H054" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(5, i))
+                        sql &= wH & "H054" & Val(gINDX).ToString("00") & " = " & 数値項目_114(入力WK(5, i))
                         wH = ","
                     End If
                     If 入力WK(24, i) = gNO3 Then
-                        sql &= wH & "H055" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(6, i))
+                        sql &= wH & "H055" & Val(gINDX).ToString("00") & " = " & 数値項目_114(入力WK(6, i))
                         wH = ","
                     End If
                     If 入力WK(24, i) = gNO3 Then
-                        sql &= wH & "H056" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(7, i))
+                        sql &= wH & "H056" & Val(gINDX).ToString("00") & " = " & 数値項目_114(入力WK(7, i))
                         wH = ","
                     End If
                     If 入力WK(24, i) = gNO3 Then
-                        sql &= wH & "H057" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(8, i))
+                        sql &= wH & "H057" & Val(gINDX).ToString("00") & " = " & 数値項目_114(入力WK(8, i))
                         wH = ","
                     End If
                     If 入力WK(24, i) = gNO3 Then
-                        sql &= wH & "H058" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(9, i))
+                        sql &= wH & "H058" & Val(gINDX).ToString("00") & " = " & 数値項目_114(入力WK(9, i))
                         wH = ","
                     End If
                     If 入力WK(24, i) = gNO3 Then
-                        sql &= wH & "H059" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(10, i))
+                        sql &= wH & "H059" & Val(gINDX).ToString("00") & " = " & 数値項目_114(入力WK(10, i))
                         wH = ","
                     End If
                     If 入力WK(24, i) = gNO3 Then
-                        sql &= wH & "H060" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(11, i))
+                        sql &= wH & "H060" & Val(gINDX).ToString("00") & " = " & 数値項目_114(入力WK(11, i))
                         wH = ","
                     End If
                     If 入力WK(24, i) = gNO4 Then
-                        sql &= wH & "H063" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(4, i))
+                        sql &= wH & "H063" & Val(gINDX).ToString("00") & " = " & 数値項目_114(入力WK(4, i))
                         wH = ","
                     End If
                     If 入力WK(24, i) = gNO4 Then
-                        sql &= wH & "H064" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(5, i))
+                        sql &= wH & "H064" & Val(gINDX).ToString("00") & " = " & 数値項目_114(入力WK(5, i))
                         wH = ","
                     End If
                     If 入力WK(24, i) = gNO4 Then
-                        sql &= wH & "H065" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(6, i))
+                        sql &= wH & "H065" & Val(gINDX).ToString("00") & " = " & 数値項目_114(入力WK(6, i))
                         wH = ","
                     End If
                     If 入力WK(24, i) = gNO4 Then
-                        sql &= wH & "H066" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(7, i))
+                        sql &= wH & "H066" & Val(gINDX).ToString("00") & " = " & 数値項目_114(入力WK(7, i))
                         wH = ","
                     End If
 
                     sql += " WHERE "
                     sql += "年度 = '" & Replace(nendo, "'", "''") & "'"
-                    sql += " AND 都道府県番号 = " & 数値項目(入力WK(22, i))
-                    sql += " AND 保険者番号 = " & 数値項目(入力WK(23, i))
+                    sql += " AND 都道府県番号 = " & 数値項目_114(入力WK(22, i))
+                    sql += " AND 保険者番号 = " & 数値項目_114(入力WK(23, i))
 
                     If 入力WK(24, i) = gNO2 Or 入力WK(24, i) = gNO3 Or 入力WK(24, i) = gNO4 Then
                         ret = DBC.ExecuteSql5(sql)
@@ -228,42 +228,42 @@ Partial Public Class FPDCLASSck
                     sql += "UPDATE 様式22HF13N"
                     sql += "   SET "
                     If 入力WK(24, i) = gNO5 Then
-                        sql &= wH & "H093" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(4, i))
+                        sql &= wH & "H093" & Val(gINDX).ToString("00") & " = " & 数値項目_114(入力WK(4, i))
                         wH = ","
                     End If
                     If 入力WK(24, i) = gNO5 Then
-                        sql &= wH & "H094" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(5, i))
+                        sql &= wH & "H094" & Val(gINDX).ToString("00") & " = " & 数値項目_114(入力WK(5, i))
                         wH = ","
                     End If
                     If 入力WK(24, i) = gNO5 Then
-                        sql &= wH & "H095" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(6, i))
+                        sql &= wH & "H095" & Val(gINDX).ToString("00") & " = " & 数値項目_114(入力WK(6, i))
                         wH = ","
                     End If
                     If 入力WK(24, i) = gNO5 Then
-                        sql &= wH & "H096" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(7, i))
+                        sql &= wH & "H096" & Val(gINDX).ToString("00") & " = " & 数値項目_114(入力WK(7, i))
                         wH = ","
                     End If
                     If 入力WK(24, i) = gNO6 Then
-                        sql &= wH & "H113" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(4, i))
+                        sql &= wH & "H113" & Val(gINDX).ToString("00") & " = " & 数値項目_114(入力WK(4, i))
                         wH = ","
                     End If
                     If 入力WK(24, i) = gNO6 Then
-                        sql &= wH & "H114" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(5, i))
+                        sql &= wH & "H114" & Val(gINDX).ToString("00") & " = " & 数値項目_114(入力WK(5, i))
                         wH = ","
                     End If
                     If 入力WK(24, i) = gNO6 Then
-                        sql &= wH & "H115" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(6, i))
+                        sql &= wH & "H115" & Val(gINDX).ToString("00") & " = " & 数値項目_114(入力WK(6, i))
                         wH = ","
                     End If
                     If 入力WK(24, i) = gNO6 Then
-                        sql &= wH & "H116" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(7, i))
+                        sql &= wH & "H116" & Val(gINDX).ToString("00") & " = " & 数値項目_114(入力WK(7, i))
                         wH = ","
                     End If
 
                     sql += " WHERE "
                     sql += "年度 = '" & Replace(nendo, "'", "''") & "'"
-                    sql += " AND 都道府県番号 = " & 数値項目(入力WK(22, i))
-                    sql += " AND 保険者番号 = " & 数値項目(入力WK(23, i))
+                    sql += " AND 都道府県番号 = " & 数値項目_114(入力WK(22, i))
+                    sql += " AND 保険者番号 = " & 数値項目_114(入力WK(23, i))
 
 
                     If 入力WK(24, i) = gNO5 Or 入力WK(24, i) = gNO6 Then

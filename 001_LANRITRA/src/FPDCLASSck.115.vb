@@ -32,55 +32,55 @@ Partial Public Class FPDCLASSck
                     SQL = SQL & "UPDATE 様式22HF1N"
                     SQL = SQL & "   SET "
                     If 入力WK(24, ii) = 25 Then
-                        SQL = SQL & wHead & "H011I = " & SQL数値(入力WK(2, ii))
+                        SQL = SQL & wHead & "H011I = " & SQL数値_115(入力WK(2, ii))
                         wHead = ","
                     End If
                     If 入力WK(24, ii) = 25 Then
-                        SQL = SQL & wHead & "H012I = " & SQL数値(入力WK(3, ii))
+                        SQL = SQL & wHead & "H012I = " & SQL数値_115(入力WK(3, ii))
                         wHead = ","
                     End If
                     If 入力WK(24, ii) = 25 Then
-                        SQL = SQL & wHead & "H013I = " & SQL数値(入力WK(4, ii))
+                        SQL = SQL & wHead & "H013I = " & SQL数値_115(入力WK(4, ii))
                         wHead = ","
                     End If
                     If 入力WK(24, ii) = 25 Then
-                        SQL = SQL & wHead & "H014I = " & SQL数値(入力WK(5, ii))
+                        SQL = SQL & wHead & "H014I = " & SQL数値_115(入力WK(5, ii))
                         wHead = ","
                     End If
                     If 入力WK(24, ii) = 25 Then
-                        SQL = SQL & wHead & "H015I = " & SQL数値(入力WK(6, ii))
+                        SQL = SQL & wHead & "H015I = " & SQL数値_115(入力WK(6, ii))
                         wHead = ","
                     End If
                     If 入力WK(24, ii) = 25 Then
-                        SQL = SQL & wHead & "H016I = " & SQL数値(入力WK(7, ii))
+                        SQL = SQL & wHead & "H016I = " & SQL数値_115(入力WK(7, ii))
                         wHead = ","
                     End If
                     If 入力WK(24, ii) = 25 Then
-                        SQL = SQL & wHead & "H017I = " & SQL数値(入力WK(8, ii))
+                        SQL = SQL & wHead & "H017I = " & SQL数値_115(入力WK(8, ii))
                         wHead = ","
                     End If
                     If 入力WK(24, ii) = 25 Then
-                        SQL = SQL & wHead & "H018I = " & SQL数値(入力WK(9, ii))
+                        SQL = SQL & wHead & "H018I = " & SQL数値_115(入力WK(9, ii))
                         wHead = ","
                     End If
                     If 入力WK(24, ii) = 25 Then
-                        SQL = SQL & wHead & "H019I = " & SQL数値(入力WK(10, ii))
+                        SQL = SQL & wHead & "H019I = " & SQL数値_115(入力WK(10, ii))
                         wHead = ","
                     End If
                     If 入力WK(24, ii) = 25 Then
-                        SQL = SQL & wHead & "H020I = " & SQL数値(入力WK(11, ii))
+                        SQL = SQL & wHead & "H020I = " & SQL数値_115(入力WK(11, ii))
                         wHead = ","
                     End If
                     If 入力WK(24, ii) = 25 Then
-                        SQL = SQL & wHead & "H022I = " & SQL数値(入力WK(12, ii))
+                        SQL = SQL & wHead & "H022I = " & SQL数値_115(入力WK(12, ii))
                         wHead = ","
                     End If
-                    SQL = SQL & wHead & "省令8条 = '" & SQL文字(ワーク参照2("CONTL", "算定省令", "NENDO=" & wNen & " AND TCD=" & TCD & " AND HCD=" & HCD, 0)) & "'"
+                    SQL = SQL & wHead & "省令8条 = '" & SQL文字_115(ワーク参照2("CONTL", "算定省令", "NENDO=" & wNen & " AND TCD=" & TCD & " AND HCD=" & HCD, 0)) & "'"
                     wHead = ","
                     SQL = SQL & " WHERE "
-                    SQL = SQL & "年度 = '" & SQL文字(wNendo) & "'"
-                    SQL = SQL & " AND 都道府県番号 = " & SQL数値(入力WK(22, ii))
-                    SQL = SQL & " AND 保険者番号 = " & SQL数値(入力WK(23, ii))
+                    SQL = SQL & "年度 = '" & SQL文字_115(wNendo) & "'"
+                    SQL = SQL & " AND 都道府県番号 = " & SQL数値_115(入力WK(22, ii))
+                    SQL = SQL & " AND 保険者番号 = " & SQL数値_115(入力WK(23, ii))
                     If 入力WK(24, ii) = 25 Then
                         DBC.ExecuteSql5(SQL)
                     End If
@@ -90,73 +90,73 @@ Partial Public Class FPDCLASSck
                     SQL = SQL & "UPDATE 様式22HF12N"
                     SQL = SQL & "   SET "
                     If 入力WK(24, ii) = 26 Then
-                        SQL = SQL & wHead & "H023I = " & SQL数値(入力WK(4, ii))
+                        SQL = SQL & wHead & "H023I = " & SQL数値_115(入力WK(4, ii))
                         wHead = ","
                     End If
                     If 入力WK(24, ii) = 26 Then
-                        SQL = SQL & wHead & "H024I = " & SQL数値(入力WK(5, ii))
+                        SQL = SQL & wHead & "H024I = " & SQL数値_115(入力WK(5, ii))
                         wHead = ","
                     End If
                     If 入力WK(24, ii) = 26 Then
-                        SQL = SQL & wHead & "H025I = " & SQL数値(入力WK(6, ii))
+                        SQL = SQL & wHead & "H025I = " & SQL数値_115(入力WK(6, ii))
                         wHead = ","
                     End If
                     If 入力WK(24, ii) = 26 Then
-                        SQL = SQL & wHead & "H026I = " & SQL数値(入力WK(7, ii))
+                        SQL = SQL & wHead & "H026I = " & SQL数値_115(入力WK(7, ii))
                         wHead = ","
                     End If
                     If 入力WK(24, ii) = 28 Then
-                        SQL = SQL & wHead & "H053I = " & SQL数値(入力WK(4, ii))
+                        SQL = SQL & wHead & "H053I = " & SQL数値_115(入力WK(4, ii))
                         wHead = ","
                     End If
                     If 入力WK(24, ii) = 28 Then
-                        SQL = SQL & wHead & "H054I = " & SQL数値(入力WK(5, ii))
+                        SQL = SQL & wHead & "H054I = " & SQL数値_115(入力WK(5, ii))
                         wHead = ","
                     End If
                     If 入力WK(24, ii) = 28 Then
-                        SQL = SQL & wHead & "H055I = " & SQL数値(入力WK(6, ii))
+                        SQL = SQL & wHead & "H055I = " & SQL数値_115(入力WK(6, ii))
                         wHead = ","
                     End If
                     If 入力WK(24, ii) = 28 Then
-                        SQL = SQL & wHead & "H056I = " & SQL数値(入力WK(7, ii))
+                        SQL = SQL & wHead & "H056I = " & SQL数値_115(入力WK(7, ii))
                         wHead = ","
                     End If
                     If 入力WK(24, ii) = 28 Then
-                        SQL = SQL & wHead & "H057I = " & SQL数値(入力WK(8, ii))
+                        SQL = SQL & wHead & "H057I = " & SQL数値_115(入力WK(8, ii))
                         wHead = ","
                     End If
                     If 入力WK(24, ii) = 28 Then
-                        SQL = SQL & wHead & "H058I = " & SQL数値(入力WK(9, ii))
+                        SQL = SQL & wHead & "H058I = " & SQL数値_115(入力WK(9, ii))
                         wHead = ","
                     End If
                     If 入力WK(24, ii) = 28 Then
-                        SQL = SQL & wHead & "H059I = " & SQL数値(入力WK(10, ii))
+                        SQL = SQL & wHead & "H059I = " & SQL数値_115(入力WK(10, ii))
                         wHead = ","
                     End If
                     If 入力WK(24, ii) = 28 Then
-                        SQL = SQL & wHead & "H060I = " & SQL数値(入力WK(11, ii))
+                        SQL = SQL & wHead & "H060I = " & SQL数値_115(入力WK(11, ii))
                         wHead = ","
                     End If
                     If 入力WK(24, ii) = 29 Then
-                        SQL = SQL & wHead & "H063I = " & SQL数値(入力WK(4, ii))
+                        SQL = SQL & wHead & "H063I = " & SQL数値_115(入力WK(4, ii))
                         wHead = ","
                     End If
                     If 入力WK(24, ii) = 29 Then
-                        SQL = SQL & wHead & "H064I = " & SQL数値(入力WK(5, ii))
+                        SQL = SQL & wHead & "H064I = " & SQL数値_115(入力WK(5, ii))
                         wHead = ","
                     End If
                     If 入力WK(24, ii) = 29 Then
-                        SQL = SQL & wHead & "H065I = " & SQL数値(入力WK(6, ii))
+                        SQL = SQL & wHead & "H065I = " & SQL数値_115(入力WK(6, ii))
                         wHead = ","
                     End If
                     If 入力WK(24, ii) = 29 Then
-                        SQL = SQL & wHead & "H066I = " & SQL数値(入力WK(7, ii))
+                        SQL = SQL & wHead & "H066I = " & SQL数値_115(入力WK(7, ii))
                         wHead = ","
                     End If
                     SQL = SQL & " WHERE "
-                    SQL = SQL & "年度 = '" & SQL文字(wNendo) & "'"
-                    SQL = SQL & " AND 都道府県番号 = " & SQL数値(入力WK(22, ii))
-                    SQL = SQL & " AND 保険者番号 = " & SQL数値(入力WK(23, ii))
+                    SQL = SQL & "年度 = '" & SQL文字_115(wNendo) & "'"
+                    SQL = SQL & " AND 都道府県番号 = " & SQL数値_115(入力WK(22, ii))
+                    SQL = SQL & " AND 保険者番号 = " & SQL数値_115(入力WK(23, ii))
                     If 入力WK(24, ii) = 26 Or 入力WK(24, ii) = 28 Or 入力WK(24, ii) = 29 Then
                         DBC.ExecuteSql5(SQL)
                     End If
@@ -166,41 +166,41 @@ Partial Public Class FPDCLASSck
                     SQL = SQL & "UPDATE 様式22HF13N"
                     SQL = SQL & "   SET "
                     If 入力WK(24, ii) = 27 Then
-                        SQL = SQL & wHead & "H093I = " & SQL数値(入力WK(4, ii))
+                        SQL = SQL & wHead & "H093I = " & SQL数値_115(入力WK(4, ii))
                         wHead = ","
                     End If
                     If 入力WK(24, ii) = 27 Then
-                        SQL = SQL & wHead & "H094I = " & SQL数値(入力WK(5, ii))
+                        SQL = SQL & wHead & "H094I = " & SQL数値_115(入力WK(5, ii))
                         wHead = ","
                     End If
                     If 入力WK(24, ii) = 27 Then
-                        SQL = SQL & wHead & "H095I = " & SQL数値(入力WK(6, ii))
+                        SQL = SQL & wHead & "H095I = " & SQL数値_115(入力WK(6, ii))
                         wHead = ","
                     End If
                     If 入力WK(24, ii) = 27 Then
-                        SQL = SQL & wHead & "H096I = " & SQL数値(入力WK(7, ii))
+                        SQL = SQL & wHead & "H096I = " & SQL数値_115(入力WK(7, ii))
                         wHead = ","
                     End If
                     If 入力WK(24, ii) = 30 Then
-                        SQL = SQL & wHead & "H113I = " & SQL数値(入力WK(4, ii))
+                        SQL = SQL & wHead & "H113I = " & SQL数値_115(入力WK(4, ii))
                         wHead = ","
                     End If
                     If 入力WK(24, ii) = 30 Then
-                        SQL = SQL & wHead & "H114I = " & SQL数値(入力WK(5, ii))
+                        SQL = SQL & wHead & "H114I = " & SQL数値_115(入力WK(5, ii))
                         wHead = ","
                     End If
                     If 入力WK(24, ii) = 30 Then
-                        SQL = SQL & wHead & "H115I = " & SQL数値(入力WK(6, ii))
+                        SQL = SQL & wHead & "H115I = " & SQL数値_115(入力WK(6, ii))
                         wHead = ","
                     End If
                     If 入力WK(24, ii) = 30 Then
-                        SQL = SQL & wHead & "H116I = " & SQL数値(入力WK(7, ii))
+                        SQL = SQL & wHead & "H116I = " & SQL数値_115(入力WK(7, ii))
                         wHead = ","
                     End If
                     SQL = SQL & " WHERE "
-                    SQL = SQL & "年度 = '" & SQL文字(wNendo) & "'"
-                    SQL = SQL & " AND 都道府県番号 = " & SQL数値(入力WK(22, ii))
-                    SQL = SQL & " AND 保険者番号 = " & SQL数値(入力WK(23, ii))
+                    SQL = SQL & "年度 = '" & SQL文字_115(wNendo) & "'"
+                    SQL = SQL & " AND 都道府県番号 = " & SQL数値_115(入力WK(22, ii))
+                    SQL = SQL & " AND 保険者番号 = " & SQL数値_115(入力WK(23, ii))
                     If 入力WK(24, ii) = 27 Or 入力WK(24, ii) = 30 Then
                         DBC.ExecuteSql5(SQL)
                     End If
@@ -232,8 +232,8 @@ Partial Public Class FPDCLASSck
                     SQL = SQL & "DELETE FROM 様式22HF1N"
                     SQL = SQL & " WHERE "
                     SQL = SQL & "年度 = '" & wNendo & "'"
-                    SQL = SQL & " AND 都道府県番号 = " & SQL数値(CONTL(2, ii))
-                    SQL = SQL & " AND 保険者番号 = " & SQL数値(CONTL(3, ii))
+                    SQL = SQL & " AND 都道府県番号 = " & SQL数値_115(CONTL(2, ii))
+                    SQL = SQL & " AND 保険者番号 = " & SQL数値_115(CONTL(3, ii))
                     DBC.ExecuteSql5(SQL)
                 End If
             Next
@@ -253,7 +253,7 @@ Partial Public Class FPDCLASSck
                 End If
 
                 If CONTL(2, ii) = Val(gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ).ToString("00") And _
-                        Exist(2, Decimal.Parse(CONTL(3, ii)), "様式22HF1N", "保険者番号", "年度 = '" & SQL文字(gﾈﾝﾄﾞ) & "' AND 都道府県番号 = " & CONTL(2, ii)) And _
+                        Exist(2, Decimal.Parse(CONTL(3, ii)), "様式22HF1N", "保険者番号", "年度 = '" & SQL文字_115(gﾈﾝﾄﾞ) & "' AND 都道府県番号 = " & CONTL(2, ii)) And _
                         CONTL(106, ii) = 1 And CONTL(24, ii) = 1 Then
                     SQL = ""
                     SQL = SQL & "Insert Into 様式22HF1N"
@@ -272,9 +272,9 @@ Partial Public Class FPDCLASSck
                     SQL = SQL & ",H01009"
                     SQL = SQL & ",省令8条"
                     SQL = SQL & ") Values  ("
-                    SQL = SQL & If(gﾈﾝﾄﾞ.Trim() = "", "null", "'" & SQL文字(gﾈﾝﾄﾞ) & "'")
-                    SQL = SQL & "," & SQL数値(CONTL(2, ii))
-                    SQL = SQL & "," & SQL数値(CONTL(3, ii))
+                    SQL = SQL & If(gﾈﾝﾄﾞ.Trim() = "", "null", "'" & SQL文字_115(gﾈﾝﾄﾞ) & "'")
+                    SQL = SQL & "," & SQL数値_115(CONTL(2, ii))
+                    SQL = SQL & "," & SQL数値_115(CONTL(3, ii))
                     SQL = SQL & ",''"
                     SQL = SQL & ",''"
                     SQL = SQL & ",''"
@@ -295,7 +295,7 @@ Partial Public Class FPDCLASSck
         End Try
     End Function
 
-    Private Shared Function SQL数値(value As String) As String
+    Private Shared Function SQL数値_115(value As String) As String
         Dim d As Decimal
         If value IsNot Nothing AndAlso Decimal.TryParse(value, Globalization.NumberStyles.AllowLeadingWhite Or Globalization.NumberStyles.AllowTrailingWhite Or Globalization.NumberStyles.AllowLeadingSign Or Globalization.NumberStyles.AllowDecimalPoint, Globalization.CultureInfo.InvariantCulture, d) Then
             Return value.Trim()
@@ -303,7 +303,7 @@ Partial Public Class FPDCLASSck
         Throw New FormatException("数値ではありません: " & value)
     End Function
 
-    Private Shared Function SQL文字(value As Object) As String
+    Private Shared Function SQL文字_115(value As Object) As String
         If value Is Nothing Then
             Return ""
         End If

@@ -26,7 +26,7 @@ Partial Public Class FPDCLASSck
         SQL &= ",tb1.保険者番号 As tb1_保険者番号"
         SQL &= ",tb1.H001 As tb1_H001"
         SQL &= " from 様式22HF2 As tb1 "
-        SQL &= "  where tb1.年度='" & Replace(pﾈﾝﾄﾞ, "'", "''") & "' " & "  and   tb1.都道府県番号=" & SQL数値(pﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ) & "   and   tb1.保険者番号=" & SQL数値(pﾎｹﾝｼｬﾊﾞﾝｺﾞｳ)
+        SQL &= "  where tb1.年度='" & Replace(pﾈﾝﾄﾞ, "'", "''") & "' " & "  and   tb1.都道府県番号=" & SQL数値_117(pﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ) & "   and   tb1.保険者番号=" & SQL数値_117(pﾎｹﾝｼｬﾊﾞﾝｺﾞｳ)
         SQL &= " ORDER BY 年度 ASC , 都道府県番号 ASC , 保険者番号 ASC "
 
 
@@ -125,7 +125,7 @@ Partial Public Class FPDCLASSck
         SQL &= ",tb1.H059" & pINDX.ToString("00") & " As tb1_H059"
         SQL &= ",tb1.H060" & pINDX.ToString("00") & " As tb1_H060"
         SQL &= " from 様式22HF2 As tb1 "
-        SQL &= "  where tb1.年度='" & Replace(pﾈﾝﾄﾞ, "'", "''") & "' " & "  and   tb1.都道府県番号=" & SQL数値(pﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ) & "   and   tb1.保険者番号=" & SQL数値(pﾎｹﾝｼｬﾊﾞﾝｺﾞｳ)
+        SQL &= "  where tb1.年度='" & Replace(pﾈﾝﾄﾞ, "'", "''") & "' " & "  and   tb1.都道府県番号=" & SQL数値_117(pﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ) & "   and   tb1.保険者番号=" & SQL数値_117(pﾎｹﾝｼｬﾊﾞﾝｺﾞｳ)
         SQL &= " ORDER BY 年度 ASC , 都道府県番号 ASC , 保険者番号 ASC "
 
 
@@ -216,7 +216,7 @@ Partial Public Class FPDCLASSck
         SQL &= ",tb1.H059I As tb1_H059I"
         SQL &= ",tb1.H060I As tb1_H060I"
         SQL &= " from 様式22HF2 As tb1 "
-        SQL &= "  where tb1.年度='" & Replace(pﾈﾝﾄﾞ, "'", "''") & "' " & "  and   tb1.都道府県番号=" & SQL数値(pﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ) & "   and   tb1.保険者番号=" & SQL数値(pﾎｹﾝｼｬﾊﾞﾝｺﾞｳ)
+        SQL &= "  where tb1.年度='" & Replace(pﾈﾝﾄﾞ, "'", "''") & "' " & "  and   tb1.都道府県番号=" & SQL数値_117(pﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ) & "   and   tb1.保険者番号=" & SQL数値_117(pﾎｹﾝｼｬﾊﾞﾝｺﾞｳ)
         SQL &= " ORDER BY 年度 ASC , 都道府県番号 ASC , 保険者番号 ASC "
 
 
@@ -327,14 +327,14 @@ Partial Public Class FPDCLASSck
                     SQL &= "   SET "
                     ' This repeats the outer test, so the SET list is never empty.
                     If 入力WK(24, i) = 1 Then
-                        ' SQL数値 throws on blank or non-numeric input, and the rethrown exception
+                        ' SQL数値_117 throws on blank or non-numeric input, and the rethrown exception
                         ' stops the remaining rows.
-                        SQL &= KANMA & "H001 = " & SQL数値(入力WK(1, i)) : KANMA = ","
+                        SQL &= KANMA & "H001 = " & SQL数値_117(入力WK(1, i)) : KANMA = ","
                     End If
                     SQL &= " WHERE "
                     SQL &= "年度 = " & "'" & Replace(NENDO, "'", "''") & "'"
-                    SQL &= " AND 都道府県番号 = " & SQL数値(入力WK(22, i))
-                    SQL &= " AND 保険者番号 = " & SQL数値(入力WK(23, i))
+                    SQL &= " AND 都道府県番号 = " & SQL数値_117(入力WK(22, i))
+                    SQL &= " AND 保険者番号 = " & SQL数値_117(入力WK(23, i))
 
                     If 入力WK(24, i) = 1 Then
                         Dim RCNT As Integer = DBC.ExecuteSql5(SQL)
@@ -388,24 +388,24 @@ Partial Public Class FPDCLASSck
                         SQL &= KANMA & "H010" & Val(gINDX).ToString("00") & " = " & "'" & Replace(入力WK(1, i), "'", "''") & "'" : KANMA = ","
                     End If
                     If 入力WK(24, i) = gNO1 Then
-                        SQL &= KANMA & "H056" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(2, i)) : KANMA = ","
+                        SQL &= KANMA & "H056" & Val(gINDX).ToString("00") & " = " & SQL数値_117(入力WK(2, i)) : KANMA = ","
                     End If
                     If 入力WK(24, i) = gNO1 Then
-                        SQL &= KANMA & "H057" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(3, i)) : KANMA = ","
+                        SQL &= KANMA & "H057" & Val(gINDX).ToString("00") & " = " & SQL数値_117(入力WK(3, i)) : KANMA = ","
                     End If
                     If 入力WK(24, i) = gNO1 Then
-                        SQL &= KANMA & "H058" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(4, i)) : KANMA = ","
+                        SQL &= KANMA & "H058" & Val(gINDX).ToString("00") & " = " & SQL数値_117(入力WK(4, i)) : KANMA = ","
                     End If
                     If 入力WK(24, i) = gNO1 Then
-                        SQL &= KANMA & "H059" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(5, i)) : KANMA = ","
+                        SQL &= KANMA & "H059" & Val(gINDX).ToString("00") & " = " & SQL数値_117(入力WK(5, i)) : KANMA = ","
                     End If
                     If 入力WK(24, i) = gNO1 Then
-                        SQL &= KANMA & "H060" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(6, i)) : KANMA = ","
+                        SQL &= KANMA & "H060" & Val(gINDX).ToString("00") & " = " & SQL数値_117(入力WK(6, i)) : KANMA = ","
                     End If
                     SQL &= " WHERE "
                     SQL &= "年度 = " & "'" & Replace(NENDO, "'", "''") & "'"
-                    SQL &= " AND 都道府県番号 = " & SQL数値(入力WK(22, i))
-                    SQL &= " AND 保険者番号 = " & SQL数値(入力WK(23, i))
+                    SQL &= " AND 都道府県番号 = " & SQL数値_117(入力WK(22, i))
+                    SQL &= " AND 保険者番号 = " & SQL数値_117(入力WK(23, i))
 
                     If 入力WK(24, i) = gNO1 Then
                         Dim RCNT As Integer = DBC.ExecuteSql5(SQL)
@@ -453,26 +453,26 @@ Partial Public Class FPDCLASSck
                     SQL &= "UPDATE 様式22HF2"
                     SQL &= "   SET "
                     If 入力WK(24, i) = 6 Then
-                        SQL &= KANMA & "H056I = " & SQL数値(入力WK(2, i)) : KANMA = ","
+                        SQL &= KANMA & "H056I = " & SQL数値_117(入力WK(2, i)) : KANMA = ","
                     End If
                     If 入力WK(24, i) = 6 Then
-                        SQL &= KANMA & "H057I = " & SQL数値(入力WK(3, i)) : KANMA = ","
+                        SQL &= KANMA & "H057I = " & SQL数値_117(入力WK(3, i)) : KANMA = ","
                     End If
                     If 入力WK(24, i) = 6 Then
-                        SQL &= KANMA & "H058I = " & SQL数値(入力WK(4, i)) : KANMA = ","
+                        SQL &= KANMA & "H058I = " & SQL数値_117(入力WK(4, i)) : KANMA = ","
                     End If
                     If 入力WK(24, i) = 6 Then
-                        SQL &= KANMA & "H059I = " & SQL数値(入力WK(5, i)) : KANMA = ","
+                        SQL &= KANMA & "H059I = " & SQL数値_117(入力WK(5, i)) : KANMA = ","
                     End If
                     If 入力WK(24, i) = 6 Then
-                        SQL &= KANMA & "H060I = " & SQL数値(入力WK(6, i)) : KANMA = ","
+                        SQL &= KANMA & "H060I = " & SQL数値_117(入力WK(6, i)) : KANMA = ","
                     End If
                     ' Concatenating with "" turns a missing lookup value into an empty string.
                     SQL &= KANMA & "省令8条 = " & "'" & Replace("" & ワーク参照2("CONTL", "算定省令", "NENDO=" & 年度 & " AND TCD=" & 都道府県 & " AND HCD=" & 保険者, 0), "'", "''") & "'" : KANMA = ","
                     SQL &= " WHERE "
                     SQL &= "年度 = " & "'" & Replace(NENDO, "'", "''") & "'"
-                    SQL &= " AND 都道府県番号 = " & SQL数値(入力WK(22, i))
-                    SQL &= " AND 保険者番号 = " & SQL数値(入力WK(23, i))
+                    SQL &= " AND 都道府県番号 = " & SQL数値_117(入力WK(22, i))
+                    SQL &= " AND 保険者番号 = " & SQL数値_117(入力WK(23, i))
 
                     If 入力WK(24, i) = 6 Then
                         Dim RCNT As Integer = DBC.ExecuteSql5(SQL)
@@ -513,8 +513,8 @@ Partial Public Class FPDCLASSck
                     SQL &= "DELETE FROM 様式22HF2"
                     SQL &= " WHERE "
                     SQL &= "年度 = " & "'" & 年度 & "'"
-                    SQL &= " AND 都道府県番号 = " & SQL数値(CONTL(2, i))
-                    SQL &= " AND 保険者番号 = " & SQL数値(CONTL(3, i))
+                    SQL &= " AND 都道府県番号 = " & SQL数値_117(CONTL(2, i))
+                    SQL &= " AND 保険者番号 = " & SQL数値_117(CONTL(3, i))
 
                     Dim RCNT As Integer = DBC.ExecuteSql5(SQL)
                 End If
@@ -531,7 +531,7 @@ Partial Public Class FPDCLASSck
     ''' Returns invariant-culture decimal text for use unquoted in SQL. For example, "1,234" becomes
     ''' "1234" and "1e3" becomes "1000". Null, blank or non-numeric input throws FormatException.
     ''' </summary>
-    Private Shared Function SQL数値(ByVal pVal As String) As String
+    Private Shared Function SQL数値_117(ByVal pVal As String) As String
         Dim d As Decimal
         If Not Decimal.TryParse(pVal, System.Globalization.NumberStyles.Float Or System.Globalization.NumberStyles.AllowThousands, System.Globalization.CultureInfo.InvariantCulture, d) Then
             Throw New FormatException("数値ではありません: " & pVal)

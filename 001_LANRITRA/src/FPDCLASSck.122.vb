@@ -47,42 +47,42 @@ Partial Public Class FPDCLASSck
                     End If
 
                     If 入力WK(24, i) = gNO1 Then
-                        wSql += wHENSYU1 + "H071" + Val(gINDX).ToString("00") + " = " + SqlNumber(入力WK(2, i))
+                        wSql += wHENSYU1 + "H071" + Val(gINDX).ToString("00") + " = " + SqlNumber_122(入力WK(2, i))
                         wHENSYU1 = ","
                     End If
 
                     If 入力WK(24, i) = gNO1 Then
-                        wSql += wHENSYU1 + "H078" + Val(gINDX).ToString("00") + " = " + SqlNumber(入力WK(3, i))
+                        wSql += wHENSYU1 + "H078" + Val(gINDX).ToString("00") + " = " + SqlNumber_122(入力WK(3, i))
                         wHENSYU1 = ","
                     End If
 
                     If 入力WK(24, i) = gNO1 Then
-                        wSql += wHENSYU1 + "H079" + Val(gINDX).ToString("00") + " = " + SqlNumber(入力WK(4, i))
+                        wSql += wHENSYU1 + "H079" + Val(gINDX).ToString("00") + " = " + SqlNumber_122(入力WK(4, i))
                         wHENSYU1 = ","
                     End If
 
                     If 入力WK(24, i) = gNO1 Then
-                        wSql += wHENSYU1 + "H080" + Val(gINDX).ToString("00") + " = " + SqlNumber(入力WK(5, i))
+                        wSql += wHENSYU1 + "H080" + Val(gINDX).ToString("00") + " = " + SqlNumber_122(入力WK(5, i))
                         wHENSYU1 = ","
                     End If
 
                     If 入力WK(24, i) = gNO2 Then
-                        wSql += wHENSYU1 + "H081" + Val(gINDX).ToString("00") + " = " + SqlNumber(入力WK(2, i))
+                        wSql += wHENSYU1 + "H081" + Val(gINDX).ToString("00") + " = " + SqlNumber_122(入力WK(2, i))
                         wHENSYU1 = ","
                     End If
 
                     If 入力WK(24, i) = gNO2 Then
-                        wSql += wHENSYU1 + "H088" + Val(gINDX).ToString("00") + " = " + SqlNumber(入力WK(3, i))
+                        wSql += wHENSYU1 + "H088" + Val(gINDX).ToString("00") + " = " + SqlNumber_122(入力WK(3, i))
                         wHENSYU1 = ","
                     End If
 
                     If 入力WK(24, i) = gNO2 Then
-                        wSql += wHENSYU1 + "H089" + Val(gINDX).ToString("00") + " = " + SqlNumber(入力WK(4, i))
+                        wSql += wHENSYU1 + "H089" + Val(gINDX).ToString("00") + " = " + SqlNumber_122(入力WK(4, i))
                         wHENSYU1 = ","
                     End If
 
                     If 入力WK(24, i) = gNO2 Then
-                        wSql += wHENSYU1 + "H090" + Val(gINDX).ToString("00") + " = " + SqlNumber(入力WK(5, i))
+                        wSql += wHENSYU1 + "H090" + Val(gINDX).ToString("00") + " = " + SqlNumber_122(入力WK(5, i))
                         wHENSYU1 = ","
                     End If
 
@@ -91,8 +91,8 @@ Partial Public Class FPDCLASSck
 
                     wSql += " WHERE "
                     wSql += "年度 = '" + Replace(ctlNendo, "'", "''") + "'"
-                    wSql += " AND 都道府県番号 = " + SqlNumber(入力WK(22, i))
-                    wSql += " AND 保険者番号 = " + SqlNumber(入力WK(23, i))
+                    wSql += " AND 都道府県番号 = " + SqlNumber_122(入力WK(22, i))
+                    wSql += " AND 保険者番号 = " + SqlNumber_122(入力WK(23, i))
 
                     If 入力WK(24, i) = gNO1 Or 入力WK(24, i) = gNO2 Then
                         wRet = DBC.ExecuteSql5(wSql)
@@ -103,49 +103,49 @@ Partial Public Class FPDCLASSck
                     wSql += "UPDATE 様式22HF32"
                     wSql += "   SET "
                     If 入力WK(24, i) = gNO3 Then
-                        wSql += wHENSYU1 + "H091" + Val(gINDX).ToString("00") + " = " + SqlNumber(入力WK(2, i))
+                        wSql += wHENSYU1 + "H091" + Val(gINDX).ToString("00") + " = " + SqlNumber_122(入力WK(2, i))
                         wHENSYU1 = ","
                     End If
 
                     If 入力WK(24, i) = gNO3 Then
-                        wSql += wHENSYU1 + "H098" + Val(gINDX).ToString("00") + " = " + SqlNumber(入力WK(3, i))
+                        wSql += wHENSYU1 + "H098" + Val(gINDX).ToString("00") + " = " + SqlNumber_122(入力WK(3, i))
                         wHENSYU1 = ","
                     End If
 
                     If 入力WK(24, i) = gNO3 Then
-                        wSql += wHENSYU1 + "H099" + Val(gINDX).ToString("00") + " = " + SqlNumber(入力WK(4, i))
+                        wSql += wHENSYU1 + "H099" + Val(gINDX).ToString("00") + " = " + SqlNumber_122(入力WK(4, i))
                         wHENSYU1 = ","
                     End If
 
                     If 入力WK(24, i) = gNO3 Then
-                        wSql += wHENSYU1 + "H100" + Val(gINDX).ToString("00") + " = " + SqlNumber(入力WK(5, i))
+                        wSql += wHENSYU1 + "H100" + Val(gINDX).ToString("00") + " = " + SqlNumber_122(入力WK(5, i))
                         wHENSYU1 = ","
                     End If
 
                     If 入力WK(24, i) = gNO4 Then
-                        wSql += wHENSYU1 + "H101" + Val(gINDX).ToString("00") + " = " + SqlNumber(入力WK(2, i))
+                        wSql += wHENSYU1 + "H101" + Val(gINDX).ToString("00") + " = " + SqlNumber_122(入力WK(2, i))
                         wHENSYU1 = ","
                     End If
 
                     If 入力WK(24, i) = gNO4 Then
-                        wSql += wHENSYU1 + "H108" + Val(gINDX).ToString("00") + " = " + SqlNumber(入力WK(3, i))
+                        wSql += wHENSYU1 + "H108" + Val(gINDX).ToString("00") + " = " + SqlNumber_122(入力WK(3, i))
                         wHENSYU1 = ","
                     End If
 
                     If 入力WK(24, i) = gNO4 Then
-                        wSql += wHENSYU1 + "H109" + Val(gINDX).ToString("00") + " = " + SqlNumber(入力WK(4, i))
+                        wSql += wHENSYU1 + "H109" + Val(gINDX).ToString("00") + " = " + SqlNumber_122(入力WK(4, i))
                         wHENSYU1 = ","
                     End If
 
                     If 入力WK(24, i) = gNO4 Then
-                        wSql += wHENSYU1 + "H110" + Val(gINDX).ToString("00") + " = " + SqlNumber(入力WK(5, i))
+                        wSql += wHENSYU1 + "H110" + Val(gINDX).ToString("00") + " = " + SqlNumber_122(入力WK(5, i))
                         wHENSYU1 = ","
                     End If
 
                     wSql += " WHERE "
                     wSql += "年度 = '" + Replace(ctlNendo, "'", "''") + "'"
-                    wSql += " AND 都道府県番号 = " + SqlNumber(入力WK(22, i))
-                    wSql += " AND 保険者番号 = " + SqlNumber(入力WK(23, i))
+                    wSql += " AND 都道府県番号 = " + SqlNumber_122(入力WK(22, i))
+                    wSql += " AND 保険者番号 = " + SqlNumber_122(入力WK(23, i))
 
                     If 入力WK(24, i) = gNO3 Or 入力WK(24, i) = gNO4 Then
                         wRet = DBC.ExecuteSql5(wSql)
@@ -161,7 +161,7 @@ Partial Public Class FPDCLASSck
         Return True
     End Function
 
-    Private Function SqlNumber(ByVal value As String) As String
+    Private Function SqlNumber_122(ByVal value As String) As String
         Dim d As Decimal
         If value IsNot Nothing AndAlso
            (Decimal.TryParse(value, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, d) OrElse
@@ -204,14 +204,14 @@ Partial Public Class FPDCLASSck
                     wSql += "UPDATE 様式22HF32"
                     wSql += "   SET "
                     If 入力WK(24, i) = 17 Then
-                        wSql += wHENSYU1 + "入力フラグ" + " = " + SqlNumber(入力WK(1, i))
+                        wSql += wHENSYU1 + "入力フラグ" + " = " + SqlNumber_122(入力WK(1, i))
                         wHENSYU1 = ","
                     End If
 
                     wSql += " WHERE "
                     wSql += "年度 = '" + Replace(ctlNendo, "'", "''") + "'"
-                    wSql += " AND 都道府県番号 = " + SqlNumber(入力WK(22, i))
-                    wSql += " AND 保険者番号 = " + SqlNumber(入力WK(23, i))
+                    wSql += " AND 都道府県番号 = " + SqlNumber_122(入力WK(22, i))
+                    wSql += " AND 保険者番号 = " + SqlNumber_122(入力WK(23, i))
 
                     If 入力WK(24, i) = 17 Then
                         wRet = DBC.ExecuteSql5(wSql)

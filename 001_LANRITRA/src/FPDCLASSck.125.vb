@@ -41,63 +41,63 @@ Partial Public Class FPDCLASSck
                     WH = WH + "   SET "
 
                     If 入力WK(24, i) = gNO1 Then
-                        WH = WH + wQ + "H010" + Val(gINDX).ToString("00") + " = '" + SQL文字(入力WK(1, i)) + "'"
+                        WH = WH + wQ + "H010" + Val(gINDX).ToString("00") + " = '" + SQL文字_125(入力WK(1, i)) + "'"
                         wQ = ","
                     End If
 
 
                     If 入力WK(24, i) = gNO1 Then
-                        WH = WH + wQ + "H071" + Val(gINDX).ToString("00") + " = " + SQL数値(入力WK(2, i))
+                        WH = WH + wQ + "H071" + Val(gINDX).ToString("00") + " = " + SQL数値_125(入力WK(2, i))
                         wQ = ","
                     End If
 
                     If 入力WK(24, i) = gNO1 Then
-                        WH = WH + wQ + "H078" + Val(gINDX).ToString("00") + " = " + SQL数値(入力WK(3, i))
-                        wQ = ","
-                    End If
-
-
-                    If 入力WK(24, i) = gNO1 Then
-                        WH = WH + wQ + "H079" + Val(gINDX).ToString("00") + " = " + SQL数値(入力WK(4, i))
+                        WH = WH + wQ + "H078" + Val(gINDX).ToString("00") + " = " + SQL数値_125(入力WK(3, i))
                         wQ = ","
                     End If
 
 
                     If 入力WK(24, i) = gNO1 Then
-                        WH = WH + wQ + "H080" + Val(gINDX).ToString("00") + " = " + SQL数値(入力WK(5, i))
+                        WH = WH + wQ + "H079" + Val(gINDX).ToString("00") + " = " + SQL数値_125(入力WK(4, i))
+                        wQ = ","
+                    End If
+
+
+                    If 入力WK(24, i) = gNO1 Then
+                        WH = WH + wQ + "H080" + Val(gINDX).ToString("00") + " = " + SQL数値_125(入力WK(5, i))
                         wQ = ","
                     End If
 
 
                     If 入力WK(24, i) = gNO2 Then
-                        WH = WH + wQ + "H081" + Val(gINDX).ToString("00") + " = " + SQL数値(入力WK(2, i))
+                        WH = WH + wQ + "H081" + Val(gINDX).ToString("00") + " = " + SQL数値_125(入力WK(2, i))
                         wQ = ","
                     End If
 
 
                     If 入力WK(24, i) = gNO2 Then
-                        WH = WH + wQ + "H088" + Val(gINDX).ToString("00") + " = " + SQL数値(入力WK(3, i))
+                        WH = WH + wQ + "H088" + Val(gINDX).ToString("00") + " = " + SQL数値_125(入力WK(3, i))
                         wQ = ","
                     End If
 
 
                     If 入力WK(24, i) = gNO2 Then
-                        WH = WH + wQ + "H089" + Val(gINDX).ToString("00") + " = " + SQL数値(入力WK(4, i))
+                        WH = WH + wQ + "H089" + Val(gINDX).ToString("00") + " = " + SQL数値_125(入力WK(4, i))
                         wQ = ","
                     End If
 
 
                     If 入力WK(24, i) = gNO2 Then
-                        WH = WH + wQ + "H090" + Val(gINDX).ToString("00") + " = " + SQL数値(入力WK(5, i))
+                        WH = WH + wQ + "H090" + Val(gINDX).ToString("00") + " = " + SQL数値_125(入力WK(5, i))
                         wQ = ","
                     End If
-                    WH = WH + wQ + "省令8条 = '" + SQL文字(ワーク参照2("CONTL", "算定省令", "NENDO=" + wNen + " AND TCD=" + wTuki + " AND HCD=" + wHnum, 0)) + "'"
+                    WH = WH + wQ + "省令8条 = '" + SQL文字_125(ワーク参照2("CONTL", "算定省令", "NENDO=" + wNen + " AND TCD=" + wTuki + " AND HCD=" + wHnum, 0)) + "'"
                     wQ = ","
 
                     WH = WH + " WHERE "
-                    WH = WH + "年度 = '" + SQL文字(wYYYY) + "'"
-                    WH = WH + " AND 都道府県番号 = " + SQL数値(入力WK(22, i))
-                    WH = WH + " AND 保険者番号 = " + SQL数値(入力WK(23, i))
+                    WH = WH + "年度 = '" + SQL文字_125(wYYYY) + "'"
+                    WH = WH + " AND 都道府県番号 = " + SQL数値_125(入力WK(22, i))
+                    WH = WH + " AND 保険者番号 = " + SQL数値_125(入力WK(23, i))
                     If 入力WK(24, i) = gNO1 Or 入力WK(24, i) = gNO2 Then
                         RC = DBC.ExecuteSql5(WH)
                     End If
@@ -108,54 +108,54 @@ Partial Public Class FPDCLASSck
                     WH = WH + "UPDATE 様式22HF32N"
                     WH = WH + "   SET "
                     If 入力WK(24, i) = gNO3 Then
-                        WH = WH + wQ + "H091" + Val(gINDX).ToString("00") + " = " + SQL数値(入力WK(2, i))
+                        WH = WH + wQ + "H091" + Val(gINDX).ToString("00") + " = " + SQL数値_125(入力WK(2, i))
                         wQ = ","
                     End If
 
                     If 入力WK(24, i) = gNO3 Then
-                        WH = WH + wQ + "H098" + Val(gINDX).ToString("00") + " = " + SQL数値(入力WK(3, i))
-                        wQ = ","
-                    End If
-
-
-                    If 入力WK(24, i) = gNO3 Then
-                        WH = WH + wQ + "H099" + Val(gINDX).ToString("00") + " = " + SQL数値(入力WK(4, i))
+                        WH = WH + wQ + "H098" + Val(gINDX).ToString("00") + " = " + SQL数値_125(入力WK(3, i))
                         wQ = ","
                     End If
 
 
                     If 入力WK(24, i) = gNO3 Then
-                        WH = WH + wQ + "H100" + Val(gINDX).ToString("00") + " = " + SQL数値(入力WK(5, i))
+                        WH = WH + wQ + "H099" + Val(gINDX).ToString("00") + " = " + SQL数値_125(入力WK(4, i))
+                        wQ = ","
+                    End If
+
+
+                    If 入力WK(24, i) = gNO3 Then
+                        WH = WH + wQ + "H100" + Val(gINDX).ToString("00") + " = " + SQL数値_125(入力WK(5, i))
                         wQ = ","
                     End If
 
 
                     If 入力WK(24, i) = gNO4 Then
-                        WH = WH + wQ + "H101" + Val(gINDX).ToString("00") + " = " + SQL数値(入力WK(2, i))
+                        WH = WH + wQ + "H101" + Val(gINDX).ToString("00") + " = " + SQL数値_125(入力WK(2, i))
                         wQ = ","
                     End If
 
 
                     If 入力WK(24, i) = gNO4 Then
-                        WH = WH + wQ + "H108" + Val(gINDX).ToString("00") + " = " + SQL数値(入力WK(3, i))
+                        WH = WH + wQ + "H108" + Val(gINDX).ToString("00") + " = " + SQL数値_125(入力WK(3, i))
                         wQ = ","
                     End If
 
 
                     If 入力WK(24, i) = gNO4 Then
-                        WH = WH + wQ + "H109" + Val(gINDX).ToString("00") + " = " + SQL数値(入力WK(4, i))
+                        WH = WH + wQ + "H109" + Val(gINDX).ToString("00") + " = " + SQL数値_125(入力WK(4, i))
                         wQ = ","
                     End If
 
 
                     If 入力WK(24, i) = gNO4 Then
-                        WH = WH + wQ + "H110" + Val(gINDX).ToString("00") + " = " + SQL数値(入力WK(5, i))
+                        WH = WH + wQ + "H110" + Val(gINDX).ToString("00") + " = " + SQL数値_125(入力WK(5, i))
                         wQ = ","
                     End If
                     WH = WH + " WHERE "
-                    WH = WH + "年度 = '" + SQL文字(wYYYY) + "'"
-                    WH = WH + " AND 都道府県番号 = " + SQL数値(入力WK(22, i))
-                    WH = WH + " AND 保険者番号 = " + SQL数値(入力WK(23, i))
+                    WH = WH + "年度 = '" + SQL文字_125(wYYYY) + "'"
+                    WH = WH + " AND 都道府県番号 = " + SQL数値_125(入力WK(22, i))
+                    WH = WH + " AND 保険者番号 = " + SQL数値_125(入力WK(23, i))
                     If 入力WK(24, i) = gNO3 Or 入力WK(24, i) = gNO4 Then
                         RC = DBC.ExecuteSql5(WH)
                     End If
@@ -199,13 +199,13 @@ Exit_Renamed:
                     WH = WH + "UPDATE 様式22HF32N"
                     WH = WH + "   SET "
                     If 入力WK(24, i) = 17 Then
-                        WH = WH + wQ + "入力フラグ = " + SQL数値(入力WK(1, i))
+                        WH = WH + wQ + "入力フラグ = " + SQL数値_125(入力WK(1, i))
                         wQ = ","
                     End If
                     WH = WH + " WHERE "
-                    WH = WH + "年度 = '" + SQL文字(wYYYY) + "'"
-                    WH = WH + " AND 都道府県番号 = " + SQL数値(入力WK(22, i))
-                    WH = WH + " AND 保険者番号 = " + SQL数値(入力WK(23, i))
+                    WH = WH + "年度 = '" + SQL文字_125(wYYYY) + "'"
+                    WH = WH + " AND 都道府県番号 = " + SQL数値_125(入力WK(22, i))
+                    WH = WH + " AND 保険者番号 = " + SQL数値_125(入力WK(23, i))
                     If 入力WK(24, i) = 17 Then
                         RC = DBC.ExecuteSql5(WH)
                     End If
@@ -237,8 +237,8 @@ Exit_Renamed:
                     WH = WH + "DELETE FROM 様式22HF3N"
                     WH = WH + " WHERE "
                     WH = WH + "年度 = '" + wYYYY + "'"
-                    WH = WH + " AND 都道府県番号 = " + SQL数値(CONTL(2, i))
-                    WH = WH + " AND 保険者番号 = " + SQL数値(CONTL(3, i))
+                    WH = WH + " AND 都道府県番号 = " + SQL数値_125(CONTL(2, i))
+                    WH = WH + " AND 保険者番号 = " + SQL数値_125(CONTL(3, i))
                     Call DBC.ExecuteSql5(WH)
                 End If
             Next
@@ -277,9 +277,9 @@ Exit_Renamed:
                     WH = WH + ",H01009"
                     WH = WH + ",省令8条"
                     WH = WH + ") Values  ("
-                    WH = WH + If(gﾈﾝﾄﾞ.Trim = "", "null", "'" + SQL文字(gﾈﾝﾄﾞ) + "'")
-                    WH = WH + "," + SQL数値(CONTL(2, i))
-                    WH = WH + "," + SQL数値(CONTL(3, i))
+                    WH = WH + If(gﾈﾝﾄﾞ.Trim = "", "null", "'" + SQL文字_125(gﾈﾝﾄﾞ) + "'")
+                    WH = WH + "," + SQL数値_125(CONTL(2, i))
+                    WH = WH + "," + SQL数値_125(CONTL(3, i))
                     WH = WH + ",''"
                     WH = WH + ",''"
                     WH = WH + ",''"
@@ -302,14 +302,14 @@ Exit_Renamed:
         End Try
     End Function
     '
-    Private Shared Function SQL文字(ByVal value As String) As String
+    Private Shared Function SQL文字_125(ByVal value As String) As String
         If value Is Nothing Then
             Return ""
         End If
         Return value.Replace("'", "''")
     End Function
     '
-    Private Shared Function SQL数値(ByVal value As String) As String
+    Private Shared Function SQL数値_125(ByVal value As String) As String
         Return Decimal.Parse(value, NumberStyles.Number Or NumberStyles.AllowExponent, CultureInfo.InvariantCulture).ToString(CultureInfo.InvariantCulture)
     End Function
 End Class

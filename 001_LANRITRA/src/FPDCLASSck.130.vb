@@ -45,11 +45,11 @@ Partial Public Class FPDCLASSck
                 Dim NENDO As String = ymd.Substring(0, 4) & "/" & ymd.Substring(4, 2) & "/" & ymd.Substring(6, 2)
 
                 ' With Option Strict Off, field 24 is compared to the Integer arguments as a
-                ' number, so a non-numeric value throws. Fields 21 to 23 must also pass 数値項目
+                ' number, so a non-numeric value throws. Fields 21 to 23 must also pass 数値項目_130
                 ' before the control lookup is built.
                 If (入力WK(25, WI) = "2F4" And _
                     ((入力WK(24, WI) = gNO1) Or (入力WK(24, WI) = gNO2) Or (入力WK(24, WI) = gNO3) Or (入力WK(24, WI) = gNO4) Or (入力WK(24, WI) = gNO5) Or (入力WK(24, WI) = gNO6)) And _
-                    ワーク参照2("CONTL", "SEL", "NENDO = " & 数値項目(入力WK(21, WI)) & " AND TCD = " & 数値項目(入力WK(22, WI)) & " AND HCD = " & 数値項目(入力WK(23, WI)), 0) = 1) Then
+                    ワーク参照2("CONTL", "SEL", "NENDO = " & 数値項目_130(入力WK(21, WI)) & " AND TCD = " & 数値項目_130(入力WK(22, WI)) & " AND HCD = " & 数値項目_130(入力WK(23, WI)), 0) = 1) Then
 
                     Dim 区切り文字 As String = ""
                     区切り文字 = ""
@@ -66,59 +66,59 @@ Partial Public Class FPDCLASSck
 
                     If 入力WK(24, WI) = gNO1 Then
                         ' Fields 2 to 11 go to H091 to H100 in the same order.
-                        WHERESTR &= 区切り文字 & "H091" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(2, WI))
+                        WHERESTR &= 区切り文字 & "H091" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(2, WI))
                         区切り文字 = ","
                     End If
 
                     If 入力WK(24, WI) = gNO1 Then
-                        WHERESTR &= 区切り文字 & "H092" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(3, WI))
+                        WHERESTR &= 区切り文字 & "H092" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(3, WI))
                         区切り文字 = ","
                     End If
 
                     If 入力WK(24, WI) = gNO1 Then
-                        WHERESTR &= 区切り文字 & "H093" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(4, WI))
+                        WHERESTR &= 区切り文字 & "H093" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(4, WI))
                         区切り文字 = ","
                     End If
 
                     If 入力WK(24, WI) = gNO1 Then
-                        WHERESTR &= 区切り文字 & "H094" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(5, WI))
+                        WHERESTR &= 区切り文字 & "H094" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(5, WI))
                         区切り文字 = ","
                     End If
 
                     If 入力WK(24, WI) = gNO1 Then
-                        WHERESTR &= 区切り文字 & "H095" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(6, WI))
+                        WHERESTR &= 区切り文字 & "H095" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(6, WI))
                         区切り文字 = ","
                     End If
 
                     If 入力WK(24, WI) = gNO1 Then
-                        WHERESTR &= 区切り文字 & "H096" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(7, WI))
+                        WHERESTR &= 区切り文字 & "H096" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(7, WI))
                         区切り文字 = ","
                     End If
 
                     If 入力WK(24, WI) = gNO1 Then
-                        WHERESTR &= 区切り文字 & "H097" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(8, WI))
+                        WHERESTR &= 区切り文字 & "H097" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(8, WI))
                         区切り文字 = ","
                     End If
 
                     If 入力WK(24, WI) = gNO1 Then
-                        WHERESTR &= 区切り文字 & "H098" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(9, WI))
+                        WHERESTR &= 区切り文字 & "H098" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(9, WI))
                         区切り文字 = ","
                     End If
 
                     If 入力WK(24, WI) = gNO1 Then
-                        WHERESTR &= 区切り文字 & "H099" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(10, WI))
+                        WHERESTR &= 区切り文字 & "H099" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(10, WI))
                         区切り文字 = ","
                     End If
 
                     If 入力WK(24, WI) = gNO1 Then
-                        WHERESTR &= 区切り文字 & "H100" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(11, WI))
+                        WHERESTR &= 区切り文字 & "H100" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(11, WI))
                         区切り文字 = ","
                     End If
 
                     WHERESTR &= " WHERE "
                     WHERESTR &= "年度 = '" & NENDO & "'"
-                    WHERESTR &= " AND 都道府県番号 = " & 数値項目(入力WK(22, WI))
-                    WHERESTR &= " AND 保険者番号 = " & 数値項目(入力WK(23, WI))
+                    WHERESTR &= " AND 都道府県番号 = " & 数値項目_130(入力WK(22, WI))
+                    WHERESTR &= " AND 保険者番号 = " & 数値項目_130(入力WK(23, WI))
 
                     ' The statement is built for every row but runs only for gNO1 rows. Otherwise
                     ' its SET clause would be empty.
@@ -135,89 +135,89 @@ Partial Public Class FPDCLASSck
                     WHERESTR &= "   SET "
 
                     If 入力WK(24, WI) = gNO2 Then
-                        WHERESTR &= 区切り文字 & "H112" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(3, WI))
+                        WHERESTR &= 区切り文字 & "H112" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(3, WI))
                         区切り文字 = ","
                     End If
 
                     If 入力WK(24, WI) = gNO2 Then
-                        WHERESTR &= 区切り文字 & "H115" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(6, WI))
+                        WHERESTR &= 区切り文字 & "H115" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(6, WI))
                         区切り文字 = ","
                     End If
 
                     If 入力WK(24, WI) = gNO2 Then
-                        WHERESTR &= 区切り文字 & "H118" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(9, WI))
+                        WHERESTR &= 区切り文字 & "H118" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(9, WI))
                         区切り文字 = ","
                     End If
 
                     If 入力WK(24, WI) = gNO3 Then
-                        WHERESTR &= 区切り文字 & "H131" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(2, WI))
+                        WHERESTR &= 区切り文字 & "H131" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(2, WI))
                         区切り文字 = ","
                     End If
 
                     If 入力WK(24, WI) = gNO3 Then
-                        WHERESTR &= 区切り文字 & "H132" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(3, WI))
+                        WHERESTR &= 区切り文字 & "H132" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(3, WI))
                         区切り文字 = ","
                     End If
 
                     If 入力WK(24, WI) = gNO3 Then
-                        WHERESTR &= 区切り文字 & "H133" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(4, WI))
+                        WHERESTR &= 区切り文字 & "H133" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(4, WI))
                         区切り文字 = ","
                     End If
 
                     If 入力WK(24, WI) = gNO3 Then
-                        WHERESTR &= 区切り文字 & "H134" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(5, WI))
+                        WHERESTR &= 区切り文字 & "H134" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(5, WI))
                         区切り文字 = ","
                     End If
 
                     If 入力WK(24, WI) = gNO3 Then
-                        WHERESTR &= 区切り文字 & "H135" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(6, WI))
+                        WHERESTR &= 区切り文字 & "H135" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(6, WI))
                         区切り文字 = ","
                     End If
 
                     If 入力WK(24, WI) = gNO3 Then
-                        WHERESTR &= 区切り文字 & "H136" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(7, WI))
+                        WHERESTR &= 区切り文字 & "H136" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(7, WI))
                         区切り文字 = ","
                     End If
 
                     If 入力WK(24, WI) = gNO3 Then
-                        WHERESTR &= 区切り文字 & "H137" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(8, WI))
+                        WHERESTR &= 区切り文字 & "H137" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(8, WI))
                         区切り文字 = ","
                     End If
 
                     If 入力WK(24, WI) = gNO3 Then
-                        WHERESTR &= 区切り文字 & "H138" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(9, WI))
+                        WHERESTR &= 区切り文字 & "H138" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(9, WI))
                         区切り文字 = ","
                     End If
 
                     If 入力WK(24, WI) = gNO3 Then
-                        WHERESTR &= 区切り文字 & "H139" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(10, WI))
+                        WHERESTR &= 区切り文字 & "H139" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(10, WI))
                         区切り文字 = ","
                     End If
 
                     If 入力WK(24, WI) = gNO3 Then
-                        WHERESTR &= 区切り文字 & "H140" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(11, WI))
+                        WHERESTR &= 区切り文字 & "H140" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(11, WI))
                         区切り文字 = ","
                     End If
 
                     If 入力WK(24, WI) = gNO4 Then
-                        WHERESTR &= 区切り文字 & "H152" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(3, WI))
+                        WHERESTR &= 区切り文字 & "H152" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(3, WI))
                         区切り文字 = ","
                     End If
 
                     If 入力WK(24, WI) = gNO4 Then
-                        WHERESTR &= 区切り文字 & "H155" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(6, WI))
+                        WHERESTR &= 区切り文字 & "H155" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(6, WI))
                         区切り文字 = ","
                     End If
 
                     If 入力WK(24, WI) = gNO4 Then
-                        WHERESTR &= 区切り文字 & "H158" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(9, WI))
+                        WHERESTR &= 区切り文字 & "H158" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(9, WI))
                         区切り文字 = ","
                     End If
 
                     WHERESTR &= " WHERE "
                     WHERESTR &= "年度 = '" & NENDO & "'"
-                    WHERESTR &= " AND 都道府県番号 = " & 数値項目(入力WK(22, WI))
-                    WHERESTR &= " AND 保険者番号 = " & 数値項目(入力WK(23, WI))
+                    WHERESTR &= " AND 都道府県番号 = " & 数値項目_130(入力WK(22, WI))
+                    WHERESTR &= " AND 保険者番号 = " & 数値項目_130(入力WK(23, WI))
 
                     ' If two gNO arguments are equal, one row fills the columns of both items. It
                     ' is still a single statement per table.
@@ -232,39 +232,39 @@ Partial Public Class FPDCLASSck
 
                     ' gNO5 and gNO6 also take only fields 3, 6 and 9.
                     If 入力WK(24, WI) = gNO5 Then
-                        WHERESTR &= 区切り文字 & "H172" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(3, WI))
+                        WHERESTR &= 区切り文字 & "H172" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(3, WI))
                         区切り文字 = ","
                     End If
 
                     If 入力WK(24, WI) = gNO5 Then
-                        WHERESTR &= 区切り文字 & "H175" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(6, WI))
+                        WHERESTR &= 区切り文字 & "H175" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(6, WI))
                         区切り文字 = ","
                     End If
 
                     If 入力WK(24, WI) = gNO5 Then
-                        WHERESTR &= 区切り文字 & "H178" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(9, WI))
+                        WHERESTR &= 区切り文字 & "H178" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(9, WI))
                         区切り文字 = ","
                     End If
 
                     If 入力WK(24, WI) = gNO6 Then
-                        WHERESTR &= 区切り文字 & "H192" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(3, WI))
+                        WHERESTR &= 区切り文字 & "H192" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(3, WI))
                         区切り文字 = ","
                     End If
 
                     If 入力WK(24, WI) = gNO6 Then
-                        WHERESTR &= 区切り文字 & "H195" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(6, WI))
+                        WHERESTR &= 区切り文字 & "H195" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(6, WI))
                         区切り文字 = ","
                     End If
 
                     If 入力WK(24, WI) = gNO6 Then
-                        WHERESTR &= 区切り文字 & "H198" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(9, WI))
+                        WHERESTR &= 区切り文字 & "H198" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(9, WI))
                         区切り文字 = ","
                     End If
 
                     WHERESTR &= " WHERE "
                     WHERESTR &= "年度 = '" & NENDO & "'"
-                    WHERESTR &= " AND 都道府県番号 = " & 数値項目(入力WK(22, WI))
-                    WHERESTR &= " AND 保険者番号 = " & 数値項目(入力WK(23, WI))
+                    WHERESTR &= " AND 都道府県番号 = " & 数値項目_130(入力WK(22, WI))
+                    WHERESTR &= " AND 保険者番号 = " & 数値項目_130(入力WK(23, WI))
 
                     If 入力WK(24, WI) = gNO5 Or 入力WK(24, WI) = gNO6 Then
                         intRtn = DBC.ExecuteSql5(WHERESTR)
@@ -288,7 +288,7 @@ Partial Public Class FPDCLASSck
     ''' accepted, so " -1.5 " passes. Thousands separators and exponents are rejected, so "1,000"
     ''' fails. Nothing or non-numeric input throws FormatException.
     ''' </summary>
-    Private Function 数値項目(ByVal 値 As String) As String
+    Private Function 数値項目_130(ByVal 値 As String) As String
         Dim 結果 As Decimal
         If 値 Is Nothing OrElse Not Decimal.TryParse(値, NumberStyles.AllowLeadingWhite Or NumberStyles.AllowTrailingWhite Or NumberStyles.AllowLeadingSign Or NumberStyles.AllowDecimalPoint, CultureInfo.InvariantCulture, 結果) Then
             Throw New FormatException("数値ではありません: " & 値)

@@ -81,8 +81,8 @@ Partial Public Class FPDCLASSck
                         ' gINDX 5 gives "H01005". A gINDX of 100 or more gives three digits.
                         strhcd = updCLN1 & Val(gINDX).ToString("00")
                         ' Field 1 is written as quoted text, while every other figure goes through
-                        ' SQL数値 unquoted.
-                        tmp_SQL = tmp_SQL & updHANI & strhcd & " = " & SQL文字列(入力WK(1, RIDX))
+                        ' SQL数値_134 unquoted.
+                        tmp_SQL = tmp_SQL & updHANI & strhcd & " = " & SQL文字列_134(入力WK(1, RIDX))
                         updHANI = ","
                     Else
                     End If
@@ -90,7 +90,7 @@ Partial Public Class FPDCLASSck
                     '平均在職期間（全体）
                     If 入力WK(24, RIDX) = gNO1 Then
                         strhcd = updCLN2 & Val(gINDX).ToString("00")
-                        tmp_SQL = tmp_SQL & updHANI & strhcd & " = " & SQL数値(入力WK(2, RIDX))
+                        tmp_SQL = tmp_SQL & updHANI & strhcd & " = " & SQL数値_134(入力WK(2, RIDX))
                         updHANI = ","
                     Else
                     End If
@@ -98,7 +98,7 @@ Partial Public Class FPDCLASSck
                     '平均受給期間（全体）
                     If 入力WK(24, RIDX) = gNO1 Then
                         strhcd = updCLN3 & Val(gINDX).ToString("00")
-                        tmp_SQL = tmp_SQL & updHANI & strhcd & " = " & SQL数値(入力WK(3, RIDX))
+                        tmp_SQL = tmp_SQL & updHANI & strhcd & " = " & SQL数値_134(入力WK(3, RIDX))
                         updHANI = ","
                     Else
                     End If
@@ -106,59 +106,59 @@ Partial Public Class FPDCLASSck
                     '０～２年未満
                     If 入力WK(24, RIDX) = gNO1 Then
                         strhcd = updCLN4 & Val(gINDX).ToString("00")
-                        tmp_SQL = tmp_SQL & updHANI & strhcd & " = " & SQL数値(入力WK(4, RIDX))
+                        tmp_SQL = tmp_SQL & updHANI & strhcd & " = " & SQL数値_134(入力WK(4, RIDX))
                         updHANI = ","
                     Else
                     End If
                     If 入力WK(24, RIDX) = gNO1 Then
                         strhcd = updCLN5 & Val(gINDX).ToString("00")
-                        tmp_SQL = tmp_SQL & updHANI & strhcd & " = " & SQL数値(入力WK(5, RIDX))
+                        tmp_SQL = tmp_SQL & updHANI & strhcd & " = " & SQL数値_134(入力WK(5, RIDX))
                         updHANI = ","
                     Else
                     End If
                     If 入力WK(24, RIDX) = gNO1 Then
                         strhcd = updCLN6 & Val(gINDX).ToString("00")
-                        tmp_SQL = tmp_SQL & updHANI & strhcd & " = " & SQL数値(入力WK(6, RIDX))
+                        tmp_SQL = tmp_SQL & updHANI & strhcd & " = " & SQL数値_134(入力WK(6, RIDX))
                         updHANI = ","
                     Else
                     End If
                     If 入力WK(24, RIDX) = gNO1 Then
                         strhcd = updCLN7 & Val(gINDX).ToString("00")
-                        tmp_SQL = tmp_SQL & updHANI & strhcd & " = " & SQL数値(入力WK(7, RIDX))
+                        tmp_SQL = tmp_SQL & updHANI & strhcd & " = " & SQL数値_134(入力WK(7, RIDX))
                         updHANI = ","
                     Else
                     End If
                     If 入力WK(24, RIDX) = gNO1 Then
                         strhcd = updCLN8 & Val(gINDX).ToString("00")
-                        tmp_SQL = tmp_SQL & updHANI & strhcd & " = " & SQL数値(入力WK(8, RIDX))
+                        tmp_SQL = tmp_SQL & updHANI & strhcd & " = " & SQL数値_134(入力WK(8, RIDX))
                         updHANI = ","
                     Else
                     End If
                     If 入力WK(24, RIDX) = gNO1 Then
                         strhcd = updCLN9 & Val(gINDX).ToString("00")
-                        tmp_SQL = tmp_SQL & updHANI & strhcd & " = " & SQL数値(入力WK(9, RIDX))
+                        tmp_SQL = tmp_SQL & updHANI & strhcd & " = " & SQL数値_134(入力WK(9, RIDX))
                         updHANI = ","
                     Else
                     End If
                     If 入力WK(24, RIDX) = gNO1 Then
                         strhcd = updCLN10 & Val(gINDX).ToString("00")
-                        tmp_SQL = tmp_SQL & updHANI & strhcd & " = " & SQL数値(入力WK(10, RIDX))
+                        tmp_SQL = tmp_SQL & updHANI & strhcd & " = " & SQL数値_134(入力WK(10, RIDX))
                         updHANI = ","
                     Else
                     End If
                     If 入力WK(24, RIDX) = gNO1 Then
                         strhcd = updCLN11 & Val(gINDX).ToString("00")
-                        tmp_SQL = tmp_SQL & updHANI & strhcd & " = " & SQL数値(入力WK(11, RIDX))
+                        tmp_SQL = tmp_SQL & updHANI & strhcd & " = " & SQL数値_134(入力WK(11, RIDX))
                         updHANI = ","
                     Else
                     End If
 
                     ' The row is located by the formatted year plus prefecture (field 22) and
-                    ' insurer (field 23). Both must be numeric, or SQL数値 throws.
+                    ' insurer (field 23). Both must be numeric, or SQL数値_134 throws.
                     tmp_SQL = tmp_SQL & " WHERE "
-                    tmp_SQL = tmp_SQL & "年度 = " & SQL文字列(selYMD)
-                    tmp_SQL = tmp_SQL & " AND 都道府県番号 = " & SQL数値(入力WK(22, RIDX))
-                    tmp_SQL = tmp_SQL & " AND 保険者番号 = " & SQL数値(入力WK(23, RIDX))
+                    tmp_SQL = tmp_SQL & "年度 = " & SQL文字列_134(selYMD)
+                    tmp_SQL = tmp_SQL & " AND 都道府県番号 = " & SQL数値_134(入力WK(22, RIDX))
+                    tmp_SQL = tmp_SQL & " AND 保険者番号 = " & SQL数値_134(入力WK(23, RIDX))
                     ' The UPDATE text is always built, but with no matching code its SET list
                     ' would be empty, so it runs only for gNO1.
                     If 入力WK(24, RIDX) = gNO1 Then        '表の上は更新単位が違う
@@ -187,19 +187,19 @@ Partial Public Class FPDCLASSck
                     If 入力WK(24, RIDX) = gNO2 Then
                         ' The gNO2, gNO4, gNO5 and gNO6 groups all copy only fields 3, 6 and 9.
                         strhcd = updCLN12 & Val(gINDX).ToString("00")
-                        tmp_SQL = tmp_SQL & updHANI & strhcd & " = " & SQL数値(入力WK(3, RIDX))
+                        tmp_SQL = tmp_SQL & updHANI & strhcd & " = " & SQL数値_134(入力WK(3, RIDX))
                         updHANI = ","
                     Else
                     End If
                     If 入力WK(24, RIDX) = gNO2 Then
                         strhcd = updCLN13 & Val(gINDX).ToString("00")
-                        tmp_SQL = tmp_SQL & updHANI & strhcd & " = " & SQL数値(入力WK(6, RIDX))
+                        tmp_SQL = tmp_SQL & updHANI & strhcd & " = " & SQL数値_134(入力WK(6, RIDX))
                         updHANI = ","
                     Else
                     End If
                     If 入力WK(24, RIDX) = gNO2 Then
                         strhcd = updCLN14 & Val(gINDX).ToString("00")
-                        tmp_SQL = tmp_SQL & updHANI & strhcd & " = " & SQL数値(入力WK(9, RIDX))
+                        tmp_SQL = tmp_SQL & updHANI & strhcd & " = " & SQL数値_134(入力WK(9, RIDX))
                         updHANI = ","
                     Else
                     End If
@@ -220,61 +220,61 @@ Partial Public Class FPDCLASSck
                         ' The gNO3 group copies fields 2 to 11, the same source span as gNO1 but
                         ' into the H131 to H140 columns.
                         strhcd = updCLN15 & Val(gINDX).ToString("00")
-                        tmp_SQL = tmp_SQL & updHANI & strhcd & " = " & SQL数値(入力WK(2, RIDX))
+                        tmp_SQL = tmp_SQL & updHANI & strhcd & " = " & SQL数値_134(入力WK(2, RIDX))
                         updHANI = ","
                     Else
                     End If
                     If 入力WK(24, RIDX) = gNO3 Then
                         strhcd = updCLN16 & Val(gINDX).ToString("00")
-                        tmp_SQL = tmp_SQL & updHANI & strhcd & " = " & SQL数値(入力WK(3, RIDX))
+                        tmp_SQL = tmp_SQL & updHANI & strhcd & " = " & SQL数値_134(入力WK(3, RIDX))
                         updHANI = ","
                     Else
                     End If
                     If 入力WK(24, RIDX) = gNO3 Then
                         strhcd = updCLN17 & Val(gINDX).ToString("00")
-                        tmp_SQL = tmp_SQL & updHANI & strhcd & " = " & SQL数値(入力WK(4, RIDX))
+                        tmp_SQL = tmp_SQL & updHANI & strhcd & " = " & SQL数値_134(入力WK(4, RIDX))
                         updHANI = ","
                     Else
                     End If
                     If 入力WK(24, RIDX) = gNO3 Then
                         strhcd = updCLN18 & Val(gINDX).ToString("00")
-                        tmp_SQL = tmp_SQL & updHANI & strhcd & " = " & SQL数値(入力WK(5, RIDX))
+                        tmp_SQL = tmp_SQL & updHANI & strhcd & " = " & SQL数値_134(入力WK(5, RIDX))
                         updHANI = ","
                     Else
                     End If
                     If 入力WK(24, RIDX) = gNO3 Then
                         strhcd = updCLN19 & Val(gINDX).ToString("00")
-                        tmp_SQL = tmp_SQL & updHANI & strhcd & " = " & SQL数値(入力WK(6, RIDX))
+                        tmp_SQL = tmp_SQL & updHANI & strhcd & " = " & SQL数値_134(入力WK(6, RIDX))
                         updHANI = ","
                     Else
                     End If
                     If 入力WK(24, RIDX) = gNO3 Then
                         strhcd = updCLN20 & Val(gINDX).ToString("00")
-                        tmp_SQL = tmp_SQL & updHANI & strhcd & " = " & SQL数値(入力WK(7, RIDX))
+                        tmp_SQL = tmp_SQL & updHANI & strhcd & " = " & SQL数値_134(入力WK(7, RIDX))
                         updHANI = ","
                     Else
                     End If
                     If 入力WK(24, RIDX) = gNO3 Then
                         strhcd = updCLN21 & Val(gINDX).ToString("00")
-                        tmp_SQL = tmp_SQL & updHANI & strhcd & " = " & SQL数値(入力WK(8, RIDX))
+                        tmp_SQL = tmp_SQL & updHANI & strhcd & " = " & SQL数値_134(入力WK(8, RIDX))
                         updHANI = ","
                     Else
                     End If
                     If 入力WK(24, RIDX) = gNO3 Then
                         strhcd = updCLN22 & Val(gINDX).ToString("00")
-                        tmp_SQL = tmp_SQL & updHANI & strhcd & " = " & SQL数値(入力WK(9, RIDX))
+                        tmp_SQL = tmp_SQL & updHANI & strhcd & " = " & SQL数値_134(入力WK(9, RIDX))
                         updHANI = ","
                     Else
                     End If
                     If 入力WK(24, RIDX) = gNO3 Then
                         strhcd = updCLN23 & Val(gINDX).ToString("00")
-                        tmp_SQL = tmp_SQL & updHANI & strhcd & " = " & SQL数値(入力WK(10, RIDX))
+                        tmp_SQL = tmp_SQL & updHANI & strhcd & " = " & SQL数値_134(入力WK(10, RIDX))
                         updHANI = ","
                     Else
                     End If
                     If 入力WK(24, RIDX) = gNO3 Then
                         strhcd = updCLN24 & Val(gINDX).ToString("00")
-                        tmp_SQL = tmp_SQL & updHANI & strhcd & " = " & SQL数値(入力WK(11, RIDX))
+                        tmp_SQL = tmp_SQL & updHANI & strhcd & " = " & SQL数値_134(入力WK(11, RIDX))
                         updHANI = ","
                     Else
                     End If
@@ -286,27 +286,27 @@ Partial Public Class FPDCLASSck
                     ' Columns H152, H155 and H158 take fields 3, 6 and 9 for gNO4.
                     If 入力WK(24, RIDX) = gNO4 Then
                         strhcd = updCLN25 & Val(gINDX).ToString("00")
-                        tmp_SQL = tmp_SQL & updHANI & strhcd & " = " & SQL数値(入力WK(3, RIDX))
+                        tmp_SQL = tmp_SQL & updHANI & strhcd & " = " & SQL数値_134(入力WK(3, RIDX))
                         updHANI = ","
                     Else
                     End If
                     If 入力WK(24, RIDX) = gNO4 Then
                         strhcd = updCLN26 & Val(gINDX).ToString("00")
-                        tmp_SQL = tmp_SQL & updHANI & strhcd & " = " & SQL数値(入力WK(6, RIDX))
+                        tmp_SQL = tmp_SQL & updHANI & strhcd & " = " & SQL数値_134(入力WK(6, RIDX))
                         updHANI = ","
                     Else
                     End If
                     If 入力WK(24, RIDX) = gNO4 Then
                         strhcd = updCLN27 & Val(gINDX).ToString("00")
-                        tmp_SQL = tmp_SQL & updHANI & strhcd & " = " & SQL数値(入力WK(9, RIDX))
+                        tmp_SQL = tmp_SQL & updHANI & strhcd & " = " & SQL数値_134(入力WK(9, RIDX))
                         updHANI = ","
                     Else
                     End If
 
                     tmp_SQL = tmp_SQL & " WHERE "
-                    tmp_SQL = tmp_SQL & "年度 = " & SQL文字列(selYMD)
-                    tmp_SQL = tmp_SQL & " AND 都道府県番号 = " & SQL数値(入力WK(22, RIDX))
-                    tmp_SQL = tmp_SQL & " AND 保険者番号 = " & SQL数値(入力WK(23, RIDX))
+                    tmp_SQL = tmp_SQL & "年度 = " & SQL文字列_134(selYMD)
+                    tmp_SQL = tmp_SQL & " AND 都道府県番号 = " & SQL数値_134(入力WK(22, RIDX))
+                    tmp_SQL = tmp_SQL & " AND 保険者番号 = " & SQL数値_134(入力WK(23, RIDX))
                     ' Runs only when one of the three groups added SET items, so the statement is
                     ' never issued with an empty SET.
                     If 入力WK(24, RIDX) = gNO2 Or 入力WK(24, RIDX) = gNO3 Or 入力WK(24, RIDX) = gNO4 Then        '表の上は更新単位が違う
@@ -332,19 +332,19 @@ Partial Public Class FPDCLASSck
 
                     If 入力WK(24, RIDX) = gNO5 Then
                         strhcd = updCLN28 & Val(gINDX).ToString("00")
-                        tmp_SQL = tmp_SQL & updHANI & strhcd & " = " & SQL数値(入力WK(3, RIDX))
+                        tmp_SQL = tmp_SQL & updHANI & strhcd & " = " & SQL数値_134(入力WK(3, RIDX))
                         updHANI = ","
                     Else
                     End If
                     If 入力WK(24, RIDX) = gNO5 Then
                         strhcd = updCLN29 & Val(gINDX).ToString("00")
-                        tmp_SQL = tmp_SQL & updHANI & strhcd & " = " & SQL数値(入力WK(6, RIDX))
+                        tmp_SQL = tmp_SQL & updHANI & strhcd & " = " & SQL数値_134(入力WK(6, RIDX))
                         updHANI = ","
                     Else
                     End If
                     If 入力WK(24, RIDX) = gNO5 Then
                         strhcd = updCLN30 & Val(gINDX).ToString("00")
-                        tmp_SQL = tmp_SQL & updHANI & strhcd & " = " & SQL数値(入力WK(9, RIDX))
+                        tmp_SQL = tmp_SQL & updHANI & strhcd & " = " & SQL数値_134(入力WK(9, RIDX))
                         updHANI = ","
                     Else
                     End If
@@ -356,27 +356,27 @@ Partial Public Class FPDCLASSck
                     ' gNO6 shares this table with gNO5 but fills the H192 to H198 columns.
                     If 入力WK(24, RIDX) = gNO6 Then
                         strhcd = updCLN31 & Val(gINDX).ToString("00")
-                        tmp_SQL = tmp_SQL & updHANI & strhcd & " = " & SQL数値(入力WK(3, RIDX))
+                        tmp_SQL = tmp_SQL & updHANI & strhcd & " = " & SQL数値_134(入力WK(3, RIDX))
                         updHANI = ","
                     Else
                     End If
                     If 入力WK(24, RIDX) = gNO6 Then
                         strhcd = updCLN32 & Val(gINDX).ToString("00")
-                        tmp_SQL = tmp_SQL & updHANI & strhcd & " = " & SQL数値(入力WK(6, RIDX))
+                        tmp_SQL = tmp_SQL & updHANI & strhcd & " = " & SQL数値_134(入力WK(6, RIDX))
                         updHANI = ","
                     Else
                     End If
                     If 入力WK(24, RIDX) = gNO6 Then
                         strhcd = updCLN33 & Val(gINDX).ToString("00")
-                        tmp_SQL = tmp_SQL & updHANI & strhcd & " = " & SQL数値(入力WK(9, RIDX))
+                        tmp_SQL = tmp_SQL & updHANI & strhcd & " = " & SQL数値_134(入力WK(9, RIDX))
                         updHANI = ","
                     Else
                     End If
 
                     tmp_SQL = tmp_SQL & " WHERE "
-                    tmp_SQL = tmp_SQL & "年度 = " & SQL文字列(selYMD)
-                    tmp_SQL = tmp_SQL & " AND 都道府県番号 = " & SQL数値(入力WK(22, RIDX))
-                    tmp_SQL = tmp_SQL & " AND 保険者番号 = " & SQL数値(入力WK(23, RIDX))
+                    tmp_SQL = tmp_SQL & "年度 = " & SQL文字列_134(selYMD)
+                    tmp_SQL = tmp_SQL & " AND 都道府県番号 = " & SQL数値_134(入力WK(22, RIDX))
+                    tmp_SQL = tmp_SQL & " AND 保険者番号 = " & SQL数値_134(入力WK(23, RIDX))
                     ' As above, this runs only when gNO5 or gNO6 supplied SET items.
                     If 入力WK(24, RIDX) = gNO5 Or 入力WK(24, RIDX) = gNO6 Then        '表の上は更新単位が違う
                         rtnCD = DBC.ExecuteSql5(tmp_SQL)
@@ -400,7 +400,7 @@ Partial Public Class FPDCLASSck
     ''' Checks that the text parses as a decimal in invariant culture, then returns the original
     ''' text unchanged for direct use in SQL.
     ''' </summary>
-    Private Shared Function SQL数値(value As String) As String
+    Private Shared Function SQL数値_134(value As String) As String
         Dim parsed As Decimal
         ' Nothing, empty or non-numeric text throws FormatException. A blank cell therefore stops
         ' the import instead of writing NULL or zero.
@@ -412,7 +412,7 @@ Partial Public Class FPDCLASSck
         Return value
     End Function
 
-    Private Shared Function SQL文字列(value As String) As String
+    Private Shared Function SQL文字列_134(value As String) As String
         ' Nothing becomes '' and embedded quotes are doubled; for example, a'b becomes 'a''b'.
         Return "'" & If(value, "").Replace("'", "''") & "'"
     End Function

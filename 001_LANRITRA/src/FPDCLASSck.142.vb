@@ -128,58 +128,58 @@ Partial Public Class FPDCLASSck
                         strSP = ","
                     End If
                     If 入力WK(24, X) = gNO1 Then
-                        SQLText = SQLText & strSP & "H011" & Val(gINDX).ToString("00") & " = " & 数値文字列(入力WK(2, X))
+                        SQLText = SQLText & strSP & "H011" & Val(gINDX).ToString("00") & " = " & 数値文字列_142(入力WK(2, X))
                         strSP = ","
                     End If
                     If 入力WK(24, X) = gNO1 Then
-                        SQLText = SQLText & strSP & "H012" & Val(gINDX).ToString("00") & " = " & 数値文字列(入力WK(3, X))
+                        SQLText = SQLText & strSP & "H012" & Val(gINDX).ToString("00") & " = " & 数値文字列_142(入力WK(3, X))
                         strSP = ","
                     End If
                     If 入力WK(24, X) = gNO1 Then
-                        SQLText = SQLText & strSP & "H013" & Val(gINDX).ToString("00") & " = " & 数値文字列(入力WK(4, X))
+                        SQLText = SQLText & strSP & "H013" & Val(gINDX).ToString("00") & " = " & 数値文字列_142(入力WK(4, X))
                         strSP = ","
                     End If
                     If 入力WK(24, X) = gNO1 Then
-                        SQLText = SQLText & strSP & "H014" & Val(gINDX).ToString("00") & " = " & 数値文字列(入力WK(5, X))
+                        SQLText = SQLText & strSP & "H014" & Val(gINDX).ToString("00") & " = " & 数値文字列_142(入力WK(5, X))
                         strSP = ","
                     End If
                     If 入力WK(24, X) = gNO1 Then
-                        SQLText = SQLText & strSP & "H015" & Val(gINDX).ToString("00") & " = " & 数値文字列(入力WK(6, X))
+                        SQLText = SQLText & strSP & "H015" & Val(gINDX).ToString("00") & " = " & 数値文字列_142(入力WK(6, X))
                         strSP = ","
                     End If
                     If 入力WK(24, X) = gNO1 Then
-                        SQLText = SQLText & strSP & "H016" & Val(gINDX).ToString("00") & " = " & 数値文字列(入力WK(7, X))
+                        SQLText = SQLText & strSP & "H016" & Val(gINDX).ToString("00") & " = " & 数値文字列_142(入力WK(7, X))
                         strSP = ","
                     End If
                     If 入力WK(24, X) = gNO1 Then
-                        SQLText = SQLText & strSP & "H017" & Val(gINDX).ToString("00") & " = " & 数値文字列(入力WK(8, X))
+                        SQLText = SQLText & strSP & "H017" & Val(gINDX).ToString("00") & " = " & 数値文字列_142(入力WK(8, X))
                         strSP = ","
                     End If
                     If 入力WK(24, X) = gNO1 Then
-                        SQLText = SQLText & strSP & "H018" & Val(gINDX).ToString("00") & " = " & 数値文字列(入力WK(9, X))
+                        SQLText = SQLText & strSP & "H018" & Val(gINDX).ToString("00") & " = " & 数値文字列_142(入力WK(9, X))
                         strSP = ","
                     End If
                     If 入力WK(24, X) = gNO1 Then
-                        SQLText = SQLText & strSP & "H019" & Val(gINDX).ToString("00") & " = " & 数値文字列(入力WK(10, X))
+                        SQLText = SQLText & strSP & "H019" & Val(gINDX).ToString("00") & " = " & 数値文字列_142(入力WK(10, X))
                         strSP = ","
                     End If
                     If 入力WK(24, X) = gNO1 Then
-                        SQLText = SQLText & strSP & "H020" & Val(gINDX).ToString("00") & " = " & 数値文字列(入力WK(11, X))
+                        SQLText = SQLText & strSP & "H020" & Val(gINDX).ToString("00") & " = " & 数値文字列_142(入力WK(11, X))
                         strSP = ","
                     End If
                     If 入力WK(24, X) = gNO1 Then
-                        SQLText = SQLText & strSP & "H022" & Val(gINDX).ToString("00") & " = " & 数値文字列(入力WK(12, X))
+                        SQLText = SQLText & strSP & "H022" & Val(gINDX).ToString("00") & " = " & 数値文字列_142(入力WK(12, X))
                         strSP = ","
                     End If
                     If 入力WK(24, X) = gNO2 Then
-                        SQLText = SQLText & strSP & "H041" & Val(gINDX).ToString("00") & " = " & 数値文字列(入力WK(12, X))
+                        SQLText = SQLText & strSP & "H041" & Val(gINDX).ToString("00") & " = " & 数値文字列_142(入力WK(12, X))
                         strSP = ","
                     End If
 
                     SQLText = SQLText & " WHERE "
                     SQLText = SQLText & "年度 = '" & gOVDT1.Replace("'", "''") & "'"
-                    SQLText = SQLText & " AND 都道府県番号 = " & 数値文字列(入力WK(22, X))
-                    SQLText = SQLText & " AND 保険者番号 = " & 数値文字列(入力WK(23, X))
+                    SQLText = SQLText & " AND 都道府県番号 = " & 数値文字列_142(入力WK(22, X))
+                    SQLText = SQLText & " AND 保険者番号 = " & 数値文字列_142(入力WK(23, X))
 
                     If 入力WK(24, X) = gNO1 Or 入力WK(24, X) = gNO2 Then
                         rtn = DBC.ExecuteSql5(SQLText)
@@ -190,42 +190,42 @@ Partial Public Class FPDCLASSck
                     SQLText = SQLText & "UPDATE 様式23HF012"
                     SQLText = SQLText & "   SET "
                     If 入力WK(24, X) = gNO2 Then
-                        SQLText = SQLText & strSP & "H053" & Val(gINDX).ToString("00") & " = " & 数値文字列(入力WK(4, X))
+                        SQLText = SQLText & strSP & "H053" & Val(gINDX).ToString("00") & " = " & 数値文字列_142(入力WK(4, X))
                         strSP = ","
                     End If
                     If 入力WK(24, X) = gNO2 Then
-                        SQLText = SQLText & strSP & "H054" & Val(gINDX).ToString("00") & " = " & 数値文字列(入力WK(5, X))
+                        SQLText = SQLText & strSP & "H054" & Val(gINDX).ToString("00") & " = " & 数値文字列_142(入力WK(5, X))
                         strSP = ","
                     End If
                     If 入力WK(24, X) = gNO2 Then
-                        SQLText = SQLText & strSP & "H055" & Val(gINDX).ToString("00") & " = " & 数値文字列(入力WK(6, X))
+                        SQLText = SQLText & strSP & "H055" & Val(gINDX).ToString("00") & " = " & 数値文字列_142(入力WK(6, X))
                         strSP = ","
                     End If
                     If 入力WK(24, X) = gNO2 Then
-                        SQLText = SQLText & strSP & "H056" & Val(gINDX).ToString("00") & " = " & 数値文字列(入力WK(7, X))
+                        SQLText = SQLText & strSP & "H056" & Val(gINDX).ToString("00") & " = " & 数値文字列_142(入力WK(7, X))
                         strSP = ","
                     End If
                     If 入力WK(24, X) = gNO2 Then
-                        SQLText = SQLText & strSP & "H057" & Val(gINDX).ToString("00") & " = " & 数値文字列(入力WK(8, X))
+                        SQLText = SQLText & strSP & "H057" & Val(gINDX).ToString("00") & " = " & 数値文字列_142(入力WK(8, X))
                         strSP = ","
                     End If
                     If 入力WK(24, X) = gNO2 Then
-                        SQLText = SQLText & strSP & "H058" & Val(gINDX).ToString("00") & " = " & 数値文字列(入力WK(9, X))
+                        SQLText = SQLText & strSP & "H058" & Val(gINDX).ToString("00") & " = " & 数値文字列_142(入力WK(9, X))
                         strSP = ","
                     End If
                     If 入力WK(24, X) = gNO2 Then
-                        SQLText = SQLText & strSP & "H059" & Val(gINDX).ToString("00") & " = " & 数値文字列(入力WK(10, X))
+                        SQLText = SQLText & strSP & "H059" & Val(gINDX).ToString("00") & " = " & 数値文字列_142(入力WK(10, X))
                         strSP = ","
                     End If
                     If 入力WK(24, X) = gNO2 Then
-                        SQLText = SQLText & strSP & "H060" & Val(gINDX).ToString("00") & " = " & 数値文字列(入力WK(11, X))
+                        SQLText = SQLText & strSP & "H060" & Val(gINDX).ToString("00") & " = " & 数値文字列_142(入力WK(11, X))
                         strSP = ","
                     End If
 
                     SQLText = SQLText & " WHERE "
                     SQLText = SQLText & "年度 = '" & gOVDT1.Replace("'", "''") & "'"
-                    SQLText = SQLText & " AND 都道府県番号 = " & 数値文字列(入力WK(22, X))
-                    SQLText = SQLText & " AND 保険者番号 = " & 数値文字列(入力WK(23, X))
+                    SQLText = SQLText & " AND 都道府県番号 = " & 数値文字列_142(入力WK(22, X))
+                    SQLText = SQLText & " AND 保険者番号 = " & 数値文字列_142(入力WK(23, X))
 
                     If 入力WK(24, X) = gNO2 Then
                         rtn = DBC.ExecuteSql5(SQLText)
@@ -239,7 +239,7 @@ Partial Public Class FPDCLASSck
         基FD023F1入1 = True
     End Function
 
-    Private Function 数値文字列(ByVal value As String) As String
+    Private Function 数値文字列_142(ByVal value As String) As String
         Return Decimal.Parse(value,
                              System.Globalization.NumberStyles.Number Or System.Globalization.NumberStyles.AllowExponent,
                              System.Globalization.CultureInfo.InvariantCulture).ToString(System.Globalization.CultureInfo.InvariantCulture)

@@ -58,37 +58,37 @@ Partial Public Class FPDCLASSck
                     wsql &= "UPDATE 様式23HF01"
                     wsql &= "   SET "
                     If CDbl(入力WK(24, i)) = 9 Then
-                        wsql &= wKanma & "H011I = " & 数値項目(入力WK(2, i)) : wKanma = ","
+                        wsql &= wKanma & "H011I = " & 数値項目_143(入力WK(2, i)) : wKanma = ","
                     End If
                     If CDbl(入力WK(24, i)) = 9 Then
-                        wsql &= wKanma & "H012I = " & 数値項目(入力WK(3, i)) : wKanma = ","
+                        wsql &= wKanma & "H012I = " & 数値項目_143(入力WK(3, i)) : wKanma = ","
                     End If
                     If CDbl(入力WK(24, i)) = 9 Then
-                        wsql &= wKanma & "H013I = " & 数値項目(入力WK(4, i)) : wKanma = ","
+                        wsql &= wKanma & "H013I = " & 数値項目_143(入力WK(4, i)) : wKanma = ","
                     End If
                     If CDbl(入力WK(24, i)) = 9 Then
-                        wsql &= wKanma & "H014I = " & 数値項目(入力WK(5, i)) : wKanma = ","
+                        wsql &= wKanma & "H014I = " & 数値項目_143(入力WK(5, i)) : wKanma = ","
                     End If
                     If CDbl(入力WK(24, i)) = 9 Then
-                        wsql &= wKanma & "H015I = " & 数値項目(入力WK(6, i)) : wKanma = ","
+                        wsql &= wKanma & "H015I = " & 数値項目_143(入力WK(6, i)) : wKanma = ","
                     End If
                     If CDbl(入力WK(24, i)) = 9 Then
-                        wsql &= wKanma & "H016I = " & 数値項目(入力WK(7, i)) : wKanma = ","
+                        wsql &= wKanma & "H016I = " & 数値項目_143(入力WK(7, i)) : wKanma = ","
                     End If
                     If CDbl(入力WK(24, i)) = 9 Then
-                        wsql &= wKanma & "H017I = " & 数値項目(入力WK(8, i)) : wKanma = ","
+                        wsql &= wKanma & "H017I = " & 数値項目_143(入力WK(8, i)) : wKanma = ","
                     End If
                     If CDbl(入力WK(24, i)) = 9 Then
-                        wsql &= wKanma & "H018I = " & 数値項目(入力WK(9, i)) : wKanma = ","
+                        wsql &= wKanma & "H018I = " & 数値項目_143(入力WK(9, i)) : wKanma = ","
                     End If
                     If CDbl(入力WK(24, i)) = 9 Then
-                        wsql &= wKanma & "H019I = " & 数値項目(入力WK(10, i)) : wKanma = ","
+                        wsql &= wKanma & "H019I = " & 数値項目_143(入力WK(10, i)) : wKanma = ","
                     End If
                     If CDbl(入力WK(24, i)) = 9 Then
-                        wsql &= wKanma & "H020I = " & 数値項目(入力WK(11, i)) : wKanma = ","
+                        wsql &= wKanma & "H020I = " & 数値項目_143(入力WK(11, i)) : wKanma = ","
                     End If
                     If CDbl(入力WK(24, i)) = 9 Then
-                        wsql &= wKanma & "H022I = " & 数値項目(入力WK(12, i)) : wKanma = ","
+                        wsql &= wKanma & "H022I = " & 数値項目_143(入力WK(12, i)) : wKanma = ","
                     End If
                     ' 省令8条 is appended to the 様式23HF01 statement, so it is written only for type 9
                     ' records.
@@ -98,8 +98,8 @@ Partial Public Class FPDCLASSck
                                                         0) & "'" : wKanma = ","
                     wsql &= " WHERE "
                     wsql &= "年度 = '" & wFrom年度.Replace("'", "''") & "'"
-                    wsql &= " AND 都道府県番号 = " & 数値項目(入力WK(22, i))
-                    wsql &= " AND 保険者番号 = " & 数値項目(入力WK(23, i))
+                    wsql &= " AND 都道府県番号 = " & 数値項目_143(入力WK(22, i))
+                    wsql &= " AND 保険者番号 = " & 数値項目_143(入力WK(23, i))
 
                     If CDbl(入力WK(24, i)) = 9 Then
                         wRet = DBC.ExecuteSql5(wsql)
@@ -114,33 +114,33 @@ Partial Public Class FPDCLASSck
                     wsql &= "   SET "
 
                     If CDbl(入力WK(24, i)) = 10 Then
-                        wsql &= wKanma & "H053I = " & 数値項目(入力WK(4, i)) : wKanma = ","
+                        wsql &= wKanma & "H053I = " & 数値項目_143(入力WK(4, i)) : wKanma = ","
                     End If
                     If CDbl(入力WK(24, i)) = 10 Then
-                        wsql &= wKanma & "H054I = " & 数値項目(入力WK(5, i)) : wKanma = ","
+                        wsql &= wKanma & "H054I = " & 数値項目_143(入力WK(5, i)) : wKanma = ","
                     End If
                     If CDbl(入力WK(24, i)) = 10 Then
-                        wsql &= wKanma & "H055I = " & 数値項目(入力WK(6, i)) : wKanma = ","
+                        wsql &= wKanma & "H055I = " & 数値項目_143(入力WK(6, i)) : wKanma = ","
                     End If
                     If CDbl(入力WK(24, i)) = 10 Then
-                        wsql &= wKanma & "H056I = " & 数値項目(入力WK(7, i)) : wKanma = ","
+                        wsql &= wKanma & "H056I = " & 数値項目_143(入力WK(7, i)) : wKanma = ","
                     End If
                     If CDbl(入力WK(24, i)) = 10 Then
-                        wsql &= wKanma & "H057I = " & 数値項目(入力WK(8, i)) : wKanma = ","
+                        wsql &= wKanma & "H057I = " & 数値項目_143(入力WK(8, i)) : wKanma = ","
                     End If
                     If CDbl(入力WK(24, i)) = 10 Then
-                        wsql &= wKanma & "H058I = " & 数値項目(入力WK(9, i)) : wKanma = ","
+                        wsql &= wKanma & "H058I = " & 数値項目_143(入力WK(9, i)) : wKanma = ","
                     End If
                     If CDbl(入力WK(24, i)) = 10 Then
-                        wsql &= wKanma & "H059I = " & 数値項目(入力WK(10, i)) : wKanma = ","
+                        wsql &= wKanma & "H059I = " & 数値項目_143(入力WK(10, i)) : wKanma = ","
                     End If
                     If CDbl(入力WK(24, i)) = 10 Then
-                        wsql &= wKanma & "H060I = " & 数値項目(入力WK(11, i)) : wKanma = ","
+                        wsql &= wKanma & "H060I = " & 数値項目_143(入力WK(11, i)) : wKanma = ","
                     End If
                     wsql &= " WHERE "
                     wsql &= "年度 = '" & wFrom年度.Replace("'", "''") & "'"
-                    wsql &= " AND 都道府県番号 = " & 数値項目(入力WK(22, i))
-                    wsql &= " AND 保険者番号 = " & 数値項目(入力WK(23, i))
+                    wsql &= " AND 都道府県番号 = " & 数値項目_143(入力WK(22, i))
+                    wsql &= " AND 保険者番号 = " & 数値項目_143(入力WK(23, i))
 
                     If CDbl(入力WK(24, i)) = 10 Then
                         wRet = DBC.ExecuteSql5(wsql)
@@ -166,11 +166,11 @@ Partial Public Class FPDCLASSck
     ''' unchanged, so " 12 " or "1.5E3" goes into the SQL as written. Nothing, "" or "abc" throws
     ''' FormatException.
     ''' </summary>
-    Private Shared Function 数値項目(ByVal value As String) As String
+    Private Shared Function 数値項目_143(ByVal value As String) As String
         Dim w数値 As Decimal
         If value Is Nothing OrElse
             Not Decimal.TryParse(value, NumberStyles.Float, CultureInfo.InvariantCulture, w数値) Then
-            Throw New FormatException("数値項目 " & value)
+            Throw New FormatException("数値項目_143 " & value)
         End If
         Return value
     End Function
@@ -205,8 +205,8 @@ Partial Public Class FPDCLASSck
                     wsql &= "DELETE FROM 様式23HF01"
                     wsql &= " WHERE "
                     wsql &= "年度 = '" & wFrom年度 & "'"
-                    wsql &= " AND 都道府県番号 = " & 数値項目(CONTL(2, i))
-                    wsql &= " AND 保険者番号 = " & 数値項目(CONTL(3, i))
+                    wsql &= " AND 都道府県番号 = " & 数値項目_143(CONTL(2, i))
+                    wsql &= " AND 保険者番号 = " & 数値項目_143(CONTL(3, i))
                     wRet = DBC.ExecuteSql5(wsql)
 
                 End If
@@ -239,7 +239,7 @@ Partial Public Class FPDCLASSck
                 If CONTL(2, i) = Val(gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ).ToString("00") And
                     Exist(2, Decimal.Parse(CONTL(3, i)), "様式23HF01", "保険者番号",
                             "年度 = '" & gﾈﾝﾄﾞ.Replace("'", "''") & "' AND " &
-                            "都道府県番号 = " & 数値項目(CONTL(2, i))) = True And
+                            "都道府県番号 = " & 数値項目_143(CONTL(2, i))) = True And
                    CONTL(106, i) = 1 And
                    CONTL(28, i) = 1 Then
 
@@ -263,8 +263,8 @@ Partial Public Class FPDCLASSck
                     wsql &= ") Values  ("
                     ' A blank year is inserted as NULL rather than as an empty string.
                     wsql &= If(gﾈﾝﾄﾞ.Trim() = "", "null", "'" & gﾈﾝﾄﾞ.Replace("'", "''") & "'")
-                    wsql &= "," & 数値項目(CONTL(2, i))
-                    wsql &= "," & 数値項目(CONTL(3, i))
+                    wsql &= "," & 数値項目_143(CONTL(2, i))
+                    wsql &= "," & 数値項目_143(CONTL(3, i))
                     ' There is one empty-string value for each of H01001 to H01009 and 省令8条. The
                     ' column list and this value list must keep the same count and order.
                     wsql &= ",''"

@@ -52,71 +52,71 @@ Partial Public Class FPDCLASSck
                     End If
 
                     If 入力WK(24, i) = gNO1 Then
-                        wSQL = wSQL & w_konma & "H011" & Val(gINDX).ToString("00") & " = " & ToSqlNumber(入力WK(2, i))
+                        wSQL = wSQL & w_konma & "H011" & Val(gINDX).ToString("00") & " = " & ToSqlNumber_146(入力WK(2, i))
                         w_konma = ","
                     End If
 
                     If 入力WK(24, i) = gNO1 Then
-                        wSQL = wSQL & w_konma & "H012" & Val(gINDX).ToString("00") & " = " & ToSqlNumber(入力WK(3, i))
+                        wSQL = wSQL & w_konma & "H012" & Val(gINDX).ToString("00") & " = " & ToSqlNumber_146(入力WK(3, i))
                         w_konma = ","
                     End If
 
                     If 入力WK(24, i) = gNO1 Then
-                        wSQL = wSQL & w_konma & "H013" & Val(gINDX).ToString("00") & " = " & ToSqlNumber(入力WK(4, i))
+                        wSQL = wSQL & w_konma & "H013" & Val(gINDX).ToString("00") & " = " & ToSqlNumber_146(入力WK(4, i))
                         w_konma = ","
                     End If
 
                     If 入力WK(24, i) = gNO1 Then
-                        wSQL = wSQL & w_konma & "H014" & Val(gINDX).ToString("00") & " = " & ToSqlNumber(入力WK(5, i))
+                        wSQL = wSQL & w_konma & "H014" & Val(gINDX).ToString("00") & " = " & ToSqlNumber_146(入力WK(5, i))
                         w_konma = ","
                     End If
 
                     If 入力WK(24, i) = gNO1 Then
-                        wSQL = wSQL & w_konma & "H015" & Val(gINDX).ToString("00") & " = " & ToSqlNumber(入力WK(6, i))
+                        wSQL = wSQL & w_konma & "H015" & Val(gINDX).ToString("00") & " = " & ToSqlNumber_146(入力WK(6, i))
                         w_konma = ","
                     End If
 
                     If 入力WK(24, i) = gNO1 Then
-                        wSQL = wSQL & w_konma & "H016" & Val(gINDX).ToString("00") & " = " & ToSqlNumber(入力WK(7, i))
+                        wSQL = wSQL & w_konma & "H016" & Val(gINDX).ToString("00") & " = " & ToSqlNumber_146(入力WK(7, i))
                         w_konma = ","
                     End If
 
                     If 入力WK(24, i) = gNO1 Then
-                        wSQL = wSQL & w_konma & "H017" & Val(gINDX).ToString("00") & " = " & ToSqlNumber(入力WK(8, i))
+                        wSQL = wSQL & w_konma & "H017" & Val(gINDX).ToString("00") & " = " & ToSqlNumber_146(入力WK(8, i))
                         w_konma = ","
                     End If
 
                     If 入力WK(24, i) = gNO1 Then
-                        wSQL = wSQL & w_konma & "H018" & Val(gINDX).ToString("00") & " = " & ToSqlNumber(入力WK(9, i))
+                        wSQL = wSQL & w_konma & "H018" & Val(gINDX).ToString("00") & " = " & ToSqlNumber_146(入力WK(9, i))
                         w_konma = ","
                     End If
 
                     If 入力WK(24, i) = gNO1 Then
-                        wSQL = wSQL & w_konma & "H019" & Val(gINDX).ToString("00") & " = " & ToSqlNumber(入力WK(10, i))
+                        wSQL = wSQL & w_konma & "H019" & Val(gINDX).ToString("00") & " = " & ToSqlNumber_146(入力WK(10, i))
                         w_konma = ","
                     End If
 
                     If 入力WK(24, i) = gNO1 Then
-                        wSQL = wSQL & w_konma & "H020" & Val(gINDX).ToString("00") & " = " & ToSqlNumber(入力WK(11, i))
+                        wSQL = wSQL & w_konma & "H020" & Val(gINDX).ToString("00") & " = " & ToSqlNumber_146(入力WK(11, i))
                         w_konma = ","
                     End If
 
                     If 入力WK(24, i) = gNO1 Then
-                        wSQL = wSQL & w_konma & "H022" & Val(gINDX).ToString("00") & " = " & ToSqlNumber(入力WK(12, i))
+                        wSQL = wSQL & w_konma & "H022" & Val(gINDX).ToString("00") & " = " & ToSqlNumber_146(入力WK(12, i))
                         w_konma = ","
                     End If
 
                     '31.0B 次期改正H27.4対応② No.208  前半 2016/06/02
                     If 入力WK(24, i) = gNO2 Then
-                        wSQL = wSQL & w_konma & "H041" & Val(gINDX).ToString("00") & " = " & ToSqlNumber(入力WK(12, i))
+                        wSQL = wSQL & w_konma & "H041" & Val(gINDX).ToString("00") & " = " & ToSqlNumber_146(入力WK(12, i))
                         w_konma = ","
                     End If
                     '以上、31.0B (31.0A No.3992 のバグ修正最終版に付きバグ番号なし)
 
                     wSQL = wSQL & " WHERE "
                     wSQL = wSQL & "年度 = '" & ToSqlText(DATE_NENDO) & "'"
-                    wSQL = wSQL & " AND 都道府県番号 = " & ToSqlNumber(入力WK(22, i))
-                    wSQL = wSQL & " AND 保険者番号 = " & ToSqlNumber(入力WK(23, i))
+                    wSQL = wSQL & " AND 都道府県番号 = " & ToSqlNumber_146(入力WK(22, i))
+                    wSQL = wSQL & " AND 保険者番号 = " & ToSqlNumber_146(入力WK(23, i))
 
                     If 入力WK(24, i) = gNO1 Or 入力WK(24, i) = gNO2 Then
                         DBC.ExecuteSql5(wSQL)
@@ -130,50 +130,50 @@ Partial Public Class FPDCLASSck
                     '31.0B 次期改正H27.4対応② No.208  後半 2016/06/02
                     '※号の切替え
                     If 入力WK(24, i) = gNO2 Then
-                        wSQL = wSQL & w_konma & "H053" & Val(gINDX).ToString("00") & " = " & ToSqlNumber(入力WK(4, i))
+                        wSQL = wSQL & w_konma & "H053" & Val(gINDX).ToString("00") & " = " & ToSqlNumber_146(入力WK(4, i))
                         w_konma = ","
                     End If
 
                     If 入力WK(24, i) = gNO2 Then
-                        wSQL = wSQL & w_konma & "H054" & Val(gINDX).ToString("00") & " = " & ToSqlNumber(入力WK(5, i))
+                        wSQL = wSQL & w_konma & "H054" & Val(gINDX).ToString("00") & " = " & ToSqlNumber_146(入力WK(5, i))
                         w_konma = ","
                     End If
 
                     If 入力WK(24, i) = gNO2 Then
-                        wSQL = wSQL & w_konma & "H055" & Val(gINDX).ToString("00") & " = " & ToSqlNumber(入力WK(6, i))
+                        wSQL = wSQL & w_konma & "H055" & Val(gINDX).ToString("00") & " = " & ToSqlNumber_146(入力WK(6, i))
                         w_konma = ","
                     End If
 
                     If 入力WK(24, i) = gNO2 Then
-                        wSQL = wSQL & w_konma & "H056" & Val(gINDX).ToString("00") & " = " & ToSqlNumber(入力WK(7, i))
+                        wSQL = wSQL & w_konma & "H056" & Val(gINDX).ToString("00") & " = " & ToSqlNumber_146(入力WK(7, i))
                         w_konma = ","
                     End If
 
                     If 入力WK(24, i) = gNO2 Then
-                        wSQL = wSQL & w_konma & "H057" & Val(gINDX).ToString("00") & " = " & ToSqlNumber(入力WK(8, i))
+                        wSQL = wSQL & w_konma & "H057" & Val(gINDX).ToString("00") & " = " & ToSqlNumber_146(入力WK(8, i))
                         w_konma = ","
                     End If
 
                     If 入力WK(24, i) = gNO2 Then
-                        wSQL = wSQL & w_konma & "H058" & Val(gINDX).ToString("00") & " = " & ToSqlNumber(入力WK(9, i))
+                        wSQL = wSQL & w_konma & "H058" & Val(gINDX).ToString("00") & " = " & ToSqlNumber_146(入力WK(9, i))
                         w_konma = ","
                     End If
 
                     If 入力WK(24, i) = gNO2 Then
-                        wSQL = wSQL & w_konma & "H059" & Val(gINDX).ToString("00") & " = " & ToSqlNumber(入力WK(10, i))
+                        wSQL = wSQL & w_konma & "H059" & Val(gINDX).ToString("00") & " = " & ToSqlNumber_146(入力WK(10, i))
                         w_konma = ","
                     End If
 
                     If 入力WK(24, i) = gNO2 Then
-                        wSQL = wSQL & w_konma & "H060" & Val(gINDX).ToString("00") & " = " & ToSqlNumber(入力WK(11, i))
+                        wSQL = wSQL & w_konma & "H060" & Val(gINDX).ToString("00") & " = " & ToSqlNumber_146(入力WK(11, i))
                         w_konma = ","
                     End If
                     '以上、31.0B (31.0A No.3992 のバグ修正最終版に付きバグ番号なし)
 
                     wSQL = wSQL & " WHERE "
                     wSQL = wSQL & "年度 = '" & ToSqlText(DATE_NENDO) & "'"
-                    wSQL = wSQL & " AND 都道府県番号 = " & ToSqlNumber(入力WK(22, i))
-                    wSQL = wSQL & " AND 保険者番号 = " & ToSqlNumber(入力WK(23, i))
+                    wSQL = wSQL & " AND 都道府県番号 = " & ToSqlNumber_146(入力WK(22, i))
+                    wSQL = wSQL & " AND 保険者番号 = " & ToSqlNumber_146(入力WK(23, i))
 
                     '31.0B 次期改正H27.4対応② No.208  後半 2016/06/02
                     If 入力WK(24, i) = gNO2 Then
@@ -238,47 +238,47 @@ Partial Public Class FPDCLASSck
                     wSQL = wSQL & "   SET "
 
                     If 入力WK(24, i) = 9 Then
-                        wSQL = wSQL & w_konma & "H011I = " & ToSqlNumber(入力WK(2, i))
+                        wSQL = wSQL & w_konma & "H011I = " & ToSqlNumber_146(入力WK(2, i))
                         w_konma = ","
                     End If
                     If 入力WK(24, i) = 9 Then
-                        wSQL = wSQL & w_konma & "H012I = " & ToSqlNumber(入力WK(3, i))
+                        wSQL = wSQL & w_konma & "H012I = " & ToSqlNumber_146(入力WK(3, i))
                         w_konma = ","
                     End If
                     If 入力WK(24, i) = 9 Then
-                        wSQL = wSQL & w_konma & "H013I = " & ToSqlNumber(入力WK(4, i))
+                        wSQL = wSQL & w_konma & "H013I = " & ToSqlNumber_146(入力WK(4, i))
                         w_konma = ","
                     End If
                     If 入力WK(24, i) = 9 Then
-                        wSQL = wSQL & w_konma & "H014I = " & ToSqlNumber(入力WK(5, i))
+                        wSQL = wSQL & w_konma & "H014I = " & ToSqlNumber_146(入力WK(5, i))
                         w_konma = ","
                     End If
                     If 入力WK(24, i) = 9 Then
-                        wSQL = wSQL & w_konma & "H015I = " & ToSqlNumber(入力WK(6, i))
+                        wSQL = wSQL & w_konma & "H015I = " & ToSqlNumber_146(入力WK(6, i))
                         w_konma = ","
                     End If
                     If 入力WK(24, i) = 9 Then
-                        wSQL = wSQL & w_konma & "H016I = " & ToSqlNumber(入力WK(7, i))
+                        wSQL = wSQL & w_konma & "H016I = " & ToSqlNumber_146(入力WK(7, i))
                         w_konma = ","
                     End If
                     If 入力WK(24, i) = 9 Then
-                        wSQL = wSQL & w_konma & "H017I = " & ToSqlNumber(入力WK(8, i))
+                        wSQL = wSQL & w_konma & "H017I = " & ToSqlNumber_146(入力WK(8, i))
                         w_konma = ","
                     End If
                     If 入力WK(24, i) = 9 Then
-                        wSQL = wSQL & w_konma & "H018I = " & ToSqlNumber(入力WK(9, i))
+                        wSQL = wSQL & w_konma & "H018I = " & ToSqlNumber_146(入力WK(9, i))
                         w_konma = ","
                     End If
                     If 入力WK(24, i) = 9 Then
-                        wSQL = wSQL & w_konma & "H019I = " & ToSqlNumber(入力WK(10, i))
+                        wSQL = wSQL & w_konma & "H019I = " & ToSqlNumber_146(入力WK(10, i))
                         w_konma = ","
                     End If
                     If 入力WK(24, i) = 9 Then
-                        wSQL = wSQL & w_konma & "H020I = " & ToSqlNumber(入力WK(11, i))
+                        wSQL = wSQL & w_konma & "H020I = " & ToSqlNumber_146(入力WK(11, i))
                         w_konma = ","
                     End If
                     If 入力WK(24, i) = 9 Then
-                        wSQL = wSQL & w_konma & "H022I = " & ToSqlNumber(入力WK(12, i))
+                        wSQL = wSQL & w_konma & "H022I = " & ToSqlNumber_146(入力WK(12, i))
                         w_konma = ","
                     End If
 
@@ -287,8 +287,8 @@ Partial Public Class FPDCLASSck
 
                     wSQL = wSQL & " WHERE "
                     wSQL = wSQL & "年度 = '" & ToSqlText(DATE_NENDO) & "'"
-                    wSQL = wSQL & " AND 都道府県番号 = " & ToSqlNumber(入力WK(22, i))
-                    wSQL = wSQL & " AND 保険者番号 = " & ToSqlNumber(入力WK(23, i))
+                    wSQL = wSQL & " AND 都道府県番号 = " & ToSqlNumber_146(入力WK(22, i))
+                    wSQL = wSQL & " AND 保険者番号 = " & ToSqlNumber_146(入力WK(23, i))
 
                     If 入力WK(24, i) = 9 Then
                         DBC.ExecuteSql5(wSQL)
@@ -300,42 +300,42 @@ Partial Public Class FPDCLASSck
                     wSQL = wSQL & "   SET "
 
                     If 入力WK(24, i) = 10 Then
-                        wSQL = wSQL & w_konma & "H053I = " & ToSqlNumber(入力WK(4, i))
+                        wSQL = wSQL & w_konma & "H053I = " & ToSqlNumber_146(入力WK(4, i))
                         w_konma = ","
                     End If
                     If 入力WK(24, i) = 10 Then
-                        wSQL = wSQL & w_konma & "H054I = " & ToSqlNumber(入力WK(5, i))
+                        wSQL = wSQL & w_konma & "H054I = " & ToSqlNumber_146(入力WK(5, i))
                         w_konma = ","
                     End If
                     If 入力WK(24, i) = 10 Then
-                        wSQL = wSQL & w_konma & "H055I = " & ToSqlNumber(入力WK(6, i))
+                        wSQL = wSQL & w_konma & "H055I = " & ToSqlNumber_146(入力WK(6, i))
                         w_konma = ","
                     End If
                     If 入力WK(24, i) = 10 Then
-                        wSQL = wSQL & w_konma & "H056I = " & ToSqlNumber(入力WK(7, i))
+                        wSQL = wSQL & w_konma & "H056I = " & ToSqlNumber_146(入力WK(7, i))
                         w_konma = ","
                     End If
                     If 入力WK(24, i) = 10 Then
-                        wSQL = wSQL & w_konma & "H057I = " & ToSqlNumber(入力WK(8, i))
+                        wSQL = wSQL & w_konma & "H057I = " & ToSqlNumber_146(入力WK(8, i))
                         w_konma = ","
                     End If
                     If 入力WK(24, i) = 10 Then
-                        wSQL = wSQL & w_konma & "H058I = " & ToSqlNumber(入力WK(9, i))
+                        wSQL = wSQL & w_konma & "H058I = " & ToSqlNumber_146(入力WK(9, i))
                         w_konma = ","
                     End If
                     If 入力WK(24, i) = 10 Then
-                        wSQL = wSQL & w_konma & "H059I = " & ToSqlNumber(入力WK(10, i))
+                        wSQL = wSQL & w_konma & "H059I = " & ToSqlNumber_146(入力WK(10, i))
                         w_konma = ","
                     End If
                     If 入力WK(24, i) = 10 Then
-                        wSQL = wSQL & w_konma & "H060I = " & ToSqlNumber(入力WK(11, i))
+                        wSQL = wSQL & w_konma & "H060I = " & ToSqlNumber_146(入力WK(11, i))
                         w_konma = ","
                     End If
 
                     wSQL = wSQL & " WHERE "
                     wSQL = wSQL & "年度 = '" & ToSqlText(DATE_NENDO) & "'"
-                    wSQL = wSQL & " AND 都道府県番号 = " & ToSqlNumber(入力WK(22, i))
-                    wSQL = wSQL & " AND 保険者番号 = " & ToSqlNumber(入力WK(23, i))
+                    wSQL = wSQL & " AND 都道府県番号 = " & ToSqlNumber_146(入力WK(22, i))
+                    wSQL = wSQL & " AND 保険者番号 = " & ToSqlNumber_146(入力WK(23, i))
 
                     If 入力WK(24, i) = 10 Then
                         DBC.ExecuteSql5(wSQL)
@@ -471,7 +471,7 @@ Partial Public Class FPDCLASSck
         End Try
     End Function
 
-    Private Shared Function ToSqlNumber(ByVal v As String) As String
+    Private Shared Function ToSqlNumber_146(ByVal v As String) As String
         Decimal.Parse(v, System.Globalization.NumberStyles.Float, System.Globalization.CultureInfo.InvariantCulture)
         Return v
     End Function

@@ -387,7 +387,7 @@ Partial Public Class FPDCLASSck
 
                 If 入力WK(25, ix1) = "3F2" And _
                    入力WK(24, ix1) = 1 And _
-                   ワーク参照2("CONTL", "SEL", "NENDO = " & 数値文字列(入力WK(21, ix1)) & " AND TCD = " & 数値文字列(入力WK(22, ix1)) & " AND HCD = " & 数値文字列(入力WK(23, ix1)), 0) = 1 Then
+                   ワーク参照2("CONTL", "SEL", "NENDO = " & 数値文字列_147(入力WK(21, ix1)) & " AND TCD = " & 数値文字列_147(入力WK(22, ix1)) & " AND HCD = " & 数値文字列_147(入力WK(23, ix1)), 0) = 1 Then
 
                     Dim strDLM2 As String = ""
 
@@ -396,14 +396,14 @@ Partial Public Class FPDCLASSck
                     strSEL = strSEL & "UPDATE 様式23HF02"
                     strSEL = strSEL & "   SET "
                     If 入力WK(24, ix1) = 1 Then
-                        strSEL = strSEL & strDLM2 & "H001 = " & 数値文字列(入力WK(1, ix1))
+                        strSEL = strSEL & strDLM2 & "H001 = " & 数値文字列_147(入力WK(1, ix1))
                         strDLM2 = ","
                     End If
 
                     strSEL = strSEL & " WHERE "
                     strSEL = strSEL & "年度 = '" & Replace(dtym, "'", "''") & "'"
-                    strSEL = strSEL & " AND 都道府県番号 = " & 数値文字列(入力WK(22, ix1))
-                    strSEL = strSEL & " AND 保険者番号 = " & 数値文字列(入力WK(23, ix1))
+                    strSEL = strSEL & " AND 都道府県番号 = " & 数値文字列_147(入力WK(22, ix1))
+                    strSEL = strSEL & " AND 保険者番号 = " & 数値文字列_147(入力WK(23, ix1))
 
                     If 入力WK(24, ix1) = 1 Then
                         '対象データがある場合
@@ -466,7 +466,7 @@ Partial Public Class FPDCLASSck
 
                 If 入力WK(25, ix1) = "3F2" And _
                    入力WK(24, ix1) = gNO1 And _
-                   ワーク参照2("CONTL", "SEL", "NENDO = " & 数値文字列(入力WK(21, ix1)) & " AND TCD = " & 数値文字列(入力WK(22, ix1)) & " AND HCD = " & 数値文字列(入力WK(23, ix1)), 0) = 1 Then
+                   ワーク参照2("CONTL", "SEL", "NENDO = " & 数値文字列_147(入力WK(21, ix1)) & " AND TCD = " & 数値文字列_147(入力WK(22, ix1)) & " AND HCD = " & 数値文字列_147(入力WK(23, ix1)), 0) = 1 Then
 
                     Dim strDLM2 As String = ""
 
@@ -479,30 +479,30 @@ Partial Public Class FPDCLASSck
                         strDLM2 = ","
                     End If
                     If 入力WK(24, ix1) = gNO1 Then
-                        strSEL = strSEL & strDLM2 & "H056" & Val(gINDX).ToString("00") & " = " & 数値文字列(入力WK(2, ix1))
+                        strSEL = strSEL & strDLM2 & "H056" & Val(gINDX).ToString("00") & " = " & 数値文字列_147(入力WK(2, ix1))
                         strDLM2 = ","
                     End If
                     If 入力WK(24, ix1) = gNO1 Then
-                        strSEL = strSEL & strDLM2 & "H057" & Val(gINDX).ToString("00") & " = " & 数値文字列(入力WK(3, ix1))
+                        strSEL = strSEL & strDLM2 & "H057" & Val(gINDX).ToString("00") & " = " & 数値文字列_147(入力WK(3, ix1))
                         strDLM2 = ","
                     End If
                     If 入力WK(24, ix1) = gNO1 Then
-                        strSEL = strSEL & strDLM2 & "H058" & Val(gINDX).ToString("00") & " = " & 数値文字列(入力WK(4, ix1))
+                        strSEL = strSEL & strDLM2 & "H058" & Val(gINDX).ToString("00") & " = " & 数値文字列_147(入力WK(4, ix1))
                         strDLM2 = ","
                     End If
                     If 入力WK(24, ix1) = gNO1 Then
-                        strSEL = strSEL & strDLM2 & "H059" & Val(gINDX).ToString("00") & " = " & 数値文字列(入力WK(5, ix1))
+                        strSEL = strSEL & strDLM2 & "H059" & Val(gINDX).ToString("00") & " = " & 数値文字列_147(入力WK(5, ix1))
                         strDLM2 = ","
                     End If
                     If 入力WK(24, ix1) = gNO1 Then
-                        strSEL = strSEL & strDLM2 & "H060" & Val(gINDX).ToString("00") & " = " & 数値文字列(入力WK(6, ix1))
+                        strSEL = strSEL & strDLM2 & "H060" & Val(gINDX).ToString("00") & " = " & 数値文字列_147(入力WK(6, ix1))
                         strDLM2 = ","
                     End If
 
                     strSEL = strSEL & " WHERE "
                     strSEL = strSEL & "年度 = '" & Replace(dtym, "'", "''") & "'"
-                    strSEL = strSEL & " AND 都道府県番号 = " & 数値文字列(入力WK(22, ix1))
-                    strSEL = strSEL & " AND 保険者番号 = " & 数値文字列(入力WK(23, ix1))
+                    strSEL = strSEL & " AND 都道府県番号 = " & 数値文字列_147(入力WK(22, ix1))
+                    strSEL = strSEL & " AND 保険者番号 = " & 数値文字列_147(入力WK(23, ix1))
 
                     If 入力WK(24, ix1) = gNO1 Then
                         '対象データがある場合
@@ -566,7 +566,7 @@ Partial Public Class FPDCLASSck
 
                 If 入力WK(25, ix1) = "3F2" And _
                    入力WK(24, ix1) = 6 And _
-                   ワーク参照2("CONTL", "SEL", "NENDO = " & 数値文字列(入力WK(21, ix1)) & " AND TCD = " & 数値文字列(入力WK(22, ix1)) & " AND HCD = " & 数値文字列(入力WK(23, ix1)), 0) = 1 Then
+                   ワーク参照2("CONTL", "SEL", "NENDO = " & 数値文字列_147(入力WK(21, ix1)) & " AND TCD = " & 数値文字列_147(入力WK(22, ix1)) & " AND HCD = " & 数値文字列_147(入力WK(23, ix1)), 0) = 1 Then
 
                     Dim strDLM2 As String = ""
 
@@ -575,32 +575,32 @@ Partial Public Class FPDCLASSck
                     strSEL = strSEL & "UPDATE 様式23HF02"
                     strSEL = strSEL & "   SET "
                     If 入力WK(24, ix1) = 6 Then
-                        strSEL = strSEL & strDLM2 & "H056I = " & 数値文字列(入力WK(2, ix1))
+                        strSEL = strSEL & strDLM2 & "H056I = " & 数値文字列_147(入力WK(2, ix1))
                         strDLM2 = ","
                     End If
                     If 入力WK(24, ix1) = 6 Then
-                        strSEL = strSEL & strDLM2 & "H057I = " & 数値文字列(入力WK(3, ix1))
+                        strSEL = strSEL & strDLM2 & "H057I = " & 数値文字列_147(入力WK(3, ix1))
                         strDLM2 = ","
                     End If
                     If 入力WK(24, ix1) = 6 Then
-                        strSEL = strSEL & strDLM2 & "H058I = " & 数値文字列(入力WK(4, ix1))
+                        strSEL = strSEL & strDLM2 & "H058I = " & 数値文字列_147(入力WK(4, ix1))
                         strDLM2 = ","
                     End If
                     If 入力WK(24, ix1) = 6 Then
-                        strSEL = strSEL & strDLM2 & "H059I = " & 数値文字列(入力WK(5, ix1))
+                        strSEL = strSEL & strDLM2 & "H059I = " & 数値文字列_147(入力WK(5, ix1))
                         strDLM2 = ","
                     End If
                     If 入力WK(24, ix1) = 6 Then
-                        strSEL = strSEL & strDLM2 & "H060I = " & 数値文字列(入力WK(6, ix1))
+                        strSEL = strSEL & strDLM2 & "H060I = " & 数値文字列_147(入力WK(6, ix1))
                         strDLM2 = ","
                     End If
-                    strSEL = strSEL & strDLM2 & "省令8条 = '" & Replace(ワーク参照2("CONTL", "算定省令", "NENDO=" & 数値文字列(strNendo) & " AND TCD=" & 数値文字列(sitc) & " AND HCD=" & 数値文字列(sake), 0), "'", "''") & "'"
+                    strSEL = strSEL & strDLM2 & "省令8条 = '" & Replace(ワーク参照2("CONTL", "算定省令", "NENDO=" & 数値文字列_147(strNendo) & " AND TCD=" & 数値文字列_147(sitc) & " AND HCD=" & 数値文字列_147(sake), 0), "'", "''") & "'"
                     strDLM2 = ","
 
                     strSEL = strSEL & " WHERE "
                     strSEL = strSEL & "年度 = '" & Replace(dtym, "'", "''") & "'"
-                    strSEL = strSEL & " AND 都道府県番号 = " & 数値文字列(入力WK(22, ix1))
-                    strSEL = strSEL & " AND 保険者番号 = " & 数値文字列(入力WK(23, ix1))
+                    strSEL = strSEL & " AND 都道府県番号 = " & 数値文字列_147(入力WK(22, ix1))
+                    strSEL = strSEL & " AND 保険者番号 = " & 数値文字列_147(入力WK(23, ix1))
 
                     If 入力WK(24, ix1) = 6 Then
                         '対象データがある場合
@@ -683,7 +683,7 @@ Partial Public Class FPDCLASSck
     '******************************************************************************
     '* 機能　: 数値項目をSQL文用の数値文字列に変換します。
     '******************************************************************************
-    Private Function 数値文字列(pVAL As String) As String
+    Private Function 数値文字列_147(pVAL As String) As String
         Return Decimal.Parse(pVAL, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture).ToString(Globalization.CultureInfo.InvariantCulture)
     End Function
 

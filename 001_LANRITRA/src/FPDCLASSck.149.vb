@@ -28,11 +28,11 @@ Partial Public Class FPDCLASSck
         SqlSTRfd = SqlSTRfd & ",tb1.H059I As tb1_H059I"
         SqlSTRfd = SqlSTRfd & ",tb1.H060I As tb1_H060I"
         SqlSTRfd = SqlSTRfd & " from 様式23HF02N As tb1 "
-        ' Single quotes in the year are doubled. Prefecture and insurer go through 数値項目, so only
+        ' Single quotes in the year are doubled. Prefecture and insurer go through 数値項目_149, so only
         ' numeric text reaches this SQL.
         SqlSTRfd = SqlSTRfd & "  where tb1.年度='" & Replace(pﾈﾝﾄﾞ, "'", "''") & "'"
-        SqlSTRfd = SqlSTRfd & "   and   tb1.都道府県番号=" & 数値項目(pﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ)
-        SqlSTRfd = SqlSTRfd & "   and   tb1.保険者番号=" & 数値項目(pﾎｹﾝｼｬﾊﾞﾝｺﾞｳ)
+        SqlSTRfd = SqlSTRfd & "   and   tb1.都道府県番号=" & 数値項目_149(pﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ)
+        SqlSTRfd = SqlSTRfd & "   and   tb1.保険者番号=" & 数値項目_149(pﾎｹﾝｼｬﾊﾞﾝｺﾞｳ)
         SqlSTRfd = SqlSTRfd & " ORDER BY 年度 ASC , 都道府県番号 ASC , 保険者番号 ASC "
 
         基FD023F2続03 = False
@@ -141,12 +141,12 @@ Partial Public Class FPDCLASSck
                 ' this method's name.
                 Dim dtNendo As String = wNendo.Substring(0, 4) & "/" & wNendo.Substring(4, 2) & "/" & wNendo.Substring(6, 2)
 
-                ' VB "And" does not short-circuit, so the CONTL lookup and its three 数値項目 checks
+                ' VB "And" does not short-circuit, so the CONTL lookup and its three 数値項目_149 checks
                 ' run for every input row. A non-numeric year, prefecture or insurer in any row
                 ' therefore throws, even when that row is not form 3F6. Under Option Strict Off
                 ' the item column is compared to 1 as a number, so "01" also matches.
                 If 入力WK(25, wCNT) = "3F6" And 入力WK(24, wCNT) = 1 _
-                And ワーク参照2("CONTL", "SEL", "NENDO = " & 数値項目(入力WK(21, wCNT)) & " AND TCD = " & 数値項目(入力WK(22, wCNT)) & " AND HCD = " & 数値項目(入力WK(23, wCNT)), 0) = 1 Then
+                And ワーク参照2("CONTL", "SEL", "NENDO = " & 数値項目_149(入力WK(21, wCNT)) & " AND TCD = " & 数値項目_149(入力WK(22, wCNT)) & " AND HCD = " & 数値項目_149(入力WK(23, wCNT)), 0) = 1 Then
 
                     Dim Sql項目 As String = ""
 
@@ -157,14 +157,14 @@ Partial Public Class FPDCLASSck
                     SqlSTR = SqlSTR & "   SET "
 
                     If 入力WK(24, wCNT) = 1 Then
-                        SqlSTR = SqlSTR & Sql項目 & "H001 = " & 数値項目(入力WK(1, wCNT))
+                        SqlSTR = SqlSTR & Sql項目 & "H001 = " & 数値項目_149(入力WK(1, wCNT))
                         Sql項目 = ","
                     End If
 
                     SqlSTR = SqlSTR & " WHERE "
                     SqlSTR = SqlSTR & "年度 = '" & dtNendo & "'"
-                    SqlSTR = SqlSTR & " AND 都道府県番号 = " & 数値項目(入力WK(22, wCNT))
-                    SqlSTR = SqlSTR & " AND 保険者番号 = " & 数値項目(入力WK(23, wCNT))
+                    SqlSTR = SqlSTR & " AND 都道府県番号 = " & 数値項目_149(入力WK(22, wCNT))
+                    SqlSTR = SqlSTR & " AND 保険者番号 = " & 数値項目_149(入力WK(23, wCNT))
 
                     If 入力WK(24, wCNT) = 1 Then
                         ' The affected-row count is not checked. If no row matches the year,
@@ -207,7 +207,7 @@ Partial Public Class FPDCLASSck
                 Dim dtNendo As String = wNendo.Substring(0, 4) & "/" & wNendo.Substring(4, 2) & "/" & wNendo.Substring(6, 2)
 
                 If 入力WK(25, wCNT) = "3F6" And 入力WK(24, wCNT) = gNO1 _
-                And ワーク参照2("CONTL", "SEL", "NENDO = " & 数値項目(入力WK(21, wCNT)) & " AND TCD = " & 数値項目(入力WK(22, wCNT)) & " AND HCD = " & 数値項目(入力WK(23, wCNT)), 0) = 1 Then
+                And ワーク参照2("CONTL", "SEL", "NENDO = " & 数値項目_149(入力WK(21, wCNT)) & " AND TCD = " & 数値項目_149(入力WK(22, wCNT)) & " AND HCD = " & 数値項目_149(入力WK(23, wCNT)), 0) = 1 Then
 
                     Dim Sql項目 As String = ""
 
@@ -225,30 +225,30 @@ Partial Public Class FPDCLASSck
                         Sql項目 = ","
                     End If
                     If 入力WK(24, wCNT) = gNO1 Then
-                        SqlSTR = SqlSTR & Sql項目 & "H056" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(2, wCNT))
+                        SqlSTR = SqlSTR & Sql項目 & "H056" & Val(gINDX).ToString("00") & " = " & 数値項目_149(入力WK(2, wCNT))
                         Sql項目 = ","
                     End If
                     If 入力WK(24, wCNT) = gNO1 Then
-                        SqlSTR = SqlSTR & Sql項目 & "H057" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(3, wCNT))
+                        SqlSTR = SqlSTR & Sql項目 & "H057" & Val(gINDX).ToString("00") & " = " & 数値項目_149(入力WK(3, wCNT))
                         Sql項目 = ","
                     End If
                     If 入力WK(24, wCNT) = gNO1 Then
-                        SqlSTR = SqlSTR & Sql項目 & "H058" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(4, wCNT))
+                        SqlSTR = SqlSTR & Sql項目 & "H058" & Val(gINDX).ToString("00") & " = " & 数値項目_149(入力WK(4, wCNT))
                         Sql項目 = ","
                     End If
                     If 入力WK(24, wCNT) = gNO1 Then
-                        SqlSTR = SqlSTR & Sql項目 & "H059" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(5, wCNT))
+                        SqlSTR = SqlSTR & Sql項目 & "H059" & Val(gINDX).ToString("00") & " = " & 数値項目_149(入力WK(5, wCNT))
                         Sql項目 = ","
                     End If
                     If 入力WK(24, wCNT) = gNO1 Then
-                        SqlSTR = SqlSTR & Sql項目 & "H060" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(6, wCNT))
+                        SqlSTR = SqlSTR & Sql項目 & "H060" & Val(gINDX).ToString("00") & " = " & 数値項目_149(入力WK(6, wCNT))
                         Sql項目 = ","
                     End If
 
                     SqlSTR = SqlSTR & " WHERE "
                     SqlSTR = SqlSTR & "年度 = '" & dtNendo & "'"
-                    SqlSTR = SqlSTR & " AND 都道府県番号 = " & 数値項目(入力WK(22, wCNT))
-                    SqlSTR = SqlSTR & " AND 保険者番号 = " & 数値項目(入力WK(23, wCNT))
+                    SqlSTR = SqlSTR & " AND 都道府県番号 = " & 数値項目_149(入力WK(22, wCNT))
+                    SqlSTR = SqlSTR & " AND 保険者番号 = " & 数値項目_149(入力WK(23, wCNT))
 
                     If 入力WK(24, wCNT) = gNO1 Then
                         Dim wRET As Integer = DBC.ExecuteSql5(SqlSTR)
@@ -295,7 +295,7 @@ Partial Public Class FPDCLASSck
                 Dim HknNO As String = 入力WK(23, wCNT)
 
                 If 入力WK(25, wCNT) = "3F6" And 入力WK(24, wCNT) = 6 _
-                And ワーク参照2("CONTL", "SEL", "NENDO = " & 数値項目(入力WK(21, wCNT)) & " AND TCD = " & 数値項目(入力WK(22, wCNT)) & " AND HCD = " & 数値項目(入力WK(23, wCNT)), 0) = 1 Then
+                And ワーク参照2("CONTL", "SEL", "NENDO = " & 数値項目_149(入力WK(21, wCNT)) & " AND TCD = " & 数値項目_149(入力WK(22, wCNT)) & " AND HCD = " & 数値項目_149(入力WK(23, wCNT)), 0) = 1 Then
 
                     Dim Sql項目 As String = ""
 
@@ -306,36 +306,36 @@ Partial Public Class FPDCLASSck
                     SqlSTR = SqlSTR & "   SET "
 
                     If 入力WK(24, wCNT) = 6 Then
-                        SqlSTR = SqlSTR & Sql項目 & "H056I = " & 数値項目(入力WK(2, wCNT))
+                        SqlSTR = SqlSTR & Sql項目 & "H056I = " & 数値項目_149(入力WK(2, wCNT))
                         Sql項目 = ","
                     End If
                     If 入力WK(24, wCNT) = 6 Then
-                        SqlSTR = SqlSTR & Sql項目 & "H057I = " & 数値項目(入力WK(3, wCNT))
+                        SqlSTR = SqlSTR & Sql項目 & "H057I = " & 数値項目_149(入力WK(3, wCNT))
                         Sql項目 = ","
                     End If
                     If 入力WK(24, wCNT) = 6 Then
-                        SqlSTR = SqlSTR & Sql項目 & "H058I = " & 数値項目(入力WK(4, wCNT))
+                        SqlSTR = SqlSTR & Sql項目 & "H058I = " & 数値項目_149(入力WK(4, wCNT))
                         Sql項目 = ","
                     End If
                     If 入力WK(24, wCNT) = 6 Then
-                        SqlSTR = SqlSTR & Sql項目 & "H059I = " & 数値項目(入力WK(5, wCNT))
+                        SqlSTR = SqlSTR & Sql項目 & "H059I = " & 数値項目_149(入力WK(5, wCNT))
                         Sql項目 = ","
                     End If
                     If 入力WK(24, wCNT) = 6 Then
-                        SqlSTR = SqlSTR & Sql項目 & "H060I = " & 数値項目(入力WK(6, wCNT))
+                        SqlSTR = SqlSTR & Sql項目 & "H060I = " & 数値項目_149(入力WK(6, wCNT))
                         Sql項目 = ","
                     End If
 
                     ' The 算定省令 value of the matching CONTL record is stored as text in 省令8条,
                     ' together with the item 6 totals. The lookup receives the year in its raw
                     ' yyyymmdd form.
-                    SqlSTR = SqlSTR & Sql項目 & "省令8条 = '" & Replace(CStr(ワーク参照2("CONTL", "算定省令", "NENDO=" & 数値項目(wNendo) & " AND TCD=" & 数値項目(treNO) & " AND HCD=" & 数値項目(HknNO), 0)), "'", "''") & "'"
+                    SqlSTR = SqlSTR & Sql項目 & "省令8条 = '" & Replace(CStr(ワーク参照2("CONTL", "算定省令", "NENDO=" & 数値項目_149(wNendo) & " AND TCD=" & 数値項目_149(treNO) & " AND HCD=" & 数値項目_149(HknNO), 0)), "'", "''") & "'"
                     Sql項目 = ","
 
                     SqlSTR = SqlSTR & " WHERE "
                     SqlSTR = SqlSTR & "年度 = '" & dtNendo & "'"
-                    SqlSTR = SqlSTR & " AND 都道府県番号 = " & 数値項目(入力WK(22, wCNT))
-                    SqlSTR = SqlSTR & " AND 保険者番号 = " & 数値項目(入力WK(23, wCNT))
+                    SqlSTR = SqlSTR & " AND 都道府県番号 = " & 数値項目_149(入力WK(22, wCNT))
+                    SqlSTR = SqlSTR & " AND 保険者番号 = " & 数値項目_149(入力WK(23, wCNT))
 
                     If 入力WK(24, wCNT) = 6 Then
                         Dim wRET As Integer = DBC.ExecuteSql5(SqlSTR)
@@ -382,8 +382,8 @@ Partial Public Class FPDCLASSck
                     SqlSTR = SqlSTR & "DELETE FROM 様式23HF02N"
                     SqlSTR = SqlSTR & " WHERE "
                     SqlSTR = SqlSTR & "年度 = '" & dtNendo & "'"
-                    SqlSTR = SqlSTR & " AND 都道府県番号 = " & 数値項目(CONTL(2, wCNT))
-                    SqlSTR = SqlSTR & " AND 保険者番号 = " & 数値項目(CONTL(3, wCNT))
+                    SqlSTR = SqlSTR & " AND 都道府県番号 = " & 数値項目_149(CONTL(2, wCNT))
+                    SqlSTR = SqlSTR & " AND 保険者番号 = " & 数値項目_149(CONTL(3, wCNT))
 
                     Dim wRET As Integer = DBC.ExecuteSql5(SqlSTR)
 
@@ -417,7 +417,7 @@ Partial Public Class FPDCLASSck
                 ' must hold the padded form ("01", not "1"). Decimal.Parse of the insurer number
                 ' follows the current culture and throws on non-numeric text.
                 If CONTL(2, wCNT) = Val(gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ).ToString("00") _
-                And Exist(2, Decimal.Parse(CONTL(3, wCNT)), "様式23HF02N", "保険者番号", "年度 = '" & Replace(gﾈﾝﾄﾞ, "'", "''") & "' AND 都道府県番号 = " & 数値項目(CONTL(2, wCNT))) = True _
+                And Exist(2, Decimal.Parse(CONTL(3, wCNT)), "様式23HF02N", "保険者番号", "年度 = '" & Replace(gﾈﾝﾄﾞ, "'", "''") & "' AND 都道府県番号 = " & 数値項目_149(CONTL(2, wCNT))) = True _
                 And CONTL(106, wCNT) = 1 _
                 And CONTL(33, wCNT) = 1 Then
 
@@ -442,8 +442,8 @@ Partial Public Class FPDCLASSck
                     ' year is inserted as null. The nine H010 columns and 省令8条 start as empty
                     ' strings; other columns are left to the table's defaults.
                     SqlSTR = SqlSTR & If(gﾈﾝﾄﾞ.Trim = "", "null", "'" & Replace(gﾈﾝﾄﾞ, "'", "''") & "'")
-                    SqlSTR = SqlSTR & "," & 数値項目(CONTL(2, wCNT))
-                    SqlSTR = SqlSTR & "," & 数値項目(CONTL(3, wCNT))
+                    SqlSTR = SqlSTR & "," & 数値項目_149(CONTL(2, wCNT))
+                    SqlSTR = SqlSTR & "," & 数値項目_149(CONTL(3, wCNT))
                     SqlSTR = SqlSTR & ",''"
                     SqlSTR = SqlSTR & ",''"
                     SqlSTR = SqlSTR & ",''"
@@ -477,7 +477,7 @@ Partial Public Class FPDCLASSck
     ''' reformatted value, so the text goes straight into SQL as a numeric literal. Nothing or blank
     ''' throws FormatException; " -12.50 " comes back as "-12.50".
     ''' </summary>
-    Private Function 数値項目(ByVal pVAL As String) As String
+    Private Function 数値項目_149(ByVal pVAL As String) As String
         Dim wVAL As Decimal
         Dim wSTR As String = If(pVAL Is Nothing, "", pVAL.Trim)
         If Not Decimal.TryParse(wSTR, System.Globalization.NumberStyles.AllowLeadingSign Or System.Globalization.NumberStyles.AllowDecimalPoint, System.Globalization.CultureInfo.InvariantCulture, wVAL) Then

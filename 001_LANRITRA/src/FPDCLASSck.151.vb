@@ -62,43 +62,43 @@ Partial Public Class FPDCLASSck
 
                     '被保険者数(第1表)・65～69歳
                     If 入力WK(24, i) = gNO1 Then
-                        sSql &= wUpdCda & "H071" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(2, i))
+                        sSql &= wUpdCda & "H071" & Val(gINDX).ToString("00") & " = " & SQL数値_151(入力WK(2, i))
                         wUpdCda = ","
                     End If
                     '被保険者数(第1表)・70～74歳
                     If 入力WK(24, i) = gNO1 Then
-                        sSql &= wUpdCda & "H078" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(3, i))
+                        sSql &= wUpdCda & "H078" & Val(gINDX).ToString("00") & " = " & SQL数値_151(入力WK(3, i))
                         wUpdCda = ","
                     End If
                     '被保険者数(第1表)・75歳以上 前期高齢者
                     If 入力WK(24, i) = gNO1 Then
-                        sSql &= wUpdCda & "H079" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(4, i))
+                        sSql &= wUpdCda & "H079" & Val(gINDX).ToString("00") & " = " & SQL数値_151(入力WK(4, i))
                         wUpdCda = ","
                     End If
                     '被保険者数(第1表)・75歳以上 後期高齢者
                     If 入力WK(24, i) = gNO1 Then
-                        sSql &= wUpdCda & "H080" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(5, i))
+                        sSql &= wUpdCda & "H080" & Val(gINDX).ToString("00") & " = " & SQL数値_151(入力WK(5, i))
                         wUpdCda = ","
                     End If
 
                     '被保険者数(第2表)・65～69歳
                     If 入力WK(24, i) = gNO2 Then
-                        sSql &= wUpdCda & "H081" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(2, i))
+                        sSql &= wUpdCda & "H081" & Val(gINDX).ToString("00") & " = " & SQL数値_151(入力WK(2, i))
                         wUpdCda = ","
                     End If
                     '被保険者数(第2表)・70～74歳
                     If 入力WK(24, i) = gNO2 Then
-                        sSql &= wUpdCda & "H088" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(3, i))
+                        sSql &= wUpdCda & "H088" & Val(gINDX).ToString("00") & " = " & SQL数値_151(入力WK(3, i))
                         wUpdCda = ","
                     End If
                     '被保険者数(第2表)・75歳以上 前期高齢者
                     If 入力WK(24, i) = gNO2 Then
-                        sSql &= wUpdCda & "H089" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(4, i))
+                        sSql &= wUpdCda & "H089" & Val(gINDX).ToString("00") & " = " & SQL数値_151(入力WK(4, i))
                         wUpdCda = ","
                     End If
                     '被保険者数(第2表)・75歳以上 後期高齢者
                     If 入力WK(24, i) = gNO2 Then
-                        sSql &= wUpdCda & "H090" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(5, i))
+                        sSql &= wUpdCda & "H090" & Val(gINDX).ToString("00") & " = " & SQL数値_151(入力WK(5, i))
                         wUpdCda = ","
                     End If
 
@@ -108,8 +108,8 @@ Partial Public Class FPDCLASSck
 
                     sSql &= " WHERE "
                     sSql &= "年度 = '" & wNN & "'"
-                    sSql &= " AND 都道府県番号 = " & SQL数値(入力WK(22, i))
-                    sSql &= " AND 保険者番号 = " & SQL数値(入力WK(23, i))
+                    sSql &= " AND 都道府県番号 = " & SQL数値_151(入力WK(22, i))
+                    sSql &= " AND 保険者番号 = " & SQL数値_151(入力WK(23, i))
 
                     If 入力WK(24, i) = gNO1 Or 入力WK(24, i) = gNO2 Then
                         '更新
@@ -129,7 +129,7 @@ Partial Public Class FPDCLASSck
 
     End Function
 
-    Private Function SQL数値(ByVal pValue As String) As String
+    Private Function SQL数値_151(ByVal pValue As String) As String
         Return Decimal.Parse(pValue).ToString(CultureInfo.InvariantCulture)
     End Function
 
@@ -175,14 +175,14 @@ Partial Public Class FPDCLASSck
 
                     '基盤2 入力フラグ
                     If 入力WK(24, i) = 9 Then
-                        sSql &= wUpdCda & "入力フラグ = " & SQL数値(入力WK(1, i))
+                        sSql &= wUpdCda & "入力フラグ = " & SQL数値_151(入力WK(1, i))
                         wUpdCda = ","
                     End If
 
                     sSql &= " WHERE "
                     sSql &= "年度 = '" & wNN & "'"
-                    sSql &= " AND 都道府県番号 = " & SQL数値(入力WK(22, i))
-                    sSql &= " AND 保険者番号 = " & SQL数値(入力WK(23, i))
+                    sSql &= " AND 都道府県番号 = " & SQL数値_151(入力WK(22, i))
+                    sSql &= " AND 保険者番号 = " & SQL数値_151(入力WK(23, i))
 
                     If 入力WK(24, i) = 9 Then
                         '更新

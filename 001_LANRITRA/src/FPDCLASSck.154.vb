@@ -39,8 +39,8 @@ Partial Public Class FPDCLASSck
         strSQLw &= " from 様式23HF04 As tb1 "
         ' Quotes are doubled so the year can sit inside a SQL string literal.
         strSQLw &= "  where tb1.年度='" & pﾈﾝﾄﾞ.Replace("'", "''") & "' " &
-            "  and   tb1.都道府県番号=" & SqlNumber(pﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ) & " " &
-            "  and   tb1.保険者番号=" & SqlNumber(pﾎｹﾝｼｬﾊﾞﾝｺﾞｳ)
+            "  and   tb1.都道府県番号=" & SqlNumber_154(pﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ) & " " &
+            "  and   tb1.保険者番号=" & SqlNumber_154(pﾎｹﾝｼｬﾊﾞﾝｺﾞｳ)
         strSQLw &= " ORDER BY 年度 ASC , 都道府県番号 ASC , 保険者番号 ASC "
 
         基FD023F403 = False
@@ -153,8 +153,8 @@ Partial Public Class FPDCLASSck
 
         strSQLw &= " from 様式23HF042 As tb1 "
         strSQLw &= "  where tb1.年度='" & pﾈﾝﾄﾞ.Replace("'", "''") & "' " &
-            "  and   tb1.都道府県番号=" & SqlNumber(pﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ) & " " &
-            "  and   tb1.保険者番号=" & SqlNumber(pﾎｹﾝｼｬﾊﾞﾝｺﾞｳ)
+            "  and   tb1.都道府県番号=" & SqlNumber_154(pﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ) & " " &
+            "  and   tb1.保険者番号=" & SqlNumber_154(pﾎｹﾝｼｬﾊﾞﾝｺﾞｳ)
         strSQLw &= " ORDER BY 年度 ASC , 都道府県番号 ASC , 保険者番号 ASC "
 
         基FD023F404 = False
@@ -244,8 +244,8 @@ Partial Public Class FPDCLASSck
                     strSQL1 &= "DELETE FROM 様式23HF042"
                     strSQL1 &= " WHERE "
                     strSQL1 &= "年度 = '" & w_年度 & "'"
-                    strSQL1 &= " AND 都道府県番号 = " & SqlNumber(CONTL(3 - 1, i1))
-                    strSQL1 &= " AND 保険者番号 = " & SqlNumber(CONTL(4 - 1, i1))
+                    strSQL1 &= " AND 都道府県番号 = " & SqlNumber_154(CONTL(3 - 1, i1))
+                    strSQL1 &= " AND 保険者番号 = " & SqlNumber_154(CONTL(4 - 1, i1))
 
                     DBC.ExecuteSql5(strSQL1)
                 End If
@@ -271,7 +271,7 @@ Partial Public Class FPDCLASSck
                 ' And does not short-circuit, so Decimal.Parse and Exist run for every record,
                 ' even other prefectures. The prefecture field must be stored two-digit, as "05"
                 ' rather than "5".
-                If CONTL(3 - 1, i1) = Val(gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ).ToString("00") And Exist(2, Decimal.Parse(CONTL(3, i1)), "様式23HF042", "保険者番号", "年度 = '" & gﾈﾝﾄﾞ.Replace("'", "''") & "' AND 都道府県番号 = " & SqlNumber(CONTL(3 - 1, i1))) = True _
+                If CONTL(3 - 1, i1) = Val(gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ).ToString("00") And Exist(2, Decimal.Parse(CONTL(3, i1)), "様式23HF042", "保険者番号", "年度 = '" & gﾈﾝﾄﾞ.Replace("'", "''") & "' AND 都道府県番号 = " & SqlNumber_154(CONTL(3 - 1, i1))) = True _
                   And CONTL(106, i1) = 1 And CONTL(31, i1) = 1 Then
 
                     strSQL1 = ""
@@ -283,9 +283,9 @@ Partial Public Class FPDCLASSck
                     strSQL1 &= ") Values  ("
                     ' A blank year is inserted as null.
                     strSQL1 &= If(gﾈﾝﾄﾞ.Trim = "", "null", "'" & gﾈﾝﾄﾞ.Replace("'", "''") & "'")
-                    strSQL1 &= "," & SqlNumber(CONTL(3 - 1, i1))
+                    strSQL1 &= "," & SqlNumber_154(CONTL(3 - 1, i1))
                     ' Only the key columns are set; every other column takes its database default.
-                    strSQL1 &= "," & SqlNumber(CONTL(4 - 1, i1))
+                    strSQL1 &= "," & SqlNumber_154(CONTL(4 - 1, i1))
                     strSQL1 &= ")"
 
                     DBC.ExecuteSql5(strSQL1)
@@ -318,8 +318,8 @@ Partial Public Class FPDCLASSck
                     strSQL1 &= "DELETE FROM 様式23HF042N"
                     strSQL1 &= " WHERE "
                     strSQL1 &= "年度 = '" & w_年度 & "'"
-                    strSQL1 &= " AND 都道府県番号 = " & SqlNumber(CONTL(3 - 1, i1))
-                    strSQL1 &= " AND 保険者番号 = " & SqlNumber(CONTL(4 - 1, i1))
+                    strSQL1 &= " AND 都道府県番号 = " & SqlNumber_154(CONTL(3 - 1, i1))
+                    strSQL1 &= " AND 保険者番号 = " & SqlNumber_154(CONTL(4 - 1, i1))
 
                     DBC.ExecuteSql5(strSQL1)
                 End If
@@ -342,7 +342,7 @@ Partial Public Class FPDCLASSck
             For i1 = 0 To CONTL.GetLength(1) - 1
                 If CONTL(0, i1) = "" Then Exit For
 
-                If CONTL(3 - 1, i1) = Val(gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ).ToString("00") And Exist(2, Decimal.Parse(CONTL(3, i1)), "様式23HF042N", "保険者番号", "年度 = '" & gﾈﾝﾄﾞ.Replace("'", "''") & "' AND 都道府県番号 = " & SqlNumber(CONTL(3 - 1, i1))) = True _
+                If CONTL(3 - 1, i1) = Val(gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ).ToString("00") And Exist(2, Decimal.Parse(CONTL(3, i1)), "様式23HF042N", "保険者番号", "年度 = '" & gﾈﾝﾄﾞ.Replace("'", "''") & "' AND 都道府県番号 = " & SqlNumber_154(CONTL(3 - 1, i1))) = True _
                   And CONTL(106, i1) = 1 And CONTL(35, i1) = 1 Then
 
                     strSQL1 = ""
@@ -353,8 +353,8 @@ Partial Public Class FPDCLASSck
                     strSQL1 &= ",保険者番号"
                     strSQL1 &= ") Values  ("
                     strSQL1 &= If(gﾈﾝﾄﾞ.Trim = "", "null", "'" & gﾈﾝﾄﾞ.Replace("'", "''") & "'")
-                    strSQL1 &= "," & SqlNumber(CONTL(3 - 1, i1))
-                    strSQL1 &= "," & SqlNumber(CONTL(4 - 1, i1))
+                    strSQL1 &= "," & SqlNumber_154(CONTL(3 - 1, i1))
+                    strSQL1 &= "," & SqlNumber_154(CONTL(4 - 1, i1))
                     strSQL1 &= ")"
 
                     DBC.ExecuteSql5(strSQL1)
@@ -371,7 +371,7 @@ Partial Public Class FPDCLASSck
     ''' Only a parsed number reaches the SQL text. Thousands separators and leading zeros are
     ''' dropped, e.g. "1,205" gives "1205". Empty or non-numeric input throws.
     ''' </summary>
-    Private Shared Function SqlNumber(ByVal value As String) As String
+    Private Shared Function SqlNumber_154(ByVal value As String) As String
         Return Decimal.Parse(value, System.Globalization.NumberStyles.Number, System.Globalization.CultureInfo.InvariantCulture).ToString(System.Globalization.CultureInfo.InvariantCulture)
     End Function
 End Class

@@ -47,64 +47,64 @@ Partial Public Class FPDCLASSck
                 strSQL += "   SET "
 
                 If 入力WK(24, I) = gNO1 Then
-                    strSQL += WW_COMMA & "H010" & Val(gINDX).ToString("00") & " = '" & SQL文字列(入力WK(1, I)) & "'"
+                    strSQL += WW_COMMA & "H010" & Val(gINDX).ToString("00") & " = '" & SQL文字列_155(入力WK(1, I)) & "'"
                     WW_COMMA = ","
                 End If
 
                 If 入力WK(24, I) = gNO1 Then
-                    strSQL += WW_COMMA & "H091" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(2, I))
+                    strSQL += WW_COMMA & "H091" & Val(gINDX).ToString("00") & " = " & SQL数値_155(入力WK(2, I))
                     WW_COMMA = ","
                 End If
 
                 If 入力WK(24, I) = gNO1 Then
-                    strSQL += WW_COMMA & "H092" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(3, I))
+                    strSQL += WW_COMMA & "H092" & Val(gINDX).ToString("00") & " = " & SQL数値_155(入力WK(3, I))
                     WW_COMMA = ","
                 End If
 
                 If 入力WK(24, I) = gNO1 Then
-                    strSQL += WW_COMMA & "H093" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(4, I))
+                    strSQL += WW_COMMA & "H093" & Val(gINDX).ToString("00") & " = " & SQL数値_155(入力WK(4, I))
                     WW_COMMA = ","
                 End If
 
                 If 入力WK(24, I) = gNO1 Then
-                    strSQL += WW_COMMA & "H094" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(5, I))
+                    strSQL += WW_COMMA & "H094" & Val(gINDX).ToString("00") & " = " & SQL数値_155(入力WK(5, I))
                     WW_COMMA = ","
                 End If
 
                 If 入力WK(24, I) = gNO1 Then
-                    strSQL += WW_COMMA & "H095" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(6, I))
+                    strSQL += WW_COMMA & "H095" & Val(gINDX).ToString("00") & " = " & SQL数値_155(入力WK(6, I))
                     WW_COMMA = ","
                 End If
 
                 If 入力WK(24, I) = gNO1 Then
-                    strSQL += WW_COMMA & "H096" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(7, I))
+                    strSQL += WW_COMMA & "H096" & Val(gINDX).ToString("00") & " = " & SQL数値_155(入力WK(7, I))
                     WW_COMMA = ","
                 End If
 
                 If 入力WK(24, I) = gNO1 Then
-                    strSQL += WW_COMMA & "H097" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(8, I))
+                    strSQL += WW_COMMA & "H097" & Val(gINDX).ToString("00") & " = " & SQL数値_155(入力WK(8, I))
                     WW_COMMA = ","
                 End If
 
                 If 入力WK(24, I) = gNO1 Then
-                    strSQL += WW_COMMA & "H098" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(9, I))
+                    strSQL += WW_COMMA & "H098" & Val(gINDX).ToString("00") & " = " & SQL数値_155(入力WK(9, I))
                     WW_COMMA = ","
                 End If
 
                 If 入力WK(24, I) = gNO1 Then
-                    strSQL += WW_COMMA & "H099" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(10, I))
+                    strSQL += WW_COMMA & "H099" & Val(gINDX).ToString("00") & " = " & SQL数値_155(入力WK(10, I))
                     WW_COMMA = ","
                 End If
 
                 If 入力WK(24, I) = gNO1 Then
-                    strSQL += WW_COMMA & "H100" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(11, I))
+                    strSQL += WW_COMMA & "H100" & Val(gINDX).ToString("00") & " = " & SQL数値_155(入力WK(11, I))
                     WW_COMMA = ","
                 End If
 
                 strSQL += " WHERE "
-                strSQL += "年度 = '" & SQL文字列(WW_TDATE1) & "'"
-                strSQL += " AND 都道府県番号 = " & SQL数値(入力WK(22, I))
-                strSQL += " AND 保険者番号 = " & SQL数値(入力WK(23, I))
+                strSQL += "年度 = '" & SQL文字列_155(WW_TDATE1) & "'"
+                strSQL += " AND 都道府県番号 = " & SQL数値_155(入力WK(22, I))
+                strSQL += " AND 保険者番号 = " & SQL数値_155(入力WK(23, I))
 
                 If 入力WK(24, I) = gNO1 Then
                     WW_CNT = DBC.ExecuteSql5(strSQL)
@@ -116,59 +116,59 @@ Partial Public Class FPDCLASSck
                 strSQL += "   SET "
 
                 If 入力WK(24, I) = gNO2 Then
-                    strSQL += WW_COMMA & "H131" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(2, I))
+                    strSQL += WW_COMMA & "H131" & Val(gINDX).ToString("00") & " = " & SQL数値_155(入力WK(2, I))
                     WW_COMMA = ","
                 End If
 
                 If 入力WK(24, I) = gNO2 Then
-                    strSQL += WW_COMMA & "H132" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(3, I))
+                    strSQL += WW_COMMA & "H132" & Val(gINDX).ToString("00") & " = " & SQL数値_155(入力WK(3, I))
                     WW_COMMA = ","
                 End If
 
                 If 入力WK(24, I) = gNO2 Then
-                    strSQL += WW_COMMA & "H133" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(4, I))
+                    strSQL += WW_COMMA & "H133" & Val(gINDX).ToString("00") & " = " & SQL数値_155(入力WK(4, I))
                     WW_COMMA = ","
                 End If
 
                 If 入力WK(24, I) = gNO2 Then
-                    strSQL += WW_COMMA & "H134" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(5, I))
+                    strSQL += WW_COMMA & "H134" & Val(gINDX).ToString("00") & " = " & SQL数値_155(入力WK(5, I))
                     WW_COMMA = ","
                 End If
 
                 If 入力WK(24, I) = gNO2 Then
-                    strSQL += WW_COMMA & "H135" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(6, I))
+                    strSQL += WW_COMMA & "H135" & Val(gINDX).ToString("00") & " = " & SQL数値_155(入力WK(6, I))
                     WW_COMMA = ","
                 End If
 
                 If 入力WK(24, I) = gNO2 Then
-                    strSQL += WW_COMMA & "H136" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(7, I))
+                    strSQL += WW_COMMA & "H136" & Val(gINDX).ToString("00") & " = " & SQL数値_155(入力WK(7, I))
                     WW_COMMA = ","
                 End If
 
                 If 入力WK(24, I) = gNO2 Then
-                    strSQL += WW_COMMA & "H137" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(8, I))
+                    strSQL += WW_COMMA & "H137" & Val(gINDX).ToString("00") & " = " & SQL数値_155(入力WK(8, I))
                     WW_COMMA = ","
                 End If
 
                 If 入力WK(24, I) = gNO2 Then
-                    strSQL += WW_COMMA & "H138" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(9, I))
+                    strSQL += WW_COMMA & "H138" & Val(gINDX).ToString("00") & " = " & SQL数値_155(入力WK(9, I))
                     WW_COMMA = ","
                 End If
 
                 If 入力WK(24, I) = gNO2 Then
-                    strSQL += WW_COMMA & "H139" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(10, I))
+                    strSQL += WW_COMMA & "H139" & Val(gINDX).ToString("00") & " = " & SQL数値_155(入力WK(10, I))
                     WW_COMMA = ","
                 End If
 
                 If 入力WK(24, I) = gNO2 Then
-                    strSQL += WW_COMMA & "H140" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(11, I))
+                    strSQL += WW_COMMA & "H140" & Val(gINDX).ToString("00") & " = " & SQL数値_155(入力WK(11, I))
                     WW_COMMA = ","
                 End If
 
                 strSQL += " WHERE "
-                strSQL += "年度 = '" & SQL文字列(WW_TDATE1) & "'"
-                strSQL += " AND 都道府県番号 = " & SQL数値(入力WK(22, I))
-                strSQL += " AND 保険者番号 = " & SQL数値(入力WK(23, I))
+                strSQL += "年度 = '" & SQL文字列_155(WW_TDATE1) & "'"
+                strSQL += " AND 都道府県番号 = " & SQL数値_155(入力WK(22, I))
+                strSQL += " AND 保険者番号 = " & SQL数値_155(入力WK(23, I))
 
                 If 入力WK(24, I) = gNO2 Then
                     WW_CNT = DBC.ExecuteSql5(strSQL)
@@ -227,62 +227,62 @@ Partial Public Class FPDCLASSck
                 strSQL += "   SET "
 
                 If 入力WK(24, I) = 9 Then
-                    strSQL += WW_COMMA & "H091I = " & SQL数値(入力WK(2, I))
+                    strSQL += WW_COMMA & "H091I = " & SQL数値_155(入力WK(2, I))
                     WW_COMMA = ","
                 End If
 
                 If 入力WK(24, I) = 9 Then
-                    strSQL += WW_COMMA & "H092I = " & SQL数値(入力WK(3, I))
+                    strSQL += WW_COMMA & "H092I = " & SQL数値_155(入力WK(3, I))
                     WW_COMMA = ","
                 End If
 
                 If 入力WK(24, I) = 9 Then
-                    strSQL += WW_COMMA & "H093I = " & SQL数値(入力WK(4, I))
+                    strSQL += WW_COMMA & "H093I = " & SQL数値_155(入力WK(4, I))
                     WW_COMMA = ","
                 End If
 
                 If 入力WK(24, I) = 9 Then
-                    strSQL += WW_COMMA & "H094I = " & SQL数値(入力WK(5, I))
+                    strSQL += WW_COMMA & "H094I = " & SQL数値_155(入力WK(5, I))
                     WW_COMMA = ","
                 End If
 
                 If 入力WK(24, I) = 9 Then
-                    strSQL += WW_COMMA & "H095I = " & SQL数値(入力WK(6, I))
+                    strSQL += WW_COMMA & "H095I = " & SQL数値_155(入力WK(6, I))
                     WW_COMMA = ","
                 End If
 
                 If 入力WK(24, I) = 9 Then
-                    strSQL += WW_COMMA & "H096I = " & SQL数値(入力WK(7, I))
+                    strSQL += WW_COMMA & "H096I = " & SQL数値_155(入力WK(7, I))
                     WW_COMMA = ","
                 End If
 
                 If 入力WK(24, I) = 9 Then
-                    strSQL += WW_COMMA & "H097I = " & SQL数値(入力WK(8, I))
+                    strSQL += WW_COMMA & "H097I = " & SQL数値_155(入力WK(8, I))
                     WW_COMMA = ","
                 End If
 
                 If 入力WK(24, I) = 9 Then
-                    strSQL += WW_COMMA & "H098I = " & SQL数値(入力WK(9, I))
+                    strSQL += WW_COMMA & "H098I = " & SQL数値_155(入力WK(9, I))
                     WW_COMMA = ","
                 End If
 
                 If 入力WK(24, I) = 9 Then
-                    strSQL += WW_COMMA & "H099I = " & SQL数値(入力WK(10, I))
+                    strSQL += WW_COMMA & "H099I = " & SQL数値_155(入力WK(10, I))
                     WW_COMMA = ","
                 End If
 
                 If 入力WK(24, I) = 9 Then
-                    strSQL += WW_COMMA & "H100I = " & SQL数値(入力WK(11, I))
+                    strSQL += WW_COMMA & "H100I = " & SQL数値_155(入力WK(11, I))
                     WW_COMMA = ","
                 End If
 
-                strSQL += WW_COMMA & "省令8条 = '" & SQL文字列(ワーク参照2("CONTL", "算定省令", "NENDO=" & 入力WK(21, I) & " AND TCD=" & WW_BZHO_NO1 & " AND HCD=" & WW_HHKNSHA_NO1, 0)) & "'"
+                strSQL += WW_COMMA & "省令8条 = '" & SQL文字列_155(ワーク参照2("CONTL", "算定省令", "NENDO=" & 入力WK(21, I) & " AND TCD=" & WW_BZHO_NO1 & " AND HCD=" & WW_HHKNSHA_NO1, 0)) & "'"
                 WW_COMMA = ","
 
                 strSQL += " WHERE "
-                strSQL += "年度 = '" & SQL文字列(WW_TDATE1) & "'"
-                strSQL += " AND 都道府県番号 = " & SQL数値(入力WK(22, I))
-                strSQL += " AND 保険者番号 = " & SQL数値(入力WK(23, I))
+                strSQL += "年度 = '" & SQL文字列_155(WW_TDATE1) & "'"
+                strSQL += " AND 都道府県番号 = " & SQL数値_155(入力WK(22, I))
+                strSQL += " AND 保険者番号 = " & SQL数値_155(入力WK(23, I))
 
                 If 入力WK(24, I) = 9 Then
                     WW_CNT = DBC.ExecuteSql5(strSQL)
@@ -294,59 +294,59 @@ Partial Public Class FPDCLASSck
                 strSQL += "   SET "
 
                 If 入力WK(24, I) = 10 Then
-                    strSQL += WW_COMMA & "H131I = " & SQL数値(入力WK(2, I))
+                    strSQL += WW_COMMA & "H131I = " & SQL数値_155(入力WK(2, I))
                     WW_COMMA = ","
                 End If
 
                 If 入力WK(24, I) = 10 Then
-                    strSQL += WW_COMMA & "H132I = " & SQL数値(入力WK(3, I))
+                    strSQL += WW_COMMA & "H132I = " & SQL数値_155(入力WK(3, I))
                     WW_COMMA = ","
                 End If
 
                 If 入力WK(24, I) = 10 Then
-                    strSQL += WW_COMMA & "H133I = " & SQL数値(入力WK(4, I))
+                    strSQL += WW_COMMA & "H133I = " & SQL数値_155(入力WK(4, I))
                     WW_COMMA = ","
                 End If
 
                 If 入力WK(24, I) = 10 Then
-                    strSQL += WW_COMMA & "H134I = " & SQL数値(入力WK(5, I))
+                    strSQL += WW_COMMA & "H134I = " & SQL数値_155(入力WK(5, I))
                     WW_COMMA = ","
                 End If
 
                 If 入力WK(24, I) = 10 Then
-                    strSQL += WW_COMMA & "H135I = " & SQL数値(入力WK(6, I))
+                    strSQL += WW_COMMA & "H135I = " & SQL数値_155(入力WK(6, I))
                     WW_COMMA = ","
                 End If
 
                 If 入力WK(24, I) = 10 Then
-                    strSQL += WW_COMMA & "H136I = " & SQL数値(入力WK(7, I))
+                    strSQL += WW_COMMA & "H136I = " & SQL数値_155(入力WK(7, I))
                     WW_COMMA = ","
                 End If
 
                 If 入力WK(24, I) = 10 Then
-                    strSQL += WW_COMMA & "H137I = " & SQL数値(入力WK(8, I))
+                    strSQL += WW_COMMA & "H137I = " & SQL数値_155(入力WK(8, I))
                     WW_COMMA = ","
                 End If
 
                 If 入力WK(24, I) = 10 Then
-                    strSQL += WW_COMMA & "H138I = " & SQL数値(入力WK(9, I))
+                    strSQL += WW_COMMA & "H138I = " & SQL数値_155(入力WK(9, I))
                     WW_COMMA = ","
                 End If
 
                 If 入力WK(24, I) = 10 Then
-                    strSQL += WW_COMMA & "H139I = " & SQL数値(入力WK(10, I))
+                    strSQL += WW_COMMA & "H139I = " & SQL数値_155(入力WK(10, I))
                     WW_COMMA = ","
                 End If
 
                 If 入力WK(24, I) = 10 Then
-                    strSQL += WW_COMMA & "H140I = " & SQL数値(入力WK(11, I))
+                    strSQL += WW_COMMA & "H140I = " & SQL数値_155(入力WK(11, I))
                     WW_COMMA = ","
                 End If
 
                 strSQL += " WHERE "
-                strSQL += "年度 = '" & SQL文字列(WW_TDATE1) & "'"
-                strSQL += " AND 都道府県番号 = " & SQL数値(入力WK(22, I))
-                strSQL += " AND 保険者番号 = " & SQL数値(入力WK(23, I))
+                strSQL += "年度 = '" & SQL文字列_155(WW_TDATE1) & "'"
+                strSQL += " AND 都道府県番号 = " & SQL数値_155(入力WK(22, I))
+                strSQL += " AND 保険者番号 = " & SQL数値_155(入力WK(23, I))
 
                 If 入力WK(24, I) = 10 Then
                     WW_CNT = DBC.ExecuteSql5(strSQL)
@@ -478,11 +478,11 @@ Partial Public Class FPDCLASSck
         Return True
     End Function
 
-    Private Shared Function SQL文字列(ByVal v As Object) As String
+    Private Shared Function SQL文字列_155(ByVal v As Object) As String
         Return Convert.ToString(v).Replace("'", "''")
     End Function
 
-    Private Shared Function SQL数値(ByVal v As String) As String
+    Private Shared Function SQL数値_155(ByVal v As String) As String
         Return Decimal.Parse(v, System.Globalization.NumberStyles.Number, System.Globalization.CultureInfo.InvariantCulture).ToString(System.Globalization.CultureInfo.InvariantCulture)
     End Function
 

@@ -43,7 +43,7 @@ Partial Public Class FPDCLASSck
         SQL += " ORDER BY 年度 ASC , 都道府県番号 ASC , 保険者番号 ASC "
 
         基FD023F4続01 = False
-        Dim enc As Encoding = Encoding.GetEncoding(932)
+        Dim enc As System.Text.Encoding = System.Text.Encoding.GetEncoding(932)
         ' Append mode with code page 932 (Shift-JIS); a missing file is created. This runs before
         ' the Try, so a failure here is neither wrapped nor cleaned up.
         Dim SW As New StreamWriter(pPATH, True, enc)
@@ -147,7 +147,7 @@ Partial Public Class FPDCLASSck
         SQL += " ORDER BY 年度 ASC , 都道府県番号 ASC , 保険者番号 ASC "
 
         基FD023F4続02 = False
-        Dim enc As Encoding = Encoding.GetEncoding(932)
+        Dim enc As System.Text.Encoding = System.Text.Encoding.GetEncoding(932)
         Dim SW As New StreamWriter(pPATH, True, enc)
         SW_OPEN = True
 
@@ -230,7 +230,7 @@ Partial Public Class FPDCLASSck
         SQL += " ORDER BY 年度 ASC , 都道府県番号 ASC , 保険者番号 ASC "
 
         基FD023F4続03 = False
-        Dim enc As Encoding = Encoding.GetEncoding(932)
+        Dim enc As System.Text.Encoding = System.Text.Encoding.GetEncoding(932)
         Dim SW As New StreamWriter(pPATH, True, enc)
         SW_OPEN = True
 
@@ -311,7 +311,7 @@ Partial Public Class FPDCLASSck
         SQL += " ORDER BY 年度 ASC , 都道府県番号 ASC , 保険者番号 ASC "
 
         基FD023F4続04 = False
-        Dim enc As Encoding = Encoding.GetEncoding(932)
+        Dim enc As System.Text.Encoding = System.Text.Encoding.GetEncoding(932)
         Dim SW As New StreamWriter(pPATH, True, enc)
         SW_OPEN = True
 

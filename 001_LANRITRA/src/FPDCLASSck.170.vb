@@ -9,14 +9,14 @@ Imports System.IO.Compression
 Partial Public Class FPDCLASSck
 
     '文字列リテラルの生成
-    Private Shared Function SQL文字列(ByVal p値 As String) As String
+    Private Shared Function SQL文字列_170(ByVal p値 As String) As String
         ' Doubling single quotes keeps the value inside one SQL string literal; Nothing becomes
         ' the empty literal ''.
         Return "'" & If(p値, "").Replace("'", "''") & "'"
     End Function
 
     '数値リテラルの生成
-    Private Shared Function SQL数値(ByVal p値 As String) As String
+    Private Shared Function SQL数値_170(ByVal p値 As String) As String
         ' Parsing to Long lets only an optional sign and digits reach the SQL text, and leading
         ' zeros are dropped ("007" becomes "7"). Non-integer text throws FormatException, and a
         ' value beyond the Long range throws OverflowException.
@@ -61,11 +61,11 @@ Partial Public Class FPDCLASSck
         SQLtxt &= " from 様式24HF01 As tb1 "
 
         '固定抽出項目
-        SQLtxt &= "  where tb1.年度=" & SQL文字列(pﾈﾝﾄﾞ)
-        ' SQL数値 throws on non-integer text before the file is opened, so bad prefecture or insurer
+        SQLtxt &= "  where tb1.年度=" & SQL文字列_170(pﾈﾝﾄﾞ)
+        ' SQL数値_170 throws on non-integer text before the file is opened, so bad prefecture or insurer
         ' input creates no file and never reaches the Finally cleanup.
-        SQLtxt &= "   and   tb1.都道府県番号=" & SQL数値(pﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ)
-        SQLtxt &= "   and   tb1.保険者番号=" & SQL数値(pﾎｹﾝｼｬﾊﾞﾝｺﾞｳ)
+        SQLtxt &= "   and   tb1.都道府県番号=" & SQL数値_170(pﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ)
+        SQLtxt &= "   and   tb1.保険者番号=" & SQL数値_170(pﾎｹﾝｼｬﾊﾞﾝｺﾞｳ)
 
         SQLtxt &= " ORDER BY 年度 ASC , 都道府県番号 ASC , 保険者番号 ASC "
 
@@ -216,9 +216,9 @@ Partial Public Class FPDCLASSck
         SQLtxt &= " inner join 様式24HF013 As tb2 On tb1.年度 = tb2.年度 And tb1.都道府県番号 = tb2.都道府県番号 And tb1.保険者番号 = tb2.保険者番号"
 
         '固定抽出項目
-        SQLtxt &= "  where tb1.年度=" & SQL文字列(pﾈﾝﾄﾞ)
-        SQLtxt &= "   and   tb1.都道府県番号=" & SQL数値(pﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ)
-        SQLtxt &= "   and   tb1.保険者番号=" & SQL数値(pﾎｹﾝｼｬﾊﾞﾝｺﾞｳ)
+        SQLtxt &= "  where tb1.年度=" & SQL文字列_170(pﾈﾝﾄﾞ)
+        SQLtxt &= "   and   tb1.都道府県番号=" & SQL数値_170(pﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ)
+        SQLtxt &= "   and   tb1.保険者番号=" & SQL数値_170(pﾎｹﾝｼｬﾊﾞﾝｺﾞｳ)
 
         ' The columns are qualified with tb1 because both joined tables carry 年度, 都道府県番号 and
         ' 保険者番号, which makes the bare names ambiguous.
@@ -341,9 +341,9 @@ Partial Public Class FPDCLASSck
         SQLtxt &= " from 様式24HF013 As tb1 "
 
         '固定抽出項目
-        SQLtxt &= "  where tb1.年度=" & SQL文字列(pﾈﾝﾄﾞ)
-        SQLtxt &= "   and   tb1.都道府県番号=" & SQL数値(pﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ)
-        SQLtxt &= "   and   tb1.保険者番号=" & SQL数値(pﾎｹﾝｼｬﾊﾞﾝｺﾞｳ)
+        SQLtxt &= "  where tb1.年度=" & SQL文字列_170(pﾈﾝﾄﾞ)
+        SQLtxt &= "   and   tb1.都道府県番号=" & SQL数値_170(pﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ)
+        SQLtxt &= "   and   tb1.保険者番号=" & SQL数値_170(pﾎｹﾝｼｬﾊﾞﾝｺﾞｳ)
 
         SQLtxt &= " ORDER BY 年度 ASC , 都道府県番号 ASC , 保険者番号 ASC "
 
@@ -466,9 +466,9 @@ Partial Public Class FPDCLASSck
         SQLtxt &= " inner join 様式24HF01 As tb2 On tb1.年度 = tb2.年度 And tb1.都道府県番号 = tb2.都道府県番号 And tb1.保険者番号 = tb2.保険者番号"
 
         '固定抽出項目
-        SQLtxt &= "  where tb1.年度=" & SQL文字列(pﾈﾝﾄﾞ)
-        SQLtxt &= "   and   tb1.都道府県番号=" & SQL数値(pﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ)
-        SQLtxt &= "   and   tb1.保険者番号=" & SQL数値(pﾎｹﾝｼｬﾊﾞﾝｺﾞｳ)
+        SQLtxt &= "  where tb1.年度=" & SQL文字列_170(pﾈﾝﾄﾞ)
+        SQLtxt &= "   and   tb1.都道府県番号=" & SQL数値_170(pﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ)
+        SQLtxt &= "   and   tb1.保険者番号=" & SQL数値_170(pﾎｹﾝｼｬﾊﾞﾝｺﾞｳ)
 
         SQLtxt &= " ORDER BY tb1.年度 ASC , tb1.都道府県番号 ASC , tb1.保険者番号 ASC "
 

@@ -36,49 +36,49 @@ Partial Public Class FPDCLASSck
                     カンマ = "" : SQLSTRING = ""
                     SQLSTRING &= "UPDATE 様式24HF01"
                     SQLSTRING &= "   SET "
-                    If 入力WK(24, i) = 25 Then SQLSTRING &= カンマ & "H011I = " & 数値SQL(入力WK(2, i)) : カンマ = ","
-                    If 入力WK(24, i) = 25 Then SQLSTRING &= カンマ & "H012I = " & 数値SQL(入力WK(3, i)) : カンマ = ","
-                    If 入力WK(24, i) = 25 Then SQLSTRING &= カンマ & "H013I = " & 数値SQL(入力WK(4, i)) : カンマ = ","
-                    If 入力WK(24, i) = 25 Then SQLSTRING &= カンマ & "H014I = " & 数値SQL(入力WK(5, i)) : カンマ = ","
-                    If 入力WK(24, i) = 25 Then SQLSTRING &= カンマ & "H015I = " & 数値SQL(入力WK(6, i)) : カンマ = ","
-                    If 入力WK(24, i) = 25 Then SQLSTRING &= カンマ & "H016I = " & 数値SQL(入力WK(7, i)) : カンマ = ","
-                    If 入力WK(24, i) = 25 Then SQLSTRING &= カンマ & "H017I = " & 数値SQL(入力WK(8, i)) : カンマ = ","
-                    If 入力WK(24, i) = 25 Then SQLSTRING &= カンマ & "H018I = " & 数値SQL(入力WK(9, i)) : カンマ = ","
-                    If 入力WK(24, i) = 25 Then SQLSTRING &= カンマ & "H019I = " & 数値SQL(入力WK(10, i)) : カンマ = ","
-                    If 入力WK(24, i) = 25 Then SQLSTRING &= カンマ & "H020I = " & 数値SQL(入力WK(11, i)) : カンマ = ","
-                    If 入力WK(24, i) = 25 Then SQLSTRING &= カンマ & "H022I = " & 数値SQL(入力WK(12, i)) : カンマ = ","
+                    If 入力WK(24, i) = 25 Then SQLSTRING &= カンマ & "H011I = " & 数値SQL_173(入力WK(2, i)) : カンマ = ","
+                    If 入力WK(24, i) = 25 Then SQLSTRING &= カンマ & "H012I = " & 数値SQL_173(入力WK(3, i)) : カンマ = ","
+                    If 入力WK(24, i) = 25 Then SQLSTRING &= カンマ & "H013I = " & 数値SQL_173(入力WK(4, i)) : カンマ = ","
+                    If 入力WK(24, i) = 25 Then SQLSTRING &= カンマ & "H014I = " & 数値SQL_173(入力WK(5, i)) : カンマ = ","
+                    If 入力WK(24, i) = 25 Then SQLSTRING &= カンマ & "H015I = " & 数値SQL_173(入力WK(6, i)) : カンマ = ","
+                    If 入力WK(24, i) = 25 Then SQLSTRING &= カンマ & "H016I = " & 数値SQL_173(入力WK(7, i)) : カンマ = ","
+                    If 入力WK(24, i) = 25 Then SQLSTRING &= カンマ & "H017I = " & 数値SQL_173(入力WK(8, i)) : カンマ = ","
+                    If 入力WK(24, i) = 25 Then SQLSTRING &= カンマ & "H018I = " & 数値SQL_173(入力WK(9, i)) : カンマ = ","
+                    If 入力WK(24, i) = 25 Then SQLSTRING &= カンマ & "H019I = " & 数値SQL_173(入力WK(10, i)) : カンマ = ","
+                    If 入力WK(24, i) = 25 Then SQLSTRING &= カンマ & "H020I = " & 数値SQL_173(入力WK(11, i)) : カンマ = ","
+                    If 入力WK(24, i) = 25 Then SQLSTRING &= カンマ & "H022I = " & 数値SQL_173(入力WK(12, i)) : カンマ = ","
                     ' Always appended, so the HF01 SET list is never empty. It is only sent for
                     ' section 25, although ワーク参照2 is still called for every matching row.
                     SQLSTRING &= カンマ & "省令8条 = '" & 文字SQL(ワーク参照2("CONTL", "算定省令", "NENDO=" & nendo & " AND TCD=" & 都道府県番号 & " AND HCD=" & 保険者番号, 0)) & "'" : カンマ = ","
                     SQLSTRING &= " WHERE "
                     SQLSTRING &= "年度 = '" & 文字SQL(年度) & "'"
-                    SQLSTRING &= " AND 都道府県番号 = " & 数値SQL(入力WK(22, i))
-                    SQLSTRING &= " AND 保険者番号 = " & 数値SQL(入力WK(23, i))
+                    SQLSTRING &= " AND 都道府県番号 = " & 数値SQL_173(入力WK(22, i))
+                    SQLSTRING &= " AND 保険者番号 = " & 数値SQL_173(入力WK(23, i))
                     ' The HF01 statement is only sent for section 25.
                     If 入力WK(24, i) = 25 Then DBC.ExecuteSql5(SQLSTRING)
                     カンマ = "" : SQLSTRING = ""
                     SQLSTRING &= "UPDATE 様式24HF012"
                     SQLSTRING &= "   SET "
-                    If 入力WK(24, i) = 26 Then SQLSTRING &= カンマ & "H023I = " & 数値SQL(入力WK(4, i)) : カンマ = ","
-                    If 入力WK(24, i) = 26 Then SQLSTRING &= カンマ & "H024I = " & 数値SQL(入力WK(5, i)) : カンマ = ","
-                    If 入力WK(24, i) = 26 Then SQLSTRING &= カンマ & "H025I = " & 数値SQL(入力WK(6, i)) : カンマ = ","
-                    If 入力WK(24, i) = 26 Then SQLSTRING &= カンマ & "H026I = " & 数値SQL(入力WK(7, i)) : カンマ = ","
-                    If 入力WK(24, i) = 28 Then SQLSTRING &= カンマ & "H053I = " & 数値SQL(入力WK(4, i)) : カンマ = ","
-                    If 入力WK(24, i) = 28 Then SQLSTRING &= カンマ & "H054I = " & 数値SQL(入力WK(5, i)) : カンマ = ","
-                    If 入力WK(24, i) = 28 Then SQLSTRING &= カンマ & "H055I = " & 数値SQL(入力WK(6, i)) : カンマ = ","
-                    If 入力WK(24, i) = 28 Then SQLSTRING &= カンマ & "H056I = " & 数値SQL(入力WK(7, i)) : カンマ = ","
-                    If 入力WK(24, i) = 28 Then SQLSTRING &= カンマ & "H057I = " & 数値SQL(入力WK(8, i)) : カンマ = ","
-                    If 入力WK(24, i) = 28 Then SQLSTRING &= カンマ & "H058I = " & 数値SQL(入力WK(9, i)) : カンマ = ","
-                    If 入力WK(24, i) = 28 Then SQLSTRING &= カンマ & "H059I = " & 数値SQL(入力WK(10, i)) : カンマ = ","
-                    If 入力WK(24, i) = 28 Then SQLSTRING &= カンマ & "H060I = " & 数値SQL(入力WK(11, i)) : カンマ = ","
-                    If 入力WK(24, i) = 29 Then SQLSTRING &= カンマ & "H063I = " & 数値SQL(入力WK(4, i)) : カンマ = ","
-                    If 入力WK(24, i) = 29 Then SQLSTRING &= カンマ & "H064I = " & 数値SQL(入力WK(5, i)) : カンマ = ","
-                    If 入力WK(24, i) = 29 Then SQLSTRING &= カンマ & "H065I = " & 数値SQL(入力WK(6, i)) : カンマ = ","
-                    If 入力WK(24, i) = 29 Then SQLSTRING &= カンマ & "H066I = " & 数値SQL(入力WK(7, i)) : カンマ = ","
+                    If 入力WK(24, i) = 26 Then SQLSTRING &= カンマ & "H023I = " & 数値SQL_173(入力WK(4, i)) : カンマ = ","
+                    If 入力WK(24, i) = 26 Then SQLSTRING &= カンマ & "H024I = " & 数値SQL_173(入力WK(5, i)) : カンマ = ","
+                    If 入力WK(24, i) = 26 Then SQLSTRING &= カンマ & "H025I = " & 数値SQL_173(入力WK(6, i)) : カンマ = ","
+                    If 入力WK(24, i) = 26 Then SQLSTRING &= カンマ & "H026I = " & 数値SQL_173(入力WK(7, i)) : カンマ = ","
+                    If 入力WK(24, i) = 28 Then SQLSTRING &= カンマ & "H053I = " & 数値SQL_173(入力WK(4, i)) : カンマ = ","
+                    If 入力WK(24, i) = 28 Then SQLSTRING &= カンマ & "H054I = " & 数値SQL_173(入力WK(5, i)) : カンマ = ","
+                    If 入力WK(24, i) = 28 Then SQLSTRING &= カンマ & "H055I = " & 数値SQL_173(入力WK(6, i)) : カンマ = ","
+                    If 入力WK(24, i) = 28 Then SQLSTRING &= カンマ & "H056I = " & 数値SQL_173(入力WK(7, i)) : カンマ = ","
+                    If 入力WK(24, i) = 28 Then SQLSTRING &= カンマ & "H057I = " & 数値SQL_173(入力WK(8, i)) : カンマ = ","
+                    If 入力WK(24, i) = 28 Then SQLSTRING &= カンマ & "H058I = " & 数値SQL_173(入力WK(9, i)) : カンマ = ","
+                    If 入力WK(24, i) = 28 Then SQLSTRING &= カンマ & "H059I = " & 数値SQL_173(入力WK(10, i)) : カンマ = ","
+                    If 入力WK(24, i) = 28 Then SQLSTRING &= カンマ & "H060I = " & 数値SQL_173(入力WK(11, i)) : カンマ = ","
+                    If 入力WK(24, i) = 29 Then SQLSTRING &= カンマ & "H063I = " & 数値SQL_173(入力WK(4, i)) : カンマ = ","
+                    If 入力WK(24, i) = 29 Then SQLSTRING &= カンマ & "H064I = " & 数値SQL_173(入力WK(5, i)) : カンマ = ","
+                    If 入力WK(24, i) = 29 Then SQLSTRING &= カンマ & "H065I = " & 数値SQL_173(入力WK(6, i)) : カンマ = ","
+                    If 入力WK(24, i) = 29 Then SQLSTRING &= カンマ & "H066I = " & 数値SQL_173(入力WK(7, i)) : カンマ = ","
                     SQLSTRING &= " WHERE "
                     SQLSTRING &= "年度 = '" & 文字SQL(年度) & "'"
-                    SQLSTRING &= " AND 都道府県番号 = " & 数値SQL(入力WK(22, i))
-                    SQLSTRING &= " AND 保険者番号 = " & 数値SQL(入力WK(23, i))
+                    SQLSTRING &= " AND 都道府県番号 = " & 数値SQL_173(入力WK(22, i))
+                    SQLSTRING &= " AND 保険者番号 = " & 数値SQL_173(入力WK(23, i))
                     ' For 27 and 30 no column is added above, so the statement would read "SET
                     ' WHERE". It must only be sent for 26, 28 and 29. A new section sent here
                     ' needs at least one SET column first.
@@ -86,26 +86,26 @@ Partial Public Class FPDCLASSck
                     カンマ = "" : SQLSTRING = ""
                     SQLSTRING &= "UPDATE 様式24HF013"
                     SQLSTRING &= "   SET "
-                    If 入力WK(24, i) = 26 Then SQLSTRING &= カンマ & "H037I = " & 数値SQL(入力WK(8, i)) : カンマ = ","
-                    If 入力WK(24, i) = 26 Then SQLSTRING &= カンマ & "H038I = " & 数値SQL(入力WK(9, i)) : カンマ = ","
-                    If 入力WK(24, i) = 26 Then SQLSTRING &= カンマ & "H039I = " & 数値SQL(入力WK(10, i)) : カンマ = ","
-                    If 入力WK(24, i) = 26 Then SQLSTRING &= カンマ & "H040I = " & 数値SQL(入力WK(11, i)) : カンマ = ","
-                    If 入力WK(24, i) = 27 Then SQLSTRING &= カンマ & "H093I = " & 数値SQL(入力WK(4, i)) : カンマ = ","
-                    If 入力WK(24, i) = 27 Then SQLSTRING &= カンマ & "H094I = " & 数値SQL(入力WK(5, i)) : カンマ = ","
-                    If 入力WK(24, i) = 27 Then SQLSTRING &= カンマ & "H095I = " & 数値SQL(入力WK(6, i)) : カンマ = ","
-                    If 入力WK(24, i) = 27 Then SQLSTRING &= カンマ & "H096I = " & 数値SQL(入力WK(7, i)) : カンマ = ","
-                    If 入力WK(24, i) = 29 Then SQLSTRING &= カンマ & "H077I = " & 数値SQL(入力WK(8, i)) : カンマ = ","
-                    If 入力WK(24, i) = 29 Then SQLSTRING &= カンマ & "H078I = " & 数値SQL(入力WK(9, i)) : カンマ = ","
-                    If 入力WK(24, i) = 29 Then SQLSTRING &= カンマ & "H079I = " & 数値SQL(入力WK(10, i)) : カンマ = ","
-                    If 入力WK(24, i) = 29 Then SQLSTRING &= カンマ & "H080I = " & 数値SQL(入力WK(11, i)) : カンマ = ","
-                    If 入力WK(24, i) = 30 Then SQLSTRING &= カンマ & "H113I = " & 数値SQL(入力WK(4, i)) : カンマ = ","
-                    If 入力WK(24, i) = 30 Then SQLSTRING &= カンマ & "H114I = " & 数値SQL(入力WK(5, i)) : カンマ = ","
-                    If 入力WK(24, i) = 30 Then SQLSTRING &= カンマ & "H115I = " & 数値SQL(入力WK(6, i)) : カンマ = ","
-                    If 入力WK(24, i) = 30 Then SQLSTRING &= カンマ & "H116I = " & 数値SQL(入力WK(7, i)) : カンマ = ","
+                    If 入力WK(24, i) = 26 Then SQLSTRING &= カンマ & "H037I = " & 数値SQL_173(入力WK(8, i)) : カンマ = ","
+                    If 入力WK(24, i) = 26 Then SQLSTRING &= カンマ & "H038I = " & 数値SQL_173(入力WK(9, i)) : カンマ = ","
+                    If 入力WK(24, i) = 26 Then SQLSTRING &= カンマ & "H039I = " & 数値SQL_173(入力WK(10, i)) : カンマ = ","
+                    If 入力WK(24, i) = 26 Then SQLSTRING &= カンマ & "H040I = " & 数値SQL_173(入力WK(11, i)) : カンマ = ","
+                    If 入力WK(24, i) = 27 Then SQLSTRING &= カンマ & "H093I = " & 数値SQL_173(入力WK(4, i)) : カンマ = ","
+                    If 入力WK(24, i) = 27 Then SQLSTRING &= カンマ & "H094I = " & 数値SQL_173(入力WK(5, i)) : カンマ = ","
+                    If 入力WK(24, i) = 27 Then SQLSTRING &= カンマ & "H095I = " & 数値SQL_173(入力WK(6, i)) : カンマ = ","
+                    If 入力WK(24, i) = 27 Then SQLSTRING &= カンマ & "H096I = " & 数値SQL_173(入力WK(7, i)) : カンマ = ","
+                    If 入力WK(24, i) = 29 Then SQLSTRING &= カンマ & "H077I = " & 数値SQL_173(入力WK(8, i)) : カンマ = ","
+                    If 入力WK(24, i) = 29 Then SQLSTRING &= カンマ & "H078I = " & 数値SQL_173(入力WK(9, i)) : カンマ = ","
+                    If 入力WK(24, i) = 29 Then SQLSTRING &= カンマ & "H079I = " & 数値SQL_173(入力WK(10, i)) : カンマ = ","
+                    If 入力WK(24, i) = 29 Then SQLSTRING &= カンマ & "H080I = " & 数値SQL_173(入力WK(11, i)) : カンマ = ","
+                    If 入力WK(24, i) = 30 Then SQLSTRING &= カンマ & "H113I = " & 数値SQL_173(入力WK(4, i)) : カンマ = ","
+                    If 入力WK(24, i) = 30 Then SQLSTRING &= カンマ & "H114I = " & 数値SQL_173(入力WK(5, i)) : カンマ = ","
+                    If 入力WK(24, i) = 30 Then SQLSTRING &= カンマ & "H115I = " & 数値SQL_173(入力WK(6, i)) : カンマ = ","
+                    If 入力WK(24, i) = 30 Then SQLSTRING &= カンマ & "H116I = " & 数値SQL_173(入力WK(7, i)) : カンマ = ","
                     SQLSTRING &= " WHERE "
                     SQLSTRING &= "年度 = '" & 文字SQL(年度) & "'"
-                    SQLSTRING &= " AND 都道府県番号 = " & 数値SQL(入力WK(22, i))
-                    SQLSTRING &= " AND 保険者番号 = " & 数値SQL(入力WK(23, i))
+                    SQLSTRING &= " AND 都道府県番号 = " & 数値SQL_173(入力WK(22, i))
+                    SQLSTRING &= " AND 保険者番号 = " & 数値SQL_173(入力WK(23, i))
                     ' For 25 and 28 the SET list above is empty, so only 26, 27, 29 and 30 may
                     ' send this statement.
                     If 入力WK(24, i) = 26 Or 入力WK(24, i) = 27 Or 入力WK(24, i) = 29 Or 入力WK(24, i) = 30 Then DBC.ExecuteSql5(SQLSTRING)
@@ -143,8 +143,8 @@ Partial Public Class FPDCLASSck
                     SQLSTRING &= "DELETE FROM 様式24HF01"
                     SQLSTRING &= " WHERE "
                     SQLSTRING &= "年度 = '" & 文字SQL(年度) & "'"
-                    SQLSTRING &= " AND 都道府県番号 = " & 数値SQL(CONTL(2, i))
-                    SQLSTRING &= " AND 保険者番号 = " & 数値SQL(CONTL(3, i))
+                    SQLSTRING &= " AND 都道府県番号 = " & 数値SQL_173(CONTL(2, i))
+                    SQLSTRING &= " AND 保険者番号 = " & 数値SQL_173(CONTL(3, i))
                     DBC.ExecuteSql5(SQLSTRING)
                 End If
             Next i
@@ -172,7 +172,7 @@ Partial Public Class FPDCLASSck
                 ' stored "7" never matches. And does not short-circuit, so Exist and Decimal.Parse
                 ' run for every row, and a non-numeric insurer number throws even for rows of
                 ' other prefectures.
-                If CONTL(2, i) = Val(gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ).ToString("00") And Exist(2, Decimal.Parse(CONTL(3, i)), "様式24HF01", "保険者番号", "年度 = '" & 文字SQL(gﾈﾝﾄﾞ) & "' AND 都道府県番号 = " & 数値SQL(CONTL(2, i))) And
+                If CONTL(2, i) = Val(gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ).ToString("00") And Exist(2, Decimal.Parse(CONTL(3, i)), "様式24HF01", "保険者番号", "年度 = '" & 文字SQL(gﾈﾝﾄﾞ) & "' AND 都道府県番号 = " & 数値SQL_173(CONTL(2, i))) And
             CONTL(106, i) = 1 And CONTL(40, i) = 1 Then
                     SQLSTRING = ""
                     SQLSTRING &= "Insert Into 様式24HF01"
@@ -189,8 +189,8 @@ Partial Public Class FPDCLASSck
                     ' A blank year is inserted as SQL null. Otherwise the year goes in exactly as
                     ' passed, with no date reformatting.
                     SQLSTRING &= If(gﾈﾝﾄﾞ.Trim = "", "null", "'" & 文字SQL(gﾈﾝﾄﾞ) & "'")
-                    SQLSTRING &= "," & 数値SQL(CONTL(2, i))
-                    SQLSTRING &= "," & 数値SQL(CONTL(3, i))
+                    SQLSTRING &= "," & 数値SQL_173(CONTL(2, i))
+                    SQLSTRING &= "," & 数値SQL_173(CONTL(3, i))
                     ' These five empty strings fill H01001–H01004 and 省令8条. Keep the eight values
                     ' in step with the eight column names.
                     SQLSTRING &= ",''"
@@ -228,8 +228,8 @@ Partial Public Class FPDCLASSck
                     SQLSTRING &= "DELETE FROM 様式24HF012"
                     SQLSTRING &= " WHERE "
                     SQLSTRING &= "年度 = '" & 文字SQL(年度) & "'"
-                    SQLSTRING &= " AND 都道府県番号 = " & 数値SQL(CONTL(2, i))
-                    SQLSTRING &= " AND 保険者番号 = " & 数値SQL(CONTL(3, i))
+                    SQLSTRING &= " AND 都道府県番号 = " & 数値SQL_173(CONTL(2, i))
+                    SQLSTRING &= " AND 保険者番号 = " & 数値SQL_173(CONTL(3, i))
                     DBC.ExecuteSql5(SQLSTRING)
                 End If
             Next i
@@ -255,7 +255,7 @@ Partial Public Class FPDCLASSck
                 If CONTL(0, i) = "" Then Exit For
                 ' Same matching rules as 基FD024F1前: a two-digit prefecture string, and every
                 ' condition evaluated for every row.
-                If CONTL(2, i) = Val(gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ).ToString("00") And Exist(2, Decimal.Parse(CONTL(3, i)), "様式24HF012", "保険者番号", "年度 = '" & 文字SQL(gﾈﾝﾄﾞ) & "' AND 都道府県番号 = " & 数値SQL(CONTL(2, i))) And
+                If CONTL(2, i) = Val(gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ).ToString("00") And Exist(2, Decimal.Parse(CONTL(3, i)), "様式24HF012", "保険者番号", "年度 = '" & 文字SQL(gﾈﾝﾄﾞ) & "' AND 都道府県番号 = " & 数値SQL_173(CONTL(2, i))) And
             CONTL(106, i) = 1 And CONTL(40, i) = 1 Then
                     SQLSTRING = ""
                     ' Only the key columns are given; every other column takes its table default.
@@ -266,8 +266,8 @@ Partial Public Class FPDCLASSck
                     SQLSTRING &= ",保険者番号"
                     SQLSTRING &= ") Values  ("
                     SQLSTRING &= If(gﾈﾝﾄﾞ.Trim = "", "null", "'" & 文字SQL(gﾈﾝﾄﾞ) & "'")
-                    SQLSTRING &= "," & 数値SQL(CONTL(2, i))
-                    SQLSTRING &= "," & 数値SQL(CONTL(3, i))
+                    SQLSTRING &= "," & 数値SQL_173(CONTL(2, i))
+                    SQLSTRING &= "," & 数値SQL_173(CONTL(3, i))
                     SQLSTRING &= ")"
                     DBC.ExecuteSql5(SQLSTRING)
                 End If
@@ -298,8 +298,8 @@ Partial Public Class FPDCLASSck
                     SQLSTRING &= "DELETE FROM 様式24HF013"
                     SQLSTRING &= " WHERE "
                     SQLSTRING &= "年度 = '" & 文字SQL(年度) & "'"
-                    SQLSTRING &= " AND 都道府県番号 = " & 数値SQL(CONTL(2, i))
-                    SQLSTRING &= " AND 保険者番号 = " & 数値SQL(CONTL(3, i))
+                    SQLSTRING &= " AND 都道府県番号 = " & 数値SQL_173(CONTL(2, i))
+                    SQLSTRING &= " AND 保険者番号 = " & 数値SQL_173(CONTL(3, i))
                     DBC.ExecuteSql5(SQLSTRING)
                 End If
             Next i
@@ -324,7 +324,7 @@ Partial Public Class FPDCLASSck
             For i As Integer = 0 To CONTL.GetLength(1) - 1
                 If CONTL(0, i) = "" Then Exit For
                 ' Same matching rules as 基FD024F1前.
-                If CONTL(2, i) = Val(gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ).ToString("00") And Exist(2, Decimal.Parse(CONTL(3, i)), "様式24HF013", "保険者番号", "年度 = '" & 文字SQL(gﾈﾝﾄﾞ) & "' AND 都道府県番号 = " & 数値SQL(CONTL(2, i))) And
+                If CONTL(2, i) = Val(gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ).ToString("00") And Exist(2, Decimal.Parse(CONTL(3, i)), "様式24HF013", "保険者番号", "年度 = '" & 文字SQL(gﾈﾝﾄﾞ) & "' AND 都道府県番号 = " & 数値SQL_173(CONTL(2, i))) And
             CONTL(106, i) = 1 And CONTL(40, i) = 1 Then
                     SQLSTRING = ""
                     SQLSTRING &= "Insert Into 様式24HF013"
@@ -334,8 +334,8 @@ Partial Public Class FPDCLASSck
                     SQLSTRING &= ",保険者番号"
                     SQLSTRING &= ") Values  ("
                     SQLSTRING &= If(gﾈﾝﾄﾞ.Trim = "", "null", "'" & 文字SQL(gﾈﾝﾄﾞ) & "'")
-                    SQLSTRING &= "," & 数値SQL(CONTL(2, i))
-                    SQLSTRING &= "," & 数値SQL(CONTL(3, i))
+                    SQLSTRING &= "," & 数値SQL_173(CONTL(2, i))
+                    SQLSTRING &= "," & 数値SQL_173(CONTL(3, i))
                     SQLSTRING &= ")"
                     DBC.ExecuteSql5(SQLSTRING)
                 End If
@@ -347,7 +347,7 @@ Partial Public Class FPDCLASSck
     End Function
 #End Region
 
-    Private Function 数値SQL(ByVal 値 As String) As String
+    Private Function 数値SQL_173(ByVal 値 As String) As String
         ' "null" in any case, with surrounding spaces, becomes the SQL literal null.
         If 値 IsNot Nothing AndAlso String.Equals(値.Trim(), "null", StringComparison.OrdinalIgnoreCase) Then Return "null"
         ' Uses the invariant culture and allows thousands separators and exponents. For example,

@@ -44,57 +44,57 @@ Partial Public Class FPDCLASSck
                     SQLstr = SQLstr & "   SET "
 
                     If 入力WK(24, RecCnt2) = 25 Then
-                        SQLstr = SQLstr & strkanma & "H011I = " & 数値リテラル(入力WK(2, RecCnt2))
+                        SQLstr = SQLstr & strkanma & "H011I = " & 数値リテラル_182(入力WK(2, RecCnt2))
                         strkanma = ","
                     End If
 
                     If 入力WK(24, RecCnt2) = 25 Then
-                        SQLstr = SQLstr & strkanma & "H012I = " & 数値リテラル(入力WK(3, RecCnt2))
+                        SQLstr = SQLstr & strkanma & "H012I = " & 数値リテラル_182(入力WK(3, RecCnt2))
                         strkanma = ","
                     End If
 
                     If 入力WK(24, RecCnt2) = 25 Then
-                        SQLstr = SQLstr & strkanma & "H013I = " & 数値リテラル(入力WK(4, RecCnt2))
+                        SQLstr = SQLstr & strkanma & "H013I = " & 数値リテラル_182(入力WK(4, RecCnt2))
                         strkanma = ","
                     End If
 
                     If 入力WK(24, RecCnt2) = 25 Then
-                        SQLstr = SQLstr & strkanma & "H014I = " & 数値リテラル(入力WK(5, RecCnt2))
+                        SQLstr = SQLstr & strkanma & "H014I = " & 数値リテラル_182(入力WK(5, RecCnt2))
                         strkanma = ","
                     End If
 
                     If 入力WK(24, RecCnt2) = 25 Then
-                        SQLstr = SQLstr & strkanma & "H015I = " & 数値リテラル(入力WK(6, RecCnt2))
+                        SQLstr = SQLstr & strkanma & "H015I = " & 数値リテラル_182(入力WK(6, RecCnt2))
                         strkanma = ","
                     End If
 
                     If 入力WK(24, RecCnt2) = 25 Then
-                        SQLstr = SQLstr & strkanma & "H016I = " & 数値リテラル(入力WK(7, RecCnt2))
+                        SQLstr = SQLstr & strkanma & "H016I = " & 数値リテラル_182(入力WK(7, RecCnt2))
                         strkanma = ","
                     End If
 
                     If 入力WK(24, RecCnt2) = 25 Then
-                        SQLstr = SQLstr & strkanma & "H017I = " & 数値リテラル(入力WK(8, RecCnt2))
+                        SQLstr = SQLstr & strkanma & "H017I = " & 数値リテラル_182(入力WK(8, RecCnt2))
                         strkanma = ","
                     End If
 
                     If 入力WK(24, RecCnt2) = 25 Then
-                        SQLstr = SQLstr & strkanma & "H018I = " & 数値リテラル(入力WK(9, RecCnt2))
+                        SQLstr = SQLstr & strkanma & "H018I = " & 数値リテラル_182(入力WK(9, RecCnt2))
                         strkanma = ","
                     End If
 
                     If 入力WK(24, RecCnt2) = 25 Then
-                        SQLstr = SQLstr & strkanma & "H019I = " & 数値リテラル(入力WK(10, RecCnt2))
+                        SQLstr = SQLstr & strkanma & "H019I = " & 数値リテラル_182(入力WK(10, RecCnt2))
                         strkanma = ","
                     End If
 
                     If 入力WK(24, RecCnt2) = 25 Then
-                        SQLstr = SQLstr & strkanma & "H020I = " & 数値リテラル(入力WK(11, RecCnt2))
+                        SQLstr = SQLstr & strkanma & "H020I = " & 数値リテラル_182(入力WK(11, RecCnt2))
                         strkanma = ","
                     End If
 
                     If 入力WK(24, RecCnt2) = 25 Then
-                        SQLstr = SQLstr & strkanma & "H022I = " & 数値リテラル(入力WK(12, RecCnt2))
+                        SQLstr = SQLstr & strkanma & "H022I = " & 数値リテラル_182(入力WK(12, RecCnt2))
                         strkanma = ","
                     End If
 
@@ -103,8 +103,8 @@ Partial Public Class FPDCLASSck
                     'WHERE
                     SQLstr = SQLstr & " WHERE "
                     SQLstr = SQLstr & "年度 = '" & Replace(yy, "'", "''") & "'"
-                    SQLstr = SQLstr & " AND 都道府県番号 = " & 数値リテラル(入力WK(22, RecCnt2))
-                    SQLstr = SQLstr & " AND 保険者番号 = " & 数値リテラル(入力WK(23, RecCnt2))
+                    SQLstr = SQLstr & " AND 都道府県番号 = " & 数値リテラル_182(入力WK(22, RecCnt2))
+                    SQLstr = SQLstr & " AND 保険者番号 = " & 数値リテラル_182(入力WK(23, RecCnt2))
 
                     If 入力WK(24, RecCnt2) = 25 Then
                         intRet = DBC.ExecuteSql5(SQLstr)
@@ -118,90 +118,90 @@ Partial Public Class FPDCLASSck
                     SQLstr = SQLstr & "   SET "
 
                     If 入力WK(24, RecCnt2) = 26 Then
-                        SQLstr = SQLstr & strkanma & "H023I = " & 数値リテラル(入力WK(4, RecCnt2))
+                        SQLstr = SQLstr & strkanma & "H023I = " & 数値リテラル_182(入力WK(4, RecCnt2))
                         strkanma = ","
                     End If
 
                     If 入力WK(24, RecCnt2) = 26 Then
-                        SQLstr = SQLstr & strkanma & "H024I = " & 数値リテラル(入力WK(5, RecCnt2))
+                        SQLstr = SQLstr & strkanma & "H024I = " & 数値リテラル_182(入力WK(5, RecCnt2))
                         strkanma = ","
                     End If
 
                     If 入力WK(24, RecCnt2) = 26 Then
-                        SQLstr = SQLstr & strkanma & "H025I = " & 数値リテラル(入力WK(6, RecCnt2))
+                        SQLstr = SQLstr & strkanma & "H025I = " & 数値リテラル_182(入力WK(6, RecCnt2))
                         strkanma = ","
                     End If
 
                     If 入力WK(24, RecCnt2) = 26 Then
-                        SQLstr = SQLstr & strkanma & "H026I = " & 数値リテラル(入力WK(7, RecCnt2))
+                        SQLstr = SQLstr & strkanma & "H026I = " & 数値リテラル_182(入力WK(7, RecCnt2))
                         strkanma = ","
                     End If
 
                     If 入力WK(24, RecCnt2) = 28 Then
-                        SQLstr = SQLstr & strkanma & "H053I = " & 数値リテラル(入力WK(4, RecCnt2))
+                        SQLstr = SQLstr & strkanma & "H053I = " & 数値リテラル_182(入力WK(4, RecCnt2))
                         strkanma = ","
                     End If
 
                     If 入力WK(24, RecCnt2) = 28 Then
-                        SQLstr = SQLstr & strkanma & "H054I = " & 数値リテラル(入力WK(5, RecCnt2))
+                        SQLstr = SQLstr & strkanma & "H054I = " & 数値リテラル_182(入力WK(5, RecCnt2))
                         strkanma = ","
                     End If
 
                     If 入力WK(24, RecCnt2) = 28 Then
-                        SQLstr = SQLstr & strkanma & "H055I = " & 数値リテラル(入力WK(6, RecCnt2))
+                        SQLstr = SQLstr & strkanma & "H055I = " & 数値リテラル_182(入力WK(6, RecCnt2))
                         strkanma = ","
                     End If
 
                     If 入力WK(24, RecCnt2) = 28 Then
-                        SQLstr = SQLstr & strkanma & "H056I = " & 数値リテラル(入力WK(7, RecCnt2))
+                        SQLstr = SQLstr & strkanma & "H056I = " & 数値リテラル_182(入力WK(7, RecCnt2))
                         strkanma = ","
                     End If
 
                     If 入力WK(24, RecCnt2) = 28 Then
-                        SQLstr = SQLstr & strkanma & "H057I = " & 数値リテラル(入力WK(8, RecCnt2))
+                        SQLstr = SQLstr & strkanma & "H057I = " & 数値リテラル_182(入力WK(8, RecCnt2))
                         strkanma = ","
                     End If
 
                     If 入力WK(24, RecCnt2) = 28 Then
-                        SQLstr = SQLstr & strkanma & "H058I = " & 数値リテラル(入力WK(9, RecCnt2))
+                        SQLstr = SQLstr & strkanma & "H058I = " & 数値リテラル_182(入力WK(9, RecCnt2))
                         strkanma = ","
                     End If
 
                     If 入力WK(24, RecCnt2) = 28 Then
-                        SQLstr = SQLstr & strkanma & "H059I = " & 数値リテラル(入力WK(10, RecCnt2))
+                        SQLstr = SQLstr & strkanma & "H059I = " & 数値リテラル_182(入力WK(10, RecCnt2))
                         strkanma = ","
                     End If
 
                     If 入力WK(24, RecCnt2) = 28 Then
-                        SQLstr = SQLstr & strkanma & "H060I = " & 数値リテラル(入力WK(11, RecCnt2))
+                        SQLstr = SQLstr & strkanma & "H060I = " & 数値リテラル_182(入力WK(11, RecCnt2))
                         strkanma = ","
                     End If
 
                     If 入力WK(24, RecCnt2) = 29 Then
-                        SQLstr = SQLstr & strkanma & "H063I = " & 数値リテラル(入力WK(4, RecCnt2))
+                        SQLstr = SQLstr & strkanma & "H063I = " & 数値リテラル_182(入力WK(4, RecCnt2))
                         strkanma = ","
                     End If
 
                     If 入力WK(24, RecCnt2) = 29 Then
-                        SQLstr = SQLstr & strkanma & "H064I = " & 数値リテラル(入力WK(5, RecCnt2))
+                        SQLstr = SQLstr & strkanma & "H064I = " & 数値リテラル_182(入力WK(5, RecCnt2))
                         strkanma = ","
                     End If
 
                     If 入力WK(24, RecCnt2) = 29 Then
-                        SQLstr = SQLstr & strkanma & "H065I = " & 数値リテラル(入力WK(6, RecCnt2))
+                        SQLstr = SQLstr & strkanma & "H065I = " & 数値リテラル_182(入力WK(6, RecCnt2))
                         strkanma = ","
                     End If
 
                     If 入力WK(24, RecCnt2) = 29 Then
-                        SQLstr = SQLstr & strkanma & "H066I = " & 数値リテラル(入力WK(7, RecCnt2))
+                        SQLstr = SQLstr & strkanma & "H066I = " & 数値リテラル_182(入力WK(7, RecCnt2))
                         strkanma = ","
                     End If
 
                     'WHERE
                     SQLstr = SQLstr & " WHERE "
                     SQLstr = SQLstr & "年度 = '" & Replace(yy, "'", "''") & "'"
-                    SQLstr = SQLstr & " AND 都道府県番号 = " & 数値リテラル(入力WK(22, RecCnt2))
-                    SQLstr = SQLstr & " AND 保険者番号 = " & 数値リテラル(入力WK(23, RecCnt2))
+                    SQLstr = SQLstr & " AND 都道府県番号 = " & 数値リテラル_182(入力WK(22, RecCnt2))
+                    SQLstr = SQLstr & " AND 保険者番号 = " & 数値リテラル_182(入力WK(23, RecCnt2))
 
                     If 入力WK(24, RecCnt2) = 26 Or 入力WK(24, RecCnt2) = 28 Or 入力WK(24, RecCnt2) = 29 Then
                         intRet = DBC.ExecuteSql5(SQLstr)
@@ -215,90 +215,90 @@ Partial Public Class FPDCLASSck
                     SQLstr = SQLstr & "   SET "
 
                     If 入力WK(24, RecCnt2) = 26 Then
-                        SQLstr = SQLstr & strkanma & "H037I = " & 数値リテラル(入力WK(8, RecCnt2))
+                        SQLstr = SQLstr & strkanma & "H037I = " & 数値リテラル_182(入力WK(8, RecCnt2))
                         strkanma = ","
                     End If
 
                     If 入力WK(24, RecCnt2) = 26 Then
-                        SQLstr = SQLstr & strkanma & "H038I = " & 数値リテラル(入力WK(9, RecCnt2))
+                        SQLstr = SQLstr & strkanma & "H038I = " & 数値リテラル_182(入力WK(9, RecCnt2))
                         strkanma = ","
                     End If
 
                     If 入力WK(24, RecCnt2) = 26 Then
-                        SQLstr = SQLstr & strkanma & "H039I = " & 数値リテラル(入力WK(10, RecCnt2))
+                        SQLstr = SQLstr & strkanma & "H039I = " & 数値リテラル_182(入力WK(10, RecCnt2))
                         strkanma = ","
                     End If
 
                     If 入力WK(24, RecCnt2) = 26 Then
-                        SQLstr = SQLstr & strkanma & "H040I = " & 数値リテラル(入力WK(11, RecCnt2))
+                        SQLstr = SQLstr & strkanma & "H040I = " & 数値リテラル_182(入力WK(11, RecCnt2))
                         strkanma = ","
                     End If
 
                     If 入力WK(24, RecCnt2) = 27 Then
-                        SQLstr = SQLstr & strkanma & "H093I = " & 数値リテラル(入力WK(4, RecCnt2))
+                        SQLstr = SQLstr & strkanma & "H093I = " & 数値リテラル_182(入力WK(4, RecCnt2))
                         strkanma = ","
                     End If
 
                     If 入力WK(24, RecCnt2) = 27 Then
-                        SQLstr = SQLstr & strkanma & "H094I = " & 数値リテラル(入力WK(5, RecCnt2))
+                        SQLstr = SQLstr & strkanma & "H094I = " & 数値リテラル_182(入力WK(5, RecCnt2))
                         strkanma = ","
                     End If
 
                     If 入力WK(24, RecCnt2) = 27 Then
-                        SQLstr = SQLstr & strkanma & "H095I = " & 数値リテラル(入力WK(6, RecCnt2))
+                        SQLstr = SQLstr & strkanma & "H095I = " & 数値リテラル_182(入力WK(6, RecCnt2))
                         strkanma = ","
                     End If
 
                     If 入力WK(24, RecCnt2) = 27 Then
-                        SQLstr = SQLstr & strkanma & "H096I = " & 数値リテラル(入力WK(7, RecCnt2))
+                        SQLstr = SQLstr & strkanma & "H096I = " & 数値リテラル_182(入力WK(7, RecCnt2))
                         strkanma = ","
                     End If
 
                     If 入力WK(24, RecCnt2) = 29 Then
-                        SQLstr = SQLstr & strkanma & "H077I = " & 数値リテラル(入力WK(8, RecCnt2))
+                        SQLstr = SQLstr & strkanma & "H077I = " & 数値リテラル_182(入力WK(8, RecCnt2))
                         strkanma = ","
                     End If
 
                     If 入力WK(24, RecCnt2) = 29 Then
-                        SQLstr = SQLstr & strkanma & "H078I = " & 数値リテラル(入力WK(9, RecCnt2))
+                        SQLstr = SQLstr & strkanma & "H078I = " & 数値リテラル_182(入力WK(9, RecCnt2))
                         strkanma = ","
                     End If
 
                     If 入力WK(24, RecCnt2) = 29 Then
-                        SQLstr = SQLstr & strkanma & "H079I = " & 数値リテラル(入力WK(10, RecCnt2))
+                        SQLstr = SQLstr & strkanma & "H079I = " & 数値リテラル_182(入力WK(10, RecCnt2))
                         strkanma = ","
                     End If
 
                     If 入力WK(24, RecCnt2) = 29 Then
-                        SQLstr = SQLstr & strkanma & "H080I = " & 数値リテラル(入力WK(11, RecCnt2))
+                        SQLstr = SQLstr & strkanma & "H080I = " & 数値リテラル_182(入力WK(11, RecCnt2))
                         strkanma = ","
                     End If
 
                     If 入力WK(24, RecCnt2) = 30 Then
-                        SQLstr = SQLstr & strkanma & "H113I = " & 数値リテラル(入力WK(4, RecCnt2))
+                        SQLstr = SQLstr & strkanma & "H113I = " & 数値リテラル_182(入力WK(4, RecCnt2))
                         strkanma = ","
                     End If
 
                     If 入力WK(24, RecCnt2) = 30 Then
-                        SQLstr = SQLstr & strkanma & "H114I = " & 数値リテラル(入力WK(5, RecCnt2))
+                        SQLstr = SQLstr & strkanma & "H114I = " & 数値リテラル_182(入力WK(5, RecCnt2))
                         strkanma = ","
                     End If
 
                     If 入力WK(24, RecCnt2) = 30 Then
-                        SQLstr = SQLstr & strkanma & "H115I = " & 数値リテラル(入力WK(6, RecCnt2))
+                        SQLstr = SQLstr & strkanma & "H115I = " & 数値リテラル_182(入力WK(6, RecCnt2))
                         strkanma = ","
                     End If
 
                     If 入力WK(24, RecCnt2) = 30 Then
-                        SQLstr = SQLstr & strkanma & "H116I = " & 数値リテラル(入力WK(7, RecCnt2))
+                        SQLstr = SQLstr & strkanma & "H116I = " & 数値リテラル_182(入力WK(7, RecCnt2))
                         strkanma = ","
                     End If
 
                     'WHERE
                     SQLstr = SQLstr & " WHERE "
                     SQLstr = SQLstr & "年度 = '" & Replace(yy, "'", "''") & "'"
-                    SQLstr = SQLstr & " AND 都道府県番号 = " & 数値リテラル(入力WK(22, RecCnt2))
-                    SQLstr = SQLstr & " AND 保険者番号 = " & 数値リテラル(入力WK(23, RecCnt2))
+                    SQLstr = SQLstr & " AND 都道府県番号 = " & 数値リテラル_182(入力WK(22, RecCnt2))
+                    SQLstr = SQLstr & " AND 保険者番号 = " & 数値リテラル_182(入力WK(23, RecCnt2))
 
                     If 入力WK(24, RecCnt2) = 26 Or 入力WK(24, RecCnt2) = 27 Or 入力WK(24, RecCnt2) = 29 Or 入力WK(24, RecCnt2) = 30 Then
                         intRet = DBC.ExecuteSql5(SQLstr)
@@ -343,8 +343,8 @@ Partial Public Class FPDCLASSck
                     SQLstr = SQLstr & "DELETE FROM 様式24HF01N"
                     SQLstr = SQLstr & " WHERE "
                     SQLstr = SQLstr & "年度 = '" & strdy & "'"
-                    SQLstr = SQLstr & " AND 都道府県番号 = " & 数値リテラル(CONTL(2, RecCnt))
-                    SQLstr = SQLstr & " AND 保険者番号 = " & 数値リテラル(CONTL(3, RecCnt))
+                    SQLstr = SQLstr & " AND 都道府県番号 = " & 数値リテラル_182(CONTL(2, RecCnt))
+                    SQLstr = SQLstr & " AND 保険者番号 = " & 数値リテラル_182(CONTL(3, RecCnt))
 
                     intRet = DBC.ExecuteSql5(SQLstr)
 
@@ -391,8 +391,8 @@ Partial Public Class FPDCLASSck
                     SQLstr = SQLstr & ",省令8条"
                     SQLstr = SQLstr & ") Values  ("
                     SQLstr = SQLstr & If(gﾈﾝﾄﾞ.Trim = "", "null", "'" & Replace(gﾈﾝﾄﾞ, "'", "''") & "'")
-                    SQLstr = SQLstr & "," & 数値リテラル(CONTL(2, RecCnt))
-                    SQLstr = SQLstr & "," & 数値リテラル(CONTL(3, RecCnt))
+                    SQLstr = SQLstr & "," & 数値リテラル_182(CONTL(2, RecCnt))
+                    SQLstr = SQLstr & "," & 数値リテラル_182(CONTL(3, RecCnt))
                     SQLstr = SQLstr & ",''"
                     SQLstr = SQLstr & ",''"
                     SQLstr = SQLstr & ",''"
@@ -439,8 +439,8 @@ Partial Public Class FPDCLASSck
                     SQLstr = SQLstr & "DELETE FROM 様式24HF012N"
                     SQLstr = SQLstr & " WHERE "
                     SQLstr = SQLstr & "年度 = '" & strdy & "'"
-                    SQLstr = SQLstr & " AND 都道府県番号 = " & 数値リテラル(CONTL(2, RecCnt))
-                    SQLstr = SQLstr & " AND 保険者番号 = " & 数値リテラル(CONTL(3, RecCnt))
+                    SQLstr = SQLstr & " AND 都道府県番号 = " & 数値リテラル_182(CONTL(2, RecCnt))
+                    SQLstr = SQLstr & " AND 保険者番号 = " & 数値リテラル_182(CONTL(3, RecCnt))
 
                     intRet = DBC.ExecuteSql5(SQLstr)
 
@@ -482,8 +482,8 @@ Partial Public Class FPDCLASSck
                     SQLstr = SQLstr & ",保険者番号"
                     SQLstr = SQLstr & ") Values  ("
                     SQLstr = SQLstr & If(gﾈﾝﾄﾞ.Trim = "", "null", "'" & Replace(gﾈﾝﾄﾞ, "'", "''") & "'")
-                    SQLstr = SQLstr & "," & 数値リテラル(CONTL(2, RecCnt))
-                    SQLstr = SQLstr & "," & 数値リテラル(CONTL(3, RecCnt))
+                    SQLstr = SQLstr & "," & 数値リテラル_182(CONTL(2, RecCnt))
+                    SQLstr = SQLstr & "," & 数値リテラル_182(CONTL(3, RecCnt))
                     SQLstr = SQLstr & ")"
 
                     intRet = DBC.ExecuteSql5(SQLstr)
@@ -525,8 +525,8 @@ Partial Public Class FPDCLASSck
                     SQLstr = SQLstr & "DELETE FROM 様式24HF013N"
                     SQLstr = SQLstr & " WHERE "
                     SQLstr = SQLstr & "年度 = '" & strdy & "'"
-                    SQLstr = SQLstr & " AND 都道府県番号 = " & 数値リテラル(CONTL(2, RecCnt))
-                    SQLstr = SQLstr & " AND 保険者番号 = " & 数値リテラル(CONTL(3, RecCnt))
+                    SQLstr = SQLstr & " AND 都道府県番号 = " & 数値リテラル_182(CONTL(2, RecCnt))
+                    SQLstr = SQLstr & " AND 保険者番号 = " & 数値リテラル_182(CONTL(3, RecCnt))
 
                     intRet = DBC.ExecuteSql5(SQLstr)
                 End If
@@ -568,8 +568,8 @@ Partial Public Class FPDCLASSck
                     SQLstr = SQLstr & ",保険者番号"
                     SQLstr = SQLstr & ") Values  ("
                     SQLstr = SQLstr & If(gﾈﾝﾄﾞ.Trim = "", "null", "'" & Replace(gﾈﾝﾄﾞ, "'", "''") & "'")
-                    SQLstr = SQLstr & "," & 数値リテラル(CONTL(2, RecCnt))
-                    SQLstr = SQLstr & "," & 数値リテラル(CONTL(3, RecCnt))
+                    SQLstr = SQLstr & "," & 数値リテラル_182(CONTL(2, RecCnt))
+                    SQLstr = SQLstr & "," & 数値リテラル_182(CONTL(3, RecCnt))
                     SQLstr = SQLstr & ")"
 
                     intRet = DBC.ExecuteSql5(SQLstr)
@@ -584,7 +584,7 @@ Partial Public Class FPDCLASSck
 
     End Function
 
-    Private Shared Function 数値リテラル(ByVal value As String) As String
+    Private Shared Function 数値リテラル_182(ByVal value As String) As String
         Dim d As Decimal
         If value IsNot Nothing Then
             If String.Equals(value.Trim(), "NULL", StringComparison.OrdinalIgnoreCase) Then Return "NULL"

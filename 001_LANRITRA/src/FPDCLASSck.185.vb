@@ -37,7 +37,7 @@ Partial Public Class FPDCLASSck
                 ' continuing ones; a non-numeric type cell throws and stops the whole run. The
                 ' control table is keyed by the year reformatted as yyyyMMdd, so pﾈﾝﾄﾞ must parse
                 ' as a date.
-                If (CDbl(ワーク参照2("CONTL", "SEL", "NENDO='" & System.DateTime.Parse(pﾈﾝﾄﾞ).ToString("yyyyMMdd") & "' AND TCD=" & 数値リテラル(様式24HF012WK(1, ix)) & " AND HCD=" & 数値リテラル(様式24HF012WK(2, ix)), 0)) = 1 And CDbl(様式24HF012WK(3, ix)) = 2) Then
+                If (CDbl(ワーク参照2("CONTL", "SEL", "NENDO='" & System.DateTime.Parse(pﾈﾝﾄﾞ).ToString("yyyyMMdd") & "' AND TCD=" & 数値リテラル_185(様式24HF012WK(1, ix)) & " AND HCD=" & 数値リテラル_185(様式24HF012WK(2, ix)), 0)) = 1 And CDbl(様式24HF012WK(3, ix)) = 2) Then
                     sWORK = ""
                     Dim s_st As String = ""
                     Dim s_et As String = ""
@@ -217,10 +217,10 @@ Partial Public Class FPDCLASSck
                     ' passed, with apostrophes doubled, so both tables must store the year in the
                     ' form they are queried with.
                     sWORK += "年度 = '" & pﾈﾝﾄﾞ.Replace("'", "''") & "'"
-                    ' The key fields go through 数値リテラル, so a non-numeric prefecture or insurer
+                    ' The key fields go through 数値リテラル_185, so a non-numeric prefecture or insurer
                     ' number throws rather than producing broken SQL.
-                    sWORK += " AND 都道府県番号 = " & 数値リテラル(様式24HF012WK(1, i))
-                    sWORK += " AND 保険者番号 = " & 数値リテラル(様式24HF012WK(2, i))
+                    sWORK += " AND 都道府県番号 = " & 数値リテラル_185(様式24HF012WK(1, i))
+                    sWORK += " AND 保険者番号 = " & 数値リテラル_185(様式24HF012WK(2, i))
                     '500列超対応
                     Dim iRet As Integer = DBC.ExecuteSql5(sWORK)
                 End If
@@ -240,7 +240,7 @@ Partial Public Class FPDCLASSck
     ''' Parses with the current culture, then prints with the invariant one, so the literal has no
     ''' grouping and uses "." for decimals; "013" becomes "13". Empty or non-numeric input throws.
     ''' </summary>
-    Private Shared Function 数値リテラル(ByVal v As String) As String
+    Private Shared Function 数値リテラル_185(ByVal v As String) As String
         Return CDec(v).ToString(System.Globalization.CultureInfo.InvariantCulture)
     End Function
 

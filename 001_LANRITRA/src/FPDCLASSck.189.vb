@@ -41,7 +41,7 @@ Partial Public Class FPDCLASSck
                     wSQL = wSQL & "   SET "
                     wSQL = wSQL & wIDO & "H001 = " & Val(様式24HF02WK(4, I))
                     wIDO = ","
-                    wSQL = wSQL & wIDO & "H01001 = " & SQL文字(様式24HF02WK(5, I))
+                    wSQL = wSQL & wIDO & "H01001 = " & SQL文字_189(様式24HF02WK(5, I))
                     wIDO = ","
                     wSQL = wSQL & wIDO & "H05601 = " & Val(様式24HF02WK(6, I))
                     wIDO = ","
@@ -55,7 +55,7 @@ Partial Public Class FPDCLASSck
                     wIDO = ","
                     wSQL = wSQL & wIDO & "H06001 = " & Val(様式24HF02WK(11, I))
                     wIDO = ","
-                    wSQL = wSQL & wIDO & "H01002 = " & SQL文字(様式24HF02WK(12, I))
+                    wSQL = wSQL & wIDO & "H01002 = " & SQL文字_189(様式24HF02WK(12, I))
                     wIDO = ","
                     wSQL = wSQL & wIDO & "H05602 = " & Val(様式24HF02WK(13, I))
                     wIDO = ","
@@ -69,7 +69,7 @@ Partial Public Class FPDCLASSck
                     wIDO = ","
                     wSQL = wSQL & wIDO & "H06002 = " & Val(様式24HF02WK(18, I))
                     wIDO = ","
-                    wSQL = wSQL & wIDO & "H01003 = " & SQL文字(様式24HF02WK(19, I))
+                    wSQL = wSQL & wIDO & "H01003 = " & SQL文字_189(様式24HF02WK(19, I))
                     wIDO = ","
                     wSQL = wSQL & wIDO & "H05603 = " & Val(様式24HF02WK(20, I))
                     wIDO = ","
@@ -83,7 +83,7 @@ Partial Public Class FPDCLASSck
                     wIDO = ","
                     wSQL = wSQL & wIDO & "H06003 = " & Val(様式24HF02WK(25, I))
                     wIDO = ","
-                    wSQL = wSQL & wIDO & "H01004 = " & SQL文字(様式24HF02WK(26, I))
+                    wSQL = wSQL & wIDO & "H01004 = " & SQL文字_189(様式24HF02WK(26, I))
                     wIDO = ","
                     wSQL = wSQL & wIDO & "H05604 = " & Val(様式24HF02WK(27, I))
                     wIDO = ","
@@ -110,9 +110,9 @@ Partial Public Class FPDCLASSck
                     wSQL = wSQL & wIDO & "H060I = " & Val(様式24HF02WK(38, I))
                     wIDO = ","
                     wSQL = wSQL & " WHERE "
-                    wSQL = wSQL & "年度 = " & SQL文字(pﾈﾝﾄﾞ)
-                    wSQL = wSQL & " AND 都道府県番号 = " & SQL数値(様式24HF02WK(1, I))
-                    wSQL = wSQL & " AND 保険者番号 = " & SQL数値(様式24HF02WK(2, I))
+                    wSQL = wSQL & "年度 = " & SQL文字_189(pﾈﾝﾄﾞ)
+                    wSQL = wSQL & " AND 都道府県番号 = " & SQL数値_189(様式24HF02WK(1, I))
+                    wSQL = wSQL & " AND 保険者番号 = " & SQL数値_189(様式24HF02WK(2, I))
                     wRET = DBC.ExecuteSql5(wSQL)
                 End If
             Next
@@ -137,7 +137,7 @@ Partial Public Class FPDCLASSck
 
         wSQL = wSQL & " from 様式24HF02N As tb1 "
 
-        wSQL = wSQL & "  where tb1.年度=" & SQL文字(pﾈﾝﾄﾞ) & "   and   tb1.都道府県番号=" & SQL数値(pﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ) & "   and   tb1.保険者番号=" & SQL数値(pﾎｹﾝｼｬﾊﾞﾝｺﾞｳ)
+        wSQL = wSQL & "  where tb1.年度=" & SQL文字_189(pﾈﾝﾄﾞ) & "   and   tb1.都道府県番号=" & SQL数値_189(pﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ) & "   and   tb1.保険者番号=" & SQL数値_189(pﾎｹﾝｼｬﾊﾞﾝｺﾞｳ)
         wSQL = wSQL & " ORDER BY 年度 ASC , 都道府県番号 ASC , 保険者番号 ASC "
 
         基FD024F2続01 = False
@@ -223,7 +223,7 @@ Partial Public Class FPDCLASSck
 
         wSQL = wSQL & " from 様式24HF02N As tb1 "
 
-        wSQL = wSQL & "  where tb1.年度=" & SQL文字(pﾈﾝﾄﾞ) & "   and   tb1.都道府県番号=" & SQL数値(pﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ) & "   and   tb1.保険者番号=" & SQL数値(pﾎｹﾝｼｬﾊﾞﾝｺﾞｳ)
+        wSQL = wSQL & "  where tb1.年度=" & SQL文字_189(pﾈﾝﾄﾞ) & "   and   tb1.都道府県番号=" & SQL数値_189(pﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ) & "   and   tb1.保険者番号=" & SQL数値_189(pﾎｹﾝｼｬﾊﾞﾝｺﾞｳ)
         wSQL = wSQL & " ORDER BY 年度 ASC , 都道府県番号 ASC , 保険者番号 ASC "
 
         基FD024F2続02 = False
@@ -315,7 +315,7 @@ Partial Public Class FPDCLASSck
 
         wSQL = wSQL & " from 様式24HF02N As tb1 "
 
-        wSQL = wSQL & "  where tb1.年度=" & SQL文字(pﾈﾝﾄﾞ) & "   and   tb1.都道府県番号=" & SQL数値(pﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ) & "   and   tb1.保険者番号=" & SQL数値(pﾎｹﾝｼｬﾊﾞﾝｺﾞｳ)
+        wSQL = wSQL & "  where tb1.年度=" & SQL文字_189(pﾈﾝﾄﾞ) & "   and   tb1.都道府県番号=" & SQL数値_189(pﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ) & "   and   tb1.保険者番号=" & SQL数値_189(pﾎｹﾝｼｬﾊﾞﾝｺﾞｳ)
         wSQL = wSQL & " ORDER BY 年度 ASC , 都道府県番号 ASC , 保険者番号 ASC "
 
         基FD024F2続03 = False
@@ -420,13 +420,13 @@ Partial Public Class FPDCLASSck
                     wSQL = wSQL & "UPDATE 様式24HF02N"
                     wSQL = wSQL & "   SET "
                     If 入力WK(24, I) = 1 Then
-                        wSQL = wSQL & wIDO & "H001 = " & SQL数値(入力WK(1, I))
+                        wSQL = wSQL & wIDO & "H001 = " & SQL数値_189(入力WK(1, I))
                         wIDO = ","
                     End If
                     wSQL = wSQL & " WHERE "
-                    wSQL = wSQL & "年度 = " & SQL文字(ftyp_Nd)
-                    wSQL = wSQL & " AND 都道府県番号 = " & SQL数値(入力WK(22, I))
-                    wSQL = wSQL & " AND 保険者番号 = " & SQL数値(入力WK(23, I))
+                    wSQL = wSQL & "年度 = " & SQL文字_189(ftyp_Nd)
+                    wSQL = wSQL & " AND 都道府県番号 = " & SQL数値_189(入力WK(22, I))
+                    wSQL = wSQL & " AND 保険者番号 = " & SQL数値_189(入力WK(23, I))
 
                     If 入力WK(24, I) = 1 Then
                         wRET = DBC.ExecuteSql5(wSQL)
@@ -440,11 +440,11 @@ Partial Public Class FPDCLASSck
         基FD024F2続入1 = True
     End Function
 
-    Private Function SQL文字(ByVal pVal As String) As String
+    Private Function SQL文字_189(ByVal pVal As String) As String
         Return "'" & If(pVal, "").Replace("'", "''") & "'"
     End Function
 
-    Private Function SQL数値(ByVal pVal As String) As String
+    Private Function SQL数値_189(ByVal pVal As String) As String
         Dim wVal As Decimal
         If Not Decimal.TryParse(pVal, System.Globalization.NumberStyles.Number, System.Globalization.CultureInfo.InvariantCulture, wVal) Then
             Throw New FormatException("数値ではありません: " & pVal)

@@ -241,8 +241,8 @@ Partial Public Class FPDCLASSck
                 End If
 
                 Dim df As String
-                Dim tcd As String = 数値項目(様式24HF03WK(1, j))
-                Dim hcd As String = 数値項目(様式24HF03WK(2, j))
+                Dim tcd As String = 数値項目_193(様式24HF03WK(1, j))
+                Dim hcd As String = 数値項目_193(様式24HF03WK(2, j))
                 If CDbl(ワーク参照2("CONTL", "SEL", "NENDO='" & Date.Parse(pﾈﾝﾄﾞ).ToString("yyyyMMdd") & "' AND TCD=" _
                                                             & tcd & " AND HCD=" & hcd, 0)) = 1 And
                    CDbl(様式24HF03WK(3, j)) = 1 Then
@@ -345,13 +345,13 @@ Partial Public Class FPDCLASSck
     End Function
 
     '****************************************************************
-    ' 数値項目
+    ' 数値項目_193
     '　機能：SQLに埋め込む番号項目が整数表記であることを確認
     '****************************************************************
-    Private Function 数値項目(ByVal value As String) As String
+    Private Function 数値項目_193(ByVal value As String) As String
         Dim n As Decimal
         If value Is Nothing OrElse Not Decimal.TryParse(value, Globalization.NumberStyles.Integer, Globalization.CultureInfo.InvariantCulture, n) Then
-            Throw New FormatException("数値項目 " & value)
+            Throw New FormatException("数値項目_193 " & value)
         End If
         Return value
     End Function

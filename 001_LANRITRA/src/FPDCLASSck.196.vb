@@ -36,35 +36,35 @@ Partial Public Class FPDCLASSck
                         WW_PTNO = ","
                     End If
                     If 入力WK(24, i) = gNO1 Then
-                        WW_SQLtxt += WW_PTNO + "H071" & gINDX.ToString("00") & " = " & SQL数値(入力WK(2, i))
+                        WW_SQLtxt += WW_PTNO + "H071" & gINDX.ToString("00") & " = " & SQL数値_196(入力WK(2, i))
                         WW_PTNO = ","
                     End If
                     If 入力WK(24, i) = gNO1 Then
-                        WW_SQLtxt += WW_PTNO + "H078" & gINDX.ToString("00") & " = " & SQL数値(入力WK(3, i))
+                        WW_SQLtxt += WW_PTNO + "H078" & gINDX.ToString("00") & " = " & SQL数値_196(入力WK(3, i))
                         WW_PTNO = ","
                     End If
                     If 入力WK(24, i) = gNO1 Then
-                        WW_SQLtxt += WW_PTNO + "H079" & gINDX.ToString("00") & " = " & SQL数値(入力WK(4, i))
+                        WW_SQLtxt += WW_PTNO + "H079" & gINDX.ToString("00") & " = " & SQL数値_196(入力WK(4, i))
                         WW_PTNO = ","
                     End If
                     If 入力WK(24, i) = gNO1 Then
-                        WW_SQLtxt += WW_PTNO + "H080" & gINDX.ToString("00") & " = " & SQL数値(入力WK(5, i))
+                        WW_SQLtxt += WW_PTNO + "H080" & gINDX.ToString("00") & " = " & SQL数値_196(入力WK(5, i))
                         WW_PTNO = ","
                     End If
                     If 入力WK(24, i) = gNO3 Then
-                        WW_SQLtxt += WW_PTNO + "H081" & gINDX.ToString("00") & " = " & SQL数値(入力WK(2, i))
+                        WW_SQLtxt += WW_PTNO + "H081" & gINDX.ToString("00") & " = " & SQL数値_196(入力WK(2, i))
                         WW_PTNO = ","
                     End If
                     If 入力WK(24, i) = gNO3 Then
-                        WW_SQLtxt += WW_PTNO + "H088" & gINDX.ToString("00") & " = " & SQL数値(入力WK(3, i))
+                        WW_SQLtxt += WW_PTNO + "H088" & gINDX.ToString("00") & " = " & SQL数値_196(入力WK(3, i))
                         WW_PTNO = ","
                     End If
                     If 入力WK(24, i) = gNO3 Then
-                        WW_SQLtxt += WW_PTNO + "H089" & gINDX.ToString("00") & " = " & SQL数値(入力WK(4, i))
+                        WW_SQLtxt += WW_PTNO + "H089" & gINDX.ToString("00") & " = " & SQL数値_196(入力WK(4, i))
                         WW_PTNO = ","
                     End If
                     If 入力WK(24, i) = gNO3 Then
-                        WW_SQLtxt += WW_PTNO + "H090" & gINDX.ToString("00") & " = " & SQL数値(入力WK(5, i))
+                        WW_SQLtxt += WW_PTNO + "H090" & gINDX.ToString("00") & " = " & SQL数値_196(入力WK(5, i))
                         WW_PTNO = ","
                     End If
                     WW_SQLtxt += WW_PTNO & "省令8条 = '" & Replace(ワーク参照2("CONTL", "算定省令",
@@ -72,8 +72,8 @@ Partial Public Class FPDCLASSck
                     WW_PTNO = ","
                     WW_SQLtxt += " WHERE "
                     WW_SQLtxt += "年度 = '" & WDATE & "'"
-                    WW_SQLtxt += " AND 都道府県番号 = " & SQL数値(入力WK(22, i))
-                    WW_SQLtxt += " AND 保険者番号 = " & SQL数値(入力WK(23, i))
+                    WW_SQLtxt += " AND 都道府県番号 = " & SQL数値_196(入力WK(22, i))
+                    WW_SQLtxt += " AND 保険者番号 = " & SQL数値_196(入力WK(23, i))
                     If 入力WK(24, i) = gNO1 Or 入力WK(24, i) = gNO3 Then
                         Dim WW_CNT As Integer = DBC.ExecuteSql5(WW_SQLtxt)
                     End If
@@ -82,57 +82,57 @@ Partial Public Class FPDCLASSck
                     WW_SQLtxt += "UPDATE 様式24HF032N"
                     WW_SQLtxt += "   SET "
                     If 入力WK(24, i) = gNO2 Then
-                        WW_SQLtxt += WW_PTNO + "H111" & gINDX.ToString("00") & " = " & SQL数値(入力WK(2, i))
+                        WW_SQLtxt += WW_PTNO + "H111" & gINDX.ToString("00") & " = " & SQL数値_196(入力WK(2, i))
                         WW_PTNO = ","
                     End If
                     If 入力WK(24, i) = gNO2 Then
-                        WW_SQLtxt += WW_PTNO + "H118" & gINDX.ToString("00") & " = " & SQL数値(入力WK(3, i))
+                        WW_SQLtxt += WW_PTNO + "H118" & gINDX.ToString("00") & " = " & SQL数値_196(入力WK(3, i))
                         WW_PTNO = ","
                     End If
                     If 入力WK(24, i) = gNO2 Then
-                        WW_SQLtxt += WW_PTNO + "H119" & gINDX.ToString("00") & " = " & SQL数値(入力WK(4, i))
+                        WW_SQLtxt += WW_PTNO + "H119" & gINDX.ToString("00") & " = " & SQL数値_196(入力WK(4, i))
                         WW_PTNO = ","
                     End If
                     If 入力WK(24, i) = gNO2 Then
-                        WW_SQLtxt += WW_PTNO + "H120" & gINDX.ToString("00") & " = " & SQL数値(入力WK(5, i))
+                        WW_SQLtxt += WW_PTNO + "H120" & gINDX.ToString("00") & " = " & SQL数値_196(入力WK(5, i))
                         WW_PTNO = ","
                     End If
                     If 入力WK(24, i) = gNO4 Then
-                        WW_SQLtxt += WW_PTNO + "H091" & gINDX.ToString("00") & " = " & SQL数値(入力WK(2, i))
+                        WW_SQLtxt += WW_PTNO + "H091" & gINDX.ToString("00") & " = " & SQL数値_196(入力WK(2, i))
                         WW_PTNO = ","
                     End If
                     If 入力WK(24, i) = gNO4 Then
-                        WW_SQLtxt += WW_PTNO + "H098" & gINDX.ToString("00") & " = " & SQL数値(入力WK(3, i))
+                        WW_SQLtxt += WW_PTNO + "H098" & gINDX.ToString("00") & " = " & SQL数値_196(入力WK(3, i))
                         WW_PTNO = ","
                     End If
                     If 入力WK(24, i) = gNO4 Then
-                        WW_SQLtxt += WW_PTNO + "H099" & gINDX.ToString("00") & " = " & SQL数値(入力WK(4, i))
+                        WW_SQLtxt += WW_PTNO + "H099" & gINDX.ToString("00") & " = " & SQL数値_196(入力WK(4, i))
                         WW_PTNO = ","
                     End If
                     If 入力WK(24, i) = gNO4 Then
-                        WW_SQLtxt += WW_PTNO + "H100" & gINDX.ToString("00") & " = " & SQL数値(入力WK(5, i))
+                        WW_SQLtxt += WW_PTNO + "H100" & gINDX.ToString("00") & " = " & SQL数値_196(入力WK(5, i))
                         WW_PTNO = ","
                     End If
                     If 入力WK(24, i) = gNO5 Then
-                        WW_SQLtxt += WW_PTNO + "H101" & gINDX.ToString("00") & " = " & SQL数値(入力WK(2, i))
+                        WW_SQLtxt += WW_PTNO + "H101" & gINDX.ToString("00") & " = " & SQL数値_196(入力WK(2, i))
                         WW_PTNO = ","
                     End If
                     If 入力WK(24, i) = gNO5 Then
-                        WW_SQLtxt += WW_PTNO + "H108" & gINDX.ToString("00") & " = " & SQL数値(入力WK(3, i))
+                        WW_SQLtxt += WW_PTNO + "H108" & gINDX.ToString("00") & " = " & SQL数値_196(入力WK(3, i))
                         WW_PTNO = ","
                     End If
                     If 入力WK(24, i) = gNO5 Then
-                        WW_SQLtxt += WW_PTNO + "H109" & gINDX.ToString("00") & " = " & SQL数値(入力WK(4, i))
+                        WW_SQLtxt += WW_PTNO + "H109" & gINDX.ToString("00") & " = " & SQL数値_196(入力WK(4, i))
                         WW_PTNO = ","
                     End If
                     If 入力WK(24, i) = gNO5 Then
-                        WW_SQLtxt += WW_PTNO + "H110" & gINDX.ToString("00") & " = " & SQL数値(入力WK(5, i))
+                        WW_SQLtxt += WW_PTNO + "H110" & gINDX.ToString("00") & " = " & SQL数値_196(入力WK(5, i))
                         WW_PTNO = ","
                     End If
                     WW_SQLtxt += " WHERE "
                     WW_SQLtxt += "年度 = '" & WDATE & "'"
-                    WW_SQLtxt += " AND 都道府県番号 = " & SQL数値(入力WK(22, i))
-                    WW_SQLtxt += " AND 保険者番号 = " & SQL数値(入力WK(23, i))
+                    WW_SQLtxt += " AND 都道府県番号 = " & SQL数値_196(入力WK(22, i))
+                    WW_SQLtxt += " AND 保険者番号 = " & SQL数値_196(入力WK(23, i))
                     If 入力WK(24, i) = gNO2 Or 入力WK(24, i) = gNO4 Or 入力WK(24, i) = gNO5 Then
                         Dim WW_CNT As Integer = DBC.ExecuteSql5(WW_SQLtxt)
                     End If
@@ -173,13 +173,13 @@ Partial Public Class FPDCLASSck
                     WW_SQLtxt += "UPDATE 様式24HF032N"
                     WW_SQLtxt += "   SET "
                     If 入力WK(24, i) = 21 Then
-                        WW_SQLtxt += WW_PTNO + "入力フラグ = " & SQL数値(入力WK(1, i))
+                        WW_SQLtxt += WW_PTNO + "入力フラグ = " & SQL数値_196(入力WK(1, i))
                         WW_PTNO = ","
                     End If
                     WW_SQLtxt += " WHERE "
                     WW_SQLtxt += "年度 = '" & WDATE & "'"
-                    WW_SQLtxt += " AND 都道府県番号 = " & SQL数値(入力WK(22, i))
-                    WW_SQLtxt += " AND 保険者番号 = " & SQL数値(入力WK(23, i))
+                    WW_SQLtxt += " AND 都道府県番号 = " & SQL数値_196(入力WK(22, i))
+                    WW_SQLtxt += " AND 保険者番号 = " & SQL数値_196(入力WK(23, i))
                     If 入力WK(24, i) = 21 Then
                         Dim WW_CNT As Integer = DBC.ExecuteSql5(WW_SQLtxt)
                     End If
@@ -193,7 +193,7 @@ Partial Public Class FPDCLASSck
 
     End Function
 
-    Private Shared Function SQL数値(ByVal value As String) As String
+    Private Shared Function SQL数値_196(ByVal value As String) As String
         Dim n As Decimal
         If value Is Nothing OrElse Not Decimal.TryParse(value, System.Globalization.NumberStyles.Float, System.Globalization.CultureInfo.InvariantCulture, n) Then
             Throw New FormatException("数値ではありません: " & value)

@@ -37,63 +37,63 @@ Partial Public Class FPDCLASSck
                     SQL += "UPDATE 様式24HF04"
                     SQL += "   SET "
                     If 入力WK(24, ROW) = 25 Then
-                        SQL += updateSql & "H091I = " & SqlNumber(入力WK(2, ROW))
+                        SQL += updateSql & "H091I = " & SqlNumber_202(入力WK(2, ROW))
                         updateSql = ","
                     End If
                     If 入力WK(24, ROW) = 25 Then
-                        SQL += updateSql & "H211I = " & SqlNumber(入力WK(3, ROW))
+                        SQL += updateSql & "H211I = " & SqlNumber_202(入力WK(3, ROW))
                         updateSql = ","
                     End If
                     If 入力WK(24, ROW) = 25 Then
-                        SQL += updateSql & "H092I = " & SqlNumber(入力WK(4, ROW))
+                        SQL += updateSql & "H092I = " & SqlNumber_202(入力WK(4, ROW))
                         updateSql = ","
                     End If
                     If 入力WK(24, ROW) = 25 Then
-                        SQL += updateSql & "H093I = " & SqlNumber(入力WK(5, ROW))
+                        SQL += updateSql & "H093I = " & SqlNumber_202(入力WK(5, ROW))
                         updateSql = ","
                     End If
                     If 入力WK(24, ROW) = 25 Then
-                        SQL += updateSql & "H094I = " & SqlNumber(入力WK(6, ROW))
+                        SQL += updateSql & "H094I = " & SqlNumber_202(入力WK(6, ROW))
                         updateSql = ","
                     End If
                     If 入力WK(24, ROW) = 25 Then
-                        SQL += updateSql & "H212I = " & SqlNumber(入力WK(7, ROW))
+                        SQL += updateSql & "H212I = " & SqlNumber_202(入力WK(7, ROW))
                         updateSql = ","
                     End If
                     If 入力WK(24, ROW) = 25 Then
-                        SQL += updateSql & "H095I = " & SqlNumber(入力WK(8, ROW))
+                        SQL += updateSql & "H095I = " & SqlNumber_202(入力WK(8, ROW))
                         updateSql = ","
                     End If
                     If 入力WK(24, ROW) = 25 Then
-                        SQL += updateSql & "H096I = " & SqlNumber(入力WK(9, ROW))
+                        SQL += updateSql & "H096I = " & SqlNumber_202(入力WK(9, ROW))
                         updateSql = ","
                     End If
                     If 入力WK(24, ROW) = 25 Then
-                        SQL += updateSql & "H097I = " & SqlNumber(入力WK(10, ROW))
+                        SQL += updateSql & "H097I = " & SqlNumber_202(入力WK(10, ROW))
                         updateSql = ","
                     End If
                     If 入力WK(24, ROW) = 25 Then
-                        SQL += updateSql & "H213I = " & SqlNumber(入力WK(11, ROW))
+                        SQL += updateSql & "H213I = " & SqlNumber_202(入力WK(11, ROW))
                         updateSql = ","
                     End If
                     If 入力WK(24, ROW) = 25 Then
-                        SQL += updateSql & "H098I = " & SqlNumber(入力WK(12, ROW))
+                        SQL += updateSql & "H098I = " & SqlNumber_202(入力WK(12, ROW))
                         updateSql = ","
                     End If
                     If 入力WK(24, ROW) = 25 Then
-                        SQL += updateSql & "H099I = " & SqlNumber(入力WK(13, ROW))
+                        SQL += updateSql & "H099I = " & SqlNumber_202(入力WK(13, ROW))
                         updateSql = ","
                     End If
                     If 入力WK(24, ROW) = 25 Then
-                        SQL += updateSql & "H100I = " & SqlNumber(入力WK(14, ROW))
+                        SQL += updateSql & "H100I = " & SqlNumber_202(入力WK(14, ROW))
                         updateSql = ","
                     End If
                     SQL += updateSql & "省令8条 = '" & CStr(ワーク参照2("CONTL", "算定省令", "NENDO=" & nendo & " AND TCD=" & tdf & " AND HCD=" & hcd, 0)).Replace("'", "''") & "'"
                     updateSql = ","
                     SQL += " WHERE "
                     SQL += "年度 = '" & nendo2.Replace("'", "''") & "'"
-                    SQL += " AND 都道府県番号 = " & SqlNumber(入力WK(22, ROW))
-                    SQL += " AND 保険者番号 = " & SqlNumber(入力WK(23, ROW))
+                    SQL += " AND 都道府県番号 = " & SqlNumber_202(入力WK(22, ROW))
+                    SQL += " AND 保険者番号 = " & SqlNumber_202(入力WK(23, ROW))
                     If 入力WK(24, ROW) = 25 Then
                         DBC.ExecuteSql5(SQL)
                     End If
@@ -102,85 +102,85 @@ Partial Public Class FPDCLASSck
                     SQL += "UPDATE 様式24HF042"
                     SQL += "   SET "
                     If 入力WK(24, ROW) = 26 Then
-                        SQL += updateSql & "H112I = " & SqlNumber(入力WK(4, ROW))
+                        SQL += updateSql & "H112I = " & SqlNumber_202(入力WK(4, ROW))
                         updateSql = ","
                     End If
                     If 入力WK(24, ROW) = 26 Then
-                        SQL += updateSql & "H115I = " & SqlNumber(入力WK(8, ROW))
+                        SQL += updateSql & "H115I = " & SqlNumber_202(入力WK(8, ROW))
                         updateSql = ","
                     End If
                     If 入力WK(24, ROW) = 26 Then
-                        SQL += updateSql & "H118I = " & SqlNumber(入力WK(12, ROW))
+                        SQL += updateSql & "H118I = " & SqlNumber_202(入力WK(12, ROW))
                         updateSql = ","
                     End If
                     If 入力WK(24, ROW) = 28 Then
-                        SQL += updateSql & "H131I = " & SqlNumber(入力WK(2, ROW))
+                        SQL += updateSql & "H131I = " & SqlNumber_202(入力WK(2, ROW))
                         updateSql = ","
                     End If
                     If 入力WK(24, ROW) = 28 Then
-                        SQL += updateSql & "H221I = " & SqlNumber(入力WK(3, ROW))
+                        SQL += updateSql & "H221I = " & SqlNumber_202(入力WK(3, ROW))
                         updateSql = ","
                     End If
                     If 入力WK(24, ROW) = 28 Then
-                        SQL += updateSql & "H132I = " & SqlNumber(入力WK(4, ROW))
+                        SQL += updateSql & "H132I = " & SqlNumber_202(入力WK(4, ROW))
                         updateSql = ","
                     End If
                     If 入力WK(24, ROW) = 28 Then
-                        SQL += updateSql & "H133I = " & SqlNumber(入力WK(5, ROW))
+                        SQL += updateSql & "H133I = " & SqlNumber_202(入力WK(5, ROW))
                         updateSql = ","
                     End If
                     If 入力WK(24, ROW) = 28 Then
-                        SQL += updateSql & "H134I = " & SqlNumber(入力WK(6, ROW))
+                        SQL += updateSql & "H134I = " & SqlNumber_202(入力WK(6, ROW))
                         updateSql = ","
                     End If
                     If 入力WK(24, ROW) = 28 Then
-                        SQL += updateSql & "H222I = " & SqlNumber(入力WK(7, ROW))
+                        SQL += updateSql & "H222I = " & SqlNumber_202(入力WK(7, ROW))
                         updateSql = ","
                     End If
                     If 入力WK(24, ROW) = 28 Then
-                        SQL += updateSql & "H135I = " & SqlNumber(入力WK(8, ROW))
+                        SQL += updateSql & "H135I = " & SqlNumber_202(入力WK(8, ROW))
                         updateSql = ","
                     End If
                     If 入力WK(24, ROW) = 28 Then
-                        SQL += updateSql & "H136I = " & SqlNumber(入力WK(9, ROW))
+                        SQL += updateSql & "H136I = " & SqlNumber_202(入力WK(9, ROW))
                         updateSql = ","
                     End If
                     If 入力WK(24, ROW) = 28 Then
-                        SQL += updateSql & "H137I = " & SqlNumber(入力WK(10, ROW))
+                        SQL += updateSql & "H137I = " & SqlNumber_202(入力WK(10, ROW))
                         updateSql = ","
                     End If
                     If 入力WK(24, ROW) = 28 Then
-                        SQL += updateSql & "H223I = " & SqlNumber(入力WK(11, ROW))
+                        SQL += updateSql & "H223I = " & SqlNumber_202(入力WK(11, ROW))
                         updateSql = ","
                     End If
                     If 入力WK(24, ROW) = 28 Then
-                        SQL += updateSql & "H138I = " & SqlNumber(入力WK(12, ROW))
+                        SQL += updateSql & "H138I = " & SqlNumber_202(入力WK(12, ROW))
                         updateSql = ","
                     End If
                     If 入力WK(24, ROW) = 28 Then
-                        SQL += updateSql & "H139I = " & SqlNumber(入力WK(13, ROW))
+                        SQL += updateSql & "H139I = " & SqlNumber_202(入力WK(13, ROW))
                         updateSql = ","
                     End If
                     If 入力WK(24, ROW) = 28 Then
-                        SQL += updateSql & "H140I = " & SqlNumber(入力WK(14, ROW))
+                        SQL += updateSql & "H140I = " & SqlNumber_202(入力WK(14, ROW))
                         updateSql = ","
                     End If
                     If 入力WK(24, ROW) = 29 Then
-                        SQL += updateSql & "H152I = " & SqlNumber(入力WK(4, ROW))
+                        SQL += updateSql & "H152I = " & SqlNumber_202(入力WK(4, ROW))
                         updateSql = ","
                     End If
                     If 入力WK(24, ROW) = 29 Then
-                        SQL += updateSql & "H155I = " & SqlNumber(入力WK(8, ROW))
+                        SQL += updateSql & "H155I = " & SqlNumber_202(入力WK(8, ROW))
                         updateSql = ","
                     End If
                     If 入力WK(24, ROW) = 29 Then
-                        SQL += updateSql & "H158I = " & SqlNumber(入力WK(12, ROW))
+                        SQL += updateSql & "H158I = " & SqlNumber_202(入力WK(12, ROW))
                         updateSql = ","
                     End If
                     SQL += " WHERE "
                     SQL += "年度 = '" & nendo2.Replace("'", "''") & "'"
-                    SQL += " AND 都道府県番号 = " & SqlNumber(入力WK(22, ROW))
-                    SQL += " AND 保険者番号 = " & SqlNumber(入力WK(23, ROW))
+                    SQL += " AND 都道府県番号 = " & SqlNumber_202(入力WK(22, ROW))
+                    SQL += " AND 保険者番号 = " & SqlNumber_202(入力WK(23, ROW))
                     If 入力WK(24, ROW) = 26 Or 入力WK(24, ROW) = 28 Or 入力WK(24, ROW) = 29 Then
                         DBC.ExecuteSql5(SQL)
                     End If
@@ -190,33 +190,33 @@ Partial Public Class FPDCLASSck
                     SQL += "UPDATE 様式24HF043"
                     SQL += "   SET "
                     If 入力WK(24, ROW) = 27 Then
-                        SQL += updateSql & "H172I = " & SqlNumber(入力WK(4, ROW))
+                        SQL += updateSql & "H172I = " & SqlNumber_202(入力WK(4, ROW))
                         updateSql = ","
                     End If
                     If 入力WK(24, ROW) = 27 Then
-                        SQL += updateSql & "H175I = " & SqlNumber(入力WK(8, ROW))
+                        SQL += updateSql & "H175I = " & SqlNumber_202(入力WK(8, ROW))
                         updateSql = ","
                     End If
                     If 入力WK(24, ROW) = 27 Then
-                        SQL += updateSql & "H178I = " & SqlNumber(入力WK(12, ROW))
+                        SQL += updateSql & "H178I = " & SqlNumber_202(入力WK(12, ROW))
                         updateSql = ","
                     End If
                     If 入力WK(24, ROW) = 30 Then
-                        SQL += updateSql & "H192I = " & SqlNumber(入力WK(4, ROW))
+                        SQL += updateSql & "H192I = " & SqlNumber_202(入力WK(4, ROW))
                         updateSql = ","
                     End If
                     If 入力WK(24, ROW) = 30 Then
-                        SQL += updateSql & "H195I = " & SqlNumber(入力WK(8, ROW))
+                        SQL += updateSql & "H195I = " & SqlNumber_202(入力WK(8, ROW))
                         updateSql = ","
                     End If
                     If 入力WK(24, ROW) = 30 Then
-                        SQL += updateSql & "H198I = " & SqlNumber(入力WK(12, ROW))
+                        SQL += updateSql & "H198I = " & SqlNumber_202(入力WK(12, ROW))
                         updateSql = ","
                     End If
                     SQL += " WHERE "
                     SQL += "年度 = '" & nendo2.Replace("'", "''") & "'"
-                    SQL += " AND 都道府県番号 = " & SqlNumber(入力WK(22, ROW))
-                    SQL += " AND 保険者番号 = " & SqlNumber(入力WK(23, ROW))
+                    SQL += " AND 都道府県番号 = " & SqlNumber_202(入力WK(22, ROW))
+                    SQL += " AND 保険者番号 = " & SqlNumber_202(入力WK(23, ROW))
                     If 入力WK(24, ROW) = 27 Or 入力WK(24, ROW) = 30 Then
                         DBC.ExecuteSql5(SQL)
                     End If
@@ -470,7 +470,7 @@ Exit_sb:
         基FD024F42前 = normal
     End Function
 
-    Private Shared Function SqlNumber(ByVal value As String) As String
+    Private Shared Function SqlNumber_202(ByVal value As String) As String
         Dim number As Decimal
         If value Is Nothing OrElse Not Decimal.TryParse(value.Trim(), NumberStyles.Float, CultureInfo.InvariantCulture, number) Then
             Throw New FormatException("数値ではありません: " & value)

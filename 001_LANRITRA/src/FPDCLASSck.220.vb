@@ -36,8 +36,8 @@ Partial Public Class FPDCLASSck
                     strSQL = strSQL & "年度 = '" & wdate & "'"
                     ' Prefecture and insurer numbers are checked for digits only before being
                     ' placed into the SQL.
-                    strSQL = strSQL & " AND 都道府県番号 = " & 数値文字列(CONTL(2, ii))
-                    strSQL = strSQL & " AND 保険者番号 = " & 数値文字列(CONTL(3, ii))
+                    strSQL = strSQL & " AND 都道府県番号 = " & 数値文字列_220(CONTL(2, ii))
+                    strSQL = strSQL & " AND 保険者番号 = " & 数値文字列_220(CONTL(3, ii))
 
                     Dim intRet As Integer = DBC.ExecuteSql5(strSQL)
 
@@ -71,7 +71,7 @@ Partial Public Class FPDCLASSck
                 ' The prefecture is compared as two digits, e.g. "7" becomes "07". And does not
                 ' short-circuit, so Exist and Decimal.Parse run on every row, even rows for
                 ' another prefecture.
-                If CONTL(2, ii) = Val(gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ).ToString("00") And Exist(2, Decimal.Parse(CONTL(3, ii)), "様式24HF1", "保険者番号", "年度 = '" & gﾈﾝﾄﾞ.Replace("'", "''") & "' AND 都道府県番号 = " & 数値文字列(CONTL(2, ii))) And CONTL(106, ii) = 1 And CONTL(36, ii) = 1 Then
+                If CONTL(2, ii) = Val(gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ).ToString("00") And Exist(2, Decimal.Parse(CONTL(3, ii)), "様式24HF1", "保険者番号", "年度 = '" & gﾈﾝﾄﾞ.Replace("'", "''") & "' AND 都道府県番号 = " & 数値文字列_220(CONTL(2, ii))) And CONTL(106, ii) = 1 And CONTL(36, ii) = 1 Then
 
                     strSQL = ""
                     strSQL = strSQL & "Insert Into 様式24HF1"
@@ -114,8 +114,8 @@ Partial Public Class FPDCLASSck
                     strSQL = strSQL & ") Values  ("
                     ' A blank year is stored as NULL, and quotes are doubled.
                     strSQL = strSQL & If(gﾈﾝﾄﾞ.Trim = "", "null", ("'" & gﾈﾝﾄﾞ.Replace("'", "''") & "'"))
-                    strSQL = strSQL & ("," & 数値文字列(CONTL(2, ii)))
-                    strSQL = strSQL & ("," & 数値文字列(CONTL(3, ii)))
+                    strSQL = strSQL & ("," & 数値文字列_220(CONTL(2, ii)))
+                    strSQL = strSQL & ("," & 数値文字列_220(CONTL(3, ii)))
                     ' There is one '' for each column from A01001 through 省令8条, 32 in all. Keep
                     ' this count aligned with the column list.
                     strSQL = strSQL & ",''"
@@ -165,7 +165,7 @@ Partial Public Class FPDCLASSck
 
     End Function
 
-    Private Shared Function 数値文字列(ByVal value As String) As String
+    Private Shared Function 数値文字列_220(ByVal value As String) As String
         ' Surrounding spaces and leading zeros pass, and the value is returned untrimmed.
         If value Is Nothing OrElse Not System.Text.RegularExpressions.Regex.IsMatch(value, "^\s*[0-9]+\s*$") Then
             Throw New ArgumentException("数値ではありません: " & value)

@@ -24,8 +24,8 @@ Partial Public Class FPDCLASSck
         strSQL &= ",tb1.H020 As tb1_H020"
         strSQL &= " from 様式3H As tb1 "
         strSQL &= "  where tb1.年度='" & Replace(pﾈﾝﾄﾞ, "'", "''") & "'" & _
-                  "   and   tb1.都道府県番号=" & SQL数値(pﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ) & _
-                  "   and   tb1.保険者番号=" & SQL数値(pﾎｹﾝｼｬﾊﾞﾝｺﾞｳ)
+                  "   and   tb1.都道府県番号=" & SQL数値_238(pﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ) & _
+                  "   and   tb1.保険者番号=" & SQL数値_238(pﾎｹﾝｼｬﾊﾞﾝｺﾞｳ)
         strSQL &= " ORDER BY 年度 ASC , 都道府県番号 ASC , 保険者番号 ASC "
 
         Dim SW_INSERT As Boolean = False
@@ -110,8 +110,8 @@ Partial Public Class FPDCLASSck
         strSQL &= ",tb1.H021 As tb1_H021"
         strSQL &= " from 様式3H As tb1 "
         strSQL &= "  where tb1.年度='" & Replace(pﾈﾝﾄﾞ, "'", "''") & "'" & _
-                  "   and   tb1.都道府県番号=" & SQL数値(pﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ) & _
-                  "   and   tb1.保険者番号=" & SQL数値(pﾎｹﾝｼｬﾊﾞﾝｺﾞｳ)
+                  "   and   tb1.都道府県番号=" & SQL数値_238(pﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ) & _
+                  "   and   tb1.保険者番号=" & SQL数値_238(pﾎｹﾝｼｬﾊﾞﾝｺﾞｳ)
         strSQL &= " ORDER BY 年度 ASC , 都道府県番号 ASC , 保険者番号 ASC "
 
         Dim SW_INSERT As Boolean = True
@@ -176,8 +176,8 @@ Partial Public Class FPDCLASSck
         strSQL &= ",tb1.H037 As tb1_H037"
         strSQL &= " from 様式3H As tb1 "
         strSQL &= "  where tb1.年度='" & Replace(pﾈﾝﾄﾞ, "'", "''") & "'" & _
-                  "   and   tb1.都道府県番号=" & SQL数値(pﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ) & _
-                  "   and   tb1.保険者番号=" & SQL数値(pﾎｹﾝｼｬﾊﾞﾝｺﾞｳ)
+                  "   and   tb1.都道府県番号=" & SQL数値_238(pﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ) & _
+                  "   and   tb1.保険者番号=" & SQL数値_238(pﾎｹﾝｼｬﾊﾞﾝｺﾞｳ)
         strSQL &= " ORDER BY 年度 ASC , 都道府県番号 ASC , 保険者番号 ASC "
 
         Dim SW_INSERT As Boolean = True
@@ -320,19 +320,19 @@ Partial Public Class FPDCLASSck
                         DELIM = ","
                     End If
                     If 入力WK(24, ROW) = 3 Then
-                        SETSTR &= DELIM & "H034 = " & SQL数値(入力WK(4, ROW))
+                        SETSTR &= DELIM & "H034 = " & SQL数値_238(入力WK(4, ROW))
                         DELIM = ","
                     End If
                     If 入力WK(24, ROW) = 3 Then
-                        SETSTR &= DELIM & "H035 = " & SQL数値(入力WK(5, ROW))
+                        SETSTR &= DELIM & "H035 = " & SQL数値_238(入力WK(5, ROW))
                         DELIM = ","
                     End If
                     If 入力WK(24, ROW) = 3 Then
-                        SETSTR &= DELIM & "H036 = " & SQL数値(入力WK(6, ROW))
+                        SETSTR &= DELIM & "H036 = " & SQL数値_238(入力WK(6, ROW))
                         DELIM = ","
                     End If
                     If 入力WK(24, ROW) = 3 Then
-                        SETSTR &= DELIM & "H037 = " & SQL数値(入力WK(7, ROW))
+                        SETSTR &= DELIM & "H037 = " & SQL数値_238(入力WK(7, ROW))
                         DELIM = ","
 
                     End If
@@ -340,8 +340,8 @@ Partial Public Class FPDCLASSck
                     DELIM = ","
                     SETSTR &= " WHERE "
                     SETSTR &= "年度 = '" & Replace(年度, "'", "''") & "'"
-                    SETSTR &= " AND 都道府県番号 = " & SQL数値(入力WK(22, ROW))
-                    SETSTR &= " AND 保険者番号 = " & SQL数値(入力WK(23, ROW))
+                    SETSTR &= " AND 都道府県番号 = " & SQL数値_238(入力WK(22, ROW))
+                    SETSTR &= " AND 保険者番号 = " & SQL数値_238(入力WK(23, ROW))
 
                     If 入力WK(24, ROW) = 1 Or 入力WK(24, ROW) = 2 Or 入力WK(24, ROW) = 3 Then
                         Dim intRET As Integer = DBC.ExecuteSql5(SETSTR)
@@ -355,7 +355,7 @@ Partial Public Class FPDCLASSck
         基FD03入 = True
     End Function
 
-    Private Shared Function SQL数値(ByVal pVALUE As String) As String
+    Private Shared Function SQL数値_238(ByVal pVALUE As String) As String
         Return Decimal.Parse(pVALUE, System.Globalization.NumberStyles.Number, System.Globalization.CultureInfo.InvariantCulture).ToString(System.Globalization.CultureInfo.InvariantCulture)
     End Function
 

@@ -194,7 +194,7 @@ Partial Public Class FPDCLASSck
                 ' string is compared to the number 1, so "1" and "01" both match. The control
                 ' lookup uses the year reformatted through Date.Parse, for example "2023/04/01"
                 ' becomes "20230401", while the WHERE clause below uses pﾈﾝﾄﾞ as given.
-                If ワーク参照2("CONTL", "SEL", "NENDO='" & Date.Parse(pﾈﾝﾄﾞ).ToString("yyyyMMdd") & "' AND TCD=" & 数値項目(様式22HF2WK(1, i)) & " AND HCD=" & 数値項目(様式22HF2WK(2, i)), 0) = 1 And 様式22HF2WK(3, i) = 1 Then
+                If ワーク参照2("CONTL", "SEL", "NENDO='" & Date.Parse(pﾈﾝﾄﾞ).ToString("yyyyMMdd") & "' AND TCD=" & 数値項目_32(様式22HF2WK(1, i)) & " AND HCD=" & 数値項目_32(様式22HF2WK(2, i)), 0) = 1 And 様式22HF2WK(3, i) = 1 Then
 
                     sc = ""
                     sc = ""
@@ -204,23 +204,23 @@ Partial Public Class FPDCLASSck
                     'H01
                     sql = sql & sc & "H001 = " & Val(様式22HF2WK(4, i))
                     sc = ","
-                    sql = sql & sc & "H01001 = '" & 文字項目(様式22HF2WK(5, i)) & "'"
+                    sql = sql & sc & "H01001 = '" & 文字項目_32(様式22HF2WK(5, i)) & "'"
                     sc = ","
-                    sql = sql & sc & "H01002 = '" & 文字項目(様式22HF2WK(6, i)) & "'"
+                    sql = sql & sc & "H01002 = '" & 文字項目_32(様式22HF2WK(6, i)) & "'"
                     sc = ","
-                    sql = sql & sc & "H01003 = '" & 文字項目(様式22HF2WK(7, i)) & "'"
+                    sql = sql & sc & "H01003 = '" & 文字項目_32(様式22HF2WK(7, i)) & "'"
                     sc = ","
-                    sql = sql & sc & "H01004 = '" & 文字項目(様式22HF2WK(8, i)) & "'"
+                    sql = sql & sc & "H01004 = '" & 文字項目_32(様式22HF2WK(8, i)) & "'"
                     sc = ","
-                    sql = sql & sc & "H01005 = '" & 文字項目(様式22HF2WK(9, i)) & "'"
+                    sql = sql & sc & "H01005 = '" & 文字項目_32(様式22HF2WK(9, i)) & "'"
                     sc = ","
-                    sql = sql & sc & "H01006 = '" & 文字項目(様式22HF2WK(10, i)) & "'"
+                    sql = sql & sc & "H01006 = '" & 文字項目_32(様式22HF2WK(10, i)) & "'"
                     sc = ","
-                    sql = sql & sc & "H01007 = '" & 文字項目(様式22HF2WK(11, i)) & "'"
+                    sql = sql & sc & "H01007 = '" & 文字項目_32(様式22HF2WK(11, i)) & "'"
                     sc = ","
-                    sql = sql & sc & "H01008 = '" & 文字項目(様式22HF2WK(12, i)) & "'"
+                    sql = sql & sc & "H01008 = '" & 文字項目_32(様式22HF2WK(12, i)) & "'"
                     sc = ","
-                    sql = sql & sc & "H01009 = '" & 文字項目(様式22HF2WK(13, i)) & "'"
+                    sql = sql & sc & "H01009 = '" & 文字項目_32(様式22HF2WK(13, i)) & "'"
                     'H056
                     sc = ","
                     ' Val reads only the leading numeric part and gives 0 for "". Slots the loader
@@ -341,9 +341,9 @@ Partial Public Class FPDCLASSck
                     sc = ","
 
                     sql += " WHERE "
-                    sql = sql & "年度 = '" & 文字項目(pﾈﾝﾄﾞ) & "'"
-                    sql = sql & " AND 都道府県番号 = " & 数値項目(様式22HF2WK(1, i))
-                    sql = sql & " AND 保険者番号 = " & 数値項目(様式22HF2WK(2, i))
+                    sql = sql & "年度 = '" & 文字項目_32(pﾈﾝﾄﾞ) & "'"
+                    sql = sql & " AND 都道府県番号 = " & 数値項目_32(様式22HF2WK(1, i))
+                    sql = sql & " AND 保険者番号 = " & 数値項目_32(様式22HF2WK(2, i))
                     'SQL実行
                     datacnt = DBC.ExecuteSql5(sql) 'datacount='値の絶対数
                 End If
@@ -361,7 +361,7 @@ Partial Public Class FPDCLASSck
     ''' Only a whole number is accepted. NumberStyles.Integer allows surrounding whitespace and a
     ''' sign, and the original string is returned unchanged, not the parsed value.
     ''' </summary>
-    Private Function 数値項目(ByVal v As String) As String
+    Private Function 数値項目_32(ByVal v As String) As String
         Dim n As Long
         If v Is Nothing OrElse Not Long.TryParse(v, System.Globalization.NumberStyles.Integer, System.Globalization.CultureInfo.InvariantCulture, n) Then
             Throw New ArgumentException("数値項目が不正です: " & v)
@@ -373,7 +373,7 @@ Partial Public Class FPDCLASSck
     ''' Single quotes are doubled so the value can sit inside a quoted SQL literal. Nothing passes
     ''' through and concatenates as empty.
     ''' </summary>
-    Private Function 文字項目(ByVal v As String) As String
+    Private Function 文字項目_32(ByVal v As String) As String
         If v Is Nothing Then Return v
         Return v.Replace("'", "''")
     End Function

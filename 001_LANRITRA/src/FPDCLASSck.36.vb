@@ -26,7 +26,7 @@ Partial Public Class FPDCLASSck
                 ' every row, even one the lookup rejects. A row is written only when the lookup
                 ' gives 1 and slot 3 is 2. pﾈﾝﾄﾞ must parse as a date in the current culture,
                 ' because the lookup receives it as eight-digit yyyyMMdd.
-                If CDbl(ワーク参照2("CONTL", "SEL", "NENDO='" & Date.Parse(pﾈﾝﾄﾞ).ToString("yyyyMMdd") & "' AND TCD=" & 数値項目(様式22HF3WK(1, I)) & " AND HCD=" & 数値項目(様式22HF3WK(2, I)), 0)) = 1 And CDbl(様式22HF3WK(3, I)) = 2 Then
+                If CDbl(ワーク参照2("CONTL", "SEL", "NENDO='" & Date.Parse(pﾈﾝﾄﾞ).ToString("yyyyMMdd") & "' AND TCD=" & 数値項目_36(様式22HF3WK(1, I)) & " AND HCD=" & 数値項目_36(様式22HF3WK(2, I)), 0)) = 1 And CDbl(様式22HF3WK(3, I)) = 2 Then
 
                     Dim mITEM As String = ""
                     Dim mSCOMA As String = ""
@@ -42,15 +42,15 @@ Partial Public Class FPDCLASSck
                     mESTR = mESTR & "   SET "
 
                     '項目= '値'
-                    mESTR = mESTR & mSCOMA & "H01001 = '" & 文字項目(様式22HF3WK(4, I)) & "'" : mSCOMA = ","
-                    mESTR = mESTR & mSCOMA & "H01002 = '" & 文字項目(様式22HF3WK(5, I)) & "'" : mSCOMA = ","
-                    mESTR = mESTR & mSCOMA & "H01003 = '" & 文字項目(様式22HF3WK(6, I)) & "'" : mSCOMA = ","
-                    mESTR = mESTR & mSCOMA & "H01004 = '" & 文字項目(様式22HF3WK(7, I)) & "'" : mSCOMA = ","
-                    mESTR = mESTR & mSCOMA & "H01005 = '" & 文字項目(様式22HF3WK(8, I)) & "'" : mSCOMA = ","
-                    mESTR = mESTR & mSCOMA & "H01006 = '" & 文字項目(様式22HF3WK(9, I)) & "'" : mSCOMA = ","
-                    mESTR = mESTR & mSCOMA & "H01007 = '" & 文字項目(様式22HF3WK(10, I)) & "'" : mSCOMA = ","
-                    mESTR = mESTR & mSCOMA & "H01008 = '" & 文字項目(様式22HF3WK(11, I)) & "'" : mSCOMA = ","
-                    mESTR = mESTR & mSCOMA & "H01009 = '" & 文字項目(様式22HF3WK(12, I)) & "'" : mSCOMA = ","
+                    mESTR = mESTR & mSCOMA & "H01001 = '" & 文字項目_36(様式22HF3WK(4, I)) & "'" : mSCOMA = ","
+                    mESTR = mESTR & mSCOMA & "H01002 = '" & 文字項目_36(様式22HF3WK(5, I)) & "'" : mSCOMA = ","
+                    mESTR = mESTR & mSCOMA & "H01003 = '" & 文字項目_36(様式22HF3WK(6, I)) & "'" : mSCOMA = ","
+                    mESTR = mESTR & mSCOMA & "H01004 = '" & 文字項目_36(様式22HF3WK(7, I)) & "'" : mSCOMA = ","
+                    mESTR = mESTR & mSCOMA & "H01005 = '" & 文字項目_36(様式22HF3WK(8, I)) & "'" : mSCOMA = ","
+                    mESTR = mESTR & mSCOMA & "H01006 = '" & 文字項目_36(様式22HF3WK(9, I)) & "'" : mSCOMA = ","
+                    mESTR = mESTR & mSCOMA & "H01007 = '" & 文字項目_36(様式22HF3WK(10, I)) & "'" : mSCOMA = ","
+                    mESTR = mESTR & mSCOMA & "H01008 = '" & 文字項目_36(様式22HF3WK(11, I)) & "'" : mSCOMA = ","
+                    mESTR = mESTR & mSCOMA & "H01009 = '" & 文字項目_36(様式22HF3WK(12, I)) & "'" : mSCOMA = ","
 
                     '項目= '値'
                     mESTR = mESTR & mSCOMA & "H07101 = " & Val(様式22HF3WK(13, I)) : mSCOMA = ","
@@ -140,9 +140,9 @@ Partial Public Class FPDCLASSck
                     mESTR = mESTR & " WHERE "
                     ' 年度 is matched against pﾈﾝﾄﾞ as passed, not against the yyyyMMdd form used in
                     ' the lookup.
-                    mESTR = mESTR & "年度 = '" & 文字項目(pﾈﾝﾄﾞ) & "'"
-                    mESTR = mESTR & " AND 都道府県番号 = " & 数値項目(様式22HF3WK(1, I))
-                    mESTR = mESTR & " AND 保険者番号 = " & 数値項目(様式22HF3WK(2, I))
+                    mESTR = mESTR & "年度 = '" & 文字項目_36(pﾈﾝﾄﾞ) & "'"
+                    mESTR = mESTR & " AND 都道府県番号 = " & 数値項目_36(様式22HF3WK(1, I))
+                    mESTR = mESTR & " AND 保険者番号 = " & 数値項目_36(様式22HF3WK(2, I))
 
                     ' This is an UPDATE only, so a prefecture and insurer with no stored row
                     ' change nothing, and mCNT is not checked. This method opens no transaction,
@@ -169,7 +169,7 @@ exitr:
     ''' Single quotes are doubled for a quoted SQL literal, so O'X becomes O''X, and Nothing becomes
     ''' "".
     ''' </summary>
-    Private Shared Function 文字項目(ByVal pVal As String) As String
+    Private Shared Function 文字項目_36(ByVal pVal As String) As String
         If pVal Is Nothing Then Return ""
         Return pVal.Replace("'", "''")
     End Function
@@ -179,10 +179,10 @@ exitr:
     ''' allowed. The text is returned unchanged, so " 13" goes into the SQL as " 13". Anything else,
     ''' or Nothing, throws FormatException and ends the calling loop.
     ''' </summary>
-    Private Shared Function 数値項目(ByVal pVal As String) As String
+    Private Shared Function 数値項目_36(ByVal pVal As String) As String
         Dim mNum As Decimal
         If pVal Is Nothing OrElse Not Decimal.TryParse(pVal, NumberStyles.Integer, CultureInfo.InvariantCulture, mNum) Then
-            Throw New FormatException("数値項目 " & pVal)
+            Throw New FormatException("数値項目_36 " & pVal)
         End If
         Return pVal
     End Function

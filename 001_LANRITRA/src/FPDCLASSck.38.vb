@@ -52,8 +52,8 @@ Partial Public Class FPDCLASSck
                         If ワーク参照2("CONTL", _
                                        "SEL", _
                                        "NENDO='" & DateTime.Parse(pﾈﾝﾄﾞ).ToString("yyyyMMdd") & "'" _
-                                     & " AND TCD=" & 数値項目(様式22HF42WK(1, i)) _
-                                     & " AND HCD=" & 数値項目(様式22HF42WK(2, i)), _
+                                     & " AND TCD=" & 数値項目_38(様式22HF42WK(1, i)) _
+                                     & " AND HCD=" & 数値項目_38(様式22HF42WK(2, i)), _
                                       0) = 1 And 様式22HF42WK(3, i) = 2 Then
 
                             ' wkStrCom is reset for each row so that the first SET item gets no
@@ -347,8 +347,8 @@ Partial Public Class FPDCLASSck
                             ' and 保険者番号 come from columns 1 and 2, the same keys passed to the
                             ' CONTL lookup as TCD and HCD.
                             wkSQL = wkSQL & "年度 = '" & pﾈﾝﾄﾞ.Replace("'", "''") & "'"
-                            wkSQL = wkSQL & " AND 都道府県番号 = " & 数値項目(様式22HF42WK(1, i))
-                            wkSQL = wkSQL & " AND 保険者番号 = " & 数値項目(様式22HF42WK(2, i))
+                            wkSQL = wkSQL & " AND 都道府県番号 = " & 数値項目_38(様式22HF42WK(1, i))
+                            wkSQL = wkSQL & " AND 保険者番号 = " & 数値項目_38(様式22HF42WK(2, i))
 
                             ' Only an UPDATE is issued, so a row missing from 様式22HF42N is never
                             ' created. The result is kept in wkRet and not tested, so an update
@@ -366,7 +366,7 @@ Partial Public Class FPDCLASSck
 
             Exit Function
         Catch ex As Exception
-            ' Every failure leaves as an exception: a non-numeric key from 数値項目, a bad year, a bad
+            ' Every failure leaves as an exception: a non-numeric key from 数値項目_38, a bad year, a bad
             ' entry flag or a database error. The message is prefixed with the method name, and
             ' the original is kept as InnerException. False is returned only for a Nothing work
             ' table.
@@ -381,7 +381,7 @@ Partial Public Class FPDCLASSck
     ''' Decimals, group separators, empty, Nothing or values outside the Long range throw
     ''' FormatException.
     ''' </summary>
-    Private Shared Function 数値項目(ByVal pValue As String) As String
+    Private Shared Function 数値項目_38(ByVal pValue As String) As String
         Dim wkNum As Long
         If Not Long.TryParse(pValue, Globalization.NumberStyles.Integer, Globalization.CultureInfo.InvariantCulture, wkNum) Then
             Throw New FormatException("数値ではありません: " & pValue)

@@ -395,8 +395,8 @@ Partial Public Class FPDCLASSck
                     End If
                     SQLSTR = SQLSTR & " WHERE "
                     SQLSTR = SQLSTR & "NENDO" & " = '" & W_YY & "'"
-                    SQLSTR = SQLSTR & " AND TCD" & " = " & 数値文字列(CONTL(2, X1))
-                    SQLSTR = SQLSTR & " AND HCD" & " = " & 数値文字列(CONTL(3, X1))
+                    SQLSTR = SQLSTR & " AND TCD" & " = " & 数値文字列_4(CONTL(2, X1))
+                    SQLSTR = SQLSTR & " AND HCD" & " = " & 数値文字列_4(CONTL(3, X1))
 
                     SQLcnt = DBC.ExecuteSql5(SQLSTR)
 
@@ -417,8 +417,8 @@ Partial Public Class FPDCLASSck
                         SQLSTR = SQLSTR & ") Values  ("
 
                         SQLSTR = SQLSTR & " '" & W_YY & "'"
-                        SQLSTR = SQLSTR & "," & 数値文字列(CONTL(2, X1))
-                        SQLSTR = SQLSTR & "," & 数値文字列(CONTL(3, X1))
+                        SQLSTR = SQLSTR & "," & 数値文字列_4(CONTL(2, X1))
+                        SQLSTR = SQLSTR & "," & 数値文字列_4(CONTL(3, X1))
 
                         SQLSTR = SQLSTR & ", '" & If(gDIV = "T", If(CONTL(105, X1), "").Replace("'", "''"), "") & "'"
                         SQLSTR = SQLSTR & ", '" & If(gDIV = "K", If(CONTL(105, X1), "").Replace("'", "''"), "") & "'"
@@ -441,7 +441,7 @@ Partial Public Class FPDCLASSck
         End Try
 
     End Function
-    Private Function 数値文字列(v As String) As String
+    Private Function 数値文字列_4(v As String) As String
         Return Long.Parse(v, Globalization.NumberStyles.Integer, Globalization.CultureInfo.InvariantCulture).ToString(Globalization.CultureInfo.InvariantCulture)
     End Function
     Public Function NET選択() As Boolean

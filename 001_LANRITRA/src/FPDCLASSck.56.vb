@@ -182,8 +182,8 @@ Partial Public Class FPDCLASSck
 
                 Dim mode As String = 様式24HF1WK(0, i)
                 Dim kbn As String
-                Dim tcd As String = 数値項目(様式24HF1WK(1, i))
-                Dim hcd As String = 数値項目(様式24HF1WK(2, i))
+                Dim tcd As String = 数値項目_56(様式24HF1WK(1, i))
+                Dim hcd As String = 数値項目_56(様式24HF1WK(2, i))
 
                 If (ワーク参照2("CONTL", "SEL", "NENDO='" & Date.Parse(pﾈﾝﾄﾞ).ToString("yyyyMMdd") & "' AND TCD=" & tcd & " AND HCD=" & hcd, 0)) = 1 And 様式24HF1WK(3, i) = 1 Then
                     kbn = ""
@@ -336,7 +336,7 @@ Partial Public Class FPDCLASSck
 
     End Function
 
-    Private Function 数値項目(ByVal value As String) As String
+    Private Function 数値項目_56(ByVal value As String) As String
         Return Long.Parse(value, NumberStyles.Integer, CultureInfo.InvariantCulture).ToString(CultureInfo.InvariantCulture)
     End Function
 

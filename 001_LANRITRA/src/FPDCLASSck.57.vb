@@ -15,13 +15,13 @@ Partial Public Class FPDCLASSck
                     SQLSTR = ""
                     SQLSTR &= "UPDATE 様式24HF1N"
                     SQLSTR &= "   SET "
-                    SQLSTR &= カンマ & "A01001 = '" & SqlText(様式24HF1WK(4, I)) & "'"
+                    SQLSTR &= カンマ & "A01001 = '" & SqlText_57(様式24HF1WK(4, I)) & "'"
                     カンマ = ","
-                    SQLSTR &= カンマ & "A01002 = '" & SqlText(様式24HF1WK(5, I)) & "'"
+                    SQLSTR &= カンマ & "A01002 = '" & SqlText_57(様式24HF1WK(5, I)) & "'"
                     カンマ = ","
-                    SQLSTR &= カンマ & "A01003 = '" & SqlText(様式24HF1WK(6, I)) & "'"
+                    SQLSTR &= カンマ & "A01003 = '" & SqlText_57(様式24HF1WK(6, I)) & "'"
                     カンマ = ","
-                    SQLSTR &= カンマ & "A01004 = '" & SqlText(様式24HF1WK(7, I)) & "'"
+                    SQLSTR &= カンマ & "A01004 = '" & SqlText_57(様式24HF1WK(7, I)) & "'"
                     カンマ = ","
                     SQLSTR &= カンマ & "A03101 = " & Val(様式24HF1WK(91, I))
                     カンマ = ","
@@ -39,13 +39,13 @@ Partial Public Class FPDCLASSck
                     カンマ = ","
                     SQLSTR &= カンマ & "A03204 = " & Val(様式24HF1WK(98, I))
                     カンマ = ","
-                    SQLSTR &= カンマ & "A01301 = '" & SqlText(様式24HF1WK(31, I)) & "'"
+                    SQLSTR &= カンマ & "A01301 = '" & SqlText_57(様式24HF1WK(31, I)) & "'"
                     カンマ = ","
-                    SQLSTR &= カンマ & "A01302 = '" & SqlText(様式24HF1WK(32, I)) & "'"
+                    SQLSTR &= カンマ & "A01302 = '" & SqlText_57(様式24HF1WK(32, I)) & "'"
                     カンマ = ","
-                    SQLSTR &= カンマ & "A01303 = '" & SqlText(様式24HF1WK(33, I)) & "'"
+                    SQLSTR &= カンマ & "A01303 = '" & SqlText_57(様式24HF1WK(33, I)) & "'"
                     カンマ = ","
-                    SQLSTR &= カンマ & "A01304 = '" & SqlText(様式24HF1WK(34, I)) & "'"
+                    SQLSTR &= カンマ & "A01304 = '" & SqlText_57(様式24HF1WK(34, I)) & "'"
                     カンマ = ","
                     SQLSTR &= カンマ & "A03401 = " & Val(様式24HF1WK(99, I))
                     カンマ = ","
@@ -63,13 +63,13 @@ Partial Public Class FPDCLASSck
                     カンマ = ","
                     SQLSTR &= カンマ & "A03504 = " & Val(様式24HF1WK(106, I))
                     カンマ = ","
-                    SQLSTR &= カンマ & "A01601 = '" & SqlText(様式24HF1WK(58, I)) & "'"
+                    SQLSTR &= カンマ & "A01601 = '" & SqlText_57(様式24HF1WK(58, I)) & "'"
                     カンマ = ","
-                    SQLSTR &= カンマ & "A01602 = '" & SqlText(様式24HF1WK(59, I)) & "'"
+                    SQLSTR &= カンマ & "A01602 = '" & SqlText_57(様式24HF1WK(59, I)) & "'"
                     カンマ = ","
-                    SQLSTR &= カンマ & "A01603 = '" & SqlText(様式24HF1WK(60, I)) & "'"
+                    SQLSTR &= カンマ & "A01603 = '" & SqlText_57(様式24HF1WK(60, I)) & "'"
                     カンマ = ","
-                    SQLSTR &= カンマ & "A01604 = '" & SqlText(様式24HF1WK(61, I)) & "'"
+                    SQLSTR &= カンマ & "A01604 = '" & SqlText_57(様式24HF1WK(61, I)) & "'"
                     カンマ = ","
                     SQLSTR &= カンマ & "A03701 = " & Val(様式24HF1WK(107, I))
                     カンマ = ","
@@ -87,13 +87,13 @@ Partial Public Class FPDCLASSck
                     カンマ = ","
                     SQLSTR &= カンマ & "A03804 = " & Val(様式24HF1WK(114, I))
                     カンマ = ","
-                    SQLSTR &= カンマ & "A01901 = '" & SqlText(様式24HF1WK(121, I)) & "'"
+                    SQLSTR &= カンマ & "A01901 = '" & SqlText_57(様式24HF1WK(121, I)) & "'"
                     カンマ = ","
-                    SQLSTR &= カンマ & "A01902 = '" & SqlText(様式24HF1WK(124, I)) & "'"
+                    SQLSTR &= カンマ & "A01902 = '" & SqlText_57(様式24HF1WK(124, I)) & "'"
                     カンマ = ","
-                    SQLSTR &= カンマ & "A01903 = '" & SqlText(様式24HF1WK(127, I)) & "'"
+                    SQLSTR &= カンマ & "A01903 = '" & SqlText_57(様式24HF1WK(127, I)) & "'"
                     カンマ = ","
-                    SQLSTR &= カンマ & "A01904 = '" & SqlText(様式24HF1WK(130, I)) & "'"
+                    SQLSTR &= カンマ & "A01904 = '" & SqlText_57(様式24HF1WK(130, I)) & "'"
                     カンマ = ","
                     SQLSTR &= カンマ & "A03901 = " & Val(様式24HF1WK(122, I))
                     カンマ = ","
@@ -128,7 +128,7 @@ Partial Public Class FPDCLASSck
                     SQLSTR &= カンマ & "A050 = " & Val(様式24HF1WK(134, I))
                     カンマ = ","
                     SQLSTR &= " WHERE "
-                    SQLSTR &= "年度 = '" & SqlText(pﾈﾝﾄﾞ) & "'"
+                    SQLSTR &= "年度 = '" & SqlText_57(pﾈﾝﾄﾞ) & "'"
                     SQLSTR &= " AND 都道府県番号 = " & Val(様式24HF1WK(1, I))
                     SQLSTR &= " AND 保険者番号 = " & Val(様式24HF1WK(2, I))
                     icnt = DBC.ExecuteSql5(SQLSTR)
@@ -140,7 +140,7 @@ Partial Public Class FPDCLASSck
         End Try
     End Function
 
-    Private Shared Function SqlText(ByVal s As String) As String
+    Private Shared Function SqlText_57(ByVal s As String) As String
         If s Is Nothing Then Return s
         Return s.Replace("'", "''")
     End Function

@@ -32,8 +32,8 @@ Partial Public Class FPDCLASSck
 
                 ' Both numbers go into the SQL unquoted, so they are first reduced to a plain
                 ' integer string. Any other value throws and ends the whole run.
-                Dim 都道府県番号 As String = 数値文字列(Me.様式24HWK(1, i))
-                Dim 保険者番号 As String = 数値文字列(Me.様式24HWK(2, i))
+                Dim 都道府県番号 As String = 数値文字列_60(Me.様式24HWK(1, i))
+                Dim 保険者番号 As String = 数値文字列_60(Me.様式24HWK(2, i))
 
                 ' The update runs only when this control-record lookup returns exactly 1; any
                 ' other result skips the row without error. The lookup formats the year as
@@ -285,7 +285,7 @@ Partial Public Class FPDCLASSck
     ''' Accepts only digits with an optional sign, after trimming: " 013 " gives "13" and "+5" gives
     ''' "5". Nothing, decimals, thousands separators or inner spaces throw FormatException.
     ''' </summary>
-    Private Shared Function 数値文字列(ByVal value As String) As String
+    Private Shared Function 数値文字列_60(ByVal value As String) As String
         Dim n As Long
         If value Is Nothing OrElse Not Long.TryParse(value.Trim(), System.Globalization.NumberStyles.AllowLeadingSign, System.Globalization.CultureInfo.InvariantCulture, n) Then
             Throw New FormatException("数値ではありません: " & value)

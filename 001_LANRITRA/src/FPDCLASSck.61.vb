@@ -46,8 +46,8 @@ Partial Public Class FPDCLASSck
                 sql = ""
                 sql &= "UPDATE 様式3H"
                 sql &= "   SET "
-                sql &= iSep & "H011 = '" & SQL文字列(様式3HWK(3, I)) & "'" : iSep = cSep
-                sql &= iSep & "H012A = '" & SQL文字列(様式3HWK(5, I)) & "'" : iSep = cSep
+                sql &= iSep & "H011 = '" & SQL文字列_61(様式3HWK(3, I)) & "'" : iSep = cSep
+                sql &= iSep & "H012A = '" & SQL文字列_61(様式3HWK(5, I)) & "'" : iSep = cSep
                 If Val(様式3HWK(6, I) <> 0) Then '2019.02.13(府県要望:H012Bの和暦西暦対応)
                     If Val(様式3HWK(6, I)) >= 20 Then
                         sql &= iSep & "H013 = '" & (Convert.ToDouble(Refer2("WORK変数", "和暦西暦変換変数", "")) + 様式3HWK(6, I)).ToString("0000") &
@@ -61,11 +61,11 @@ Partial Public Class FPDCLASSck
                     sql &= iSep & "H013 = null"
                     iSep = cSep '2018.09.16
                 End If
-                sql &= iSep & "H017 = '" & SQL文字列(様式3HWK(9, I)) & "'" : iSep = cSep
-                sql &= iSep & "H018 = '" & SQL文字列(様式3HWK(10, I)) & "'" : iSep = cSep
-                sql &= iSep & "H019 = '" & SQL文字列(様式3HWK(11, I)) & "'" : iSep = cSep
-                sql &= iSep & "H020 = '" & SQL文字列(様式3HWK(12, I)) & "'" : iSep = cSep
-                sql &= iSep & "H021 = '" & SQL文字列(様式3HWK(13, I)) & "'" : iSep = cSep
+                sql &= iSep & "H017 = '" & SQL文字列_61(様式3HWK(9, I)) & "'" : iSep = cSep
+                sql &= iSep & "H018 = '" & SQL文字列_61(様式3HWK(10, I)) & "'" : iSep = cSep
+                sql &= iSep & "H019 = '" & SQL文字列_61(様式3HWK(11, I)) & "'" : iSep = cSep
+                sql &= iSep & "H020 = '" & SQL文字列_61(様式3HWK(12, I)) & "'" : iSep = cSep
+                sql &= iSep & "H021 = '" & SQL文字列_61(様式3HWK(13, I)) & "'" : iSep = cSep
                 If Val(様式3HWK(14, I) <> 0) Then '2019.02.13(府県要望:H020Bの和暦西暦対応)
                     If Val(様式3HWK(6, I)) >= 20 Then
                         sql &= iSep & "H031 = '" & (Convert.ToDouble(Refer2("WORK変数", "和暦西暦変換変数", "")) + 様式3HWK(14, I)).ToString("0000") &
@@ -85,7 +85,7 @@ Partial Public Class FPDCLASSck
                 sql &= iSep & "H037 = " & Val(様式3HWK(20, I)) : iSep = cSep
                 'WHERE
                 sql &= " WHERE "
-                sql &= "年度 = '" & SQL文字列(pﾈﾝﾄﾞ) & "'"
+                sql &= "年度 = '" & SQL文字列_61(pﾈﾝﾄﾞ) & "'"
                 sql &= " AND 都道府県番号 = " & Val(様式3HWK(1, I))
                 sql &= " AND 保険者番号 = " & Val(様式3HWK(2, I))
                 Dim wRET As Integer = DBC.ExecuteSql5(sql)
@@ -98,7 +98,7 @@ Partial Public Class FPDCLASSck
     End Function
 
     'SQL文字列リテラル用に単一引用符を重ねる
-    Private Function SQL文字列(ByVal pVal As String) As String
+    Private Function SQL文字列_61(ByVal pVal As String) As String
         If pVal Is Nothing Then Return pVal
         Return pVal.Replace("'", "''")
     End Function

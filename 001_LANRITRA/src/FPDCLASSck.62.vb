@@ -17,8 +17,8 @@ Partial Public Class FPDCLASSck
 
         ' Parsing as Decimal and re-rendering in the invariant culture lets only numeric text into
         ' the SQL, e.g. "007" becomes "7" and "1e3" becomes "1000". Non-numeric input throws here.
-        pﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ = SqlNumber(pﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ)
-        pﾎｹﾝｼｬﾊﾞﾝｺﾞｳ = SqlNumber(pﾎｹﾝｼｬﾊﾞﾝｺﾞｳ)
+        pﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ = SqlNumber_62(pﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ)
+        pﾎｹﾝｼｬﾊﾞﾝｺﾞｳ = SqlNumber_62(pﾎｹﾝｼｬﾊﾞﾝｺﾞｳ)
         ' Doubling quotes lets the year sit inside NENDO='...' below. Nothing is left null.
         pﾈﾝﾄﾞ = If(pﾈﾝﾄﾞ Is Nothing, Nothing, pﾈﾝﾄﾞ.Replace("'", "''"))
 
@@ -147,7 +147,7 @@ Partial Public Class FPDCLASSck
         End Try
     End Function
 
-    Private Shared Function SqlNumber(pValue As String) As String
+    Private Shared Function SqlNumber_62(pValue As String) As String
         Return Decimal.Parse(pValue, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture).ToString(Globalization.CultureInfo.InvariantCulture)
     End Function
 End Class

@@ -50,8 +50,8 @@ Partial Public Class FPDCLASSck
             sql &= " from 様式1H As tb1 "
             sql &= "  where " _
                 & "tb1.年度='" & Replace(pﾈﾝﾄﾞ, "'", "''") & "'" _
-                & "   and   tb1.都道府県番号=" & 数値SQL(pﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ) _
-                & "   and   tb1.保険者番号=" & 数値SQL(pﾎｹﾝｼｬﾊﾞﾝｺﾞｳ)
+                & "   and   tb1.都道府県番号=" & 数値SQL_63(pﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ) _
+                & "   and   tb1.保険者番号=" & 数値SQL_63(pﾎｹﾝｼｬﾊﾞﾝｺﾞｳ)
             sql &= " ORDER BY 年度 ASC , 都道府県番号 ASC , 保険者番号 ASC "
 
             cn = DBC.ExecuteSql2(sql)
@@ -155,8 +155,8 @@ Partial Public Class FPDCLASSck
             sql &= " from 様式1H As tb1 "
             sql &= "  where " _
                 & "tb1.年度='" & Replace(pﾈﾝﾄﾞ, "'", "''") & "'" _
-                & "   and   tb1.都道府県番号=" & 数値SQL(pﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ) _
-                & "   and   tb1.保険者番号=" & 数値SQL(pﾎｹﾝｼｬﾊﾞﾝｺﾞｳ)
+                & "   and   tb1.都道府県番号=" & 数値SQL_63(pﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ) _
+                & "   and   tb1.保険者番号=" & 数値SQL_63(pﾎｹﾝｼｬﾊﾞﾝｺﾞｳ)
             sql &= " ORDER BY 年度 ASC , 都道府県番号 ASC , 保険者番号 ASC "
 
             cn = DBC.ExecuteSql2(sql)
@@ -237,8 +237,8 @@ Partial Public Class FPDCLASSck
             sql &= " from 様式1H As tb1 "
             sql &= "  where " _
                 & "tb1.年度='" & Replace(pﾈﾝﾄﾞ, "'", "''") & "'" _
-                & "   and   tb1.都道府県番号=" & 数値SQL(pﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ) _
-                & "   and   tb1.保険者番号=" & 数値SQL(pﾎｹﾝｼｬﾊﾞﾝｺﾞｳ)
+                & "   and   tb1.都道府県番号=" & 数値SQL_63(pﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ) _
+                & "   and   tb1.保険者番号=" & 数値SQL_63(pﾎｹﾝｼｬﾊﾞﾝｺﾞｳ)
             sql &= " ORDER BY 年度 ASC , 都道府県番号 ASC , 保険者番号 ASC "
 
             cn = DBC.ExecuteSql2(sql)
@@ -368,11 +368,11 @@ Partial Public Class FPDCLASSck
                         wCam = ","
                     End If
                     If 入力WK(24, i) = 3 Then
-                        sql &= wCam & "H031 = " & 数値SQL(入力WK(1, i)) 'decimal(13,2)
+                        sql &= wCam & "H031 = " & 数値SQL_63(入力WK(1, i)) 'decimal(13,2)
                         wCam = ","
                     End If
                     If 入力WK(24, i) = 3 Then
-                        sql &= wCam & "H032 = " & 数値SQL(入力WK(2, i)) 'decimal(13,2)
+                        sql &= wCam & "H032 = " & 数値SQL_63(入力WK(2, i)) 'decimal(13,2)
                         wCam = ","
                     End If
                     ' 省令8条 is set for every kind, taken from CONTL for the same year, prefecture
@@ -382,8 +382,8 @@ Partial Public Class FPDCLASSck
 
                     sql &= " WHERE "
                     sql &= "年度 = '" & Replace(s21, "'", "''") & "'" 'date
-                    sql &= " AND 都道府県番号 = " & 数値SQL(入力WK(22, i)) 'numeric(22)
-                    sql &= " AND 保険者番号 = " & 数値SQL(入力WK(23, i)) 'numeric(12)
+                    sql &= " AND 都道府県番号 = " & 数値SQL_63(入力WK(22, i)) 'numeric(22)
+                    sql &= " AND 保険者番号 = " & 数値SQL_63(入力WK(23, i)) 'numeric(12)
 
                     ' Any other kind builds a statement but never runs it.
                     If 入力WK(24, i) = 1 Or 入力WK(24, i) = 2 Or 入力WK(24, i) = 3 Then
@@ -419,8 +419,8 @@ Partial Public Class FPDCLASSck
                     sql &= "DELETE FROM 様式1H" 'TABLE mae・new
                     sql &= " WHERE "
                     sql &= "年度 = '" & s31 & "'" 'date
-                    sql &= " AND 都道府県番号 = " & 数値SQL(CONTL(2, i)) 'numeric(22)
-                    sql &= " AND 保険者番号 = " & 数値SQL(CONTL(3, i)) 'numeric(12)
+                    sql &= " AND 都道府県番号 = " & 数値SQL_63(CONTL(2, i)) 'numeric(22)
+                    sql &= " AND 保険者番号 = " & 数値SQL_63(CONTL(3, i)) 'numeric(12)
                     Dim ret As Integer = DBC.ExecuteSql5(sql)
                 End If
             Next
@@ -435,7 +435,7 @@ Partial Public Class FPDCLASSck
     ''' reaches the SQL, e.g. " 42 " becomes "42". Empty text throws a FormatException, and Nothing
     ''' throws on Trim.
     ''' </summary>
-    Private Shared Function 数値SQL(ByVal value As String) As String
+    Private Shared Function 数値SQL_63(ByVal value As String) As String
         Dim d As Decimal = Decimal.Parse(value.Trim(), System.Globalization.NumberStyles.Float, System.Globalization.CultureInfo.InvariantCulture)
         Return d.ToString(System.Globalization.CultureInfo.InvariantCulture)
     End Function

@@ -33,11 +33,11 @@ Partial Public Class FPDCLASSck
         strSELECT += ",tb1.H022I As tb1_H022I"
         strSELECT += " from 様式21HF1 As tb1 "
         ' Only the year is quoted, with its apostrophes doubled. Prefecture and insurer numbers go
-        ' through ToSqlNumber, which runs before the Try, so bad input throws unwrapped and no
+        ' through ToSqlNumber_69, which runs before the Try, so bad input throws unwrapped and no
         ' file is opened.
         strSELECT += "  where tb1.年度='" & pﾈﾝﾄﾞ.Replace("'", "''") & "'" & _
-                            "   and   tb1.都道府県番号=" & ToSqlNumber(pﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ) & _
-                            "   and   tb1.保険者番号=" & ToSqlNumber(pﾎｹﾝｼｬﾊﾞﾝｺﾞｳ)
+                            "   and   tb1.都道府県番号=" & ToSqlNumber_69(pﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ) & _
+                            "   and   tb1.保険者番号=" & ToSqlNumber_69(pﾎｹﾝｼｬﾊﾞﾝｺﾞｳ)
         strSELECT += " ORDER BY 年度 ASC , 都道府県番号 ASC , 保険者番号 ASC "
 
 
@@ -151,8 +151,8 @@ Partial Public Class FPDCLASSck
         strSELECT += ",tb1.H026I As tb1_H026I"
         strSELECT += " from 様式21HF12 As tb1 "
         strSELECT += "  where tb1.年度='" & pﾈﾝﾄﾞ.Replace("'", "''") & "'" & _
-                            "   and   tb1.都道府県番号=" & ToSqlNumber(pﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ) & _
-                            "   and   tb1.保険者番号=" & ToSqlNumber(pﾎｹﾝｼｬﾊﾞﾝｺﾞｳ)
+                            "   and   tb1.都道府県番号=" & ToSqlNumber_69(pﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ) & _
+                            "   and   tb1.保険者番号=" & ToSqlNumber_69(pﾎｹﾝｼｬﾊﾞﾝｺﾞｳ)
         strSELECT += " ORDER BY 年度 ASC , 都道府県番号 ASC , 保険者番号 ASC "
 
 
@@ -238,8 +238,8 @@ Partial Public Class FPDCLASSck
         strSELECT += ",tb1.H096I As tb1_H096I"
         strSELECT += " from 様式21HF13 As tb1 "
         strSELECT += "  where tb1.年度='" & pﾈﾝﾄﾞ.Replace("'", "''") & "'" & _
-                            "   and   tb1.都道府県番号=" & ToSqlNumber(pﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ) & _
-                            "   and   tb1.保険者番号=" & ToSqlNumber(pﾎｹﾝｼｬﾊﾞﾝｺﾞｳ)
+                            "   and   tb1.都道府県番号=" & ToSqlNumber_69(pﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ) & _
+                            "   and   tb1.保険者番号=" & ToSqlNumber_69(pﾎｹﾝｼｬﾊﾞﾝｺﾞｳ)
         strSELECT += " ORDER BY 年度 ASC , 都道府県番号 ASC , 保険者番号 ASC "
 
 
@@ -327,8 +327,8 @@ Partial Public Class FPDCLASSck
         strSELECT += ",tb1.H060I As tb1_H060I"
         strSELECT += " from 様式21HF12 As tb1 "
         strSELECT += "  where tb1.年度='" & pﾈﾝﾄﾞ.Replace("'", "''") & "'" & _
-                            "   and   tb1.都道府県番号=" & ToSqlNumber(pﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ) & _
-                            "   and   tb1.保険者番号=" & ToSqlNumber(pﾎｹﾝｼｬﾊﾞﾝｺﾞｳ)
+                            "   and   tb1.都道府県番号=" & ToSqlNumber_69(pﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ) & _
+                            "   and   tb1.保険者番号=" & ToSqlNumber_69(pﾎｹﾝｼｬﾊﾞﾝｺﾞｳ)
         strSELECT += " ORDER BY 年度 ASC , 都道府県番号 ASC , 保険者番号 ASC "
 
 
@@ -417,8 +417,8 @@ Partial Public Class FPDCLASSck
         strSELECT += ",tb1.H066I As tb1_H066I"
         strSELECT += " from 様式21HF12 As tb1 "
         strSELECT += "  where tb1.年度='" & pﾈﾝﾄﾞ.Replace("'", "''") & "'" & _
-                            "   and   tb1.都道府県番号=" & ToSqlNumber(pﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ) & _
-                            "   and   tb1.保険者番号=" & ToSqlNumber(pﾎｹﾝｼｬﾊﾞﾝｺﾞｳ)
+                            "   and   tb1.都道府県番号=" & ToSqlNumber_69(pﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ) & _
+                            "   and   tb1.保険者番号=" & ToSqlNumber_69(pﾎｹﾝｼｬﾊﾞﾝｺﾞｳ)
         strSELECT += " ORDER BY 年度 ASC , 都道府県番号 ASC , 保険者番号 ASC "
 
 
@@ -487,7 +487,7 @@ Partial Public Class FPDCLASSck
     ''' Accepts only an integer with an optional sign and surrounding whitespace, e.g. " 0012 "
     ''' gives "12". "1.5" or "12a" throws FormatException, and Nothing throws on Trim.
     ''' </summary>
-    Private Shared Function ToSqlNumber(ByVal pValue As String) As String
+    Private Shared Function ToSqlNumber_69(ByVal pValue As String) As String
         Dim dValue As Decimal = Decimal.Parse(pValue.Trim(), System.Globalization.NumberStyles.Integer, System.Globalization.CultureInfo.InvariantCulture)
         Return dValue.ToString(System.Globalization.CultureInfo.InvariantCulture)
     End Function

@@ -8,7 +8,7 @@ Partial Public Class FPDCLASSck
     ''' <summary>
     ''' Quotes text for SQL by doubling embedded single quotes, e.g. it's becomes 'it''s'.
     ''' </summary>
-    Private Shared Function SqlText(v As String) As String
+    Private Shared Function SqlText_70(v As String) As String
         Return "'" & v.Replace("'", "''") & "'"
     End Function
 
@@ -40,7 +40,7 @@ Partial Public Class FPDCLASSck
         sql &= ",tb1.H115I As tb1_H115I"
         sql &= ",tb1.H116I As tb1_H116I"
         sql &= " from 様式21HF13 As tb1 "
-        sql &= "  where tb1.年度=" & SqlText(pﾈﾝﾄﾞ) & "   and   tb1.都道府県番号=" & SqlNum(pﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ) & "   and   tb1.保険者番号=" & SqlNum(pﾎｹﾝｼｬﾊﾞﾝｺﾞｳ)
+        sql &= "  where tb1.年度=" & SqlText_70(pﾈﾝﾄﾞ) & "   and   tb1.都道府県番号=" & SqlNum(pﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ) & "   and   tb1.保険者番号=" & SqlNum(pﾎｹﾝｼｬﾊﾞﾝｺﾞｳ)
         sql &= " ORDER BY 年度 ASC , 都道府県番号 ASC , 保険者番号 ASC "
 
         基FD021F118 = False
@@ -158,7 +158,7 @@ Partial Public Class FPDCLASSck
                     sql = ""
                     sql &= "DELETE FROM 様式21HF12"
                     sql &= " WHERE "
-                    sql &= "年度 = " & SqlText(YYYY)
+                    sql &= "年度 = " & SqlText_70(YYYY)
                     sql &= " AND 都道府県番号 = " & SqlNum(CONTL(2, ip))
                     sql &= " AND 保険者番号 = " & SqlNum(CONTL(3, ip))
                     Dim RTN As Integer = DBC.ExecuteSql5(sql)
@@ -189,7 +189,7 @@ Partial Public Class FPDCLASSck
                 ' throws here. The prefecture is compared as two-digit text, so CONTL(2, ip) must
                 ' be zero-padded, e.g. "05", not "5".
                 If CONTL(2, ip) = Val(gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ).ToString("00") And
-                   Exist(2, Decimal.Parse(CONTL(3, ip)), "様式21HF12", "保険者番号", "年度 = " & SqlText(gﾈﾝﾄﾞ) & " AND 都道府県番号 = " & SqlNum(CONTL(2, ip))) And
+                   Exist(2, Decimal.Parse(CONTL(3, ip)), "様式21HF12", "保険者番号", "年度 = " & SqlText_70(gﾈﾝﾄﾞ) & " AND 都道府県番号 = " & SqlNum(CONTL(2, ip))) And
                    CONTL(106, ip) = 1 And
                    CONTL(12, ip) = 1 Then
                     sql = ""
@@ -200,7 +200,7 @@ Partial Public Class FPDCLASSck
                     sql &= ",保険者番号"
                     sql &= ") Values  ("
                     ' A blank year inserts null into 年度.
-                    sql &= If(gﾈﾝﾄﾞ.Trim = "", "null", SqlText(gﾈﾝﾄﾞ))
+                    sql &= If(gﾈﾝﾄﾞ.Trim = "", "null", SqlText_70(gﾈﾝﾄﾞ))
                     sql &= "," & SqlNum(CONTL(2, ip))
                     sql &= "," & SqlNum(CONTL(3, ip))
 
@@ -235,7 +235,7 @@ Partial Public Class FPDCLASSck
                     sql = ""
                     sql &= "DELETE FROM 様式21HF12N"
                     sql &= " WHERE "
-                    sql &= "年度 = " & SqlText(YYYY)
+                    sql &= "年度 = " & SqlText_70(YYYY)
                     sql &= " AND 都道府県番号 = " & SqlNum(CONTL(2, ip))
                     sql &= " AND 保険者番号 = " & SqlNum(CONTL(3, ip))
                     Dim RTN As Integer = DBC.ExecuteSql5(sql)
@@ -265,7 +265,7 @@ Partial Public Class FPDCLASSck
                 End If
                 ' Same rules as 基FD021F12前, using column 16 and 様式21HF12N.
                 If CONTL(2, ip) = Val(gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ).ToString("00") And
-                   Exist(2, Decimal.Parse(CONTL(3, ip)), "様式21HF12N", "保険者番号", "年度 = " & SqlText(gﾈﾝﾄﾞ) & " AND 都道府県番号 = " & SqlNum(CONTL(2, ip))) And
+                   Exist(2, Decimal.Parse(CONTL(3, ip)), "様式21HF12N", "保険者番号", "年度 = " & SqlText_70(gﾈﾝﾄﾞ) & " AND 都道府県番号 = " & SqlNum(CONTL(2, ip))) And
                    CONTL(106, ip) = 1 And
                    CONTL(16, ip) = 1 Then
                     sql = ""
@@ -275,7 +275,7 @@ Partial Public Class FPDCLASSck
                     sql &= ",都道府県番号"
                     sql &= ",保険者番号"
                     sql &= ") Values  ("
-                    sql &= If(gﾈﾝﾄﾞ.Trim = "", "null", SqlText(gﾈﾝﾄﾞ))
+                    sql &= If(gﾈﾝﾄﾞ.Trim = "", "null", SqlText_70(gﾈﾝﾄﾞ))
                     sql &= "," & SqlNum(CONTL(2, ip))
                     sql &= "," & SqlNum(CONTL(3, ip))
 
@@ -311,7 +311,7 @@ Partial Public Class FPDCLASSck
                     sql = ""
                     sql &= "DELETE FROM 様式21HF13"
                     sql &= " WHERE "
-                    sql &= "年度 = " & SqlText(YYYY)
+                    sql &= "年度 = " & SqlText_70(YYYY)
                     sql &= " AND 都道府県番号 = " & SqlNum(CONTL(2, ip))
                     sql &= " AND 保険者番号 = " & SqlNum(CONTL(3, ip))
                     Dim RTN As Integer = DBC.ExecuteSql5(sql)
@@ -343,7 +343,7 @@ Partial Public Class FPDCLASSck
                 End If
                 ' Same rules as 基FD021F12前, applied to 様式21HF13.
                 If CONTL(2, ip) = Val(gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ).ToString("00") And
-                   Exist(2, Decimal.Parse(CONTL(3, ip)), "様式21HF13", "保険者番号", "年度 = " & SqlText(gﾈﾝﾄﾞ) & " AND 都道府県番号 = " & SqlNum(CONTL(2, ip))) And
+                   Exist(2, Decimal.Parse(CONTL(3, ip)), "様式21HF13", "保険者番号", "年度 = " & SqlText_70(gﾈﾝﾄﾞ) & " AND 都道府県番号 = " & SqlNum(CONTL(2, ip))) And
                    CONTL(106, ip) = 1 And
                    CONTL(12, ip) = 1 Then
                     sql = ""
@@ -353,7 +353,7 @@ Partial Public Class FPDCLASSck
                     sql &= ",都道府県番号"
                     sql &= ",保険者番号"
                     sql &= ") Values  ("
-                    sql &= If(gﾈﾝﾄﾞ.Trim = "", "null", SqlText(gﾈﾝﾄﾞ))
+                    sql &= If(gﾈﾝﾄﾞ.Trim = "", "null", SqlText_70(gﾈﾝﾄﾞ))
                     sql &= "," & SqlNum(CONTL(2, ip))
                     sql &= "," & SqlNum(CONTL(3, ip))
 
@@ -387,7 +387,7 @@ Partial Public Class FPDCLASSck
                     sql = ""
                     sql &= "DELETE FROM 様式21HF13N"
                     sql &= " WHERE "
-                    sql &= "年度 = " & SqlText(YYYY)
+                    sql &= "年度 = " & SqlText_70(YYYY)
                     sql &= " AND 都道府県番号 = " & SqlNum(CONTL(2, ip))
                     sql &= " AND 保険者番号 = " & SqlNum(CONTL(3, ip))
                     Dim RTN As Integer = DBC.ExecuteSql5(sql)
@@ -418,7 +418,7 @@ Partial Public Class FPDCLASSck
                 End If
                 ' Same rules as 基FD021F12続前, applied to 様式21HF13N.
                 If CONTL(2, ip) = Val(gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ).ToString("00") And
-                   Exist(2, Decimal.Parse(CONTL(3, ip)), "様式21HF13N", "保険者番号", "年度 = " & SqlText(gﾈﾝﾄﾞ) & " AND 都道府県番号 = " & SqlNum(CONTL(2, ip))) And
+                   Exist(2, Decimal.Parse(CONTL(3, ip)), "様式21HF13N", "保険者番号", "年度 = " & SqlText_70(gﾈﾝﾄﾞ) & " AND 都道府県番号 = " & SqlNum(CONTL(2, ip))) And
                    CONTL(106, ip) = 1 And
                    CONTL(16, ip) = 1 Then
                     sql = ""
@@ -428,7 +428,7 @@ Partial Public Class FPDCLASSck
                     sql &= ",都道府県番号"
                     sql &= ",保険者番号"
                     sql &= ") Values  ("
-                    sql &= If(gﾈﾝﾄﾞ.Trim = "", "null", SqlText(gﾈﾝﾄﾞ))
+                    sql &= If(gﾈﾝﾄﾞ.Trim = "", "null", SqlText_70(gﾈﾝﾄﾞ))
                     sql &= "," & SqlNum(CONTL(2, ip))
                     sql &= "," & SqlNum(CONTL(3, ip))
 

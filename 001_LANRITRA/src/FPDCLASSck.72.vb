@@ -52,57 +52,57 @@ Partial Public Class FPDCLASSck
                     s &= "   SET "
 
                     If 入力WK(24, i) = 25 Then
-                        s = s & kanma & "H011I = " & 数値SQL(入力WK(2, i))
+                        s = s & kanma & "H011I = " & 数値SQL_72(入力WK(2, i))
                         kanma = ","
                     End If
 
                     If 入力WK(24, i) = 25 Then
-                        s = s & kanma & "H012I = " & 数値SQL(入力WK(3, i))
+                        s = s & kanma & "H012I = " & 数値SQL_72(入力WK(3, i))
                         kanma = ","
                     End If
 
                     If 入力WK(24, i) = 25 Then
-                        s = s & kanma & "H013I = " & 数値SQL(入力WK(4, i))
+                        s = s & kanma & "H013I = " & 数値SQL_72(入力WK(4, i))
                         kanma = ","
                     End If
 
                     If 入力WK(24, i) = 25 Then
-                        s = s & kanma & "H014I = " & 数値SQL(入力WK(5, i))
+                        s = s & kanma & "H014I = " & 数値SQL_72(入力WK(5, i))
                         kanma = ","
                     End If
 
                     If 入力WK(24, i) = 25 Then
-                        s = s & kanma & "H015I = " & 数値SQL(入力WK(6, i))
+                        s = s & kanma & "H015I = " & 数値SQL_72(入力WK(6, i))
                         kanma = ","
                     End If
 
                     If 入力WK(24, i) = 25 Then
-                        s = s & kanma & "H016I = " & 数値SQL(入力WK(7, i))
+                        s = s & kanma & "H016I = " & 数値SQL_72(入力WK(7, i))
                         kanma = ","
                     End If
 
                     If 入力WK(24, i) = 25 Then
-                        s = s & kanma & "H017I = " & 数値SQL(入力WK(8, i))
+                        s = s & kanma & "H017I = " & 数値SQL_72(入力WK(8, i))
                         kanma = ","
                     End If
 
                     If 入力WK(24, i) = 25 Then
-                        s = s & kanma & "H018I = " & 数値SQL(入力WK(9, i))
+                        s = s & kanma & "H018I = " & 数値SQL_72(入力WK(9, i))
                         kanma = ","
                     End If
 
                     If 入力WK(24, i) = 25 Then
-                        s = s & kanma & "H019I = " & 数値SQL(入力WK(10, i))
+                        s = s & kanma & "H019I = " & 数値SQL_72(入力WK(10, i))
                         kanma = ","
                     End If
 
                     If 入力WK(24, i) = 25 Then
-                        s = s & kanma & "H020I = " & 数値SQL(入力WK(11, i))
+                        s = s & kanma & "H020I = " & 数値SQL_72(入力WK(11, i))
                         kanma = ","
                     End If
 
                     If 入力WK(24, i) = 25 Then
-                        s = s & kanma & "H022I = " & 数値SQL(入力WK(12, i))
+                        s = s & kanma & "H022I = " & 数値SQL_72(入力WK(12, i))
                         kanma = ","
                     End If
                     ' The lookup result is written as quoted text with apostrophes doubled. It is
@@ -113,8 +113,8 @@ Partial Public Class FPDCLASSck
 
                     s &= " WHERE "
                     s = s & "年度 = '" & NEND & "'"
-                    s = s & " AND 都道府県番号 = " & 数値SQL(入力WK(22, i))
-                    s = s & " AND 保険者番号 = " & 数値SQL(入力WK(23, i))
+                    s = s & " AND 都道府県番号 = " & 数値SQL_72(入力WK(22, i))
+                    s = s & " AND 保険者番号 = " & 数値SQL_72(入力WK(23, i))
 
 
                     ' The 様式21HF1 UPDATE always has at least the 省令8条 column, but it runs only for
@@ -135,89 +135,89 @@ Partial Public Class FPDCLASSck
                     s &= "   SET "
 
                     If 入力WK(24, i) = 26 Then
-                        s = s & kanma & "H023I = " & 数値SQL(入力WK(4, i))
+                        s = s & kanma & "H023I = " & 数値SQL_72(入力WK(4, i))
                         kanma = ","
                     End If
 
                     If 入力WK(24, i) = 26 Then
-                        s = s & kanma & "H024I = " & 数値SQL(入力WK(5, i))
+                        s = s & kanma & "H024I = " & 数値SQL_72(入力WK(5, i))
                         kanma = ","
                     End If
 
                     If 入力WK(24, i) = 26 Then
-                        s = s & kanma & "H025I = " & 数値SQL(入力WK(6, i))
+                        s = s & kanma & "H025I = " & 数値SQL_72(入力WK(6, i))
                         kanma = ","
                     End If
 
                     If 入力WK(24, i) = 26 Then
-                        s = s & kanma & "H026I = " & 数値SQL(入力WK(7, i))
+                        s = s & kanma & "H026I = " & 数値SQL_72(入力WK(7, i))
                         kanma = ","
                     End If
 
                     If 入力WK(24, i) = 28 Then
-                        s = s & kanma & "H053I = " & 数値SQL(入力WK(4, i))
+                        s = s & kanma & "H053I = " & 数値SQL_72(入力WK(4, i))
                         kanma = ","
                     End If
 
                     If 入力WK(24, i) = 28 Then
-                        s = s & kanma & "H054I = " & 数値SQL(入力WK(5, i))
+                        s = s & kanma & "H054I = " & 数値SQL_72(入力WK(5, i))
                         kanma = ","
                     End If
 
                     If 入力WK(24, i) = 28 Then
-                        s = s & kanma & "H055I = " & 数値SQL(入力WK(6, i))
+                        s = s & kanma & "H055I = " & 数値SQL_72(入力WK(6, i))
                         kanma = ","
                     End If
 
                     If 入力WK(24, i) = 28 Then
-                        s = s & kanma & "H056I = " & 数値SQL(入力WK(7, i))
+                        s = s & kanma & "H056I = " & 数値SQL_72(入力WK(7, i))
                         kanma = ","
                     End If
 
                     If 入力WK(24, i) = 28 Then
-                        s = s & kanma & "H057I = " & 数値SQL(入力WK(8, i))
+                        s = s & kanma & "H057I = " & 数値SQL_72(入力WK(8, i))
                         kanma = ","
                     End If
 
                     If 入力WK(24, i) = 28 Then
-                        s = s & kanma & "H058I = " & 数値SQL(入力WK(9, i))
+                        s = s & kanma & "H058I = " & 数値SQL_72(入力WK(9, i))
                         kanma = ","
                     End If
 
                     If 入力WK(24, i) = 28 Then
-                        s = s & kanma & "H059I = " & 数値SQL(入力WK(10, i))
+                        s = s & kanma & "H059I = " & 数値SQL_72(入力WK(10, i))
                         kanma = ","
                     End If
 
                     If 入力WK(24, i) = 28 Then
-                        s = s & kanma & "H060I = " & 数値SQL(入力WK(11, i))
+                        s = s & kanma & "H060I = " & 数値SQL_72(入力WK(11, i))
                         kanma = ","
                     End If
 
                     If 入力WK(24, i) = 29 Then
-                        s = s & kanma & "H063I = " & 数値SQL(入力WK(4, i))
+                        s = s & kanma & "H063I = " & 数値SQL_72(入力WK(4, i))
                         kanma = ","
                     End If
 
                     If 入力WK(24, i) = 29 Then
-                        s = s & kanma & "H064I = " & 数値SQL(入力WK(5, i))
+                        s = s & kanma & "H064I = " & 数値SQL_72(入力WK(5, i))
                         kanma = ","
                     End If
 
                     If 入力WK(24, i) = 29 Then
-                        s = s & kanma & "H065I = " & 数値SQL(入力WK(6, i))
+                        s = s & kanma & "H065I = " & 数値SQL_72(入力WK(6, i))
                         kanma = ","
                     End If
 
                     If 入力WK(24, i) = 29 Then
-                        s = s & kanma & "H066I = " & 数値SQL(入力WK(7, i))
+                        s = s & kanma & "H066I = " & 数値SQL_72(入力WK(7, i))
                         kanma = ","
                     End If
 
                     s &= " WHERE "
                     s = s & "年度 = '" & NEND & "'"
-                    s = s & " AND 都道府県番号 = " & 数値SQL(入力WK(22, i))
-                    s = s & " AND 保険者番号 = " & 数値SQL(入力WK(23, i))
+                    s = s & " AND 都道府県番号 = " & 数値SQL_72(入力WK(22, i))
+                    s = s & " AND 保険者番号 = " & 数値SQL_72(入力WK(23, i))
                     ' The 様式21HF12 SET list is empty unless the kind is 26, 28 or 29, so the
                     ' statement may only run for those kinds.
                     If 入力WK(24, i) = 26 Or 入力WK(24, i) = 28 Or 入力WK(24, i) = 29 Then
@@ -236,49 +236,49 @@ Partial Public Class FPDCLASSck
                     s &= "   SET "
 
                     If 入力WK(24, i) = 27 Then
-                        s = s & kanma & "H093I = " & 数値SQL(入力WK(4, i))
+                        s = s & kanma & "H093I = " & 数値SQL_72(入力WK(4, i))
                         kanma = ","
                     End If
 
                     If 入力WK(24, i) = 27 Then
-                        s = s & kanma & "H094I = " & 数値SQL(入力WK(5, i))
+                        s = s & kanma & "H094I = " & 数値SQL_72(入力WK(5, i))
                         kanma = ","
                     End If
 
                     If 入力WK(24, i) = 27 Then
-                        s = s & kanma & "H095I = " & 数値SQL(入力WK(6, i))
+                        s = s & kanma & "H095I = " & 数値SQL_72(入力WK(6, i))
                         kanma = ","
                     End If
 
                     If 入力WK(24, i) = 27 Then
-                        s = s & kanma & "H096I = " & 数値SQL(入力WK(7, i))
+                        s = s & kanma & "H096I = " & 数値SQL_72(入力WK(7, i))
                         kanma = ","
                     End If
 
                     If 入力WK(24, i) = 30 Then
-                        s = s & kanma & "H113I = " & 数値SQL(入力WK(4, i))
+                        s = s & kanma & "H113I = " & 数値SQL_72(入力WK(4, i))
                         kanma = ","
                     End If
 
                     If 入力WK(24, i) = 30 Then
-                        s = s & kanma & "H114I = " & 数値SQL(入力WK(5, i))
+                        s = s & kanma & "H114I = " & 数値SQL_72(入力WK(5, i))
                         kanma = ","
                     End If
 
                     If 入力WK(24, i) = 30 Then
-                        s = s & kanma & "H115I = " & 数値SQL(入力WK(6, i))
+                        s = s & kanma & "H115I = " & 数値SQL_72(入力WK(6, i))
                         kanma = ","
                     End If
 
                     If 入力WK(24, i) = 30 Then
-                        s = s & kanma & "H116I = " & 数値SQL(入力WK(7, i))
+                        s = s & kanma & "H116I = " & 数値SQL_72(入力WK(7, i))
                         kanma = ","
                     End If
 
                     s &= " WHERE "
                     s = s & "年度 = '" & NEND & "'"
-                    s = s & " AND 都道府県番号 = " & 数値SQL(入力WK(22, i))
-                    s = s & " AND 保険者番号 = " & 数値SQL(入力WK(23, i))
+                    s = s & " AND 都道府県番号 = " & 数値SQL_72(入力WK(22, i))
+                    s = s & " AND 保険者番号 = " & 数値SQL_72(入力WK(23, i))
                     ' As above, the 様式21HF13 SET list gets columns only for kinds 27 and 30.
                     If 入力WK(24, i) = 27 Or 入力WK(24, i) = 30 Then
 
@@ -332,8 +332,8 @@ Exit_Renamed:
                     s &= "DELETE FROM 様式21HF1"
                     s &= " WHERE "
                     s = s & "年度 = '" & NEND & "'"
-                    s = s & " AND 都道府県番号 = " & 数値SQL(CONTL(2, i))
-                    s = s & " AND 保険者番号 = " & 数値SQL(CONTL(3, i))
+                    s = s & " AND 都道府県番号 = " & 数値SQL_72(CONTL(2, i))
+                    s = s & " AND 保険者番号 = " & 数値SQL_72(CONTL(3, i))
 
                     If CInt(DBC.ExecuteSql5(s)) = 0 Then
                     End If
@@ -375,7 +375,7 @@ Exit_Renamed:
             For i = 0 To CONTL.GetLength(1) - 1
                 If CONTL(0, i) = "" Then Exit For
                 'データある場合
-                If CONTL(2, i) = Val(gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ).ToString("00") And Exist(2, Decimal.Parse(CONTL(3, i)), "様式21HF1", "保険者番号", "年度 = '" & Replace(gﾈﾝﾄﾞ, "'", "''") & "' AND 都道府県番号 = " & 数値SQL(CONTL(2, i))) And CONTL(106, i) = 1 And CONTL(12, i) = 1 Then
+                If CONTL(2, i) = Val(gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ).ToString("00") And Exist(2, Decimal.Parse(CONTL(3, i)), "様式21HF1", "保険者番号", "年度 = '" & Replace(gﾈﾝﾄﾞ, "'", "''") & "' AND 都道府県番号 = " & 数値SQL_72(CONTL(2, i))) And CONTL(106, i) = 1 And CONTL(12, i) = 1 Then
                     s = ""
                     s &= "Insert Into 様式21HF1"
 
@@ -398,8 +398,8 @@ Exit_Renamed:
 
                     ' A blank year is inserted as SQL null rather than as ''.
                     s &= (If(gﾈﾝﾄﾞ.Trim = "", "null", "'" & Replace(gﾈﾝﾄﾞ, "'", "''") & "'"))
-                    s = s & "," & 数値SQL(CONTL(2, i))
-                    s = s & "," & 数値SQL(CONTL(3, i))
+                    s = s & "," & 数値SQL_72(CONTL(2, i))
+                    s = s & "," & 数値SQL_72(CONTL(3, i))
 
                     ' The ten empty strings fill H01001 to H01009 and 省令8条 in order. The value
                     ' count must stay equal to the column list.
@@ -439,7 +439,7 @@ Exit_Renamed:
     ''' inserted, which stops the whole batch. For example, "1,234.50" becomes 1234.50; an empty
     ''' cell or "abc" throws.
     ''' </summary>
-    Private Function 数値SQL(ByVal value As String) As String
+    Private Function 数値SQL_72(ByVal value As String) As String
         Dim d As Decimal
         If value Is Nothing OrElse Not Decimal.TryParse(value, NumberStyles.Number, CultureInfo.InvariantCulture, d) Then
             Throw New FormatException("数値ではありません: " & value)

@@ -5,7 +5,7 @@ Imports System.Math
 
 Partial Public Class FPDCLASSck
 
-    Private Shared Function 数値リテラル(ByVal 値 As String) As String
+    Private Shared Function 数値リテラル_77(ByVal 値 As String) As String
         Return Decimal.Parse(値, NumberStyles.Float Or NumberStyles.AllowThousands, CultureInfo.InvariantCulture).ToString(CultureInfo.InvariantCulture)
     End Function
     '----------------------------------------------------------------------------------
@@ -64,45 +64,45 @@ Partial Public Class FPDCLASSck
                     SQLSTRw = SQLSTRw & "   SET "
 
                     If 入力WK(24, I) = 25 Then
-                        SQLSTRw = SQLSTRw & S1 & "H011I = " & 数値リテラル(入力WK(2, I)) : S1 = ","
+                        SQLSTRw = SQLSTRw & S1 & "H011I = " & 数値リテラル_77(入力WK(2, I)) : S1 = ","
                     End If
                     If 入力WK(24, I) = 25 Then
-                        SQLSTRw = SQLSTRw & S1 & "H012I = " & 数値リテラル(入力WK(3, I)) : S1 = ","
+                        SQLSTRw = SQLSTRw & S1 & "H012I = " & 数値リテラル_77(入力WK(3, I)) : S1 = ","
                     End If
                     If 入力WK(24, I) = 25 Then
-                        SQLSTRw = SQLSTRw & S1 & "H013I = " & 数値リテラル(入力WK(4, I)) : S1 = ","
+                        SQLSTRw = SQLSTRw & S1 & "H013I = " & 数値リテラル_77(入力WK(4, I)) : S1 = ","
                     End If
                     If 入力WK(24, I) = 25 Then
-                        SQLSTRw = SQLSTRw & S1 & "H014I = " & 数値リテラル(入力WK(5, I)) : S1 = ","
+                        SQLSTRw = SQLSTRw & S1 & "H014I = " & 数値リテラル_77(入力WK(5, I)) : S1 = ","
                     End If
                     If 入力WK(24, I) = 25 Then
-                        SQLSTRw = SQLSTRw & S1 & "H015I = " & 数値リテラル(入力WK(6, I)) : S1 = ","
+                        SQLSTRw = SQLSTRw & S1 & "H015I = " & 数値リテラル_77(入力WK(6, I)) : S1 = ","
                     End If
                     If 入力WK(24, I) = 25 Then
-                        SQLSTRw = SQLSTRw & S1 & "H016I = " & 数値リテラル(入力WK(7, I)) : S1 = ","
+                        SQLSTRw = SQLSTRw & S1 & "H016I = " & 数値リテラル_77(入力WK(7, I)) : S1 = ","
                     End If
                     If 入力WK(24, I) = 25 Then
-                        SQLSTRw = SQLSTRw & S1 & "H017I = " & 数値リテラル(入力WK(8, I)) : S1 = ","
+                        SQLSTRw = SQLSTRw & S1 & "H017I = " & 数値リテラル_77(入力WK(8, I)) : S1 = ","
                     End If
                     If 入力WK(24, I) = 25 Then
-                        SQLSTRw = SQLSTRw & S1 & "H018I = " & 数値リテラル(入力WK(9, I)) : S1 = ","
+                        SQLSTRw = SQLSTRw & S1 & "H018I = " & 数値リテラル_77(入力WK(9, I)) : S1 = ","
                     End If
                     If 入力WK(24, I) = 25 Then
-                        SQLSTRw = SQLSTRw & S1 & "H019I = " & 数値リテラル(入力WK(10, I)) : S1 = ","
+                        SQLSTRw = SQLSTRw & S1 & "H019I = " & 数値リテラル_77(入力WK(10, I)) : S1 = ","
                     End If
                     If 入力WK(24, I) = 25 Then
-                        SQLSTRw = SQLSTRw & S1 & "H020I = " & 数値リテラル(入力WK(11, I)) : S1 = ","
+                        SQLSTRw = SQLSTRw & S1 & "H020I = " & 数値リテラル_77(入力WK(11, I)) : S1 = ","
                     End If
                     If 入力WK(24, I) = 25 Then
-                        SQLSTRw = SQLSTRw & S1 & "H022I = " & 数値リテラル(入力WK(12, I)) : S1 = ","
+                        SQLSTRw = SQLSTRw & S1 & "H022I = " & 数値リテラル_77(入力WK(12, I)) : S1 = ","
                     End If
 
                     SQLSTRw = SQLSTRw & S1 & "省令8条 = '" & CStr(ワーク参照2("CONTL", "算定省令", "NENDO=" & gNENDO & " AND TCD=" & gTCD & " AND HCD=" & gHCD, 0)).Replace("'", "''") & "'" : S1 = "," '当該、選択した年次、都道府県、保険者で指定する
 
                     SQLSTRw = SQLSTRw & " WHERE "
                     SQLSTRw = SQLSTRw & "年度 = '" & SNENDO & "'"
-                    SQLSTRw = SQLSTRw & " AND 都道府県番号 = " & 数値リテラル(入力WK(22, I))
-                    SQLSTRw = SQLSTRw & " AND 保険者番号 = " & 数値リテラル(入力WK(23, I))
+                    SQLSTRw = SQLSTRw & " AND 都道府県番号 = " & 数値リテラル_77(入力WK(22, I))
+                    SQLSTRw = SQLSTRw & " AND 保険者番号 = " & 数値リテラル_77(入力WK(23, I))
 
                     If 入力WK(24, I) = 25 Then
                         If CInt(DBC.ExecuteSql5(SQLSTRw)) = 1 Then
@@ -116,58 +116,58 @@ Partial Public Class FPDCLASSck
                     SQLSTRw = SQLSTRw & "   SET "
 
                     If 入力WK(24, I) = 26 Then
-                        SQLSTRw = SQLSTRw & S1 & "H023I = " & 数値リテラル(入力WK(4, I)) : S1 = ","
+                        SQLSTRw = SQLSTRw & S1 & "H023I = " & 数値リテラル_77(入力WK(4, I)) : S1 = ","
                     End If
                     If 入力WK(24, I) = 26 Then
-                        SQLSTRw = SQLSTRw & S1 & "H024I = " & 数値リテラル(入力WK(5, I)) : S1 = ","
+                        SQLSTRw = SQLSTRw & S1 & "H024I = " & 数値リテラル_77(入力WK(5, I)) : S1 = ","
                     End If
                     If 入力WK(24, I) = 26 Then
-                        SQLSTRw = SQLSTRw & S1 & "H025I = " & 数値リテラル(入力WK(6, I)) : S1 = ","
+                        SQLSTRw = SQLSTRw & S1 & "H025I = " & 数値リテラル_77(入力WK(6, I)) : S1 = ","
                     End If
                     If 入力WK(24, I) = 26 Then
-                        SQLSTRw = SQLSTRw & S1 & "H026I = " & 数値リテラル(入力WK(7, I)) : S1 = ","
+                        SQLSTRw = SQLSTRw & S1 & "H026I = " & 数値リテラル_77(入力WK(7, I)) : S1 = ","
                     End If
                     If 入力WK(24, I) = 28 Then
-                        SQLSTRw = SQLSTRw & S1 & "H053I = " & 数値リテラル(入力WK(4, I)) : S1 = ","
+                        SQLSTRw = SQLSTRw & S1 & "H053I = " & 数値リテラル_77(入力WK(4, I)) : S1 = ","
                     End If
                     If 入力WK(24, I) = 28 Then
-                        SQLSTRw = SQLSTRw & S1 & "H054I = " & 数値リテラル(入力WK(5, I)) : S1 = ","
+                        SQLSTRw = SQLSTRw & S1 & "H054I = " & 数値リテラル_77(入力WK(5, I)) : S1 = ","
                     End If
                     If 入力WK(24, I) = 28 Then
-                        SQLSTRw = SQLSTRw & S1 & "H055I = " & 数値リテラル(入力WK(6, I)) : S1 = ","
+                        SQLSTRw = SQLSTRw & S1 & "H055I = " & 数値リテラル_77(入力WK(6, I)) : S1 = ","
                     End If
                     If 入力WK(24, I) = 28 Then
-                        SQLSTRw = SQLSTRw & S1 & "H056I = " & 数値リテラル(入力WK(7, I)) : S1 = ","
+                        SQLSTRw = SQLSTRw & S1 & "H056I = " & 数値リテラル_77(入力WK(7, I)) : S1 = ","
                     End If
                     If 入力WK(24, I) = 28 Then
-                        SQLSTRw = SQLSTRw & S1 & "H057I = " & 数値リテラル(入力WK(8, I)) : S1 = ","
+                        SQLSTRw = SQLSTRw & S1 & "H057I = " & 数値リテラル_77(入力WK(8, I)) : S1 = ","
                     End If
                     If 入力WK(24, I) = 28 Then
-                        SQLSTRw = SQLSTRw & S1 & "H058I = " & 数値リテラル(入力WK(9, I)) : S1 = ","
+                        SQLSTRw = SQLSTRw & S1 & "H058I = " & 数値リテラル_77(入力WK(9, I)) : S1 = ","
                     End If
                     If 入力WK(24, I) = 28 Then
-                        SQLSTRw = SQLSTRw & S1 & "H059I = " & 数値リテラル(入力WK(10, I)) : S1 = ","
+                        SQLSTRw = SQLSTRw & S1 & "H059I = " & 数値リテラル_77(入力WK(10, I)) : S1 = ","
                     End If
                     If 入力WK(24, I) = 28 Then
-                        SQLSTRw = SQLSTRw & S1 & "H060I = " & 数値リテラル(入力WK(11, I)) : S1 = ","
+                        SQLSTRw = SQLSTRw & S1 & "H060I = " & 数値リテラル_77(入力WK(11, I)) : S1 = ","
                     End If
                     If 入力WK(24, I) = 29 Then
-                        SQLSTRw = SQLSTRw & S1 & "H063I = " & 数値リテラル(入力WK(4, I)) : S1 = ","
+                        SQLSTRw = SQLSTRw & S1 & "H063I = " & 数値リテラル_77(入力WK(4, I)) : S1 = ","
                     End If
                     If 入力WK(24, I) = 29 Then
-                        SQLSTRw = SQLSTRw & S1 & "H064I = " & 数値リテラル(入力WK(5, I)) : S1 = ","
+                        SQLSTRw = SQLSTRw & S1 & "H064I = " & 数値リテラル_77(入力WK(5, I)) : S1 = ","
                     End If
                     If 入力WK(24, I) = 29 Then
-                        SQLSTRw = SQLSTRw & S1 & "H065I = " & 数値リテラル(入力WK(6, I)) : S1 = ","
+                        SQLSTRw = SQLSTRw & S1 & "H065I = " & 数値リテラル_77(入力WK(6, I)) : S1 = ","
                     End If
                     If 入力WK(24, I) = 29 Then
-                        SQLSTRw = SQLSTRw & S1 & "H066I = " & 数値リテラル(入力WK(7, I)) : S1 = ","
+                        SQLSTRw = SQLSTRw & S1 & "H066I = " & 数値リテラル_77(入力WK(7, I)) : S1 = ","
                     End If
 
                     SQLSTRw = SQLSTRw & " WHERE "
                     SQLSTRw = SQLSTRw & "年度 = '" & SNENDO & "'"
-                    SQLSTRw = SQLSTRw & " AND 都道府県番号 = " & 数値リテラル(入力WK(22, I))
-                    SQLSTRw = SQLSTRw & " AND 保険者番号 = " & 数値リテラル(入力WK(23, I))
+                    SQLSTRw = SQLSTRw & " AND 都道府県番号 = " & 数値リテラル_77(入力WK(22, I))
+                    SQLSTRw = SQLSTRw & " AND 保険者番号 = " & 数値リテラル_77(入力WK(23, I))
 
                     If 入力WK(24, I) = 26 Or 入力WK(24, I) = 28 Or 入力WK(24, I) = 29 Then
                         If CInt(DBC.ExecuteSql5(SQLSTRw)) = 1 Then
@@ -180,34 +180,34 @@ Partial Public Class FPDCLASSck
                     SQLSTRw = SQLSTRw & "   SET "
 
                     If 入力WK(24, I) = 27 Then
-                        SQLSTRw = SQLSTRw & S1 & "H093I = " & 数値リテラル(入力WK(4, I)) : S1 = ","
+                        SQLSTRw = SQLSTRw & S1 & "H093I = " & 数値リテラル_77(入力WK(4, I)) : S1 = ","
                     End If
                     If 入力WK(24, I) = 27 Then
-                        SQLSTRw = SQLSTRw & S1 & "H094I = " & 数値リテラル(入力WK(5, I)) : S1 = ","
+                        SQLSTRw = SQLSTRw & S1 & "H094I = " & 数値リテラル_77(入力WK(5, I)) : S1 = ","
                     End If
                     If 入力WK(24, I) = 27 Then
-                        SQLSTRw = SQLSTRw & S1 & "H095I = " & 数値リテラル(入力WK(6, I)) : S1 = ","
+                        SQLSTRw = SQLSTRw & S1 & "H095I = " & 数値リテラル_77(入力WK(6, I)) : S1 = ","
                     End If
                     If 入力WK(24, I) = 27 Then
-                        SQLSTRw = SQLSTRw & S1 & "H096I = " & 数値リテラル(入力WK(7, I)) : S1 = ","
+                        SQLSTRw = SQLSTRw & S1 & "H096I = " & 数値リテラル_77(入力WK(7, I)) : S1 = ","
                     End If
                     If 入力WK(24, I) = 30 Then
-                        SQLSTRw = SQLSTRw & S1 & "H113I = " & 数値リテラル(入力WK(4, I)) : S1 = ","
+                        SQLSTRw = SQLSTRw & S1 & "H113I = " & 数値リテラル_77(入力WK(4, I)) : S1 = ","
                     End If
                     If 入力WK(24, I) = 30 Then
-                        SQLSTRw = SQLSTRw & S1 & "H114I = " & 数値リテラル(入力WK(5, I)) : S1 = ","
+                        SQLSTRw = SQLSTRw & S1 & "H114I = " & 数値リテラル_77(入力WK(5, I)) : S1 = ","
                     End If
                     If 入力WK(24, I) = 30 Then
-                        SQLSTRw = SQLSTRw & S1 & "H115I = " & 数値リテラル(入力WK(6, I)) : S1 = ","
+                        SQLSTRw = SQLSTRw & S1 & "H115I = " & 数値リテラル_77(入力WK(6, I)) : S1 = ","
                     End If
                     If 入力WK(24, I) = 30 Then
-                        SQLSTRw = SQLSTRw & S1 & "H116I = " & 数値リテラル(入力WK(7, I)) : S1 = ","
+                        SQLSTRw = SQLSTRw & S1 & "H116I = " & 数値リテラル_77(入力WK(7, I)) : S1 = ","
                     End If
 
                     SQLSTRw = SQLSTRw & " WHERE "
                     SQLSTRw = SQLSTRw & "年度 = '" & SNENDO & "'"
-                    SQLSTRw = SQLSTRw & " AND 都道府県番号 = " & 数値リテラル(入力WK(22, I))
-                    SQLSTRw = SQLSTRw & " AND 保険者番号 = " & 数値リテラル(入力WK(23, I))
+                    SQLSTRw = SQLSTRw & " AND 都道府県番号 = " & 数値リテラル_77(入力WK(22, I))
+                    SQLSTRw = SQLSTRw & " AND 保険者番号 = " & 数値リテラル_77(入力WK(23, I))
 
                     If 入力WK(24, I) = 27 Or 入力WK(24, I) = 30 Then
                         If CInt(DBC.ExecuteSql5(SQLSTRw)) = 1 Then

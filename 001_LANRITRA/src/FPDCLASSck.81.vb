@@ -143,15 +143,15 @@ Partial Public Class FPDCLASSck
                 vCMD = vCMD & "   SET "
 
                 If 入力WK(24, i) = 1 Then
-                    vCMD = vCMD & WW_C & "H001 = " & SQL数値(入力WK(1, i))
+                    vCMD = vCMD & WW_C & "H001 = " & SQL数値_81(入力WK(1, i))
                     WW_C = ","
                 End If
 
 
                 vCMD = vCMD & " WHERE "
-                vCMD = vCMD & "年度 = '" & SQL文字列(WW_D1) & "'"
-                vCMD = vCMD & " AND 都道府県番号 = " & SQL数値(入力WK(22, i))
-                vCMD = vCMD & " AND 保険者番号 = " & SQL数値(入力WK(23, i))
+                vCMD = vCMD & "年度 = '" & SQL文字列_81(WW_D1) & "'"
+                vCMD = vCMD & " AND 都道府県番号 = " & SQL数値_81(入力WK(22, i))
+                vCMD = vCMD & " AND 保険者番号 = " & SQL数値_81(入力WK(23, i))
 
                 If 入力WK(24, i) = 1 Then
                     WW_RETUCD = DBC.ExecuteSql5(vCMD)
@@ -214,38 +214,38 @@ Continue_i:
                 vCMD = vCMD & "   SET "
 
                 If 入力WK(24, i) = gNO1 Then
-                    vCMD = vCMD & WW_C & "H010" & Val(gINDX).ToString("00") & " = '" & SQL文字列(入力WK(1, i)) & "'"
+                    vCMD = vCMD & WW_C & "H010" & Val(gINDX).ToString("00") & " = '" & SQL文字列_81(入力WK(1, i)) & "'"
                     WW_C = ","
                 End If
 
                 If 入力WK(24, i) = gNO1 Then
-                    vCMD = vCMD & WW_C & "H056" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(2, i))
+                    vCMD = vCMD & WW_C & "H056" & Val(gINDX).ToString("00") & " = " & SQL数値_81(入力WK(2, i))
                     WW_C = ","
                 End If
                 If 入力WK(24, i) = gNO1 Then
-                    vCMD = vCMD & WW_C & "H057" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(3, i))
+                    vCMD = vCMD & WW_C & "H057" & Val(gINDX).ToString("00") & " = " & SQL数値_81(入力WK(3, i))
                     WW_C = ","
                 End If
                 If 入力WK(24, i) = gNO1 Then
-                    vCMD = vCMD & WW_C & "H058" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(4, i))
-                    WW_C = ","
-                End If
-
-                If 入力WK(24, i) = gNO1 Then
-                    vCMD = vCMD & WW_C & "H059" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(5, i))
+                    vCMD = vCMD & WW_C & "H058" & Val(gINDX).ToString("00") & " = " & SQL数値_81(入力WK(4, i))
                     WW_C = ","
                 End If
 
                 If 入力WK(24, i) = gNO1 Then
-                    vCMD = vCMD & WW_C & "H060" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(6, i))
+                    vCMD = vCMD & WW_C & "H059" & Val(gINDX).ToString("00") & " = " & SQL数値_81(入力WK(5, i))
+                    WW_C = ","
+                End If
+
+                If 入力WK(24, i) = gNO1 Then
+                    vCMD = vCMD & WW_C & "H060" & Val(gINDX).ToString("00") & " = " & SQL数値_81(入力WK(6, i))
                     WW_C = ","
                 End If
 
 
                 vCMD = vCMD & " WHERE "
-                vCMD = vCMD & "年度 = '" & SQL文字列(WW_D1) & "'"
-                vCMD = vCMD & " AND 都道府県番号 = " & SQL数値(入力WK(22, i))
-                vCMD = vCMD & " AND 保険者番号 = " & SQL数値(入力WK(23, i))
+                vCMD = vCMD & "年度 = '" & SQL文字列_81(WW_D1) & "'"
+                vCMD = vCMD & " AND 都道府県番号 = " & SQL数値_81(入力WK(22, i))
+                vCMD = vCMD & " AND 保険者番号 = " & SQL数値_81(入力WK(23, i))
 
                 If 入力WK(24, i) = gNO1 Then
                     WW_RETUCD = DBC.ExecuteSql5(vCMD)
@@ -310,36 +310,36 @@ Continue_i:
                 vCMD = vCMD & "   SET "
 
                 If 入力WK(24, i) = 6 Then
-                    vCMD = vCMD & WW_C & "H056I = " & SQL数値(入力WK(2, i))
+                    vCMD = vCMD & WW_C & "H056I = " & SQL数値_81(入力WK(2, i))
                     WW_C = ","
                 End If
                 If 入力WK(24, i) = 6 Then
-                    vCMD = vCMD & WW_C & "H057I = " & SQL数値(入力WK(3, i))
+                    vCMD = vCMD & WW_C & "H057I = " & SQL数値_81(入力WK(3, i))
                     WW_C = ","
                 End If
                 If 入力WK(24, i) = 6 Then
-                    vCMD = vCMD & WW_C & "H058I = " & SQL数値(入力WK(4, i))
+                    vCMD = vCMD & WW_C & "H058I = " & SQL数値_81(入力WK(4, i))
                     WW_C = ","
                 End If
 
                 If 入力WK(24, i) = 6 Then
-                    vCMD = vCMD & WW_C & "H059I = " & SQL数値(入力WK(5, i))
+                    vCMD = vCMD & WW_C & "H059I = " & SQL数値_81(入力WK(5, i))
                     WW_C = ","
                 End If
 
 
                 If 入力WK(24, i) = 6 Then
-                    vCMD = vCMD & WW_C & "H060I = " & SQL数値(入力WK(6, i))
+                    vCMD = vCMD & WW_C & "H060I = " & SQL数値_81(入力WK(6, i))
                     WW_C = ","
                 End If
 
-                vCMD = vCMD & WW_C & "省令8条 = '" & SQL文字列(CStr(ワーク参照2("CONTL", "算定省令", "NENDO=" & WWNEND & " AND TCD=" & WW_TCD & " AND HCD=" & WW_HCD, 0))) & "'"
+                vCMD = vCMD & WW_C & "省令8条 = '" & SQL文字列_81(CStr(ワーク参照2("CONTL", "算定省令", "NENDO=" & WWNEND & " AND TCD=" & WW_TCD & " AND HCD=" & WW_HCD, 0))) & "'"
                 WW_C = ","
 
                 vCMD = vCMD & " WHERE "
-                vCMD = vCMD & "年度 = '" & SQL文字列(WW_D1) & "'"
-                vCMD = vCMD & " AND 都道府県番号 = " & SQL数値(入力WK(22, i))
-                vCMD = vCMD & " AND 保険者番号 = " & SQL数値(入力WK(23, i))
+                vCMD = vCMD & "年度 = '" & SQL文字列_81(WW_D1) & "'"
+                vCMD = vCMD & " AND 都道府県番号 = " & SQL数値_81(入力WK(22, i))
+                vCMD = vCMD & " AND 保険者番号 = " & SQL数値_81(入力WK(23, i))
 
                 If 入力WK(24, i) = 6 Then
                     WW_RETUCD = DBC.ExecuteSql5(vCMD)
@@ -475,14 +475,14 @@ Continue_i:
         Exit Function
     End Function
 
-    Private Shared Function SQL文字列(ByVal pVALUE As String) As String
+    Private Shared Function SQL文字列_81(ByVal pVALUE As String) As String
         If pVALUE Is Nothing Then
             Return ""
         End If
         Return pVALUE.Replace("'", "''")
     End Function
 
-    Private Shared Function SQL数値(ByVal pVALUE As String) As String
+    Private Shared Function SQL数値_81(ByVal pVALUE As String) As String
         Dim wwDEC As Decimal
         If pVALUE Is Nothing OrElse Not Decimal.TryParse(pVALUE, System.Globalization.NumberStyles.Float, System.Globalization.CultureInfo.InvariantCulture, wwDEC) Then
             Throw New FormatException("数値ではありません: " & pVALUE)

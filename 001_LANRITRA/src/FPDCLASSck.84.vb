@@ -55,42 +55,42 @@ Partial Public Class FPDCLASSck
                     End If
                     '(①)
                     If 入力WK(24, WW_IDX2) = gNO1 Then
-                        WW_SQL &= WW_FLG & "H071" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(2, WW_IDX2))
+                        WW_SQL &= WW_FLG & "H071" & Val(gINDX).ToString("00") & " = " & SQL数値_84(入力WK(2, WW_IDX2))
                         WW_FLG = ","
                     End If
                     '(②)
                     If 入力WK(24, WW_IDX2) = gNO1 Then
-                        WW_SQL &= WW_FLG & "H078" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(3, WW_IDX2))
+                        WW_SQL &= WW_FLG & "H078" & Val(gINDX).ToString("00") & " = " & SQL数値_84(入力WK(3, WW_IDX2))
                         WW_FLG = ","
                     End If
                     '(②の旧)
                     If 入力WK(24, WW_IDX2) = gNO1 Then
-                        WW_SQL &= WW_FLG & "H079" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(4, WW_IDX2))
+                        WW_SQL &= WW_FLG & "H079" & Val(gINDX).ToString("00") & " = " & SQL数値_84(入力WK(4, WW_IDX2))
                         WW_FLG = ","
                     End If
                     '(②の新)
                     If 入力WK(24, WW_IDX2) = gNO1 Then
-                        WW_SQL &= WW_FLG & "H080" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(5, WW_IDX2))
+                        WW_SQL &= WW_FLG & "H080" & Val(gINDX).ToString("00") & " = " & SQL数値_84(入力WK(5, WW_IDX2))
                         WW_FLG = ","
                     End If
                     '(分譲マンション用【マンション再生】)
                     If 入力WK(24, WW_IDX2) = gNO2 Then
-                        WW_SQL &= WW_FLG & "H081" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(2, WW_IDX2))
+                        WW_SQL &= WW_FLG & "H081" & Val(gINDX).ToString("00") & " = " & SQL数値_84(入力WK(2, WW_IDX2))
                         WW_FLG = ","
                     End If
                     '(被災区分所有建築物敷地【マンション再生】)
                     If 入力WK(24, WW_IDX2) = gNO2 Then
-                        WW_SQL &= WW_FLG & "H088" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(3, WW_IDX2))
+                        WW_SQL &= WW_FLG & "H088" & Val(gINDX).ToString("00") & " = " & SQL数値_84(入力WK(3, WW_IDX2))
                         WW_FLG = ","
                     End If
                     '(被災区分所有建築物敷地【マンション再生】の旧)
                     If 入力WK(24, WW_IDX2) = gNO2 Then
-                        WW_SQL &= WW_FLG & "H089" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(4, WW_IDX2))
+                        WW_SQL &= WW_FLG & "H089" & Val(gINDX).ToString("00") & " = " & SQL数値_84(入力WK(4, WW_IDX2))
                         WW_FLG = ","
                     End If
                     '(被災区分所有建築物敷地【マンション再生】の新)
                     If 入力WK(24, WW_IDX2) = gNO2 Then
-                        WW_SQL &= WW_FLG & "H090" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(5, WW_IDX2))
+                        WW_SQL &= WW_FLG & "H090" & Val(gINDX).ToString("00") & " = " & SQL数値_84(入力WK(5, WW_IDX2))
                         WW_FLG = ","
                     End If
                     '省令８条
@@ -99,8 +99,8 @@ Partial Public Class FPDCLASSck
                     WW_SQL &=
                         vbNullString & " WHERE "
                     WW_SQL &= "年度 = '" & Replace(WW_YYYY, "'", "''") & "'"
-                    WW_SQL &= " AND 都道府県番号 = " & SQL数値(入力WK(22, WW_IDX2))
-                    WW_SQL &= " AND 保険者番号 = " & SQL数値(入力WK(23, WW_IDX2))
+                    WW_SQL &= " AND 都道府県番号 = " & SQL数値_84(入力WK(22, WW_IDX2))
+                    WW_SQL &= " AND 保険者番号 = " & SQL数値_84(入力WK(23, WW_IDX2))
                     '更新
                     If 入力WK(24, WW_IDX2) = gNO1 Or 入力WK(24, WW_IDX2) = gNO2 Then
                         WW_RET = DBC.ExecuteSql5(WW_SQL)
@@ -114,49 +114,49 @@ Partial Public Class FPDCLASSck
                     vbNullString & "   SET "
                     '(分譲マンション用【旧耐性基準】)
                     If 入力WK(24, WW_IDX2) = gNO3 Then
-                        WW_SQL &= WW_FLG & "H091" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(2, WW_IDX2))
+                        WW_SQL &= WW_FLG & "H091" & Val(gINDX).ToString("00") & " = " & SQL数値_84(入力WK(2, WW_IDX2))
                         WW_FLG = ","
                     End If
                     '(被災区分所有建築物敷地【旧耐性基準】)
                     If 入力WK(24, WW_IDX2) = gNO3 Then
-                        WW_SQL &= WW_FLG & "H098" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(3, WW_IDX2))
+                        WW_SQL &= WW_FLG & "H098" & Val(gINDX).ToString("00") & " = " & SQL数値_84(入力WK(3, WW_IDX2))
                         WW_FLG = ","
                     End If
                     '(被災区分所有建築物敷地【旧耐性基準】の旧)
                     If 入力WK(24, WW_IDX2) = gNO3 Then
-                        WW_SQL &= WW_FLG & "H099" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(4, WW_IDX2))
+                        WW_SQL &= WW_FLG & "H099" & Val(gINDX).ToString("00") & " = " & SQL数値_84(入力WK(4, WW_IDX2))
                         WW_FLG = ","
                     End If
                     '(被災区分所有建築物敷地【旧耐性基準】の新)
                     If 入力WK(24, WW_IDX2) = gNO3 Then
-                        WW_SQL &= WW_FLG & "H100" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(5, WW_IDX2))
+                        WW_SQL &= WW_FLG & "H100" & Val(gINDX).ToString("00") & " = " & SQL数値_84(入力WK(5, WW_IDX2))
                         WW_FLG = ","
                     End If
                     '(老健) 
                     If 入力WK(24, WW_IDX2) = gNO4 Then
-                        WW_SQL &= WW_FLG & "H101" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(2, WW_IDX2))
+                        WW_SQL &= WW_FLG & "H101" & Val(gINDX).ToString("00") & " = " & SQL数値_84(入力WK(2, WW_IDX2))
                         WW_FLG = ","
                     End If
                     '(合計)
                     If 入力WK(24, WW_IDX2) = gNO4 Then
-                        WW_SQL &= WW_FLG & "H108" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(3, WW_IDX2))
+                        WW_SQL &= WW_FLG & "H108" & Val(gINDX).ToString("00") & " = " & SQL数値_84(入力WK(3, WW_IDX2))
                         WW_FLG = ","
                     End If
                     '(前回提出分)
                     If 入力WK(24, WW_IDX2) = gNO4 Then
-                        WW_SQL &= WW_FLG & "H109" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(4, WW_IDX2))
+                        WW_SQL &= WW_FLG & "H109" & Val(gINDX).ToString("00") & " = " & SQL数値_84(入力WK(4, WW_IDX2))
                         WW_FLG = ","
                     End If
                     '(今回提出分)
                     If 入力WK(24, WW_IDX2) = gNO4 Then
-                        WW_SQL &= WW_FLG & "H110" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(5, WW_IDX2))
+                        WW_SQL &= WW_FLG & "H110" & Val(gINDX).ToString("00") & " = " & SQL数値_84(入力WK(5, WW_IDX2))
                         WW_FLG = ","
                     End If
                     WW_SQL &=
                         vbNullString & " WHERE "
                     WW_SQL &= "年度 = '" & Replace(WW_YYYY, "'", "''") & "'"
-                    WW_SQL &= " AND 都道府県番号 = " & SQL数値(入力WK(22, WW_IDX2))
-                    WW_SQL &= " AND 保険者番号 = " & SQL数値(入力WK(23, WW_IDX2))
+                    WW_SQL &= " AND 都道府県番号 = " & SQL数値_84(入力WK(22, WW_IDX2))
+                    WW_SQL &= " AND 保険者番号 = " & SQL数値_84(入力WK(23, WW_IDX2))
                     '更新
                     If 入力WK(24, WW_IDX2) = gNO3 Or 入力WK(24, WW_IDX2) = gNO4 Then
                         WW_RET = DBC.ExecuteSql5(WW_SQL)
@@ -216,15 +216,15 @@ Partial Public Class FPDCLASSck
                     vbNullString & "   SET "
                     '申請内容（1）入力フラグ
                     If 入力WK(24, WW_IDX2) = 17 Then
-                        WW_SQL &= WW_FLG & "入力フラグ = " & SQL数値(入力WK(1, WW_IDX2))
+                        WW_SQL &= WW_FLG & "入力フラグ = " & SQL数値_84(入力WK(1, WW_IDX2))
                         WW_FLG = ","
                     End If
 
                     WW_SQL &=
                         vbNullString & " WHERE "
                     WW_SQL &= "年度 = '" & Replace(WW_YYYY, "'", "''") & "'"
-                    WW_SQL &= " AND 都道府県番号 = " & SQL数値(入力WK(22, WW_IDX2))
-                    WW_SQL &= " AND 保険者番号 = " & SQL数値(入力WK(23, WW_IDX2))
+                    WW_SQL &= " AND 都道府県番号 = " & SQL数値_84(入力WK(22, WW_IDX2))
+                    WW_SQL &= " AND 保険者番号 = " & SQL数値_84(入力WK(23, WW_IDX2))
                     '更新
                     If 入力WK(24, WW_IDX2) = 17 Then
                         WW_RET = DBC.ExecuteSql5(WW_SQL)
@@ -331,7 +331,7 @@ Partial Public Class FPDCLASSck
 
     End Function
 
-    Private Shared Function SQL数値(ByVal value As String) As String
+    Private Shared Function SQL数値_84(ByVal value As String) As String
         Dim WW_VAL As String = If(value, "").Trim()
         Dim WW_DEC As Decimal
         If String.Equals(WW_VAL, "NULL", StringComparison.OrdinalIgnoreCase) Then Return WW_VAL

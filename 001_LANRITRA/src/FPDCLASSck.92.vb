@@ -32,13 +32,13 @@ Partial Public Class FPDCLASSck
                 ' validation of that field.
                 W_NENDO = W_NENDO.Substring(0, 4) & "/" & W_NENDO.Substring(4, 2) & "/" & W_NENDO.Substring(6, 2)
 
-                ' And and Or do not short-circuit, so the lookup and the SQL数値 checks on fields 21
+                ' And and Or do not short-circuit, so the lookup and the SQL数値_92 checks on fields 21
                 ' to 23 run for every row, even one whose type is not 1F4. A non-numeric value
                 ' there throws and stops the whole run. Field 24 is compared with Integer
                 ' parameters, so it must convert to a number.
                 If 入力WK(25, COUNT) = "1F4" And
                    (入力WK(24, COUNT) = gNO1 Or 入力WK(24, COUNT) = gNO2 Or 入力WK(24, COUNT) = gNO3 Or 入力WK(24, COUNT) = gNO4 Or 入力WK(24, COUNT) = gNO5 Or 入力WK(24, COUNT) = gNO6) And
-                   ワーク参照2("CONTL", "SEL", "NENDO = " & SQL数値(入力WK(21, COUNT)) & " AND TCD = " & SQL数値(入力WK(22, COUNT)) & " AND HCD = " & SQL数値(入力WK(23, COUNT)), 0) = 1 Then
+                   ワーク参照2("CONTL", "SEL", "NENDO = " & SQL数値_92(入力WK(21, COUNT)) & " AND TCD = " & SQL数値_92(入力WK(22, COUNT)) & " AND HCD = " & SQL数値_92(入力WK(23, COUNT)), 0) = 1 Then
 
                     COMMA = ""
 
@@ -60,43 +60,43 @@ Partial Public Class FPDCLASSck
                         ' The column name is a fixed prefix followed by gINDX padded to two
                         ' digits. For example, gINDX 3 gives H09103. A value of 100 or more gives
                         ' three digits.
-                        SQL = SQL & COMMA & "H091" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(2, COUNT))
+                        SQL = SQL & COMMA & "H091" & Val(gINDX).ToString("00") & " = " & SQL数値_92(入力WK(2, COUNT))
                         COMMA = ","
                     End If
                     If 入力WK(24, COUNT) = gNO1 Then
-                        SQL = SQL & COMMA & "H092" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(3, COUNT))
+                        SQL = SQL & COMMA & "H092" & Val(gINDX).ToString("00") & " = " & SQL数値_92(入力WK(3, COUNT))
                         COMMA = ","
                     End If
                     If 入力WK(24, COUNT) = gNO1 Then
-                        SQL = SQL & COMMA & "H093" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(4, COUNT))
+                        SQL = SQL & COMMA & "H093" & Val(gINDX).ToString("00") & " = " & SQL数値_92(入力WK(4, COUNT))
                         COMMA = ","
                     End If
                     If 入力WK(24, COUNT) = gNO1 Then
-                        SQL = SQL & COMMA & "H094" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(5, COUNT))
+                        SQL = SQL & COMMA & "H094" & Val(gINDX).ToString("00") & " = " & SQL数値_92(入力WK(5, COUNT))
                         COMMA = ","
                     End If
                     If 入力WK(24, COUNT) = gNO1 Then
-                        SQL = SQL & COMMA & "H095" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(6, COUNT))
+                        SQL = SQL & COMMA & "H095" & Val(gINDX).ToString("00") & " = " & SQL数値_92(入力WK(6, COUNT))
                         COMMA = ","
                     End If
                     If 入力WK(24, COUNT) = gNO1 Then
-                        SQL = SQL & COMMA & "H096" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(7, COUNT))
+                        SQL = SQL & COMMA & "H096" & Val(gINDX).ToString("00") & " = " & SQL数値_92(入力WK(7, COUNT))
                         COMMA = ","
                     End If
                     If 入力WK(24, COUNT) = gNO1 Then
-                        SQL = SQL & COMMA & "H097" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(8, COUNT))
+                        SQL = SQL & COMMA & "H097" & Val(gINDX).ToString("00") & " = " & SQL数値_92(入力WK(8, COUNT))
                         COMMA = ","
                     End If
                     If 入力WK(24, COUNT) = gNO1 Then
-                        SQL = SQL & COMMA & "H098" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(9, COUNT))
+                        SQL = SQL & COMMA & "H098" & Val(gINDX).ToString("00") & " = " & SQL数値_92(入力WK(9, COUNT))
                         COMMA = ","
                     End If
                     If 入力WK(24, COUNT) = gNO1 Then
-                        SQL = SQL & COMMA & "H099" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(10, COUNT))
+                        SQL = SQL & COMMA & "H099" & Val(gINDX).ToString("00") & " = " & SQL数値_92(入力WK(10, COUNT))
                         COMMA = ","
                     End If
                     If 入力WK(24, COUNT) = gNO1 Then
-                        SQL = SQL & COMMA & "H100" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(11, COUNT))
+                        SQL = SQL & COMMA & "H100" & Val(gINDX).ToString("00") & " = " & SQL数値_92(入力WK(11, COUNT))
                         COMMA = ","
                     End If
 
@@ -105,8 +105,8 @@ Partial Public Class FPDCLASSck
                     ' The year is compared as a quoted slash-separated date string, built at the
                     ' top of the loop.
                     SQL = SQL & "年度 = '" & W_NENDO & "'"
-                    SQL = SQL & " AND 都道府県番号 = " & SQL数値(入力WK(22, COUNT))
-                    SQL = SQL & " AND 保険者番号 = " & SQL数値(入力WK(23, COUNT))
+                    SQL = SQL & " AND 都道府県番号 = " & SQL数値_92(入力WK(22, COUNT))
+                    SQL = SQL & " AND 保険者番号 = " & SQL数値_92(入力WK(23, COUNT))
 
                     'ＳＱＬ実行
                     If 入力WK(24, COUNT) = gNO1 Then
@@ -124,15 +124,15 @@ Partial Public Class FPDCLASSck
                     '２．最初の広域連合（でんかん）
                     '---------------------------------
                     If 入力WK(24, COUNT) = gNO2 Then
-                        SQL = SQL & COMMA & "H112" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(3, COUNT))
+                        SQL = SQL & COMMA & "H112" & Val(gINDX).ToString("00") & " = " & SQL数値_92(入力WK(3, COUNT))
                         COMMA = ","
                     End If
                     If 入力WK(24, COUNT) = gNO2 Then
-                        SQL = SQL & COMMA & "H115" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(6, COUNT))
+                        SQL = SQL & COMMA & "H115" & Val(gINDX).ToString("00") & " = " & SQL数値_92(入力WK(6, COUNT))
                         COMMA = ","
                     End If
                     If 入力WK(24, COUNT) = gNO2 Then
-                        SQL = SQL & COMMA & "H118" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(9, COUNT))
+                        SQL = SQL & COMMA & "H118" & Val(gINDX).ToString("00") & " = " & SQL数値_92(入力WK(9, COUNT))
                         COMMA = ","
                     End If
 
@@ -140,43 +140,43 @@ Partial Public Class FPDCLASSck
                     '３．諸富町
                     '---------------------------------
                     If 入力WK(24, COUNT) = gNO3 Then
-                        SQL = SQL & COMMA & "H131" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(2, COUNT))
+                        SQL = SQL & COMMA & "H131" & Val(gINDX).ToString("00") & " = " & SQL数値_92(入力WK(2, COUNT))
                         COMMA = ","
                     End If
                     If 入力WK(24, COUNT) = gNO3 Then
-                        SQL = SQL & COMMA & "H132" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(3, COUNT))
+                        SQL = SQL & COMMA & "H132" & Val(gINDX).ToString("00") & " = " & SQL数値_92(入力WK(3, COUNT))
                         COMMA = ","
                     End If
                     If 入力WK(24, COUNT) = gNO3 Then
-                        SQL = SQL & COMMA & "H133" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(4, COUNT))
+                        SQL = SQL & COMMA & "H133" & Val(gINDX).ToString("00") & " = " & SQL数値_92(入力WK(4, COUNT))
                         COMMA = ","
                     End If
                     If 入力WK(24, COUNT) = gNO3 Then
-                        SQL = SQL & COMMA & "H134" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(5, COUNT))
+                        SQL = SQL & COMMA & "H134" & Val(gINDX).ToString("00") & " = " & SQL数値_92(入力WK(5, COUNT))
                         COMMA = ","
                     End If
                     If 入力WK(24, COUNT) = gNO3 Then
-                        SQL = SQL & COMMA & "H135" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(6, COUNT))
+                        SQL = SQL & COMMA & "H135" & Val(gINDX).ToString("00") & " = " & SQL数値_92(入力WK(6, COUNT))
                         COMMA = ","
                     End If
                     If 入力WK(24, COUNT) = gNO3 Then
-                        SQL = SQL & COMMA & "H136" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(7, COUNT))
+                        SQL = SQL & COMMA & "H136" & Val(gINDX).ToString("00") & " = " & SQL数値_92(入力WK(7, COUNT))
                         COMMA = ","
                     End If
                     If 入力WK(24, COUNT) = gNO3 Then
-                        SQL = SQL & COMMA & "H137" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(8, COUNT))
+                        SQL = SQL & COMMA & "H137" & Val(gINDX).ToString("00") & " = " & SQL数値_92(入力WK(8, COUNT))
                         COMMA = ","
                     End If
                     If 入力WK(24, COUNT) = gNO3 Then
-                        SQL = SQL & COMMA & "H138" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(9, COUNT))
+                        SQL = SQL & COMMA & "H138" & Val(gINDX).ToString("00") & " = " & SQL数値_92(入力WK(9, COUNT))
                         COMMA = ","
                     End If
                     If 入力WK(24, COUNT) = gNO3 Then
-                        SQL = SQL & COMMA & "H139" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(10, COUNT))
+                        SQL = SQL & COMMA & "H139" & Val(gINDX).ToString("00") & " = " & SQL数値_92(入力WK(10, COUNT))
                         COMMA = ","
                     End If
                     If 入力WK(24, COUNT) = gNO3 Then
-                        SQL = SQL & COMMA & "H140" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(11, COUNT))
+                        SQL = SQL & COMMA & "H140" & Val(gINDX).ToString("00") & " = " & SQL数値_92(入力WK(11, COUNT))
                         COMMA = ","
                     End If
 
@@ -184,23 +184,23 @@ Partial Public Class FPDCLASSck
                     '４．山香町
                     '---------------------------------
                     If 入力WK(24, COUNT) = gNO4 Then
-                        SQL = SQL & COMMA & "H152" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(3, COUNT))
+                        SQL = SQL & COMMA & "H152" & Val(gINDX).ToString("00") & " = " & SQL数値_92(入力WK(3, COUNT))
                         COMMA = ","
                     End If
                     If 入力WK(24, COUNT) = gNO4 Then
-                        SQL = SQL & COMMA & "H155" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(6, COUNT))
+                        SQL = SQL & COMMA & "H155" & Val(gINDX).ToString("00") & " = " & SQL数値_92(入力WK(6, COUNT))
                         COMMA = ","
                     End If
                     If 入力WK(24, COUNT) = gNO4 Then
-                        SQL = SQL & COMMA & "H158" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(9, COUNT))
+                        SQL = SQL & COMMA & "H158" & Val(gINDX).ToString("00") & " = " & SQL数値_92(入力WK(9, COUNT))
                         COMMA = ","
                     End If
 
                     '機能ﾊﾟﾗﾒﾀｰ設定SQL:WHERE
                     SQL = SQL & " WHERE "
                     SQL = SQL & "年度 = '" & W_NENDO & "'"
-                    SQL = SQL & " AND 都道府県番号 = " & SQL数値(入力WK(22, COUNT))
-                    SQL = SQL & " AND 保険者番号 = " & SQL数値(入力WK(23, COUNT))
+                    SQL = SQL & " AND 都道府県番号 = " & SQL数値_92(入力WK(22, COUNT))
+                    SQL = SQL & " AND 保険者番号 = " & SQL数値_92(入力WK(23, COUNT))
 
                     'ＳＱＬ実行
                     If 入力WK(24, COUNT) = gNO2 Or 入力WK(24, COUNT) = gNO3 Or 入力WK(24, COUNT) = gNO4 Then
@@ -219,15 +219,15 @@ Partial Public Class FPDCLASSck
                     '４．最終の案分元の広域連合
                     '---------------------------------
                     If 入力WK(24, COUNT) = gNO5 Then
-                        SQL = SQL & COMMA & "H172" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(3, COUNT))
+                        SQL = SQL & COMMA & "H172" & Val(gINDX).ToString("00") & " = " & SQL数値_92(入力WK(3, COUNT))
                         COMMA = ","
                     End If
                     If 入力WK(24, COUNT) = gNO5 Then
-                        SQL = SQL & COMMA & "H175" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(6, COUNT))
+                        SQL = SQL & COMMA & "H175" & Val(gINDX).ToString("00") & " = " & SQL数値_92(入力WK(6, COUNT))
                         COMMA = ","
                     End If
                     If 入力WK(24, COUNT) = gNO5 Then
-                        SQL = SQL & COMMA & "H178" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(9, COUNT))
+                        SQL = SQL & COMMA & "H178" & Val(gINDX).ToString("00") & " = " & SQL数値_92(入力WK(9, COUNT))
                         COMMA = ","
                     End If
 
@@ -235,23 +235,23 @@ Partial Public Class FPDCLASSck
                     '５．最終の案分先の広域連合
                     '---------------------------------
                     If 入力WK(24, COUNT) = gNO6 Then
-                        SQL = SQL & COMMA & "H192" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(3, COUNT))
+                        SQL = SQL & COMMA & "H192" & Val(gINDX).ToString("00") & " = " & SQL数値_92(入力WK(3, COUNT))
                         COMMA = ","
                     End If
                     If 入力WK(24, COUNT) = gNO6 Then
-                        SQL = SQL & COMMA & "H195" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(6, COUNT))
+                        SQL = SQL & COMMA & "H195" & Val(gINDX).ToString("00") & " = " & SQL数値_92(入力WK(6, COUNT))
                         COMMA = ","
                     End If
                     If 入力WK(24, COUNT) = gNO6 Then
-                        SQL = SQL & COMMA & "H198" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(9, COUNT))
+                        SQL = SQL & COMMA & "H198" & Val(gINDX).ToString("00") & " = " & SQL数値_92(入力WK(9, COUNT))
                         COMMA = ","
                     End If
 
                     '機能ﾊﾟﾗﾒﾀｰ設定SQL:WHERE
                     SQL = SQL & " WHERE "
                     SQL = SQL & "年度 = '" & W_NENDO & "'"
-                    SQL = SQL & " AND 都道府県番号 = " & SQL数値(入力WK(22, COUNT))
-                    SQL = SQL & " AND 保険者番号 = " & SQL数値(入力WK(23, COUNT))
+                    SQL = SQL & " AND 都道府県番号 = " & SQL数値_92(入力WK(22, COUNT))
+                    SQL = SQL & " AND 保険者番号 = " & SQL数値_92(入力WK(23, COUNT))
 
                     'ＳＱＬ実行
                     If 入力WK(24, COUNT) = gNO5 Or 入力WK(24, COUNT) = gNO6 Then
@@ -272,7 +272,7 @@ Partial Public Class FPDCLASSck
     End Function
 
     '数値としてＳＱＬに埋め込む値の確認
-    Private Function SQL数値(ByVal 値 As String) As String
+    Private Function SQL数値_92(ByVal 値 As String) As String
         Dim 結果 As Decimal
         ' Parsing uses the invariant culture with NumberStyles.Float, so a sign, a decimal point
         ' and an exponent are accepted, but thousands separators such as "1,200" throw.

@@ -40,7 +40,7 @@ Partial Public Class FPDCLASSck
                 ' numeric checks on columns 21-23 run for every row, even rows not of form 1F8.
                 If 入力WK(25, 行) = "1F8" And (入力WK(24, 行) = gNO1 Or 入力WK(24, 行) = gNO2 Or 入力WK(24, 行) = gNO3 _
                     Or 入力WK(24, 行) = gNO4 Or 入力WK(24, 行) = gNO5 Or 入力WK(24, 行) = gNO6) _
-                    And ワーク参照2("CONTL", "SEL", "NENDO = " & 数値項目(入力WK(21, 行)) & " AND TCD = " & 数値項目(入力WK(22, 行)) & " AND HCD = " & 数値項目(入力WK(23, 行)), 0) = 1 Then
+                    And ワーク参照2("CONTL", "SEL", "NENDO = " & 数値項目_97(入力WK(21, 行)) & " AND TCD = " & 数値項目_97(入力WK(22, 行)) & " AND HCD = " & 数値項目_97(入力WK(23, 行)), 0) = 1 Then
 
                     Dim カンマ As String = ""
                     カンマ = ""
@@ -56,50 +56,50 @@ Partial Public Class FPDCLASSck
                         カンマ = ","
                     End If
                     If 入力WK(24, 行) = gNO1 Then
-                        SQL = SQL & カンマ & "H091" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(2, 行))
+                        SQL = SQL & カンマ & "H091" & Val(gINDX).ToString("00") & " = " & 数値項目_97(入力WK(2, 行))
                         カンマ = ","
                     End If
                     If 入力WK(24, 行) = gNO1 Then
-                        SQL = SQL & カンマ & "H092" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(3, 行))
+                        SQL = SQL & カンマ & "H092" & Val(gINDX).ToString("00") & " = " & 数値項目_97(入力WK(3, 行))
                         カンマ = ","
                     End If
                     If 入力WK(24, 行) = gNO1 Then
-                        SQL = SQL & カンマ & "H093" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(4, 行))
+                        SQL = SQL & カンマ & "H093" & Val(gINDX).ToString("00") & " = " & 数値項目_97(入力WK(4, 行))
                         カンマ = ","
                     End If
                     If 入力WK(24, 行) = gNO1 Then
-                        SQL = SQL & カンマ & "H094" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(5, 行))
+                        SQL = SQL & カンマ & "H094" & Val(gINDX).ToString("00") & " = " & 数値項目_97(入力WK(5, 行))
                         カンマ = ","
                     End If
                     If 入力WK(24, 行) = gNO1 Then
-                        SQL = SQL & カンマ & "H095" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(6, 行))
+                        SQL = SQL & カンマ & "H095" & Val(gINDX).ToString("00") & " = " & 数値項目_97(入力WK(6, 行))
                         カンマ = ","
                     End If
                     If 入力WK(24, 行) = gNO1 Then
-                        SQL = SQL & カンマ & "H096" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(7, 行))
+                        SQL = SQL & カンマ & "H096" & Val(gINDX).ToString("00") & " = " & 数値項目_97(入力WK(7, 行))
                         カンマ = ","
                     End If
                     If 入力WK(24, 行) = gNO1 Then
-                        SQL = SQL & カンマ & "H097" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(8, 行))
+                        SQL = SQL & カンマ & "H097" & Val(gINDX).ToString("00") & " = " & 数値項目_97(入力WK(8, 行))
                         カンマ = ","
                     End If
                     If 入力WK(24, 行) = gNO1 Then
-                        SQL = SQL & カンマ & "H098" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(9, 行))
+                        SQL = SQL & カンマ & "H098" & Val(gINDX).ToString("00") & " = " & 数値項目_97(入力WK(9, 行))
                         カンマ = ","
                     End If
                     If 入力WK(24, 行) = gNO1 Then
-                        SQL = SQL & カンマ & "H099" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(10, 行))
+                        SQL = SQL & カンマ & "H099" & Val(gINDX).ToString("00") & " = " & 数値項目_97(入力WK(10, 行))
                         カンマ = ","
                     End If
 
                     If 入力WK(24, 行) = gNO1 Then
-                        SQL = SQL & カンマ & "H100" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(11, 行))
+                        SQL = SQL & カンマ & "H100" & Val(gINDX).ToString("00") & " = " & 数値項目_97(入力WK(11, 行))
                         カンマ = ","
                     End If
                     SQL = SQL & " WHERE "
                     SQL = SQL & "年度 = '" & Replace(nendo, "'", "''") & "'"
-                    SQL = SQL & " AND 都道府県番号 = " & 数値項目(入力WK(22, 行))
-                    SQL = SQL & " AND 保険者番号 = " & 数値項目(入力WK(23, 行))
+                    SQL = SQL & " AND 都道府県番号 = " & 数値項目_97(入力WK(22, 行))
+                    SQL = SQL & " AND 保険者番号 = " & 数値項目_97(入力WK(23, 行))
 
                     ' For other item numbers the SET list stays empty, so this condition must
                     ' cover exactly the items that add columns above.
@@ -118,80 +118,80 @@ Partial Public Class FPDCLASSck
                     If 入力WK(24, 行) = gNO2 Then
                         ' gNO2 and gNO4 carry only columns 3, 6 and 9; gNO3 carries columns 2
                         ' through 11.
-                        SQL = SQL & カンマ & "H112" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(3, 行))
+                        SQL = SQL & カンマ & "H112" & Val(gINDX).ToString("00") & " = " & 数値項目_97(入力WK(3, 行))
                         カンマ = ","
                     End If
 
                     If 入力WK(24, 行) = gNO2 Then
-                        SQL = SQL & カンマ & "H115" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(6, 行))
+                        SQL = SQL & カンマ & "H115" & Val(gINDX).ToString("00") & " = " & 数値項目_97(入力WK(6, 行))
                         カンマ = ","
                     End If
 
                     If 入力WK(24, 行) = gNO2 Then
-                        SQL = SQL & カンマ & "H118" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(9, 行))
+                        SQL = SQL & カンマ & "H118" & Val(gINDX).ToString("00") & " = " & 数値項目_97(入力WK(9, 行))
                         カンマ = ","
                     End If
 
                     If 入力WK(24, 行) = gNO3 Then
-                        SQL = SQL & カンマ & "H131" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(2, 行))
+                        SQL = SQL & カンマ & "H131" & Val(gINDX).ToString("00") & " = " & 数値項目_97(入力WK(2, 行))
                         カンマ = ","
                     End If
                     If 入力WK(24, 行) = gNO3 Then
-                        SQL = SQL & カンマ & "H132" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(3, 行))
+                        SQL = SQL & カンマ & "H132" & Val(gINDX).ToString("00") & " = " & 数値項目_97(入力WK(3, 行))
                         カンマ = ","
                     End If
                     If 入力WK(24, 行) = gNO3 Then
-                        SQL = SQL & カンマ & "H133" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(4, 行))
+                        SQL = SQL & カンマ & "H133" & Val(gINDX).ToString("00") & " = " & 数値項目_97(入力WK(4, 行))
                         カンマ = ","
                     End If
                     If 入力WK(24, 行) = gNO3 Then
-                        SQL = SQL & カンマ & "H134" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(5, 行))
+                        SQL = SQL & カンマ & "H134" & Val(gINDX).ToString("00") & " = " & 数値項目_97(入力WK(5, 行))
                         カンマ = ","
                     End If
                     If 入力WK(24, 行) = gNO3 Then
-                        SQL = SQL & カンマ & "H135" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(6, 行))
+                        SQL = SQL & カンマ & "H135" & Val(gINDX).ToString("00") & " = " & 数値項目_97(入力WK(6, 行))
                         カンマ = ","
                     End If
                     If 入力WK(24, 行) = gNO3 Then
-                        SQL = SQL & カンマ & "H136" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(7, 行))
+                        SQL = SQL & カンマ & "H136" & Val(gINDX).ToString("00") & " = " & 数値項目_97(入力WK(7, 行))
                         カンマ = ","
                     End If
                     If 入力WK(24, 行) = gNO3 Then
-                        SQL = SQL & カンマ & "H137" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(8, 行))
+                        SQL = SQL & カンマ & "H137" & Val(gINDX).ToString("00") & " = " & 数値項目_97(入力WK(8, 行))
                         カンマ = ","
                     End If
                     If 入力WK(24, 行) = gNO3 Then
-                        SQL = SQL & カンマ & "H138" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(9, 行))
+                        SQL = SQL & カンマ & "H138" & Val(gINDX).ToString("00") & " = " & 数値項目_97(入力WK(9, 行))
                         カンマ = ","
                     End If
                     If 入力WK(24, 行) = gNO3 Then
-                        SQL = SQL & カンマ & "H139" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(10, 行))
+                        SQL = SQL & カンマ & "H139" & Val(gINDX).ToString("00") & " = " & 数値項目_97(入力WK(10, 行))
                         カンマ = ","
                     End If
 
                     If 入力WK(24, 行) = gNO3 Then
-                        SQL = SQL & カンマ & "H140" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(11, 行))
-                        カンマ = ","
-                    End If
-
-                    If 入力WK(24, 行) = gNO4 Then
-                        SQL = SQL & カンマ & "H152" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(3, 行))
+                        SQL = SQL & カンマ & "H140" & Val(gINDX).ToString("00") & " = " & 数値項目_97(入力WK(11, 行))
                         カンマ = ","
                     End If
 
                     If 入力WK(24, 行) = gNO4 Then
-                        SQL = SQL & カンマ & "H155" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(6, 行))
+                        SQL = SQL & カンマ & "H152" & Val(gINDX).ToString("00") & " = " & 数値項目_97(入力WK(3, 行))
+                        カンマ = ","
+                    End If
+
+                    If 入力WK(24, 行) = gNO4 Then
+                        SQL = SQL & カンマ & "H155" & Val(gINDX).ToString("00") & " = " & 数値項目_97(入力WK(6, 行))
                         カンマ = ","
                     End If
                     If 入力WK(24, 行) = gNO4 Then
-                        SQL = SQL & カンマ & "H158" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(9, 行))
+                        SQL = SQL & カンマ & "H158" & Val(gINDX).ToString("00") & " = " & 数値項目_97(入力WK(9, 行))
                         カンマ = ","
                     End If
 
                     SQL = SQL & " WHERE "
                     SQL = SQL & "年度 = '" & Replace(nendo, "'", "''") & "'"
-                    SQL = SQL & " AND 都道府県番号 = " & 数値項目(入力WK(22, 行))
-                    SQL = SQL & " AND 保険者番号 = " & 数値項目(入力WK(23, 行))
+                    SQL = SQL & " AND 都道府県番号 = " & 数値項目_97(入力WK(22, 行))
+                    SQL = SQL & " AND 保険者番号 = " & 数値項目_97(入力WK(23, 行))
 
                     ' This must list exactly the items tested in the SET conditions for this
                     ' table.
@@ -206,37 +206,37 @@ Partial Public Class FPDCLASSck
                     SQL = SQL & "   SET "
 
                     If 入力WK(24, 行) = gNO5 Then
-                        SQL = SQL & カンマ & "H172" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(3, 行))
+                        SQL = SQL & カンマ & "H172" & Val(gINDX).ToString("00") & " = " & 数値項目_97(入力WK(3, 行))
                         カンマ = ","
                     End If
 
                     If 入力WK(24, 行) = gNO5 Then
-                        SQL = SQL & カンマ & "H175" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(6, 行))
+                        SQL = SQL & カンマ & "H175" & Val(gINDX).ToString("00") & " = " & 数値項目_97(入力WK(6, 行))
                         カンマ = ","
                     End If
                     If 入力WK(24, 行) = gNO5 Then
-                        SQL = SQL & カンマ & "H178" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(9, 行))
+                        SQL = SQL & カンマ & "H178" & Val(gINDX).ToString("00") & " = " & 数値項目_97(入力WK(9, 行))
                         カンマ = ","
                     End If
 
                     If 入力WK(24, 行) = gNO6 Then
-                        SQL = SQL & カンマ & "H192" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(3, 行))
+                        SQL = SQL & カンマ & "H192" & Val(gINDX).ToString("00") & " = " & 数値項目_97(入力WK(3, 行))
                         カンマ = ","
                     End If
 
                     If 入力WK(24, 行) = gNO6 Then
-                        SQL = SQL & カンマ & "H195" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(6, 行))
+                        SQL = SQL & カンマ & "H195" & Val(gINDX).ToString("00") & " = " & 数値項目_97(入力WK(6, 行))
                         カンマ = ","
                     End If
                     If 入力WK(24, 行) = gNO6 Then
-                        SQL = SQL & カンマ & "H198" & Val(gINDX).ToString("00") & " = " & 数値項目(入力WK(9, 行))
+                        SQL = SQL & カンマ & "H198" & Val(gINDX).ToString("00") & " = " & 数値項目_97(入力WK(9, 行))
                         カンマ = ","
                     End If
 
                     SQL = SQL & " WHERE "
                     SQL = SQL & "年度 = '" & Replace(nendo, "'", "''") & "'"
-                    SQL = SQL & " AND 都道府県番号 = " & 数値項目(入力WK(22, 行))
-                    SQL = SQL & " AND 保険者番号 = " & 数値項目(入力WK(23, 行))
+                    SQL = SQL & " AND 都道府県番号 = " & 数値項目_97(入力WK(22, 行))
+                    SQL = SQL & " AND 保険者番号 = " & 数値項目_97(入力WK(23, 行))
 
 
                     ' This must list exactly the items tested in the SET conditions for this
@@ -263,7 +263,7 @@ Partial Public Class FPDCLASSck
     ''' rather than the parsed value, so it goes into the SQL as entered. Nothing or an empty string
     ''' throws FormatException.
     ''' </summary>
-    Private Shared Function 数値項目(値 As String) As String
+    Private Shared Function 数値項目_97(値 As String) As String
         Dim 数値 As Decimal
         If 値 Is Nothing OrElse Not Decimal.TryParse(値, System.Globalization.NumberStyles.Float, System.Globalization.CultureInfo.InvariantCulture, 数値) Then
             Throw New FormatException("数値ではありません: " & 値)

@@ -84,7 +84,6 @@ Partial Public Class FPDCLASSck
     '#########################################
     '　帳票TABLE定義
     '#########################################
-    Public CHKCNT As Integer = 0
 
     Public FDWFLD(,) As Object
 

@@ -5,7 +5,7 @@ Partial Public Class FPDCLASSck
     ''入力FD情報
     ''マスタ情報
 
-    Private Shared Function 数値項目(ByVal value As Object) As String
+    Private Shared Function 数値項目_3(ByVal value As Object) As String
         Dim text As String = Convert.ToString(value, CultureInfo.InvariantCulture)
         Dim number As Decimal
         If text Is Nothing OrElse Not Decimal.TryParse(text, NumberStyles.Float, CultureInfo.InvariantCulture, number) Then
@@ -42,43 +42,43 @@ Partial Public Class FPDCLASSck
 
                     sql &= "   SET "
                     If 入力WK(24, j) = 25 Then
-                        sql &= koumoku & "H091I = " & 数値項目(入力WK(2, j))
+                        sql &= koumoku & "H091I = " & 数値項目_3(入力WK(2, j))
                         koumoku = ","
                     End If
                     If 入力WK(24, j) = 25 Then
-                        sql &= koumoku & "H092I = " & 数値項目(入力WK(3, j))
+                        sql &= koumoku & "H092I = " & 数値項目_3(入力WK(3, j))
                         koumoku = ","
                     End If
                     If 入力WK(24, j) = 25 Then
-                        sql &= koumoku & "H093I = " & 数値項目(入力WK(4, j))
+                        sql &= koumoku & "H093I = " & 数値項目_3(入力WK(4, j))
                         koumoku = ","
                     End If
                     If 入力WK(24, j) = 25 Then
-                        sql &= koumoku & "H094I = " & 数値項目(入力WK(5, j))
+                        sql &= koumoku & "H094I = " & 数値項目_3(入力WK(5, j))
                         koumoku = ","
                     End If
                     If 入力WK(24, j) = 25 Then
-                        sql &= koumoku & "H095I = " & 数値項目(入力WK(6, j))
+                        sql &= koumoku & "H095I = " & 数値項目_3(入力WK(6, j))
                         koumoku = ","
                     End If
                     If 入力WK(24, j) = 25 Then
-                        sql &= koumoku & "H096I = " & 数値項目(入力WK(7, j))
+                        sql &= koumoku & "H096I = " & 数値項目_3(入力WK(7, j))
                         koumoku = ","
                     End If
                     If 入力WK(24, j) = 25 Then
-                        sql &= koumoku & "H097I = " & 数値項目(入力WK(8, j))
+                        sql &= koumoku & "H097I = " & 数値項目_3(入力WK(8, j))
                         koumoku = ","
                     End If
                     If 入力WK(24, j) = 25 Then
-                        sql &= koumoku & "H098I = " & 数値項目(入力WK(9, j))
+                        sql &= koumoku & "H098I = " & 数値項目_3(入力WK(9, j))
                         koumoku = ","
                     End If
                     If 入力WK(24, j) = 25 Then
-                        sql &= koumoku & "H099I = " & 数値項目(入力WK(10, j))
+                        sql &= koumoku & "H099I = " & 数値項目_3(入力WK(10, j))
                         koumoku = ","
                     End If
                     If 入力WK(24, j) = 25 Then
-                        sql &= koumoku & "H100I = " & 数値項目(入力WK(11, j))
+                        sql &= koumoku & "H100I = " & 数値項目_3(入力WK(11, j))
                         koumoku = ","
                     End If
                     sql &= koumoku & "省令8条 = '" & Convert.ToString(ワーク参照2("CONTL", "算定省令", "NENDO=" & 年度 & " AND TCD=" & iTCD & " AND HCD=" & iHCD, 0)).Replace("'", "''") & "'"
@@ -86,8 +86,8 @@ Partial Public Class FPDCLASSck
 
                     sql &= " WHERE "
                     sql &= "年度 = '" & strNendo.Replace("'", "''") & "'"
-                    sql &= " AND 都道府県番号 = " & 数値項目(入力WK(22, j))
-                    sql &= " AND 保険者番号 = " & 数値項目(入力WK(23, j))
+                    sql &= " AND 都道府県番号 = " & 数値項目_3(入力WK(22, j))
+                    sql &= " AND 保険者番号 = " & 数値項目_3(入力WK(23, j))
                     If 入力WK(24, j) = 25 Then
                         Dim ret As Integer = DBC.ExecuteSql5(sql)
                     End If
@@ -100,74 +100,74 @@ Partial Public Class FPDCLASSck
 
                     sql &= "   SET "
                     If 入力WK(24, j) = 26 Then
-                        sql &= koumoku & "H112I = " & 数値項目(入力WK(3, j))
+                        sql &= koumoku & "H112I = " & 数値項目_3(入力WK(3, j))
                         koumoku = ","
                     End If
                     If 入力WK(24, j) = 26 Then
-                        sql &= koumoku & "H115I = " & 数値項目(入力WK(6, j))
+                        sql &= koumoku & "H115I = " & 数値項目_3(入力WK(6, j))
                         koumoku = ","
                     End If
                     If 入力WK(24, j) = 26 Then
-                        sql &= koumoku & "H118I = " & 数値項目(入力WK(9, j))
+                        sql &= koumoku & "H118I = " & 数値項目_3(入力WK(9, j))
                         koumoku = ","
                     End If
                     If 入力WK(24, j) = 28 Then
-                        sql &= koumoku & "H131I = " & 数値項目(入力WK(2, j))
+                        sql &= koumoku & "H131I = " & 数値項目_3(入力WK(2, j))
                         koumoku = ","
                     End If
                     If 入力WK(24, j) = 28 Then
-                        sql &= koumoku & "H132I = " & 数値項目(入力WK(3, j))
+                        sql &= koumoku & "H132I = " & 数値項目_3(入力WK(3, j))
                         koumoku = ","
                     End If
                     If 入力WK(24, j) = 28 Then
-                        sql &= koumoku & "H133I = " & 数値項目(入力WK(4, j))
+                        sql &= koumoku & "H133I = " & 数値項目_3(入力WK(4, j))
                         koumoku = ","
                     End If
                     If 入力WK(24, j) = 28 Then
-                        sql &= koumoku & "H134I = " & 数値項目(入力WK(5, j))
+                        sql &= koumoku & "H134I = " & 数値項目_3(入力WK(5, j))
                         koumoku = ","
                     End If
                     If 入力WK(24, j) = 28 Then
-                        sql &= koumoku & "H135I = " & 数値項目(入力WK(6, j))
+                        sql &= koumoku & "H135I = " & 数値項目_3(入力WK(6, j))
                         koumoku = ","
                     End If
                     If 入力WK(24, j) = 28 Then
-                        sql &= koumoku & "H136I = " & 数値項目(入力WK(7, j))
+                        sql &= koumoku & "H136I = " & 数値項目_3(入力WK(7, j))
                         koumoku = ","
                     End If
                     If 入力WK(24, j) = 28 Then
-                        sql &= koumoku & "H137I = " & 数値項目(入力WK(8, j))
+                        sql &= koumoku & "H137I = " & 数値項目_3(入力WK(8, j))
                         koumoku = ","
                     End If
                     If 入力WK(24, j) = 28 Then
-                        sql &= koumoku & "H138I = " & 数値項目(入力WK(9, j))
+                        sql &= koumoku & "H138I = " & 数値項目_3(入力WK(9, j))
                         koumoku = ","
                     End If
                     If 入力WK(24, j) = 28 Then
-                        sql &= koumoku & "H139I = " & 数値項目(入力WK(10, j))
+                        sql &= koumoku & "H139I = " & 数値項目_3(入力WK(10, j))
                         koumoku = ","
                     End If
                     If 入力WK(24, j) = 28 Then
-                        sql &= koumoku & "H140I = " & 数値項目(入力WK(11, j))
+                        sql &= koumoku & "H140I = " & 数値項目_3(入力WK(11, j))
                         koumoku = ","
                     End If
                     If 入力WK(24, j) = 29 Then
-                        sql &= koumoku & "H152I = " & 数値項目(入力WK(3, j))
+                        sql &= koumoku & "H152I = " & 数値項目_3(入力WK(3, j))
                         koumoku = ","
                     End If
                     If 入力WK(24, j) = 29 Then
-                        sql &= koumoku & "H155I = " & 数値項目(入力WK(6, j))
+                        sql &= koumoku & "H155I = " & 数値項目_3(入力WK(6, j))
                         koumoku = ","
                     End If
                     If 入力WK(24, j) = 29 Then
-                        sql &= koumoku & "H158I = " & 数値項目(入力WK(9, j))
+                        sql &= koumoku & "H158I = " & 数値項目_3(入力WK(9, j))
                         koumoku = ","
                     End If
 
                     sql &= " WHERE "
                     sql &= "年度 = '" & strNendo.Replace("'", "''") & "'"
-                    sql &= " AND 都道府県番号 = " & 数値項目(入力WK(22, j))
-                    sql &= " AND 保険者番号 = " & 数値項目(入力WK(23, j))
+                    sql &= " AND 都道府県番号 = " & 数値項目_3(入力WK(22, j))
+                    sql &= " AND 保険者番号 = " & 数値項目_3(入力WK(23, j))
                     If 入力WK(24, j) = 26 Or 入力WK(24, j) = 28 Or 入力WK(24, j) = 29 Then
                         Dim ret As Integer = DBC.ExecuteSql5(sql)
                     End If
@@ -179,33 +179,33 @@ Partial Public Class FPDCLASSck
 
                     sql &= "   SET "
                     If 入力WK(24, j) = 27 Then
-                        sql &= koumoku & "H172I = " & 数値項目(入力WK(3, j))
+                        sql &= koumoku & "H172I = " & 数値項目_3(入力WK(3, j))
                         koumoku = ","
                     End If
                     If 入力WK(24, j) = 27 Then
-                        sql &= koumoku & "H175I = " & 数値項目(入力WK(6, j))
+                        sql &= koumoku & "H175I = " & 数値項目_3(入力WK(6, j))
                         koumoku = ","
                     End If
                     If 入力WK(24, j) = 27 Then
-                        sql &= koumoku & "H178I = " & 数値項目(入力WK(9, j))
+                        sql &= koumoku & "H178I = " & 数値項目_3(入力WK(9, j))
                         koumoku = ","
                     End If
                     If 入力WK(24, j) = 30 Then
-                        sql &= koumoku & "H192I = " & 数値項目(入力WK(3, j))
+                        sql &= koumoku & "H192I = " & 数値項目_3(入力WK(3, j))
                         koumoku = ","
                     End If
                     If 入力WK(24, j) = 30 Then
-                        sql &= koumoku & "H195I = " & 数値項目(入力WK(6, j))
+                        sql &= koumoku & "H195I = " & 数値項目_3(入力WK(6, j))
                         koumoku = ","
                     End If
                     If 入力WK(24, j) = 30 Then
-                        sql &= koumoku & "H198I = " & 数値項目(入力WK(9, j))
+                        sql &= koumoku & "H198I = " & 数値項目_3(入力WK(9, j))
                         koumoku = ","
                     End If
                     sql &= " WHERE "
                     sql &= "年度 = '" & strNendo.Replace("'", "''") & "'"
-                    sql &= " AND 都道府県番号 = " & 数値項目(入力WK(22, j))
-                    sql &= " AND 保険者番号 = " & 数値項目(入力WK(23, j))
+                    sql &= " AND 都道府県番号 = " & 数値項目_3(入力WK(22, j))
+                    sql &= " AND 保険者番号 = " & 数値項目_3(入力WK(23, j))
                     If 入力WK(24, j) = 27 Or 入力WK(24, j) = 30 Then
                         Dim ret As Integer = DBC.ExecuteSql5(sql)
                     End If
@@ -231,8 +231,8 @@ Partial Public Class FPDCLASSck
                     sql &= "DELETE FROM 様式22HF4"
                     sql &= " WHERE "
                     sql &= "年度 = '" & strNendo & "'"
-                    sql &= " AND 都道府県番号 = " & 数値項目(CONTL(2, j))
-                    sql &= " AND 保険者番号 = " & 数値項目(CONTL(3, j))
+                    sql &= " AND 都道府県番号 = " & 数値項目_3(CONTL(2, j))
+                    sql &= " AND 保険者番号 = " & 数値項目_3(CONTL(3, j))
                     Dim ret As Integer = DBC.ExecuteSql5(sql)
                 End If
             Next
@@ -273,8 +273,8 @@ Partial Public Class FPDCLASSck
                     sql &= ",省令8条"
                     sql &= ") Values  ("
                     sql &= If(gﾈﾝﾄﾞ.Trim = "", "null", "'" & gﾈﾝﾄﾞ.Replace("'", "''") & "'")
-                    sql &= "," & 数値項目(CONTL(2, j))
-                    sql &= "," & 数値項目(CONTL(3, j))
+                    sql &= "," & 数値項目_3(CONTL(2, j))
+                    sql &= "," & 数値項目_3(CONTL(3, j))
                     sql &= ",''"
                     sql &= ",''"
                     sql &= ",''"

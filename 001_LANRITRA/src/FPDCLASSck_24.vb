@@ -8,7 +8,7 @@ Partial Public Class FPDCLASSck
     ''' Doubles each single quote so the value stays inside one quoted SQL literal. For example, O'K
     ''' becomes O''K.
     ''' </summary>
-    Private Shared Function SQL文字(pVAL As Object) As String
+    Private Shared Function SQL文字_24(pVAL As Object) As String
         Return Convert.ToString(pVAL).Replace("'", "''")
     End Function
 
@@ -17,7 +17,7 @@ Partial Public Class FPDCLASSck
     ''' example, " -3.5 " becomes "-3.5". An empty or non-numeric value, or one with a thousands
     ''' comma such as "1,000", throws, and the caller rethrows that with its own name.
     ''' </summary>
-    Private Shared Function SQL数値(pVAL As Object) As String
+    Private Shared Function SQL数値_24(pVAL As Object) As String
         Return Decimal.Parse(Convert.ToString(pVAL).Trim(), Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture).ToString(Globalization.CultureInfo.InvariantCulture)
     End Function
 
@@ -50,17 +50,17 @@ Partial Public Class FPDCLASSck
                     SQLtext = ""
                     SQLtext = SQLtext & "UPDATE 様式24HF02N"
                     SQLtext = SQLtext & "   SET "
-                    If 入力WK(24, vI) = gNO1 Then : SQLtext = SQLtext & vCOMMA & "H010" & Val(gINDX).ToString("00") & " = '" & SQL文字(入力WK(1, vI)) & "'" : vCOMMA = "," : End If
-                    If 入力WK(24, vI) = gNO1 Then : SQLtext = SQLtext & vCOMMA & "H056" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(2, vI)) : vCOMMA = "," : End If
-                    If 入力WK(24, vI) = gNO1 Then : SQLtext = SQLtext & vCOMMA & "H066" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(3, vI)) : vCOMMA = "," : End If
-                    If 入力WK(24, vI) = gNO1 Then : SQLtext = SQLtext & vCOMMA & "H057" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(4, vI)) : vCOMMA = "," : End If
-                    If 入力WK(24, vI) = gNO1 Then : SQLtext = SQLtext & vCOMMA & "H058" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(5, vI)) : vCOMMA = "," : End If
-                    If 入力WK(24, vI) = gNO1 Then : SQLtext = SQLtext & vCOMMA & "H059" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(6, vI)) : vCOMMA = "," : End If
-                    If 入力WK(24, vI) = gNO1 Then : SQLtext = SQLtext & vCOMMA & "H060" & Val(gINDX).ToString("00") & " = " & SQL数値(入力WK(7, vI)) : vCOMMA = "," : End If
+                    If 入力WK(24, vI) = gNO1 Then : SQLtext = SQLtext & vCOMMA & "H010" & Val(gINDX).ToString("00") & " = '" & SQL文字_24(入力WK(1, vI)) & "'" : vCOMMA = "," : End If
+                    If 入力WK(24, vI) = gNO1 Then : SQLtext = SQLtext & vCOMMA & "H056" & Val(gINDX).ToString("00") & " = " & SQL数値_24(入力WK(2, vI)) : vCOMMA = "," : End If
+                    If 入力WK(24, vI) = gNO1 Then : SQLtext = SQLtext & vCOMMA & "H066" & Val(gINDX).ToString("00") & " = " & SQL数値_24(入力WK(3, vI)) : vCOMMA = "," : End If
+                    If 入力WK(24, vI) = gNO1 Then : SQLtext = SQLtext & vCOMMA & "H057" & Val(gINDX).ToString("00") & " = " & SQL数値_24(入力WK(4, vI)) : vCOMMA = "," : End If
+                    If 入力WK(24, vI) = gNO1 Then : SQLtext = SQLtext & vCOMMA & "H058" & Val(gINDX).ToString("00") & " = " & SQL数値_24(入力WK(5, vI)) : vCOMMA = "," : End If
+                    If 入力WK(24, vI) = gNO1 Then : SQLtext = SQLtext & vCOMMA & "H059" & Val(gINDX).ToString("00") & " = " & SQL数値_24(入力WK(6, vI)) : vCOMMA = "," : End If
+                    If 入力WK(24, vI) = gNO1 Then : SQLtext = SQLtext & vCOMMA & "H060" & Val(gINDX).ToString("00") & " = " & SQL数値_24(入力WK(7, vI)) : vCOMMA = "," : End If
                     SQLtext = SQLtext & " WHERE "
-                    SQLtext = SQLtext & "年度 = '" & SQL文字(vNEN01) & "'"
-                    SQLtext = SQLtext & " AND 都道府県番号 = " & SQL数値(入力WK(22, vI))
-                    SQLtext = SQLtext & " AND 保険者番号 = " & SQL数値(入力WK(23, vI))
+                    SQLtext = SQLtext & "年度 = '" & SQL文字_24(vNEN01) & "'"
+                    SQLtext = SQLtext & " AND 都道府県番号 = " & SQL数値_24(入力WK(22, vI))
+                    SQLtext = SQLtext & " AND 保険者番号 = " & SQL数値_24(入力WK(23, vI))
                     If 入力WK(24, vI) = gNO1 Then
                         Dim iRtn As Integer = DBC.ExecuteSql5(SQLtext)
                     End If
@@ -99,18 +99,18 @@ Partial Public Class FPDCLASSck
                     SQLtext = ""
                     SQLtext = SQLtext & "UPDATE 様式24HF02N"
                     SQLtext = SQLtext & "   SET "
-                    If 入力WK(24, vI) = 6 Then : SQLtext = SQLtext & vCOMMA & "H056I = " & SQL数値(入力WK(2, vI)) : vCOMMA = "," : End If
-                    If 入力WK(24, vI) = 6 Then : SQLtext = SQLtext & vCOMMA & "H066I = " & SQL数値(入力WK(3, vI)) : vCOMMA = "," : End If
-                    If 入力WK(24, vI) = 6 Then : SQLtext = SQLtext & vCOMMA & "H057I = " & SQL数値(入力WK(4, vI)) : vCOMMA = "," : End If
-                    If 入力WK(24, vI) = 6 Then : SQLtext = SQLtext & vCOMMA & "H058I = " & SQL数値(入力WK(5, vI)) : vCOMMA = "," : End If
-                    If 入力WK(24, vI) = 6 Then : SQLtext = SQLtext & vCOMMA & "H059I = " & SQL数値(入力WK(6, vI)) : vCOMMA = "," : End If
-                    If 入力WK(24, vI) = 6 Then : SQLtext = SQLtext & vCOMMA & "H060I = " & SQL数値(入力WK(7, vI)) : vCOMMA = "," : End If
+                    If 入力WK(24, vI) = 6 Then : SQLtext = SQLtext & vCOMMA & "H056I = " & SQL数値_24(入力WK(2, vI)) : vCOMMA = "," : End If
+                    If 入力WK(24, vI) = 6 Then : SQLtext = SQLtext & vCOMMA & "H066I = " & SQL数値_24(入力WK(3, vI)) : vCOMMA = "," : End If
+                    If 入力WK(24, vI) = 6 Then : SQLtext = SQLtext & vCOMMA & "H057I = " & SQL数値_24(入力WK(4, vI)) : vCOMMA = "," : End If
+                    If 入力WK(24, vI) = 6 Then : SQLtext = SQLtext & vCOMMA & "H058I = " & SQL数値_24(入力WK(5, vI)) : vCOMMA = "," : End If
+                    If 入力WK(24, vI) = 6 Then : SQLtext = SQLtext & vCOMMA & "H059I = " & SQL数値_24(入力WK(6, vI)) : vCOMMA = "," : End If
+                    If 入力WK(24, vI) = 6 Then : SQLtext = SQLtext & vCOMMA & "H060I = " & SQL数値_24(入力WK(7, vI)) : vCOMMA = "," : End If
                     ' This item is always present, so the SET list is never empty.
-                    SQLtext = SQLtext & vCOMMA & "省令8条 = '" & SQL文字(ワーク参照2("CONTL", "算定省令", "NENDO=" & vNEN & " AND TCD=" & vTCD & " AND HCD=" & vHCD, 0)) & "'" : vCOMMA = "," '①④⑤⑥
+                    SQLtext = SQLtext & vCOMMA & "省令8条 = '" & SQL文字_24(ワーク参照2("CONTL", "算定省令", "NENDO=" & vNEN & " AND TCD=" & vTCD & " AND HCD=" & vHCD, 0)) & "'" : vCOMMA = "," '①④⑤⑥
                     SQLtext = SQLtext & " WHERE "
-                    SQLtext = SQLtext & "年度 = '" & SQL文字(vNEN01) & "'"
-                    SQLtext = SQLtext & " AND 都道府県番号 = " & SQL数値(入力WK(22, vI))
-                    SQLtext = SQLtext & " AND 保険者番号 = " & SQL数値(入力WK(23, vI))
+                    SQLtext = SQLtext & "年度 = '" & SQL文字_24(vNEN01) & "'"
+                    SQLtext = SQLtext & " AND 都道府県番号 = " & SQL数値_24(入力WK(22, vI))
+                    SQLtext = SQLtext & " AND 保険者番号 = " & SQL数値_24(入力WK(23, vI))
                     If 入力WK(24, vI) = 6 Then
                         Dim iRtn As Integer = DBC.ExecuteSql5(SQLtext)
                     End If
@@ -137,9 +137,9 @@ Partial Public Class FPDCLASSck
                     SQLtext = ""
                     SQLtext = SQLtext & "DELETE FROM 様式24HF02N"
                     SQLtext = SQLtext & " WHERE "
-                    SQLtext = SQLtext & "年度 = '" & SQL文字(vNEN01) & "'"
-                    SQLtext = SQLtext & " AND 都道府県番号 = " & SQL数値(CONTL(2, vI))
-                    SQLtext = SQLtext & " AND 保険者番号 = " & SQL数値(CONTL(3, vI))
+                    SQLtext = SQLtext & "年度 = '" & SQL文字_24(vNEN01) & "'"
+                    SQLtext = SQLtext & " AND 都道府県番号 = " & SQL数値_24(CONTL(2, vI))
+                    SQLtext = SQLtext & " AND 保険者番号 = " & SQL数値_24(CONTL(3, vI))
                     Dim iRtn As Integer = DBC.ExecuteSql5(SQLtext)
                 End If
             Next
@@ -163,7 +163,7 @@ Partial Public Class FPDCLASSck
                 If CONTL(0, vI) = "" Then Exit For
                 ' CONTL(2) holds a two-digit prefecture code, so the parameter is padded first.
                 ' For example, "5" becomes "05".
-                If CONTL(2, vI) = Val(gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ).ToString("00") And Exist(2, Decimal.Parse(CONTL(3, vI)), "様式24HF02N", "保険者番号", "年度 = '" & SQL文字(gﾈﾝﾄﾞ) & "' AND 都道府県番号 = " & SQL数値(CONTL(2, vI))) And _
+                If CONTL(2, vI) = Val(gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ).ToString("00") And Exist(2, Decimal.Parse(CONTL(3, vI)), "様式24HF02N", "保険者番号", "年度 = '" & SQL文字_24(gﾈﾝﾄﾞ) & "' AND 都道府県番号 = " & SQL数値_24(CONTL(2, vI))) And _
                 CONTL(106, vI) = 1 And CONTL(45, vI) = 1 Then
                     SQLtext = ""
                     SQLtext = SQLtext & "Insert Into 様式24HF02N"
@@ -178,9 +178,9 @@ Partial Public Class FPDCLASSck
                     SQLtext = SQLtext & ",省令8条"
                     SQLtext = SQLtext & ") Values  ("
                     ' A blank year is stored as null rather than as an empty string.
-                    SQLtext = SQLtext & If(gﾈﾝﾄﾞ.Trim = "", "null", "'" & SQL文字(gﾈﾝﾄﾞ) & "'")
-                    SQLtext = SQLtext & "," & SQL数値(CONTL(2, vI))
-                    SQLtext = SQLtext & "," & SQL数値(CONTL(3, vI))
+                    SQLtext = SQLtext & If(gﾈﾝﾄﾞ.Trim = "", "null", "'" & SQL文字_24(gﾈﾝﾄﾞ) & "'")
+                    SQLtext = SQLtext & "," & SQL数値_24(CONTL(2, vI))
+                    SQLtext = SQLtext & "," & SQL数値_24(CONTL(3, vI))
                     ' The four 種別 columns and 省令8条 start as empty strings. The later UPDATEs fill
                     ' them in.
                     SQLtext = SQLtext & ",''"
@@ -257,8 +257,8 @@ Partial Public Class FPDCLASSck
             " where " &
             " tb2.DIV='K' " &
             "  and  " & " tb2.集計SEL01=1 " &
-            "  and  " & " tb1.年度='" & SQL文字(pﾈﾝﾄﾞ) & "' " &
-            "  and  " & " tb1.都道府県番号=" & SQL数値(pﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ) & " " &
+            "  and  " & " tb1.年度='" & SQL文字_24(pﾈﾝﾄﾞ) & "' " &
+            "  and  " & " tb1.都道府県番号=" & SQL数値_24(pﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ) & " " &
             "  and  " & " tb1.保険者番号<>0 "
         ''2024/08/07 add 本修正ではＵＫを含めない。 End
         SQLtext = SQLtext & " ORDER BY tb1.年度 ASC , tb1.都道府県番号 ASC , tb1.保険者番号 ASC "

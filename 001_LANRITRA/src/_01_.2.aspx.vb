@@ -6,7 +6,7 @@ Imports System.Reflection
 Imports System.Web.UI
 Imports System.Web.UI.WebControls
 
-Imports LANRITRA.ClsCommon
+Imports GALDATEC.ClsCommon
 
 Partial Public Class 基01画
     Inherits System.Web.UI.Page

@@ -1,4 +1,4 @@
-Imports CHKIB.ClsCommon
+Imports GALDATEC.ClsCommon
 Imports Microsoft.Reporting.WebForms
 
 Partial Public Class 基021F1印

@@ -1,4 +1,4 @@
-Imports CHKIB.ClsCommon
+Imports GALDATEC.ClsCommon
 Imports System.Data.Odbc
 Imports System.Reflection
 

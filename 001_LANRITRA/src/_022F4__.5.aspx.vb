@@ -295,7 +295,7 @@ Partial Class 基022F4続画
     End Sub
 
     Protected Sub 戻るボタン_Click(sender As Object, e As EventArgs) Handles 戻るボタン.Click
-        If gLock = 1 Then
+        If pm.gLock = 1 Then
             If gmenu = "" Then Response.Redirect("基menu1.aspx") Else Response.Redirect(gmenu)
         End If
         If 戻るボタン.OnClientClick = "" Then

@@ -1,4 +1,4 @@
-Imports CHKIB.ClsCommon
+Imports GALDATEC.ClsCommon
 Imports System.Data.Odbc
 
 Partial Public Class 基023F1画

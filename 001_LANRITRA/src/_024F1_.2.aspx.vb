@@ -1,7 +1,7 @@
 Option Strict On
 Option Explicit On
 
-Imports CHKIB.ClsCommon
+Imports GALDATEC.ClsCommon
 Imports System.Web.UI.WebControls
 Partial Public Class 基024F1画
     Inherits System.Web.UI.Page

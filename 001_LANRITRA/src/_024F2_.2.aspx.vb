@@ -6,7 +6,7 @@ Imports System.Data
 Imports System.Data.SqlClient
 Imports System.Data.Odbc
 Imports System.Configuration.ConfigurationSettings
-Imports CHKIB.ClsCommon
+Imports GALDATEC.ClsCommon
 
 Partial Public Class 基024F2画
     Inherits System.Web.UI.Page

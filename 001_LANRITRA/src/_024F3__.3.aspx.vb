@@ -1,4 +1,4 @@
-Imports LANRITRA.ClsCommon
+Imports GALDATEC.ClsCommon
 Partial Public Class 基024F3続画
     Inherits System.Web.UI.Page
     ''' <summary>

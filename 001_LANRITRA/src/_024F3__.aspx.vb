@@ -6,7 +6,7 @@ Imports System.Web.UI
 Imports System.Web.UI.WebControls
 Imports System.Text.RegularExpressions
 Imports System.Web.Configuration
-Imports CHKIB.ClsCommon
+Imports GALDATEC.ClsCommon
 Partial Public Class 基024F3続印
     Inherits System.Web.UI.Page
 

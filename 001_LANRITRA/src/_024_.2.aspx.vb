@@ -1,7 +1,7 @@
 Option Strict On
 Option Explicit On
 
-Imports LANRITRA.ClsCommon
+Imports GALDATEC.ClsCommon
 Imports Microsoft.Reporting.WebForms
 Imports LANRITRA.ClsSecurity
 Imports System.Web.Optimization

@@ -1,4 +1,4 @@
-Imports CHKIB.ClsCommon
+Imports GALDATEC.ClsCommon
 Partial Public Class 基025F2画
     Inherits System.Web.UI.Page
 

@@ -446,7 +446,7 @@ Partial Public Class 基025画
             Dim browserInfo As String = Request.Browser.Browser & Request.Browser.Version
             ' The log line records the client address, browser, user, screen ID, handler name and
             ' the exception's source and message.
-            LogWrite(String.Format(ErrorLogMessageFormat, ipAddress, browserInfo, guserid, "基025画", SysErrModel, ex.Source, ex.Message))
+            cm.LogWrite(String.Format(cm.ErrorLogMessageFormat, ipAddress, browserInfo, guserid, "基025画", SysErrModel, ex.Source, ex.Message))
 
             JMsgBox(SysErrModel, ex.Message)
 
@@ -467,7 +467,7 @@ Partial Public Class 基025画
     Protected Sub 戻るボタン_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 戻るボタン.Click
         'ログイン無しの場合、遷移元に戻る
 
-        If gLock = 1 Then
+        If pm.gLock = 1 Then
             If gmenu = "" Then
                 Response.Redirect("基menu1.aspx")
             Else
@@ -486,10 +486,10 @@ Partial Public Class 基025画
             Cls.基S画(gﾈﾝﾄﾞ, gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ, gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ, 0, 0, 1, 299)
 
             '耐震用LOG
-            CyouLog_Put(guserid, gﾈﾝﾄﾞ, gﾈﾝﾄﾞ, HNM.Text, "保険基盤", "入力処理（様式第２－５号）", "")
+            cm.CyouLog_Put(guserid, gﾈﾝﾄﾞ, gﾈﾝﾄﾞ, HNM.Text, "保険基盤", "入力処理（様式第２－５号）", "")
         Else
             '耐震用LOG
-            CyouLog_Put(guserid, gﾈﾝﾄﾞ, gﾈﾝﾄﾞ, HNM.Text, "保険基盤", "入力処理（様式第２－５号）（キャンセル）", "")
+            cm.CyouLog_Put(guserid, gﾈﾝﾄﾞ, gﾈﾝﾄﾞ, HNM.Text, "保険基盤", "入力処理（様式第２－５号）（キャンセル）", "")
         End If
 
         ' The menu URL from the session takes priority, and the fixed menu page is used only when

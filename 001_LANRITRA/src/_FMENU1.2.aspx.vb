@@ -1,6 +1,6 @@
 Option Strict Off
 Imports CHKIB.ClsCommon
-Imports CHKIB.cls共有
+Imports LANRITRA.cls共有
 Imports CHKIB.ky
 
 Partial Public Class 基FMENU1
@@ -143,11 +143,11 @@ Partial Public Class 基FMENU1
             ElseIf Session("基FMENU1_FILE") IsNot Nothing Then
                 ' Files uploaded in an earlier round are deleted from disk when the page is
                 ' reopened. Each path is PATH & "\" & FNAME.
-                UPFILE = DirectCast(Session("基FMENU1_FILE"), tag_FILE())
-                If UPFILE IsNot Nothing Then
-                    For i As Integer = 0 To UPFILE.Length - 1
-                        If System.IO.File.Exists(UPFILE(i).PATH + "\" + UPFILE(i).FNAME) = True Then
-                            System.IO.File.Delete(UPFILE(i).PATH + "\" + UPFILE(i).FNAME)
+                ky.UPFILE = DirectCast(Session("基FMENU1_FILE"), tag_FILE())
+                If ky.UPFILE IsNot Nothing Then
+                    For i As Integer = 0 To ky.UPFILE.Length - 1
+                        If System.IO.File.Exists(ky.UPFILE(i).PATH + "\" + ky.UPFILE(i).FNAME) = True Then
+                            System.IO.File.Delete(ky.UPFILE(i).PATH + "\" + ky.UPFILE(i).FNAME)
                         End If
                     Next
                 End If

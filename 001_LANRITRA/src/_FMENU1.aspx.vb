@@ -15,7 +15,7 @@ Imports Microsoft.VisualBasic.CallType
 Imports Microsoft.Ajax.Utilities
 Imports System.IO.Compression
 Imports System.Text.Encoding
-Imports LANRITRA.ClsCommon
+Imports GALDATEC.ClsCommon
 Imports LANRITRA.cls共有
 
 Imports itextsharp.text

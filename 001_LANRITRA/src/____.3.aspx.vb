@@ -121,11 +121,10 @@ Partial Public Class 基様選画
                 Dim HKiCmnPrcClsObj_01 As New ClsHoKibanCommonProcess(db)
                 For Each ObjWK In YoshikiListDef
 
-                    ' Checked forms have each of their tables pre-processed. The table list is a
-                    ' prefix match on "SEL" plus the control number, so every entry whose control
-                    ' name starts that way is included.
+                    ' Checked forms have each of their tables pre-processed. The table list is every
+                    ' PreProcessCtlInfoDef entry whose form name equals the form's name.
                     If ModifiedFlg = True AndAlso CType(Page.FindControl(String.Format("SEL{0}", ObjWK.SetCtlNo)), CheckBox).Checked = True Then
-                        For Each PreProcessCtlInfoObj_01 In PreProcessCtlInfoDef.FindAll(Function(x) x._PageCtlNm.StartsWith(String.Format("SEL{0}", ObjWK.SetCtlNo)))
+                        For Each PreProcessCtlInfoObj_01 In PreProcessCtlInfoDef.FindAll(Function(x) x._YoshikiName = ObjWK.YoshikiName)
                             Call HKiCmnPrcClsObj_01.PreProcessingHoKiban(PreProcessCtlInfoObj_01._TableName, gﾈﾝﾄﾞ, gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ, gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ)
                         Next
 
@@ -134,7 +133,7 @@ Partial Public Class 基様選画
                     ' insurer. This runs whenever either flag is set, not only when DeletedFlg is
                     ' set.
                     If CType(Page.FindControl(String.Format("SEL{0}", ObjWK.SetCtlNo)), CheckBox).Checked = False Then
-                        For Each PreProcessCtlInfoObj_01 In PreProcessCtlInfoDef.FindAll(Function(x) x._PageCtlNm.StartsWith(String.Format("SEL{0}", ObjWK.SetCtlNo)))
+                        For Each PreProcessCtlInfoObj_01 In PreProcessCtlInfoDef.FindAll(Function(x) x._YoshikiName = ObjWK.YoshikiName)
                             Call HKiCmnPrcClsObj_01.DeleteAll(PreProcessCtlInfoObj_01._TableName, gﾈﾝﾄﾞ, gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ, gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ)
                         Next
                     End If

@@ -1,0 +1,7 @@
+Partial Public Class CSVCLASS
+
+    'CSV の項目囲みと区切り（CSVCLASS.14 の 基21F3CSV出力 ほか）
+    Private Const DQ As String = """"
+    Private Const COMMA As String = ","
+
+End Class

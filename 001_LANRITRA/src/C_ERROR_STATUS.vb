@@ -1,0 +1,8 @@
+''' <summary>
+''' 処理結果の状態コード（FPDCLASSck.86 の出力処理）。
+''' </summary>
+Public NotInheritable Class C_ERROR_STATUS
+
+    Public Const C_NORMAL_STATUS As String = "0"
+
+End Class
