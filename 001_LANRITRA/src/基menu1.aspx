@@ -2,7 +2,23 @@
 <%@ Register Assembly="AjaxControlToolkit" Namespace="AjaxControlToolkit" TagPrefix="ajaxToolkit" %>
 <!DOCTYPE html>
 <html>
-<head runat="server"><title></title></head>
+<head runat="server"><title></title>
+<script type="text/javascript">
+  // Hidden fields the code fills on a postback: MSG_KBN "1" shows MSG_STR; 処理 "出力処理" asks for
+  // the CSV to be built and "ダウンロード" for it to be sent, both through the hidden Button3.
+  window.onload = function () {
+    var kbn = document.getElementById("MSG_KBN");
+    if (kbn && kbn.value === "1") {
+      kbn.value = "";
+      alert(document.getElementById("MSG_STR").value);
+    }
+    var shori = document.getElementById("処理");
+    if (shori && (shori.value === "出力処理" || shori.value === "ダウンロード")) {
+      document.getElementById("Button3").click();
+    }
+  };
+</script>
+</head>
 <body>
   <form id="form1" runat="server">
     <asp:Button ID="ButtonDefault" runat="server" Text="ButtonDefault" />
