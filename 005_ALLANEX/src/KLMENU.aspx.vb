@@ -543,7 +543,10 @@ Public Class KLMENU
     ''' 三全総一覧
     ''' </summary>
     Protected Sub btnSanzen_Click(sender As Object, e As ImageClickEventArgs) Handles btnSanzen.Click
-
+        Dim stNendo As String = dlNendo.Items(dlNendo.SelectedIndex).Value.Substring(0, 4)
+        Response.Cookies("klparam").Value = Para_Set()
+        Response.Cookies("klparam").Expires = DateTime.Now.AddDays(1)
+        Response.Redirect("/TELVENIA" & stNendo & "/産menu1.aspx", False)
     End Sub
     ''' <summary>
     ''' 点検事業
