@@ -264,7 +264,7 @@ Partial Public Class FPDCLASSck
                     SQL += "UPDATE 繰入金額S"
                     SQL += "   SET "
 
-                    Select Case 入力WK(24, ix)
+                    Select Case Val(入力WK(24, ix))
                         Case 1
                             SQL += カンマ & "S011 = " & 入力WK(1, ix) : カンマ = "," '調整率等分子
                             SQL += カンマ & "S012 = " & 入力WK(2, ix) : カンマ = ","  '調整率等分母
@@ -343,7 +343,7 @@ Partial Public Class FPDCLASSck
                     SQL += "UPDATE 様式2S"
                     SQL += "   SET "
 
-                    Select Case 入力WK(24, ix)
+                    Select Case Val(入力WK(24, ix))
                         Case 1
                             SQL += カンマ & "S011 = '" & 入力WK(1, ix) & "'" : カンマ = "," '差引額　注 CONTLにて+-あり
                             SQL += カンマ & "S012 = '" & 入力WK(2, ix) & "'" : カンマ = ","  '備考01

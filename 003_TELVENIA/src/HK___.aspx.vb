@@ -256,9 +256,9 @@ Public Class HK実行中
                 FD.CNTWK更()        'WORK件数初期化
 
                 'FD読込  
-                FD.FD市IN(PATH & "\" & DIR & "\CS00100")           '事業主体
-                FD.FD市IN(PATH & "\" & DIR & "\CS02000")           '他計画
-                FD.FD市IN(PATH & "\" & DIR & "\CS07000")           '業務報告書
+                FD.FD市IN(IO.Path.Combine(PATH, DIR, "CS00100"))           '事業主体
+                FD.FD市IN(IO.Path.Combine(PATH, DIR, "CS02000"))           '他計画
+                FD.FD市IN(IO.Path.Combine(PATH, DIR, "CS07000"))           '業務報告書
                 'ワーク件数
                 FD.CNT作()
 
@@ -348,14 +348,14 @@ Public Class HK実行中
                     ' Mode "2" keeps a copy of each upload in CompPath before deleting it from
                     ' UpPath. Other modes delete the file from PATH.
                     If Mode = "2" Then
-                        File.Copy(UpPath & "\" & Filename, 出力先 & "\" & Filename, True)
-                        File.Delete(UpPath & "\" & Filename)
+                        File.Copy(IO.Path.Combine(UpPath, Filename), IO.Path.Combine(出力先, Filename), True)
+                        File.Delete(IO.Path.Combine(UpPath, Filename))
                     Else
-                        File.Delete(PATH & "\" & Filename)
+                        File.Delete(IO.Path.Combine(PATH, Filename))
                     End If
                 Next
                 ' The extracted folder is removed with everything in it.
-                Directory.Delete(PATH & "\" & DIR, True)
+                Directory.Delete(IO.Path.Combine(PATH, DIR), True)
                 If I > 0 Then
                     戻り値 = "読込に失敗した報告データがあります。" & vbCrLf & "「産前産後」データ入力処理が完了しました。"
                     If Mode = "1" Then

@@ -97,7 +97,7 @@ Partial Class 産07画
 
             For Each ctl In Me.Page.Controls
                 For Each c In ctl.Controls
-                    If c.GetType().ToString() = "System.Web.UI.WebControls.TextBox" AndAlso c.Visible = True And c.ReadOnly = False Then
+                    If c.GetType().ToString() = "System.Web.UI.WebControls.TextBox" AndAlso (c.Visible = True And c.ReadOnly = False) Then
                         c.Focus()
                         Exit For
                     End If

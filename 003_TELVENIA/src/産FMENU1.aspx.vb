@@ -32,15 +32,15 @@ Partial Public Class 産FMENU1
         End If
     End Sub
 
-    Protected Sub 終了_Click(sender As Object, e As EventArgs) Handles 終了.Click
+    Protected Sub 終了_Click(sender As Object, e As EventArgs) Handles ExitBtn.Click
         Response.Redirect(pm.gmenu)
     End Sub
 
-    Protected Sub 市町村読込実行_Click(sender As Object, e As EventArgs) Handles 市町村読込実行.Click
+    Protected Sub 市町村読込実行_Click(sender As Object, e As EventArgs) Handles Button3.Click
         Dim PATH_Work As String = ConfigurationManager.AppSettings("WorkPath")
         Dim WW_TCD As String = pm.gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ.ToString("00")
         Dim WW_HCD As String = pm.gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ.ToString("000")
-        Dim ext As String = Path.GetExtension(FileUp市.FileName).ToLower()
+        Dim ext As String = Path.GetExtension(FileUp1.FileName).ToLower()
         If ext <> ".lzh" And ext <> ".zip" Then
             MSG_STR.Value = "圧縮ファイルを選択して下さい。"
             Exit Sub
@@ -50,27 +50,27 @@ Partial Public Class 産FMENU1
         Dim PATH_Folder1 As String = "IN_" & WW_TCD & WW_HCD & "_" & stamp
         Dim FD As New FPDCLASSck
         Try
-            FileUp市.PostedFile.SaveAs(PATH_Work & "\" & upName)
+            FileUp1.PostedFile.SaveAs(Path.GetFullPath(Path.Combine(PATH_Work, upName)))
             If ext = ".zip" Then
-                System.IO.Compression.ZipFile.ExtractToDirectory(PATH_Work & "\" & upName, PATH_Work & "\" & PATH_Folder1, System.Text.Encoding.GetEncoding("shift_jis"))
+                System.IO.Compression.ZipFile.ExtractToDirectory(Path.Combine(PATH_Work, upName), Path.Combine(PATH_Work, PATH_Folder1), System.Text.Encoding.GetEncoding("shift_jis"))
             Else
                 Dim PRC As System.Diagnostics.Process = System.Diagnostics.Process.Start(Server.MapPath("./") & "/bin/LHA32.EXE",
-                    """e"" ""-a1 -r2 -jp0 -c1 -m1 -n1"" """ & PATH_Work & "\" & upName & """ """ & PATH_Work & "\" & PATH_Folder1 & """")
+                    """e"" ""-a1 -r2 -jp0 -c1 -m1 -n1"" """ & Path.GetFullPath(Path.Combine(PATH_Work, upName)) & """ """ & Path.GetFullPath(Path.Combine(PATH_Work, PATH_Folder1)) & """")
                 PRC.WaitForExit()
                 If PRC.ExitCode <> 0 Then
                     MSG_STR.Value = "読込に失敗しました。"
-                    cm.CyouLog_Put(pm.guserid, pm.gﾈﾝﾄﾞ, pm.gﾈﾝﾄﾞ, HNAME.Text, "産前産後", "データ入力：LHA解凍エラー:" & FileUp市.FileName, "")
+                    cm.CyouLog_Put(pm.guserid, pm.gﾈﾝﾄﾞ, pm.gﾈﾝﾄﾞ, HNAME.Text, "産前産後", "データ入力：LHA解凍エラー:" & FileUp1.FileName, "")
                     Exit Sub
                 End If
             End If
 
             FD.Open(Session("DSN"))
             FD.WORK_SET("0")
-            If FD.産CNT1入(PATH_Work & "\" & PATH_Folder1 & "\CSCONTL") = False Then
+            If FD.産CNT1入(Path.Combine(PATH_Work, PATH_Folder1, "CSCONTL")) = False Then
                 MSG_STR.Value = "産前産後のデータではありません。確認して下さい。"
                 Exit Sub
             End If
-            FD.産CNT2入(PATH_Work & "\" & PATH_Folder1 & "\CSCONTL")
+            FD.産CNT2入(Path.Combine(PATH_Work, PATH_Folder1, "CSCONTL"))
             FD.CNTWK更()
 
             '読込対象（ﾈｯﾄﾜｰｸＦ DIV='S'）：この保険者
