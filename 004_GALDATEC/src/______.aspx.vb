@@ -178,7 +178,7 @@ Public Class 入力制御療給
             For Each ct In Page.Controls
                 For Each c In ct.Controls
                     If c.GetType().ToString() = "System.Web.UI.WebControls.TextBox" AndAlso
-                            c.Visible = True And c.ReadOnly = False Then
+                            c.Visible = True AndAlso c.ReadOnly = False Then
                         c.Focus()
                         Exit For
                     End If

@@ -586,7 +586,10 @@ Public Class KLMENU
     ''' <param name="e"></param>
     ''' <remarks></remarks>
     Protected Sub btnHojyo_Click(sender As Object, e As ImageClickEventArgs) Handles btnHojyo.Click
-
+        Dim stNendo As String = dlNendo.Items(dlNendo.SelectedIndex).Value.Substring(0, 4)
+        Response.Cookies("klparam").Value = Para_Set()
+        Response.Cookies("klparam").Expires = DateTime.Now.AddDays(1)
+        Response.Redirect("/GALDATEC" & stNendo & "/補助MENU.aspx", False)
     End Sub
 
     ''' <summary>

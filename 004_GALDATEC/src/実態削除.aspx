@@ -1,0 +1,47 @@
+<%@ Page Language="C#" AutoEventWireup="false" Inherits="GALDATEC.実態削除" %>
+<!DOCTYPE html>
+<html>
+<head runat="server"><title></title></head>
+<body id="bodyid" runat="server">
+  <form id="form1" runat="server">
+    <asp:Button ID="ButtonDefault" runat="server" Text="ButtonDefault" />
+    <asp:Label ID="Label1" runat="server" />
+    <asp:Label ID="年度" runat="server" />
+    <asp:Label ID="Label8" runat="server" />
+    <asp:Label ID="Label9" runat="server" />
+    <asp:Label ID="TCD" runat="server" />
+    <asp:Label ID="TNM" runat="server" />
+    <asp:Label ID="HCD" runat="server" />
+    <asp:Label ID="HNM" runat="server" />
+    <asp:Label ID="Label15" runat="server" />
+    <asp:CheckBox ID="CHK_Y01" runat="server" AutoPostBack="true" />
+    <asp:Label ID="Label25" runat="server" />
+    <asp:Label ID="Label26" runat="server" />
+    <asp:TextBox ID="SYY" runat="server" />
+    <asp:TextBox ID="EYY" runat="server" />
+    <asp:Label ID="Label33" runat="server" />
+    <asp:Label ID="Label34" runat="server" />
+    <asp:Label ID="Label35" runat="server" />
+    <asp:CheckBox ID="複保" runat="server" AutoPostBack="true" />
+    <asp:Button ID="削除実行" runat="server" Text="削除実行" />
+    <asp:Button ID="複数保険者" runat="server" Text="複数保険者" />
+    <asp:Button ID="状況有無" runat="server" Text="状況有無" />
+    <asp:Button ID="終了" runat="server" Text="終了" />
+    <asp:HiddenField ID="SYSTEM1" runat="server" />
+    <asp:HiddenField ID="KBN" runat="server" />
+    <asp:HiddenField ID="INP" runat="server" />
+    <asp:HiddenField ID="DIVX" runat="server" />
+    <asp:HiddenField ID="USERID" runat="server" />
+    <asp:HiddenField ID="MENU" runat="server" />
+    <asp:HiddenField ID="TCD_INI" runat="server" />
+    <asp:HiddenField ID="HCD_INI" runat="server" />
+    <asp:HiddenField ID="HNM_INI" runat="server" />
+    <asp:HiddenField ID="TUKIS" runat="server" />
+    <asp:HiddenField ID="TUKIE" runat="server" />
+    <asp:HiddenField ID="NENDOS" runat="server" />
+    <asp:HiddenField ID="NENDOE" runat="server" />
+    <asp:HiddenField ID="MSG_STR" runat="server" />
+    <asp:HiddenField ID="MSG_KBN" runat="server" />
+  </form>
+</body>
+</html>
