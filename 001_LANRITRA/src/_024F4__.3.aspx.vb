@@ -478,7 +478,7 @@ Partial Public Class 基024F4続画
             'カーソルを先頭のテキストボックスに移動
             For Each ctl As Object In Me.Page.Controls
                 For Each ctl2 As Object In ctl.Controls
-                    If ctl2.GetType().ToString() = "System.Web.UI.WebControls.TextBox" AndAlso ctl2.Visible = True And ctl2.ReadOnly = False Then
+                    If ctl2.GetType().ToString() = "System.Web.UI.WebControls.TextBox" AndAlso ctl2.Visible = True AndAlso ctl2.ReadOnly = False Then
                         ctl2.Focus()
                         Exit For
                     End If

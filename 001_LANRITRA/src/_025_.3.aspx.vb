@@ -318,7 +318,7 @@ Partial Public Class 基025画
             ' read-only, so these fields do not take focus.
             For Each ctrl In Me.Page.Controls
                 For Each child In ctrl.Controls
-                    If child.GetType().ToString() = "System.Web.UI.WebControls.TextBox" AndAlso child.Visible = True And child.ReadOnly = False Then
+                    If child.GetType().ToString() = "System.Web.UI.WebControls.TextBox" AndAlso child.Visible = True AndAlso child.ReadOnly = False Then
                         child.Focus()
                         Exit For
                     End If
