@@ -1,0 +1,14 @@
+<%@ Page Language="C#" AutoEventWireup="false" Inherits="ELNORIX.MCHECK" %>
+<!DOCTYPE html>
+<html>
+<head runat="server"><title></title></head>
+<body>
+  <form id="form1" runat="server">
+    <asp:Label ID="lbMess" runat="server" />
+    <asp:ScriptManager ID="ScriptManager1" runat="server" />
+    <asp:UpdatePanel ID="UpdatePanel1" runat="server"><ContentTemplate></ContentTemplate></asp:UpdatePanel>
+    <asp:Timer ID="Timer1" runat="server" />
+    <asp:Label ID="lbMess2" runat="server" />
+  </form>
+</body>
+</html>
