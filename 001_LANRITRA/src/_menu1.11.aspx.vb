@@ -154,7 +154,7 @@ Partial Public Class 基menu1
         ' The trailing backslash makes the prefix test match whole folder names. With WorkPath
         ' C:\work, the path C:\work2\a.csv does not start with C:\work\ and is rejected.
         ' GetFullPath collapses ".." first, so C:\work\..\x becomes C:\x and also fails.
-        Dim wBase As String = Path.GetFullPath(System.Configuration.ConfigurationManager.AppSettings("WorkPath") & "\")
+        Dim wBase As String = Path.GetFullPath(System.Configuration.ConfigurationManager.AppSettings("WorkPath") & Path.DirectorySeparatorChar)
         Dim wFull As String = Path.GetFullPath(pPath)
         Return wFull.StartsWith(wBase, StringComparison.OrdinalIgnoreCase)
     End Function
@@ -189,7 +189,7 @@ Partial Public Class 基menu1
             pCSV.Open()
             CSV_FLG = True
 
-            Directory.CreateDirectory(Workpath & "\" & strFILE)
+            Directory.CreateDirectory(Path.Combine(Workpath, strFILE))
 
             ' CHKCNT is tested for zero after the export, so it has to start at zero here for that
             ' test to mean nothing was written in this run.
@@ -201,294 +201,294 @@ Partial Public Class 基menu1
 
                 Case "K21F2"
                     pCSV.基21F2CSV出力(複数保険者,
-                                Workpath & "\" & strFILE & "\" & CSV.Value,
+                                Path.Combine(Workpath, strFILE, CSV.Value),
                                 年度,
                                 都道府県番号,
                                 保険者番号)
 
                 Case "K21F2Z"
                     pCSV.基21F2続CSV出力(複数保険者,
-                                Workpath & "\" & strFILE & "\" & CSV.Value,
+                                Path.Combine(Workpath, strFILE, CSV.Value),
                                 年度,
                                 都道府県番号,
                                 保険者番号)
 
                 Case "K21F1"
                     pCSV.基21F1CSV出力(複数保険者,
-                                Workpath & "\" & strFILE & "\" & CSV.Value,
+                                Path.Combine(Workpath, strFILE, CSV.Value),
                                 年度,
                                 都道府県番号,
                                 保険者番号)
 
                 Case "K21F1Z"
                     pCSV.基21F1続CSV出力(複数保険者,
-                                Workpath & "\" & strFILE & "\" & CSV.Value,
+                                Path.Combine(Workpath, strFILE, CSV.Value),
                                 年度,
                                 都道府県番号,
                                 保険者番号)
 
                 Case "K21F3"
                     pCSV.基21F3CSV出力(複数保険者,
-                                Workpath & "\" & strFILE & "\" & CSV.Value,
+                                Path.Combine(Workpath, strFILE, CSV.Value),
                                 年度,
                                 都道府県番号,
                                 保険者番号)
 
                 Case "K21F3Z"
                     pCSV.基21F3続CSV出力(複数保険者,
-                                Workpath & "\" & strFILE & "\" & CSV.Value,
+                                Path.Combine(Workpath, strFILE, CSV.Value),
                                 年度,
                                 都道府県番号,
                                 保険者番号)
 
                 Case "K21F4"
                     pCSV.基21F4CSV出力(複数保険者,
-                                Workpath & "\" & strFILE & "\" & CSV.Value,
+                                Path.Combine(Workpath, strFILE, CSV.Value),
                                 年度,
                                 都道府県番号,
                                 保険者番号)
 
                 Case "K21F4Z"
                     pCSV.基21F4続CSV出力(複数保険者,
-                                Workpath & "\" & strFILE & "\" & CSV.Value,
+                                Path.Combine(Workpath, strFILE, CSV.Value),
                                 年度,
                                 都道府県番号,
                                 保険者番号)
 
                 Case "K22F2"
                     pCSV.基22F2CSV出力(複数保険者,
-                                Workpath & "\" & strFILE & "\" & CSV.Value,
+                                Path.Combine(Workpath, strFILE, CSV.Value),
                                 年度,
                                 都道府県番号,
                                 保険者番号)
 
                 Case "K22F2Z"
                     pCSV.基22F2続CSV出力(複数保険者,
-                                Workpath & "\" & strFILE & "\" & CSV.Value,
+                                Path.Combine(Workpath, strFILE, CSV.Value),
                                 年度,
                                 都道府県番号,
                                 保険者番号)
 
                 Case "K22F1"
                     pCSV.基22F1CSV出力(複数保険者,
-                                Workpath & "\" & strFILE & "\" & CSV.Value,
+                                Path.Combine(Workpath, strFILE, CSV.Value),
                                 年度,
                                 都道府県番号,
                                 保険者番号)
 
                 Case "K22F1Z"
                     pCSV.基22F1続CSV出力(複数保険者,
-                                Workpath & "\" & strFILE & "\" & CSV.Value,
+                                Path.Combine(Workpath, strFILE, CSV.Value),
                                 年度,
                                 都道府県番号,
                                 保険者番号)
 
                 Case "K22F3"
                     pCSV.基22F3CSV出力(複数保険者,
-                                Workpath & "\" & strFILE & "\" & CSV.Value,
+                                Path.Combine(Workpath, strFILE, CSV.Value),
                                 年度,
                                 都道府県番号,
                                 保険者番号)
 
                 Case "K22F3Z"
                     pCSV.基22F3続CSV出力(複数保険者,
-                                Workpath & "\" & strFILE & "\" & CSV.Value,
+                                Path.Combine(Workpath, strFILE, CSV.Value),
                                 年度,
                                 都道府県番号,
                                 保険者番号)
 
                 Case "K22F4"
                     pCSV.基22F4CSV出力(複数保険者,
-                                Workpath & "\" & strFILE & "\" & CSV.Value,
+                                Path.Combine(Workpath, strFILE, CSV.Value),
                                 年度,
                                 都道府県番号,
                                 保険者番号)
 
                 Case "K22F4Z"
                     pCSV.基22F4続CSV出力(複数保険者,
-                                Workpath & "\" & strFILE & "\" & CSV.Value,
+                                Path.Combine(Workpath, strFILE, CSV.Value),
                                 年度,
                                 都道府県番号,
                                 保険者番号)
 
                 Case "K23F2"
                     pCSV.基23F2CSV出力(複数保険者,
-                                Workpath & "\" & strFILE & "\" & CSV.Value,
+                                Path.Combine(Workpath, strFILE, CSV.Value),
                                 年度,
                                 都道府県番号,
                                 保険者番号)
 
                 Case "K23F2Z"
                     pCSV.基23F2続CSV出力(複数保険者,
-                                Workpath & "\" & strFILE & "\" & CSV.Value,
+                                Path.Combine(Workpath, strFILE, CSV.Value),
                                 年度,
                                 都道府県番号,
                                 保険者番号)
 
                 Case "K23F1"
                     pCSV.基23F1CSV出力(複数保険者,
-                                Workpath & "\" & strFILE & "\" & CSV.Value,
+                                Path.Combine(Workpath, strFILE, CSV.Value),
                                 年度,
                                 都道府県番号,
                                 保険者番号)
 
                 Case "K23F1Z"
                     pCSV.基23F1続CSV出力(複数保険者,
-                                Workpath & "\" & strFILE & "\" & CSV.Value,
+                                Path.Combine(Workpath, strFILE, CSV.Value),
                                 年度,
                                 都道府県番号,
                                 保険者番号)
 
                 Case "K23F3"
                     pCSV.基23F3CSV出力(複数保険者,
-                                Workpath & "\" & strFILE & "\" & CSV.Value,
+                                Path.Combine(Workpath, strFILE, CSV.Value),
                                 年度,
                                 都道府県番号,
                                 保険者番号)
 
                 Case "K23F3Z"
                     pCSV.基23F3続CSV出力(複数保険者,
-                                Workpath & "\" & strFILE & "\" & CSV.Value,
+                                Path.Combine(Workpath, strFILE, CSV.Value),
                                 年度,
                                 都道府県番号,
                                 保険者番号)
 
                 Case "K23F4"
                     pCSV.基23F4CSV出力(複数保険者,
-                                Workpath & "\" & strFILE & "\" & CSV.Value,
+                                Path.Combine(Workpath, strFILE, CSV.Value),
                                 年度,
                                 都道府県番号,
                                 保険者番号)
 
                 Case "K23F4Z"
                     pCSV.基23F4続CSV出力(複数保険者,
-                                Workpath & "\" & strFILE & "\" & CSV.Value,
+                                Path.Combine(Workpath, strFILE, CSV.Value),
                                 年度,
                                 都道府県番号,
                                 保険者番号)
 
                 Case "K24F2"
                     pCSV.基24F2CSV出力(複数保険者,
-                                Workpath & "\" & strFILE & "\" & CSV.Value,
+                                Path.Combine(Workpath, strFILE, CSV.Value),
                                 年度,
                                 都道府県番号,
                                 保険者番号)
 
                 Case "K24F2Z"
                     pCSV.基24F2続CSV出力(複数保険者,
-                                Workpath & "\" & strFILE & "\" & CSV.Value,
+                                Path.Combine(Workpath, strFILE, CSV.Value),
                                 年度,
                                 都道府県番号,
                                 保険者番号)
 
                 Case "K24F1"
                     pCSV.基24F1CSV出力(複数保険者,
-                                Workpath & "\" & strFILE & "\" & CSV.Value,
+                                Path.Combine(Workpath, strFILE, CSV.Value),
                                 年度,
                                 都道府県番号,
                                 保険者番号)
 
                 Case "K24F1Z"
                     pCSV.基24F1続CSV出力(複数保険者,
-                                Workpath & "\" & strFILE & "\" & CSV.Value,
+                                Path.Combine(Workpath, strFILE, CSV.Value),
                                 年度,
                                 都道府県番号,
                                 保険者番号)
 
                 Case "K24F3"
                     pCSV.基24F3CSV出力(複数保険者,
-                                Workpath & "\" & strFILE & "\" & CSV.Value,
+                                Path.Combine(Workpath, strFILE, CSV.Value),
                                 年度,
                                 都道府県番号,
                                 保険者番号)
 
                 Case "K24F3Z"
                     pCSV.基24F3続CSV出力(複数保険者,
-                                Workpath & "\" & strFILE & "\" & CSV.Value,
+                                Path.Combine(Workpath, strFILE, CSV.Value),
                                 年度,
                                 都道府県番号,
                                 保険者番号)
 
                 Case "K24F4"
                     pCSV.基24F4CSV出力(複数保険者,
-                                Workpath & "\" & strFILE & "\" & CSV.Value,
+                                Path.Combine(Workpath, strFILE, CSV.Value),
                                 年度,
                                 都道府県番号,
                                 保険者番号)
 
                 Case "K24F4Z"
                     pCSV.基24F4続CSV出力(複数保険者,
-                                Workpath & "\" & strFILE & "\" & CSV.Value,
+                                Path.Combine(Workpath, strFILE, CSV.Value),
                                 年度,
                                 都道府県番号,
                                 保険者番号)
 
                 Case "K25F1"
                     pCSV.基25F1CSV出力(複数保険者,
-                                Workpath & "\" & strFILE & "\" & CSV.Value,
+                                Path.Combine(Workpath, strFILE, CSV.Value),
                                 年度,
                                 都道府県番号,
                                 保険者番号)
 
                 Case "K25F1Z"
                     pCSV.基25F1続CSV出力(複数保険者,
-                                Workpath & "\" & strFILE & "\" & CSV.Value,
+                                Path.Combine(Workpath, strFILE, CSV.Value),
                                 年度,
                                 都道府県番号,
                                 保険者番号)
 
                 Case "K25F2"
                     pCSV.基25F2CSV出力(複数保険者,
-                                Workpath & "\" & strFILE & "\" & CSV.Value,
+                                Path.Combine(Workpath, strFILE, CSV.Value),
                                 年度,
                                 都道府県番号,
                                 保険者番号)
 
                 Case "K21"
                     pCSV.基21CSV出力(複数保険者,
-                                Workpath & "\" & strFILE & "\" & CSV.Value,
+                                Path.Combine(Workpath, strFILE, CSV.Value),
                                 年度,
                                 都道府県番号,
                                 保険者番号)
 
                 Case "K22"
                     pCSV.基22CSV出力(複数保険者,
-                                Workpath & "\" & strFILE & "\" & CSV.Value,
+                                Path.Combine(Workpath, strFILE, CSV.Value),
                                 年度,
                                 都道府県番号,
                                 保険者番号)
 
                 Case "K23"
                     pCSV.基23CSV出力(複数保険者,
-                                Workpath & "\" & strFILE & "\" & CSV.Value,
+                                Path.Combine(Workpath, strFILE, CSV.Value),
                                 年度,
                                 都道府県番号,
                                 保険者番号)
 
                 Case "K24"
                     pCSV.基24CSV出力(複数保険者,
-                                Workpath & "\" & strFILE & "\" & CSV.Value,
+                                Path.Combine(Workpath, strFILE, CSV.Value),
                                 年度,
                                 都道府県番号,
                                 保険者番号)
 
                 Case "K25"
                     pCSV.基25CSV出力(複数保険者,
-                                Workpath & "\" & strFILE & "\" & CSV.Value,
+                                Path.Combine(Workpath, strFILE, CSV.Value),
                                 年度,
                                 都道府県番号,
                                 保険者番号)
 
                 Case "K02"
                     pCSV.基2CSV出力(複数保険者,
-                                Workpath & "\" & strFILE & "\" & CSV.Value,
+                                Path.Combine(Workpath, strFILE, CSV.Value),
                                 年度,
                                 都道府県番号,
                                 保険者番号)
 
                 Case "K07"
                     pCSV.基7CSV出力(複数保険者,
-                                Workpath & "\" & strFILE & "\" & CSV.Value,
+                                Path.Combine(Workpath, strFILE, CSV.Value),
                                 年度,
                                 都道府県番号,
                                 保険者番号)
@@ -507,7 +507,7 @@ Partial Public Class 基menu1
             DWNAME.Value = CSV.Value
             ' Built from the same parts as the export target, so the download sends exactly the
             ' file just written.
-            DWPATH.Value = Workpath & "\" & strFILE & "\" & CSV.Value
+            DWPATH.Value = Path.Combine(Workpath, strFILE, CSV.Value)
 
             処理.Value = "ダウンロード"
             ' Success and failure are logged as separate entries.

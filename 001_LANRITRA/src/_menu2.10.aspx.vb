@@ -140,7 +140,7 @@ Partial Public Class 基menu2
     End Sub
     'ファイルパスが指定フォルダの配下にあるかを判定する
     Private Function IsInFolder(ByVal baseFolder As String, ByVal target As String) As Boolean
-        Dim basePath As String = System.IO.Path.GetFullPath(baseFolder & "\")
+        Dim basePath As String = System.IO.Path.GetFullPath(baseFolder & Path.DirectorySeparatorChar)
         Dim fullPath As String = System.IO.Path.GetFullPath(target)
         Return fullPath.StartsWith(basePath, StringComparison.OrdinalIgnoreCase)
     End Function
@@ -166,8 +166,8 @@ Partial Public Class 基menu2
         Try
             CsObj.Open()
             DBOpenFlg = True
-            System.IO.Directory.CreateDirectory(folderPath & "\" & folderName)
-            If Not IsInFolder(folderPath & "\" & folderName, folderPath & "\" & folderName & "\" & CSV.Value) Then
+            System.IO.Directory.CreateDirectory(Path.Combine(folderPath, folderName))
+            If Not IsInFolder(Path.Combine(folderPath, folderName), Path.Combine(folderPath, folderName, CSV.Value)) Then
                 Throw New ArgumentException("出力ファイル名が不正です。")
             End If
 
@@ -176,89 +176,89 @@ Partial Public Class 基menu2
             ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
             Select Case 様式.Value
                 Case "K21F2"  '（基本情報2_様式2-1）
-                    Call CsObj.基21F2CSV出力(複数保険者, folderPath & "\" & folderName & "\" & CSV.Value, WNENDO, WTODOFUKEN, WHOKENJYA)
+                    Call CsObj.基21F2CSV出力(複数保険者, Path.Combine(folderPath, folderName, CSV.Value), WNENDO, WTODOFUKEN, WHOKENJYA)
                 Case "K21F2Z"
-                    Call CsObj.基21F2続CSV出力(複数保険者, folderPath & "\" & folderName & "\" & CSV.Value, WNENDO, WTODOFUKEN, WHOKENJYA)
+                    Call CsObj.基21F2続CSV出力(複数保険者, Path.Combine(folderPath, folderName, CSV.Value), WNENDO, WTODOFUKEN, WHOKENJYA)
                 Case "K21F1"  '（基本情報3_様式7.様式2-2）
-                    Call CsObj.基21F1CSV出力(複数保険者, folderPath & "\" & folderName & "\" & CSV.Value, WNENDO, WTODOFUKEN, WHOKENJYA)
+                    Call CsObj.基21F1CSV出力(複数保険者, Path.Combine(folderPath, folderName, CSV.Value), WNENDO, WTODOFUKEN, WHOKENJYA)
                 Case "K21F1Z"
-                    Call CsObj.基21F1続CSV出力(複数保険者, folderPath & "\" & folderName & "\" & CSV.Value, WNENDO, WTODOFUKEN, WHOKENJYA)
+                    Call CsObj.基21F1続CSV出力(複数保険者, Path.Combine(folderPath, folderName, CSV.Value), WNENDO, WTODOFUKEN, WHOKENJYA)
                 Case "K21F3"  '（基本情報4_様式3-1）
-                    Call CsObj.基21F3CSV出力(複数保険者, folderPath & "\" & folderName & "\" & CSV.Value, WNENDO, WTODOFUKEN, WHOKENJYA)
+                    Call CsObj.基21F3CSV出力(複数保険者, Path.Combine(folderPath, folderName, CSV.Value), WNENDO, WTODOFUKEN, WHOKENJYA)
                 Case "K21F3Z"
-                    Call CsObj.基21F3続CSV出力(複数保険者, folderPath & "\" & folderName & "\" & CSV.Value, WNENDO, WTODOFUKEN, WHOKENJYA)
+                    Call CsObj.基21F3続CSV出力(複数保険者, Path.Combine(folderPath, folderName, CSV.Value), WNENDO, WTODOFUKEN, WHOKENJYA)
                 Case "K21F4"  '（基本情報4_様式3-2）
-                    Call CsObj.基21F4CSV出力(複数保険者, folderPath & "\" & folderName & "\" & CSV.Value, WNENDO, WTODOFUKEN, WHOKENJYA)
+                    Call CsObj.基21F4CSV出力(複数保険者, Path.Combine(folderPath, folderName, CSV.Value), WNENDO, WTODOFUKEN, WHOKENJYA)
                 Case "K21F4Z"
-                    Call CsObj.基21F4続CSV出力(複数保険者, folderPath & "\" & folderName & "\" & CSV.Value, WNENDO, WTODOFUKEN, WHOKENJYA)
+                    Call CsObj.基21F4続CSV出力(複数保険者, Path.Combine(folderPath, folderName, CSV.Value), WNENDO, WTODOFUKEN, WHOKENJYA)
                 Case "K22F2"  '（基本情報2_様式2-1）
-                    Call CsObj.基22F2CSV出力(複数保険者, folderPath & "\" & folderName & "\" & CSV.Value, WNENDO, WTODOFUKEN, WHOKENJYA)
+                    Call CsObj.基22F2CSV出力(複数保険者, Path.Combine(folderPath, folderName, CSV.Value), WNENDO, WTODOFUKEN, WHOKENJYA)
                 Case "K22F2Z"
-                    Call CsObj.基22F2続CSV出力(複数保険者, folderPath & "\" & folderName & "\" & CSV.Value, WNENDO, WTODOFUKEN, WHOKENJYA)
+                    Call CsObj.基22F2続CSV出力(複数保険者, Path.Combine(folderPath, folderName, CSV.Value), WNENDO, WTODOFUKEN, WHOKENJYA)
                 Case "K22F1"  '（基本情報3_様式7.様式2-2）
-                    Call CsObj.基22F1CSV出力(複数保険者, folderPath & "\" & folderName & "\" & CSV.Value, WNENDO, WTODOFUKEN, WHOKENJYA)
+                    Call CsObj.基22F1CSV出力(複数保険者, Path.Combine(folderPath, folderName, CSV.Value), WNENDO, WTODOFUKEN, WHOKENJYA)
                 Case "K22F1Z"
-                    Call CsObj.基22F1続CSV出力(複数保険者, folderPath & "\" & folderName & "\" & CSV.Value, WNENDO, WTODOFUKEN, WHOKENJYA)
+                    Call CsObj.基22F1続CSV出力(複数保険者, Path.Combine(folderPath, folderName, CSV.Value), WNENDO, WTODOFUKEN, WHOKENJYA)
                 Case "K22F3"  '（基本情報4_様式3-1）
-                    Call CsObj.基22F3CSV出力(複数保険者, folderPath & "\" & folderName & "\" & CSV.Value, WNENDO, WTODOFUKEN, WHOKENJYA)
+                    Call CsObj.基22F3CSV出力(複数保険者, Path.Combine(folderPath, folderName, CSV.Value), WNENDO, WTODOFUKEN, WHOKENJYA)
                 Case "K22F3Z"
-                    Call CsObj.基22F3続CSV出力(複数保険者, folderPath & "\" & folderName & "\" & CSV.Value, WNENDO, WTODOFUKEN, WHOKENJYA)
+                    Call CsObj.基22F3続CSV出力(複数保険者, Path.Combine(folderPath, folderName, CSV.Value), WNENDO, WTODOFUKEN, WHOKENJYA)
                 Case "K22F4"  '（基本情報4_様式3-2）
-                    Call CsObj.基22F4CSV出力(複数保険者, folderPath & "\" & folderName & "\" & CSV.Value, WNENDO, WTODOFUKEN, WHOKENJYA)
+                    Call CsObj.基22F4CSV出力(複数保険者, Path.Combine(folderPath, folderName, CSV.Value), WNENDO, WTODOFUKEN, WHOKENJYA)
                 Case "K22F4Z"
-                    Call CsObj.基22F4続CSV出力(複数保険者, folderPath & "\" & folderName & "\" & CSV.Value, WNENDO, WTODOFUKEN, WHOKENJYA)
+                    Call CsObj.基22F4続CSV出力(複数保険者, Path.Combine(folderPath, folderName, CSV.Value), WNENDO, WTODOFUKEN, WHOKENJYA)
                 Case "K23F2"  '（基本情報2_様式2-1）
-                    Call CsObj.基23F2CSV出力(複数保険者, folderPath & "\" & folderName & "\" & CSV.Value, WNENDO, WTODOFUKEN, WHOKENJYA)
+                    Call CsObj.基23F2CSV出力(複数保険者, Path.Combine(folderPath, folderName, CSV.Value), WNENDO, WTODOFUKEN, WHOKENJYA)
                 Case "K23F2Z"
-                    Call CsObj.基23F2続CSV出力(複数保険者, folderPath & "\" & folderName & "\" & CSV.Value, WNENDO, WTODOFUKEN, WHOKENJYA)
+                    Call CsObj.基23F2続CSV出力(複数保険者, Path.Combine(folderPath, folderName, CSV.Value), WNENDO, WTODOFUKEN, WHOKENJYA)
                 Case "K23F1"  '（基本情報3_様式7.様式2-2）
-                    Call CsObj.基23F1CSV出力(複数保険者, folderPath & "\" & folderName & "\" & CSV.Value, WNENDO, WTODOFUKEN, WHOKENJYA)
+                    Call CsObj.基23F1CSV出力(複数保険者, Path.Combine(folderPath, folderName, CSV.Value), WNENDO, WTODOFUKEN, WHOKENJYA)
                 Case "K23F1Z"
-                    Call CsObj.基23F1続CSV出力(複数保険者, folderPath & "\" & folderName & "\" & CSV.Value, WNENDO, WTODOFUKEN, WHOKENJYA)
+                    Call CsObj.基23F1続CSV出力(複数保険者, Path.Combine(folderPath, folderName, CSV.Value), WNENDO, WTODOFUKEN, WHOKENJYA)
                 Case "K23F3"  '（基本情報4_様式3-1）
-                    Call CsObj.基23F3CSV出力(複数保険者, folderPath & "\" & folderName & "\" & CSV.Value, WNENDO, WTODOFUKEN, WHOKENJYA)
+                    Call CsObj.基23F3CSV出力(複数保険者, Path.Combine(folderPath, folderName, CSV.Value), WNENDO, WTODOFUKEN, WHOKENJYA)
                 Case "K23F3Z"
-                    Call CsObj.基23F3続CSV出力(複数保険者, folderPath & "\" & folderName & "\" & CSV.Value, WNENDO, WTODOFUKEN, WHOKENJYA)
+                    Call CsObj.基23F3続CSV出力(複数保険者, Path.Combine(folderPath, folderName, CSV.Value), WNENDO, WTODOFUKEN, WHOKENJYA)
                 Case "K23F4"  '（基本情報4_様式3-2）
-                    Call CsObj.基23F4CSV出力(複数保険者, folderPath & "\" & folderName & "\" & CSV.Value, WNENDO, WTODOFUKEN, WHOKENJYA)
+                    Call CsObj.基23F4CSV出力(複数保険者, Path.Combine(folderPath, folderName, CSV.Value), WNENDO, WTODOFUKEN, WHOKENJYA)
                 Case "K23F4Z"
-                    Call CsObj.基23F4続CSV出力(複数保険者, folderPath & "\" & folderName & "\" & CSV.Value, WNENDO, WTODOFUKEN, WHOKENJYA)
+                    Call CsObj.基23F4続CSV出力(複数保険者, Path.Combine(folderPath, folderName, CSV.Value), WNENDO, WTODOFUKEN, WHOKENJYA)
                 Case "K24F2"  '（基本情報2_様式2-1）
-                    Call CsObj.基24F2CSV出力(複数保険者, folderPath & "\" & folderName & "\" & CSV.Value, WNENDO, WTODOFUKEN, WHOKENJYA)
+                    Call CsObj.基24F2CSV出力(複数保険者, Path.Combine(folderPath, folderName, CSV.Value), WNENDO, WTODOFUKEN, WHOKENJYA)
                 Case "K24F2Z"
-                    Call CsObj.基24F2続CSV出力(複数保険者, folderPath & "\" & folderName & "\" & CSV.Value, WNENDO, WTODOFUKEN, WHOKENJYA)
+                    Call CsObj.基24F2続CSV出力(複数保険者, Path.Combine(folderPath, folderName, CSV.Value), WNENDO, WTODOFUKEN, WHOKENJYA)
                 Case "K24F1"  '（基本情報3_様式7.様式2-2）
-                    Call CsObj.基24F1CSV出力(複数保険者, folderPath & "\" & folderName & "\" & CSV.Value, WNENDO, WTODOFUKEN, WHOKENJYA)
+                    Call CsObj.基24F1CSV出力(複数保険者, Path.Combine(folderPath, folderName, CSV.Value), WNENDO, WTODOFUKEN, WHOKENJYA)
                 Case "K24F1Z"
-                    Call CsObj.基24F1続CSV出力(複数保険者, folderPath & "\" & folderName & "\" & CSV.Value, WNENDO, WTODOFUKEN, WHOKENJYA)
+                    Call CsObj.基24F1続CSV出力(複数保険者, Path.Combine(folderPath, folderName, CSV.Value), WNENDO, WTODOFUKEN, WHOKENJYA)
                 Case "K24F3"  '（基本情報4_様式3-1）
-                    Call CsObj.基24F3CSV出力(複数保険者, folderPath & "\" & folderName & "\" & CSV.Value, WNENDO, WTODOFUKEN, WHOKENJYA)
+                    Call CsObj.基24F3CSV出力(複数保険者, Path.Combine(folderPath, folderName, CSV.Value), WNENDO, WTODOFUKEN, WHOKENJYA)
                 Case "K24F3Z"
-                    Call CsObj.基24F3続CSV出力(複数保険者, folderPath & "\" & folderName & "\" & CSV.Value, WNENDO, WTODOFUKEN, WHOKENJYA)
+                    Call CsObj.基24F3続CSV出力(複数保険者, Path.Combine(folderPath, folderName, CSV.Value), WNENDO, WTODOFUKEN, WHOKENJYA)
                 Case "K24F4"  '（基本情報4_様式3-2）
-                    Call CsObj.基24F4CSV出力(複数保険者, folderPath & "\" & folderName & "\" & CSV.Value, WNENDO, WTODOFUKEN, WHOKENJYA)
+                    Call CsObj.基24F4CSV出力(複数保険者, Path.Combine(folderPath, folderName, CSV.Value), WNENDO, WTODOFUKEN, WHOKENJYA)
                 Case "K24F4Z"
-                    Call CsObj.基24F4続CSV出力(複数保険者, folderPath & "\" & folderName & "\" & CSV.Value, WNENDO, WTODOFUKEN, WHOKENJYA)
+                    Call CsObj.基24F4続CSV出力(複数保険者, Path.Combine(folderPath, folderName, CSV.Value), WNENDO, WTODOFUKEN, WHOKENJYA)
                 Case "K25F1"  '（基本情報2_様式2-1）
-                    Call CsObj.基25F1CSV出力(複数保険者, folderPath & "\" & folderName & "\" & CSV.Value, WNENDO, WTODOFUKEN, WHOKENJYA)
+                    Call CsObj.基25F1CSV出力(複数保険者, Path.Combine(folderPath, folderName, CSV.Value), WNENDO, WTODOFUKEN, WHOKENJYA)
                 Case "K25F1Z"
-                    Call CsObj.基25F1続CSV出力(複数保険者, folderPath & "\" & folderName & "\" & CSV.Value, WNENDO, WTODOFUKEN, WHOKENJYA)
+                    Call CsObj.基25F1続CSV出力(複数保険者, Path.Combine(folderPath, folderName, CSV.Value), WNENDO, WTODOFUKEN, WHOKENJYA)
                 Case "K25F2"  '（基本情報3_様式7.様式2-2）
-                    Call CsObj.基25F2CSV出力(複数保険者, folderPath & "\" & folderName & "\" & CSV.Value, WNENDO, WTODOFUKEN, WHOKENJYA)
+                    Call CsObj.基25F2CSV出力(複数保険者, Path.Combine(folderPath, folderName, CSV.Value), WNENDO, WTODOFUKEN, WHOKENJYA)
                 Case "K21"  '（全保険者ＣＳＶ様式1用）
-                    Call CsObj.基21CSV出力(複数保険者, folderPath & "\" & folderName & "\" & CSV.Value, WNENDO, WTODOFUKEN, WHOKENJYA)
+                    Call CsObj.基21CSV出力(複数保険者, Path.Combine(folderPath, folderName, CSV.Value), WNENDO, WTODOFUKEN, WHOKENJYA)
                 Case "K22"  '（全保険者ＣＳＶ様式1用）
-                    Call CsObj.基22CSV出力(複数保険者, folderPath & "\" & folderName & "\" & CSV.Value, WNENDO, WTODOFUKEN, WHOKENJYA)
+                    Call CsObj.基22CSV出力(複数保険者, Path.Combine(folderPath, folderName, CSV.Value), WNENDO, WTODOFUKEN, WHOKENJYA)
                 Case "K23"  '（全保険者ＣＳＶ様式1用）
-                    Call CsObj.基23CSV出力(複数保険者, folderPath & "\" & folderName & "\" & CSV.Value, WNENDO, WTODOFUKEN, WHOKENJYA)
+                    Call CsObj.基23CSV出力(複数保険者, Path.Combine(folderPath, folderName, CSV.Value), WNENDO, WTODOFUKEN, WHOKENJYA)
                 Case "K24"  '（全保険者ＣＳＶ様式1用）
-                    Call CsObj.基24CSV出力(複数保険者, folderPath & "\" & folderName & "\" & CSV.Value, WNENDO, WTODOFUKEN, WHOKENJYA)
+                    Call CsObj.基24CSV出力(複数保険者, Path.Combine(folderPath, folderName, CSV.Value), WNENDO, WTODOFUKEN, WHOKENJYA)
                 Case "K25"  '（全保険者ＣＳＶ様式1用）
-                    Call CsObj.基25CSV出力(複数保険者, folderPath & "\" & folderName & "\" & CSV.Value, WNENDO, WTODOFUKEN, WHOKENJYA)
+                    Call CsObj.基25CSV出力(複数保険者, Path.Combine(folderPath, folderName, CSV.Value), WNENDO, WTODOFUKEN, WHOKENJYA)
                 Case "K02"  '（全保険者ＣＳＶ様式2用）
-                    Call CsObj.基2CSV出力(複数保険者, folderPath & "\" & folderName & "\" & CSV.Value, WNENDO, WTODOFUKEN, WHOKENJYA)
+                    Call CsObj.基2CSV出力(複数保険者, Path.Combine(folderPath, folderName, CSV.Value), WNENDO, WTODOFUKEN, WHOKENJYA)
                 Case "K07"  '（全保険者ＣＳＶ様式2用）
-                    Call CsObj.基7CSV出力(複数保険者, folderPath & "\" & folderName & "\" & CSV.Value, WNENDO, WTODOFUKEN, WHOKENJYA)
+                    Call CsObj.基7CSV出力(複数保険者, Path.Combine(folderPath, folderName, CSV.Value), WNENDO, WTODOFUKEN, WHOKENJYA)
             End Select
 
             If CsObj.CHKCNT = 0 Then
@@ -268,7 +268,7 @@ Partial Public Class 基menu2
             Else
                 'ダウンロード
                 DWNAME.Value = CSV.Value
-                DWPATH.Value = folderPath & "\" & folderName & "\" & CSV.Value
+                DWPATH.Value = Path.Combine(folderPath, folderName, CSV.Value)
                 処理.Value = "ダウンロード"
 
                 '操作履歴を残す
