@@ -4,6 +4,9 @@
 <head runat="server"><title></title></head>
 <body>
   <form id="form1" runat="server">
+    <%-- The code shows its messages through ScriptManager.RegisterStartupScript, which Mono renders
+         only on a page that holds a ScriptManager. --%>
+    <asp:ScriptManager ID="ScriptManager1" runat="server" />
     <asp:Button ID="ButtonDefault" runat="server" Text="ButtonDefault" />
     <asp:Label ID="Label1" runat="server" />
     <asp:Label ID="Label5" runat="server" />
