@@ -7,7 +7,7 @@
     <asp:Label ID="lbMess" runat="server" />
     <asp:ScriptManager ID="ScriptManager1" runat="server" />
     <asp:UpdatePanel ID="UpdatePanel1" runat="server"><ContentTemplate></ContentTemplate></asp:UpdatePanel>
-    <asp:Timer ID="Timer1" runat="server" />
+    <asp:Timer ID="Timer1" runat="server" Interval="1000" />
     <asp:Label ID="lbMess2" runat="server" />
   </form>
 </body>

@@ -1232,7 +1232,7 @@ Partial Public Class 未menu1
 
                 ' 作業フォルダ以外のファイルはダウンロードしない
                 Dim wRoot As String = ConfigurationManager.AppSettings("WorkPath")
-                If Not String.IsNullOrEmpty(wRoot) AndAlso Not Path.GetFullPath(wPath).StartsWith(Path.GetFullPath(wRoot).TrimEnd("\"c) & "\", StringComparison.OrdinalIgnoreCase) Then
+                If Not String.IsNullOrEmpty(wRoot) AndAlso Not Path.GetFullPath(wPath).StartsWith(Path.GetFullPath(wRoot).TrimEnd(Path.DirectorySeparatorChar) & Path.DirectorySeparatorChar, StringComparison.OrdinalIgnoreCase) Then
                     Exit Try
                 End If
 
@@ -1294,7 +1294,7 @@ Partial Public Class 未menu1
             connectflg = True
 
             '作業ディレクトリを作成
-            Dim di As DirectoryInfo = Directory.CreateDirectory(strOutputPath + "\" + strOutputFolder)
+            Dim di As DirectoryInfo = Directory.CreateDirectory(Path.Combine(strOutputPath, strOutputFolder))
             csvcm.CHKCNT = 0
 
             '# 引数
@@ -1313,11 +1313,11 @@ Partial Public Class 未menu1
             '#      （データが出力されなかった場合）
             Select Case 様式.Value
                 Case "M繰"  '様式種類「in」（1：性年別 2：総括）
-                    csvcm.未繰入金額CSV出力(複数保険者, strOutputPath + "\" + strOutputFolder + "\" + CSV.Value, wnendo, todouhu, hokensha)
+                    csvcm.未繰入金額CSV出力(複数保険者, Path.Combine(strOutputPath, strOutputFolder, CSV.Value), wnendo, todouhu, hokensha)
                 Case "M02"  '様式種類「02」（1：性年別 2：総括）
-                    csvcm.未2CSV出力(複数保険者, strOutputPath + "\" + strOutputFolder + "\" + CSV.Value, wnendo, todouhu, hokensha)
+                    csvcm.未2CSV出力(複数保険者, Path.Combine(strOutputPath, strOutputFolder, CSV.Value), wnendo, todouhu, hokensha)
                 Case "M07"  '様式種類「07」（1：性年別 2：総括）
-                    csvcm.未7CSV出力(複数保険者, strOutputPath + "\" + strOutputFolder + "\" + CSV.Value, wnendo, todouhu, hokensha)
+                    csvcm.未7CSV出力(複数保険者, Path.Combine(strOutputPath, strOutputFolder, CSV.Value), wnendo, todouhu, hokensha)
             End Select
 
             If csvcm.CHKCNT = 0 Then
@@ -1329,7 +1329,7 @@ Partial Public Class 未menu1
 
             ' ダウンロード対象ファイル
             DWNAME.Value = CSV.Value
-            DWPATH.Value = strOutputPath + "\" + strOutputFolder + "\" + CSV.Value
+            DWPATH.Value = Path.Combine(strOutputPath, strOutputFolder, CSV.Value)
 
             ' 操作ログを記録するためのコード
             処理.Value = "ダウンロード"

@@ -1285,7 +1285,7 @@ Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Han
         If String.IsNullOrEmpty(pPath) Then
             Return False
         End If
-        Dim wBase As String = System.IO.Path.GetFullPath(System.Configuration.ConfigurationManager.AppSettings("WorkPath") & "\")
+        Dim wBase As String = System.IO.Path.GetFullPath(System.Configuration.ConfigurationManager.AppSettings("WorkPath") & System.IO.Path.DirectorySeparatorChar)
         Dim wFull As String = System.IO.Path.GetFullPath(pPath)
         Return wFull.StartsWith(wBase, StringComparison.OrdinalIgnoreCase)
     End Function
@@ -1312,15 +1312,15 @@ Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Han
             wCsv.Open()
             wOpen = True
 
-            System.IO.Directory.CreateDirectory(MENU_DIR + "\" + wFolder)
+            System.IO.Directory.CreateDirectory(System.IO.Path.Combine(MENU_DIR, wFolder))
             wCsv.CHKCNT = 0
             Select Case 様式.Value
                 Case "M繰"
-                    wCsv.未繰入金額CSV出力(複数保険者, MENU_DIR + "\" + wFolder + "\" + wCsvName, wNendo, wtcd, whcd)
+                    wCsv.未繰入金額CSV出力(複数保険者, System.IO.Path.Combine(MENU_DIR, wFolder, wCsvName), wNendo, wtcd, whcd)
                 Case "M02"
-                    wCsv.未2CSV出力(複数保険者, MENU_DIR + "\" + wFolder + "\" + wCsvName, wNendo, wtcd, whcd)
+                    wCsv.未2CSV出力(複数保険者, System.IO.Path.Combine(MENU_DIR, wFolder, wCsvName), wNendo, wtcd, whcd)
                 Case "M07"
-                    wCsv.未7CSV出力(複数保険者, MENU_DIR + "\" + wFolder + "\" + wCsvName, wNendo, wtcd, whcd)
+                    wCsv.未7CSV出力(複数保険者, System.IO.Path.Combine(MENU_DIR, wFolder, wCsvName), wNendo, wtcd, whcd)
             End Select
 
             If wCsv.CHKCNT = 0 Then
@@ -1329,7 +1329,7 @@ Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Han
                 CSV出力処理 = False
             Else
                 DWNAME.Value = wCsvName
-                DWPATH.Value = MENU_DIR + "\" + wFolder + "\" & wCsvName
+                DWPATH.Value = System.IO.Path.Combine(MENU_DIR, wFolder, wCsvName)
                 Me.処理.Value = "ダウンロード"
                 cm.CyouLog_Put(userid.Value, wNendo, wNendo, Me.HNM.Text, "未就学児", "ＣＳＶ出力処理（" & 様式名 & "）（正常終了）", "")
                 CSV出力処理 = True

@@ -32,12 +32,12 @@
     <asp:Label ID="印刷日時" runat="server" />
     <asp:Label ID="lbl報告" runat="server" />
     <asp:Button ID="様式選択一覧" runat="server" Text="様式選択一覧" />
-    <asp:RadioButton ID="処理1" runat="server" GroupName="処理" />
-    <asp:RadioButton ID="処理2" runat="server" GroupName="処理" />
-    <asp:RadioButton ID="処理3" runat="server" GroupName="処理" />
-    <asp:RadioButton ID="処理4" runat="server" GroupName="処理" />
-    <asp:RadioButton ID="処理5" runat="server" GroupName="処理" />
-    <asp:RadioButton ID="処理6" runat="server" GroupName="処理" />
+    <asp:RadioButton ID="処理1" runat="server" GroupName="処理区分" />
+    <asp:RadioButton ID="処理2" runat="server" GroupName="処理区分" />
+    <asp:RadioButton ID="処理3" runat="server" GroupName="処理区分" />
+    <asp:RadioButton ID="処理4" runat="server" GroupName="処理区分" />
+    <asp:RadioButton ID="処理5" runat="server" GroupName="処理区分" />
+    <asp:RadioButton ID="処理6" runat="server" GroupName="処理区分" />
     <asp:TextBox ID="状況1" runat="server" />
     <asp:TextBox ID="状況2" runat="server" />
     <asp:TextBox ID="状況3" runat="server" />
