@@ -313,9 +313,7 @@ Public Class OdbcDbIf2
         GetSchema = New DataTable
 
         Try
-            ' The restrictions are catalog, schema and table name; Nothing leaves catalog and
-            ' schema unfiltered, giving one row per column.
-            GetSchema = _con.GetSchema("Columns", {Nothing, Nothing, table})
+            GetSchema = OdbcDbIf.ColumnSchema(_con, _trn, table)
         Catch ex As OdbcException
             Dim strerr As String = ""
             For i As Integer = 0 To ex.Errors.Count - 1

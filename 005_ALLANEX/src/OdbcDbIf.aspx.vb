@@ -402,9 +402,7 @@ Public Class OdbcDbIf : Inherits System.Web.UI.Page
         Dim dt As DataTable = New DataTable()
 
         Try
-            ' The restrictions are catalog, schema and table, and Nothing leaves the first two
-            ' unfiltered, so tables with the same name in several schemas all appear.
-            dt = _con.GetSchema("Columns", New String() {Nothing, Nothing, table})
+            dt = ColumnSchema(_con, _trn, table)
 
         Catch er As OdbcException
 
@@ -422,6 +420,20 @@ Public Class OdbcDbIf : Inherits System.Web.UI.Page
 
         Return dt
 
+    End Function
+
+    ''' <summary>
+    ''' The table's columns (COLUMN_NAME, TYPE_NAME), as the driver's column list gives them. Mono's
+    ''' OdbcConnection has no GetSchema, so they are read from the catalog; tables with the same
+    ''' name in several schemas all appear.
+    ''' </summary>
+    Public Shared Function ColumnSchema(con As OdbcConnection, trn As OdbcTransaction, table As String) As DataTable
+        Dim dt As New DataTable()
+        Using cmd As New OdbcCommand("SELECT column_name AS ""COLUMN_NAME"", udt_name AS ""TYPE_NAME"" FROM information_schema.columns WHERE table_name = ? ORDER BY table_schema, ordinal_position;", con, trn)
+            cmd.Parameters.AddWithValue("table", table)
+            dt.Load(cmd.ExecuteReader())
+        End Using
+        Return dt
     End Function
 
 End Class

@@ -247,9 +247,7 @@ Public Class OdbcDbIf2
     Public Function GetSchema(table As String) As DataTable
         Dim retdt As New DataTable
         Try
-            ' The restriction order is catalog, schema, table. Nothing leaves catalog and schema
-            ' unfiltered.
-            retdt = _con.GetSchema("Columns", {Nothing, Nothing, table})
+            retdt = OdbcDbIf.ColumnSchema(_con, _trn, table)
         Catch ex As OdbcException
             Dim s As String = ""
             For i As Integer = 0 To ex.Errors.Count - 1

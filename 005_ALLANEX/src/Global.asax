@@ -1,0 +1,1 @@
+<%@ Application Inherits="ALLANEX.Global_asax" Language="C#" %>
