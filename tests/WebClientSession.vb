@@ -1,0 +1,143 @@
+Imports System.Net
+Imports System.Web
+
+''' <summary>
+''' A browser's session with the site: GET a page, then post it back as the browser would, with its
+''' hidden fields (__VIEWSTATE, __EVENTVALIDATION ...), its fields' values, and the button pressed.
+''' Cookies (the session and klparam) are kept; redirects are followed.
+''' </summary>
+Public Class WebClientSession
+    Private ReadOnly cookies As New CookieContainer()
+    Private ReadOnly client As HttpClient
+
+    Public Property Url As Uri
+    Public Property Html As String = ""
+    Public Property Bytes As Byte()
+    Public Property ContentType As String = ""
+
+    Public Sub New()
+        client = New HttpClient(New HttpClientHandler() With {.CookieContainer = cookies, .AllowAutoRedirect = True})
+        client.Timeout = TimeSpan.FromMinutes(5)
+        Url = New Uri(SiteFixture.BaseUrl)
+    End Sub
+
+    ''' <summary>GETs a path (relative to the current page, or absolute from the site's root).</summary>
+    Public Function [Get](path As String) As String
+        Return Send(New HttpRequestMessage(HttpMethod.Get, New Uri(Url, path)))
+    End Function
+
+    ''' <summary>Posts the current page's form back with the given fields changed and the named button.</summary>
+    Public Function Post(fields As IDictionary(Of String, String), Optional button As String = Nothing,
+                         Optional imageButton As String = Nothing) As String
+        Return PostForm(FormFields(fields, button, imageButton))
+    End Function
+
+    ''' <summary>Posts back with an uploaded file in the named FileUpload (multipart).</summary>
+    Public Function PostFile(fields As IDictionary(Of String, String), fileField As String, fileName As String,
+                             content As Byte(), Optional button As String = Nothing) As String
+        Dim body As New MultipartFormDataContent()
+        For Each pair In FormFields(fields, button, Nothing)
+            body.Add(New StringContent(pair.Value, Encoding.UTF8), """" & pair.Key & """")
+        Next
+        body.Add(New ByteArrayContent(content), """" & fileField & """", """" & fileName & """")
+        Return Send(New HttpRequestMessage(HttpMethod.Post, FormAction()) With {.Content = body})
+    End Function
+
+    ''' <summary>The page's visible text, tags and scripts removed, spaces collapsed.</summary>
+    Public ReadOnly Property Text As String
+        Get
+            Dim t = Regex.Replace(Html, "(?s)<script.*?</script>|<style.*?</style>", "")
+            t = Regex.Replace(t, "<[^>]+>", " ")
+            Return Regex.Replace(HttpUtility.HtmlDecode(t), "\s+", " ")
+        End Get
+    End Property
+
+    ''' <summary>The value of an input field or the text of a span/label of the current page.</summary>
+    Public Function Value(id As String) As String
+        Dim m = Regex.Match(Html, "<input[^>]*\bid=""" & Regex.Escape(id) & """[^>]*>")
+        If m.Success Then
+            Dim v = Regex.Match(m.Value, "\bvalue=""([^""]*)""")
+            Return If(v.Success, HttpUtility.HtmlDecode(v.Groups(1).Value), "")
+        End If
+        m = Regex.Match(Html, "<(span|label|textarea)[^>]*\bid=""" & Regex.Escape(id) & """[^>]*>(?<t>.*?)</\1>", RegexOptions.Singleline)
+        Return If(m.Success, HttpUtility.HtmlDecode(m.Groups("t").Value), Nothing)
+    End Function
+
+    ''' <summary>The options of a select: text and value.</summary>
+    Public Function Options(id As String) As List(Of KeyValuePair(Of String, String))
+        Dim list As New List(Of KeyValuePair(Of String, String))
+        Dim m = Regex.Match(Html, "<select[^>]*\bid=""" & Regex.Escape(id) & """[^>]*>(.*?)</select>", RegexOptions.Singleline)
+        For Each o As Match In Regex.Matches(m.Groups(1).Value, "<option[^>]*value=""([^""]*)""[^>]*>([^<]*)</option>")
+            list.Add(New KeyValuePair(Of String, String)(HttpUtility.HtmlDecode(o.Groups(2).Value), HttpUtility.HtmlDecode(o.Groups(1).Value)))
+        Next
+        Return list
+    End Function
+
+    Public Function IsDisabled(id As String) As Boolean
+        Dim m = Regex.Match(Html, "<input[^>]*\bid=""" & Regex.Escape(id) & """[^>]*>")
+        Return m.Success AndAlso (m.Value.Contains("disabled=""disabled""") OrElse m.Value.Contains("aspNetDisabled"))
+    End Function
+
+    Private Function FormFields(fields As IDictionary(Of String, String), button As String, imageButton As String) As Dictionary(Of String, String)
+        Dim form As New Dictionary(Of String, String)
+        For Each m As Match In Regex.Matches(Html, "<input[^>]*>")
+            Dim name = Attr(m.Value, "name")
+            If name Is Nothing Then Continue For
+            Dim type = If(Attr(m.Value, "type"), "text").ToLowerInvariant()
+            Select Case type
+                Case "hidden", "text", "password"
+                    form(name) = If(Attr(m.Value, "value"), "")
+                Case "checkbox", "radio"
+                    If m.Value.Contains("checked=""checked""") Then form(name) = If(Attr(m.Value, "value"), "on")
+            End Select
+        Next
+        For Each m As Match In Regex.Matches(Html, "<select[^>]*>(.*?)</select>", RegexOptions.Singleline)
+            Dim name = Attr(m.Value, "name")
+            Dim selected = Regex.Match(m.Groups(1).Value, "<option[^>]*selected=""selected""[^>]*value=""([^""]*)""")
+            If Not selected.Success Then selected = Regex.Match(m.Groups(1).Value, "<option[^>]*value=""([^""]*)""")
+            If name IsNot Nothing AndAlso selected.Success Then form(name) = HttpUtility.HtmlDecode(selected.Groups(1).Value)
+        Next
+        For Each m As Match In Regex.Matches(Html, "<textarea[^>]*>(.*?)</textarea>", RegexOptions.Singleline)
+            Dim name = Attr(m.Value, "name")
+            If name IsNot Nothing Then form(name) = HttpUtility.HtmlDecode(m.Groups(1).Value)
+        Next
+        If fields IsNot Nothing Then
+            For Each pair In fields
+                If pair.Value Is Nothing Then form.Remove(pair.Key) Else form(pair.Key) = pair.Value
+            Next
+        End If
+        If button IsNot Nothing Then form(button) = ""
+        If imageButton IsNot Nothing Then
+            form(imageButton & ".x") = "1"
+            form(imageButton & ".y") = "1"
+        End If
+        Return form
+    End Function
+
+    Private Function PostForm(form As Dictionary(Of String, String)) As String
+        Return Send(New HttpRequestMessage(HttpMethod.Post, FormAction()) With {.Content = New FormUrlEncodedContent(form)})
+    End Function
+
+    Private Function FormAction() As Uri
+        Dim action = Attr(Regex.Match(Html, "<form[^>]*>").Value, "action")
+        Return New Uri(Url, If(action, ""))
+    End Function
+
+    Private Function Send(request As HttpRequestMessage) As String
+        Using response = client.SendAsync(request).Result
+            Url = response.RequestMessage.RequestUri
+            Bytes = response.Content.ReadAsByteArrayAsync().Result
+            ContentType = If(response.Content.Headers.ContentType?.MediaType, "")
+            Html = If(ContentType.StartsWith("text"), Encoding.UTF8.GetString(Bytes), "")
+            If response.StatusCode >= HttpStatusCode.BadRequest Then
+                Throw New HttpRequestException(CInt(response.StatusCode) & " " & Url.ToString() & vbLf & Html)
+            End If
+            Return Html
+        End Using
+    End Function
+
+    Private Shared Function Attr(tag As String, name As String) As String
+        Dim m = Regex.Match(tag, "\b" & name & "=""([^""]*)""")
+        Return If(m.Success, HttpUtility.HtmlDecode(m.Groups(1).Value), Nothing)
+    End Function
+End Class
