@@ -7,7 +7,7 @@ Public Class SiteFixture
 
     Public Shared ReadOnly Root As String = FindRoot()
     Public Shared ReadOnly Port As String = If(Environment.GetEnvironmentVariable("TEST_PORT"), "8180")
-    Public Shared ReadOnly RunDir As String = Path.Combine(Root, "run", "test")
+    Public Shared ReadOnly RunDir As String = Path.Combine(Root, "run", "test-" & Port)
     Public Shared ReadOnly PgPort As String = (Integer.Parse(Port) + 10000).ToString()
 
     Public Sub New()
