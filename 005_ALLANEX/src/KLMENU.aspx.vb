@@ -523,7 +523,14 @@ Public Class KLMENU
     ''' <param name="e"></param>
     ''' <remarks></remarks>
     Protected Sub btnKiban_Click(sender As Object, e As ImageClickEventArgs) Handles btnKiban.Click
-
+        Dim stNendo As String = dlNendo.Items(dlNendo.SelectedIndex).Value.Substring(0, 4)
+        Response.Cookies("klparam").Value = Para_Set()
+        Response.Cookies("klparam").Expires = DateTime.Now.AddDays(1)
+        If pm.gken = "1" Then
+            Response.Redirect("/LANRITRA" & stNendo & "/基menu3.aspx", False)
+        Else
+            Response.Redirect("/LANRITRA" & stNendo & "/基menu1.aspx", False)
+        End If
     End Sub
 
     ''' <summary>
