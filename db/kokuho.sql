@@ -290,6 +290,12 @@ CREATE TABLE 繰入金額計 (
     pkseq serial PRIMARY KEY, 年度 date NOT NULL, 都道府県番号 integer NOT NULL, 保険者番号 integer NOT NULL,
     m123 numeric(15) DEFAULT 0, m124 numeric(15) DEFAULT 0, m125 numeric(15) DEFAULT 0, m126 numeric(15) DEFAULT 0, m127 numeric(15) DEFAULT 0, m128 numeric(15) DEFAULT 0, m129 numeric(15) DEFAULT 0, m130 numeric(15) DEFAULT 0, m131 numeric(15) DEFAULT 0, m132 numeric(15) DEFAULT 0, m133 numeric(15) DEFAULT 0, m134 numeric(15) DEFAULT 0, m135 numeric(15) DEFAULT 0, m136 numeric(15) DEFAULT 0
 );
+-- The years to add to an era year read from an exchange file: 和暦西暦変換変数 for an era year of 20
+-- and over (平成), 和暦西暦変数年 below 20 (令和).
+CREATE TABLE work変数 (
+    和暦西暦変換変数 integer NOT NULL, 和暦西暦変数年 integer NOT NULL
+);
+INSERT INTO work変数 VALUES (1988, 2018);
 -- Seed: insurer 1 of prefecture 13 submits all three forms for 2024 (the forms are made on first
 -- entry); the checks of 様式第２/第７ (placeholder texts).
 INSERT INTO 未様式選択表 VALUES ('2024-01-01', 13, 1, 1, 1, 1, 3, 'Y07');

@@ -287,9 +287,9 @@ Public Class HK実行中
 
                 'マスタ作成
                 '----------
-                FD.FD市IN(pPath2 & "\" & sFolder & "\" & "CM00100")
-                FD.FD市IN(pPath2 & "\" & sFolder & "\" & "CM02000")
-                FD.FD市IN(pPath2 & "\" & sFolder & "\" & "CM07000")
+                FD.FD市IN(IO.Path.Combine(pPath2, sFolder, "CM00100"))
+                FD.FD市IN(IO.Path.Combine(pPath2, sFolder, "CM02000"))
+                FD.FD市IN(IO.Path.Combine(pPath2, sFolder, "CM07000"))
 
                 '調状況Ｆ作成
                 '----------
@@ -407,15 +407,15 @@ Public Class HK実行中
                 For i = 0 To IN_CNT
                     CompName = KILLBUF(i)
                     If sPara1 = "2" Then
-                        System.IO.File.Copy(pPath & "\" & CompName, CompPath & "\" & CompName, True)
-                        System.IO.File.Delete(pPath & "\" & CompName)
+                        System.IO.File.Copy(IO.Path.Combine(pPath, CompName), IO.Path.Combine(CompPath, CompName), True)
+                        System.IO.File.Delete(IO.Path.Combine(pPath, CompName))
                     Else
-                        System.IO.File.Delete(pPath2 & "\" & CompName)
+                        System.IO.File.Delete(IO.Path.Combine(pPath2, CompName))
                     End If
                 Next
 
                 ' Removes the extracted folder and everything left in it.
-                System.IO.Directory.Delete(pPath2 & "\" & sFolder, True)
+                System.IO.Directory.Delete(IO.Path.Combine(pPath2, sFolder), True)
 
                 If chk_cnt > 0 Then
 

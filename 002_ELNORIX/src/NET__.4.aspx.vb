@@ -34,8 +34,8 @@ Partial Public Class NET読選
         Dim p As New System.IO.DirectoryInfo(UpPath)
         Dim f As IEnumerable(Of System.IO.FileInfo)
 
-        ' Matches CHM*.* in UpPath and in every subdirectory below it.
-        f = p.EnumerateFiles("CHM*.*", System.IO.SearchOption.AllDirectories)
+        ' Matches CHM*.* in UpPath and in every subdirectory below it, in any case as Windows does.
+        f = p.EnumerateFiles("*.*", System.IO.SearchOption.AllDirectories).Where(Function(x) x.Name.StartsWith("CHM", StringComparison.OrdinalIgnoreCase))
         Dim NETWk2(0) As tag_NETWK2
         NETWk2(0).Initialize()
 

@@ -345,7 +345,7 @@ Public Class 未FMENU1
             If Not String.Equals(IO.Path.GetFileName(pPath), pName, StringComparison.OrdinalIgnoreCase) Then
                 Return False
             End If
-            Dim wBase As String = IO.Path.GetFullPath(pBase & "\")
+            Dim wBase As String = IO.Path.GetFullPath(pBase & IO.Path.DirectorySeparatorChar)
             Return IO.Path.GetFullPath(pPath).StartsWith(wBase, StringComparison.OrdinalIgnoreCase)
         Catch ex As Exception
             Return False
@@ -395,8 +395,8 @@ Public Class 未FMENU1
                     ky.UPFILE = Session("未FMENU1_FILE")
                     If ky.UPFILE IsNot Nothing Then
                         For i As Integer = 0 To ky.UPFILE.Length - 1
-                            If File.Exists(ky.UPFILE(i).PATH & "\" & ky.UPFILE(i).FNAME) Then
-                                File.Delete(ky.UPFILE(i).PATH & "\" & ky.UPFILE(i).FNAME)
+                            If File.Exists(ky.UPFILE(i).PATH & "/" & ky.UPFILE(i).FNAME) Then
+                                File.Delete(ky.UPFILE(i).PATH & "/" & ky.UPFILE(i).FNAME)
                             End If
                         Next
                     End If
@@ -880,10 +880,10 @@ Public Class 未FMENU1
                     '****Newpath
 
                     Dim W_UP As String = System.Configuration.ConfigurationManager.AppSettings("UpPath")
-                    If File.Exists(W_UP & "\" & DWNAME.Value) Then
-                        File.Delete(W_UP & "\" & DWNAME.Value)
+                    If File.Exists(IO.Path.Combine(W_UP, DWNAME.Value)) Then
+                        File.Delete(IO.Path.Combine(W_UP, DWNAME.Value))
                     End If
-                    File.Copy(DWPATH.Value, W_UP & "\" & DWNAME.Value)
+                    File.Copy(DWPATH.Value, IO.Path.Combine(W_UP, DWNAME.Value))
                     MSG_STR.Value = "県への報告を行いました。"
                     MSG_KBN.Value = "1"
 
@@ -1009,8 +1009,8 @@ Public Class 未FMENU1
                 ky.UPFILE = Session("未FMENU1_FILE")
                 If ky.UPFILE IsNot Nothing Then
                     For i As Integer = 0 To ky.UPFILE.Length - 1
-                        If File.Exists(ky.UPFILE(i).PATH & "\" & ky.UPFILE(i).FNAME) Then
-                            File.Delete(ky.UPFILE(i).PATH & "\" & ky.UPFILE(i).FNAME)
+                        If File.Exists(ky.UPFILE(i).PATH & "/" & ky.UPFILE(i).FNAME) Then
+                            File.Delete(ky.UPFILE(i).PATH & "/" & ky.UPFILE(i).FNAME)
                         End If
                     Next
                 End If
@@ -1055,14 +1055,14 @@ Public Class 未FMENU1
 
             '**ファイル
             '****Newpath
-            Directory.CreateDirectory(PATH_Work & "\" & PATH_Folder)
+            Directory.CreateDirectory(IO.Path.Combine(PATH_Work, PATH_Folder))
 
 
             FDb.CHKCNT = 0
             Dim SELECT_ALL(20) As Integer
             Call 様式選択(FDb, WW_NENDO, WW_TCD, WW_HCD, SELECT_ALL)
 
-            Call 出力市町村(FDb, WW_NENDO, WW_TCD, WW_HCD, PATH_Work & "\" & PATH_Folder, SELECT_ALL)
+            Call 出力市町村(FDb, WW_NENDO, WW_TCD, WW_HCD, IO.Path.Combine(PATH_Work, PATH_Folder), SELECT_ALL)
 
             If FDb.CHKCNT = 0 Then
                 MSG_STR.Value = "出力対象のデータが有りませんでした。"
@@ -1077,9 +1077,9 @@ Public Class 未FMENU1
             ' 作業パスへ移動
             Dim SS0 As String = """a"""
             Dim SS1 As String = """-r1 -jp0 -c1 -m1 -n1"""
-            Dim SS2 As String = """" & PATH_Work & "\" & PATH_Folder & "\" & strZIP & """"
+            Dim SS2 As String = """" & IO.Path.Combine(PATH_Work, PATH_Folder, strZIP) & """"
             Dim SS3 As String = ""
-            SS3 = """" & PATH_Work & "\" & PATH_Folder & "\*.*"""
+            SS3 = """" & IO.Path.Combine(PATH_Work, PATH_Folder) & "\*.*"""
             Dim PRC As System.Diagnostics.Process = _
                                     System.Diagnostics.Process.Start(HttpContext.Current.Server.MapPath("./") + "/bin/LHA32.EXE", SS0 & " " & SS1 & " " & SS2 & " " & SS3)
             PRC.WaitForExit()
@@ -1096,7 +1096,7 @@ Public Class 未FMENU1
             End If
 
             DWNAME.Value = strZIP
-            DWPATH.Value = PATH_Work & "\" & PATH_Folder & "\" & strZIP
+            DWPATH.Value = IO.Path.Combine(PATH_Work, PATH_Folder, strZIP)
             処理.Value = "ダウンロード"
 
             cm.CyouLog_Put(userid.Value, WW_NENDO, WW_NENDO, HNAME.Text, "未就学児", "データ出力処理（正常終了）", "")
@@ -1201,7 +1201,7 @@ Public Class 未FMENU1
 
 
         Try
-            FileUp市.PostedFile.SaveAs(PATH_Work & "\" & PATH_Folder)
+            FileUp市.PostedFile.SaveAs(PATH_Work & "/" & PATH_Folder)
             WW_IDX += 1
             ReDim Preserve ky.UPFILE(WW_IDX)
             ky.UPFILE(WW_IDX).Initialize()
@@ -1272,7 +1272,7 @@ Public Class 未FMENU1
                         Exit Function
                     End If
 
-                    upFile.SaveAs(PATH_Work & "\" & IO.Path.GetFileName(upFile.FileName))
+                    upFile.SaveAs(IO.Path.Combine(PATH_Work, IO.Path.GetFileName(upFile.FileName)))
 
                     WW_IDX += 1
                     ReDim Preserve ky.UPFILE(WW_IDX)
@@ -1395,12 +1395,12 @@ Public Class 未FMENU1
                     Dim SS2 As String = ""
 
                     If 運用.Value = "1" Then
-                        SS2 = """" & PATH_Work & "\" & ky.UPFILE(0).FNAME & """"
+                        SS2 = """" & PATH_Work & "/" & ky.UPFILE(0).FNAME & """"
                     Else
-                        SS2 = """" & PATH_Kokuho & "\" & SQL_Reader("圧縮ファイル") & """"
+                        SS2 = """" & IO.Path.Combine(PATH_Kokuho, SQL_Reader("圧縮ファイル")) & """"
                     End If
 
-                    Dim SS3 As String = """" & PATH_Work & "\" & WW_DataC & """"
+                    Dim SS3 As String = """" & IO.Path.Combine(PATH_Work, WW_DataC) & """"
                     Dim PRC As System.Diagnostics.Process = _
                                            System.Diagnostics.Process.Start(HttpContext.Current.Server.MapPath("./") + "/bin/LHA32.EXE", SS0 & " " & SS1 & " " & SS2 & " " & SS3)
                     PRC.WaitForExit()
@@ -1424,14 +1424,14 @@ Public Class 未FMENU1
                     '解凍処理
                     Dim strZip As String = PATH_Kokuho & WW_fName
 
-                    Dim strDir As String = PATH_Work & "\" & WW_DataC
+                    Dim strDir As String = IO.Path.Combine(PATH_Work, WW_DataC)
                     Dim WW_fName2 As String = ""
 
 
                     If 運用.Value = "1" Then
-                        strZip = PATH_Work & "\" & ky.UPFILE(0).FNAME
+                        strZip = PATH_Work & "/" & ky.UPFILE(0).FNAME
                     Else
-                        strZip = PATH_Kokuho & "\" & SQL_Reader("圧縮ファイル")
+                        strZip = IO.Path.Combine(PATH_Kokuho, SQL_Reader("圧縮ファイル"))
                     End If
 
                     System.IO.Compression.ZipFile.ExtractToDirectory(strZip, strDir, System.Text.Encoding.GetEncoding("shift_jis"))
@@ -1448,31 +1448,31 @@ Public Class 未FMENU1
                 End If
 
                 If IX7 > 0 Then
-                    Dim di As DirectoryInfo = New DirectoryInfo(PATH_Work & "\" & WW_DataC)
+                    Dim di As DirectoryInfo = New DirectoryInfo(IO.Path.Combine(PATH_Work, WW_DataC))
                     Dim files As IEnumerable(Of System.IO.FileInfo) = di.EnumerateFiles("*.*", SearchOption.AllDirectories)
 
                     For Each fileItem As FileInfo In files
-                        If File.Exists(PATH_Work & "\" & PATH_Folder1 & "\" & fileItem.Name) Then
+                        If File.Exists(IO.Path.Combine(PATH_Work, PATH_Folder1, fileItem.Name)) Then
 
-                            Dim srC As StreamReader = New StreamReader(PATH_Work & "\" & PATH_Folder1 & "\" & fileItem.Name, enc)
+                            Dim srC As StreamReader = New StreamReader(IO.Path.Combine(PATH_Work, PATH_Folder1, fileItem.Name), enc)
                             WW_ReadC = srC.ReadToEnd()
                             srC.Close()
 
-                            File.Delete(PATH_Work & "\" & PATH_Folder1 & "\" & fileItem.Name)
+                            File.Delete(IO.Path.Combine(PATH_Work, PATH_Folder1, fileItem.Name))
 
-                            Dim srN As StreamReader = New StreamReader(PATH_Work & "\" & WW_DataC & "\" & fileItem.Name, enc)
+                            Dim srN As StreamReader = New StreamReader(IO.Path.Combine(PATH_Work, WW_DataC, fileItem.Name), enc)
                             WW_ReadN = srN.ReadToEnd()
                             srN.Close()
 
-                            Dim sw As StreamWriter = New StreamWriter(PATH_Work & "\" & PATH_Folder1 & "\" & fileItem.Name, True, enc)
+                            Dim sw As StreamWriter = New StreamWriter(IO.Path.Combine(PATH_Work, PATH_Folder1, fileItem.Name), True, enc)
                             sw.Write(WW_ReadC & WW_ReadN)
                             sw.Close()
 
                         Else
-                            File.Copy(fileItem.FullName, PATH_Work & "\" & PATH_Folder1 & "\" & fileItem.Name)
+                            File.Copy(fileItem.FullName, IO.Path.Combine(PATH_Work, PATH_Folder1, fileItem.Name))
                         End If
                     Next
-                    System.IO.Directory.Delete(PATH_Work & "\" & WW_DataC, True)
+                    System.IO.Directory.Delete(IO.Path.Combine(PATH_Work, WW_DataC), True)
                 End If
 
             Loop
@@ -1482,13 +1482,13 @@ Public Class 未FMENU1
 
                 FD.WORK_SET("0")
 
-                If FD.未CNT1入(PATH_Work & "\" & PATH_Folder1 & "\" & "CMCONTL") = False Then
+                If FD.未CNT1入(IO.Path.Combine(PATH_Work, PATH_Folder1, "CMCONTL")) = False Then
                     MSG_STR.Value = "未就学児均等割（市町村）のデータではありません。確認して下さい。"
                     MSG_KBN.Value = "1"
                     読込前_処理 = False
                     Exit Function
                 End If
-                FD.未CNT2入(PATH_Work & "\" & PATH_Folder1 & "\" & "CMCONTL")
+                FD.未CNT2入(IO.Path.Combine(PATH_Work, PATH_Folder1, "CMCONTL"))
 
                 For ix As Integer = 0 To FD.CONTLWK.GetLength(1) - 1
                     If FD.CONTLWK(0, ix) = "" Then Exit For
@@ -1557,8 +1557,8 @@ Public Class 未FMENU1
                 FLG_C = False
                 FD.DBC.RollbackTransaction()
             End If
-            If Directory.Exists(PATH_Work & "\" & PATH_Folder1) Then
-                Directory.Delete(PATH_Work & "\" & PATH_Folder1, True)
+            If Directory.Exists(IO.Path.Combine(PATH_Work, PATH_Folder1)) Then
+                Directory.Delete(IO.Path.Combine(PATH_Work, PATH_Folder1), True)
             End If
             MSG_STR.Value = ex.Message
             MSG_KBN.Value = "1"
@@ -1727,25 +1727,25 @@ Public Class 未FMENU1
         Try
 
             '初期処理
-            If FD.未CNT1出(gPATH & "\" & "CMCONTL", NENDO, TCD, HCD) Then
-                FD.未CNT2出(gPATH & "\" & "CMCONTL", NENDO, TCD, HCD)
+            If FD.未CNT1出(IO.Path.Combine(gPATH, "CMCONTL"), NENDO, TCD, HCD) Then
+                FD.未CNT2出(IO.Path.Combine(gPATH, "CMCONTL"), NENDO, TCD, HCD)
 
                 If 選択(1) = 1 Then
-                    OK_FLAG = FD.未FD0101(gPATH & "\" & "CM00100", NENDO, TCD, HCD)
-                    OK_FLAG = FD.未FD0102(gPATH & "\" & "CM00100", NENDO, TCD, HCD)
-                    OK_FLAG = FD.未FD0103(gPATH & "\" & "CM00100", NENDO, TCD, HCD)
+                    OK_FLAG = FD.未FD0101(IO.Path.Combine(gPATH, "CM00100"), NENDO, TCD, HCD)
+                    OK_FLAG = FD.未FD0102(IO.Path.Combine(gPATH, "CM00100"), NENDO, TCD, HCD)
+                    OK_FLAG = FD.未FD0103(IO.Path.Combine(gPATH, "CM00100"), NENDO, TCD, HCD)
                 End If
 
                 If 選択(2) = 1 Then
-                    OK_FLAG = FD.未FD0201(gPATH & "\" & "CM02000", NENDO, TCD, HCD)
-                    OK_FLAG = FD.未FD0202(gPATH & "\" & "CM02000", NENDO, TCD, HCD)
-                    OK_FLAG = FD.未FD0203(gPATH & "\" & "CM02000", NENDO, TCD, HCD)
+                    OK_FLAG = FD.未FD0201(IO.Path.Combine(gPATH, "CM02000"), NENDO, TCD, HCD)
+                    OK_FLAG = FD.未FD0202(IO.Path.Combine(gPATH, "CM02000"), NENDO, TCD, HCD)
+                    OK_FLAG = FD.未FD0203(IO.Path.Combine(gPATH, "CM02000"), NENDO, TCD, HCD)
                 End If
 
                 If 選択(3) = 1 Then
-                    OK_FLAG = FD.未FD0701(gPATH & "\" & "CM07000", NENDO, TCD, HCD)
-                    OK_FLAG = FD.未FD0702(gPATH & "\" & "CM07000", NENDO, TCD, HCD)
-                    OK_FLAG = FD.未FD0703(gPATH & "\" & "CM07000", NENDO, TCD, HCD)
+                    OK_FLAG = FD.未FD0701(IO.Path.Combine(gPATH, "CM07000"), NENDO, TCD, HCD)
+                    OK_FLAG = FD.未FD0702(IO.Path.Combine(gPATH, "CM07000"), NENDO, TCD, HCD)
+                    OK_FLAG = FD.未FD0703(IO.Path.Combine(gPATH, "CM07000"), NENDO, TCD, HCD)
                 End If
 
                 出力市町村 = True
