@@ -369,7 +369,7 @@ Partial Public Class 基FMENU1
     Private Function 作業パス内(path As String) As Boolean
         If String.IsNullOrEmpty(path) Then Return False
         Dim baseDir As String = System.Configuration.ConfigurationManager.AppSettings("WorkPath")
-        Dim root As String = IO.Path.GetFullPath(If(baseDir, "") & "\")
+        Dim root As String = IO.Path.GetFullPath(If(baseDir, "")) & "\"
         Dim full As String = IO.Path.GetFullPath(path)
         Return full.StartsWith(root, StringComparison.OrdinalIgnoreCase)
     End Function
@@ -428,7 +428,7 @@ Partial Public Class 基FMENU1
             SV_Open = True '成功
 
             '一時作業ディレクトリ作成
-            System.IO.Directory.CreateDirectory(works & "\" & workDir)
+            System.IO.Directory.CreateDirectory(System.IO.Path.Combine(works, workDir))
 
             DBS.CHKCNT = 0 '件数カウンタをゼロクリア
 

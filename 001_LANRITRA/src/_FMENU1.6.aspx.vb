@@ -60,7 +60,7 @@ Partial Public Class 基FMENU1
 
         Dim UpPath As String = System.Configuration.ConfigurationManager.AppSettings("UpPath")
         Try
-            FPD.DBC.Connect()
+            FPD.Open()
             bmitu = True
             wrk2 = "/" & FileUp市.FileName
             FileUp市.PostedFile.SaveAs((UpPath & wrk2))
@@ -82,7 +82,7 @@ Partial Public Class 基FMENU1
             MSG_KBN.Value = "1"
         Finally
             If bmitu Then
-                FPD.DBC.Disconnect()
+                FPD.Close()
 
             End If
         End Try
