@@ -1,0 +1,187 @@
+''' <summary>004_GALDATEC (補助): the menu, the delete screens, masters, logs, the merge and HCD選択.</summary>
+<Collection("Site")>
+Public Class Part004Tests
+
+    ''' <summary>Logs in, picks the year and April on KLMENU and presses 補助; the session then stands on 補助MENU.</summary>
+    Private Shared Function Hojyo(user As String, pass As String) As WebClientSession
+        Dim s As New WebClientSession()
+        s.Get("KLKYO/Login.aspx")
+        s.Post(New Dictionary(Of String, String) From {{"txtUser", user}, {"txtPswd", pass}}, "btnLogin")
+        s.Post(New Dictionary(Of String, String) From {{"dlNendo", "2024/01/01 0:00:00"}, {"dlNen", "2024/01/01 0:00:00"}, {"dlTuki", "4"}},
+               imageButton:="btnHojyo")
+        Assert.EndsWith("/GALDATEC2024/補助MENU.aspx", Uri.UnescapeDataString(s.Url.AbsolutePath))
+        Return s
+    End Function
+
+    ''' <summary>Ticks a box that posts back by itself (AutoPostBack), as the browser's click does.</summary>
+    Private Shared Sub Tick(s As WebClientSession, box As String, Optional more As Dictionary(Of String, String) = Nothing)
+        Dim f As New Dictionary(Of String, String) From {{box, "on"}, {"__EVENTTARGET", box}}
+        If more IsNot Nothing Then
+            For Each p In more
+                f(p.Key) = p.Value
+            Next
+        End If
+        s.Post(f)
+    End Sub
+
+    Private Shared Function Alerts(s As WebClientSession) As String
+        Return String.Join(" ", Regex.Matches(s.Html, "alert\('([^']*)'").Cast(Of Match).Select(Function(m) m.Groups(1).Value))
+    End Function
+
+    Private Shared Sub AddUser(id As String, gap As String, opt3 As String)
+        SiteFixture.Execute("klkyo", "DELETE FROM kluser WHERE id = '" & id & "'; INSERT INTO kluser (id, pass, name, tcd, hcd, gap, opt3, klgetu, klnen, klhen, kljis, klbet2, allanex, chkiban, elnorix, telvenia, chjigyo, chhen, gyomu, nofu) VALUES ('" & id & "', 'p', 'テスト', 13, 1, '" & gap & "', '" & opt3 & "', '1', '1', '1', '1', '1', '1', '1', '1', '1', '1', '1', '1', '1');")
+    End Sub
+
+    <Fact>
+    Public Sub Menu_OpensFromKLMENUWithTheUsersButtons_EndReturns_NoCookieTimesOut()
+        Dim s = Hojyo("hoken001", "pass001")
+        Assert.Equal("一番市", s.Value("HNM"))
+        Assert.Equal("令和 6年度", s.Value("NENDO"))
+        Assert.True(s.IsDisabled("別添１削除"))       ' insurer 1: not a 300-899 insurer
+        Assert.True(s.IsDisabled("合併処理"))         ' kluser.gap is not 1
+        Assert.False(s.IsDisabled("変更決定削除"))
+        s.Post(Nothing, "終了")
+        Assert.EndsWith("/KLKYO/KLMENU.aspx", s.Url.AbsolutePath)
+
+        Dim other As New WebClientSession()
+        other.Get("GALDATEC2024/補助MENU.aspx")
+        Assert.Contains("mode=timeout", other.Url.Query)
+    End Sub
+
+    <Fact>
+    Public Sub MonthlyDelete_DeletesTheTickedFormForTheInsurer_LogsAndRecounts()
+        SiteFixture.Execute("kl001", String.Join(" ", {"getua0", "getub0", "getub02", "getuc0", "getuc02", "getuc03", "getuc04", "getuc05", "getud0", "getue0", "getuf0", "getuf02", "getuf03", "getuf04", "getuf05", "getu70_2"}.Select(Function(t) "DELETE FROM " & t & ";")) & " DELETE FROM 月年有無表 WHERE div = 1; DELETE FROM 状況F WHERE div = 'G';" &
+            "INSERT INTO getua0 (nendo, tuki, tcd, hcd) VALUES ('2024-01-01', '2024-04-01', 13, 1), ('2024-01-01', '2024-04-01', 13, 2);" &
+            "INSERT INTO getub0 (nendo, tuki, tcd, hcd) VALUES ('2024-01-01', '2024-04-01', 13, 1);" &
+            "INSERT INTO 月年有無表 (nendo, tuki, tcd, hcd, div, flg01, flg02, total) VALUES ('2024-01-01', '2024-04-01', 13, 1, 1, 1, 1, 2);" &
+            "INSERT INTO 状況F (nendo, tuki, tcd, hcd, div, 更新f, ﾁｪｯｸf, 印刷f, 完了f, 印刷日付) VALUES ('2024-01-01', '2024-04-01', 13, 1, 'G', 1, 1, 1, 1, '2024-05-01');")
+        Dim s = Hojyo("hoken001", "pass001")
+        s.Post(Nothing, "事業月報削除")
+        Assert.True(s.IsDisabled("削除実行"))
+        Tick(s, "CHK_Y01")
+        Assert.False(s.IsDisabled("削除実行"))
+        s.Post(New Dictionary(Of String, String) From {{"SYM", "2024/04"}, {"EYM", "2024/04"}}, "削除実行")
+
+        Assert.Equal("削除処理 終了しました。", s.Value("MSG_STR"))
+        Assert.Equal("2", SiteFixture.Scalar("kl001", "SELECT string_agg(hcd::text, ',') FROM getua0"))
+        Assert.Equal("1", SiteFixture.Scalar("kl001", "SELECT count(*) FROM getub0"))
+        Assert.Equal("1", SiteFixture.Scalar("kl001", "SELECT count(*) FROM log情報 WHERE 業務 = '事業月報' AND 動作内容 = '削除処理（一括）Ａ表'"))
+        ' A表 (FLG01) is gone, B表 (FLG02) stays: one form left; the progress of the month is cleared.
+        Assert.Equal("0,1,1,0", SiteFixture.Scalar("kl001", "SELECT concat_ws(',', flg01, flg02, total, 削除後total) FROM 月年有無表 WHERE div = 1 AND hcd = 1"))
+        Assert.Equal("0,0,0,", SiteFixture.Scalar("kl001", "SELECT concat_ws(',', 更新f, 印刷f, 完了f, coalesce(印刷日付::text, '')) FROM 状況F WHERE div = 'G' AND hcd = 1"))
+    End Sub
+
+    <Fact>
+    Public Sub ReportMaster_StoresTheTickedFormsAndShowsThemAgain()
+        SiteFixture.Execute("kl001", "DELETE FROM 報告マスタ;")
+        Dim s = Hojyo("hoken001", "pass001")
+        s.Post(Nothing, "報告マスタ")
+        Assert.Equal("001", s.Value("HCD01"))
+        s.Post(New Dictionary(Of String, String) From {{"G_ADD01", "on"}, {"N_FPD02", "on"}}, "登録終了")
+        Assert.EndsWith("/補助MENU.aspx", Uri.UnescapeDataString(s.Url.AbsolutePath))
+        Assert.Equal("1,0,0", SiteFixture.Scalar("kl001", "SELECT concat_ws(',', g_add, n_add, n_fpd) FROM 報告マスタ WHERE hcd = 1"))
+        Assert.Equal("0,0,1", SiteFixture.Scalar("kl001", "SELECT concat_ws(',', g_add, n_add, n_fpd) FROM 報告マスタ WHERE hcd = 2"))
+        s.Post(Nothing, "報告マスタ")
+        Assert.Contains("id=""G_ADD01"" type=""checkbox"" name=""G_ADD01"" checked=""checked""", s.Html)
+    End Sub
+
+    <Fact>
+    Public Sub OperationLog_OpensAsAPdf()
+        SiteFixture.Execute("kl001", "INSERT INTO log情報 (id, nendo, tuki, hnm, 業務, 動作内容, 日付, 時間) VALUES ('hoken001', '2024', '', '一番市', '事業月報', 'テスト', to_char(now(), 'YYYY/MM/DD'), '10:00:00');")
+        Dim s = Hojyo("hoken001", "pass001")
+        s.Post(Nothing, "動作ログ")
+        Assert.Contains("window.open('LOG一覧.aspx'", s.Html)
+        s.Get("LOG一覧.aspx")
+        Assert.Equal("application/pdf", s.ContentType.ToLowerInvariant())
+        Assert.Equal("%PDF", Encoding.ASCII.GetString(s.Bytes, 0, 4))
+    End Sub
+
+    <Fact>
+    Public Sub Merge_SumsTheInsurersMergedIntoTheTargetMonthByMonth()
+        AddUser("gap004", "1", "0")
+        SiteFixture.Execute("kl001", "UPDATE 保険者マスタ SET newhcd = 1 WHERE hcd IN (2, 3); DELETE FROM getua0;" &
+            "INSERT INTO getua0 (nendo, tuki, tcd, hcd, g0a005, g0a006) VALUES ('2024-01-01', '2024-04-01', 13, 2, 5, 1), ('2024-01-01', '2024-04-01', 13, 3, 7, 2), ('2024-01-01', '2024-05-01', 13, 2, 4, 0);")
+        Try
+            Dim s = Hojyo("gap004", "p")
+            s.Post(Nothing, "合併処理")
+            s.Post(New Dictionary(Of String, String) From {{"HCD", "1"}, {"__EVENTTARGET", "HCD"}})
+            Assert.Equal("002", s.Value("合算HCD01"))
+            Assert.Equal("003", s.Value("合算HCD02"))
+            s.Post(New Dictionary(Of String, String) From {{"NenS", "2024/01/01 0:00:00"}, {"TukiS", "4"}, {"NenE", "2024/01/01 0:00:00"}, {"TukiE", "5"}}, "合算開始")
+            Assert.Contains("合算処理が終了しました。", Alerts(s))
+            Assert.Equal("12,3", SiteFixture.Scalar("kl001", "SELECT concat_ws(',', g0a005, g0a006) FROM getua0 WHERE hcd = 1 AND tuki = '2024-04-01'"))
+            Assert.Equal("4,0", SiteFixture.Scalar("kl001", "SELECT concat_ws(',', g0a005, g0a006) FROM getua0 WHERE hcd = 1 AND tuki = '2024-05-01'"))
+        Finally
+            SiteFixture.Execute("kl001", "UPDATE 保険者マスタ SET newhcd = NULL WHERE hcd IN (2, 3); DELETE FROM getua0;")
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub HcdChoice_ListsTheInsurersWithTheirCheckResults()
+        SiteFixture.Execute("kl001", "DELETE FROM gnerr; INSERT INTO gnerr (tcd, hcd, 正誤) VALUES (13, 1, '×'), (13, 2, '△'), (13, 3, '○');")
+        Dim s = Hojyo("hoken001", "pass001")
+        s.Get("HCD選択.aspx")
+        Assert.Equal({"001", "002", "003"}, {s.Value("HCD01"), s.Value("HCD02"), s.Value("HCD03")})
+        Assert.Equal({"×", "△", "○"}, {s.Value("ERR01"), s.Value("ERR02"), s.Value("ERR03")})
+        Assert.Equal("二番町", s.Value("HNM02"))
+    End Sub
+
+    <Fact>
+    Public Sub SystemLock_HidesTheDeleteButtonsOfALockedPeriod()
+        AddUser("lock004", "0", "2")
+        SiteFixture.Execute("klkyo", "UPDATE klsyslock SET klget = 1, klget_ym = '2024/06' WHERE tcd = 13 AND hcd = 1;")
+        Try
+            Dim s = Hojyo("lock004", "p")
+            s.Post(Nothing, "事業月報削除")
+            Assert.DoesNotContain("name=""削除実行""", s.Html)
+        Finally
+            SiteFixture.Execute("klkyo", "UPDATE klsyslock SET klget = 0, klget_ym = NULL WHERE tcd = 13 AND hcd = 1;")
+        End Try
+        Dim t = Hojyo("lock004", "p")
+        t.Post(Nothing, "事業月報削除")
+        Assert.Contains("name=""削除実行""", t.Html)
+    End Sub
+
+    <Fact>
+    Public Sub YearDelete_ForTheSelectedInsurers_RecountsTheirPresenceAndProgress()
+        SiteFixture.Execute("kl000", "UPDATE 保険者マスタ SET sel = CASE WHEN hcd IN (2, 3) THEN 1 ELSE 0 END; DELETE FROM nena0; DELETE FROM nenb0; DELETE FROM 月年有無表 WHERE div = 2; DELETE FROM 状況F WHERE div = 'N';" &
+            "INSERT INTO nena0 (nendo, tcd, hcd) VALUES ('2024-01-01', 13, 1), ('2024-01-01', 13, 2), ('2024-01-01', 13, 3);" &
+            "INSERT INTO nenb0 (nendo, tcd, hcd) VALUES ('2024-01-01', 13, 2);" &
+            "INSERT INTO 月年有無表 (nendo, tcd, hcd, div, flg01, flg02, total) VALUES ('2024-01-01', 13, 2, 2, 1, 1, 2), ('2024-01-01', 13, 1, 2, 1, 0, 1);" &
+            "INSERT INTO 状況F (nendo, tcd, hcd, div, 更新f, 印刷f, 完了f) VALUES ('2024-01-01', 13, 2, 'N', 1, 1, 1), ('2024-01-01', 13, 1, 'N', 1, 1, 1);")
+        Try
+            Dim s = Hojyo("ken13", "pass13")
+            s.Post(Nothing, "事業年報削除")
+            Tick(s, "複保")
+            Assert.Equal("複数保険者処理", s.Value("HNM"))
+            Tick(s, "CHK_Y01", New Dictionary(Of String, String) From {{"複保", "on"}})
+            s.Post(New Dictionary(Of String, String) From {{"複保", "on"}, {"CHK_Y01", "on"}, {"SYY", "2024"}, {"EYY", "2024"}}, "削除実行")
+            Assert.Equal("削除処理 終了しました。", s.Value("MSG_STR"))
+            ' Only the insurers marked SEL = 1 lose their A表; insurer 1 keeps it and its counts.
+            Assert.Equal("1", SiteFixture.Scalar("kl000", "SELECT string_agg(hcd::text, ',') FROM nena0"))
+            Assert.Equal("0,1,1,0", SiteFixture.Scalar("kl000", "SELECT concat_ws(',', flg01, flg02, total, 削除後total) FROM 月年有無表 WHERE div = 2 AND hcd = 2"))
+            Assert.Equal("1,0,1,0", SiteFixture.Scalar("kl000", "SELECT concat_ws(',', flg01, flg02, total, 削除後total) FROM 月年有無表 WHERE div = 2 AND hcd = 1"))
+            Assert.Equal("0,0", SiteFixture.Scalar("kl000", "SELECT concat_ws(',', 更新f, 印刷f) FROM 状況F WHERE div = 'N' AND hcd = 2"))
+            Assert.Equal("1,1", SiteFixture.Scalar("kl000", "SELECT concat_ws(',', 更新f, 印刷f) FROM 状況F WHERE div = 'N' AND hcd = 1"))
+        Finally
+            SiteFixture.Execute("kl000", "UPDATE 保険者マスタ SET sel = 0;")
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ResultsDelete_DeletesTheTickedFormsTable_RecountsTheResultTableAndProgress()
+        SiteFixture.Execute("kl001", "DELETE FROM jisy041; DELETE FROM jisnb; DELETE FROM 実績有無表; DELETE FROM 状況F WHERE div = 'J';" &
+            "INSERT INTO jisy041 (nendo, tcd, hcd) VALUES ('2024-01-01', 13, 1); INSERT INTO jisnb (nendo, tcd, hcd) VALUES ('2024-01-01', 13, 1);" &
+            "INSERT INTO 実績有無表 (nendo, tcd, hcd, flg01, flg03, total) VALUES ('2024-01-01', 13, 1, 1, 1, 2);" &
+            "INSERT INTO 状況F (nendo, tcd, hcd, div, 更新f, 印刷f, 完了f) VALUES ('2024-01-01', 13, 1, 'J', 1, 1, 1);")
+        Dim s = Hojyo("hoken001", "pass001")
+        s.Post(Nothing, "実績報告削除")
+        Tick(s, "CHK_Y003")           ' 測定機関別年度集計票 (JISNB), the third check of JAN更新
+        s.Post(Nothing, "削除実行")
+        Assert.Contains("削除しました。", Alerts(s))
+        Assert.Equal("0,1", SiteFixture.Scalar("kl001", "SELECT concat_ws(',', (SELECT count(*) FROM jisnb), (SELECT count(*) FROM jisy041))"))
+        Assert.Equal("1,0,1", SiteFixture.Scalar("kl001", "SELECT concat_ws(',', flg01, flg03, total) FROM 実績有無表 WHERE hcd = 1"))
+        Assert.Equal("1,0,0", SiteFixture.Scalar("kl001", "SELECT concat_ws(',', 更新f, 印刷f, 完了f) FROM 状況F WHERE div = 'J' AND hcd = 1"))
+        Assert.Equal("1", SiteFixture.Scalar("kl001", "SELECT count(*) FROM log情報 WHERE 業務 = '実績報告' AND 動作内容 = '削除処理（一括）測定機関別年度集計票'"))
+    End Sub
+End Class
