@@ -176,10 +176,10 @@ Public Class JTPRINT
                 pdfpath(cnt) = pr1.gPdfFile
                 cnt += 1
             End If
-            ' Pdf_Add still runs with no data, and a True result replaces this message with the
-            ' URL.
-            If cnt = 0 Then rstr = "1,印刷データが有りません。"
-            If pr1.Pdf_Add(pdfpath) = True Then
+            ' With no data Pdf_Add is not called: it would read the empty first slot of pdfpath.
+            If cnt = 0 Then
+                rstr = "1,印刷データが有りません。"
+            ElseIf pr1.Pdf_Add(pdfpath) = True Then
                 rstr = "0," & pr1.gPdfFileUrl
             End If
         Catch ex As Exception

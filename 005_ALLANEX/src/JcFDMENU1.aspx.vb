@@ -383,21 +383,24 @@ Public Class JcFDMENU1
 
         pth_src = System.Configuration.ConfigurationManager.AppSettings("UpPath")
 
-        If FileUp県.FileName.Length Then
+        ' Mono reads the names of multipart parts as Latin-1, so FileUp県 never finds its file by its
+        ' Japanese name; the page posts this one file, taken from Request.Files as the loop below does.
+        Dim upName As String = If(Request.Files.Count > 0, System.IO.Path.GetFileName(Request.Files(0).FileName), "")
+        If upName.Length Then
             Try
                 Dim ix As Integer
                 For ix = 0 To Request.Files.Count - 1
 
                     Dim objFile As System.Web.HttpPostedFile = Request.Files(ix)
                     '内容
-                    If FileUp県.FileName.Length < 4 Then
+                    If upName.Length < 4 Then
                         MSG_STR.Value = "正しい入力ファイルを選択して下さい。"
                         MSG_KBN.Value = "1"
                         Return False
                     End If
                     ' The name must start with "kj" in any letter case, and be at least 4
                     ' characters long.
-                    If FileUp県.FileName.Substring(0, 2).ToLower <> "kj" Then
+                    If upName.Substring(0, 2).ToLower <> "kj" Then
                         MSG_STR.Value = "正しいファイルを選択して下さい。"
                         MSG_KBN.Value = "1"
                         Return False
@@ -539,7 +542,7 @@ Public Class JcFDMENU1
             '作業データUP
             If UPFILEmax > -1 Then
                 '作業ﾌｫﾙﾀﾞ作成
-                System.IO.Directory.CreateDirectory(wrk_path & "\" & wDIR)
+                System.IO.Directory.CreateDirectory(System.IO.Path.Combine(wrk_path, wDIR))
                 '作業ﾌｧｲﾙ作成
                 Dim swQ As New StreamWriter(wrk_path & "\" & wDIR & "\JC_WORK", True, r_sjis)
                 swQ.Write(wAllJOTAINEW_str)
@@ -556,7 +559,7 @@ Public Class JcFDMENU1
 
                 ' JCSFD2 and JCAN作成 below read FD.JCY01FWI rather than the work file, so they must
                 ' keep running after these steps.
-                FD.JC01FW(wrk_path & "\" & wDIR & "\JC_WORK")
+                FD.JC01FW(System.IO.Path.Combine(wrk_path, wDIR, "JC_WORK"))
 
 
                 '状況W作成-------------------------------------
@@ -592,7 +595,7 @@ Public Class JcFDMENU1
                     '正常分のバックアップ
                     File.Copy(pth_src & "\" & n_updFILE, compPATH & "\" & n_updFILE, True)
                     '処理分の削除
-                    System.IO.File.Delete(pth_src & "\" & n_updFILE)
+                    System.IO.File.Delete(System.IO.Path.Combine(pth_src, n_updFILE))
                 Next
 
                 ' The whole per-run work folder is removed recursively, including JC_WORK.

@@ -27,7 +27,9 @@ Public Class 複数選択
     Dim gchkkey As String
 
     Dim cm As New ClsCommon
-    Dim pm As ClsCommon.Param_Struct = Nothing
+    ' Late bound: the other parts' menus that open this page keep their own part's Param_Struct
+    ' (same field names) in Session("Param"); only the fields are read here.
+    Dim pm As Object = Nothing
 
     Dim hm As HoukenM = Nothing
 

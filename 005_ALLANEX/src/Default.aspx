@@ -1,0 +1,9 @@
+<%@ Page Language="C#" AutoEventWireup="false" Inherits="ALLANEX._Default" %>
+<!DOCTYPE html>
+<html>
+<head runat="server"><title></title></head>
+<body>
+  <form id="form1" runat="server">
+  </form>
+</body>
+</html>
