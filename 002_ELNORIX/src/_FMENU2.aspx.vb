@@ -426,8 +426,8 @@ Partial Public Class 未FMENU2
                 UPFILE = DirectCast(Session.Item("未FMENU2_FILE"), tag_FILE())
                 If UPFILE Is Nothing = False Then
                     For i As Integer = 0 To UPFILE.Length - 1
-                        If System.IO.File.Exists(UPFILE(i).PATH & "\" & UPFILE(i).FNAME) = True Then
-                            System.IO.File.Delete(UPFILE(i).PATH & "\" & UPFILE(i).FNAME)
+                        If System.IO.File.Exists(IO.Path.Combine(UPFILE(i).PATH, UPFILE(i).FNAME)) = True Then
+                            System.IO.File.Delete(IO.Path.Combine(UPFILE(i).PATH, UPFILE(i).FNAME))
                         End If
                     Next
                 End If
@@ -708,8 +708,8 @@ Partial Public Class 未FMENU2
                 UPFILE = DirectCast(Session.Item("未FDMENU2_FILE"), tag_FILE())
                 If UPFILE Is Nothing = False Then
                     For i As Integer = 0 To UPFILE.Length - 1
-                        If System.IO.File.Exists(UPFILE(i).PATH & "\" & UPFILE(i).FNAME) = True Then
-                            System.IO.File.Delete(UPFILE(i).PATH & "\" & UPFILE(i).FNAME)
+                        If System.IO.File.Exists(IO.Path.Combine(UPFILE(i).PATH, UPFILE(i).FNAME)) = True Then
+                            System.IO.File.Delete(IO.Path.Combine(UPFILE(i).PATH, UPFILE(i).FNAME))
                         End If
                     Next
                 End If
@@ -795,7 +795,7 @@ Partial Public Class 未FMENU2
     End Sub
 
     Private Shared Function IsInFolder(ByVal basePath As String, ByVal filePath As String) As Boolean
-        Dim baseFull As String = System.IO.Path.GetFullPath(basePath & "\")
+        Dim baseFull As String = System.IO.Path.GetFullPath(basePath & System.IO.Path.DirectorySeparatorChar)
         Dim fileFull As String = System.IO.Path.GetFullPath(filePath)
         Return fileFull.StartsWith(baseFull, StringComparison.OrdinalIgnoreCase)
     End Function
@@ -826,7 +826,7 @@ Partial Public Class 未FMENU2
                 継続番号.Value = "001"
                 Dim OutPath As String = ConfigurationManager.AppSettings("WorkPath")
                 Dim InFold As String = "OUT_" & KenNo & HtuName & "_" & System.DateTime.Now.ToString("yyyyMMdd") & "_" & System.DateTime.Now.ToString("HHmmss") & System.DateTime.Now.Millisecond.ToString("000")
-                Directory.CreateDirectory(OutPath & "\" & InFold)
+                Directory.CreateDirectory(IO.Path.Combine(OutPath, InFold))
                 gPath = OutPath
                 gFold = InFold
             Case Else
@@ -851,7 +851,7 @@ Partial Public Class 未FMENU2
             Select Case 継続番号.Value
                 Case "001"
                 '進達
-                    FDC.進達国出(gPath & "\" & gFold & "\CMSINTAT.KEN", HtuNo, KenNo)
+                    FDC.進達国出(IO.Path.Combine(gPath, gFold, "CMSINTAT.KEN"), HtuNo, KenNo)
                     If FDC.CHKCNT = 0 Then
                         Throw New Exception("進達国出 当道府県マスタが設定されていません。", New Exception)
                     Else
@@ -859,20 +859,20 @@ Partial Public Class 未FMENU2
                     End If
 
                 Case "002"
-                    FDC.未FD001国(gPath & "\" & gFold & "\CM00100.KEN", HtuNo, KenNo)
+                    FDC.未FD001国(IO.Path.Combine(gPath, gFold, "CM00100.KEN"), HtuNo, KenNo)
                     実行MES.Text = "様式第２"
 
                 Case "003"
-                    FDC.未FD02国(gPath & "\" & gFold & "\CM02000.KEN", HtuNo, KenNo)
+                    FDC.未FD02国(IO.Path.Combine(gPath, gFold, "CM02000.KEN"), HtuNo, KenNo)
                     実行MES.Text = "様式第７"
 
                 Case "004"
-                    FDC.未FD07国(gPath & "\" & gFold & "\CM07000.KEN", HtuNo, KenNo)
+                    FDC.未FD07国(IO.Path.Combine(gPath, gFold, "CM07000.KEN"), HtuNo, KenNo)
                     実行MES.Text = "繰入金額集計表"
 
                 Case "005"
-                    FDC.未FD繰国(gPath & "\" & gFold & "\CMK1000.KEN", HtuNo, KenNo)
-                    FDC.未FD繰計国(gPath & "\" & gFold & "\CMK1000.KEN", HtuNo, KenNo)
+                    FDC.未FD繰国(IO.Path.Combine(gPath, gFold, "CMK1000.KEN"), HtuNo, KenNo)
+                    FDC.未FD繰計国(IO.Path.Combine(gPath, gFold, "CMK1000.KEN"), HtuNo, KenNo)
                     継続番号.Value = "END"
             End Select
 
@@ -902,9 +902,9 @@ Partial Public Class 未FMENU2
 
                 exec = """" & "a" & """"
                 exp_file = """" & "-r1 -jp0 -c1 -m1 -n1" & """"
-                Dim CompFile As String = """" & gPath & "\" & gFold & "\" & LHAFile & """"
+                Dim CompFile As String = """" & IO.Path.Combine(gPath, gFold, LHAFile) & """"
                 Dim InFiles As String = ""
-                InFiles = """" & gPath & "\" & gFold & "\*.*" & """"
+                InFiles = """" & IO.Path.Combine(gPath, gFold) & "\*.*" & """"
 
                 Dim p As Process = Process.Start(HttpContext.Current.Server.MapPath("./") + "/bin/LHA32.EXE", exec + " " + exp_file + " " + CompFile + " " + InFiles)
 
@@ -924,7 +924,7 @@ Partial Public Class 未FMENU2
 
                 'ﾀﾞｳﾝﾛｰﾄﾞ
                 DWNAME.Value = LHAFile
-                DWPATH.Value = gPath & "\" & gFold & "\" & LHAFile
+                DWPATH.Value = IO.Path.Combine(gPath, gFold, LHAFile)
                 処理.Value = "ダウンロード"
                 cm.CyouLog_Put(userid.Value, HtuNo, HtuNo, TNAME.Text, "未就学児", "データ出力処理　都道府県レイアウト", "")  'ログ出力
             End If
@@ -981,7 +981,7 @@ Partial Public Class 未FMENU2
                             県読込チェック = False
                             Exit Function
                         End If
-                        postedFile.SaveAs(strPathUP & "\" & System.IO.Path.GetFileName(postedFile.FileName))
+                        postedFile.SaveAs(IO.Path.Combine(strPathUP, System.IO.Path.GetFileName(postedFile.FileName)))
 
                         upNAME.Value = System.IO.Path.GetFileName(postedFile.FileName)
 
@@ -1053,8 +1053,8 @@ Partial Public Class 未FMENU2
 
             exec = """" & "e" & """"
             exp_file = """" & "-a1 -r2 -jp0 -c1 -m1 -n1" & """"
-            Dim CompFile As String = """" & UpDir & "\" & System.IO.Path.GetFileName(upNAME.Value) & """"
-            Dim ExpPath As String = """" & gWorkPath & "\" & gFold1 & """"
+            Dim CompFile As String = """" & IO.Path.Combine(UpDir, System.IO.Path.GetFileName(upNAME.Value)) & """"
+            Dim ExpPath As String = """" & IO.Path.Combine(gWorkPath, gFold1) & """"
             Dim p As Process = Process.Start(HttpContext.Current.Server.MapPath("./") + "/bin/LHA32.EXE", exec + " " + exp_file + " " + CompFile + " " + ExpPath)
 
             'コマンドの終了を待機
@@ -1072,14 +1072,14 @@ Partial Public Class 未FMENU2
             Files(fIDX) = System.IO.Path.GetFileName(upNAME.Value)
 
             If fIDX > -1 Then
-                If IO.File.Exists(gWorkPath & "\" & gFold1 & "\" & "CMSINTAT.KEN") = False Then
+                If IO.File.Exists(IO.Path.Combine(gWorkPath, gFold1, "CMSINTAT.KEN")) = False Then
                     MSG_STR.Value = "進達情報が有りません。"
                     MSG_KBN.Value = "1"
                     読込処理 = False
                     Exit Function
                 End If
                 '新しい進達ファイルの読み込み文字列
-                Dim sr As New StreamReader(gWorkPath & "\" & gFold1 & "\" & "CMSINTAT.KEN", enc)
+                Dim sr As New StreamReader(IO.Path.Combine(gWorkPath, gFold1, "CMSINTAT.KEN"), enc)
                 strDAT = sr.ReadToEnd()
                 sr.Close()
 
@@ -1153,9 +1153,9 @@ Partial Public Class 未FMENU2
                             Dim temp As String = Files(i)
 
                             'オリジナルファイル移動
-                            IO.File.Copy(UpDir & "\" & temp, CompPath & "\" & temp, True)
+                            IO.File.Copy(IO.Path.Combine(UpDir, temp), IO.Path.Combine(CompPath, temp), True)
                             'バックアップ成功したのでオリジナルファイル削除
-                            IO.File.Delete(UpDir & "\" & temp)
+                            IO.File.Delete(IO.Path.Combine(UpDir, temp))
                         Next
 
                         If bBegin = True Then
@@ -1169,7 +1169,7 @@ Partial Public Class 未FMENU2
                     End If
                 End If
                 'ワーク消し
-                IO.Directory.Delete(gWorkPath & "\" & gFold1, True)
+                IO.Directory.Delete(IO.Path.Combine(gWorkPath, gFold1), True)
             End If
 
             If bBegin = True Then
@@ -1436,7 +1436,7 @@ Partial Public Class 未FMENU2
             Dim warf7 As Integer = 0
             Dim warf50 As Integer = 0
 
-            Dim files() As String = IO.Directory.GetFiles(wPath & "\" & gFold1, "*", IO.SearchOption.AllDirectories)
+            Dim files() As String = IO.Directory.GetFiles(IO.Path.Combine(wPath, gFold1), "*", IO.SearchOption.AllDirectories)
             'OUTファイル数分ループ（振分処理ループ）CMF.ERR
             For f As Integer = 0 To files.Length - 1
 
@@ -1453,16 +1453,16 @@ Partial Public Class 未FMENU2
             Next
 
             If warf4 = 1 Then
-                Call FD.未001国WKIN(wPath & "\" & gFold1 & "\" & "CM00100.KEN")
+                Call FD.未001国WKIN(IO.Path.Combine(wPath, gFold1, "CM00100.KEN"))
             End If
             If warf6 = 1 Then
-                Call FD.未02国WKIN(wPath & "\" & gFold1 & "\" & "CM02000.KEN")
+                Call FD.未02国WKIN(IO.Path.Combine(wPath, gFold1, "CM02000.KEN"))
             End If
             If warf7 = 1 Then
-                Call FD.未07国WKIN(wPath & "\" & gFold1 & "\" & "CM07000.KEN")
+                Call FD.未07国WKIN(IO.Path.Combine(wPath, gFold1, "CM07000.KEN"))
             End If
             If warf50 = 1 Then
-                Call FD.未繰入国WKIN(wPath & "\" & gFold1 & "\" & "CMK1000.KEN")
+                Call FD.未繰入国WKIN(IO.Path.Combine(wPath, gFold1, "CMK1000.KEN"))
             End If
             入力処理 = True
             'OUTファイル数分ループ（振分処理ループ）エンド
