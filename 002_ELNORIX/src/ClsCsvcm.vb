@@ -104,43 +104,6 @@ Public Class ClsCsvcm
 
     End Function
 
-    ''' <summary>
-    ''' An 8-character pDate is taken as yyyyMMdd and slashed, e.g. "20200415" becomes "2020/04/15";
-    ''' other lengths go straight to Date.Parse. pYM "Y", "M" or "D" shifts the date by KAZU. Any
-    ''' other pYM returns the parsed date unchanged, rendered by DateTime.ToString in the current
-    ''' culture. An empty pDate is returned as "".
-    ''' </summary>
-    Public Function HIdukeWA(pDate As String, KAZU As String, pYM As String) As String
-
-        Dim myDate As String = pDate
-
-        Try
-            If pDate = "" Then
-                Return myDate
-            End If
-            If Len(pDate) = 8 Then
-                pDate = Mid(pDate, 1, 4) & "/" & Mid(pDate, 5, 2) & "/" & Mid(pDate, 7, 2)
-            End If
-            Dim Mydt As DateTime = Date.Parse(pDate)
-            If pYM = "Y" Then
-                Mydt = Mydt.AddYears(KAZU)
-            End If
-            If pYM = "M" Then
-                Mydt = Mydt.AddMonths(KAZU)
-            End If
-            If pYM = "D" Then
-                Mydt = Mydt.AddDays(CInt(KAZU))
-            End If
-            myDate = Mydt.ToString
-
-            Return myDate
-
-        Catch ex As Exception
-            Throw New Exception("HizukeWa " & ex.Message, ex)
-        Finally
-        End Try
-
-    End Function
 
     ''' <summary>
     ''' Finds the GENGO row whose SDATE to EDATE range contains pDate. It returns two spaces, the
@@ -185,42 +148,6 @@ Public Class ClsCsvcm
 
     End Function
 
-    ''' <summary>
-    ''' Same as GetWareki with the month appended. The month is cut from characters 6 and 7 of
-    ''' pDate, so pDate must be laid out as yyyy/MM..., e.g. "2020/04/15" appends "04".
-    ''' </summary>
-    Public Function GetWarekiYM(pDate As String) As String
-
-        Dim Wareki As String = ""
-        Dim strGengo As String = ""
-        Dim strNen As String
-
-        Dim myINDATE As String
-        myINDATE = DateTime.Parse(pDate).ToString("yyyyMMdd")
-
-        Dim myReader As OdbcDataReader = Nothing
-        Dim mySql As String = ""
-        mySql = "Select * FROM GENGO Where SDATE <= '" & myINDATE & "' AND EDATE >= '" & myINDATE & "';"
-
-        Try
-            myReader = DBC.ExecuteSql2(mySql)
-            If myReader.HasRows Then
-                myReader.Read()
-                strGengo = myReader.Item("GENGO")
-                strNen = myReader.Item("SDATE")
-                strNen = strNen.Substring(0, 4)
-                strNen = (Integer.Parse(pDate.Substring(0, 4)) - Integer.Parse(strNen) + 1).ToString("00")
-                Wareki = "  " & strGengo & " " & strNen & pDate.Substring(5, 2)
-            End If
-            Return Wareki
-
-        Catch ex As Exception
-            Throw New Exception("GetWarekiYM " & ex.Message, ex)
-        Finally
-            myReader.Dispose()
-        End Try
-
-    End Function
     ''' <summary>
     ''' FMT is upper-cased first, so lower-case tokens such as "gg" work. GG is the era name, JJ the
     ''' two-digit era year, and MM and DD the two-digit month and day. ZM and ZD are the month and
@@ -280,20 +207,6 @@ Public Class ClsCsvcm
 
     End Function
 
-    Public Function DSPFLG(SRTWK As String(,), CNT As Integer) As String
-
-        Dim STS As Boolean = False
-
-        Dim ANS(2) As Integer
-        Dim FRCnt(2) As Integer
-        Dim LTcnt(2) As Integer
-        Dim MiCnt(2) As Integer
-        Dim KCCnt(2) As Integer
-        Dim GWCnt(2) As Integer
-
-        Return STS
-
-    End Function
 
     ''' <summary>
     ''' Returns pItem from the first matching row of pTable. A pItem containing "+", "-", "* " or "/
@@ -377,41 +290,7 @@ Public Class ClsCsvcm
         Return strValue
 
     End Function
-    ''' <summary>
-    ''' Returns the first column of the first row as Decimal, and 0 when no row matches. Expressions
-    ''' are detected the same way as in Refer.
-    ''' </summary>
-    Public Function Refer2(pTable As String, pItem As String, Optional pCond As String = "") As Decimal
-        '
-        Refer2 = 0
-        '
-        Dim myReader As OdbcDataReader = Nothing
-        Dim mySql As String = ""
-        Dim myDt As New DataTable
-        '
-        '複合
-        If pItem.IndexOf("+") >= 0 Or pItem.IndexOf("-") >= 0 Or pItem.IndexOf("* ") >= 0 Or pItem.IndexOf("/ ") >= 0 Then
-            pItem = pItem & " As item" '固定
-        End If
-        mySql = "SELECT " & pItem & " FROM " & pTable
-        If pCond <> "" Then
-            mySql = mySql & " Where " & pCond
-        End If
-        mySql = mySql & ";"
-        '
-        Try
-            myReader = DBC.ExecuteSql2(mySql)
-            If myReader.HasRows Then
-                myReader.Read()
-                Refer2 = myReader.Item(0)
-            End If
-            myReader.Dispose()
 
-        Catch ex As Exception
-            Throw New Exception("Refer2 " & ex.Message, ex)
-        End Try
-
-    End Function
 
     ''' <summary>
     ''' A null value gives "0" when pNum is True and "" otherwise. Any other value is returned
@@ -470,125 +349,6 @@ Public Class ClsCsvcm
         '
     End Function
 
-    ''' <summary>
-    ''' pKbn 1 returns True when a row matches. Any other pKbn gives the opposite, True when none
-    ''' matches. pData is quoted with its single quotes doubled, and a Nothing pData is compared as
-    ''' ''.
-    ''' </summary>
-    Public Function Exist(pKbn As Integer, pData As String, pTable As String, pItem As String, Optional pCond As String = "") As Boolean
-        Exist = False
-        '
-        Dim myReader As OdbcDataReader = Nothing
-        Dim mySql As String = ""
-        '
-        mySql = "SELECT " & pItem & " FROM " & pTable & " Where " & pItem & "= '" & If(pData, "").Replace("'", "''") & "'"
-        If pCond <> "" Then
-            mySql = mySql & " AND " & pCond
-        End If
-        mySql = mySql & ";"
-
-        Try
-
-            myReader = DBC.ExecuteSql2(mySql)
-            If myReader.HasRows Then
-                myReader.Read()
-                If pKbn = 1 Then
-                    Exist = True
-                Else
-                    Exist = False
-                End If
-            Else
-                If pKbn = 1 Then
-                    Exist = False
-                Else
-                    Exist = True
-                End If
-            End If
-
-        Catch ex As Exception
-            Throw New Exception("Exist1 " & ex.Message, ex)
-        Finally
-        End Try
-
-    End Function
-    ''' <summary>
-    ''' Same rule as the string overload, but pData goes into the SQL unquoted, as a number.
-    ''' </summary>
-    Public Function Exist(pKbn As Integer, pData As Long, pTable As String, pItem As String, Optional pCond As String = "") As Boolean
-        Exist = False
-        '
-        Dim myReader As OdbcDataReader = Nothing
-        Dim mySql As String = ""
-        '
-        mySql = "SELECT " & pItem & " FROM " & pTable & " Where " & pItem & "= " & pData
-        If pCond <> "" Then
-            mySql = mySql & " AND " & pCond
-        End If
-        mySql = mySql & ";"
-        '
-        Try
-
-            myReader = DBC.ExecuteSql2(mySql)
-            If myReader.HasRows Then
-                myReader.Read()
-                If pKbn = 1 Then
-                    Exist = True
-                Else
-                    Exist = False
-                End If
-            Else
-                If pKbn = 1 Then
-                    Exist = False
-                Else
-                    Exist = True
-                End If
-            End If
-
-        Catch ex As Exception
-            Throw New Exception("Exist2 " & ex.Message, ex)
-        Finally
-        End Try
-
-    End Function
-    ''' <summary>
-    ''' Same rule as the string overload, but pData goes into the SQL unquoted, as a number.
-    ''' </summary>
-    Public Function Exist(pKbn As Integer, pData As Decimal, pTable As String, pItem As String, Optional pCond As String = "") As Boolean
-        Exist = False
-        '
-        Dim myReader As OdbcDataReader = Nothing
-        Dim mySql As String = ""
-        '
-        mySql = "SELECT " & pItem & " FROM " & pTable & " Where " & pItem & "= " & pData
-        If pCond <> "" Then
-            mySql = mySql & " AND " & pCond
-        End If
-        mySql = mySql & ";"
-        '
-        Try
-
-            myReader = DBC.ExecuteSql2(mySql)
-            If myReader.HasRows Then
-                myReader.Read()
-                If pKbn = 1 Then
-                    Exist = True
-                Else
-                    Exist = False
-                End If
-            Else
-                If pKbn = 1 Then
-                    Exist = False
-                Else
-                    Exist = True
-                End If
-            End If
-
-        Catch ex As Exception
-            Throw New Exception("Exist3 " & ex.Message, ex)
-        Finally
-        End Try
-
-    End Function
 
     Public Function 未繰入金額CSV出力(ByVal g選択 As Integer, ByVal pPATH As String, ByVal pﾈﾝﾄﾞ As String, ByVal pﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ As String, ByVal pﾎｹﾝｼｬﾊﾞﾝｺﾞｳ As String) As Boolean
         '
