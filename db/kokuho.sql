@@ -341,7 +341,7 @@ CREATE TABLE 基盤安定表計 (
 );
 CREATE TABLE 様式1h (
     pkseq serial PRIMARY KEY, 年度 date NOT NULL, 都道府県番号 integer NOT NULL, 保険者番号 integer NOT NULL,
-    h011 varchar(100) DEFAULT '', h012a varchar(100) DEFAULT '', h013 date, h016 numeric DEFAULT 0, h017 varchar(100) DEFAULT '', h018 varchar(100) DEFAULT '', h019 varchar(100) DEFAULT '', h020 varchar(100) DEFAULT '', h021 varchar(100) DEFAULT '', h031 numeric DEFAULT 0, h032 numeric DEFAULT 0, updchk varchar(20) NOT NULL DEFAULT '', 省令8条 varchar(20) DEFAULT ''
+    h011 varchar(100) DEFAULT '', h012a varchar(100) DEFAULT '', h013 date, h016 varchar(20) DEFAULT '', h017 varchar(100) DEFAULT '', h018 varchar(100) DEFAULT '', h019 varchar(100) DEFAULT '', h020 varchar(100) DEFAULT '', h021 varchar(100) DEFAULT '', h031 numeric DEFAULT 0, h032 numeric DEFAULT 0, updchk varchar(20) NOT NULL DEFAULT '', 省令8条 varchar(20) DEFAULT ''
 );
 CREATE TABLE 様式21hf1 (
     pkseq serial PRIMARY KEY, 年度 date NOT NULL, 都道府県番号 integer NOT NULL, 保険者番号 integer NOT NULL,
@@ -641,7 +641,7 @@ CREATE TABLE 様式2h (
 );
 CREATE TABLE 様式3h (
     pkseq serial PRIMARY KEY, 年度 date NOT NULL, 都道府県番号 integer NOT NULL, 保険者番号 integer NOT NULL,
-    h011 varchar(100) DEFAULT '', h012a varchar(100) DEFAULT '', h013 date, h016 numeric DEFAULT 0, h017 varchar(100) DEFAULT '', h018 varchar(100) DEFAULT '', h019 varchar(100) DEFAULT '', h020 varchar(100) DEFAULT '', h021 varchar(100) DEFAULT '', h031 date, h034 numeric DEFAULT 0, h035 numeric DEFAULT 0, h036 numeric DEFAULT 0, h037 numeric DEFAULT 0, updchk varchar(20) NOT NULL DEFAULT '', 省令8条 varchar(20) DEFAULT ''
+    h011 varchar(100) DEFAULT '', h012a varchar(100) DEFAULT '', h013 date, h016 varchar(20) DEFAULT '', h017 varchar(100) DEFAULT '', h018 varchar(100) DEFAULT '', h019 varchar(100) DEFAULT '', h020 varchar(100) DEFAULT '', h021 varchar(100) DEFAULT '', h031 date, h034 numeric DEFAULT 0, h035 numeric DEFAULT 0, h036 numeric DEFAULT 0, h037 numeric DEFAULT 0, updchk varchar(20) NOT NULL DEFAULT '', 省令8条 varchar(20) DEFAULT ''
 );
 -- The checks of ClsCheck.基…CHK (placeholder texts) for the seeded year.
 INSERT INTO errmast VALUES ('2024-01-01', 'K020001', 1, '', 'K020001 のチェック'),

@@ -684,7 +684,8 @@ Partial Public Class FPDCLASSck
     '* 機能　: 数値項目をSQL文用の数値文字列に変換します。
     '******************************************************************************
     Private Function 数値文字列_147(pVAL As String) As String
-        Return Decimal.Parse(pVAL, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture).ToString(Globalization.CultureInfo.InvariantCulture)
+        Decimal.Parse(pVAL, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture)
+        Return pVAL.Trim()
     End Function
 
 End Class

@@ -227,14 +227,14 @@ Partial Public Class 基FMENU1
 
                 ' When 基CNT1入 returns False for the merged CHCONTL, the import stops with a
                 ' message.
-                If FD.基CNT1入(wkPath & "\" & pfold1 & "\" & "CHCONTL") = False Then
+                If FD.基CNT1入(IO.Path.Combine(wkPath, pfold1, "CHCONTL")) = False Then
                     MSG_STR.Value = "保険基盤（市町村）のデータではありません。確認して下さい。"
                     MSG_KBN.Value = "1"
                     読込前_処理 = False
                     Exit Function
 
                 End If
-                FD.基CNT2入(wkPath & "\" & pfold1 & "\" & "CHCONTL")
+                FD.基CNT2入(IO.Path.Combine(wkPath, pfold1, "CHCONTL"))
 
                 'バルクインサートへ転送
                 For i As Integer = 0 To FD.CONTLWK.GetLength(1) - 1
