@@ -180,4 +180,18 @@ Public Class Part003Tests
         s.Post(Nothing, "ﾁｪｯｸボタン")
         Assert.Equal("○○○○", Q("SELECT string_agg(正誤, '' ORDER BY errcd) FROM cherr WHERE hcd = 1"))
     End Sub
+
+    <Fact>
+    Public Sub LockRule_AMonitorUsersClosedYearOpensReadOnly()
+        Forms()
+        SiteFixture.Execute("klkyo", "UPDATE kluser SET opt3 = '1' WHERE id = 'hoken001'; UPDATE klsyslock SET telvenia = 1, telvenia_ym = '2024' WHERE tcd = 13 AND hcd = 1")
+        Try
+            Dim s = Start()
+            s.Post(F("処理", "処理2"), "様02")
+            Assert.EndsWith("/産02画.aspx", PathOf(s))
+            Assert.DoesNotContain("登録ボタン", s.Html)
+        Finally
+            SiteFixture.Execute("klkyo", "UPDATE kluser SET opt3 = '0' WHERE id = 'hoken001'; UPDATE klsyslock SET telvenia = 0, telvenia_ym = NULL WHERE tcd = 13 AND hcd = 1")
+        End Try
+    End Sub
 End Class

@@ -58,6 +58,11 @@ Partial Public Class 産menu1
         gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ = pm.gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ
         gﾈﾝﾄﾞ = pm.gﾈﾝﾄﾞ
 
+        If pm.gopt3 = "1" Or pm.gopt3 = "2" Then                    'オプション３(1:モニター 2:デモ)　の時，締めた年度は読込専用
+            pm.gLock = SysLock_Get()
+            Session("Param") = pm
+        End If
+
         If Not IsPostBack Then
             NENDO.Text = cm.GetWareki(gﾈﾝﾄﾞ.ToString("yyyyMMdd")) & "年度"
             TCD.Text = gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ.ToString("00")
@@ -193,6 +198,19 @@ Partial Public Class 産menu1
         Response.Cookies("klparam").Expires = DateTime.Now.AddDays(1)
         Response.Redirect("../KLKYO/KLMENU.aspx", False)
     End Sub
+
+    'ロックの時 1を返す（KLSYSLOCK の TELVENIA_YM 年度までが締め）
+    Private Function SysLock_Get() As Integer
+        Using con As New OdbcConnection("DSN=klkyo;UID=kokuho;PWD=kokuho"),
+              cmd As New OdbcCommand("SELECT TELVENIA_YM FROM KLSYSLOCK WHERE TELVENIA = 1 AND TCD = ? AND HCD = (SELECT HCD FROM KLUSER WHERE ID = ?)", con)
+            cmd.Parameters.Add("TCD", OdbcType.Int).Value = gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ
+            cmd.Parameters.Add("ID", OdbcType.VarChar).Value = If(guserid, "")
+            con.Open()
+            Dim ym As Object = cmd.ExecuteScalar()
+            If ym IsNot Nothing AndAlso Not IsDBNull(ym) AndAlso IsDate(ym & "/01/01") AndAlso Date.Parse(ym & "/01/01") >= gﾈﾝﾄﾞ Then Return 1
+        End Using
+        Return 0
+    End Function
 
     Private Sub Window_Open(ByVal pName As String, Optional ByVal pTitle As String = "印刷画面")
         ClientScript.RegisterStartupScript(Me.GetType(), "open", "window.open('" & pName & "','" & pTitle & "','scrollbars=yes,left=0,top=0,resizable=yes,width=900,height=750');", True)
