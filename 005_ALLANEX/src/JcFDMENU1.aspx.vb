@@ -6,7 +6,7 @@ Imports System.Configuration
 Public Class JcFDMENU1
     Inherits System.Web.UI.Page
     ''' <summary>
-    ''' PATH and FNAME are joined with "\" wherever the file is used.
+    ''' PATH and FNAME are joined wherever the file is used.
     ''' </summary>
     Private Structure tag_FILE
         Dim PATH As String
@@ -135,8 +135,8 @@ Public Class JcFDMENU1
                     If Not (UPFILE Is Nothing) Then
                         'ファイル全削除
                         For ix = 0 To UPFILE.Length - 1
-                            If System.IO.File.Exists(UPFILE(ix).PATH & "\" & UPFILE(ix).FNAME) Then
-                                System.IO.File.Delete(UPFILE(ix).PATH & "\" & UPFILE(ix).FNAME)
+                            If System.IO.File.Exists(System.IO.Path.Combine(UPFILE(ix).PATH, UPFILE(ix).FNAME)) Then
+                                System.IO.File.Delete(System.IO.Path.Combine(UPFILE(ix).PATH, UPFILE(ix).FNAME))
                             End If
                         Next
                     End If
@@ -360,8 +360,8 @@ Public Class JcFDMENU1
                 If Not (UPFILE Is Nothing) Then
                     'ファイル全削除
                     For ix = 0 To UPFILE.Length - 1
-                        If System.IO.File.Exists(UPFILE(ix).PATH & "\" & UPFILE(ix).FNAME) Then
-                            System.IO.File.Delete(UPFILE(ix).PATH & "\" & UPFILE(ix).FNAME)
+                        If System.IO.File.Exists(System.IO.Path.Combine(UPFILE(ix).PATH, UPFILE(ix).FNAME)) Then
+                            System.IO.File.Delete(System.IO.Path.Combine(UPFILE(ix).PATH, UPFILE(ix).FNAME))
                         End If
                     Next
                 End If
