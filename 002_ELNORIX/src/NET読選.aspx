@@ -19,26 +19,26 @@
     <asp:Label ID="Label15" runat="server" />
     <asp:ScriptManager ID="ScriptManager1" runat="server" />
     <asp:UpdatePanel ID="UpdatePanel1" runat="server"><ContentTemplate></ContentTemplate></asp:UpdatePanel>
-    <asp:CheckBox ID="読込Ｆ101" runat="server" />
-    <asp:CheckBox ID="読込Ｆ102" runat="server" />
-    <asp:CheckBox ID="読込Ｆ103" runat="server" />
-    <asp:CheckBox ID="読込Ｆ104" runat="server" />
-    <asp:CheckBox ID="読込Ｆ105" runat="server" />
-    <asp:CheckBox ID="読込Ｆ106" runat="server" />
-    <asp:CheckBox ID="読込Ｆ107" runat="server" />
-    <asp:CheckBox ID="読込Ｆ108" runat="server" />
-    <asp:CheckBox ID="読込Ｆ109" runat="server" />
-    <asp:CheckBox ID="読込Ｆ110" runat="server" />
-    <asp:CheckBox ID="読込Ｆ111" runat="server" />
-    <asp:CheckBox ID="読込Ｆ112" runat="server" />
-    <asp:CheckBox ID="読込Ｆ113" runat="server" />
-    <asp:CheckBox ID="読込Ｆ114" runat="server" />
-    <asp:CheckBox ID="読込Ｆ115" runat="server" />
-    <asp:CheckBox ID="読込Ｆ116" runat="server" />
-    <asp:CheckBox ID="読込Ｆ117" runat="server" />
-    <asp:CheckBox ID="読込Ｆ118" runat="server" />
-    <asp:CheckBox ID="読込Ｆ119" runat="server" />
-    <asp:CheckBox ID="読込Ｆ120" runat="server" />
+    <asp:CheckBox ID="読込Ｆ101" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="読込Ｆ102" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="読込Ｆ103" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="読込Ｆ104" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="読込Ｆ105" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="読込Ｆ106" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="読込Ｆ107" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="読込Ｆ108" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="読込Ｆ109" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="読込Ｆ110" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="読込Ｆ111" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="読込Ｆ112" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="読込Ｆ113" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="読込Ｆ114" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="読込Ｆ115" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="読込Ｆ116" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="読込Ｆ117" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="読込Ｆ118" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="読込Ｆ119" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="読込Ｆ120" runat="server" AutoPostBack="true" />
     <asp:TextBox ID="SELNM101" runat="server" />
     <asp:TextBox ID="SELNM102" runat="server" />
     <asp:TextBox ID="SELNM103" runat="server" />
@@ -154,26 +154,26 @@
     <asp:TextBox ID="圧縮有無118" runat="server" />
     <asp:TextBox ID="圧縮有無119" runat="server" />
     <asp:TextBox ID="圧縮有無120" runat="server" />
-    <asp:CheckBox ID="読込Ｆ201" runat="server" />
-    <asp:CheckBox ID="読込Ｆ202" runat="server" />
-    <asp:CheckBox ID="読込Ｆ203" runat="server" />
-    <asp:CheckBox ID="読込Ｆ204" runat="server" />
-    <asp:CheckBox ID="読込Ｆ205" runat="server" />
-    <asp:CheckBox ID="読込Ｆ206" runat="server" />
-    <asp:CheckBox ID="読込Ｆ207" runat="server" />
-    <asp:CheckBox ID="読込Ｆ208" runat="server" />
-    <asp:CheckBox ID="読込Ｆ209" runat="server" />
-    <asp:CheckBox ID="読込Ｆ210" runat="server" />
-    <asp:CheckBox ID="読込Ｆ211" runat="server" />
-    <asp:CheckBox ID="読込Ｆ212" runat="server" />
-    <asp:CheckBox ID="読込Ｆ213" runat="server" />
-    <asp:CheckBox ID="読込Ｆ214" runat="server" />
-    <asp:CheckBox ID="読込Ｆ215" runat="server" />
-    <asp:CheckBox ID="読込Ｆ216" runat="server" />
-    <asp:CheckBox ID="読込Ｆ217" runat="server" />
-    <asp:CheckBox ID="読込Ｆ218" runat="server" />
-    <asp:CheckBox ID="読込Ｆ219" runat="server" />
-    <asp:CheckBox ID="読込Ｆ220" runat="server" />
+    <asp:CheckBox ID="読込Ｆ201" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="読込Ｆ202" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="読込Ｆ203" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="読込Ｆ204" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="読込Ｆ205" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="読込Ｆ206" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="読込Ｆ207" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="読込Ｆ208" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="読込Ｆ209" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="読込Ｆ210" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="読込Ｆ211" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="読込Ｆ212" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="読込Ｆ213" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="読込Ｆ214" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="読込Ｆ215" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="読込Ｆ216" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="読込Ｆ217" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="読込Ｆ218" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="読込Ｆ219" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="読込Ｆ220" runat="server" AutoPostBack="true" />
     <asp:TextBox ID="SELNM201" runat="server" />
     <asp:TextBox ID="SELNM202" runat="server" />
     <asp:TextBox ID="SELNM203" runat="server" />

@@ -21,14 +21,14 @@
     <asp:Label ID="HCD" runat="server" />
     <asp:TextBox ID="HNAME" runat="server" />
     <asp:Label ID="Label12" runat="server" />
-    <asp:CheckBox ID="圧縮ファイル" runat="server" />
-    <asp:CheckBox ID="ﾈｯﾄﾜｰｸ報告" runat="server" />
+    <asp:CheckBox ID="圧縮ファイル" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="ﾈｯﾄﾜｰｸ報告" runat="server" AutoPostBack="true" />
     <asp:Label ID="Label4" runat="server" />
     <asp:Label ID="Label7" runat="server" />
     <asp:Label ID="処理1" runat="server" />
     <asp:Label ID="Label13" runat="server" />
-    <asp:RadioButton ID="入出1" runat="server" GroupName="入出" />
-    <asp:RadioButton ID="入出2" runat="server" GroupName="入出" />
+    <asp:RadioButton ID="入出1" runat="server" AutoPostBack="true" GroupName="入出" />
+    <asp:RadioButton ID="入出2" runat="server" AutoPostBack="true" GroupName="入出" />
     <asp:Label ID="Label26" runat="server" />
     <asp:RadioButton ID="種別1" runat="server" GroupName="種別" />
     <asp:RadioButton ID="種別2" runat="server" GroupName="種別" />

@@ -18,14 +18,14 @@
     <asp:FileUpload ID="FileUp県" runat="server" />
     <asp:UpdatePanel ID="UpdatePanel3" runat="server"><ContentTemplate></ContentTemplate></asp:UpdatePanel>
     <asp:Label ID="Label12" runat="server" />
-    <asp:CheckBox ID="圧縮ファイル" runat="server" />
-    <asp:CheckBox ID="ﾈｯﾄﾜｰｸ報告" runat="server" />
+    <asp:CheckBox ID="圧縮ファイル" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="ﾈｯﾄﾜｰｸ報告" runat="server" AutoPostBack="true" />
     <asp:Label ID="Label4" runat="server" />
     <asp:Label ID="Label7" runat="server" />
     <asp:Label ID="処理1" runat="server" />
     <asp:Label ID="Label13" runat="server" />
-    <asp:RadioButton ID="入出1" runat="server" GroupName="入出" />
-    <asp:RadioButton ID="入出2" runat="server" GroupName="入出" />
+    <asp:RadioButton ID="入出1" runat="server" AutoPostBack="true" GroupName="入出" />
+    <asp:RadioButton ID="入出2" runat="server" AutoPostBack="true" GroupName="入出" />
     <asp:Button ID="事業月報保険者" runat="server" Text="事業月報保険者" />
     <asp:Button ID="終了" runat="server" Text="終了" />
     <asp:UpdatePanel ID="UpdatePanel2" runat="server"><ContentTemplate></ContentTemplate></asp:UpdatePanel>

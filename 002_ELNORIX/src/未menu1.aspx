@@ -26,18 +26,18 @@
     <asp:Button ID="終了" runat="server" Text="終了" />
     <asp:ScriptManager ID="ScriptManager1" runat="server" />
     <asp:UpdatePanel ID="UpdatePanel1" runat="server"><ContentTemplate></ContentTemplate></asp:UpdatePanel>
-    <asp:TextBox ID="HCD" runat="server" />
+    <asp:TextBox ID="HCD" runat="server" AutoPostBack="true" />
     <asp:TextBox ID="HNM" runat="server" />
     <asp:Label ID="ﾁｪｯｸ日時" runat="server" />
     <asp:Label ID="印刷日時" runat="server" />
     <asp:Label ID="lbl報告" runat="server" />
     <asp:Button ID="様式選択一覧" runat="server" Text="様式選択一覧" />
-    <asp:RadioButton ID="処理1" runat="server" GroupName="処理区分" />
-    <asp:RadioButton ID="処理2" runat="server" GroupName="処理区分" />
-    <asp:RadioButton ID="処理3" runat="server" GroupName="処理区分" />
-    <asp:RadioButton ID="処理4" runat="server" GroupName="処理区分" />
-    <asp:RadioButton ID="処理5" runat="server" GroupName="処理区分" />
-    <asp:RadioButton ID="処理6" runat="server" GroupName="処理区分" />
+    <asp:RadioButton ID="処理1" runat="server" AutoPostBack="true" GroupName="処理区分" />
+    <asp:RadioButton ID="処理2" runat="server" AutoPostBack="true" GroupName="処理区分" />
+    <asp:RadioButton ID="処理3" runat="server" AutoPostBack="true" GroupName="処理区分" />
+    <asp:RadioButton ID="処理4" runat="server" AutoPostBack="true" GroupName="処理区分" />
+    <asp:RadioButton ID="処理5" runat="server" AutoPostBack="true" GroupName="処理区分" />
+    <asp:RadioButton ID="処理6" runat="server" AutoPostBack="true" GroupName="処理区分" />
     <asp:TextBox ID="状況1" runat="server" />
     <asp:TextBox ID="状況2" runat="server" />
     <asp:TextBox ID="状況3" runat="server" />
@@ -53,11 +53,11 @@
     <asp:Label ID="有無繰入" runat="server" />
     <asp:Label ID="有無Y02" runat="server" />
     <asp:Label ID="有無Y07" runat="server" />
-    <asp:CheckBox ID="SEL_001" runat="server" />
-    <asp:CheckBox ID="SEL_002" runat="server" />
-    <asp:CheckBox ID="SEL_003" runat="server" />
+    <asp:CheckBox ID="SEL_001" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="SEL_002" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="SEL_003" runat="server" AutoPostBack="true" />
     <asp:Button ID="様式選択" runat="server" Text="様式選択" />
-    <asp:CheckBox ID="複保" runat="server" />
+    <asp:CheckBox ID="複保" runat="server" AutoPostBack="true" />
     <asp:Button ID="複数保険者設定" runat="server" Text="複数保険者設定" />
     <asp:Button ID="一括処理" runat="server" Text="一括処理" />
     <asp:UpdatePanel ID="UpdatePanel2" runat="server"><ContentTemplate></ContentTemplate></asp:UpdatePanel>

@@ -29,9 +29,9 @@
     <asp:TextBox ID="保険者状況" runat="server" />
     <asp:Label ID="ﾁｪｯｸ日時" runat="server" />
     <asp:Label ID="印刷日時" runat="server" />
-    <asp:RadioButton ID="処理1" runat="server" GroupName="処理" />
-    <asp:RadioButton ID="処理2" runat="server" GroupName="処理" />
-    <asp:RadioButton ID="処理3" runat="server" GroupName="処理" />
+    <asp:RadioButton ID="処理1" runat="server" AutoPostBack="true" GroupName="処理" />
+    <asp:RadioButton ID="処理2" runat="server" AutoPostBack="true" GroupName="処理" />
+    <asp:RadioButton ID="処理3" runat="server" AutoPostBack="true" GroupName="処理" />
     <asp:TextBox ID="状況1" runat="server" />
     <asp:TextBox ID="状況2" runat="server" />
     <asp:TextBox ID="状況3" runat="server" />

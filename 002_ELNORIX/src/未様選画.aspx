@@ -10,11 +10,11 @@
     <asp:TextBox ID="都道府県名" runat="server" />
     <asp:TextBox ID="保険者番号" runat="server" />
     <asp:TextBox ID="保険者名" runat="server" />
-    <asp:CheckBox ID="SEL01" runat="server" />
+    <asp:CheckBox ID="SEL01" runat="server" AutoPostBack="true" />
     <asp:TextBox ID="選択01" runat="server" />
-    <asp:CheckBox ID="SEL02" runat="server" />
+    <asp:CheckBox ID="SEL02" runat="server" AutoPostBack="true" />
     <asp:TextBox ID="選択02" runat="server" />
-    <asp:CheckBox ID="SEL03" runat="server" />
+    <asp:CheckBox ID="SEL03" runat="server" AutoPostBack="true" />
     <asp:TextBox ID="選択03" runat="server" />
     <asp:Label ID="様式合計" runat="server" />
     <asp:Label ID="最終様式" runat="server" />

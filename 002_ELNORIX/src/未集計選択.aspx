@@ -156,69 +156,69 @@
     <asp:TextBox ID="HNM61" runat="server" />
     <asp:TextBox ID="HNM62" runat="server" />
     <asp:TextBox ID="HNM63" runat="server" />
-    <asp:CheckBox ID="ADD01" runat="server" />
-    <asp:CheckBox ID="ADD02" runat="server" />
-    <asp:CheckBox ID="ADD03" runat="server" />
-    <asp:CheckBox ID="ADD04" runat="server" />
-    <asp:CheckBox ID="ADD05" runat="server" />
-    <asp:CheckBox ID="ADD06" runat="server" />
-    <asp:CheckBox ID="ADD07" runat="server" />
-    <asp:CheckBox ID="ADD08" runat="server" />
-    <asp:CheckBox ID="ADD09" runat="server" />
-    <asp:CheckBox ID="ADD10" runat="server" />
-    <asp:CheckBox ID="ADD11" runat="server" />
-    <asp:CheckBox ID="ADD12" runat="server" />
-    <asp:CheckBox ID="ADD13" runat="server" />
-    <asp:CheckBox ID="ADD14" runat="server" />
-    <asp:CheckBox ID="ADD15" runat="server" />
-    <asp:CheckBox ID="ADD16" runat="server" />
-    <asp:CheckBox ID="ADD17" runat="server" />
-    <asp:CheckBox ID="ADD18" runat="server" />
-    <asp:CheckBox ID="ADD19" runat="server" />
-    <asp:CheckBox ID="ADD20" runat="server" />
-    <asp:CheckBox ID="ADD21" runat="server" />
-    <asp:CheckBox ID="ADD22" runat="server" />
-    <asp:CheckBox ID="ADD23" runat="server" />
-    <asp:CheckBox ID="ADD24" runat="server" />
-    <asp:CheckBox ID="ADD25" runat="server" />
-    <asp:CheckBox ID="ADD26" runat="server" />
-    <asp:CheckBox ID="ADD27" runat="server" />
-    <asp:CheckBox ID="ADD28" runat="server" />
-    <asp:CheckBox ID="ADD29" runat="server" />
-    <asp:CheckBox ID="ADD30" runat="server" />
-    <asp:CheckBox ID="ADD31" runat="server" />
-    <asp:CheckBox ID="ADD32" runat="server" />
-    <asp:CheckBox ID="ADD33" runat="server" />
-    <asp:CheckBox ID="ADD34" runat="server" />
-    <asp:CheckBox ID="ADD35" runat="server" />
-    <asp:CheckBox ID="ADD36" runat="server" />
-    <asp:CheckBox ID="ADD37" runat="server" />
-    <asp:CheckBox ID="ADD38" runat="server" />
-    <asp:CheckBox ID="ADD39" runat="server" />
-    <asp:CheckBox ID="ADD40" runat="server" />
-    <asp:CheckBox ID="ADD41" runat="server" />
-    <asp:CheckBox ID="ADD42" runat="server" />
-    <asp:CheckBox ID="ADD43" runat="server" />
-    <asp:CheckBox ID="ADD44" runat="server" />
-    <asp:CheckBox ID="ADD45" runat="server" />
-    <asp:CheckBox ID="ADD46" runat="server" />
-    <asp:CheckBox ID="ADD47" runat="server" />
-    <asp:CheckBox ID="ADD48" runat="server" />
-    <asp:CheckBox ID="ADD49" runat="server" />
-    <asp:CheckBox ID="ADD50" runat="server" />
-    <asp:CheckBox ID="ADD51" runat="server" />
-    <asp:CheckBox ID="ADD52" runat="server" />
-    <asp:CheckBox ID="ADD53" runat="server" />
-    <asp:CheckBox ID="ADD54" runat="server" />
-    <asp:CheckBox ID="ADD55" runat="server" />
-    <asp:CheckBox ID="ADD56" runat="server" />
-    <asp:CheckBox ID="ADD57" runat="server" />
-    <asp:CheckBox ID="ADD58" runat="server" />
-    <asp:CheckBox ID="ADD59" runat="server" />
-    <asp:CheckBox ID="ADD60" runat="server" />
-    <asp:CheckBox ID="ADD61" runat="server" />
-    <asp:CheckBox ID="ADD62" runat="server" />
-    <asp:CheckBox ID="ADD63" runat="server" />
+    <asp:CheckBox ID="ADD01" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="ADD02" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="ADD03" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="ADD04" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="ADD05" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="ADD06" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="ADD07" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="ADD08" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="ADD09" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="ADD10" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="ADD11" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="ADD12" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="ADD13" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="ADD14" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="ADD15" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="ADD16" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="ADD17" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="ADD18" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="ADD19" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="ADD20" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="ADD21" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="ADD22" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="ADD23" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="ADD24" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="ADD25" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="ADD26" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="ADD27" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="ADD28" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="ADD29" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="ADD30" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="ADD31" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="ADD32" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="ADD33" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="ADD34" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="ADD35" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="ADD36" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="ADD37" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="ADD38" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="ADD39" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="ADD40" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="ADD41" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="ADD42" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="ADD43" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="ADD44" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="ADD45" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="ADD46" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="ADD47" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="ADD48" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="ADD49" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="ADD50" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="ADD51" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="ADD52" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="ADD53" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="ADD54" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="ADD55" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="ADD56" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="ADD57" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="ADD58" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="ADD59" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="ADD60" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="ADD61" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="ADD62" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="ADD63" runat="server" AutoPostBack="true" />
     <asp:Label ID="SEN01" runat="server" />
     <asp:Label ID="SEN02" runat="server" />
     <asp:Label ID="SEN03" runat="server" />
