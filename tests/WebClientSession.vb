@@ -7,7 +7,7 @@ Imports System.Web
 ''' Cookies (the session and klparam) are kept; redirects are followed.
 ''' </summary>
 Public Class WebClientSession
-    Private ReadOnly cookies As New CookieContainer()
+    Private ReadOnly cookieJar As New List(Of Tuple(Of String, String, String))
     Private ReadOnly client As HttpClient
 
     Public Property Url As Uri
@@ -16,7 +16,7 @@ Public Class WebClientSession
     Public Property ContentType As String = ""
 
     Public Sub New()
-        client = New HttpClient(New HttpClientHandler() With {.CookieContainer = cookies, .AllowAutoRedirect = True})
+        client = New HttpClient(New HttpClientHandler() With {.UseCookies = False, .AllowAutoRedirect = False})
         client.Timeout = TimeSpan.FromMinutes(5)
         Url = New Uri(SiteFixture.BaseUrl)
     End Sub
@@ -124,7 +124,13 @@ Public Class WebClientSession
     End Function
 
     Private Function Send(request As HttpRequestMessage) As String
-        Using response = client.SendAsync(request).Result
+        Dim response = SendWithCookies(request)
+        While CInt(response.StatusCode) >= 300 AndAlso CInt(response.StatusCode) < 400 AndAlso response.Headers.Contains("Location")
+            Dim target = New Uri(response.RequestMessage.RequestUri, HeaderText(Uri.UnescapeDataString(response.Headers.GetValues("Location").First())))
+            response.Dispose()
+            response = SendWithCookies(New HttpRequestMessage(HttpMethod.Get, target))
+        End While
+        Using response
             Url = response.RequestMessage.RequestUri
             Bytes = response.Content.ReadAsByteArrayAsync().Result
             ContentType = If(response.Content.Headers.ContentType?.MediaType, "")
@@ -134,6 +140,38 @@ Public Class WebClientSession
             End If
             Return Html
         End Using
+    End Function
+
+    ' Cookies kept as a browser keeps them (name, value, path): the klparam value holds commas,
+    ' which HttpClient's own cookie handling would split.
+    Private Function SendWithCookies(request As HttpRequestMessage) As HttpResponseMessage
+        Dim path = request.RequestUri.AbsolutePath
+        Dim sent = cookieJar.Where(Function(c) path = c.Item2 OrElse path.StartsWith(c.Item2.TrimEnd("/"c) & "/")) _
+                            .GroupBy(Function(c) c.Item1).Select(Function(g) g.OrderByDescending(Function(c) c.Item2.Length).First())
+        If sent.Any() Then request.Headers.Add("Cookie", String.Join("; ", sent.Select(Function(c) c.Item1 & "=" & c.Item3)))
+        Dim response = client.SendAsync(request).Result
+        Dim setCookies As IEnumerable(Of String) = Nothing
+        If response.Headers.TryGetValues("Set-Cookie", setCookies) Then
+            For Each header In setCookies
+                Dim parts = HeaderText(header).Split(";"c)
+                Dim nameValue = parts(0).Split({"="c}, 2)
+                Dim cookiePath = parts.Skip(1).Select(Function(a) a.Trim()).FirstOrDefault(Function(a) a.StartsWith("path=", StringComparison.OrdinalIgnoreCase))
+                cookiePath = If(cookiePath Is Nothing, path.Substring(0, path.LastIndexOf("/"c) + 1), cookiePath.Substring(5))
+                Dim expires = parts.Select(Function(a) a.Trim()).FirstOrDefault(Function(a) a.StartsWith("expires=", StringComparison.OrdinalIgnoreCase))
+                Dim expiry As DateTime
+                Dim expired = expires IsNot Nothing AndAlso DateTime.TryParse(expires.Substring(8), System.Globalization.CultureInfo.InvariantCulture,
+                                  System.Globalization.DateTimeStyles.AdjustToUniversal, expiry) AndAlso expiry < DateTime.UtcNow
+                cookieJar.RemoveAll(Function(c) c.Item1 = nameValue(0).Trim() AndAlso c.Item2 = cookiePath)
+                If Not expired Then cookieJar.Add(Tuple.Create(nameValue(0).Trim(), cookiePath, If(nameValue.Length > 1, nameValue(1), "")))
+            Next
+        End If
+        Return response
+    End Function
+
+    ' Header values arrive as ISO-8859-1 text; the site writes UTF-8 (Japanese page names).
+    Private Shared Function HeaderText(value As String) As String
+        If value.Any(Function(ch) AscW(ch) > 255) OrElse Not value.Any(Function(ch) AscW(ch) > 127) Then Return value
+        Return Encoding.UTF8.GetString(Encoding.GetEncoding("iso-8859-1").GetBytes(value))
     End Function
 
     Private Shared Function Attr(tag As String, name As String) As String
