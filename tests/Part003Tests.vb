@@ -76,7 +76,7 @@ Public Class Part003Tests
         s.Post(F("処理", "処理2"), "様02")
         s.Post(F("S013", "2024/05/01", "S017", "1", "S021", "5"), "登録ボタン")
         s.Post(Nothing, "戻るボタン")
-        Assert.Equal("1,1", Q("SELECT 画面Ｆ || ',' || ﾁｪｯｸ未Ｆ FROM 調状況Ｆ WHERE hcd = 1 AND div = 'S'"))
+        Assert.Equal("1,1", Q("SELECT 画面Ｆ || ',' || ﾁｪｯｸＦ FROM 調状況Ｆ WHERE hcd = 1 AND div = 'S'"))
 
         s.Post(F("処理", "処理2"), "様07")
         Assert.EndsWith("/産07画.aspx", PathOf(s))
