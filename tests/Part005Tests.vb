@@ -185,4 +185,17 @@ Public Class Part005Tests
         Assert.Equal("/ELNORIX" & Year & "/未menu2.aspx", Uri.UnescapeDataString(s.Url.AbsolutePath))
         Assert.Equal("3", SiteFixture.Scalar("kl000", "SELECT string_agg(hcd::text, ',') FROM 保険者マスタ WHERE sel = 1"))
     End Sub
+
+    ''' <summary>KLSYSLOCK: an insurer locked for ALLANEX from a year on gets no データ入出力 (users with opt3 1/2).</summary>
+    <Fact>
+    Public Sub SystemLock_HidesTheDataButtonForTheLockedYears()
+        Try
+            SiteFixture.Execute("klkyo", "UPDATE kluser SET opt3 = '1' WHERE id = 'hoken001'; UPDATE klsyslock SET allanex = 1, allanex_ym = '2099' WHERE tcd = 13 AND hcd = 1;")
+            Assert.DoesNotContain("id=""データ入出力""", JcMenu("hoken001", "pass001").Html)
+            SiteFixture.Execute("klkyo", "UPDATE klsyslock SET allanex_ym = '2020' WHERE tcd = 13 AND hcd = 1;")
+            Assert.Contains("id=""データ入出力""", JcMenu("hoken001", "pass001").Html)
+        Finally
+            SiteFixture.Execute("klkyo", "UPDATE kluser SET opt3 = '0' WHERE id = 'hoken001'; UPDATE klsyslock SET allanex = 0, allanex_ym = NULL WHERE tcd = 13 AND hcd = 1;")
+        End Try
+    End Sub
 End Class
