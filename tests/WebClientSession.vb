@@ -32,15 +32,26 @@ Public Class WebClientSession
         Return PostForm(FormFields(fields, button, imageButton))
     End Function
 
-    ''' <summary>Posts back with an uploaded file in the named FileUpload (multipart).</summary>
+    ''' <summary>Posts back with an uploaded file in the named FileUpload, as multipart with the
+    ''' field names in UTF-8, as a browser sends them.</summary>
     Public Function PostFile(fields As IDictionary(Of String, String), fileField As String, fileName As String,
                              content As Byte(), Optional button As String = Nothing) As String
-        Dim body As New MultipartFormDataContent()
+        Dim boundary = "----test" & Guid.NewGuid().ToString("N")
+        Dim body As New MemoryStream()
+        Dim write = Sub(s As String)
+                        Dim b = Encoding.UTF8.GetBytes(s)
+                        body.Write(b, 0, b.Length)
+                    End Sub
         For Each pair In FormFields(fields, button, Nothing)
-            body.Add(New StringContent(pair.Value, Encoding.UTF8), """" & pair.Key & """")
+            write("--" & boundary & vbCrLf & "Content-Disposition: form-data; name=""" & pair.Key & """" & vbCrLf & vbCrLf & pair.Value & vbCrLf)
         Next
-        body.Add(New ByteArrayContent(content), """" & fileField & """", """" & fileName & """")
-        Return Send(New HttpRequestMessage(HttpMethod.Post, FormAction()) With {.Content = body})
+        write("--" & boundary & vbCrLf & "Content-Disposition: form-data; name=""" & fileField & """; filename=""" & fileName & """" & vbCrLf &
+              "Content-Type: application/octet-stream" & vbCrLf & vbCrLf)
+        body.Write(content, 0, content.Length)
+        write(vbCrLf & "--" & boundary & "--" & vbCrLf)
+        Dim payload As New ByteArrayContent(body.ToArray())
+        payload.Headers.TryAddWithoutValidation("Content-Type", "multipart/form-data; boundary=" & boundary)
+        Return Send(New HttpRequestMessage(HttpMethod.Post, FormAction()) With {.Content = payload})
     End Function
 
     ''' <summary>The page's visible text, tags and scripts removed, spaces collapsed.</summary>
