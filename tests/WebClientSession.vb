@@ -1,5 +1,3 @@
-Imports System.Net
-Imports System.Web
 
 ''' <summary>
 ''' A browser's session with the site: GET a page, then post it back as the browser would, with its

@@ -1,9 +1,3 @@
-Imports System.Data.Odbc
-Imports System.IO
-Imports System.Text
-Imports Microsoft.VisualBasic
-Imports System.Web
-
 Public Class ClsCsvcm
 
     Public DBC

@@ -1,6 +1,5 @@
 Option Explicit On
 
-Imports System.Data.Odbc
 
 Public Class ClsSumm
     Public gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ As Int32

@@ -1,6 +1,3 @@
-Imports System.Data.Odbc
-Imports System.Reflection
-
 ''' <summary>
 ''' 未就学児の様式選択：保険者が提出する様式（SEL01 繰入金額、SEL02 様式第２、SEL03 様式第７）を
 ''' 未様式選択表に記録し、選択の変更を 未選択表ログ に残す（001 の 基様選画 にならう）。

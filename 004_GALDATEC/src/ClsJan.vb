@@ -1,5 +1,3 @@
-Imports System.Data.Odbc
-
 ''' <summary>
 ''' 実績有無表・状況F（DIV='J'）の更新を画面の外から行う（給付率2）。実績削除 の JS画・JSKCL・ValidateCheckState と同じ処理を、
 ''' 自分で kokuho に接続して行う。

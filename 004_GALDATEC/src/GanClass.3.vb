@@ -1,5 +1,3 @@
-Imports System.Data.Odbc
-
 Partial Public Class GanClass
 
     '   月報の様式テーブル（月年有無表 DIV=1 の FLG01～FLG16 の順。NanClass.NS削1 の年報の並びに合わせる）

@@ -1,5 +1,3 @@
-Imports System.Data.Odbc
-
 Partial Public Class NanClass
 
     '******************************************************************************

@@ -1,6 +1,3 @@
-Imports System.Collections.Specialized
-Imports System.Reflection
-
 ''' <summary>
 ''' Mono reads the field names of a multipart post (a form with a FileUpload) byte by byte, as
 ''' ISO-8859-1, while the browser sends them in UTF-8. Before a page reads the form, the names are

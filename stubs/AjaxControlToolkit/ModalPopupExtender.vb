@@ -1,8 +1,6 @@
 ' Stand-in for the AJAX Control Toolkit's ModalPopupExtender (the toolkit is not served by a registry).
 ' A server control with the properties the markup sets; Show() makes the popup panel render visible,
 ' Hide() (and the default) renders it hidden, by the panel's CSS display style. No client behaviour.
-Imports System.Web.UI
-Imports System.Web.UI.WebControls
 
 Namespace AjaxControlToolkit
 

@@ -2,11 +2,6 @@
 ' which no registry serves). The renderer is not rebuilt: LocalReport.Render("PDF") returns a plain PDF,
 ' made with iTextSharp, that names the report (ReportPath), lists the parameters, and shows each data
 ' source as a table of its rows. The .rdlc layouts are not read. Only the members the parts call.
-Imports System.Collections.Generic
-Imports System.Data
-Imports System.IO
-Imports iTextSharp.text
-Imports iTextSharp.text.pdf
 
 Namespace Microsoft.Reporting.WebForms
 
