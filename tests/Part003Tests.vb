@@ -1,5 +1,3 @@
-Imports System.IO.Compression
-
 ''' <summary>
 ''' 003_TELVENIA (産前産後): each job of the part run from the portal as a user would, then the rules
 ''' they rest on. Insurer 1 of prefecture 13 works in kl001, for 令和6年度 (2024).
@@ -138,12 +136,12 @@ Public Class Part003Tests
         File.WriteAllText(Path.Combine(dir, "CS02000"), """020012413001"",""読込"",""7"",0,0,0,""a"",""b"",""c"",""d""" & vbCrLf & """020022413001"",""e""" & vbCrLf, sjis)
         File.WriteAllText(Path.Combine(dir, "CS07000"), """070012413001"",""七"",""8"",0,0,0,""f"",""g"",""h"",""i""" & vbCrLf, sjis)
         Dim zip = dir & ".zip"
-        ZipFile.CreateFromDirectory(dir, zip)
+        Compression.ZipFile.CreateFromDirectory(dir, zip)
 
         Dim s = Start()
         s.Post(Nothing, "データ入出力")
         Assert.EndsWith("/産FMENU1.aspx", PathOf(s))
-        s.PostFile(Nothing, "FileUp1", "CS2413001.zip", File.ReadAllBytes(zip), "Button3")
+        s.PostFile(Nothing, "FileUp市", "CS2413001.zip", File.ReadAllBytes(zip), "市町村読込実行")
         For i As Integer = 1 To 60
             If Not PathOf(s).EndsWith("/HK実行中.aspx") Then Exit For
             s.Post(F("__EVENTTARGET", "Timer1"))

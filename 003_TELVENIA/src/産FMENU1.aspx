@@ -9,9 +9,9 @@
     <asp:TextBox ID="TNAME" runat="server" />
     <asp:Label ID="HCD" runat="server" />
     <asp:TextBox ID="HNAME" runat="server" />
-    <asp:FileUpload ID="FileUp1" runat="server" />
-    <asp:Button ID="Button3" runat="server" Text="読込" />
-    <asp:Button ID="ExitBtn" runat="server" Text="終了" />
+    <asp:FileUpload ID="FileUp市" runat="server" />
+    <asp:Button ID="市町村読込実行" runat="server" Text="読込" />
+    <asp:Button ID="終了" runat="server" Text="終了" />
     <asp:HiddenField ID="MSG_STR" runat="server" />
   </form>
 </body>

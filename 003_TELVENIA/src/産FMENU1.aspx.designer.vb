@@ -1,6 +1,5 @@
 '------------------------------------------------------------------------------
-' 産FMENU1.aspx のコントロール（未FMENU1 のうち読込に使うもの）。ファイルを送るフォームは multipart で、Mono はその
-' 項目名を Latin-1 で読むので、ポストする項目（ファイル・ボタン）の ID は英字
+' 産FMENU1.aspx のコントロール（未FMENU1 の同名コントロールのうち、読込に使うもの）
 '------------------------------------------------------------------------------
 
 Option Strict On
@@ -14,9 +13,9 @@ Partial Public Class 産FMENU1
     Protected WithEvents TNAME As Global.System.Web.UI.WebControls.TextBox
     Protected WithEvents HCD As Global.System.Web.UI.WebControls.Label
     Protected WithEvents HNAME As Global.System.Web.UI.WebControls.TextBox
-    Protected WithEvents FileUp1 As Global.System.Web.UI.WebControls.FileUpload
-    Protected WithEvents Button3 As Global.System.Web.UI.WebControls.Button
-    Protected WithEvents ExitBtn As Global.System.Web.UI.WebControls.Button
+    Protected WithEvents FileUp市 As Global.System.Web.UI.WebControls.FileUpload
+    Protected WithEvents 市町村読込実行 As Global.System.Web.UI.WebControls.Button
+    Protected WithEvents 終了 As Global.System.Web.UI.WebControls.Button
     Protected WithEvents MSG_STR As Global.System.Web.UI.WebControls.HiddenField
 
 End Class

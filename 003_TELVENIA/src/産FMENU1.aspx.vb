@@ -1,6 +1,3 @@
-Imports System.Data.Odbc
-Imports System.IO
-
 ''' <summary>
 ''' 産前産後のデータ入力（未FMENU1 の市町村読込と同じ流れ）：圧縮ファイル（.lzh/.zip、中に CSCONTL と CS00100/CS02000/CS07000）を
 ''' 受け取って作業フォルダへ解凍し、制御ファイルを読んで Session("産FMENU1R") に置き、HK実行中 で読み込む。
@@ -32,15 +29,15 @@ Partial Public Class 産FMENU1
         End If
     End Sub
 
-    Protected Sub 終了_Click(sender As Object, e As EventArgs) Handles ExitBtn.Click
+    Protected Sub 終了_Click(sender As Object, e As EventArgs) Handles 終了.Click
         Response.Redirect(pm.gmenu)
     End Sub
 
-    Protected Sub 市町村読込実行_Click(sender As Object, e As EventArgs) Handles Button3.Click
+    Protected Sub 市町村読込実行_Click(sender As Object, e As EventArgs) Handles 市町村読込実行.Click
         Dim PATH_Work As String = ConfigurationManager.AppSettings("WorkPath")
         Dim WW_TCD As String = pm.gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ.ToString("00")
         Dim WW_HCD As String = pm.gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ.ToString("000")
-        Dim ext As String = Path.GetExtension(FileUp1.FileName).ToLower()
+        Dim ext As String = Path.GetExtension(FileUp市.FileName).ToLower()
         If ext <> ".lzh" And ext <> ".zip" Then
             MSG_STR.Value = "圧縮ファイルを選択して下さい。"
             Exit Sub
@@ -50,7 +47,7 @@ Partial Public Class 産FMENU1
         Dim PATH_Folder1 As String = "IN_" & WW_TCD & WW_HCD & "_" & stamp
         Dim FD As New FPDCLASSck
         Try
-            FileUp1.PostedFile.SaveAs(Path.GetFullPath(Path.Combine(PATH_Work, upName)))
+            FileUp市.PostedFile.SaveAs(Path.GetFullPath(Path.Combine(PATH_Work, upName)))
             If ext = ".zip" Then
                 System.IO.Compression.ZipFile.ExtractToDirectory(Path.Combine(PATH_Work, upName), Path.Combine(PATH_Work, PATH_Folder1), System.Text.Encoding.GetEncoding("shift_jis"))
             Else
@@ -59,7 +56,7 @@ Partial Public Class 産FMENU1
                 PRC.WaitForExit()
                 If PRC.ExitCode <> 0 Then
                     MSG_STR.Value = "読込に失敗しました。"
-                    cm.CyouLog_Put(pm.guserid, pm.gﾈﾝﾄﾞ, pm.gﾈﾝﾄﾞ, HNAME.Text, "産前産後", "データ入力：LHA解凍エラー:" & FileUp1.FileName, "")
+                    cm.CyouLog_Put(pm.guserid, pm.gﾈﾝﾄﾞ, pm.gﾈﾝﾄﾞ, HNAME.Text, "産前産後", "データ入力：LHA解凍エラー:" & FileUp市.FileName, "")
                     Exit Sub
                 End If
             End If

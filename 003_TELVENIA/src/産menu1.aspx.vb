@@ -1,6 +1,3 @@
-Imports System.Data.Odbc
-Imports System.IO
-
 ''' <summary>
 ''' 産前産後のメニュー（未menu1 と同じ流れ）：入力（処理2）、印刷（処理4 SPRINT）、ＣＳＶ出力（処理5）、データ入出力（産FMENU1）。
 ''' </summary>
