@@ -36,10 +36,10 @@ Public Class Part005Tests
         Return d
     End Function
 
-    ''' <summary>JcFDMENU1: uploads the file (the 実行 button posts through __EVENTTARGET), answers the
-    ''' YesNo popup's 「はい」 (Button4): 態読込選.</summary>
+    ''' <summary>JcFDMENU1: uploads the file with 実行, answers the YesNo popup's 「はい」
+    ''' (Button4): 態読込選.</summary>
     Private Shared Sub Upload(s As WebClientSession, name As String, content As Byte())
-        s.PostFile(Fields("__EVENTTARGET", "事業月報保険者"), "FileUp県", name, content)
+        s.PostFile(Nothing, "FileUp県", name, content, "事業月報保険者")
         Assert.Equal("「実態調査」データ入力処理を行います。", s.Value("YesNoMes"))
         s.Post(Nothing, "Button4")
     End Sub

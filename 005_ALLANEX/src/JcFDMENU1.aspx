@@ -7,8 +7,6 @@
   // The code's state in hidden fields: MSG_KBN "1" shows MSG_STR; 処理 "読込処理" (set on the return
   // from 態読込選) starts the load through the hidden Button3. The YesNo popup's 「はい」 goes on
   // through Button4 (to 態読込選), 「いいえ」 through Button5 (drops the uploaded files).
-  // The form is multipart (FileUp県) and Mono reads multipart field names as Latin-1: the buttons with
-  // Japanese IDs post through __EVENTTARGET (UseSubmitBehavior="false"), whose value it reads right.
   window.onload = function () {
     var kbn = document.getElementById("MSG_KBN");
     if (kbn && kbn.value === "1") {
@@ -46,8 +44,8 @@
     <asp:Label ID="Label26" runat="server" />
     <asp:RadioButton ID="様式1" runat="server" GroupName="様式" />
     <asp:RadioButton ID="様式2" runat="server" GroupName="様式" />
-    <asp:Button ID="事業月報保険者" runat="server" Text="実行" UseSubmitBehavior="false" />
-    <asp:Button ID="終了" runat="server" Text="終了" UseSubmitBehavior="false" />
+    <asp:Button ID="事業月報保険者" runat="server" Text="実行" />
+    <asp:Button ID="終了" runat="server" Text="終了" />
     <asp:UpdatePanel ID="UpdatePanel2" runat="server"><ContentTemplate></ContentTemplate></asp:UpdatePanel>
     <asp:Button ID="DummyButton" runat="server" Text="DummyButton" style="display:none" OnClientClick="return false;" />
     <ajaxToolkit:ModalPopupExtender ID="YesNo" runat="server" TargetControlID="DummyButton" PopupControlID="pnlYesNo" />
@@ -68,7 +66,7 @@
     <asp:Button ID="Button3" runat="server" Text="Button3" style="display:none" />
     <asp:Button ID="Button4" runat="server" Text="Button4" style="display:none" />
     <asp:Button ID="Button5" runat="server" Text="Button5" style="display:none" />
-    <asp:Button ID="市町村読込実行" runat="server" Text="市町村読込実行" style="display:none" UseSubmitBehavior="false" />
+    <asp:Button ID="市町村読込実行" runat="server" Text="市町村読込実行" style="display:none" />
     <asp:HiddenField ID="userid" runat="server" />
     <asp:HiddenField ID="menu" runat="server" />
     <asp:HiddenField ID="年度_SV" runat="server" />

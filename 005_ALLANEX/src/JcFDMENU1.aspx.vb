@@ -383,24 +383,21 @@ Public Class JcFDMENU1
 
         pth_src = System.Configuration.ConfigurationManager.AppSettings("UpPath")
 
-        ' Mono reads the names of multipart parts as Latin-1, so FileUp県 never finds its file by its
-        ' Japanese name; the page posts this one file, taken from Request.Files as the loop below does.
-        Dim upName As String = If(Request.Files.Count > 0, System.IO.Path.GetFileName(Request.Files(0).FileName), "")
-        If upName.Length Then
+        If FileUp県.FileName.Length Then
             Try
                 Dim ix As Integer
                 For ix = 0 To Request.Files.Count - 1
 
                     Dim objFile As System.Web.HttpPostedFile = Request.Files(ix)
                     '内容
-                    If upName.Length < 4 Then
+                    If FileUp県.FileName.Length < 4 Then
                         MSG_STR.Value = "正しい入力ファイルを選択して下さい。"
                         MSG_KBN.Value = "1"
                         Return False
                     End If
                     ' The name must start with "kj" in any letter case, and be at least 4
                     ' characters long.
-                    If upName.Substring(0, 2).ToLower <> "kj" Then
+                    If FileUp県.FileName.Substring(0, 2).ToLower <> "kj" Then
                         MSG_STR.Value = "正しいファイルを選択して下さい。"
                         MSG_KBN.Value = "1"
                         Return False
