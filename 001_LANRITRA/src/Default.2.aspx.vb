@@ -96,7 +96,7 @@ Partial Public Class 基FMENU2
 
             If arrfiles_idx > -1 Then
 
-                If Not System.IO.File.Exists(PATH_WRK & "\" & LHA_DIR & "\" & "CHSINTAT.KEN") Then '２）CHSINTAT.KENファイルをオープン、年度を取得。
+                If Not System.IO.File.Exists(System.IO.Path.Combine(PATH_WRK, LHA_DIR, "CHSINTAT.KEN")) Then '２）CHSINTAT.KENファイルをオープン、年度を取得。
                     Me.MSG_STR.Value = "進達情報が有りません。"
                     Me.MSG_KBN.Value = "1"
                     Return False
@@ -215,7 +215,7 @@ Partial Public Class 基FMENU2
         If String.IsNullOrEmpty(name) Then
             Return False
         End If
-        Dim root As String = System.IO.Path.GetFullPath(baseDir & "\")
+        Dim root As String = System.IO.Path.GetFullPath(baseDir) & "\"
         Dim full As String = System.IO.Path.GetFullPath(baseDir & "\" & name)
         Return full.StartsWith(root, StringComparison.OrdinalIgnoreCase) AndAlso full.Length > root.Length
     End Function

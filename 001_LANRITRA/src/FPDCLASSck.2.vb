@@ -488,10 +488,14 @@ Partial Public Class FPDCLASSck
                 End If
             Next
             RCDTBL = OBJ_SET(テーブル)
+            ' Numeric (N) columns of the layout match by value: the national import asks for HCD=1
+            ' where CONTL holds 001.
+            Dim wkTYP() As String = Split(FDWFLD(WKM, 2), ",")
             For STM = ST_POS To RCDTBL.GetLength(1) - 1
                 PX = 0
                 For WIX = 0 To WKN - 1
-                    If RCDTBL(WKKAKU(WIX, 2), STM) = WKKAKU(WIX, 1) Then
+                    Dim 値 As String = RCDTBL(WKKAKU(WIX, 2), STM)
+                    If 値 = WKKAKU(WIX, 1) OrElse (wkTYP(WKKAKU(WIX, 2)) = "N" AndAlso IsNumeric(値) AndAlso IsNumeric(WKKAKU(WIX, 1)) AndAlso Val(値) = Val(WKKAKU(WIX, 1))) Then
                         PX += 1
                     End If
                 Next

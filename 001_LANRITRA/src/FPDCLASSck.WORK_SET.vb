@@ -44,6 +44,17 @@ Partial Public Class FPDCLASSck
         FDWFLD(15, 2) = "D,N,N"
         FDWFLD(15, 3) = "1,1,1"
         FDWFLD(15, 4) = "8,3,2"
+        ' The national file's work tables (基FMENU2 input): year, prefecture and insurer first, and the
+        ' 附表 their series (DIV) fourth, as 基FCNTL3 finds an insurer's forms with ワーク有.
+        Dim 国WK() As String = {"様式2HWK", "様式22HWK", "様式23H0WK", "様式24HWK", "様式24H0WK", "様式1HWK", "様式3HWK",
+            "様式21HF1WK", "様式21HF2WK", "様式21HF3WK", "様式21HF4WK", "様式22HF1WK", "様式22HF2WK", "様式22HF3WK", "様式22HF4WK",
+            "様式23HF01WK", "様式23HF02WK", "様式23HF03WK", "様式23HF04WK", "様式24HF1WK", "様式24HF2WK",
+            "様式24HF01WK", "様式24HF02WK", "様式24HF03WK", "様式24HF04WK"}
+        For i As Integer = 0 To 国WK.Length - 1
+            FDWFLD(16 + i, 0) = 国WK(i)
+            FDWFLD(16 + i, 1) = If(国WK(i).Contains("HF"), "年度,都道府県番号,保険者番号,DIV", "年度,都道府県番号,保険者番号")
+            FDWFLD(16 + i, 2) = If(国WK(i).Contains("HF"), "N,N,N,N", "N,N,N")
+        Next
         If FLG = "0" Then
             保険者マスタ_READ()
         End If

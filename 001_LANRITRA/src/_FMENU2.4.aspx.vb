@@ -44,7 +44,7 @@ Partial Public Class 基FMENU2
                 ' Milliseconds are part of the folder name, so exports started in the same second
                 ' still get separate folders.
                 strOFOLD = "OUT_" & strTcd & rean & "_" & System.DateTime.Now.ToString("yyyyMMdd") & "_" & System.DateTime.Now.ToString("HHmmss") & System.DateTime.Now.Millisecond.ToString("000")
-                Directory.CreateDirectory(strFName & "\" & strOFOLD)
+                Directory.CreateDirectory(Path.Combine(strFName, strOFOLD))
 
             Case Else
                 ' Without the state saved by the previous step, the export cannot know its folder,
@@ -280,7 +280,7 @@ Partial Public Class 基FMENU2
 
                 'ダウンロード
                 DWNAME.Value = remotefile
-                DWPATH.Value = strFName & "\" & strOFOLD & "\" & remotefile
+                DWPATH.Value = Path.Combine(strFName, strOFOLD, remotefile)
                 処理.Value = "ダウンロード"
 
                 '履歴書込
