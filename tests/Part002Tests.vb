@@ -130,34 +130,62 @@ Public Class Part002Tests
     End Sub
 
     <Fact>
-    Public Sub Exchange_OutputPacksTheLzh_TheNetworkReportIsImportedAtThePrefecture()
+    Public Sub Exchange_Fmenu1PacksTheLzh_TheUploadedLzhIsImportedThroughNet読選AndHk実行中()
         Forms(90)
         SiteFixture.Execute("kl001", "UPDATE 調状況Ｆ SET 印刷Ｆ = 1, ﾌﾛｯﾋﾟｨＦ = 1 WHERE hcd = 1 AND div = 'M'")
-        SiteFixture.Execute("kl000", "DELETE FROM 様式2M WHERE 保険者番号 = 1")
         Dim s = Start("hoken001", "pass001")
         s.Post(Nothing, "データ入出力")
         s.Post(F("出力先", "出力先2"), "事業月報保険者")
         s.Post(Nothing, "Button2")
         Assert.Equal("chm130012024.lzh", s.Value("DWNAME"))
         s.Post(Nothing, "Button3")
-        Assert.Equal("-lh5-", Encoding.ASCII.GetString(s.Bytes, 2, 5))
+        Dim lzh = s.Bytes
+        Assert.Equal("-lh5-", Encoding.ASCII.GetString(lzh, 2, 5))
 
+        SiteFixture.Execute("kl001", "DELETE FROM 様式2M WHERE 保険者番号 = 1")
         s.Get("未FMENU1.aspx")
-        s.Post(F("出力先", "出力先1"), "事業月報保険者")
-        s.Post(Nothing, "Button2")
+        s.Post(F("入出", "入出2", "__EVENTTARGET", "入出2"))
+        s.PostFile(Nothing, "FileUp市", "chm130012024.lzh", lzh, "事業月報保険者")
+        s.Post(Nothing, "Button4")
+        Assert.Equal("有", s.Value("圧縮有無101"))
+        s.Post(F("読込Ｆ101", "on"), "実行ボタン")
         s.Post(Nothing, "Button3")
-        Assert.True(File.Exists(Path.Combine(SiteFixture.RunDir, "up", "chm130012024.lzh")))
+        s.Post(Nothing, "Button3")
+        Tick(s, "/HK実行中.aspx")
+        Assert.Equal("「未就学児均等割」データ入力処理が完了しました。", s.Value("MSG_STR"))
+        Assert.Equal("2024-07-31", Q("kl001", "SELECT m013 FROM 様式2M WHERE 保険者番号 = 1"))
+    End Sub
 
+    <Fact>
+    Public Sub Exchange_Fmenu2PacksThePrefecturesLzhAfterTheCheck_TheUploadedLzhIsReadBack()
+        SiteFixture.Execute("kl000", "DELETE FROM 様式2M; DELETE FROM 様式7M; DELETE FROM 繰入金額;" &
+            "INSERT INTO 繰入金額 (年度, 都道府県番号, 保険者番号, m011, m015) VALUES ('2024-01-01', 13, 1, 100, 200);" &
+            "DELETE FROM 県集計保険者 WHERE div = 'M';" &
+            "DELETE FROM 調状県Ｆ WHERE div = 'M'; INSERT INTO 調状県Ｆ (nendo, tcd, hcd, div, ﾌﾛｯﾋﾟｨＦ) VALUES ('2024-01-01', 13, 0, 'M', 1);" &
+            "INSERT INTO 様式2M (年度, 都道府県番号, 保険者番号, m013, m019) VALUES ('2024-01-01', 13, 1, '2024-07-31', '一番市');")
         Dim k = Start("ken13", "pass13")
-        k.Post(Nothing, "保険者処理")
         k.Post(Nothing, "データ入出力")
         k.Post(Nothing, "事業月報保険者")
-        k.Post(Nothing, "Button4")
-        Assert.Equal("有", k.Value("圧縮有無101"))
-        k.Post(F("読込Ｆ101", "on"), "実行ボタン")
+        k.Post(Nothing, "Button2")
         k.Post(Nothing, "Button3")
+        Tick(k, "/MCHECK.aspx")
         k.Post(Nothing, "Button3")
-        Tick(k, "/HK実行中.aspx")
+        k.Post(Nothing, "Button2")
+        While k.Value("処理") = "出力処理"
+            k.Post(Nothing, "Button3")
+        End While
+        Assert.Equal("CM202413.lzh", k.Value("DWNAME"))
+        k.Post(Nothing, "Button3")
+        Dim lzh = k.Bytes
+        Assert.Equal("-lh", Encoding.ASCII.GetString(lzh, 2, 3))
+
+        SiteFixture.Execute("kl000", "DELETE FROM 様式2M")
+        k.Get("未FMENU2.aspx")
+        k.Post(F("入出", "入出2", "__EVENTTARGET", "入出2"))
+        k.PostFile(Nothing, "FileUp県", "CM202413.lzh", lzh, "事業月報保険者")
+        k.Post(Nothing, "Button2")
+        k.Post(Nothing, "Button3")
+        Assert.Equal("「未就学児均等割」データ入力処理が完了しました。", k.Value("MSG_STR"))
         Assert.Equal("2024-07-31", Q("kl000", "SELECT m013 FROM 様式2M WHERE 保険者番号 = 1"))
     End Sub
 
