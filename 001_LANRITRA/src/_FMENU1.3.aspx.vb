@@ -369,7 +369,7 @@ Partial Public Class 基FMENU1
     Private Function 作業パス内(path As String) As Boolean
         If String.IsNullOrEmpty(path) Then Return False
         Dim baseDir As String = System.Configuration.ConfigurationManager.AppSettings("WorkPath")
-        Dim root As String = IO.Path.GetFullPath(If(baseDir, "")) & "\"
+        Dim root As String = IO.Path.GetFullPath(If(baseDir, "")) & IO.Path.DirectorySeparatorChar
         Dim full As String = IO.Path.GetFullPath(path)
         Return full.StartsWith(root, StringComparison.OrdinalIgnoreCase)
     End Function
@@ -470,7 +470,7 @@ Partial Public Class 基FMENU1
             End If
 
             DWNAME.Value = OutFileName
-            DWPATH.Value = works & "\" & workDir & "\" & OutFileName
+            DWPATH.Value = IO.Path.Combine(works, workDir, OutFileName)
 
             処理.Value = "ダウンロード"
 

@@ -1,0 +1,299 @@
+''' <summary>001_LANRITRA (保険基盤安定): the batch check (KCHECK), the insurer's FD export and report, the
+''' prefecture's import (基FMENU1/HK実行中), the prefecture menu (基集計選択, KSUMM, 基安印), 基FMENU2's national
+''' output and input, the lists 基menu3 opens; then the file layout and summary rules those jobs rest on.</summary>
+<Collection("Site")>
+Public Class Part001ExchangeTests
+
+    Private Const Key As String = "nendo = '2024-01-01' AND tcd = 13 AND hcd = 1"
+    Private Const FormKey As String = "年度 = '2024-01-01' AND 都道府県番号 = 13 AND 保険者番号 = 1"
+    Private Const Archive As String = "chh130012024.lzh"
+
+    ''' <summary>Logs in, picks 令和6年度 on KLMENU and presses 保険基盤 (btnKiban): 基menu1, or 基menu3 for ken13.</summary>
+    Private Shared Function Kiban(Optional user As String = "hoken001", Optional pass As String = "pass001") As WebClientSession
+        Dim s As New WebClientSession()
+        s.Get("KLKYO/Login.aspx")
+        s.Post(New Dictionary(Of String, String) From {{"txtUser", user}, {"txtPswd", pass}}, "btnLogin")
+        s.Post(New Dictionary(Of String, String) From {{"dlNendo", "2024/01/01 0:00:00"}}, imageButton:="btnKiban")
+        Return s
+    End Function
+
+    Private Shared Function Page(s As WebClientSession) As String
+        Return Uri.UnescapeDataString(s.Url.AbsolutePath)
+    End Function
+
+    Private Shared Function Fields(ParamArray pairs As String()) As Dictionary(Of String, String)
+        Dim d As New Dictionary(Of String, String)
+        For i As Integer = 0 To pairs.Length - 1 Step 2
+            d(pairs(i)) = pairs(i + 1)
+        Next
+        Return d
+    End Function
+
+    ''' <summary>Lets Timer1 tick (a postback a second) until the background job sends the page on.</summary>
+    Private Shared Sub Ticks(s As WebClientSession, name As String)
+        For i As Integer = 1 To 90
+            s.Post(Fields("__EVENTTARGET", "Timer1"))
+            If Not Page(s).EndsWith("/" & name) Then Return
+            Threading.Thread.Sleep(1000)
+        Next
+        Throw New Exception(name & " never finished: " & s.Text)
+    End Sub
+
+    ''' <summary>The insurer's form 様式第２号 (様式1H), chosen on 基様式選択表 (Y01).</summary>
+    Private Shared Sub InsurerForm()
+        SiteFixture.Execute("kl001", "DELETE FROM 様式1H WHERE " & FormKey & "; DELETE FROM 基様式選択表 WHERE " & Key & ";" &
+            "INSERT INTO 様式1H (年度, 都道府県番号, 保険者番号, h011, h012a, h013, h017, h018, h019, h020) VALUES ('2024-01-01', 13, 1, '一番市', '市長', '2024-06-01', '担当課', '担当者', '03-0000-0000', '備考');" &
+            "INSERT INTO 基様式選択表 (nendo, tcd, hcd, y01) VALUES ('2024-01-01', 13, 1, 1);")
+    End Sub
+
+    ''' <summary>The insurer checks (KCHECK K1 → ERR様) and confirms on KSCK1, then opens 基FMENU1.</summary>
+    Private Shared Function CheckedInsurer() As WebClientSession
+        Dim s = Kiban()
+        s.Get("KCHECK.aspx?P=K1,0")
+        Ticks(s, "KCHECK.aspx")
+        s.Get("KSCK1.aspx")
+        s.Post(Fields("チェック完了", "on"), "終了")
+        s.Get("基FMENU1.aspx")
+        Return s
+    End Function
+
+    ''' <summary>基FMENU1 出力: the popup's はい runs Button2 (the archive), then Button3 (report or download).</summary>
+    Private Shared Sub Export(s As WebClientSession, destination As String)
+        s.Post(Fields("出力先", destination), "事業月報保険者")
+        s.Post(Nothing, "Button2")
+        Assert.Equal("ダウンロード", s.Value("処理"))
+        Assert.Equal(Archive, s.Value("DWNAME"))
+        s.Post(Nothing, "Button3")
+    End Sub
+
+    Private Shared Function Newest(folder As String, pattern As String) As String
+        Return Directory.GetDirectories(Path.Combine(SiteFixture.RunDir, folder), pattern).OrderBy(Function(d) Directory.GetLastWriteTime(d)).Last()
+    End Function
+
+    ''' <summary>The prefecture's 基FMENU1 (from 基menu3 through 保険者処理 and 基MENU2).</summary>
+    Private Shared Function PrefectureFmenu1() As WebClientSession
+        Dim s = Kiban("ken13", "pass13")
+        s.Post(Nothing, "保険者処理")
+        s.Get("基FMENU1.aspx")
+        Return s
+    End Function
+
+    Private Shared Function Opened(s As WebClientSession) As String
+        Return Regex.Match(s.Html, "window\.open\('([^']*)'").Groups(1).Value
+    End Function
+
+    ''' <summary>集計保険者選択: only the given insurers are summed.</summary>
+    Private Shared Sub ChooseInsurers(s As WebClientSession, ParamArray hcds As Integer())
+        s.Post(Nothing, "集計保険者選択")
+        Dim f As New Dictionary(Of String, String)
+        For i As Integer = 0 To 2
+            f("ADD$" & i) = If(hcds.Contains(i + 1), (i + 1).ToString(), Nothing)
+        Next
+        s.Post(f, "実行")
+    End Sub
+
+    <Fact>
+    Public Sub BatchCheck_RunsInTheBackgroundShowsProgressAndLandsOnTheErrorList_KSCK1CompletesIt()
+        InsurerForm()
+        SiteFixture.Execute("kl001", "UPDATE 調状況Ｆ SET ﾌﾛｯﾋﾟｨＦ = 0, ﾁｪｯｸ日付 = NULL WHERE " & Key & " AND div = 'K';")
+        Dim s = Kiban()
+        s.Get("KCHECK.aspx?P=K1,0")
+        s.Post(Fields("__EVENTTARGET", "Timer1"))
+        Assert.Contains("処理状況：", s.Text)
+        Ticks(s, "KCHECK.aspx")
+        Assert.EndsWith("/ERR様.aspx", Page(s))
+        Assert.Contains("保険基盤チェック結果", s.Text)
+        Assert.NotEqual("0", SiteFixture.Scalar("kl001", "SELECT count(*) FROM cherr WHERE " & Key))
+
+        s.Get("KSCK1.aspx")
+        s.Post(Fields("チェック完了", "on"), "終了")
+        Assert.EndsWith("/基MENU1.aspx", Page(s))
+        Assert.Equal("1", SiteFixture.Scalar("kl001", "SELECT ﾌﾛｯﾋﾟｨＦ FROM 調状況Ｆ WHERE " & Key & " AND div = 'K'"))
+    End Sub
+
+    <Fact>
+    Public Sub Export_PacksTheFormsReportsThemToThePrefectureAndDownloads()
+        InsurerForm()
+        File.Delete(Path.Combine(SiteFixture.RunDir, "up", Archive))
+        Dim s = CheckedInsurer()
+        Export(s, "出力先1")
+        Assert.Equal("県への報告を行いました。", s.Value("MSG_STR"))
+        Assert.True(File.Exists(Path.Combine(SiteFixture.RunDir, "up", Archive)))
+        Assert.NotEqual("", SiteFixture.Scalar("kl001", "SELECT 報告日付 FROM 調状況Ｆ WHERE " & Key & " AND div = 'K'"))
+
+        s.Get("基FMENU1.aspx")
+        Export(s, "出力先2")
+        Assert.Equal("application/octet-stream", s.ContentType)
+        Assert.Equal("-lh", Encoding.ASCII.GetString(s.Bytes, 2, 3))
+    End Sub
+
+    <Fact>
+    Public Sub ReportButton_UploadsTheArchiveToThePrefecture()
+        InsurerForm()
+        Dim s = CheckedInsurer()
+        Export(s, "出力先2")
+        Dim bytes = s.Bytes
+        File.Delete(Path.Combine(SiteFixture.RunDir, "up", Archive))
+        s.Get("基FMENU1.aspx")
+        s.PostFile(Fields("圧縮ファイル", Nothing), "FileUp市", Archive, bytes, "報告ボタン")
+        Assert.Equal("県への報告を行いました。", s.Value("MSG_STR"))
+        Assert.Equal(bytes, File.ReadAllBytes(Path.Combine(SiteFixture.RunDir, "up", Archive)))
+    End Sub
+
+    <Fact>
+    Public Sub Import_PrefectureReadsTheInsurersArchive_AWrongNameIsRefused()
+        InsurerForm()
+        Dim bytes As Byte()
+        Dim s = CheckedInsurer()
+        Export(s, "出力先2")
+        bytes = s.Bytes
+        SiteFixture.Execute("kl000", "DELETE FROM 様式1H WHERE " & FormKey & "; DELETE FROM ﾈｯﾄﾜｰｸＦ WHERE " & Key & ";" &
+            "INSERT INTO ﾈｯﾄﾜｰｸＦ (nendo, tcd, hcd, div, 存在有無, 圧縮ファイル, 圧縮有無, 読込Ｆ) VALUES ('2024-01-01', 13, 1, 'K', 1, '" & Archive & "', 1, 1);")
+
+        s = PrefectureFmenu1()
+        Dim noRadio = Fields("出力先", Nothing, "圧縮ファイル", Nothing)
+        s.PostFile(noRadio, "FileUp県", "chh1300124.lzh", bytes, "事業月報保険者")
+        Assert.Equal("正しいファイルを選択して下さい。", s.Value("MSG_STR"))
+
+        s.PostFile(noRadio, "FileUp県", Archive, bytes, "事業月報保険者")
+        Assert.Equal("読込選択", s.Value("YES処理"))
+        Assert.Contains("「保険基盤」データの読み込みを行います。", s.Text)
+        s.Post(Fields("処理", "読込処理"), "Button3")
+        Assert.Equal("読込後処理", s.Value("処理"))
+        s.Post(Nothing, "Button3")
+        Assert.EndsWith("/HK実行中.aspx", Page(s))
+        Ticks(s, "HK実行中.aspx")
+        Assert.EndsWith("/基FMENU1.aspx", Page(s))
+        Assert.Equal("「保険基盤」データ入力処理が完了しました。", s.Value("MSG_STR"))
+        Assert.Equal("一番市", SiteFixture.Scalar("kl000", "SELECT h011 FROM 様式1H WHERE " & FormKey))
+        Assert.Equal("1", SiteFixture.Scalar("kl000", "SELECT 完了Ｆ FROM 調状況Ｆ WHERE " & Key & " AND div = 'K'"))
+    End Sub
+
+    ''' <summary>様式2H/24H at the prefecture for insurer 1 (種別 1) and 2 (種別 2), no 附表 chosen.</summary>
+    Private Shared Sub PrefectureForms()
+        SiteFixture.Execute("kl000", "DELETE FROM 様式2H; DELETE FROM 様式24H; DELETE FROM 基様式選択表;" &
+            "INSERT INTO 様式2H (年度, 都道府県番号, 保険者番号, h022, h041, h093, h096, h099) VALUES ('2024-01-01', 13, 1, 1000, 1, 100, 50, 20), ('2024-01-01', 13, 2, 0, 2, 101, 50, 20);" &
+            "INSERT INTO 様式24H (年度, 都道府県番号, 保険者番号, h016, h026, h176) VALUES ('2024-01-01', 13, 1, 11, 22, 33), ('2024-01-01', 13, 2, 11, 22, 33);" &
+            "INSERT INTO 基様式選択表 (nendo, tcd, hcd) VALUES ('2024-01-01', 13, 1), ('2024-01-01', 13, 2);")
+    End Sub
+
+    <Fact>
+    Public Sub PrefectureMenu_ChoosesInsurersSumsThemAndPrints()
+        PrefectureForms()
+        Dim s = Kiban("ken13", "pass13")
+        Assert.EndsWith("/基menu3.aspx", Page(s))
+        ChooseInsurers(s, 1)
+        Assert.EndsWith("/基menu3.aspx", Page(s))
+        Assert.Equal("1,0,0", SiteFixture.Scalar("kl000", "SELECT string_agg(集計sel01::text, ',' ORDER BY hcd) FROM 県集計保険者 WHERE nendo = '2024-01-01' AND tcd = 13 AND div = 'K'"))
+
+        s.Post(Nothing, "県01")
+        Assert.EndsWith("/KSUMM.aspx", Page(s))
+        Ticks(s, "KSUMM.aspx")
+        Assert.EndsWith("/基MENU3.aspx", Page(s))
+        Assert.Equal("1", SiteFixture.Scalar("kl000", "SELECT string_agg(保険者番号::text, ',') FROM 基盤安定表 WHERE 年度 = '2024-01-01' AND 都道府県番号 = 13"))
+        Assert.Equal("170", SiteFixture.Scalar("kl000", "SELECT x0901 FROM 基盤安定表計 WHERE 年度 = '2024-01-01' AND 都道府県番号 = 13"))
+
+        s.Post(Fields("処理", "処理2", "__EVENTTARGET", "処理2"))
+        s.Post(Nothing, "県01")
+        Assert.Equal("KPRINT.aspx?P=KK", Opened(s))
+        Assert.Equal("1", SiteFixture.Scalar("kl000", "SELECT 印刷Ｆ FROM 調状県Ｆ WHERE nendo = '2024-01-01' AND tcd = 13 AND hcd = 0 AND div = 'K'"))
+        s.Get(Opened(s))
+        s.Post(Nothing, "ExeBtn")
+        Assert.Equal("application/pdf", s.ContentType.ToLowerInvariant())
+
+        s.Get("/LANRITRA2024/基menu3.aspx")
+        s.Post(Nothing, "保険者処理")
+        Assert.EndsWith("/基MENU2.aspx", Page(s))
+    End Sub
+
+    <Fact>
+    Public Sub Fmenu2_ChecksAndDownloadsTheNationalFile_ReadsItBack_RefusesAnotherYear()
+        PrefectureForms()
+        SiteFixture.Execute("kl000", "DELETE FROM 調状況Ｆ WHERE " & Key & " AND div = 'K'; INSERT INTO 調状況Ｆ (nendo, tcd, hcd, div, 完了Ｆ) VALUES ('2024-01-01', 13, 1, 'K', 1);")
+        Dim s = Kiban("ken13", "pass13")
+        ChooseInsurers(s, 1)
+        s.Post(Nothing, "県01")
+        Ticks(s, "KSUMM.aspx")
+        s.Post(Nothing, "データ入出力")
+        Assert.EndsWith("/基FMENU2.aspx", Page(s))
+        Assert.Equal("3", s.Value("LV"))
+
+        s.Post(Nothing, "事業月報保険者")
+        For i As Integer = 1 To 2
+            If s.Value("処理") = "" Then s.Post(Nothing, "Button2")
+        Next
+        Assert.Equal("チェック処理", s.Value("処理"))
+        s.Post(Nothing, "Button3")
+        Assert.EndsWith("/KCHECK.aspx", Page(s))
+        Ticks(s, "KCHECK.aspx")
+        Assert.EndsWith("/基FMENU2.aspx", Page(s))
+        Assert.Equal("チェック表示", s.Value("処理"))
+        s.Post(Nothing, "Button3")
+        If s.Value("確認番号") = "9" Then s.Post(Nothing, "Button4")
+        Assert.Contains("このまま出力を行いますか？", s.Text)
+        s.Post(Nothing, "Button2")
+        For i As Integer = 1 To 80
+            If s.Value("処理") = "出力処理" Then s.Post(Nothing, "Button3")
+        Next
+        Assert.Equal("CH202413.lzh", s.Value("DWNAME"))
+        s.Post(Nothing, "Button3")
+        Assert.Equal("application/octet-stream", s.ContentType)
+        Dim national = s.Bytes
+
+        SiteFixture.Execute("kl000", "DELETE FROM 様式2H WHERE 保険者番号 = 1;")
+        s.Get("基FMENU2.aspx")
+        s.Post(Fields("入出", "入出2", "__EVENTTARGET", "入出2"))
+        Dim noBox = Fields("圧縮ファイル", Nothing)
+        s.PostFile(noBox, "FileUp県", "CH202313.lzh", national, "事業月報保険者")
+        Assert.Equal("2024年度の保険基盤データではありません。", s.Value("MSG_STR"))
+        s.PostFile(noBox, "FileUp県", "CH202413.lzh", national, "事業月報保険者")
+        Assert.Equal("50", s.Value("確認番号"))
+        s.Post(Nothing, "Button2")
+        Assert.Equal("読込処理", s.Value("処理"))
+        s.Post(Nothing, "Button3")
+        Assert.Equal("「保険基盤」データ入力処理が完了しました。", s.Value("MSG_STR"))
+        Assert.Equal("100", SiteFixture.Scalar("kl000", "SELECT h093 FROM 様式2H WHERE " & FormKey))
+    End Sub
+
+    <Fact>
+    Public Sub Menu3Lists_OpenTheFormChoiceAndProgressPdfs()
+        Dim s = Kiban("ken13", "pass13")
+        s.Post(Nothing, "様式選択一覧")
+        Assert.Equal("基様印刷.aspx", Opened(s))
+        s.Get(Opened(s))
+        Assert.Equal("application/pdf", s.ContentType.ToLowerInvariant())
+        s.Get("/LANRITRA2024/基menu3.aspx")
+        s.Post(Nothing, "進行状況一覧")
+        Assert.Equal("進行状況保基.aspx", Opened(s))
+        s.Get(Opened(s))
+        Assert.Equal("application/pdf", s.ContentType.ToLowerInvariant())
+    End Sub
+
+    ''' <summary>The insurer's files: CHCONTL names the year, prefecture and insurer; each form record is
+    ''' keyed by form number, year, prefecture and insurer (020012413001), era dates as year, month, day.</summary>
+    <Fact>
+    Public Sub ExportLayout_ControlRecordAndFormKeys()
+        InsurerForm()
+        Dim s = CheckedInsurer()
+        Export(s, "出力先2")
+        Dim folder = Newest("work", "OUT_13001_*")
+        Dim sjis = Encoding.GetEncoding(932)
+        Assert.StartsWith("""CTL012413001"",13,001,"""",""一番市""", File.ReadAllLines(Path.Combine(folder, "CHCONTL"), sjis)(0))
+        Assert.Equal("""020012413001"",""一番市"",""市長"",6,6,1,""担当課"",""担当者"",""03-0000-0000"",""備考""",
+                     File.ReadAllLines(Path.Combine(folder, "CH02000"), sjis)(0))
+    End Sub
+
+    ''' <summary>基盤安定表: 種別 1 (様式2H H041) fills the 04/06/08 columns, any other 種別 the 05/07 ones (08
+    ''' stays 0); X10 is half of X0904 and the carried columns, rounded down.</summary>
+    <Fact>
+    Public Sub Summary_KindPicksTheColumnsAndX10IsHalfTheTotal()
+        PrefectureForms()
+        Dim s = Kiban("ken13", "pass13")
+        ChooseInsurers(s, 1, 2)
+        s.Post(Nothing, "県01")
+        Ticks(s, "KSUMM.aspx")
+        Dim row = Function(hcd As Integer) SiteFixture.Scalar("kl000", "SELECT concat_ws(',', x0401, x0404, x0501, x0504, x0601, x0604, x0701, x0704, x0801, x0804, x0901, x0904, x10) FROM 基盤安定表 WHERE 年度 = '2024-01-01' AND 都道府県番号 = 13 AND 保険者番号 = " & hcd)
+        Assert.Equal("100,11,0,0,50,22,0,0,20,33,170,66,33", row(1))
+        Assert.Equal("0,0,101,11,0,0,50,22,0,0,151,33,16", row(2))
+    End Sub
+End Class
