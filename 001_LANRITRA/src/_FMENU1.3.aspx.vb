@@ -550,7 +550,7 @@ Partial Public Class 基FMENU1
                     Pass = System.Configuration.ConfigurationManager.AppSettings("WorkPath")
 
                     '保存先のファイルパスとファイル名を合成
-                    strFullFileName = "/DATA_" & SV_TCD & SV_HCD & "_" & DateTime.Now.ToString("yyyyMMdd") & "_" & DateTime.Now.ToString("HHmmss") & DateTime.Now.Millisecond.ToString("000")
+                    strFullFileName = "DATA_" & SV_TCD & SV_HCD & "_" & DateTime.Now.ToString("yyyyMMdd") & "_" & DateTime.Now.ToString("HHmmss") & DateTime.Now.Millisecond.ToString("000")
                     If FileUp市.FileName.Substring(FileUp市.FileName.Length - 4, 4).ToLower.Equals(".zip") Then
                         strFullFileName = strFullFileName & "up.zip"
                     Else
