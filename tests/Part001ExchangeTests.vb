@@ -169,6 +169,26 @@ Public Class Part001ExchangeTests
         Assert.Equal("1", SiteFixture.Scalar("kl000", "SELECT 完了Ｆ FROM 調状況Ｆ WHERE " & Key & " AND div = 'K'"))
     End Sub
 
+    ''' <summary>The insurer reads its own archive back (運用 1: FileUp市, saved under WorkPath as DATA_…).</summary>
+    <Fact>
+    Public Sub Import_InsurerReadsItsOwnArchiveBack()
+        InsurerForm()
+        Dim s = CheckedInsurer()
+        Export(s, "出力先2")
+        Dim bytes = s.Bytes
+        SiteFixture.Execute("kl001", "DELETE FROM 様式1H WHERE " & FormKey & "; DELETE FROM ﾈｯﾄﾜｰｸＦ WHERE " & Key & ";" &
+            "INSERT INTO ﾈｯﾄﾜｰｸＦ (nendo, tcd, hcd, div, 存在有無, 圧縮ファイル, 圧縮有無, 読込Ｆ) VALUES ('2024-01-01', 13, 1, 'K', 1, '" & Archive & "', 1, 1);")
+        s.Get("基FMENU1.aspx")
+        s.Post(Fields("入出", "入出2", "__EVENTTARGET", "入出2"))
+        s.PostFile(Fields("圧縮ファイル", Nothing), "FileUp市", Archive, bytes, "事業月報保険者")
+        Assert.Equal("読込選択", s.Value("YES処理"))
+        s.Post(Fields("処理", "読込処理"), "Button3")
+        s.Post(Nothing, "Button3")
+        Ticks(s, "HK実行中.aspx")
+        Assert.Equal("「保険基盤」データ入力処理が完了しました。", s.Value("MSG_STR"))
+        Assert.Equal("一番市", SiteFixture.Scalar("kl001", "SELECT h011 FROM 様式1H WHERE " & FormKey))
+    End Sub
+
     ''' <summary>様式2H/24H at the prefecture for insurer 1 (種別 1) and 2 (種別 2), no 附表 chosen.</summary>
     Private Shared Sub PrefectureForms()
         SiteFixture.Execute("kl000", "DELETE FROM 様式2H; DELETE FROM 様式24H; DELETE FROM 基様式選択表;" &
