@@ -42,7 +42,7 @@
     <asp:Button ID="終了" runat="server" Text="終了" />
     <asp:ScriptManager ID="ScriptManager1" runat="server" />
     <asp:UpdatePanel ID="UpdatePanel1" runat="server"><ContentTemplate></ContentTemplate></asp:UpdatePanel>
-    <asp:TextBox ID="HCD" runat="server" />
+    <asp:TextBox ID="HCD" runat="server" AutoPostBack="true" />
     <asp:Label ID="ﾁｪｯｸ日時" runat="server" />
     <asp:Label ID="印刷日時" runat="server" />
     <asp:Button ID="様式選択一覧" runat="server" Text="様式選択一覧" />
