@@ -1,9 +1,3 @@
-Imports System.Data.Odbc
-Imports System.Web
-Imports System.Web.UI.WebControls
-Imports System.Reflection
-
-
 ''' <summary>
 ''' Entry screen for one insurer and fiscal year over the joined rows of 様式22HF3N and 様式22HF32N. The
 ''' context comes from Session("Param"), and the expected UPDCHK stamps from Session("UpdChk").

@@ -1,6 +1,3 @@
-Imports System.Data.Odbc
-Imports System.Reflection.MethodBase
-
 ''' <summary>
 ''' Entry screen for one row of 様式23HF02, keyed by fiscal year, prefecture and insurer. It loads
 ''' and formats the amounts, runs the checks and prints errors, and saves under an UPDCHK stamp
