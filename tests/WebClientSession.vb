@@ -21,7 +21,8 @@ Public Class WebClientSession
 
     ''' <summary>GETs a path (relative to the current page, or absolute from the site's root).</summary>
     Public Function [Get](path As String) As String
-        Return Send(New HttpRequestMessage(HttpMethod.Get, New Uri(Url, path)))
+        Dim target = New Uri(Url, path)
+        Return Send(Function() New HttpRequestMessage(HttpMethod.Get, target))
     End Function
 
     ''' <summary>Posts the current page's form back with the given fields changed and the named button.</summary>
@@ -47,9 +48,13 @@ Public Class WebClientSession
               "Content-Type: application/octet-stream" & vbCrLf & vbCrLf)
         body.Write(content, 0, content.Length)
         write(vbCrLf & "--" & boundary & "--" & vbCrLf)
-        Dim payload As New ByteArrayContent(body.ToArray())
-        payload.Headers.TryAddWithoutValidation("Content-Type", "multipart/form-data; boundary=" & boundary)
-        Return Send(New HttpRequestMessage(HttpMethod.Post, FormAction()) With {.Content = payload})
+        Dim action = FormAction()
+        Dim bytes = body.ToArray()
+        Return Send(Function()
+                        Dim payload As New ByteArrayContent(bytes)
+                        payload.Headers.TryAddWithoutValidation("Content-Type", "multipart/form-data; boundary=" & boundary)
+                        Return New HttpRequestMessage(HttpMethod.Post, action) With {.Content = payload}
+                    End Function)
     End Function
 
     ''' <summary>The page's visible text, tags and scripts removed, spaces collapsed.</summary>
@@ -124,7 +129,8 @@ Public Class WebClientSession
     End Function
 
     Private Function PostForm(form As Dictionary(Of String, String)) As String
-        Return Send(New HttpRequestMessage(HttpMethod.Post, FormAction()) With {.Content = New FormUrlEncodedContent(form)})
+        Dim action = FormAction()
+        Return Send(Function() New HttpRequestMessage(HttpMethod.Post, action) With {.Content = New FormUrlEncodedContent(form)})
     End Function
 
     Private Function FormAction() As Uri
@@ -132,7 +138,18 @@ Public Class WebClientSession
         Return New Uri(Url, If(action, ""))
     End Function
 
-    Private Function Send(request As HttpRequestMessage) As String
+    ' Mono 6.8 now and then answers a request whose page ends the response (Response.Redirect) with a
+    ' 500 "Unable to reset abort" (ThreadStateException, a race in its thread abort); a browser's
+    ' retry goes through, and so does the session's, once.
+    Private Function Send(makeRequest As Func(Of HttpRequestMessage)) As String
+        Try
+            Return SendOnce(makeRequest())
+        Catch ex As HttpRequestException When ex.Message.Contains("Unable to reset abort because no abort was requested")
+            Return SendOnce(makeRequest())
+        End Try
+    End Function
+
+    Private Function SendOnce(request As HttpRequestMessage) As String
         Dim response = SendWithCookies(request)
         While CInt(response.StatusCode) >= 300 AndAlso CInt(response.StatusCode) < 400 AndAlso response.Headers.Contains("Location")
             Dim target = New Uri(response.RequestMessage.RequestUri, HeaderText(Uri.UnescapeDataString(response.Headers.GetValues("Location").First())))
