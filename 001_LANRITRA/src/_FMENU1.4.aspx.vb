@@ -189,10 +189,10 @@ Partial Public Class 基FMENU1
 
                 '重複ファイル時の対応
                 If KILLCNT > 0 Then
-                    Dim dir As New System.IO.DirectoryInfo(wkPath & "\" & Folder) '対象のフォルダ指定
+                    Dim dir As New System.IO.DirectoryInfo(System.IO.Path.Combine(wkPath, Folder)) '対象のフォルダ指定
                     For Each file As System.IO.FileInfo In dir.EnumerateFiles("*.*", System.IO.SearchOption.AllDirectories)
                         'ファイルが存在している場合は連結
-                        If System.IO.File.Exists(wkPath & "\" & pfold1 & "\" & file.Name) Then
+                        If System.IO.File.Exists(System.IO.Path.Combine(wkPath, pfold1, file.Name)) Then
                             sr1 = New System.IO.StreamReader(wkPath & "\" & pfold1 & "\" & file.Name, encS)
                             buf1 = sr1.ReadToEnd()
                             sr1.Close()
