@@ -53,7 +53,8 @@ CREATE TABLE 運用環境 (
     system integer NOT NULL,
     netselect varchar(10) DEFAULT '', netreport varchar(10) DEFAULT '', network varchar(100) DEFAULT ''
 );
-INSERT INTO 運用環境 VALUES (1);
+-- netselect 1: the network is used (the import offers its choice of archives, NET読選).
+INSERT INTO 運用環境 VALUES (1, '1');
 
 -- ==== 003_TELVENIA ====
 -- Shared by every part: the progress of each insurer's work (DIV K/M/S/...), the check errors, the
