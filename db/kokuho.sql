@@ -177,11 +177,11 @@ CREATE TABLE 繰入金額s (
     省令8条 varchar(20) DEFAULT '', updchk varchar(20) NOT NULL DEFAULT ''
 );
 CREATE TABLE 繰入金額表s (
-    年度 date NOT NULL, 都道府県番号 integer NOT NULL, 保険者番号 integer NOT NULL,
+    pkseq serial PRIMARY KEY, 年度 date NOT NULL, 都道府県番号 integer NOT NULL, 保険者番号 integer NOT NULL,
     s023 numeric(15,2) DEFAULT 0, s024 numeric(15,2) DEFAULT 0, s025 numeric(15,2) DEFAULT 0, s026 numeric(15,2) DEFAULT 0, s027 numeric(15,2) DEFAULT 0, s028 numeric(15,2) DEFAULT 0, s029 numeric(15,2) DEFAULT 0, s030 numeric(15,2) DEFAULT 0, s031 numeric(15,2) DEFAULT 0, s032 numeric(15,2) DEFAULT 0, s033 numeric(15,2) DEFAULT 0, s034 numeric(15,2) DEFAULT 0, s035 numeric(15,2) DEFAULT 0, s036 numeric(15,2) DEFAULT 0, s037 numeric(15,2) DEFAULT 0, s038 numeric(15,2) DEFAULT 0, s039 numeric(15,2) DEFAULT 0, s040 numeric(15,2) DEFAULT 0, s041 numeric(15,2) DEFAULT 0, s042 numeric(15,2) DEFAULT 0, s043 numeric(15,2) DEFAULT 0, s044 numeric(15,2) DEFAULT 0, s045 numeric(15,2) DEFAULT 0
 );
 CREATE TABLE 繰入金額計s (
-    年度 date NOT NULL, 都道府県番号 integer NOT NULL, 保険者番号 integer NOT NULL,
+    pkseq serial PRIMARY KEY, 年度 date NOT NULL, 都道府県番号 integer NOT NULL, 保険者番号 integer NOT NULL,
     s123 numeric(15,2) DEFAULT 0, s124 numeric(15,2) DEFAULT 0, s125 numeric(15,2) DEFAULT 0, s126 numeric(15,2) DEFAULT 0, s127 numeric(15,2) DEFAULT 0, s128 numeric(15,2) DEFAULT 0, s129 numeric(15,2) DEFAULT 0, s130 numeric(15,2) DEFAULT 0, s131 numeric(15,2) DEFAULT 0, s132 numeric(15,2) DEFAULT 0, s133 numeric(15,2) DEFAULT 0, s134 numeric(15,2) DEFAULT 0, s135 numeric(15,2) DEFAULT 0, s136 numeric(15,2) DEFAULT 0, s137 numeric(15,2) DEFAULT 0, s138 numeric(15,2) DEFAULT 0, s139 numeric(15,2) DEFAULT 0, s140 numeric(15,2) DEFAULT 0, s141 numeric(15,2) DEFAULT 0, s142 numeric(15,2) DEFAULT 0, s143 numeric(15,2) DEFAULT 0, s144 numeric(15,2) DEFAULT 0, s145 numeric(15,2) DEFAULT 0
 );
 -- Seed: insurer 1 of prefecture 13 submits all three forms for 2024; its forms start empty; the
