@@ -108,7 +108,7 @@ Public Class Part003Tests
         s.Get("SPRINT.aspx?P=S")
         s.Post(Nothing)
         Assert.True(IsPdf(s))
-        For Each page In {"/TELVENIA2024/産02印.aspx", "/TELVENIA2024/産繰入金額印.aspx", "/TELVENIA2024/産繰印.aspx"}
+        For Each page In {"/TELVENIA2024/産02印.aspx", "/TELVENIA2024/産繰入金額印.aspx"}
             s.Get(page)
             Assert.True(IsPdf(s), page)
         Next

@@ -1,6 +1,7 @@
 ''' <summary>
 ''' 産前産後の印刷（MPRINT と同じ流れ）：?P= を受けて自分へポストし、ClsPrints で PDF を作ってそこへ移る。
-''' P=S は Session("PriSel") で選んだ様式（1:繰入金額 2:様式第２ 3:様式第７）、P=ERR1 はチェックリスト（CHERR）。
+''' P=S は Session("PriSel") で選んだ様式（1:繰入金額 2:様式第２ 3:様式第７）、P=SK は都道府県の繰入金額集計表（産繰印、
+''' MPRINT の MK と同じ）、P=ERR1 はチェックリスト（CHERR）。
 ''' </summary>
 Partial Public Class SPRINT
     Inherits System.Web.UI.Page
@@ -67,6 +68,8 @@ Partial Public Class SPRINT
                     If Psel.Sel(1) = 1 AndAlso pr1.産繰入金額印_Print() Then ReDim Preserve wFiles(wCnt) : wFiles(wCnt) = pr1.gPdfFile : wCnt += 1
                     If Psel.Sel(2) = 1 AndAlso pr1.産02印_Print() Then ReDim Preserve wFiles(wCnt) : wFiles(wCnt) = pr1.gPdfFile : wCnt += 1
                     If Psel.Sel(3) = 1 AndAlso pr1.産07印_Print() Then ReDim Preserve wFiles(wCnt) : wFiles(wCnt) = pr1.gPdfFile : wCnt += 1
+                Case "SK"
+                    If pr1.産繰印_Print() Then wFiles(0) = pr1.gPdfFile : wCnt = 1
                 Case "ERR1"
                     If pr1.CHERR印_Print() Then wFiles(0) = pr1.gPdfFile : wCnt = 1
                 Case Else

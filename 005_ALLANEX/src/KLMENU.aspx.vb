@@ -553,7 +553,11 @@ Public Class KLMENU
         Dim stNendo As String = dlNendo.Items(dlNendo.SelectedIndex).Value.Substring(0, 4)
         Response.Cookies("klparam").Value = Para_Set()
         Response.Cookies("klparam").Expires = DateTime.Now.AddDays(1)
-        Response.Redirect("/TELVENIA" & stNendo & "/産menu1.aspx", False)
+        If pm.gken = "1" Then
+            Response.Redirect("/TELVENIA" & stNendo & "/産menu3.aspx", False)
+        Else
+            Response.Redirect("/TELVENIA" & stNendo & "/産menu1.aspx", False)
+        End If
     End Sub
     ''' <summary>
     ''' 点検事業
