@@ -1,0 +1,132 @@
+''' <summary>
+''' 003_TELVENIA (産前産後) at the prefecture (ken13, working in kl000): its menu 産menu3 from KLMENU, the
+''' insurers' entry through 保険者処理, the choice of insurers to sum, the summary and its print (産繰印),
+''' and the national exchange (産FMENU2), each run as a user would.
+''' </summary>
+<Collection("Site")>
+Public Class Part003PrefectureTests
+
+    Private Shared Function F(ParamArray pairs() As String) As Dictionary(Of String, String)
+        Dim d As New Dictionary(Of String, String)
+        For i As Integer = 0 To pairs.Length - 1 Step 2
+            d(pairs(i)) = pairs(i + 1)
+        Next
+        Return d
+    End Function
+
+    Private Shared Function PathOf(s As WebClientSession) As String
+        Return Uri.UnescapeDataString(s.Url.AbsolutePath)
+    End Function
+
+    Private Shared Function Q(sql As String) As String
+        Return SiteFixture.Scalar("kl000", sql)
+    End Function
+
+    ''' <summary>Starts 産前産後 from KLMENU for 2024 (ken13 logs in first).</summary>
+    Private Shared Sub Sanzen(s As WebClientSession)
+        Dim nendo = s.Options("dlNendo").First(Function(o) o.Value.StartsWith("2024/01/01")).Value
+        s.Post(F("dlNendo", nendo), imageButton:="btnSanzen")
+    End Sub
+
+    Private Shared Function Start() As WebClientSession
+        Dim s As New WebClientSession()
+        s.Get("KLKYO/Login.aspx")
+        s.Post(F("txtUser", "ken13", "txtPswd", "pass13"), "btnLogin")
+        Sanzen(s)
+        Return s
+    End Function
+
+    ''' <summary>Insurers 1 and 2 of the prefecture with empty 繰入金額 forms, none chosen to sum yet.</summary>
+    Private Shared Sub Forms()
+        SiteFixture.Execute("kl000", "DELETE FROM 繰入金額S; DELETE FROM 様式2S; DELETE FROM 様式7S; DELETE FROM 県集計保険者 WHERE div = 'S';" &
+            "INSERT INTO 繰入金額S (年度, 都道府県番号, 保険者番号) VALUES ('2024-01-01', 13, 1), ('2024-01-01', 13, 2);")
+    End Sub
+
+    ''' <summary>The text the PDF shows (the stand-in's cells wrap a character a line): its strings run together, mapped to Unicode through the fonts' ToUnicode CMaps.</summary>
+    Private Shared Function PdfText(pdf As Byte()) As String
+        Dim r As New iTextSharp.text.pdf.PdfReader(pdf)
+        Dim latin = Encoding.GetEncoding(28591)
+        Dim map As New Dictionary(Of Integer, Char)
+        For i As Integer = 1 To r.XrefSize - 1
+            Dim st = TryCast(r.GetPdfObject(i), iTextSharp.text.pdf.PrStream)
+            If st Is Nothing Then Continue For
+            Dim cmap = latin.GetString(iTextSharp.text.pdf.PdfReader.GetStreamBytes(st))
+            For Each m As Match In Regex.Matches(cmap, "<([0-9a-fA-F]+)>\s*<([0-9a-fA-F]+)>\s*<([0-9a-fA-F]+)>")
+                For c As Integer = Convert.ToInt32(m.Groups(1).Value, 16) To Convert.ToInt32(m.Groups(2).Value, 16)
+                    map(c) = ChrW(Convert.ToInt32(m.Groups(3).Value, 16) + c - Convert.ToInt32(m.Groups(1).Value, 16))
+                Next
+            Next
+        Next
+        Dim sb As New StringBuilder
+        For p As Integer = 1 To r.NumberOfPages
+            Dim tk As New iTextSharp.text.pdf.PrTokeniser(r.GetPageContent(p))
+            While tk.NextToken()
+                If tk.TokenType <> iTextSharp.text.pdf.PrTokeniser.TK_STRING Then Continue While
+                Dim v = tk.StringValue
+                For i As Integer = 0 To v.Length - 2 Step 2
+                    Dim c As Char = Nothing
+                    If map.TryGetValue(AscW(v(i)) * 256 + AscW(v(i + 1)), c) Then sb.Append(c)
+                Next
+            End While
+        Next
+        Return sb.ToString()
+    End Function
+
+    <Fact>
+    Public Sub Prefecture_EntersTwoInsurers_SumsTheChosen_ThePrintShowsTheSums()
+        Forms()
+        Dim s = Start()
+        Assert.EndsWith("/産menu3.aspx", PathOf(s))
+        For Each x In {New With {.Hcd = "1", .Hnm = "一番市", .S011 = "10", .S021 = "1"}, New With {.Hcd = "2", .Hnm = "二番町", .S011 = "300", .S021 = "40"}}
+            s.Post(F("HCD", x.Hcd), "保険者処理")
+            Assert.EndsWith("/産menu1.aspx", PathOf(s))
+            Assert.Equal(x.Hnm, s.Value("HNM"))
+            s.Post(F("処理", "処理2"), "様繰入")
+            s.Post(F("S011", x.S011, "S021", x.S021), "登録ボタン")
+            s.Post(Nothing, "戻るボタン")
+            s.Post(Nothing, "終了")
+            Sanzen(s)
+        Next
+
+        s.Post(Nothing, "集計保険者選択")
+        Assert.EndsWith("/産集計選択.aspx", PathOf(s))
+        s.Post(F("ADD$0", "1", "ADD$1", "2"), "実行")
+        Assert.EndsWith("/産menu3.aspx", PathOf(s))
+        Assert.Equal("1,1,0", Q("SELECT string_agg(集計sel01::text, ',' ORDER BY hcd) FROM 県集計保険者 WHERE div = 'S'"))
+
+        s.Post(F("処理", "処理1"), "県01")
+        Assert.Contains("集計処理が完了しました。", s.Html)
+        s.Post(F("処理", "処理2"), "県01")
+        Assert.Contains("SPRINT.aspx?P=SK", s.Html)
+        s.Get("SPRINT.aspx?P=SK")
+        s.Post(Nothing)
+        Dim text = PdfText(s.Bytes)
+        Assert.Contains("一番市", text)
+        Assert.Contains("二番町", text)
+        Assert.Contains("310.00", text)   '繰入金額計S S123 = 10 + 300
+        Assert.Contains("41.00", text)    'S124 = 1 + 40
+    End Sub
+
+    <Fact>
+    Public Sub Exchange_Fmenu2PacksTheChosenInsurersForTheNation_TheUploadRestoresThem()
+        Forms()
+        SiteFixture.Execute("kl000", "UPDATE 繰入金額S SET s011 = 7, s021 = 3 WHERE 保険者番号 = 1; UPDATE 繰入金額S SET s011 = 5 WHERE 保険者番号 = 2;" &
+            "INSERT INTO 県集計保険者 (nendo, tcd, hcd, div, 集計sel01) VALUES ('2024-01-01', 13, 1, 'S', 1), ('2024-01-01', 13, 2, 'S', 0);")
+        Dim s = Start()
+        s.Post(F("処理", "処理1"), "県01")
+        s.Post(Nothing, "データ入出力")
+        Assert.EndsWith("/産FMENU2.aspx", PathOf(s))
+        Dim html = s.Html
+        s.Post(F("入出", "入出1"), "事業月報保険者")
+        Dim lzh = s.Bytes
+        Assert.Equal("-lh", Encoding.ASCII.GetString(lzh, 2, 3))
+
+        SiteFixture.Execute("kl000", "DELETE FROM 繰入金額S; DELETE FROM 繰入金額表S; DELETE FROM 繰入金額計S;")
+        s.Html = html
+        s.PostFile(F("入出", "入出2"), "FileUp県", "CS202413.lzh", lzh, "事業月報保険者")
+        Assert.Equal("「産前産後」データ入力処理が完了しました。", s.Value("MSG_STR"))
+        Assert.Equal("1:7.00", Q("SELECT string_agg(保険者番号 || ':' || s011, ',') FROM 繰入金額S"))
+        Assert.Equal("1:7.00,3.00", Q("SELECT string_agg(保険者番号 || ':' || s023 || ',' || s024, ';') FROM 繰入金額表S"))
+        Assert.Equal("0:7.00,3.00", Q("SELECT string_agg(保険者番号 || ':' || s123 || ',' || s124, ';') FROM 繰入金額計S"))
+    End Sub
+End Class
