@@ -51,6 +51,13 @@ Public Class PortalTests
         Assert.Equal({"一番市"}, s.Options("dlHokensya").Select(Function(o) o.Key).ToArray())
         Assert.False(s.IsDisabled("btnJit"))
         Assert.True(s.IsDisabled("btnGetu"))
+        ' Every button shows its caption: its image draws the alt text; a disabled one is dimmed.
+        Dim img As New WebClientSession()
+        For Each m As Match In Regex.Matches(s.Html, "<input type=""image""[^>]*>")
+            img.Get("/KLKYO/" & Regex.Match(m.Value, "src=""([^""]*)""").Groups(1).Value)
+            Assert.Contains(">" & Regex.Match(m.Value, "alt=""([^""]*)""").Groups(1).Value & "<", Encoding.UTF8.GetString(img.Bytes))
+        Next
+        Assert.Matches("\.aspNetDisabled\s*{\s*opacity", s.Html)
 
         s.Post(Nothing, imageButton:="btnEnd")
         Assert.EndsWith("/KLKYO/Login.aspx", s.Url.AbsolutePath)
