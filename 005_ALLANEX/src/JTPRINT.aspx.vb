@@ -128,6 +128,12 @@ Public Class JTPRINT
                     JMsgBox2(outp(0), "印刷処理に失敗しました。")
                 Else
                     If outp(1) = "0" Then
+                        ' The print succeeded: 状況F records its date for the insurers printed (the
+                        ' one insurer, or with gikbn1 = 1 those ticked in 複数選択; HCD 1 to 299 as printed).
+                        Dim db As New OdbcDbIf
+                        db.Connect("kokuho", "kokuho", "kokuho", -1)
+                        Call New JCMENU2().UpdateJyokyouF_Print(db, gﾈﾝﾄﾞ, gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ, gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ, gikbn1, 1, 299)
+                        db.Disconnect()
                         Response.Redirect(outp(2))
                     Else
                         JMsgBox2(outp(0), outp(2))
