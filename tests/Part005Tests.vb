@@ -112,8 +112,39 @@ Public Class Part005Tests
         s.Post(Nothing)
     End Sub
 
+    ''' <summary>The text a PDF of the ReportViewer stand-in shows (IPA Gothic, Identity-H): the glyphs
+    ''' read back through the fonts' ToUnicode maps, one text block after another, each ended by "|".</summary>
+    Private Shared Function PdfText(bytes As Byte()) As String
+        Dim r As New iTextSharp.text.pdf.PdfReader(bytes)
+        Dim map As New Dictionary(Of Integer, Char)
+        For i = 1 To r.XrefSize - 1
+            Dim st = TryCast(r.GetPdfObject(i), iTextSharp.text.pdf.PrStream)
+            If st Is Nothing Then Continue For
+            For Each m As Match In Regex.Matches(Encoding.ASCII.GetString(iTextSharp.text.pdf.PdfReader.GetStreamBytes(st)), "<(\w{4})><\w{4}><(\w{4})>")
+                map(Convert.ToInt32(m.Groups(1).Value, 16)) = ChrW(Convert.ToInt32(m.Groups(2).Value, 16))
+            Next
+        Next
+        Dim text As New StringBuilder
+        For p = 1 To r.NumberOfPages
+            Dim parser As New iTextSharp.text.pdf.PdfContentParser(New iTextSharp.text.pdf.PrTokeniser(r.GetPageContent(p)))
+            Dim ops As New List(Of iTextSharp.text.pdf.PdfObject)
+            Do While parser.Parse(ops).Count > 0
+                Select Case ops(ops.Count - 1).ToString()
+                    Case "Tj"
+                        Dim b = DirectCast(ops(0), iTextSharp.text.pdf.PdfString).GetOriginalBytes()
+                        For k = 0 To b.Length - 2 Step 2
+                            text.Append(map(b(k) * 256 + b(k + 1)))
+                        Next
+                    Case "ET"
+                        text.Append("|")
+                End Select
+            Loop
+        Next
+        Return text.ToString()
+    End Function
+
     <Fact>
-    Public Sub Print_SendsTheMergedPdfOfTheInsurer_NoRowsGiveTheMessage()
+    Public Sub Print_SendsTheMergedPdfOfTheInsurer_RecordsItsDate_NoRowsGiveTheMessage()
         SeedJc()
         Dim s = JcMenu("hoken001", "pass001")
         s.Post(Nothing, "Y01B")
@@ -122,6 +153,12 @@ Public Class Part005Tests
         Assert.Equal("application/pdf", s.ContentType)
         Assert.StartsWith("/pdf/Pdfg001", s.Url.AbsolutePath)
         Assert.True(File.Exists(Path.Combine(SiteFixture.RunDir, "pdf", Path.GetFileName(s.Url.AbsolutePath))))
+        Dim text = PdfText(s.Bytes)
+        Assert.Contains("|一番市|", text)
+        Assert.Contains("|500|", text)
+        Assert.Contains("|700|", text)
+        s.Get("/ALLANEX" & Year & "/JCMENU2.aspx")
+        Assert.Contains(Date.Today.ToString("M月d日 "), s.Value("印刷日時"))
 
         s = JcMenu("hoken001", "pass001")
         s.Post(Fields("HCD", "002"))
@@ -138,10 +175,12 @@ Public Class Part005Tests
         Assert.Contains("window.open('進行状況JIT.aspx'", s.Html)
         s.Get("進行状況JIT.aspx")
         Assert.Equal("application/pdf", s.ContentType.ToLowerInvariant())
-        Assert.Equal("%PDF", Encoding.ASCII.GetString(s.Bytes, 0, 4))
+        Assert.Contains("|一番市|", PdfText(s.Bytes))
+        Assert.Contains("|10:20:30|", PdfText(s.Bytes))
         s.Get("JC01印.aspx")
         Assert.Equal("application/pdf", s.ContentType.ToLowerInvariant())
-        Assert.Equal("%PDF", Encoding.ASCII.GetString(s.Bytes, 0, 4))
+        Assert.Contains("|500|", PdfText(s.Bytes))
+        Assert.Contains("|700|", PdfText(s.Bytes))
     End Sub
 
     <Fact>
@@ -155,6 +194,7 @@ Public Class Part005Tests
             Assert.EndsWith("/複数選択.aspx", Uri.UnescapeDataString(s.Url.AbsolutePath))
             Assert.Equal("001", s.Value("HCD01"))
             Assert.Equal("163", s.Value("HCD66"))
+            Assert.True(s.Html.IndexOf("id=""HNM01""") < s.Html.IndexOf("id=""SEL02"""), "one row an insurer")
             s.Post(Fields("SEL02", "on"), "次頁")
             Assert.Equal("164", s.Value("HCD01"))
             Assert.Equal("", s.Value("HCD08"))
