@@ -42,36 +42,6 @@ Public Class Part003PrefectureTests
             "INSERT INTO 繰入金額S (年度, 都道府県番号, 保険者番号) VALUES ('2024-01-01', 13, 1), ('2024-01-01', 13, 2);")
     End Sub
 
-    ''' <summary>The text the PDF shows (the stand-in's cells wrap a character a line): its strings run together, mapped to Unicode through the fonts' ToUnicode CMaps.</summary>
-    Private Shared Function PdfText(pdf As Byte()) As String
-        Dim r As New iTextSharp.text.pdf.PdfReader(pdf)
-        Dim latin = Encoding.GetEncoding(28591)
-        Dim map As New Dictionary(Of Integer, Char)
-        For i As Integer = 1 To r.XrefSize - 1
-            Dim st = TryCast(r.GetPdfObject(i), iTextSharp.text.pdf.PrStream)
-            If st Is Nothing Then Continue For
-            Dim cmap = latin.GetString(iTextSharp.text.pdf.PdfReader.GetStreamBytes(st))
-            For Each m As Match In Regex.Matches(cmap, "<([0-9a-fA-F]+)>\s*<([0-9a-fA-F]+)>\s*<([0-9a-fA-F]+)>")
-                For c As Integer = Convert.ToInt32(m.Groups(1).Value, 16) To Convert.ToInt32(m.Groups(2).Value, 16)
-                    map(c) = ChrW(Convert.ToInt32(m.Groups(3).Value, 16) + c - Convert.ToInt32(m.Groups(1).Value, 16))
-                Next
-            Next
-        Next
-        Dim sb As New StringBuilder
-        For p As Integer = 1 To r.NumberOfPages
-            Dim tk As New iTextSharp.text.pdf.PrTokeniser(r.GetPageContent(p))
-            While tk.NextToken()
-                If tk.TokenType <> iTextSharp.text.pdf.PrTokeniser.TK_STRING Then Continue While
-                Dim v = tk.StringValue
-                For i As Integer = 0 To v.Length - 2 Step 2
-                    Dim c As Char = Nothing
-                    If map.TryGetValue(AscW(v(i)) * 256 + AscW(v(i + 1)), c) Then sb.Append(c)
-                Next
-            End While
-        Next
-        Return sb.ToString()
-    End Function
-
     <Fact>
     Public Sub Prefecture_EntersTwoInsurers_SumsTheChosen_ThePrintShowsTheSums()
         Forms()
@@ -100,7 +70,7 @@ Public Class Part003PrefectureTests
         Assert.Contains("SPRINT.aspx?P=SK", s.Html)
         s.Get("SPRINT.aspx?P=SK")
         s.Post(Nothing)
-        Dim text = PdfText(s.Bytes)
+        Dim text = SiteFixture.PdfText(s.Bytes).Replace("|", "")
         Assert.Contains("一番市", text)
         Assert.Contains("二番町", text)
         Assert.Contains("310.00", text)   '繰入金額計S S123 = 10 + 300

@@ -112,37 +112,6 @@ Public Class Part005Tests
         s.Post(Nothing)
     End Sub
 
-    ''' <summary>The text a PDF of the ReportViewer stand-in shows (IPA Gothic, Identity-H): the glyphs
-    ''' read back through the fonts' ToUnicode maps, one text block after another, each ended by "|".</summary>
-    Private Shared Function PdfText(bytes As Byte()) As String
-        Dim r As New iTextSharp.text.pdf.PdfReader(bytes)
-        Dim map As New Dictionary(Of Integer, Char)
-        For i = 1 To r.XrefSize - 1
-            Dim st = TryCast(r.GetPdfObject(i), iTextSharp.text.pdf.PrStream)
-            If st Is Nothing Then Continue For
-            For Each m As Match In Regex.Matches(Encoding.ASCII.GetString(iTextSharp.text.pdf.PdfReader.GetStreamBytes(st)), "<(\w{4})><\w{4}><(\w{4})>")
-                map(Convert.ToInt32(m.Groups(1).Value, 16)) = ChrW(Convert.ToInt32(m.Groups(2).Value, 16))
-            Next
-        Next
-        Dim text As New StringBuilder
-        For p = 1 To r.NumberOfPages
-            Dim parser As New iTextSharp.text.pdf.PdfContentParser(New iTextSharp.text.pdf.PrTokeniser(r.GetPageContent(p)))
-            Dim ops As New List(Of iTextSharp.text.pdf.PdfObject)
-            Do While parser.Parse(ops).Count > 0
-                Select Case ops(ops.Count - 1).ToString()
-                    Case "Tj"
-                        Dim b = DirectCast(ops(0), iTextSharp.text.pdf.PdfString).GetOriginalBytes()
-                        For k = 0 To b.Length - 2 Step 2
-                            text.Append(map(b(k) * 256 + b(k + 1)))
-                        Next
-                    Case "ET"
-                        text.Append("|")
-                End Select
-            Loop
-        Next
-        Return text.ToString()
-    End Function
-
     <Fact>
     Public Sub Print_SendsTheMergedPdfOfTheInsurer_RecordsItsDate_NoRowsGiveTheMessage()
         SeedJc()
@@ -153,7 +122,7 @@ Public Class Part005Tests
         Assert.Equal("application/pdf", s.ContentType)
         Assert.StartsWith("/pdf/Pdfg001", s.Url.AbsolutePath)
         Assert.True(File.Exists(Path.Combine(SiteFixture.RunDir, "pdf", Path.GetFileName(s.Url.AbsolutePath))))
-        Dim text = PdfText(s.Bytes)
+        Dim text = SiteFixture.PdfText(s.Bytes)
         Assert.Contains("|一番市|", text)
         Assert.Contains("|500|", text)
         Assert.Contains("|700|", text)
@@ -175,12 +144,12 @@ Public Class Part005Tests
         Assert.Contains("window.open('進行状況JIT.aspx'", s.Html)
         s.Get("進行状況JIT.aspx")
         Assert.Equal("application/pdf", s.ContentType.ToLowerInvariant())
-        Assert.Contains("|一番市|", PdfText(s.Bytes))
-        Assert.Contains("|10:20:30|", PdfText(s.Bytes))
+        Assert.Contains("|一番市|", SiteFixture.PdfText(s.Bytes))
+        Assert.Contains("|10:20:30|", SiteFixture.PdfText(s.Bytes))
         s.Get("JC01印.aspx")
         Assert.Equal("application/pdf", s.ContentType.ToLowerInvariant())
-        Assert.Contains("|500|", PdfText(s.Bytes))
-        Assert.Contains("|700|", PdfText(s.Bytes))
+        Assert.Contains("|500|", SiteFixture.PdfText(s.Bytes))
+        Assert.Contains("|700|", SiteFixture.PdfText(s.Bytes))
     End Sub
 
     <Fact>

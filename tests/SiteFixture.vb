@@ -36,6 +36,41 @@ Public Class SiteFixture
         Run("psql", "-h 127.0.0.1 -p " & PgPort & " -U kokuho -v ON_ERROR_STOP=1 -d " & database & " -q -c """ & sql.Replace("""", "\""") & """", Nothing)
     End Sub
 
+    ''' <summary>The text a PDF of the ReportViewer stand-in shows (IPA Gothic, Identity-H): the glyphs
+    ''' read back through the fonts' ToUnicode maps, one text block after another, each ended by "|".</summary>
+    Public Shared Function PdfText(pdf As Byte()) As String
+        Dim r As New iTextSharp.text.pdf.PdfReader(pdf)
+        Dim map As New Dictionary(Of Integer, Char)
+        For i As Integer = 1 To r.XrefSize - 1
+            Dim st = TryCast(r.GetPdfObject(i), iTextSharp.text.pdf.PrStream)
+            If st Is Nothing Then Continue For
+            Dim cmap = Encoding.GetEncoding(28591).GetString(iTextSharp.text.pdf.PdfReader.GetStreamBytes(st))
+            For Each m As Match In Regex.Matches(cmap, "<([0-9a-fA-F]+)>\s*<([0-9a-fA-F]+)>\s*<([0-9a-fA-F]+)>")
+                For c As Integer = Convert.ToInt32(m.Groups(1).Value, 16) To Convert.ToInt32(m.Groups(2).Value, 16)
+                    map(c) = ChrW(Convert.ToInt32(m.Groups(3).Value, 16) + c - Convert.ToInt32(m.Groups(1).Value, 16))
+                Next
+            Next
+        Next
+        Dim text As New StringBuilder
+        For p As Integer = 1 To r.NumberOfPages
+            Dim parser As New iTextSharp.text.pdf.PdfContentParser(New iTextSharp.text.pdf.PrTokeniser(r.GetPageContent(p)))
+            Dim ops As New List(Of iTextSharp.text.pdf.PdfObject)
+            Do While parser.Parse(ops).Count > 0
+                Select Case ops(ops.Count - 1).ToString()
+                    Case "Tj"
+                        Dim b = DirectCast(ops(0), iTextSharp.text.pdf.PdfString).GetOriginalBytes()
+                        For k = 0 To b.Length - 2 Step 2
+                            Dim c As Char
+                            If map.TryGetValue(b(k) * 256 + b(k + 1), c) Then text.Append(c)
+                        Next
+                    Case "ET"
+                        text.Append("|")
+                End Select
+            Loop
+        Next
+        Return text.ToString()
+    End Function
+
     Private Shared Function Script(name As String) As String
         Dim env As New Dictionary(Of String, String) From {{"PORT", Port}, {"RUN", RunDir}, {"SKIP_BUILD", "1"}}
         Return Run(Path.Combine(Root, name), "", env)
