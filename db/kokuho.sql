@@ -1135,6 +1135,8 @@ FOREACH t IN ARRAY ARRAY['様式2', '様式21hf32', '様式21hf32n', '様式22h'
         EXECUTE format('ALTER TABLE %I ADD COLUMN IF NOT EXISTS %s', t, c);
     END LOOP;
 END LOOP; END $$;
+-- 事業削除 (KBN削, UpdateJigyouUmu) deletes and recounts 様式K by 区分.
+ALTER TABLE 様式k ADD COLUMN 区分 integer;
 ALTER TABLE heny01 ADD COLUMN updchk varchar(20), ADD COLUMN h0901 integer;
 ALTER TABLE jisy01 ADD COLUMN updchk varchar(20), ADD COLUMN j0901 integer;
 ALTER TABLE heny13 ADD COLUMN updchk varchar(20), ADD COLUMN h0901 integer, ADD COLUMN h0902 integer, ADD COLUMN h0903 integer, ADD COLUMN h0904 integer, ADD COLUMN h0905 integer, ADD COLUMN h0906 integer, ADD COLUMN h0907 integer, ADD COLUMN h0908 integer, ADD COLUMN h0909 integer, ADD COLUMN h0910 integer, ADD COLUMN h0911 integer;
