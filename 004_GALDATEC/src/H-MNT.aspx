@@ -1,7 +1,18 @@
 <%@ Page Language="C#" AutoEventWireup="false" Inherits="GALDATEC.clsHMNT" %>
 <!DOCTYPE html>
 <html>
-<head runat="server"><title></title></head>
+<head runat="server"><title></title>
+<script type="text/javascript">
+  // MSG_KBN "1" (set by the code with its result or error) shows MSG_STR, as 001's 基menu1 does.
+  window.onload = function () {
+    var kbn = document.getElementById("MSG_KBN");
+    if (kbn && kbn.value === "1") {
+      kbn.value = "";
+      alert(document.getElementById("MSG_STR").value);
+    }
+  };
+</script>
+</head>
 <body id="bodyid" runat="server">
   <form id="form1" runat="server">
     <asp:Label ID="Label1" runat="server" />
@@ -28,7 +39,7 @@
     <asp:Label ID="Label25" runat="server" />
     <asp:ScriptManager ID="ScriptManager1" runat="server" />
     <asp:UpdatePanel ID="UpdatePanel1" runat="server"><ContentTemplate></ContentTemplate></asp:UpdatePanel>
-    <asp:Button ID="ButtonDefault" runat="server" Text="ButtonDefault" />
+    <asp:Button ID="ButtonDefault" runat="server" Text="ButtonDefault" style="display:none" />
     <asp:CheckBox ID="DEL01" runat="server" />
     <asp:TextBox ID="HCD01" runat="server" AutoPostBack="true" />
     <asp:TextBox ID="HNM01" runat="server" />

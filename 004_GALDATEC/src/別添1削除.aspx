@@ -1,10 +1,21 @@
 <%@ Page Language="C#" AutoEventWireup="false" Inherits="GALDATEC.別添1削除" %>
 <!DOCTYPE html>
 <html>
-<head runat="server"><title></title></head>
+<head runat="server"><title></title>
+<script type="text/javascript">
+  // MSG_KBN "1" (set by the code with its result or error) shows MSG_STR, as 001's 基menu1 does.
+  window.onload = function () {
+    var kbn = document.getElementById("MSG_KBN");
+    if (kbn && kbn.value === "1") {
+      kbn.value = "";
+      alert(document.getElementById("MSG_STR").value);
+    }
+  };
+</script>
+</head>
 <body id="bodyid" runat="server">
   <form id="form1" runat="server">
-    <asp:Button ID="ButtonDefault" runat="server" Text="ButtonDefault" />
+    <asp:Button ID="ButtonDefault" runat="server" Text="ButtonDefault" style="display:none" />
     <asp:Label ID="Label1" runat="server" />
     <asp:Label ID="年度" runat="server" />
     <asp:Label ID="年月" runat="server" />
@@ -16,8 +27,8 @@
     <asp:Label ID="HNM" runat="server" />
     <asp:Label ID="Label14" runat="server" />
     <asp:Label ID="Label15" runat="server" />
-    <asp:CheckBox ID="CHK_GA" runat="server" AutoPostBack="true" />
-    <asp:CheckBox ID="CHK_GB" runat="server" AutoPostBack="true" />
+    <div><asp:CheckBox ID="CHK_GA" runat="server" AutoPostBack="true" Text="別添１" /></div>
+    <div><asp:CheckBox ID="CHK_GB" runat="server" AutoPostBack="true" Text="別添１－２" /></div>
     <asp:Label ID="Label25" runat="server" />
     <asp:Label ID="Label26" runat="server" />
     <asp:TextBox ID="SYM" runat="server" />

@@ -7,7 +7,7 @@
     <%-- The code shows its messages through ScriptManager.RegisterStartupScript, which Mono renders
          only on a page that holds a ScriptManager. --%>
     <asp:ScriptManager ID="ScriptManager1" runat="server" />
-    <asp:Button ID="ButtonDefault" runat="server" Text="ButtonDefault" />
+    <asp:Button ID="ButtonDefault" runat="server" Text="ButtonDefault" style="display:none" />
     <asp:Label ID="Label1" runat="server" />
     <asp:Label ID="Label5" runat="server" />
     <asp:Label ID="Label6" runat="server" />

@@ -1,10 +1,21 @@
 <%@ Page Language="C#" AutoEventWireup="false" Inherits="GALDATEC.実態削除" %>
 <!DOCTYPE html>
 <html>
-<head runat="server"><title></title></head>
+<head runat="server"><title></title>
+<script type="text/javascript">
+  // MSG_KBN "1" (set by the code with its result or error) shows MSG_STR, as 001's 基menu1 does.
+  window.onload = function () {
+    var kbn = document.getElementById("MSG_KBN");
+    if (kbn && kbn.value === "1") {
+      kbn.value = "";
+      alert(document.getElementById("MSG_STR").value);
+    }
+  };
+</script>
+</head>
 <body id="bodyid" runat="server">
   <form id="form1" runat="server">
-    <asp:Button ID="ButtonDefault" runat="server" Text="ButtonDefault" />
+    <asp:Button ID="ButtonDefault" runat="server" Text="ButtonDefault" style="display:none" />
     <asp:Label ID="Label1" runat="server" />
     <asp:Label ID="年度" runat="server" />
     <asp:Label ID="Label8" runat="server" />
@@ -14,7 +25,7 @@
     <asp:Label ID="HCD" runat="server" />
     <asp:Label ID="HNM" runat="server" />
     <asp:Label ID="Label15" runat="server" />
-    <asp:CheckBox ID="CHK_Y01" runat="server" AutoPostBack="true" />
+    <div><asp:CheckBox ID="CHK_Y01" runat="server" AutoPostBack="true" Text="様式１（保険者票）" /></div>
     <asp:Label ID="Label25" runat="server" />
     <asp:Label ID="Label26" runat="server" />
     <asp:TextBox ID="SYY" runat="server" />
@@ -22,7 +33,7 @@
     <asp:Label ID="Label33" runat="server" />
     <asp:Label ID="Label34" runat="server" />
     <asp:Label ID="Label35" runat="server" />
-    <asp:CheckBox ID="複保" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="複保" runat="server" AutoPostBack="true" Text="複保" />
     <asp:Button ID="削除実行" runat="server" Text="削除実行" />
     <asp:Button ID="複数保険者" runat="server" Text="複数保険者" />
     <asp:Button ID="状況有無" runat="server" Text="状況有無" />

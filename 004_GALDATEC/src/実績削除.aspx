@@ -175,7 +175,7 @@
     <asp:CheckBox ID="CHK_Y147" runat="server" AutoPostBack="true" Text="JISY08K7 7323" />
     <asp:CheckBox ID="CHK_Y148" runat="server" AutoPostBack="true" Text="JISY08KF742 7413" />
     <asp:CheckBox ID="CHK_Y149" runat="server" AutoPostBack="true" Text="JISY08K7 7413" />
-    <asp:Button ID="ButtonDefault" runat="server" Text="ButtonDefault" />
+    <asp:Button ID="ButtonDefault" runat="server" Text="ButtonDefault" style="display:none" />
     <asp:Label ID="Label1" runat="server" />
     <asp:Label ID="Label5" runat="server" />
     <asp:Label ID="Label6" runat="server" />

@@ -7,7 +7,7 @@
     <%-- The code shows its messages through ScriptManager.RegisterStartupScript, which Mono renders
          only on a page that holds a ScriptManager. --%>
     <asp:ScriptManager ID="ScriptManager1" runat="server" />
-    <asp:Button ID="ButtonDefault" runat="server" Text="ButtonDefault" />
+    <asp:Button ID="ButtonDefault" runat="server" Text="ButtonDefault" style="display:none" />
     <asp:Label ID="Label1" runat="server" />
     <asp:Label ID="Label5" runat="server" />
     <asp:Label ID="Label6" runat="server" />
@@ -18,10 +18,10 @@
     <asp:TextBox ID="TNM" runat="server" />
     <asp:TextBox ID="HCD" runat="server" />
     <asp:TextBox ID="HNM" runat="server" />
-    <asp:CheckBox ID="Y繰入" runat="server" AutoPostBack="true" />
-    <asp:CheckBox ID="Y02" runat="server" AutoPostBack="true" />
-    <asp:CheckBox ID="Y07" runat="server" AutoPostBack="true" />
-    <asp:CheckBox ID="複保" runat="server" AutoPostBack="true" />
+    <div><asp:CheckBox ID="Y繰入" runat="server" AutoPostBack="true" Text="繰入金額算出基礎表" /></div>
+    <div><asp:CheckBox ID="Y02" runat="server" AutoPostBack="true" Text="様式第２" /></div>
+    <div><asp:CheckBox ID="Y07" runat="server" AutoPostBack="true" Text="様式第７" /></div>
+    <asp:CheckBox ID="複保" runat="server" AutoPostBack="true" Text="複保" />
     <asp:Button ID="削除実行" runat="server" Text="削除実行" />
     <asp:Button ID="全選択" runat="server" Text="全選択" />
     <asp:Button ID="全解除" runat="server" Text="全解除" />
