@@ -184,4 +184,19 @@ Public Class Part004Tests
         Assert.Equal("1,0,0", SiteFixture.Scalar("kl001", "SELECT concat_ws(',', 更新f, 印刷f, 完了f) FROM 状況F WHERE div = 'J' AND hcd = 1"))
         Assert.Equal("1", SiteFixture.Scalar("kl001", "SELECT count(*) FROM log情報 WHERE 業務 = '実績報告' AND 動作内容 = '削除処理（一括）測定機関別年度集計票'"))
     End Sub
+    <Fact>
+    Public Sub HealthWorkDelete_DeletesTheTickedPart_RecountsThePresenceTable_Logs()
+        SiteFixture.Execute("kl001", "DELETE FROM 様式30; DELETE FROM 事業有無表; DELETE FROM 調log情報;" &
+            "INSERT INTO 様式30 (年度, 都道府県番号, 保険者番号, 区分) VALUES ('2024-01-01', 13, 1, 1), ('2024-01-01', 13, 1, 2);" &
+            "INSERT INTO 事業有無表 (nendo, tcd, hcd, flg01, flg02, total) VALUES ('2024-01-01', 13, 1, 1, 1, 2);")
+        Dim s = Hojyo("hoken001", "pass001")
+        s.Post(Nothing, "保健事業削除")
+        Tick(s, "Y30_01")             ' 様式３０(その１): 様式30 with 区分 1
+        s.Post(Nothing, "削除実行")
+        Assert.Contains("削除しました。", Alerts(s))
+        Assert.Equal("2", SiteFixture.Scalar("kl001", "SELECT string_agg(区分::text, ',') FROM 様式30"))
+        ' The recount reads every form by 区分 (様式K included): 区分 2 is left, one form in all.
+        Assert.Equal("0,1,1", SiteFixture.Scalar("kl001", "SELECT concat_ws(',', flg01, flg02, total) FROM 事業有無表 WHERE hcd = 1"))
+        Assert.Equal("1", SiteFixture.Scalar("kl001", "SELECT count(*) FROM 調log情報 WHERE 業務 = '保健事業' AND 動作内容 = '削除処理（一括）'"))
+    End Sub
 End Class
