@@ -20,72 +20,31 @@
     <asp:Label ID="Label2" runat="server" />
     <asp:Label ID="Label3" runat="server" />
     <asp:Label ID="Label4" runat="server" />
-    <asp:Label ID="KBN01" runat="server" />
-    <asp:Label ID="KBN02" runat="server" />
-    <asp:Label ID="KBN03" runat="server" />
-    <asp:Label ID="KBN04" runat="server" />
-    <asp:Label ID="KBN05" runat="server" />
-    <asp:Label ID="KBN06" runat="server" />
-    <asp:Label ID="KBN07" runat="server" />
-    <asp:Label ID="KBN08" runat="server" />
-    <asp:Label ID="KBN09" runat="server" />
-    <asp:Label ID="KBN10" runat="server" />
-    <asp:Label ID="KBN11" runat="server" />
-    <asp:Label ID="KBN12" runat="server" />
-    <asp:Label ID="KBN13" runat="server" />
-    <asp:Label ID="KBN14" runat="server" />
-    <asp:Label ID="KBN15" runat="server" />
-    <asp:Label ID="KBN16" runat="server" />
-    <asp:Label ID="KBN17" runat="server" />
-    <asp:Label ID="KBN18" runat="server" />
-    <asp:Label ID="KBN19" runat="server" />
-    <asp:Label ID="KBN20" runat="server" />
-    <asp:Label ID="KBN21" runat="server" />
-    <asp:Label ID="KBN22" runat="server" />
-    <asp:Label ID="DIV01" runat="server" />
-    <asp:Label ID="DIV02" runat="server" />
-    <asp:Label ID="DIV03" runat="server" />
-    <asp:Label ID="DIV04" runat="server" />
-    <asp:Label ID="DIV05" runat="server" />
-    <asp:Label ID="DIV06" runat="server" />
-    <asp:Label ID="DIV07" runat="server" />
-    <asp:Label ID="DIV08" runat="server" />
-    <asp:Label ID="DIV09" runat="server" />
-    <asp:Label ID="DIV10" runat="server" />
-    <asp:Label ID="DIV11" runat="server" />
-    <asp:Label ID="DIV12" runat="server" />
-    <asp:Label ID="DIV13" runat="server" />
-    <asp:Label ID="DIV14" runat="server" />
-    <asp:Label ID="DIV15" runat="server" />
-    <asp:Label ID="DIV16" runat="server" />
-    <asp:Label ID="DIV17" runat="server" />
-    <asp:Label ID="DIV18" runat="server" />
-    <asp:Label ID="DIV19" runat="server" />
-    <asp:Label ID="DIV20" runat="server" />
-    <asp:Label ID="DIV21" runat="server" />
-    <asp:Label ID="DIV22" runat="server" />
-    <asp:TextBox ID="NAME01" runat="server" />
-    <asp:TextBox ID="NAME02" runat="server" />
-    <asp:TextBox ID="NAME03" runat="server" />
-    <asp:TextBox ID="NAME04" runat="server" />
-    <asp:TextBox ID="NAME05" runat="server" />
-    <asp:TextBox ID="NAME06" runat="server" />
-    <asp:TextBox ID="NAME07" runat="server" />
-    <asp:TextBox ID="NAME08" runat="server" />
-    <asp:TextBox ID="NAME09" runat="server" />
-    <asp:TextBox ID="NAME10" runat="server" />
-    <asp:TextBox ID="NAME11" runat="server" />
-    <asp:TextBox ID="NAME12" runat="server" />
-    <asp:TextBox ID="NAME13" runat="server" />
-    <asp:TextBox ID="NAME14" runat="server" />
-    <asp:TextBox ID="NAME15" runat="server" />
-    <asp:TextBox ID="NAME16" runat="server" />
-    <asp:TextBox ID="NAME17" runat="server" />
-    <asp:TextBox ID="NAME18" runat="server" />
-    <asp:TextBox ID="NAME19" runat="server" />
-    <asp:TextBox ID="NAME20" runat="server" />
-    <asp:TextBox ID="NAME21" runat="server" />
-    <asp:TextBox ID="NAME22" runat="server" />
+    <%-- One form a row: its report, form and the name of its author. --%>
+    <table>
+      <tr><td><asp:Label ID="KBN01" runat="server" /></td><td><asp:Label ID="DIV01" runat="server" /></td><td><asp:TextBox ID="NAME01" runat="server" /></td></tr>
+      <tr><td><asp:Label ID="KBN02" runat="server" /></td><td><asp:Label ID="DIV02" runat="server" /></td><td><asp:TextBox ID="NAME02" runat="server" /></td></tr>
+      <tr><td><asp:Label ID="KBN03" runat="server" /></td><td><asp:Label ID="DIV03" runat="server" /></td><td><asp:TextBox ID="NAME03" runat="server" /></td></tr>
+      <tr><td><asp:Label ID="KBN04" runat="server" /></td><td><asp:Label ID="DIV04" runat="server" /></td><td><asp:TextBox ID="NAME04" runat="server" /></td></tr>
+      <tr><td><asp:Label ID="KBN05" runat="server" /></td><td><asp:Label ID="DIV05" runat="server" /></td><td><asp:TextBox ID="NAME05" runat="server" /></td></tr>
+      <tr><td><asp:Label ID="KBN06" runat="server" /></td><td><asp:Label ID="DIV06" runat="server" /></td><td><asp:TextBox ID="NAME06" runat="server" /></td></tr>
+      <tr><td><asp:Label ID="KBN07" runat="server" /></td><td><asp:Label ID="DIV07" runat="server" /></td><td><asp:TextBox ID="NAME07" runat="server" /></td></tr>
+      <tr><td><asp:Label ID="KBN08" runat="server" /></td><td><asp:Label ID="DIV08" runat="server" /></td><td><asp:TextBox ID="NAME08" runat="server" /></td></tr>
+      <tr><td><asp:Label ID="KBN09" runat="server" /></td><td><asp:Label ID="DIV09" runat="server" /></td><td><asp:TextBox ID="NAME09" runat="server" /></td></tr>
+      <tr><td><asp:Label ID="KBN10" runat="server" /></td><td><asp:Label ID="DIV10" runat="server" /></td><td><asp:TextBox ID="NAME10" runat="server" /></td></tr>
+      <tr><td><asp:Label ID="KBN11" runat="server" /></td><td><asp:Label ID="DIV11" runat="server" /></td><td><asp:TextBox ID="NAME11" runat="server" /></td></tr>
+      <tr><td><asp:Label ID="KBN12" runat="server" /></td><td><asp:Label ID="DIV12" runat="server" /></td><td><asp:TextBox ID="NAME12" runat="server" /></td></tr>
+      <tr><td><asp:Label ID="KBN13" runat="server" /></td><td><asp:Label ID="DIV13" runat="server" /></td><td><asp:TextBox ID="NAME13" runat="server" /></td></tr>
+      <tr><td><asp:Label ID="KBN14" runat="server" /></td><td><asp:Label ID="DIV14" runat="server" /></td><td><asp:TextBox ID="NAME14" runat="server" /></td></tr>
+      <tr><td><asp:Label ID="KBN15" runat="server" /></td><td><asp:Label ID="DIV15" runat="server" /></td><td><asp:TextBox ID="NAME15" runat="server" /></td></tr>
+      <tr><td><asp:Label ID="KBN16" runat="server" /></td><td><asp:Label ID="DIV16" runat="server" /></td><td><asp:TextBox ID="NAME16" runat="server" /></td></tr>
+      <tr><td><asp:Label ID="KBN17" runat="server" /></td><td><asp:Label ID="DIV17" runat="server" /></td><td><asp:TextBox ID="NAME17" runat="server" /></td></tr>
+      <tr><td><asp:Label ID="KBN18" runat="server" /></td><td><asp:Label ID="DIV18" runat="server" /></td><td><asp:TextBox ID="NAME18" runat="server" /></td></tr>
+      <tr><td><asp:Label ID="KBN19" runat="server" /></td><td><asp:Label ID="DIV19" runat="server" /></td><td><asp:TextBox ID="NAME19" runat="server" /></td></tr>
+      <tr><td><asp:Label ID="KBN20" runat="server" /></td><td><asp:Label ID="DIV20" runat="server" /></td><td><asp:TextBox ID="NAME20" runat="server" /></td></tr>
+      <tr><td><asp:Label ID="KBN21" runat="server" /></td><td><asp:Label ID="DIV21" runat="server" /></td><td><asp:TextBox ID="NAME21" runat="server" /></td></tr>
+      <tr><td><asp:Label ID="KBN22" runat="server" /></td><td><asp:Label ID="DIV22" runat="server" /></td><td><asp:TextBox ID="NAME22" runat="server" /></td></tr>
+    </table>
     <asp:Button ID="登録ボタン" runat="server" Text="登録ボタン" />
     <asp:Button ID="キャンセル" runat="server" Text="キャンセル" />
     <asp:Label ID="Label99" runat="server" />
