@@ -1,377 +1,23 @@
 <%@ Page Language="C#" AutoEventWireup="false" Inherits="GALDATEC.報告選択" %>
 <!DOCTYPE html>
 <html>
-<head runat="server"><title></title></head>
+<head runat="server"><title></title>
+<script type="text/javascript">
+  // MSG_KBN "1" (set by the code with its result or error) shows MSG_STR, as 001's 基menu1 does.
+  window.onload = function () {
+    var kbn = document.getElementById("MSG_KBN");
+    if (kbn && kbn.value === "1") {
+      kbn.value = "";
+      alert(document.getElementById("MSG_STR").value);
+    }
+  };
+</script>
+</head>
 <body id="bodyid" runat="server">
   <form id="form1" runat="server">
-    <asp:Label ID="G_FPDV05" runat="server" />
-    <asp:Label ID="G_FPDV06" runat="server" />
-    <asp:Label ID="G_FPDV07" runat="server" />
-    <asp:Label ID="G_FPDV08" runat="server" />
-    <asp:Label ID="G_ADDV09" runat="server" />
-    <asp:Label ID="G_FPDV10" runat="server" />
-    <asp:Label ID="G_FPDV11" runat="server" />
-    <asp:Label ID="G_FPDV12" runat="server" />
-    <asp:Label ID="G_FPDV13" runat="server" />
-    <asp:Label ID="G_FPDV14" runat="server" />
-    <asp:Label ID="G_FPDV15" runat="server" />
-    <asp:Label ID="G_FPDV16" runat="server" />
-    <asp:Label ID="G_FPDV17" runat="server" />
-    <asp:Label ID="G_FPDV18" runat="server" />
-    <asp:Label ID="G_FPDV19" runat="server" />
-    <asp:Label ID="G_FPDV20" runat="server" />
-    <asp:Label ID="G_FPDV21" runat="server" />
-    <asp:Label ID="G_FPDV22" runat="server" />
-    <asp:Label ID="G_FPDV23" runat="server" />
-    <asp:Label ID="G_FPDV24" runat="server" />
-    <asp:CheckBox ID="N_ADD01" runat="server" />
-    <asp:CheckBox ID="N_ADD02" runat="server" />
-    <asp:CheckBox ID="N_ADD03" runat="server" />
-    <asp:CheckBox ID="N_ADD04" runat="server" />
-    <asp:CheckBox ID="N_ADD05" runat="server" />
-    <asp:CheckBox ID="N_ADD06" runat="server" />
-    <asp:CheckBox ID="N_ADD07" runat="server" />
-    <asp:CheckBox ID="N_ADD08" runat="server" />
-    <asp:CheckBox ID="N_ADD09" runat="server" />
-    <asp:CheckBox ID="N_ADD10" runat="server" />
-    <asp:CheckBox ID="N_ADD11" runat="server" />
-    <asp:CheckBox ID="N_ADD12" runat="server" />
-    <asp:CheckBox ID="N_ADD13" runat="server" />
-    <asp:CheckBox ID="N_ADD14" runat="server" />
-    <asp:CheckBox ID="N_ADD15" runat="server" />
-    <asp:CheckBox ID="N_ADD16" runat="server" />
-    <asp:CheckBox ID="N_ADD17" runat="server" />
-    <asp:CheckBox ID="N_ADD18" runat="server" />
-    <asp:CheckBox ID="N_ADD19" runat="server" />
-    <asp:CheckBox ID="N_ADD20" runat="server" />
-    <asp:CheckBox ID="N_ADD21" runat="server" />
-    <asp:CheckBox ID="N_ADD22" runat="server" />
-    <asp:CheckBox ID="N_ADD23" runat="server" />
-    <asp:CheckBox ID="N_ADD24" runat="server" />
-    <asp:Label ID="N_ADDV01" runat="server" />
-    <asp:Label ID="N_ADDV02" runat="server" />
-    <asp:Label ID="N_ADDV03" runat="server" />
-    <asp:Label ID="N_ADDV04" runat="server" />
-    <asp:Label ID="N_ADDV05" runat="server" />
-    <asp:Label ID="N_ADDV06" runat="server" />
-    <asp:Label ID="N_ADDV07" runat="server" />
-    <asp:Label ID="N_ADDV08" runat="server" />
-    <asp:Label ID="N_ADDV09" runat="server" />
-    <asp:Label ID="N_ADDV10" runat="server" />
-    <asp:Label ID="N_ADDV11" runat="server" />
-    <asp:Label ID="N_ADDV12" runat="server" />
-    <asp:Label ID="N_ADDV13" runat="server" />
-    <asp:Label ID="N_ADDV14" runat="server" />
-    <asp:Label ID="N_ADDV15" runat="server" />
-    <asp:Label ID="N_ADDV16" runat="server" />
-    <asp:Label ID="N_ADDV17" runat="server" />
-    <asp:Label ID="N_ADDV18" runat="server" />
-    <asp:Label ID="N_ADDV19" runat="server" />
-    <asp:Label ID="N_ADDV20" runat="server" />
-    <asp:Label ID="N_ADDV21" runat="server" />
-    <asp:Label ID="N_ADDV22" runat="server" />
-    <asp:Label ID="N_ADDV23" runat="server" />
-    <asp:Label ID="N_ADDV24" runat="server" />
-    <asp:CheckBox ID="N_FPD01" runat="server" />
-    <asp:CheckBox ID="N_FPD02" runat="server" />
-    <asp:CheckBox ID="N_FPD03" runat="server" />
-    <asp:CheckBox ID="N_FPD04" runat="server" />
-    <asp:CheckBox ID="N_FPD05" runat="server" />
-    <asp:CheckBox ID="G_ADD04" runat="server" />
-    <asp:CheckBox ID="G_ADD05" runat="server" />
-    <asp:CheckBox ID="G_ADD06" runat="server" />
-    <asp:CheckBox ID="G_ADD07" runat="server" />
-    <asp:CheckBox ID="G_ADD08" runat="server" />
-    <asp:CheckBox ID="G_ADD09" runat="server" />
-    <asp:CheckBox ID="G_ADD10" runat="server" />
-    <asp:CheckBox ID="G_ADD11" runat="server" />
-    <asp:CheckBox ID="G_ADD12" runat="server" />
-    <asp:CheckBox ID="G_ADD13" runat="server" />
-    <asp:CheckBox ID="G_ADD14" runat="server" />
-    <asp:CheckBox ID="G_ADD15" runat="server" />
-    <asp:CheckBox ID="G_ADD16" runat="server" />
-    <asp:CheckBox ID="G_ADD17" runat="server" />
-    <asp:CheckBox ID="G_ADD18" runat="server" />
-    <asp:CheckBox ID="G_ADD19" runat="server" />
-    <asp:CheckBox ID="G_ADD20" runat="server" />
-    <asp:CheckBox ID="G_ADD21" runat="server" />
-    <asp:CheckBox ID="G_ADD22" runat="server" />
-    <asp:CheckBox ID="G_ADD23" runat="server" />
-    <asp:CheckBox ID="G_ADD24" runat="server" />
-    <asp:Label ID="G_ADDV01" runat="server" />
-    <asp:Label ID="G_ADDV02" runat="server" />
-    <asp:Label ID="G_ADDV03" runat="server" />
-    <asp:Label ID="G_ADDV04" runat="server" />
-    <asp:Label ID="G_ADDV05" runat="server" />
-    <asp:Label ID="G_ADDV06" runat="server" />
-    <asp:Label ID="G_ADDV07" runat="server" />
-    <asp:Label ID="G_ADDV08" runat="server" />
-    <asp:Label ID="G_FPDV09" runat="server" />
-    <asp:Label ID="G_ADDV10" runat="server" />
-    <asp:Label ID="G_ADDV11" runat="server" />
-    <asp:Label ID="G_ADDV12" runat="server" />
-    <asp:Label ID="G_ADDV13" runat="server" />
-    <asp:Label ID="G_ADDV14" runat="server" />
-    <asp:Label ID="G_ADDV15" runat="server" />
-    <asp:Label ID="G_ADDV16" runat="server" />
-    <asp:Label ID="G_ADDV17" runat="server" />
-    <asp:Label ID="G_ADDV18" runat="server" />
-    <asp:Label ID="G_ADDV19" runat="server" />
-    <asp:Label ID="G_ADDV20" runat="server" />
-    <asp:Label ID="G_ADDV21" runat="server" />
-    <asp:Label ID="G_ADDV22" runat="server" />
-    <asp:Label ID="G_ADDV23" runat="server" />
-    <asp:Label ID="G_ADDV24" runat="server" />
-    <asp:CheckBox ID="G_FPD01" runat="server" />
-    <asp:CheckBox ID="G_FPD02" runat="server" />
-    <asp:CheckBox ID="G_FPD03" runat="server" />
-    <asp:CheckBox ID="G_FPD04" runat="server" />
-    <asp:CheckBox ID="G_FPD05" runat="server" />
-    <asp:CheckBox ID="G_FPD06" runat="server" />
-    <asp:CheckBox ID="G_FPD07" runat="server" />
-    <asp:CheckBox ID="G_FPD08" runat="server" />
-    <asp:CheckBox ID="G_FPD09" runat="server" />
-    <asp:CheckBox ID="G_FPD10" runat="server" />
-    <asp:CheckBox ID="G_FPD11" runat="server" />
-    <asp:CheckBox ID="G_FPD12" runat="server" />
-    <asp:CheckBox ID="G_FPD13" runat="server" />
-    <asp:CheckBox ID="G_FPD14" runat="server" />
-    <asp:CheckBox ID="G_FPD15" runat="server" />
-    <asp:CheckBox ID="G_FPD16" runat="server" />
-    <asp:CheckBox ID="G_FPD17" runat="server" />
-    <asp:CheckBox ID="G_FPD18" runat="server" />
-    <asp:CheckBox ID="G_FPD19" runat="server" />
-    <asp:CheckBox ID="G_FPD20" runat="server" />
-    <asp:CheckBox ID="G_FPD21" runat="server" />
-    <asp:CheckBox ID="G_FPD22" runat="server" />
-    <asp:CheckBox ID="G_FPD23" runat="server" />
-    <asp:CheckBox ID="G_FPD24" runat="server" />
-    <asp:Label ID="G_FPDV01" runat="server" />
-    <asp:Label ID="G_FPDV02" runat="server" />
-    <asp:Label ID="G_FPDV03" runat="server" />
-    <asp:Label ID="G_FPDV04" runat="server" />
-    <asp:CheckBox ID="N_FPD06" runat="server" />
-    <asp:CheckBox ID="N_FPD07" runat="server" />
-    <asp:CheckBox ID="N_FPD08" runat="server" />
-    <asp:CheckBox ID="N_FPD09" runat="server" />
-    <asp:CheckBox ID="N_FPD10" runat="server" />
-    <asp:CheckBox ID="N_FPD11" runat="server" />
-    <asp:CheckBox ID="N_FPD12" runat="server" />
-    <asp:CheckBox ID="N_FPD13" runat="server" />
-    <asp:CheckBox ID="N_FPD14" runat="server" />
-    <asp:CheckBox ID="N_FPD15" runat="server" />
-    <asp:CheckBox ID="N_FPD16" runat="server" />
-    <asp:CheckBox ID="N_FPD17" runat="server" />
-    <asp:CheckBox ID="N_FPD18" runat="server" />
-    <asp:CheckBox ID="N_FPD19" runat="server" />
-    <asp:CheckBox ID="N_FPD20" runat="server" />
-    <asp:CheckBox ID="N_FPD21" runat="server" />
-    <asp:CheckBox ID="N_FPD22" runat="server" />
-    <asp:CheckBox ID="N_FPD23" runat="server" />
-    <asp:CheckBox ID="N_FPD24" runat="server" />
-    <asp:Label ID="N_FPDV01" runat="server" />
-    <asp:Label ID="N_FPDV02" runat="server" />
-    <asp:Label ID="N_FPDV03" runat="server" />
-    <asp:Label ID="N_FPDV04" runat="server" />
-    <asp:Label ID="N_FPDV05" runat="server" />
-    <asp:Label ID="N_FPDV06" runat="server" />
-    <asp:Label ID="N_FPDV07" runat="server" />
-    <asp:Label ID="N_FPDV08" runat="server" />
-    <asp:Label ID="N_FPDV09" runat="server" />
-    <asp:Label ID="N_FPDV10" runat="server" />
-    <asp:Label ID="N_FPDV11" runat="server" />
-    <asp:Label ID="N_FPDV12" runat="server" />
-    <asp:Label ID="N_FPDV13" runat="server" />
-    <asp:Label ID="N_FPDV14" runat="server" />
-    <asp:Label ID="N_FPDV15" runat="server" />
-    <asp:Label ID="N_FPDV16" runat="server" />
-    <asp:Label ID="N_FPDV17" runat="server" />
-    <asp:Label ID="N_FPDV18" runat="server" />
-    <asp:Label ID="N_FPDV19" runat="server" />
-    <asp:Label ID="N_FPDV20" runat="server" />
-    <asp:Label ID="N_FPDV21" runat="server" />
-    <asp:Label ID="N_FPDV22" runat="server" />
-    <asp:Label ID="N_FPDV23" runat="server" />
-    <asp:Label ID="N_FPDV24" runat="server" />
-    <asp:CheckBox ID="H_ADD01" runat="server" />
-    <asp:CheckBox ID="H_ADD02" runat="server" />
-    <asp:CheckBox ID="H_ADD03" runat="server" />
-    <asp:CheckBox ID="H_ADD04" runat="server" />
-    <asp:CheckBox ID="H_ADD05" runat="server" />
-    <asp:CheckBox ID="H_ADD06" runat="server" />
-    <asp:CheckBox ID="H_ADD07" runat="server" />
-    <asp:CheckBox ID="H_ADD08" runat="server" />
-    <asp:CheckBox ID="H_ADD09" runat="server" />
-    <asp:CheckBox ID="H_ADD10" runat="server" />
-    <asp:CheckBox ID="H_ADD11" runat="server" />
-    <asp:CheckBox ID="H_ADD12" runat="server" />
-    <asp:CheckBox ID="H_ADD13" runat="server" />
-    <asp:CheckBox ID="H_ADD14" runat="server" />
-    <asp:CheckBox ID="H_ADD15" runat="server" />
-    <asp:CheckBox ID="H_ADD16" runat="server" />
-    <asp:CheckBox ID="H_ADD17" runat="server" />
-    <asp:CheckBox ID="H_ADD18" runat="server" />
-    <asp:CheckBox ID="H_ADD19" runat="server" />
-    <asp:CheckBox ID="H_ADD20" runat="server" />
-    <asp:CheckBox ID="H_ADD21" runat="server" />
-    <asp:CheckBox ID="H_ADD22" runat="server" />
-    <asp:CheckBox ID="H_ADD23" runat="server" />
-    <asp:CheckBox ID="H_ADD24" runat="server" />
-    <asp:Label ID="H_ADDV01" runat="server" />
-    <asp:Label ID="H_ADDV02" runat="server" />
-    <asp:Label ID="H_ADDV03" runat="server" />
-    <asp:Label ID="H_ADDV04" runat="server" />
-    <asp:Label ID="H_ADDV05" runat="server" />
-    <asp:Label ID="H_ADDV06" runat="server" />
-    <asp:Label ID="H_ADDV07" runat="server" />
-    <asp:Label ID="H_ADDV08" runat="server" />
-    <asp:Label ID="H_ADDV09" runat="server" />
-    <asp:Label ID="H_ADDV10" runat="server" />
-    <asp:Label ID="H_ADDV11" runat="server" />
-    <asp:Label ID="H_ADDV12" runat="server" />
-    <asp:Label ID="H_ADDV13" runat="server" />
-    <asp:Label ID="H_ADDV14" runat="server" />
-    <asp:Label ID="H_ADDV15" runat="server" />
-    <asp:Label ID="H_ADDV16" runat="server" />
-    <asp:Label ID="H_ADDV17" runat="server" />
-    <asp:Label ID="H_ADDV18" runat="server" />
-    <asp:Label ID="H_ADDV19" runat="server" />
-    <asp:Label ID="H_ADDV20" runat="server" />
-    <asp:Label ID="H_ADDV21" runat="server" />
-    <asp:Label ID="H_ADDV22" runat="server" />
-    <asp:Label ID="H_ADDV23" runat="server" />
-    <asp:Label ID="H_ADDV24" runat="server" />
-    <asp:CheckBox ID="H_FPD01" runat="server" />
-    <asp:CheckBox ID="H_FPD02" runat="server" />
-    <asp:CheckBox ID="H_FPD03" runat="server" />
-    <asp:CheckBox ID="H_FPD04" runat="server" />
-    <asp:CheckBox ID="H_FPD05" runat="server" />
-    <asp:CheckBox ID="H_FPD06" runat="server" />
-    <asp:CheckBox ID="H_FPD07" runat="server" />
-    <asp:CheckBox ID="H_FPD08" runat="server" />
-    <asp:CheckBox ID="H_FPD09" runat="server" />
-    <asp:CheckBox ID="H_FPD10" runat="server" />
-    <asp:CheckBox ID="H_FPD11" runat="server" />
-    <asp:CheckBox ID="H_FPD12" runat="server" />
-    <asp:CheckBox ID="H_FPD13" runat="server" />
-    <asp:CheckBox ID="H_FPD14" runat="server" />
-    <asp:CheckBox ID="H_FPD15" runat="server" />
-    <asp:CheckBox ID="H_FPD16" runat="server" />
-    <asp:CheckBox ID="H_FPD17" runat="server" />
-    <asp:CheckBox ID="H_FPD18" runat="server" />
-    <asp:CheckBox ID="H_FPD19" runat="server" />
-    <asp:CheckBox ID="H_FPD20" runat="server" />
-    <asp:CheckBox ID="H_FPD21" runat="server" />
-    <asp:CheckBox ID="H_FPD22" runat="server" />
-    <asp:CheckBox ID="H_FPD23" runat="server" />
-    <asp:CheckBox ID="H_FPD24" runat="server" />
-    <asp:Label ID="H_FPDV01" runat="server" />
-    <asp:Label ID="H_FPDV02" runat="server" />
-    <asp:Label ID="H_FPDV03" runat="server" />
-    <asp:Label ID="H_FPDV04" runat="server" />
-    <asp:Label ID="H_FPDV05" runat="server" />
-    <asp:Label ID="H_FPDV06" runat="server" />
-    <asp:Label ID="H_FPDV07" runat="server" />
-    <asp:Label ID="H_FPDV08" runat="server" />
-    <asp:Label ID="H_FPDV09" runat="server" />
-    <asp:Label ID="H_FPDV10" runat="server" />
-    <asp:Label ID="H_FPDV11" runat="server" />
-    <asp:Label ID="H_FPDV12" runat="server" />
-    <asp:Label ID="H_FPDV13" runat="server" />
-    <asp:Label ID="H_FPDV14" runat="server" />
-    <asp:Label ID="H_FPDV15" runat="server" />
-    <asp:Label ID="H_FPDV16" runat="server" />
-    <asp:Label ID="H_FPDV17" runat="server" />
-    <asp:Label ID="H_FPDV18" runat="server" />
-    <asp:Label ID="H_FPDV19" runat="server" />
-    <asp:Label ID="H_FPDV20" runat="server" />
-    <asp:Label ID="H_FPDV21" runat="server" />
-    <asp:Label ID="H_FPDV22" runat="server" />
-    <asp:Label ID="H_FPDV23" runat="server" />
-    <asp:Label ID="H_FPDV24" runat="server" />
-    <asp:CheckBox ID="J_ADD01" runat="server" />
-    <asp:CheckBox ID="J_ADD02" runat="server" />
-    <asp:CheckBox ID="J_ADD03" runat="server" />
-    <asp:CheckBox ID="J_ADD04" runat="server" />
-    <asp:CheckBox ID="J_ADD05" runat="server" />
-    <asp:CheckBox ID="J_ADD06" runat="server" />
-    <asp:CheckBox ID="J_ADD07" runat="server" />
-    <asp:CheckBox ID="J_ADD08" runat="server" />
-    <asp:CheckBox ID="J_ADD09" runat="server" />
-    <asp:CheckBox ID="J_ADD10" runat="server" />
-    <asp:CheckBox ID="J_ADD11" runat="server" />
-    <asp:CheckBox ID="J_ADD12" runat="server" />
-    <asp:CheckBox ID="J_ADD13" runat="server" />
-    <asp:CheckBox ID="J_ADD14" runat="server" />
-    <asp:CheckBox ID="J_ADD15" runat="server" />
-    <asp:CheckBox ID="J_ADD16" runat="server" />
-    <asp:CheckBox ID="J_ADD17" runat="server" />
-    <asp:CheckBox ID="J_ADD18" runat="server" />
-    <asp:CheckBox ID="J_ADD19" runat="server" />
-    <asp:CheckBox ID="J_ADD20" runat="server" />
-    <asp:CheckBox ID="J_ADD21" runat="server" />
-    <asp:CheckBox ID="J_ADD22" runat="server" />
-    <asp:CheckBox ID="J_ADD23" runat="server" />
-    <asp:CheckBox ID="J_ADD24" runat="server" />
-    <asp:Label ID="J_ADDV01" runat="server" />
-    <asp:Label ID="J_ADDV02" runat="server" />
-    <asp:Label ID="J_ADDV03" runat="server" />
-    <asp:Label ID="J_ADDV04" runat="server" />
-    <asp:Label ID="J_ADDV05" runat="server" />
-    <asp:Label ID="J_ADDV06" runat="server" />
-    <asp:Label ID="J_ADDV07" runat="server" />
-    <asp:Label ID="J_ADDV08" runat="server" />
-    <asp:Label ID="J_ADDV09" runat="server" />
-    <asp:Label ID="J_ADDV10" runat="server" />
-    <asp:Label ID="J_ADDV11" runat="server" />
-    <asp:Label ID="J_ADDV12" runat="server" />
-    <asp:Label ID="J_ADDV13" runat="server" />
-    <asp:Label ID="J_ADDV14" runat="server" />
-    <asp:Label ID="J_ADDV15" runat="server" />
-    <asp:Label ID="J_ADDV16" runat="server" />
-    <asp:Label ID="J_ADDV17" runat="server" />
-    <asp:Label ID="J_ADDV18" runat="server" />
-    <asp:Label ID="J_ADDV19" runat="server" />
-    <asp:Label ID="J_ADDV20" runat="server" />
-    <asp:Label ID="J_ADDV21" runat="server" />
-    <asp:Label ID="J_ADDV22" runat="server" />
-    <asp:Label ID="J_ADDV23" runat="server" />
-    <asp:Label ID="J_ADDV24" runat="server" />
-    <asp:CheckBox ID="J_FPD01" runat="server" />
-    <asp:CheckBox ID="J_FPD02" runat="server" />
-    <asp:CheckBox ID="J_FPD03" runat="server" />
-    <asp:CheckBox ID="J_FPD04" runat="server" />
-    <asp:CheckBox ID="J_FPD05" runat="server" />
-    <asp:CheckBox ID="J_FPD06" runat="server" />
-    <asp:CheckBox ID="J_FPD07" runat="server" />
-    <asp:CheckBox ID="J_FPD08" runat="server" />
-    <asp:CheckBox ID="J_FPD09" runat="server" />
-    <asp:CheckBox ID="J_FPD10" runat="server" />
-    <asp:CheckBox ID="J_FPD11" runat="server" />
-    <asp:CheckBox ID="J_FPD12" runat="server" />
-    <asp:CheckBox ID="J_FPD13" runat="server" />
-    <asp:CheckBox ID="J_FPD14" runat="server" />
-    <asp:CheckBox ID="J_FPD15" runat="server" />
-    <asp:CheckBox ID="J_FPD16" runat="server" />
-    <asp:CheckBox ID="J_FPD17" runat="server" />
-    <asp:CheckBox ID="J_FPD18" runat="server" />
-    <asp:CheckBox ID="J_FPD19" runat="server" />
-    <asp:CheckBox ID="J_FPD20" runat="server" />
-    <asp:CheckBox ID="J_FPD21" runat="server" />
-    <asp:CheckBox ID="J_FPD22" runat="server" />
-    <asp:CheckBox ID="J_FPD23" runat="server" />
-    <asp:CheckBox ID="J_FPD24" runat="server" />
-    <asp:Label ID="J_FPDV01" runat="server" />
-    <asp:Label ID="J_FPDV02" runat="server" />
-    <asp:Label ID="J_FPDV03" runat="server" />
-    <asp:Label ID="J_FPDV04" runat="server" />
-    <asp:Label ID="J_FPDV05" runat="server" />
-    <asp:Label ID="J_FPDV06" runat="server" />
-    <asp:Label ID="J_FPDV07" runat="server" />
-    <asp:Label ID="J_FPDV08" runat="server" />
     <asp:ScriptManager ID="ScriptManager1" runat="server" />
     <asp:UpdatePanel ID="UpdatePanel1" runat="server"><ContentTemplate></ContentTemplate></asp:UpdatePanel>
-    <asp:Button ID="ButtonDefault" runat="server" Text="ButtonDefault" />
+    <asp:Button ID="ButtonDefault" runat="server" Text="ButtonDefault" style="display:none" />
     <asp:Label ID="Label1" runat="server" />
     <asp:Label ID="頁" runat="server" />
     <asp:Label ID="Label19" runat="server" />
@@ -392,73 +38,35 @@
     <asp:Label ID="Label16" runat="server" />
     <asp:Label ID="Label17" runat="server" />
     <asp:Label ID="Label18" runat="server" />
-    <asp:Label ID="HCD01" runat="server" />
-    <asp:Label ID="HCD02" runat="server" />
-    <asp:Label ID="HCD03" runat="server" />
-    <asp:Label ID="HCD04" runat="server" />
-    <asp:Label ID="HCD05" runat="server" />
-    <asp:Label ID="HCD06" runat="server" />
-    <asp:Label ID="HCD07" runat="server" />
-    <asp:Label ID="HCD08" runat="server" />
-    <asp:Label ID="HCD09" runat="server" />
-    <asp:Label ID="HCD10" runat="server" />
-    <asp:Label ID="HCD11" runat="server" />
-    <asp:Label ID="HCD12" runat="server" />
-    <asp:Label ID="HCD13" runat="server" />
-    <asp:Label ID="HCD14" runat="server" />
-    <asp:Label ID="HCD15" runat="server" />
-    <asp:Label ID="HCD16" runat="server" />
-    <asp:Label ID="HCD17" runat="server" />
-    <asp:Label ID="HCD18" runat="server" />
-    <asp:Label ID="HCD19" runat="server" />
-    <asp:Label ID="HCD20" runat="server" />
-    <asp:Label ID="HCD21" runat="server" />
-    <asp:Label ID="HCD22" runat="server" />
-    <asp:Label ID="HCD23" runat="server" />
-    <asp:Label ID="HCD24" runat="server" />
-    <asp:Label ID="HNM01" runat="server" />
-    <asp:Label ID="HNM02" runat="server" />
-    <asp:Label ID="HNM03" runat="server" />
-    <asp:Label ID="HNM04" runat="server" />
-    <asp:Label ID="HNM05" runat="server" />
-    <asp:Label ID="HNM06" runat="server" />
-    <asp:Label ID="HNM07" runat="server" />
-    <asp:Label ID="HNM08" runat="server" />
-    <asp:Label ID="HNM09" runat="server" />
-    <asp:Label ID="HNM10" runat="server" />
-    <asp:Label ID="HNM11" runat="server" />
-    <asp:Label ID="HNM12" runat="server" />
-    <asp:Label ID="HNM13" runat="server" />
-    <asp:Label ID="HNM14" runat="server" />
-    <asp:Label ID="HNM15" runat="server" />
-    <asp:Label ID="HNM16" runat="server" />
-    <asp:Label ID="HNM17" runat="server" />
-    <asp:Label ID="HNM18" runat="server" />
-    <asp:Label ID="HNM19" runat="server" />
-    <asp:Label ID="HNM20" runat="server" />
-    <asp:Label ID="HNM21" runat="server" />
-    <asp:Label ID="HNM22" runat="server" />
-    <asp:Label ID="HNM23" runat="server" />
-    <asp:Label ID="HNM24" runat="server" />
-    <asp:CheckBox ID="G_ADD01" runat="server" />
-    <asp:CheckBox ID="G_ADD02" runat="server" />
-    <asp:CheckBox ID="G_ADD03" runat="server" />
-    <asp:Label ID="J_FPDV09" runat="server" />
-    <asp:Label ID="J_FPDV10" runat="server" />
-    <asp:Label ID="J_FPDV11" runat="server" />
-    <asp:Label ID="J_FPDV12" runat="server" />
-    <asp:Label ID="J_FPDV13" runat="server" />
-    <asp:Label ID="J_FPDV14" runat="server" />
-    <asp:Label ID="J_FPDV15" runat="server" />
-    <asp:Label ID="J_FPDV16" runat="server" />
-    <asp:Label ID="J_FPDV17" runat="server" />
-    <asp:Label ID="J_FPDV18" runat="server" />
-    <asp:Label ID="J_FPDV19" runat="server" />
-    <asp:Label ID="J_FPDV20" runat="server" />
-    <asp:Label ID="J_FPDV21" runat="server" />
-    <asp:Label ID="J_FPDV22" runat="server" />
-    <asp:Label ID="J_FPDV23" runat="server" />
-    <asp:Label ID="J_FPDV24" runat="server" />
+    <%-- One insurer a row: its code, name and the boxes the code reads for it (G 事業月報, N 事業年報,
+         H 変更申請, J 実績報告; ADD and FPD as the columns of 報告マスタ). --%>
+    <table>
+      <tr><th>HCD</th><th>HNM</th><th>事業月報 ADD</th><th>事業月報 FPD</th><th>事業年報 ADD</th><th>事業年報 FPD</th><th>変更申請 ADD</th><th>変更申請 FPD</th><th>実績報告 ADD</th><th>実績報告 FPD</th></tr>
+      <tr><td><asp:Label ID="HCD01" runat="server" /></td><td><asp:Label ID="HNM01" runat="server" /></td><td><asp:CheckBox ID="G_ADD01" runat="server" /><asp:Label ID="G_ADDV01" runat="server" /></td><td><asp:CheckBox ID="G_FPD01" runat="server" /><asp:Label ID="G_FPDV01" runat="server" /></td><td><asp:CheckBox ID="N_ADD01" runat="server" /><asp:Label ID="N_ADDV01" runat="server" /></td><td><asp:CheckBox ID="N_FPD01" runat="server" /><asp:Label ID="N_FPDV01" runat="server" /></td><td><asp:CheckBox ID="H_ADD01" runat="server" /><asp:Label ID="H_ADDV01" runat="server" /></td><td><asp:CheckBox ID="H_FPD01" runat="server" /><asp:Label ID="H_FPDV01" runat="server" /></td><td><asp:CheckBox ID="J_ADD01" runat="server" /><asp:Label ID="J_ADDV01" runat="server" /></td><td><asp:CheckBox ID="J_FPD01" runat="server" /><asp:Label ID="J_FPDV01" runat="server" /></td></tr>
+      <tr><td><asp:Label ID="HCD02" runat="server" /></td><td><asp:Label ID="HNM02" runat="server" /></td><td><asp:CheckBox ID="G_ADD02" runat="server" /><asp:Label ID="G_ADDV02" runat="server" /></td><td><asp:CheckBox ID="G_FPD02" runat="server" /><asp:Label ID="G_FPDV02" runat="server" /></td><td><asp:CheckBox ID="N_ADD02" runat="server" /><asp:Label ID="N_ADDV02" runat="server" /></td><td><asp:CheckBox ID="N_FPD02" runat="server" /><asp:Label ID="N_FPDV02" runat="server" /></td><td><asp:CheckBox ID="H_ADD02" runat="server" /><asp:Label ID="H_ADDV02" runat="server" /></td><td><asp:CheckBox ID="H_FPD02" runat="server" /><asp:Label ID="H_FPDV02" runat="server" /></td><td><asp:CheckBox ID="J_ADD02" runat="server" /><asp:Label ID="J_ADDV02" runat="server" /></td><td><asp:CheckBox ID="J_FPD02" runat="server" /><asp:Label ID="J_FPDV02" runat="server" /></td></tr>
+      <tr><td><asp:Label ID="HCD03" runat="server" /></td><td><asp:Label ID="HNM03" runat="server" /></td><td><asp:CheckBox ID="G_ADD03" runat="server" /><asp:Label ID="G_ADDV03" runat="server" /></td><td><asp:CheckBox ID="G_FPD03" runat="server" /><asp:Label ID="G_FPDV03" runat="server" /></td><td><asp:CheckBox ID="N_ADD03" runat="server" /><asp:Label ID="N_ADDV03" runat="server" /></td><td><asp:CheckBox ID="N_FPD03" runat="server" /><asp:Label ID="N_FPDV03" runat="server" /></td><td><asp:CheckBox ID="H_ADD03" runat="server" /><asp:Label ID="H_ADDV03" runat="server" /></td><td><asp:CheckBox ID="H_FPD03" runat="server" /><asp:Label ID="H_FPDV03" runat="server" /></td><td><asp:CheckBox ID="J_ADD03" runat="server" /><asp:Label ID="J_ADDV03" runat="server" /></td><td><asp:CheckBox ID="J_FPD03" runat="server" /><asp:Label ID="J_FPDV03" runat="server" /></td></tr>
+      <tr><td><asp:Label ID="HCD04" runat="server" /></td><td><asp:Label ID="HNM04" runat="server" /></td><td><asp:CheckBox ID="G_ADD04" runat="server" /><asp:Label ID="G_ADDV04" runat="server" /></td><td><asp:CheckBox ID="G_FPD04" runat="server" /><asp:Label ID="G_FPDV04" runat="server" /></td><td><asp:CheckBox ID="N_ADD04" runat="server" /><asp:Label ID="N_ADDV04" runat="server" /></td><td><asp:CheckBox ID="N_FPD04" runat="server" /><asp:Label ID="N_FPDV04" runat="server" /></td><td><asp:CheckBox ID="H_ADD04" runat="server" /><asp:Label ID="H_ADDV04" runat="server" /></td><td><asp:CheckBox ID="H_FPD04" runat="server" /><asp:Label ID="H_FPDV04" runat="server" /></td><td><asp:CheckBox ID="J_ADD04" runat="server" /><asp:Label ID="J_ADDV04" runat="server" /></td><td><asp:CheckBox ID="J_FPD04" runat="server" /><asp:Label ID="J_FPDV04" runat="server" /></td></tr>
+      <tr><td><asp:Label ID="HCD05" runat="server" /></td><td><asp:Label ID="HNM05" runat="server" /></td><td><asp:CheckBox ID="G_ADD05" runat="server" /><asp:Label ID="G_ADDV05" runat="server" /></td><td><asp:CheckBox ID="G_FPD05" runat="server" /><asp:Label ID="G_FPDV05" runat="server" /></td><td><asp:CheckBox ID="N_ADD05" runat="server" /><asp:Label ID="N_ADDV05" runat="server" /></td><td><asp:CheckBox ID="N_FPD05" runat="server" /><asp:Label ID="N_FPDV05" runat="server" /></td><td><asp:CheckBox ID="H_ADD05" runat="server" /><asp:Label ID="H_ADDV05" runat="server" /></td><td><asp:CheckBox ID="H_FPD05" runat="server" /><asp:Label ID="H_FPDV05" runat="server" /></td><td><asp:CheckBox ID="J_ADD05" runat="server" /><asp:Label ID="J_ADDV05" runat="server" /></td><td><asp:CheckBox ID="J_FPD05" runat="server" /><asp:Label ID="J_FPDV05" runat="server" /></td></tr>
+      <tr><td><asp:Label ID="HCD06" runat="server" /></td><td><asp:Label ID="HNM06" runat="server" /></td><td><asp:CheckBox ID="G_ADD06" runat="server" /><asp:Label ID="G_ADDV06" runat="server" /></td><td><asp:CheckBox ID="G_FPD06" runat="server" /><asp:Label ID="G_FPDV06" runat="server" /></td><td><asp:CheckBox ID="N_ADD06" runat="server" /><asp:Label ID="N_ADDV06" runat="server" /></td><td><asp:CheckBox ID="N_FPD06" runat="server" /><asp:Label ID="N_FPDV06" runat="server" /></td><td><asp:CheckBox ID="H_ADD06" runat="server" /><asp:Label ID="H_ADDV06" runat="server" /></td><td><asp:CheckBox ID="H_FPD06" runat="server" /><asp:Label ID="H_FPDV06" runat="server" /></td><td><asp:CheckBox ID="J_ADD06" runat="server" /><asp:Label ID="J_ADDV06" runat="server" /></td><td><asp:CheckBox ID="J_FPD06" runat="server" /><asp:Label ID="J_FPDV06" runat="server" /></td></tr>
+      <tr><td><asp:Label ID="HCD07" runat="server" /></td><td><asp:Label ID="HNM07" runat="server" /></td><td><asp:CheckBox ID="G_ADD07" runat="server" /><asp:Label ID="G_ADDV07" runat="server" /></td><td><asp:CheckBox ID="G_FPD07" runat="server" /><asp:Label ID="G_FPDV07" runat="server" /></td><td><asp:CheckBox ID="N_ADD07" runat="server" /><asp:Label ID="N_ADDV07" runat="server" /></td><td><asp:CheckBox ID="N_FPD07" runat="server" /><asp:Label ID="N_FPDV07" runat="server" /></td><td><asp:CheckBox ID="H_ADD07" runat="server" /><asp:Label ID="H_ADDV07" runat="server" /></td><td><asp:CheckBox ID="H_FPD07" runat="server" /><asp:Label ID="H_FPDV07" runat="server" /></td><td><asp:CheckBox ID="J_ADD07" runat="server" /><asp:Label ID="J_ADDV07" runat="server" /></td><td><asp:CheckBox ID="J_FPD07" runat="server" /><asp:Label ID="J_FPDV07" runat="server" /></td></tr>
+      <tr><td><asp:Label ID="HCD08" runat="server" /></td><td><asp:Label ID="HNM08" runat="server" /></td><td><asp:CheckBox ID="G_ADD08" runat="server" /><asp:Label ID="G_ADDV08" runat="server" /></td><td><asp:CheckBox ID="G_FPD08" runat="server" /><asp:Label ID="G_FPDV08" runat="server" /></td><td><asp:CheckBox ID="N_ADD08" runat="server" /><asp:Label ID="N_ADDV08" runat="server" /></td><td><asp:CheckBox ID="N_FPD08" runat="server" /><asp:Label ID="N_FPDV08" runat="server" /></td><td><asp:CheckBox ID="H_ADD08" runat="server" /><asp:Label ID="H_ADDV08" runat="server" /></td><td><asp:CheckBox ID="H_FPD08" runat="server" /><asp:Label ID="H_FPDV08" runat="server" /></td><td><asp:CheckBox ID="J_ADD08" runat="server" /><asp:Label ID="J_ADDV08" runat="server" /></td><td><asp:CheckBox ID="J_FPD08" runat="server" /><asp:Label ID="J_FPDV08" runat="server" /></td></tr>
+      <tr><td><asp:Label ID="HCD09" runat="server" /></td><td><asp:Label ID="HNM09" runat="server" /></td><td><asp:CheckBox ID="G_ADD09" runat="server" /><asp:Label ID="G_ADDV09" runat="server" /></td><td><asp:CheckBox ID="G_FPD09" runat="server" /><asp:Label ID="G_FPDV09" runat="server" /></td><td><asp:CheckBox ID="N_ADD09" runat="server" /><asp:Label ID="N_ADDV09" runat="server" /></td><td><asp:CheckBox ID="N_FPD09" runat="server" /><asp:Label ID="N_FPDV09" runat="server" /></td><td><asp:CheckBox ID="H_ADD09" runat="server" /><asp:Label ID="H_ADDV09" runat="server" /></td><td><asp:CheckBox ID="H_FPD09" runat="server" /><asp:Label ID="H_FPDV09" runat="server" /></td><td><asp:CheckBox ID="J_ADD09" runat="server" /><asp:Label ID="J_ADDV09" runat="server" /></td><td><asp:CheckBox ID="J_FPD09" runat="server" /><asp:Label ID="J_FPDV09" runat="server" /></td></tr>
+      <tr><td><asp:Label ID="HCD10" runat="server" /></td><td><asp:Label ID="HNM10" runat="server" /></td><td><asp:CheckBox ID="G_ADD10" runat="server" /><asp:Label ID="G_ADDV10" runat="server" /></td><td><asp:CheckBox ID="G_FPD10" runat="server" /><asp:Label ID="G_FPDV10" runat="server" /></td><td><asp:CheckBox ID="N_ADD10" runat="server" /><asp:Label ID="N_ADDV10" runat="server" /></td><td><asp:CheckBox ID="N_FPD10" runat="server" /><asp:Label ID="N_FPDV10" runat="server" /></td><td><asp:CheckBox ID="H_ADD10" runat="server" /><asp:Label ID="H_ADDV10" runat="server" /></td><td><asp:CheckBox ID="H_FPD10" runat="server" /><asp:Label ID="H_FPDV10" runat="server" /></td><td><asp:CheckBox ID="J_ADD10" runat="server" /><asp:Label ID="J_ADDV10" runat="server" /></td><td><asp:CheckBox ID="J_FPD10" runat="server" /><asp:Label ID="J_FPDV10" runat="server" /></td></tr>
+      <tr><td><asp:Label ID="HCD11" runat="server" /></td><td><asp:Label ID="HNM11" runat="server" /></td><td><asp:CheckBox ID="G_ADD11" runat="server" /><asp:Label ID="G_ADDV11" runat="server" /></td><td><asp:CheckBox ID="G_FPD11" runat="server" /><asp:Label ID="G_FPDV11" runat="server" /></td><td><asp:CheckBox ID="N_ADD11" runat="server" /><asp:Label ID="N_ADDV11" runat="server" /></td><td><asp:CheckBox ID="N_FPD11" runat="server" /><asp:Label ID="N_FPDV11" runat="server" /></td><td><asp:CheckBox ID="H_ADD11" runat="server" /><asp:Label ID="H_ADDV11" runat="server" /></td><td><asp:CheckBox ID="H_FPD11" runat="server" /><asp:Label ID="H_FPDV11" runat="server" /></td><td><asp:CheckBox ID="J_ADD11" runat="server" /><asp:Label ID="J_ADDV11" runat="server" /></td><td><asp:CheckBox ID="J_FPD11" runat="server" /><asp:Label ID="J_FPDV11" runat="server" /></td></tr>
+      <tr><td><asp:Label ID="HCD12" runat="server" /></td><td><asp:Label ID="HNM12" runat="server" /></td><td><asp:CheckBox ID="G_ADD12" runat="server" /><asp:Label ID="G_ADDV12" runat="server" /></td><td><asp:CheckBox ID="G_FPD12" runat="server" /><asp:Label ID="G_FPDV12" runat="server" /></td><td><asp:CheckBox ID="N_ADD12" runat="server" /><asp:Label ID="N_ADDV12" runat="server" /></td><td><asp:CheckBox ID="N_FPD12" runat="server" /><asp:Label ID="N_FPDV12" runat="server" /></td><td><asp:CheckBox ID="H_ADD12" runat="server" /><asp:Label ID="H_ADDV12" runat="server" /></td><td><asp:CheckBox ID="H_FPD12" runat="server" /><asp:Label ID="H_FPDV12" runat="server" /></td><td><asp:CheckBox ID="J_ADD12" runat="server" /><asp:Label ID="J_ADDV12" runat="server" /></td><td><asp:CheckBox ID="J_FPD12" runat="server" /><asp:Label ID="J_FPDV12" runat="server" /></td></tr>
+      <tr><td><asp:Label ID="HCD13" runat="server" /></td><td><asp:Label ID="HNM13" runat="server" /></td><td><asp:CheckBox ID="G_ADD13" runat="server" /><asp:Label ID="G_ADDV13" runat="server" /></td><td><asp:CheckBox ID="G_FPD13" runat="server" /><asp:Label ID="G_FPDV13" runat="server" /></td><td><asp:CheckBox ID="N_ADD13" runat="server" /><asp:Label ID="N_ADDV13" runat="server" /></td><td><asp:CheckBox ID="N_FPD13" runat="server" /><asp:Label ID="N_FPDV13" runat="server" /></td><td><asp:CheckBox ID="H_ADD13" runat="server" /><asp:Label ID="H_ADDV13" runat="server" /></td><td><asp:CheckBox ID="H_FPD13" runat="server" /><asp:Label ID="H_FPDV13" runat="server" /></td><td><asp:CheckBox ID="J_ADD13" runat="server" /><asp:Label ID="J_ADDV13" runat="server" /></td><td><asp:CheckBox ID="J_FPD13" runat="server" /><asp:Label ID="J_FPDV13" runat="server" /></td></tr>
+      <tr><td><asp:Label ID="HCD14" runat="server" /></td><td><asp:Label ID="HNM14" runat="server" /></td><td><asp:CheckBox ID="G_ADD14" runat="server" /><asp:Label ID="G_ADDV14" runat="server" /></td><td><asp:CheckBox ID="G_FPD14" runat="server" /><asp:Label ID="G_FPDV14" runat="server" /></td><td><asp:CheckBox ID="N_ADD14" runat="server" /><asp:Label ID="N_ADDV14" runat="server" /></td><td><asp:CheckBox ID="N_FPD14" runat="server" /><asp:Label ID="N_FPDV14" runat="server" /></td><td><asp:CheckBox ID="H_ADD14" runat="server" /><asp:Label ID="H_ADDV14" runat="server" /></td><td><asp:CheckBox ID="H_FPD14" runat="server" /><asp:Label ID="H_FPDV14" runat="server" /></td><td><asp:CheckBox ID="J_ADD14" runat="server" /><asp:Label ID="J_ADDV14" runat="server" /></td><td><asp:CheckBox ID="J_FPD14" runat="server" /><asp:Label ID="J_FPDV14" runat="server" /></td></tr>
+      <tr><td><asp:Label ID="HCD15" runat="server" /></td><td><asp:Label ID="HNM15" runat="server" /></td><td><asp:CheckBox ID="G_ADD15" runat="server" /><asp:Label ID="G_ADDV15" runat="server" /></td><td><asp:CheckBox ID="G_FPD15" runat="server" /><asp:Label ID="G_FPDV15" runat="server" /></td><td><asp:CheckBox ID="N_ADD15" runat="server" /><asp:Label ID="N_ADDV15" runat="server" /></td><td><asp:CheckBox ID="N_FPD15" runat="server" /><asp:Label ID="N_FPDV15" runat="server" /></td><td><asp:CheckBox ID="H_ADD15" runat="server" /><asp:Label ID="H_ADDV15" runat="server" /></td><td><asp:CheckBox ID="H_FPD15" runat="server" /><asp:Label ID="H_FPDV15" runat="server" /></td><td><asp:CheckBox ID="J_ADD15" runat="server" /><asp:Label ID="J_ADDV15" runat="server" /></td><td><asp:CheckBox ID="J_FPD15" runat="server" /><asp:Label ID="J_FPDV15" runat="server" /></td></tr>
+      <tr><td><asp:Label ID="HCD16" runat="server" /></td><td><asp:Label ID="HNM16" runat="server" /></td><td><asp:CheckBox ID="G_ADD16" runat="server" /><asp:Label ID="G_ADDV16" runat="server" /></td><td><asp:CheckBox ID="G_FPD16" runat="server" /><asp:Label ID="G_FPDV16" runat="server" /></td><td><asp:CheckBox ID="N_ADD16" runat="server" /><asp:Label ID="N_ADDV16" runat="server" /></td><td><asp:CheckBox ID="N_FPD16" runat="server" /><asp:Label ID="N_FPDV16" runat="server" /></td><td><asp:CheckBox ID="H_ADD16" runat="server" /><asp:Label ID="H_ADDV16" runat="server" /></td><td><asp:CheckBox ID="H_FPD16" runat="server" /><asp:Label ID="H_FPDV16" runat="server" /></td><td><asp:CheckBox ID="J_ADD16" runat="server" /><asp:Label ID="J_ADDV16" runat="server" /></td><td><asp:CheckBox ID="J_FPD16" runat="server" /><asp:Label ID="J_FPDV16" runat="server" /></td></tr>
+      <tr><td><asp:Label ID="HCD17" runat="server" /></td><td><asp:Label ID="HNM17" runat="server" /></td><td><asp:CheckBox ID="G_ADD17" runat="server" /><asp:Label ID="G_ADDV17" runat="server" /></td><td><asp:CheckBox ID="G_FPD17" runat="server" /><asp:Label ID="G_FPDV17" runat="server" /></td><td><asp:CheckBox ID="N_ADD17" runat="server" /><asp:Label ID="N_ADDV17" runat="server" /></td><td><asp:CheckBox ID="N_FPD17" runat="server" /><asp:Label ID="N_FPDV17" runat="server" /></td><td><asp:CheckBox ID="H_ADD17" runat="server" /><asp:Label ID="H_ADDV17" runat="server" /></td><td><asp:CheckBox ID="H_FPD17" runat="server" /><asp:Label ID="H_FPDV17" runat="server" /></td><td><asp:CheckBox ID="J_ADD17" runat="server" /><asp:Label ID="J_ADDV17" runat="server" /></td><td><asp:CheckBox ID="J_FPD17" runat="server" /><asp:Label ID="J_FPDV17" runat="server" /></td></tr>
+      <tr><td><asp:Label ID="HCD18" runat="server" /></td><td><asp:Label ID="HNM18" runat="server" /></td><td><asp:CheckBox ID="G_ADD18" runat="server" /><asp:Label ID="G_ADDV18" runat="server" /></td><td><asp:CheckBox ID="G_FPD18" runat="server" /><asp:Label ID="G_FPDV18" runat="server" /></td><td><asp:CheckBox ID="N_ADD18" runat="server" /><asp:Label ID="N_ADDV18" runat="server" /></td><td><asp:CheckBox ID="N_FPD18" runat="server" /><asp:Label ID="N_FPDV18" runat="server" /></td><td><asp:CheckBox ID="H_ADD18" runat="server" /><asp:Label ID="H_ADDV18" runat="server" /></td><td><asp:CheckBox ID="H_FPD18" runat="server" /><asp:Label ID="H_FPDV18" runat="server" /></td><td><asp:CheckBox ID="J_ADD18" runat="server" /><asp:Label ID="J_ADDV18" runat="server" /></td><td><asp:CheckBox ID="J_FPD18" runat="server" /><asp:Label ID="J_FPDV18" runat="server" /></td></tr>
+      <tr><td><asp:Label ID="HCD19" runat="server" /></td><td><asp:Label ID="HNM19" runat="server" /></td><td><asp:CheckBox ID="G_ADD19" runat="server" /><asp:Label ID="G_ADDV19" runat="server" /></td><td><asp:CheckBox ID="G_FPD19" runat="server" /><asp:Label ID="G_FPDV19" runat="server" /></td><td><asp:CheckBox ID="N_ADD19" runat="server" /><asp:Label ID="N_ADDV19" runat="server" /></td><td><asp:CheckBox ID="N_FPD19" runat="server" /><asp:Label ID="N_FPDV19" runat="server" /></td><td><asp:CheckBox ID="H_ADD19" runat="server" /><asp:Label ID="H_ADDV19" runat="server" /></td><td><asp:CheckBox ID="H_FPD19" runat="server" /><asp:Label ID="H_FPDV19" runat="server" /></td><td><asp:CheckBox ID="J_ADD19" runat="server" /><asp:Label ID="J_ADDV19" runat="server" /></td><td><asp:CheckBox ID="J_FPD19" runat="server" /><asp:Label ID="J_FPDV19" runat="server" /></td></tr>
+      <tr><td><asp:Label ID="HCD20" runat="server" /></td><td><asp:Label ID="HNM20" runat="server" /></td><td><asp:CheckBox ID="G_ADD20" runat="server" /><asp:Label ID="G_ADDV20" runat="server" /></td><td><asp:CheckBox ID="G_FPD20" runat="server" /><asp:Label ID="G_FPDV20" runat="server" /></td><td><asp:CheckBox ID="N_ADD20" runat="server" /><asp:Label ID="N_ADDV20" runat="server" /></td><td><asp:CheckBox ID="N_FPD20" runat="server" /><asp:Label ID="N_FPDV20" runat="server" /></td><td><asp:CheckBox ID="H_ADD20" runat="server" /><asp:Label ID="H_ADDV20" runat="server" /></td><td><asp:CheckBox ID="H_FPD20" runat="server" /><asp:Label ID="H_FPDV20" runat="server" /></td><td><asp:CheckBox ID="J_ADD20" runat="server" /><asp:Label ID="J_ADDV20" runat="server" /></td><td><asp:CheckBox ID="J_FPD20" runat="server" /><asp:Label ID="J_FPDV20" runat="server" /></td></tr>
+      <tr><td><asp:Label ID="HCD21" runat="server" /></td><td><asp:Label ID="HNM21" runat="server" /></td><td><asp:CheckBox ID="G_ADD21" runat="server" /><asp:Label ID="G_ADDV21" runat="server" /></td><td><asp:CheckBox ID="G_FPD21" runat="server" /><asp:Label ID="G_FPDV21" runat="server" /></td><td><asp:CheckBox ID="N_ADD21" runat="server" /><asp:Label ID="N_ADDV21" runat="server" /></td><td><asp:CheckBox ID="N_FPD21" runat="server" /><asp:Label ID="N_FPDV21" runat="server" /></td><td><asp:CheckBox ID="H_ADD21" runat="server" /><asp:Label ID="H_ADDV21" runat="server" /></td><td><asp:CheckBox ID="H_FPD21" runat="server" /><asp:Label ID="H_FPDV21" runat="server" /></td><td><asp:CheckBox ID="J_ADD21" runat="server" /><asp:Label ID="J_ADDV21" runat="server" /></td><td><asp:CheckBox ID="J_FPD21" runat="server" /><asp:Label ID="J_FPDV21" runat="server" /></td></tr>
+      <tr><td><asp:Label ID="HCD22" runat="server" /></td><td><asp:Label ID="HNM22" runat="server" /></td><td><asp:CheckBox ID="G_ADD22" runat="server" /><asp:Label ID="G_ADDV22" runat="server" /></td><td><asp:CheckBox ID="G_FPD22" runat="server" /><asp:Label ID="G_FPDV22" runat="server" /></td><td><asp:CheckBox ID="N_ADD22" runat="server" /><asp:Label ID="N_ADDV22" runat="server" /></td><td><asp:CheckBox ID="N_FPD22" runat="server" /><asp:Label ID="N_FPDV22" runat="server" /></td><td><asp:CheckBox ID="H_ADD22" runat="server" /><asp:Label ID="H_ADDV22" runat="server" /></td><td><asp:CheckBox ID="H_FPD22" runat="server" /><asp:Label ID="H_FPDV22" runat="server" /></td><td><asp:CheckBox ID="J_ADD22" runat="server" /><asp:Label ID="J_ADDV22" runat="server" /></td><td><asp:CheckBox ID="J_FPD22" runat="server" /><asp:Label ID="J_FPDV22" runat="server" /></td></tr>
+      <tr><td><asp:Label ID="HCD23" runat="server" /></td><td><asp:Label ID="HNM23" runat="server" /></td><td><asp:CheckBox ID="G_ADD23" runat="server" /><asp:Label ID="G_ADDV23" runat="server" /></td><td><asp:CheckBox ID="G_FPD23" runat="server" /><asp:Label ID="G_FPDV23" runat="server" /></td><td><asp:CheckBox ID="N_ADD23" runat="server" /><asp:Label ID="N_ADDV23" runat="server" /></td><td><asp:CheckBox ID="N_FPD23" runat="server" /><asp:Label ID="N_FPDV23" runat="server" /></td><td><asp:CheckBox ID="H_ADD23" runat="server" /><asp:Label ID="H_ADDV23" runat="server" /></td><td><asp:CheckBox ID="H_FPD23" runat="server" /><asp:Label ID="H_FPDV23" runat="server" /></td><td><asp:CheckBox ID="J_ADD23" runat="server" /><asp:Label ID="J_ADDV23" runat="server" /></td><td><asp:CheckBox ID="J_FPD23" runat="server" /><asp:Label ID="J_FPDV23" runat="server" /></td></tr>
+      <tr><td><asp:Label ID="HCD24" runat="server" /></td><td><asp:Label ID="HNM24" runat="server" /></td><td><asp:CheckBox ID="G_ADD24" runat="server" /><asp:Label ID="G_ADDV24" runat="server" /></td><td><asp:CheckBox ID="G_FPD24" runat="server" /><asp:Label ID="G_FPDV24" runat="server" /></td><td><asp:CheckBox ID="N_ADD24" runat="server" /><asp:Label ID="N_ADDV24" runat="server" /></td><td><asp:CheckBox ID="N_FPD24" runat="server" /><asp:Label ID="N_FPDV24" runat="server" /></td><td><asp:CheckBox ID="H_ADD24" runat="server" /><asp:Label ID="H_ADDV24" runat="server" /></td><td><asp:CheckBox ID="H_FPD24" runat="server" /><asp:Label ID="H_FPDV24" runat="server" /></td><td><asp:CheckBox ID="J_ADD24" runat="server" /><asp:Label ID="J_ADDV24" runat="server" /></td><td><asp:CheckBox ID="J_FPD24" runat="server" /><asp:Label ID="J_FPDV24" runat="server" /></td></tr>
+    </table>
     <asp:Button ID="登録終了" runat="server" Text="登録終了" />
     <asp:Button ID="キャンセル" runat="server" Text="キャンセル" />
     <asp:Button ID="前頁" runat="server" Text="前頁" />
