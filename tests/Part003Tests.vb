@@ -21,12 +21,12 @@ Public Class Part003Tests
         Return SiteFixture.Scalar("kl001", sql)
     End Function
 
-    ''' <summary>Logs in as insurer 1 and starts 産前産後 from KLMENU for 2024.</summary>
-    Private Shared Function Start() As WebClientSession
+    ''' <summary>Logs in as insurer 1 and starts 産前産後 from KLMENU for 2024 (or the year given).</summary>
+    Private Shared Function Start(Optional year As String = "2024") As WebClientSession
         Dim s As New WebClientSession()
         s.Get("KLKYO/Login.aspx")
         s.Post(F("txtUser", "hoken001", "txtPswd", "pass001"), "btnLogin")
-        Dim nendo = s.Options("dlNendo").First(Function(o) o.Value.StartsWith("2024/01/01")).Value
+        Dim nendo = s.Options("dlNendo").First(Function(o) o.Value.StartsWith(year & "/01/01")).Value
         s.Post(F("dlNendo", nendo), imageButton:="btnSanzen")
         Return s
     End Function
@@ -83,6 +83,21 @@ Public Class Part003Tests
         Assert.Equal("18", s.Value("S036"))
         s.Post(F("S013", "2024/06/01", "S031", "2024/07/01"), "登録ボタン")
         Assert.Equal("36,18,18,0", Q("SELECT s034::int || ',' || s035 || ',' || s036 || ',' || s037 FROM 様式7S WHERE 保険者番号 = 1"))
+    End Sub
+
+    <Fact>
+    Public Sub Entry_ForAYearWithoutRows_MakesTheFormsRowFirst()
+        SiteFixture.Execute("kl001", "DELETE FROM 繰入金額S WHERE 年度 = '2025-01-01'; DELETE FROM 様式2S WHERE 年度 = '2025-01-01'")
+        Dim s = Start("2025")
+        s.Post(F("処理", "処理2"), "様繰入")
+        Assert.Equal("0", s.Value("S011"))
+        s.Post(F("S011", "10", "S012", "20"), "登録ボタン")
+        Assert.Contains("入力したデータを登録しました。", s.Html)
+        Assert.Equal("10", Q("SELECT s031::int FROM 繰入金額S WHERE 年度 = '2025-01-01' AND 保険者番号 = 1"))
+        s.Post(Nothing, "戻るボタン")
+        s.Post(F("処理", "処理2"), "様02")
+        s.Post(F("S011", "二五"), "登録ボタン")
+        Assert.Equal("二五", Q("SELECT s011 FROM 様式2S WHERE 年度 = '2025-01-01' AND 保険者番号 = 1"))
     End Sub
 
     <Fact>

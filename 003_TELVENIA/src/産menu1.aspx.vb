@@ -122,6 +122,10 @@ Partial Public Class 産menu1
         Session("Param") = pm
         If 処理2.Checked Then                                       '入力処理
             If pm.gLock = 0 Then
+                Dim mae As New ClsMaem                              '行の無い保険者・年度の様式の行を作る（未menu1 と同じ）
+                mae.Open()
+                mae.MIS前({"繰入金額S", "様式2S", "様式7S"}(p番号 - 1), gﾈﾝﾄﾞ, gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ, gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ, 0, StHcd市, EdHcd市)
+                mae.Close()
                 kou.Open()
                 kou.gﾈﾝﾄﾞ = gﾈﾝﾄﾞ
                 kou.gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ = gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ
