@@ -171,6 +171,35 @@ Public Class Part003Tests
     End Sub
 
     <Fact>
+    Public Sub Output_AfterThePrintPacksTheLzh_DownloadsIt_OrReportsItToThePrefecture()
+        Forms()
+        SiteFixture.Execute("kl001", "UPDATE 様式2S SET s011 = '出力' WHERE 保険者番号 = 1")
+        Dim s = Start()
+        s.Post(Nothing, "データ入出力")
+        s.Post(Nothing, "事業月報保険者")
+        Assert.StartsWith("処理対象年度の「産前産後」は完成されていません。", s.Value("MSG_STR"))
+        s.Post(Nothing, "終了")
+        s.Post(F("処理", "処理4"), "様02")
+        s.Post(Nothing, "データ入出力")
+        s.Post(F("出力先", "出力先2"), "事業月報保険者")
+        Assert.Contains("産前産後データの作成を行いますか？", s.Html)
+        s.Post(Nothing, "Button2")
+        Assert.Equal("ダウンロード", s.Value("処理"))
+        s.Post(Nothing, "Button3")
+        Assert.Equal("-lh5-", Encoding.ASCII.GetString(s.Bytes, 2, 5))
+        Dim packed = Directory.GetDirectories(Path.Combine(SiteFixture.RunDir, "work"), "OUT_13001_*").Max()
+        Assert.StartsWith("""020012413001"",""出力""", File.ReadAllText(Path.Combine(packed, "CS02000"), Encoding.GetEncoding(932)))
+
+        s.Get("産FMENU1.aspx")
+        s.Post(F("出力先", "出力先1"), "事業月報保険者")
+        s.Post(Nothing, "Button2")
+        s.Post(Nothing, "Button3")
+        Assert.Equal("県への報告を行いました。", s.Value("MSG_STR"))
+        Assert.True(File.Exists(Path.Combine(SiteFixture.RunDir, "up", "chs130012024.lzh")))
+        Assert.Equal("1", Q("SELECT count(*) FROM 調状況Ｆ WHERE hcd = 1 AND div = 'S' AND 報告日付 IS NOT NULL"))
+    End Sub
+
+    <Fact>
     Public Sub UpdateRule_ASaveOverAnotherUsersSaveIsRefused()
         Forms()
         Dim a = Start()

@@ -1,6 +1,8 @@
 ''' <summary>
 ''' 産前産後のデータ入力（未FMENU1 の市町村読込と同じ流れ）：圧縮ファイル（.lzh/.zip、中に CSCONTL と CS00100/CS02000/CS07000）を
 ''' 受け取って作業フォルダへ解凍し、制御ファイルを読んで Session("産FMENU1R") に置き、HK実行中 で読み込む。
+''' データ出力（未FMENU1 の出力と同じ流れ）：同じ形のファイルを作って LHA32.EXE で chs（都道府県・保険者番号・年度）.lzh に
+''' 圧縮し、都道府県へ報告（UpPath へ置く）かダウンロード。
 ''' </summary>
 Partial Public Class 産FMENU1
     Inherits System.Web.UI.Page
@@ -24,8 +26,10 @@ Partial Public Class 産FMENU1
             If Session("産FMENU1R") IsNot Nothing Then
                 ky.FMENU1R = Session("産FMENU1R")
                 MSG_STR.Value = ky.FMENU1R.MES
+                MSG_KBN.Value = "1"
                 Session.Remove("産FMENU1R")
             End If
+            出力先1.Checked = True
         End If
     End Sub
 
@@ -40,6 +44,7 @@ Partial Public Class 産FMENU1
         Dim ext As String = Path.GetExtension(FileUp市.FileName).ToLower()
         If ext <> ".lzh" And ext <> ".zip" Then
             MSG_STR.Value = "圧縮ファイルを選択して下さい。"
+            MSG_KBN.Value = "1"
             Exit Sub
         End If
         Dim stamp As String = Date.Now.ToString("yyyyMMdd") & "_" & Date.Now.ToString("HHmmssfff")
@@ -56,6 +61,7 @@ Partial Public Class 産FMENU1
                 PRC.WaitForExit()
                 If PRC.ExitCode <> 0 Then
                     MSG_STR.Value = "読込に失敗しました。"
+                    MSG_KBN.Value = "1"
                     cm.CyouLog_Put(pm.guserid, pm.gﾈﾝﾄﾞ, pm.gﾈﾝﾄﾞ, HNAME.Text, "産前産後", "データ入力：LHA解凍エラー:" & FileUp市.FileName, "")
                     Exit Sub
                 End If
@@ -65,6 +71,7 @@ Partial Public Class 産FMENU1
             FD.WORK_SET("0")
             If FD.産CNT1入(Path.Combine(PATH_Work, PATH_Folder1, "CSCONTL")) = False Then
                 MSG_STR.Value = "産前産後のデータではありません。確認して下さい。"
+                MSG_KBN.Value = "1"
                 Exit Sub
             End If
             FD.産CNT2入(Path.Combine(PATH_Work, PATH_Folder1, "CSCONTL"))
@@ -94,6 +101,7 @@ Partial Public Class 産FMENU1
         Catch ex As Exception
             cm.CyouLog_Put(pm.guserid, pm.gﾈﾝﾄﾞ, pm.gﾈﾝﾄﾞ, HNAME.Text, "産前産後", "データ入力処理（失敗）", "")
             MSG_STR.Value = ex.Message
+            MSG_KBN.Value = "1"
             Exit Sub
         Finally
             If FD.DBC IsNot Nothing Then FD.Close()
@@ -103,10 +111,113 @@ Partial Public Class 産FMENU1
         Response.Redirect("HK実行中.aspx?P=I1,1,0,0," & HNAME.Text, False)
     End Sub
 
-    Private Sub Page_PreRender(sender As Object, e As EventArgs) Handles Me.PreRender
-        If MSG_STR.Value <> "" Then
-            ClientScript.RegisterStartupScript(Me.GetType(), "msg", "alert('" & MSG_STR.Value.Replace("'", "").Replace(vbCr, "").Replace(vbLf, "\n") & "');", True)
+    '出力ボタン：印刷まで済んだ年度だけ、確認（YesNo2）の「はい」で Button2 へ
+    Protected Sub 事業月報保険者_Click(sender As Object, e As EventArgs) Handles 事業月報保険者.Click
+        If 保険者SQL("SELECT 印刷Ｆ FROM 調状況Ｆ WHERE NENDO = ? AND TCD = ? AND HCD = ? AND DIV = 'S' AND 印刷Ｆ = 1") Is Nothing Then
+            MSG_STR.Value = "処理対象年度の「産前産後」は完成されていません。" & vbCrLf & vbCrLf & "「印刷処理」を行って下さい。"
+            MSG_KBN.Value = "1"
+            Exit Sub
         End If
+        処理.Value = ""
+        YesNoMes21.Text = If(pm.gikbn1 = 1, "チェック処理にてエラーが残っている状態です。", "")
+        YesNoMes22.Text = If(出力先1.Checked, "産前産後データのネットワーク報告を行いますか？", "産前産後データの作成を行いますか？")
+        YesNo2.Show()
     End Sub
+
+    '出力処理：制御ファイルと、産様式選択表で選ばれた様式のファイルを作って圧縮し、ページのスクリプトが Button3 へ
+    Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
+        Dim WW_NENDO As String = pm.gﾈﾝﾄﾞ.ToString("yyyy/MM/dd")
+        Dim WW_TCD As String = pm.gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ.ToString("00")
+        Dim WW_HCD As String = pm.gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ.ToString("000")
+        Dim PATH_Folder As String = Path.GetFullPath(Path.Combine(ConfigurationManager.AppSettings("WorkPath"), "OUT_" & WW_TCD & WW_HCD & "_" & Date.Now.ToString("yyyyMMdd_HHmmssfff")))
+        Dim strZIP As String = "chs" & WW_TCD & WW_HCD & pm.gﾈﾝﾄﾞ.ToString("yyyy") & ".lzh"
+        Dim FD As New FPDCLASSck
+        Try
+            FD.Open(Session("DSN"))
+            Directory.CreateDirectory(PATH_Folder)
+            FD.CHKCNT = 0
+            Dim 選択 As String = If(保険者SQL("SELECT CONCAT(COALESCE(Y繰入金額, 0), COALESCE(Y02, 0), COALESCE(Y07, 0)) FROM 産様式選択表 WHERE NENDO = ? AND TCD = ? AND HCD = ?"), "000")
+            If FD.産CNT1出(Path.Combine(PATH_Folder, "CSCONTL"), WW_NENDO, WW_TCD, WW_HCD) Then
+                FD.産CNT2出(Path.Combine(PATH_Folder, "CSCONTL"), WW_NENDO, WW_TCD, WW_HCD)
+                If 選択(0) = "1" Then
+                    FD.産FD00101(Path.Combine(PATH_Folder, "CS00100"), WW_NENDO, WW_TCD, WW_HCD)
+                    FD.産FD00102(Path.Combine(PATH_Folder, "CS00100"), WW_NENDO, WW_TCD, WW_HCD)
+                    FD.産FD00103(Path.Combine(PATH_Folder, "CS00100"), WW_NENDO, WW_TCD, WW_HCD)
+                    FD.産FD00104(Path.Combine(PATH_Folder, "CS00100"), WW_NENDO, WW_TCD, WW_HCD)
+                    FD.産FD00105(Path.Combine(PATH_Folder, "CS00100"), WW_NENDO, WW_TCD, WW_HCD)
+                End If
+                If 選択(1) = "1" Then
+                    FD.産FD0201(Path.Combine(PATH_Folder, "CS02000"), WW_NENDO, WW_TCD, WW_HCD)
+                    FD.産FD0202(Path.Combine(PATH_Folder, "CS02000"), WW_NENDO, WW_TCD, WW_HCD)
+                    FD.産FD0203(Path.Combine(PATH_Folder, "CS02000"), WW_NENDO, WW_TCD, WW_HCD)
+                End If
+                If 選択(2) = "1" Then
+                    FD.産FD0701(Path.Combine(PATH_Folder, "CS07000"), WW_NENDO, WW_TCD, WW_HCD)
+                    FD.産FD0702(Path.Combine(PATH_Folder, "CS07000"), WW_NENDO, WW_TCD, WW_HCD)
+                    FD.産FD0703(Path.Combine(PATH_Folder, "CS07000"), WW_NENDO, WW_TCD, WW_HCD)
+                End If
+            End If
+            If FD.CHKCNT = 0 Then
+                MSG_STR.Value = "出力対象のデータが有りませんでした。"
+                MSG_KBN.Value = "1"
+                Exit Sub
+            End If
+            Dim PRC As System.Diagnostics.Process = System.Diagnostics.Process.Start(Server.MapPath("./") & "/bin/LHA32.EXE",
+                """a"" ""-r1 -jp0 -c1 -m1 -n1"" """ & Path.Combine(PATH_Folder, strZIP) & """ """ & PATH_Folder & "\*.*""")
+            PRC.WaitForExit()
+            If PRC.ExitCode <> 0 Then
+                MSG_STR.Value = "ファイルの圧縮に失敗しました。ERR:" & PRC.ExitCode
+                MSG_KBN.Value = "1"
+                Exit Sub
+            End If
+            Session("産FMENU1出") = Path.Combine(PATH_Folder, strZIP)
+            処理.Value = "ダウンロード"
+            cm.CyouLog_Put(pm.guserid, WW_NENDO, WW_NENDO, HNAME.Text, "産前産後", "データ出力処理（正常終了）", "")
+        Catch ex As Exception
+            cm.CyouLog_Put(pm.guserid, WW_NENDO, WW_NENDO, HNAME.Text, "産前産後", "データ出力処理（失敗）", "")
+            MSG_STR.Value = ex.Message
+            MSG_KBN.Value = "1"
+        Finally
+            If FD.DBC IsNot Nothing Then FD.Close()
+        End Try
+    End Sub
+
+    '作った圧縮ファイルを都道府県へ報告（UpPath へ置き、未FMENU1 の 未SFPD1 のとおり完了Ｆ＝ﾌﾛｯﾋﾟｨＦと報告日時）か、ダウンロード
+    Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
+        Dim wFile As String = Session("産FMENU1出")
+        If 処理.Value <> "ダウンロード" Or wFile Is Nothing Then Exit Sub
+        処理.Value = ""
+        Session.Remove("産FMENU1出")
+        Dim WW_NENDO As String = pm.gﾈﾝﾄﾞ.ToString("yyyy/MM/dd")
+        If 出力先1.Checked Then
+            Try
+                File.Copy(wFile, Path.Combine(ConfigurationManager.AppSettings("UpPath"), Path.GetFileName(wFile)), True)
+                保険者SQL("UPDATE 調状況Ｆ SET 完了Ｆ = ﾌﾛｯﾋﾟｨＦ, 報告日付 = CURRENT_DATE, 報告時間 = LOCALTIME(0) WHERE NENDO = ? AND TCD = ? AND HCD = ? AND DIV = 'S'")
+                MSG_STR.Value = "県への報告を行いました。"
+                cm.CyouLog_Put(pm.guserid, WW_NENDO, Date.Now.ToString("yyyy/MM/dd"), HNAME.Text, "産前産後", "都道府県への報告（成功）", "")
+            Catch ex As Exception
+                MSG_STR.Value = "県への報告に失敗しました。"
+                cm.CyouLog_Put(pm.guserid, WW_NENDO, Date.Now.ToString("yyyy/MM/dd"), HNAME.Text, "産前産後", "都道府県への報告（失敗）", "")
+            End Try
+            MSG_KBN.Value = "1"
+            Exit Sub
+        End If
+        Response.Clear()
+        Response.ContentType = "application/octet-stream"
+        Response.AddHeader("content-disposition", "attachment; filename=" + HttpUtility.UrlEncode(Path.GetFileName(wFile)))
+        Response.TransmitFile(wFile)
+        Response.End()
+    End Sub
+
+    'この保険者・年度への SQL（パラメータは NENDO, TCD, HCD の順）、最初の値を返す
+    Private Function 保険者SQL(ByVal pSql As String) As Object
+        Using con As New OdbcConnection("DSN=" & Session("DSN") & ";UID=kokuho;PWD=kokuho"), cmd As New OdbcCommand(pSql, con)
+            cmd.Parameters.Add("NENDO", OdbcType.Date).Value = pm.gﾈﾝﾄﾞ
+            cmd.Parameters.Add("TCD", OdbcType.Int).Value = pm.gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ
+            cmd.Parameters.Add("HCD", OdbcType.Int).Value = pm.gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ
+            con.Open()
+            Return cmd.ExecuteScalar()
+        End Using
+    End Function
 
 End Class
