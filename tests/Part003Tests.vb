@@ -21,12 +21,12 @@ Public Class Part003Tests
         Return SiteFixture.Scalar("kl001", sql)
     End Function
 
-    ''' <summary>Logs in as insurer 1 and starts 産前産後 from KLMENU for 2024.</summary>
-    Private Shared Function Start() As WebClientSession
+    ''' <summary>Logs in as insurer 1 and starts 産前産後 from KLMENU for 2024 (or the year given).</summary>
+    Private Shared Function Start(Optional year As String = "2024") As WebClientSession
         Dim s As New WebClientSession()
         s.Get("KLKYO/Login.aspx")
         s.Post(F("txtUser", "hoken001", "txtPswd", "pass001"), "btnLogin")
-        Dim nendo = s.Options("dlNendo").First(Function(o) o.Value.StartsWith("2024/01/01")).Value
+        Dim nendo = s.Options("dlNendo").First(Function(o) o.Value.StartsWith(year & "/01/01")).Value
         s.Post(F("dlNendo", nendo), imageButton:="btnSanzen")
         Return s
     End Function
@@ -83,6 +83,21 @@ Public Class Part003Tests
         Assert.Equal("18", s.Value("S036"))
         s.Post(F("S013", "2024/06/01", "S031", "2024/07/01"), "登録ボタン")
         Assert.Equal("36,18,18,0", Q("SELECT s034::int || ',' || s035 || ',' || s036 || ',' || s037 FROM 様式7S WHERE 保険者番号 = 1"))
+    End Sub
+
+    <Fact>
+    Public Sub Entry_ForAYearWithoutRows_MakesTheFormsRowFirst()
+        SiteFixture.Execute("kl001", "DELETE FROM 繰入金額S WHERE 年度 = '2025-01-01'; DELETE FROM 様式2S WHERE 年度 = '2025-01-01'")
+        Dim s = Start("2025")
+        s.Post(F("処理", "処理2"), "様繰入")
+        Assert.Equal("0", s.Value("S011"))
+        s.Post(F("S011", "10", "S012", "20"), "登録ボタン")
+        Assert.Contains("入力したデータを登録しました。", s.Html)
+        Assert.Equal("10", Q("SELECT s031::int FROM 繰入金額S WHERE 年度 = '2025-01-01' AND 保険者番号 = 1"))
+        s.Post(Nothing, "戻るボタン")
+        s.Post(F("処理", "処理2"), "様02")
+        s.Post(F("S011", "二五"), "登録ボタン")
+        Assert.Equal("二五", Q("SELECT s011 FROM 様式2S WHERE 年度 = '2025-01-01' AND 保険者番号 = 1"))
     End Sub
 
     <Fact>
@@ -153,6 +168,35 @@ Public Class Part003Tests
         Assert.Equal("七,i", Q("SELECT s011 || ',' || s020 FROM 様式7S WHERE 保険者番号 = 1"))
         Assert.Equal("30,40", Q("SELECT s011::int || ',' || s012::int FROM 繰入金額S WHERE 保険者番号 = 1"))
         Assert.Equal("1,1", Q("SELECT 完了Ｆ || ',' || ﾁｪｯｸＦ FROM 調状況Ｆ WHERE hcd = 1 AND div = 'S'"))
+    End Sub
+
+    <Fact>
+    Public Sub Output_AfterThePrintPacksTheLzh_DownloadsIt_OrReportsItToThePrefecture()
+        Forms()
+        SiteFixture.Execute("kl001", "UPDATE 様式2S SET s011 = '出力' WHERE 保険者番号 = 1")
+        Dim s = Start()
+        s.Post(Nothing, "データ入出力")
+        s.Post(Nothing, "事業月報保険者")
+        Assert.StartsWith("処理対象年度の「産前産後」は完成されていません。", s.Value("MSG_STR"))
+        s.Post(Nothing, "終了")
+        s.Post(F("処理", "処理4"), "様02")
+        s.Post(Nothing, "データ入出力")
+        s.Post(F("出力先", "出力先2"), "事業月報保険者")
+        Assert.Contains("産前産後データの作成を行いますか？", s.Html)
+        s.Post(Nothing, "Button2")
+        Assert.Equal("ダウンロード", s.Value("処理"))
+        s.Post(Nothing, "Button3")
+        Assert.Equal("-lh5-", Encoding.ASCII.GetString(s.Bytes, 2, 5))
+        Dim packed = Directory.GetDirectories(Path.Combine(SiteFixture.RunDir, "work"), "OUT_13001_*").Max()
+        Assert.StartsWith("""020012413001"",""出力""", File.ReadAllText(Path.Combine(packed, "CS02000"), Encoding.GetEncoding(932)))
+
+        s.Get("産FMENU1.aspx")
+        s.Post(F("出力先", "出力先1"), "事業月報保険者")
+        s.Post(Nothing, "Button2")
+        s.Post(Nothing, "Button3")
+        Assert.Equal("県への報告を行いました。", s.Value("MSG_STR"))
+        Assert.True(File.Exists(Path.Combine(SiteFixture.RunDir, "up", "chs130012024.lzh")))
+        Assert.Equal("1", Q("SELECT count(*) FROM 調状況Ｆ WHERE hcd = 1 AND div = 'S' AND 報告日付 IS NOT NULL"))
     End Sub
 
     <Fact>
