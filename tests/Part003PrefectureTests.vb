@@ -36,10 +36,9 @@ Public Class Part003PrefectureTests
         Return s
     End Function
 
-    ''' <summary>Insurers 1 and 2 of the prefecture with empty 繰入金額 forms, none chosen to sum yet.</summary>
+    ''' <summary>No 産前産後 forms at the prefecture yet, no insurer chosen to sum.</summary>
     Private Shared Sub Forms()
-        SiteFixture.Execute("kl000", "DELETE FROM 繰入金額S; DELETE FROM 様式2S; DELETE FROM 様式7S; DELETE FROM 県集計保険者 WHERE div = 'S';" &
-            "INSERT INTO 繰入金額S (年度, 都道府県番号, 保険者番号) VALUES ('2024-01-01', 13, 1), ('2024-01-01', 13, 2);")
+        SiteFixture.Execute("kl000", "DELETE FROM 繰入金額S; DELETE FROM 様式2S; DELETE FROM 様式7S; DELETE FROM 県集計保険者 WHERE div = 'S';")
     End Sub
 
     <Fact>
@@ -80,7 +79,7 @@ Public Class Part003PrefectureTests
     <Fact>
     Public Sub Exchange_Fmenu2PacksTheChosenInsurersForTheNation_TheUploadRestoresThem()
         Forms()
-        SiteFixture.Execute("kl000", "UPDATE 繰入金額S SET s011 = 7, s021 = 3 WHERE 保険者番号 = 1; UPDATE 繰入金額S SET s011 = 5 WHERE 保険者番号 = 2;" &
+        SiteFixture.Execute("kl000", "INSERT INTO 繰入金額S (年度, 都道府県番号, 保険者番号, s011, s021) VALUES ('2024-01-01', 13, 1, 7, 3), ('2024-01-01', 13, 2, 5, 0);" &
             "INSERT INTO 県集計保険者 (nendo, tcd, hcd, div, 集計sel01) VALUES ('2024-01-01', 13, 1, 'S', 1), ('2024-01-01', 13, 2, 'S', 0);")
         Dim s = Start()
         s.Post(F("処理", "処理1"), "県01")
