@@ -149,7 +149,7 @@ Partial Public Class NET読選
                     Updstring += " WHERE NENDO = '" & Replace(NETWK_SV(LOOP1).NENDO, "'", "''") & "'"
                     Updstring += "   AND TCD = " & NETWK_SV(LOOP1).TCD
                     Updstring += "   AND HCD = " & NETWK_SV(LOOP1).HCD
-                    Updstring += "   AND DIV = 'M'"
+                    Updstring += "   AND DIV = '" & 読込DIV & "'"
 
                     dbAccess.ExecuteSql5(Updstring, -1)
 
@@ -160,7 +160,7 @@ Partial Public Class NET読選
                     Updstring += " WHERE NENDO = '" & Replace(NETWK_SV(LOOP1).NENDO, "'", "''") & "'"
                     Updstring += "   AND TCD = " & NETWK_SV(LOOP1).TCD
                     Updstring += "   AND HCD = " & NETWK_SV(LOOP1).HCD
-                    Updstring += "   AND DIV = 'M'"
+                    Updstring += "   AND DIV = '" & 読込DIV & "'"
 
                     dbAccess.ExecuteSql5(Updstring, -1)
                 End If
@@ -176,7 +176,7 @@ Partial Public Class NET読選
             ' this path.
             Session.Remove("NETWK_SAVE")
             Session.Add("NET読選", "OK")
-            Server.Transfer("未FMENU1.aspx")
+            Server.Transfer(戻り画面)
         End If
 
 
@@ -191,7 +191,7 @@ Partial Public Class NET読選
             Session.Remove("NETWK_SAVE")
         End If
 
-        Server.Transfer("未FMENU1.aspx")
+        Server.Transfer(戻り画面)
     End Sub
 
     Protected Sub 前頁ボタン_Click(sender As Object, e As EventArgs) Handles 前頁ボタン.Click

@@ -19,7 +19,7 @@ Partial Public Class NET読選
     ''' <remarks></remarks>
     Private Function FSEARCH2() As Boolean
 
-        ' Brings the year's 'M' rows of ﾈｯﾄﾜｰｸＦ in line with the upload folder in one transaction,
+        ' Brings the year's 読込DIV ('M') rows of ﾈｯﾄﾜｰｸＦ in line with the upload folder in one transaction,
         ' then reloads them into NETWK_SV and the session.
         Dim SQLSTR As String = ""
         Dim db As New OdbcDbIf
@@ -34,8 +34,8 @@ Partial Public Class NET読選
         Dim p As New System.IO.DirectoryInfo(UpPath)
         Dim f As IEnumerable(Of System.IO.FileInfo)
 
-        ' Matches CHM*.* in UpPath and in every subdirectory below it, in any case as Windows does.
-        f = p.EnumerateFiles("*.*", System.IO.SearchOption.AllDirectories).Where(Function(x) x.Name.StartsWith("CHM", StringComparison.OrdinalIgnoreCase))
+        ' Matches 圧縮頭 (CHM)*.* in UpPath and in every subdirectory below it, in any case as Windows does.
+        f = p.EnumerateFiles("*.*", System.IO.SearchOption.AllDirectories).Where(Function(x) x.Name.StartsWith(圧縮頭, StringComparison.OrdinalIgnoreCase))
         Dim NETWk2(0) As tag_NETWK2
         NETWk2(0).Initialize()
 
@@ -65,7 +65,7 @@ Partial Public Class NET読選
                     SQLSTR &= "   SET TCD = " & dbR("TCD")
                     SQLSTR &= " WHERE TCD = " & dbR("TCD")
                     SQLSTR &= "   AND HCD = " & dbR("HCD")
-                    SQLSTR &= "   AND DIV = 'M'"
+                    SQLSTR &= "   AND DIV = '" & 読込DIV & "'"
                     SQLSTR &= "   AND NENDO = '" & NENDO.Value.Replace("'", "''") & "'"
                     If db.ExecuteSql5(SQLSTR, -1) = 0 Then
                         'データがなければ追加処理
@@ -88,7 +88,7 @@ Partial Public Class NET読選
                         SQLSTR &= ",NULL"
                         SQLSTR &= "," & dbR("TCD")
                         SQLSTR &= "," & dbR("HCD")
-                        SQLSTR &= ",'M'"
+                        SQLSTR &= ",'" & 読込DIV & "'"
                         SQLSTR &= ",0"
                         SQLSTR &= ",''"
                         SQLSTR &= ",0"
@@ -123,7 +123,7 @@ Partial Public Class NET読選
                 ' can match the two characters taken from the name. A mismatched file is logged,
                 ' sets msgKbn and is skipped.
                 If WTCD <> Val(TCD_INI.Value).ToString("00") Then
-                    cm.CyouLog_Put(userid.Value, NENDO.Value, NENDO.Value, TNM.Text, "未就学児", "データ入力：都道府県番号違い:" & file.Name, "")
+                    cm.CyouLog_Put(userid.Value, NENDO.Value, NENDO.Value, TNM.Text, 業務名, "データ入力：都道府県番号違い:" & file.Name, "")
                     msgKbn = 2
                     Continue For
                 End If
@@ -157,7 +157,7 @@ Partial Public Class NET読選
             ' gone keeps only its 存在有無 and loses the file name and flags. This step must stay
             ' ahead of the per-file updates.
             SQLSTR &= "SELECT * FROM ﾈｯﾄﾜｰｸＦ"
-            SQLSTR &= " WHERE DIV = 'M'"
+            SQLSTR &= " WHERE DIV = '" & 読込DIV & "'"
             SQLSTR &= "   AND NENDO = '" & NENDO.Value.Replace("'", "''") & "'"
             dbR = db.ExecuteSql2(SQLSTR, -1)
             If dbR.HasRows Then
@@ -168,7 +168,7 @@ Partial Public Class NET読選
                     SQLSTR &= " SET 存在有無 = "
                     ' 存在有無 becomes 1 when 未就有無表 TOTAL for the row's year, prefecture and insurer
                     ' is above 0.
-                    If Refer("未就有無表", "TOTAL", "NENDO='" & dbR("NENDO") & "' AND TCD=" & dbR("TCD") & " AND HCD=" & dbR("HCD"), db, "") > 0 Then
+                    If Refer(有無表, "TOTAL", "NENDO='" & dbR("NENDO") & "' AND TCD=" & dbR("TCD") & " AND HCD=" & dbR("HCD"), db, "") > 0 Then
                         wZISSEKI = 1
                     Else
                         wZISSEKI = 0
@@ -183,7 +183,7 @@ Partial Public Class NET読選
                     SQLSTR &= " WHERE TCD  = " & dbR("TCD")
                     SQLSTR &= "   AND HCD  = " & dbR("HCD")
                     SQLSTR &= "   AND NENDO = '" & dbR("NENDO") & "'"
-                    SQLSTR &= "   AND DIV = 'M'"
+                    SQLSTR &= "   AND DIV = '" & 読込DIV & "'"
                     db.ExecuteSql5(SQLSTR, -1)
                 Loop
             End If
@@ -197,7 +197,7 @@ Partial Public Class NET読選
                     SQLSTR &= "UPDATE ﾈｯﾄﾜｰｸＦ"
                     Dim wZISSEKI As String = ""
                     SQLSTR &= " SET 存在有無 = "
-                    If Refer("未就有無表", "TOTAL", "NENDO='" & NETWk2(iX2).NENDO.Replace("'", "''") & "' AND TCD=" & NETWk2(iX2).TCD & " AND HCD=" & NETWk2(iX2).HCD, db, "") > 0 Then
+                    If Refer(有無表, "TOTAL", "NENDO='" & NETWk2(iX2).NENDO.Replace("'", "''") & "' AND TCD=" & NETWk2(iX2).TCD & " AND HCD=" & NETWk2(iX2).HCD, db, "") > 0 Then
                         wZISSEKI = "1"
                     Else
                         wZISSEKI = "0"
@@ -219,7 +219,7 @@ Partial Public Class NET読選
                     SQLSTR &= " WHERE TCD  = " & NETWk2(iX2).TCD
                     SQLSTR &= "   AND HCD  = " & NETWk2(iX2).HCD
                     SQLSTR &= "   AND NENDO = '" & NETWk2(iX2).NENDO.Replace("'", "''") & "'"
-                    SQLSTR &= "   AND DIV = 'M'"
+                    SQLSTR &= "   AND DIV = '" & 読込DIV & "'"
                     db.ExecuteSql5(SQLSTR, -1)
                 End If
             Next
@@ -235,7 +235,7 @@ Partial Public Class NET読選
 
             SQLSTR = ""
             SQLSTR &= "SELECT * FROM ﾈｯﾄﾜｰｸＦ"
-            SQLSTR &= " WHERE DIV = 'M'"
+            SQLSTR &= " WHERE DIV = '" & 読込DIV & "'"
             SQLSTR &= "   AND NENDO = '" & NENDO.Value.Replace("'", "''") & "'"
             SQLSTR &= "   AND HCD BETWEEN 1 AND 887"
             SQLSTR &= " ORDER BY HCD"
@@ -303,12 +303,12 @@ Partial Public Class NET読選
         FSEARCH3 = False
 
         ' Without the upload list in session, the function returns False before any database work.
-        If Session("未FMENU1_FILE") Is Nothing Then
+        If Session(読込FILE) Is Nothing Then
             FSEARCH3 = False
             Exit Function
         End If
 
-        ky.UPFILE = Session("未FMENU1_FILE")
+        ky.UPFILE = Session(読込FILE)
 
         Dim IDX2 As Integer = 0
         Dim resultFILE As cls共有.tag_FILE = ky.UPFILE(0)
@@ -336,7 +336,7 @@ Partial Public Class NET読選
                     SQLSTR &= "   SET TCD = " & dbR("TCD")
                     SQLSTR &= " WHERE TCD = " & dbR("TCD")
                     SQLSTR &= "   AND HCD = " & dbR("HCD")
-                    SQLSTR &= "   AND DIV = 'M'"
+                    SQLSTR &= "   AND DIV = '" & 読込DIV & "'"
                     SQLSTR &= "   AND NENDO = '" & NENDO.Value.Replace("'", "''") & "'"
                     If db.ExecuteSql5(SQLSTR, -1) = 0 Then
                         'データがなければ追加処理
@@ -359,7 +359,7 @@ Partial Public Class NET読選
                         SQLSTR &= ",NULL"
                         SQLSTR &= "," & dbR("TCD")
                         SQLSTR &= "," & dbR("HCD")
-                        SQLSTR &= ",'M'"
+                        SQLSTR &= ",'" & 読込DIV & "'"
                         SQLSTR &= ",0"
                         SQLSTR &= ",''"
                         SQLSTR &= ",0"
@@ -386,7 +386,7 @@ Partial Public Class NET読選
             ' to NETWk2. Only the prefecture test in the update loop keeps it from changing any
             ' row.
             If WTCD <> Val(TCD_INI.Value).ToString("00") Then
-                cm.CyouLog_Put(userid.Value, NENDO.Value, NENDO.Value, TNM.Text, "未就学児", "データ入力：都道府県番号違い:" & ky.UPFILE(0).MOTO, "")
+                cm.CyouLog_Put(userid.Value, NENDO.Value, NENDO.Value, TNM.Text, 業務名, "データ入力：都道府県番号違い:" & ky.UPFILE(0).MOTO, "")
                 msgKbn = 2
             End If
 
@@ -411,7 +411,7 @@ Partial Public Class NET読選
             '--存在チェック
             SQLSTR = ""
             SQLSTR &= "SELECT * FROM ﾈｯﾄﾜｰｸＦ"
-            SQLSTR &= " WHERE DIV = 'M'"
+            SQLSTR &= " WHERE DIV = '" & 読込DIV & "'"
             SQLSTR &= "   AND NENDO = '" & NENDO.Value.Replace("'", "''") & "'"
             dbR = db.ExecuteSql2(SQLSTR, -1)
             If dbR.HasRows Then
@@ -420,7 +420,7 @@ Partial Public Class NET読選
                     SQLSTR = ""
                     SQLSTR &= "UPDATE ﾈｯﾄﾜｰｸＦ"
                     SQLSTR &= " SET 存在有無 = "
-                    If Refer("未就有無表", "TOTAL", "NENDO='" & dbR("NENDO") & "' AND TCD=" & dbR("TCD") & " AND HCD=" & dbR("HCD"), db, "") > 0 Then
+                    If Refer(有無表, "TOTAL", "NENDO='" & dbR("NENDO") & "' AND TCD=" & dbR("TCD") & " AND HCD=" & dbR("HCD"), db, "") > 0 Then
                         wZISSEKI = 1
                     Else
                         wZISSEKI = 0
@@ -435,7 +435,7 @@ Partial Public Class NET読選
                     SQLSTR &= " WHERE TCD  = " & dbR("TCD")
                     SQLSTR &= "   AND HCD  = " & dbR("HCD")
                     SQLSTR &= "   AND NENDO = '" & dbR("NENDO") & "'"
-                    SQLSTR &= "   AND DIV = 'M'"
+                    SQLSTR &= "   AND DIV = '" & 読込DIV & "'"
                     db.ExecuteSql5(SQLSTR, -1)
                 Loop
             End If
@@ -447,7 +447,7 @@ Partial Public Class NET読選
                     SQLSTR &= "UPDATE ﾈｯﾄﾜｰｸＦ"
                     Dim wZISSEKI As String = ""
                     SQLSTR &= " SET 存在有無 = "
-                    If Refer("未就有無表", "TOTAL", "NENDO='" & NETWk2(iX2).NENDO.Replace("'", "''") & "' AND TCD=" & NETWk2(iX2).TCD & " AND HCD=" & NETWk2(iX2).HCD, db, "") > 0 Then
+                    If Refer(有無表, "TOTAL", "NENDO='" & NETWk2(iX2).NENDO.Replace("'", "''") & "' AND TCD=" & NETWk2(iX2).TCD & " AND HCD=" & NETWk2(iX2).HCD, db, "") > 0 Then
                         wZISSEKI = "1"
                     Else
                         wZISSEKI = "0"
@@ -466,7 +466,7 @@ Partial Public Class NET読選
                     SQLSTR &= " WHERE TCD  = " & NETWk2(iX2).TCD
                     SQLSTR &= "   AND HCD  = " & NETWk2(iX2).HCD
                     SQLSTR &= "   AND NENDO = '" & NETWk2(iX2).NENDO.Replace("'", "''") & "'"
-                    SQLSTR &= "   AND DIV = 'M'"
+                    SQLSTR &= "   AND DIV = '" & 読込DIV & "'"
                     db.ExecuteSql5(SQLSTR, -1)
                 End If
             Next
@@ -478,7 +478,7 @@ Partial Public Class NET読選
 
             SQLSTR = ""
             SQLSTR &= "SELECT * FROM ﾈｯﾄﾜｰｸＦ"
-            SQLSTR &= " WHERE DIV = 'M'"
+            SQLSTR &= " WHERE DIV = '" & 読込DIV & "'"
             SQLSTR &= "   AND NENDO = '" & NENDO.Value.Replace("'", "''") & "'"
             SQLSTR &= "   AND HCD BETWEEN 1 AND 887"
             SQLSTR &= " ORDER BY HCD"

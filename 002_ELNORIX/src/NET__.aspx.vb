@@ -148,5 +148,13 @@ Partial Public Class NET読選
     ''' </summary>
     Public NETWK_SV() As tag_ﾈｯﾄﾜｰｸＦ
 #End Region
+    ''' <summary>
+    ''' The part this page reads for: its rows of ﾈｯﾄﾜｰｸＦ (DIV), its archives (name prefix), the
+    ''' table whose TOTAL tells an insurer's data is there, the session entry of the insurer's own
+    ''' upload, the menu returned to and the name in the log. A part whose NET読選 inherits this
+    ''' class sets its own in New (001: LANRITRA.NET読選).
+    ''' </summary>
+    Protected 読込DIV As String = "M", 圧縮頭 As String = "CHM", 有無表 As String = "未就有無表"
+    Protected 読込FILE As String = "未FMENU1_FILE", 戻り画面 As String = "未FMENU1.aspx", 業務名 As String = "未就学児"
     'クラス宣言
 End Class
