@@ -8,7 +8,7 @@ Partial Public Class ERR様
         ' A gmenu value not listed here matches no case, so no redirect happens and the page stays
         ' open.
         Select Case gmenu
-            Case "未MENU1.aspx"
+            Case "未MENU1.aspx", "基MENU1.aspx"
                 ' Doubling single quotes keeps a quote in gskbn1 from ending the DIV literal
                 ' early.
                 wW1 = "NENDO = '" & gﾈﾝﾄﾞ & "' And TCD = " & gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ & " And HCD = " & gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ & " And DIV = '" + Replace(gskbn1, "'", "''") + "'"
@@ -18,7 +18,7 @@ Partial Public Class ERR様
                 Else
                     Response.Redirect(gmenu3)
                 End If
-            Case "未MENU2.aspx"
+            Case "未MENU2.aspx", "基MENU2.aspx"
                 ' An empty gskbn2 gets the same print check as 未MENU1. Any other value goes
                 ' straight to gmenu1.
                 If gskbn2 = "" Then
@@ -31,7 +31,7 @@ Partial Public Class ERR様
                 Else
                     Response.Redirect(gmenu1)
                 End If
-            Case "未MENU3.aspx"
+            Case "未MENU3.aspx", "基MENU3.aspx"
                 Response.Redirect(gmenu1)
             Case "未FMENU2.aspx"
                 Response.Redirect(gmenu1)

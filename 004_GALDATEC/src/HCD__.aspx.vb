@@ -367,6 +367,9 @@ Public Class HCD選択
                 End If
             Case "GCHK4.aspx"
                 Response.Redirect(gmenu)
+            Case "基MENU3.aspx"
+                ' 001's output check (基FMENU2): back to 基FMENU2 (gmenu3), which goes on to the output.
+                Response.Redirect(gmenu3)
             Case "NMENU11.aspx"
                 Response.Redirect(gmenu)
             Case "NMENU21.aspx"
