@@ -46,12 +46,14 @@ Public Class Part001ExchangeTests
             "INSERT INTO 基様式選択表 (nendo, tcd, hcd, y01) VALUES ('2024-01-01', 13, 1, 1);")
     End Sub
 
-    ''' <summary>The insurer checks (KCHECK K1 → ERR様) and confirms on KSCK1, then opens 基FMENU1.</summary>
+    ''' <summary>The insurer checks (KCHECK K1 → ERR様), goes on (終了) to KSCK1 and confirms, then opens 基FMENU1
+    ''' (印刷Ｆ 0 first: KSCK1 sets it, and ERR様's 終了 takes an already confirmed check back to the menu).</summary>
     Private Shared Function CheckedInsurer() As WebClientSession
+        SiteFixture.Execute("kl001", "UPDATE 調状況Ｆ SET 印刷Ｆ = 0 WHERE " & Key & " AND div = 'K';")
         Dim s = Kiban()
         s.Get("KCHECK.aspx?P=K1,0")
         Ticks(s, "KCHECK.aspx")
-        s.Get("KSCK1.aspx")
+        s.Post(Nothing, "終了")
         s.Post(Fields("チェック完了", "on"), "終了")
         s.Get("基FMENU1.aspx")
         Return s
@@ -78,6 +80,20 @@ Public Class Part001ExchangeTests
         Return s
     End Function
 
+    ''' <summary>読込選択 (運用環境.netselect 1): the popup's はい (Button4) opens NET読選, which lists the archive
+    ''' of insurer 1 (001); 実行 with it ticked writes its ﾈｯﾄﾜｰｸＦ row (DIV K, 読込Ｆ 1) and returns to 基FMENU1,
+    ''' whose page goes on to the import (処理 読込処理 → Button3).</summary>
+    Private Shared Sub ChooseArchive(s As WebClientSession, db As String)
+        s.Post(Nothing, "Button4")
+        Assert.Equal("001", s.Value("HCD101"))
+        s.Post(Fields("読込Ｆ101", "on"), "実行ボタン")
+        Assert.Equal("読込処理", s.Value("処理"))
+        Assert.Equal("1", SiteFixture.Scalar(db, "SELECT 読込Ｆ FROM ﾈｯﾄﾜｰｸＦ WHERE " & Key & " AND div = 'K'"))
+        s.Post(Nothing, "Button3")
+        Assert.Equal("読込後処理", s.Value("処理"))
+        s.Post(Nothing, "Button3")
+    End Sub
+
     Private Shared Function Opened(s As WebClientSession) As String
         Return Regex.Match(s.Html, "window\.open\('([^']*)'").Groups(1).Value
     End Function
@@ -95,7 +111,7 @@ Public Class Part001ExchangeTests
     <Fact>
     Public Sub BatchCheck_RunsInTheBackgroundShowsProgressAndLandsOnTheErrorList_KSCK1CompletesIt()
         InsurerForm()
-        SiteFixture.Execute("kl001", "UPDATE 調状況Ｆ SET ﾌﾛｯﾋﾟｨＦ = 0, ﾁｪｯｸ日付 = NULL WHERE " & Key & " AND div = 'K';")
+        SiteFixture.Execute("kl001", "UPDATE 調状況Ｆ SET ﾌﾛｯﾋﾟｨＦ = 0, 印刷Ｆ = 0, ﾁｪｯｸ日付 = NULL WHERE " & Key & " AND div = 'K';")
         Dim s = Kiban()
         s.Get("KCHECK.aspx?P=K1,0")
         s.Post(Fields("__EVENTTARGET", "Timer1"))
@@ -105,7 +121,14 @@ Public Class Part001ExchangeTests
         Assert.Contains("保険基盤チェック結果", s.Text)
         Assert.NotEqual("0", SiteFixture.Scalar("kl001", "SELECT count(*) FROM cherr WHERE " & Key))
 
-        s.Get("KSCK1.aspx")
+        s.Post(Nothing, "全エラー1")
+        s.Get("MPRINT.aspx?P=ERR2")
+        s.Post(Nothing, "ExeBtn")
+        Assert.Equal("application/pdf", s.ContentType.ToLowerInvariant())
+
+        s.Get("/LANRITRA2024/ERR様.aspx")
+        s.Post(Nothing, "終了")
+        Assert.EndsWith("/KSCK1.aspx", Page(s))
         s.Post(Fields("チェック完了", "on"), "終了")
         Assert.EndsWith("/基MENU1.aspx", Page(s))
         Assert.Equal("1", SiteFixture.Scalar("kl001", "SELECT ﾌﾛｯﾋﾟｨＦ FROM 調状況Ｆ WHERE " & Key & " AND div = 'K'"))
@@ -147,8 +170,7 @@ Public Class Part001ExchangeTests
         Dim s = CheckedInsurer()
         Export(s, "出力先2")
         bytes = s.Bytes
-        SiteFixture.Execute("kl000", "DELETE FROM 様式1H WHERE " & FormKey & "; DELETE FROM ﾈｯﾄﾜｰｸＦ WHERE " & Key & ";" &
-            "INSERT INTO ﾈｯﾄﾜｰｸＦ (nendo, tcd, hcd, div, 存在有無, 圧縮ファイル, 圧縮有無, 読込Ｆ) VALUES ('2024-01-01', 13, 1, 'K', 1, '" & Archive & "', 1, 1);")
+        SiteFixture.Execute("kl000", "DELETE FROM 様式1H WHERE " & FormKey & "; DELETE FROM ﾈｯﾄﾜｰｸＦ WHERE " & Key & ";")
 
         s = PrefectureFmenu1()
         Dim noRadio = Fields("出力先", Nothing, "圧縮ファイル", Nothing)
@@ -158,9 +180,7 @@ Public Class Part001ExchangeTests
         s.PostFile(noRadio, "FileUp県", Archive, bytes, "事業月報保険者")
         Assert.Equal("読込選択", s.Value("YES処理"))
         Assert.Contains("「保険基盤」データの読み込みを行います。", s.Text)
-        s.Post(Fields("処理", "読込処理"), "Button3")
-        Assert.Equal("読込後処理", s.Value("処理"))
-        s.Post(Nothing, "Button3")
+        ChooseArchive(s, "kl000")
         Assert.EndsWith("/HK実行中.aspx", Page(s))
         Ticks(s, "HK実行中.aspx")
         Assert.EndsWith("/基FMENU1.aspx", Page(s))
@@ -176,14 +196,12 @@ Public Class Part001ExchangeTests
         Dim s = CheckedInsurer()
         Export(s, "出力先2")
         Dim bytes = s.Bytes
-        SiteFixture.Execute("kl001", "DELETE FROM 様式1H WHERE " & FormKey & "; DELETE FROM ﾈｯﾄﾜｰｸＦ WHERE " & Key & ";" &
-            "INSERT INTO ﾈｯﾄﾜｰｸＦ (nendo, tcd, hcd, div, 存在有無, 圧縮ファイル, 圧縮有無, 読込Ｆ) VALUES ('2024-01-01', 13, 1, 'K', 1, '" & Archive & "', 1, 1);")
+        SiteFixture.Execute("kl001", "DELETE FROM 様式1H WHERE " & FormKey & "; DELETE FROM ﾈｯﾄﾜｰｸＦ WHERE " & Key & ";")
         s.Get("基FMENU1.aspx")
         s.Post(Fields("入出", "入出2", "__EVENTTARGET", "入出2"))
         s.PostFile(Fields("圧縮ファイル", Nothing), "FileUp市", Archive, bytes, "事業月報保険者")
         Assert.Equal("読込選択", s.Value("YES処理"))
-        s.Post(Fields("処理", "読込処理"), "Button3")
-        s.Post(Nothing, "Button3")
+        ChooseArchive(s, "kl001")
         Ticks(s, "HK実行中.aspx")
         Assert.Equal("「保険基盤」データ入力処理が完了しました。", s.Value("MSG_STR"))
         Assert.Equal("一番市", SiteFixture.Scalar("kl001", "SELECT h011 FROM 様式1H WHERE " & FormKey))
@@ -249,7 +267,13 @@ Public Class Part001ExchangeTests
         Assert.EndsWith("/基FMENU2.aspx", Page(s))
         Assert.Equal("チェック表示", s.Value("処理"))
         s.Post(Nothing, "Button3")
-        If s.Value("確認番号") = "9" Then s.Post(Nothing, "Button4")
+        Assert.Equal("9", s.Value("確認番号"))
+        s.Post(Nothing, "Button2")
+        Assert.Contains("確認01", s.Html)
+        s.Post(Nothing, "終了")
+        Assert.EndsWith("/基FMENU2.aspx", Page(s))
+        Assert.Equal("ERR確認処理", s.Value("処理"))
+        s.Post(Nothing, "Button3")
         Assert.Contains("このまま出力を行いますか？", s.Text)
         s.Post(Nothing, "Button2")
         For i As Integer = 1 To 80
