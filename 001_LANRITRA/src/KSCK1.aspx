@@ -4,6 +4,7 @@
 <head runat="server"><title></title></head>
 <body>
   <form id="form1" runat="server">
+    <asp:ScriptManager ID="ScriptManager1" runat="server" />
     <asp:Button ID="ButtonDefault" runat="server" Text="ButtonDefault" />
     <asp:Label ID="Label1" runat="server" />
     <asp:Label ID="Label2" runat="server" />

@@ -8,7 +8,7 @@
     <asp:Label ID="lblMess1" runat="server" />
     <asp:Label ID="lblMess2" runat="server" />
     <asp:Button ID="戻るボタン" runat="server" Text="戻るボタン" />
-    <asp:Button ID="DummySubmitButton" runat="server" Text="DummySubmitButton" />
+    <asp:Button ID="DummySubmitButton" runat="server" Text="DummySubmitButton" style="display:none" />
   </form>
 </body>
 </html>

@@ -2,10 +2,26 @@
 <%@ Register Assembly="AjaxControlToolkit" Namespace="AjaxControlToolkit" TagPrefix="ajaxToolkit" %>
 <!DOCTYPE html>
 <html>
-<head runat="server"><title></title></head>
+<head runat="server"><title></title>
+<script type="text/javascript">
+  // Hidden fields the code fills on a postback: MSG_KBN "1" shows MSG_STR; 処理 "出力処理" asks for
+  // the CSV to be built and "ダウンロード" for it to be sent, both through the hidden Button3.
+  window.onload = function () {
+    var kbn = document.getElementById("MSG_KBN");
+    if (kbn && kbn.value === "1") {
+      kbn.value = "";
+      alert(document.getElementById("MSG_STR").value);
+    }
+    var shori = document.getElementById("処理");
+    if (shori && (shori.value === "出力処理" || shori.value === "ダウンロード")) {
+      document.getElementById("Button3").click();
+    }
+  };
+</script>
+</head>
 <body>
   <form id="form1" runat="server">
-    <asp:Button ID="ButtonDefault" runat="server" Text="ButtonDefault" />
+    <asp:Button ID="ButtonDefault" runat="server" Text="ButtonDefault" style="display:none" />
     <asp:Label ID="Label1" runat="server" />
     <asp:Label ID="Label6" runat="server" />
     <asp:Label ID="Label8" runat="server" />
@@ -32,12 +48,12 @@
     <asp:Label ID="印刷日時" runat="server" />
     <asp:Label ID="lbl報告" runat="server" />
     <asp:Button ID="様式選択一覧" runat="server" Text="様式選択一覧" />
-    <asp:RadioButton ID="処理1" runat="server" AutoPostBack="true" GroupName="処理区分" />
-    <asp:RadioButton ID="処理2" runat="server" AutoPostBack="true" GroupName="処理区分" />
-    <asp:RadioButton ID="処理3" runat="server" AutoPostBack="true" GroupName="処理区分" />
-    <asp:RadioButton ID="処理4" runat="server" AutoPostBack="true" GroupName="処理区分" />
-    <asp:RadioButton ID="処理5" runat="server" AutoPostBack="true" GroupName="処理区分" />
-    <asp:RadioButton ID="処理6" runat="server" AutoPostBack="true" GroupName="処理区分" />
+    <asp:RadioButton ID="処理1" runat="server" AutoPostBack="true" GroupName="処理区分" Text="様式選択" />
+    <asp:RadioButton ID="処理2" runat="server" AutoPostBack="true" GroupName="処理区分" Text="入力" />
+    <asp:RadioButton ID="処理3" runat="server" AutoPostBack="true" GroupName="処理区分" Text="チェック" />
+    <asp:RadioButton ID="処理4" runat="server" AutoPostBack="true" GroupName="処理区分" Text="印刷" />
+    <asp:RadioButton ID="処理5" runat="server" AutoPostBack="true" GroupName="処理区分" Text="ＣＳＶ出力" />
+    <asp:RadioButton ID="処理6" runat="server" AutoPostBack="true" GroupName="処理区分" Text="計算式表示" />
     <asp:TextBox ID="状況1" runat="server" />
     <asp:TextBox ID="状況2" runat="server" />
     <asp:TextBox ID="状況3" runat="server" />
@@ -61,12 +77,12 @@
     <asp:Button ID="複数保険者設定" runat="server" Text="複数保険者設定" />
     <asp:Button ID="一括処理" runat="server" Text="一括処理" />
     <asp:UpdatePanel ID="UpdatePanel2" runat="server"><ContentTemplate></ContentTemplate></asp:UpdatePanel>
-    <asp:Button ID="DummyButton" runat="server" Text="DummyButton" />
+    <asp:Button ID="DummyButton" runat="server" Text="DummyButton" style="display:none" OnClientClick="return false;" />
     <ajaxToolkit:ModalPopupExtender ID="実行中" runat="server" TargetControlID="DummyButton" PopupControlID="実行中Dialog" />
     <asp:Panel ID="実行中Dialog" runat="server"></asp:Panel>
     <asp:Panel ID="panel99" runat="server"></asp:Panel>
     <asp:Image ID="Image2" runat="server" />
-    <asp:Button ID="Button3" runat="server" Text="Button3" />
+    <asp:Button ID="Button3" runat="server" Text="Button3" style="display:none" />
     <asp:HiddenField ID="userid" runat="server" />
     <asp:HiddenField ID="menu" runat="server" />
     <asp:HiddenField ID="年度_SV" runat="server" />

@@ -8,7 +8,7 @@
     <asp:ScriptManager ID="ScriptManager1" runat="server" />
     <rsweb:ReportViewer ID="ReportViewer1" runat="server" />
     <asp:ObjectDataSource ID="ObjectDataSource1" runat="server" />
-    <asp:Button ID="DummySubmitButton" runat="server" Text="DummySubmitButton" />
+    <asp:Button ID="DummySubmitButton" runat="server" Text="DummySubmitButton" style="display:none" />
   </form>
 </body>
 </html>
