@@ -1777,7 +1777,7 @@ Public Class 未FMENU1
             MSG_KBN.Value = "1"
             Exit Sub
         End If
-        If FileUp市.FileName.Substring(0, 3).ToLower <> "chh" Then
+        If FileUp市.FileName.Substring(0, 3).ToLower <> "chm" Then
             MSG_STR.Value = "正しい報告ファイルを選択して下さい。"
             MSG_KBN.Value = "1"
             Exit Sub

@@ -66,11 +66,11 @@
     <asp:Label ID="有無繰入" runat="server" />
     <asp:Label ID="有無Y02" runat="server" />
     <asp:Label ID="有無Y07" runat="server" />
-    <asp:CheckBox ID="SEL_001" runat="server" AutoPostBack="true" />
-    <asp:CheckBox ID="SEL_002" runat="server" AutoPostBack="true" />
-    <asp:CheckBox ID="SEL_003" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="SEL_001" runat="server" AutoPostBack="true" Text="繰入金額" />
+    <asp:CheckBox ID="SEL_002" runat="server" AutoPostBack="true" Text="様式第２" />
+    <asp:CheckBox ID="SEL_003" runat="server" AutoPostBack="true" Text="様式第７" />
     <asp:Button ID="様式選択" runat="server" Text="様式選択" />
-    <asp:CheckBox ID="複保" runat="server" AutoPostBack="true" />
+    <asp:CheckBox ID="複保" runat="server" AutoPostBack="true" Text="複数保険者" />
     <asp:Button ID="複数保険者設定" runat="server" Text="複数保険者設定" />
     <asp:Button ID="一括処理" runat="server" Text="一括処理" />
     <asp:UpdatePanel ID="UpdatePanel2" runat="server"><ContentTemplate></ContentTemplate></asp:UpdatePanel>
