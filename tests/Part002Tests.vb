@@ -104,6 +104,29 @@ Public Class Part002Tests
     End Sub
 
     <Fact>
+    Public Sub ErrorList_DetailAndAllErrorsOpenThePrintWindow()
+        Forms(80)
+        Dim s = Start("hoken001", "pass001")
+        s.Post(F("処理区分", "処理3"), "一括処理")
+        Tick(s, "/MCHECK.aspx")
+        s.Post(Nothing, "詳細002")
+        Assert.Contains("window.open('MPRINT.aspx?P=ERR2','エラー印刷'", s.Html)
+        s.Post(Nothing, "全エラー2")
+        Assert.Contains("window.open('MPRINT.aspx?P=ERR2','エラー印刷'", s.Html)
+    End Sub
+
+    <Fact>
+    Public Sub Report_Fmenu1HandsTheChmArchiveItWroteToThePrefecture()
+        Forms(90)
+        SiteFixture.Execute("kl001", "UPDATE 調状況Ｆ SET ﾌﾛｯﾋﾟｨＦ = 1 WHERE hcd = 1 AND div = 'M'")
+        Dim s = Start("hoken001", "pass001")
+        s.Post(Nothing, "データ入出力")
+        s.PostFile(Nothing, "FileUp市", "chm130012024.lzh", Encoding.ASCII.GetBytes("lzh"), "報告ボタン")
+        Assert.Equal("県への報告を行いました。", s.Value("MSG_STR"))
+        Assert.True(File.Exists(Path.Combine(SiteFixture.RunDir, "up", "chm130012024.lzh")))
+    End Sub
+
+    <Fact>
     Public Sub Print_MprintMergesTheFormsIntoOnePdf()
         Forms(90)
         Dim s = Start("hoken001", "pass001")
@@ -121,6 +144,8 @@ Public Class Part002Tests
         Forms(90)
         Dim s = Start("hoken001", "pass001")
         s.Post(F("処理区分", "処理5"), "様繰入")
+        Assert.Equal("出力処理", s.Value("処理"))
+        Assert.Contains("document.getElementById(""Button3"").click();", s.Html)
         s.Post(Nothing, "Button3")
         Assert.Equal("ダウンロード", s.Value("処理"))
         s.Post(Nothing, "Button3")
@@ -181,6 +206,7 @@ Public Class Part002Tests
 
         SiteFixture.Execute("kl000", "DELETE FROM 様式2M")
         k.Get("未FMENU2.aspx")
+        Assert.DoesNotContain("name=""FileUp市""", k.Html)
         k.Post(F("入出", "入出2", "__EVENTTARGET", "入出2"))
         k.PostFile(Nothing, "FileUp県", "CM202413.lzh", lzh, "事業月報保険者")
         k.Post(Nothing, "Button2")
@@ -197,6 +223,7 @@ Public Class Part002Tests
         s.Post(Nothing, "集計保険者選択")
         Assert.EndsWith("/未集計選択.aspx", PathOf(s))
         Assert.Equal("二番町", s.Value("HNM02"))
+        Assert.Matches("<tr>.*""ADD02"".*""HCD02"".*""HNM02"".*""SEN02"".*""JOU02"".*</tr>", s.Html)
         s.Post(F("ADD02", Nothing))
         Assert.Equal("", s.Value("SEN02"))
         s.Post(Nothing, "実行")

@@ -1809,7 +1809,7 @@ Public Class 未FMENU1
 
         '***DBOPEN
         Try
-            FD.DBC.Connect()
+            FD.Open()
             FLG_FD = True
 
             Dim up20 As String = FileUp市.FileName
@@ -1836,7 +1836,7 @@ Public Class 未FMENU1
             MSG_KBN.Value = "1"
         Finally
             If FLG_FD = True Then
-                FD.DBC.Disconnect()
+                FD.Close()
             End If
         End Try
 
