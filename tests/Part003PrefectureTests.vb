@@ -6,18 +6,6 @@
 <Collection("Site")>
 Public Class Part003PrefectureTests
 
-    Private Shared Function F(ParamArray pairs() As String) As Dictionary(Of String, String)
-        Dim d As New Dictionary(Of String, String)
-        For i As Integer = 0 To pairs.Length - 1 Step 2
-            d(pairs(i)) = pairs(i + 1)
-        Next
-        Return d
-    End Function
-
-    Private Shared Function PathOf(s As WebClientSession) As String
-        Return Uri.UnescapeDataString(s.Url.AbsolutePath)
-    End Function
-
     Private Shared Function Q(sql As String) As String
         Return SiteFixture.Scalar("kl000", sql)
     End Function
@@ -25,13 +13,13 @@ Public Class Part003PrefectureTests
     ''' <summary>Starts 産前産後 from KLMENU for 2024 (ken13 logs in first).</summary>
     Private Shared Sub Sanzen(s As WebClientSession)
         Dim nendo = s.Options("dlNendo").First(Function(o) o.Value.StartsWith("2024/01/01")).Value
-        s.Post(F("dlNendo", nendo), imageButton:="btnSanzen")
+        s.Post(Part003Tests.F("dlNendo", nendo), imageButton:="btnSanzen")
     End Sub
 
     Private Shared Function Start() As WebClientSession
         Dim s As New WebClientSession()
         s.Get("KLKYO/Login.aspx")
-        s.Post(F("txtUser", "ken13", "txtPswd", "pass13"), "btnLogin")
+        s.Post(Part003Tests.F("txtUser", "ken13", "txtPswd", "pass13"), "btnLogin")
         Sanzen(s)
         Return s
     End Function
@@ -45,27 +33,27 @@ Public Class Part003PrefectureTests
     Public Sub Prefecture_EntersTwoInsurers_SumsTheChosen_ThePrintShowsTheSums()
         Forms()
         Dim s = Start()
-        Assert.EndsWith("/産menu3.aspx", PathOf(s))
+        Assert.EndsWith("/産menu3.aspx", Part003Tests.PathOf(s))
         For Each x In {New With {.Hcd = "1", .Hnm = "一番市", .S011 = "10", .S021 = "1"}, New With {.Hcd = "2", .Hnm = "二番町", .S011 = "300", .S021 = "40"}}
-            s.Post(F("HCD", x.Hcd), "保険者処理")
-            Assert.EndsWith("/産menu1.aspx", PathOf(s))
+            s.Post(Part003Tests.F("HCD", x.Hcd), "保険者処理")
+            Assert.EndsWith("/産menu1.aspx", Part003Tests.PathOf(s))
             Assert.Equal(x.Hnm, s.Value("HNM"))
-            s.Post(F("処理", "処理2"), "様繰入")
-            s.Post(F("S011", x.S011, "S021", x.S021), "登録ボタン")
+            s.Post(Part003Tests.F("処理", "処理2"), "様繰入")
+            s.Post(Part003Tests.F("S011", x.S011, "S021", x.S021), "登録ボタン")
             s.Post(Nothing, "戻るボタン")
             s.Post(Nothing, "終了")
             Sanzen(s)
         Next
 
         s.Post(Nothing, "集計保険者選択")
-        Assert.EndsWith("/産集計選択.aspx", PathOf(s))
-        s.Post(F("ADD$0", "1", "ADD$1", "2"), "実行")
-        Assert.EndsWith("/産menu3.aspx", PathOf(s))
+        Assert.EndsWith("/産集計選択.aspx", Part003Tests.PathOf(s))
+        s.Post(Part003Tests.F("ADD$0", "1", "ADD$1", "2"), "実行")
+        Assert.EndsWith("/産menu3.aspx", Part003Tests.PathOf(s))
         Assert.Equal("1,1,0", Q("SELECT string_agg(集計sel01::text, ',' ORDER BY hcd) FROM 県集計保険者 WHERE div = 'S'"))
 
-        s.Post(F("処理", "処理1"), "県01")
+        s.Post(Part003Tests.F("処理", "処理1"), "県01")
         Assert.Contains("集計処理が完了しました。", s.Html)
-        s.Post(F("処理", "処理2"), "県01")
+        s.Post(Part003Tests.F("処理", "処理2"), "県01")
         Assert.Contains("SPRINT.aspx?P=SK", s.Html)
         s.Get("SPRINT.aspx?P=SK")
         s.Post(Nothing)
@@ -82,17 +70,17 @@ Public Class Part003PrefectureTests
         SiteFixture.Execute("kl000", "INSERT INTO 繰入金額S (年度, 都道府県番号, 保険者番号, s011, s021) VALUES ('2024-01-01', 13, 1, 7, 3), ('2024-01-01', 13, 2, 5, 0);" &
             "INSERT INTO 県集計保険者 (nendo, tcd, hcd, div, 集計sel01) VALUES ('2024-01-01', 13, 1, 'S', 1), ('2024-01-01', 13, 2, 'S', 0);")
         Dim s = Start()
-        s.Post(F("処理", "処理1"), "県01")
+        s.Post(Part003Tests.F("処理", "処理1"), "県01")
         s.Post(Nothing, "データ入出力")
-        Assert.EndsWith("/産FMENU2.aspx", PathOf(s))
+        Assert.EndsWith("/産FMENU2.aspx", Part003Tests.PathOf(s))
         Dim html = s.Html
-        s.Post(F("入出", "入出1"), "事業月報保険者")
+        s.Post(Part003Tests.F("入出", "入出1"), "事業月報保険者")
         Dim lzh = s.Bytes
         Assert.Equal("-lh", Encoding.ASCII.GetString(lzh, 2, 3))
 
         SiteFixture.Execute("kl000", "DELETE FROM 繰入金額S; DELETE FROM 繰入金額表S; DELETE FROM 繰入金額計S;")
         s.Html = html
-        s.PostFile(F("入出", "入出2"), "FileUp県", "CS202413.lzh", lzh, "事業月報保険者")
+        s.PostFile(Part003Tests.F("入出", "入出2"), "FileUp県", "CS202413.lzh", lzh, "事業月報保険者")
         Assert.Equal("「産前産後」データ入力処理が完了しました。", s.Value("MSG_STR"))
         Assert.Equal("1:7.00", Q("SELECT string_agg(保険者番号 || ':' || s011, ',') FROM 繰入金額S"))
         Assert.Equal("1:7.00,3.00", Q("SELECT string_agg(保険者番号 || ':' || s023 || ',' || s024, ';') FROM 繰入金額表S"))

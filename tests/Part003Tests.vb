@@ -5,7 +5,7 @@
 <Collection("Site")>
 Public Class Part003Tests
 
-    Private Shared Function F(ParamArray pairs() As String) As Dictionary(Of String, String)
+    Friend Shared Function F(ParamArray pairs() As String) As Dictionary(Of String, String)
         Dim d As New Dictionary(Of String, String)
         For i As Integer = 0 To pairs.Length - 1 Step 2
             d(pairs(i)) = pairs(i + 1)
@@ -13,7 +13,7 @@ Public Class Part003Tests
         Return d
     End Function
 
-    Private Shared Function PathOf(s As WebClientSession) As String
+    Friend Shared Function PathOf(s As WebClientSession) As String
         Return Uri.UnescapeDataString(s.Url.AbsolutePath)
     End Function
 
