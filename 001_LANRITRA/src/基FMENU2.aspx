@@ -34,7 +34,7 @@
     <asp:ScriptManager ID="ScriptManager1" runat="server" />
     <asp:UpdatePanel ID="UpdatePanel1" runat="server"><ContentTemplate></ContentTemplate></asp:UpdatePanel>
     <asp:Label ID="Label20" runat="server" Text="入力ファイル" />
-    <asp:FileUpload ID="FileUp市" runat="server" />
+    <asp:FileUpload ID="FileUp市" runat="server" Visible="false" />
     <asp:FileUpload ID="FileUp県" runat="server" />
     <asp:UpdatePanel ID="UpdatePanel3" runat="server"><ContentTemplate></ContentTemplate></asp:UpdatePanel>
     <asp:Label ID="Label12" runat="server" />
