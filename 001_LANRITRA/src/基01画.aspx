@@ -4,7 +4,7 @@
 <head runat="server"><title></title></head>
 <body>
   <form id="form1" runat="server">
-    <asp:Button ID="ButtonDefault" runat="server" Text="ButtonDefault" />
+    <asp:Button ID="ButtonDefault" runat="server" Text="ButtonDefault" style="display:none" />
     <asp:TextBox ID="H011" runat="server" />
     <asp:TextBox ID="H012A" runat="server" />
     <asp:TextBox ID="H013" runat="server" />

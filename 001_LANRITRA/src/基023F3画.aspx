@@ -4,7 +4,7 @@
 <head runat="server"><title></title></head>
 <body>
   <form id="form1" runat="server">
-    <asp:Button ID="ButtonDefault" runat="server" Text="ButtonDefault" />
+    <asp:Button ID="ButtonDefault" runat="server" Text="ButtonDefault" style="display:none" />
     <asp:Label ID="Label1" runat="server" />
     <asp:Label ID="年度見出し" runat="server" />
     <asp:Label ID="年度" runat="server" />

@@ -21,7 +21,7 @@
 </head>
 <body>
   <form id="form1" runat="server">
-    <asp:Button ID="ButtonDefault" runat="server" Text="ButtonDefault" />
+    <asp:Button ID="ButtonDefault" runat="server" Text="ButtonDefault" style="display:none" />
     <asp:Label ID="Label1" runat="server" />
     <asp:Label ID="Label6" runat="server" />
     <asp:Label ID="Label8" runat="server" />
@@ -48,12 +48,12 @@
     <asp:Label ID="印刷日時" runat="server" />
     <asp:Label ID="lbl報告" runat="server" />
     <asp:Button ID="様式選択一覧" runat="server" Text="様式選択一覧" />
-    <asp:RadioButton ID="処理1" runat="server" GroupName="処理区分" />
-    <asp:RadioButton ID="処理2" runat="server" GroupName="処理区分" />
-    <asp:RadioButton ID="処理3" runat="server" GroupName="処理区分" />
-    <asp:RadioButton ID="処理4" runat="server" GroupName="処理区分" />
-    <asp:RadioButton ID="処理5" runat="server" GroupName="処理区分" />
-    <asp:RadioButton ID="処理6" runat="server" GroupName="処理区分" />
+    <asp:RadioButton ID="処理1" runat="server" Text="様式選択" GroupName="処理区分" />
+    <asp:RadioButton ID="処理2" runat="server" Text="入力処理" GroupName="処理区分" />
+    <asp:RadioButton ID="処理3" runat="server" Text="チェック処理" GroupName="処理区分" />
+    <asp:RadioButton ID="処理4" runat="server" Text="印刷処理" GroupName="処理区分" />
+    <asp:RadioButton ID="処理5" runat="server" Text="ＣＳＶ出力" GroupName="処理区分" />
+    <asp:RadioButton ID="処理6" runat="server" Text="計算式表示" GroupName="処理区分" />
     <asp:TextBox ID="状況1" runat="server" />
     <asp:TextBox ID="状況2" runat="server" />
     <asp:TextBox ID="状況3" runat="server" />
@@ -63,48 +63,48 @@
     <asp:TextBox ID="矢2" runat="server" />
     <asp:TextBox ID="矢3" runat="server" />
     <asp:TextBox ID="矢4" runat="server" />
-    <asp:Button ID="様02_1F2" runat="server" Text="様02_1F2" />
-    <asp:Button ID="様02_1F2N" runat="server" Text="様02_1F2N" />
-    <asp:Button ID="様02_1F1" runat="server" Text="様02_1F1" />
-    <asp:Button ID="様02_1F1N" runat="server" Text="様02_1F1N" />
-    <asp:Button ID="様02_1F3" runat="server" Text="様02_1F3" />
-    <asp:Button ID="様02_1F3N" runat="server" Text="様02_1F3N" />
-    <asp:Button ID="様02_1F4" runat="server" Text="様02_1F4" />
-    <asp:Button ID="様02_1F4N" runat="server" Text="様02_1F4N" />
-    <asp:Button ID="様02_2F2" runat="server" Text="様02_2F2" />
-    <asp:Button ID="様02_2F2N" runat="server" Text="様02_2F2N" />
-    <asp:Button ID="様02_2F1" runat="server" Text="様02_2F1" />
-    <asp:Button ID="様02_2F1N" runat="server" Text="様02_2F1N" />
-    <asp:Button ID="様02_2F3" runat="server" Text="様02_2F3" />
-    <asp:Button ID="様02_2F3N" runat="server" Text="様02_2F3N" />
-    <asp:Button ID="様02_2F4" runat="server" Text="様02_2F4" />
-    <asp:Button ID="様02_2F4N" runat="server" Text="様02_2F4N" />
-    <asp:Button ID="様02_3F2" runat="server" Text="様02_3F2" />
-    <asp:Button ID="様02_3F2N" runat="server" Text="様02_3F2N" />
-    <asp:Button ID="様02_3F1" runat="server" Text="様02_3F1" />
-    <asp:Button ID="様02_3F1N" runat="server" Text="様02_3F1N" />
-    <asp:Button ID="様02_3F3" runat="server" Text="様02_3F3" />
-    <asp:Button ID="様02_3F3N" runat="server" Text="様02_3F3N" />
-    <asp:Button ID="様02_3F4" runat="server" Text="様02_3F4" />
-    <asp:Button ID="様02_3F4N" runat="server" Text="様02_3F4N" />
-    <asp:Button ID="様02_4F2" runat="server" Text="様02_4F2" />
-    <asp:Button ID="様02_4F2N" runat="server" Text="様02_4F2N" />
-    <asp:Button ID="様02_4F1" runat="server" Text="様02_4F1" />
-    <asp:Button ID="様02_4F1N" runat="server" Text="様02_4F1N" />
-    <asp:Button ID="様02_4F3" runat="server" Text="様02_4F3" />
-    <asp:Button ID="様02_4F3N" runat="server" Text="様02_4F3N" />
-    <asp:Button ID="様02_4F4" runat="server" Text="様02_4F4" />
-    <asp:Button ID="様02_4F4N" runat="server" Text="様02_4F4N" />
-    <asp:Button ID="様02_5F1" runat="server" Text="様02_5F1" />
-    <asp:Button ID="様02_5F1N" runat="server" Text="様02_5F1N" />
-    <asp:Button ID="様02_5F2" runat="server" Text="様02_5F2" />
-    <asp:Button ID="様02_1" runat="server" Text="様02_1" />
-    <asp:Button ID="様02_2" runat="server" Text="様02_2" />
-    <asp:Button ID="様02_3" runat="server" Text="様02_3" />
-    <asp:Button ID="様02_4" runat="server" Text="様02_4" />
-    <asp:Button ID="様02_5" runat="server" Text="様02_5" />
-    <asp:Button ID="様01" runat="server" Text="様01" />
-    <asp:Button ID="様03" runat="server" Text="様03" />
+    <asp:Button ID="様02_1F2" runat="server" Text="様式第２－１号附表（その２）" />
+    <asp:Button ID="様02_1F2N" runat="server" Text="様式第２－１号附表（その２）続き" />
+    <asp:Button ID="様02_1F1" runat="server" Text="様式第２－１号附表（その１）" />
+    <asp:Button ID="様02_1F1N" runat="server" Text="様式第２－１号附表（その１）続き" />
+    <asp:Button ID="様02_1F3" runat="server" Text="様式第２－１号附表（その３）" />
+    <asp:Button ID="様02_1F3N" runat="server" Text="様式第２－１号附表（その３）続き" />
+    <asp:Button ID="様02_1F4" runat="server" Text="様式第２－１号附表（その４）" />
+    <asp:Button ID="様02_1F4N" runat="server" Text="様式第２－１号附表（その４）続き" />
+    <asp:Button ID="様02_2F2" runat="server" Text="様式第２－２号附表（その２）" />
+    <asp:Button ID="様02_2F2N" runat="server" Text="様式第２－２号附表（その２）続き" />
+    <asp:Button ID="様02_2F1" runat="server" Text="様式第２－２号附表（その１）" />
+    <asp:Button ID="様02_2F1N" runat="server" Text="様式第２－２号附表（その１）続き" />
+    <asp:Button ID="様02_2F3" runat="server" Text="様式第２－２号附表（その３）" />
+    <asp:Button ID="様02_2F3N" runat="server" Text="様式第２－２号附表（その３）続き" />
+    <asp:Button ID="様02_2F4" runat="server" Text="様式第２－２号附表（その４）" />
+    <asp:Button ID="様02_2F4N" runat="server" Text="様式第２－２号附表（その４）続き" />
+    <asp:Button ID="様02_3F2" runat="server" Text="様式第２－３号附表（その２）" />
+    <asp:Button ID="様02_3F2N" runat="server" Text="様式第２－３号附表（その２）続き" />
+    <asp:Button ID="様02_3F1" runat="server" Text="様式第２－３号附表（その１）" />
+    <asp:Button ID="様02_3F1N" runat="server" Text="様式第２－３号附表（その１）続き" />
+    <asp:Button ID="様02_3F3" runat="server" Text="様式第２－３号附表（その３）" />
+    <asp:Button ID="様02_3F3N" runat="server" Text="様式第２－３号附表（その３）続き" />
+    <asp:Button ID="様02_3F4" runat="server" Text="様式第２－３号附表（その４）" />
+    <asp:Button ID="様02_3F4N" runat="server" Text="様式第２－３号附表（その４）続き" />
+    <asp:Button ID="様02_4F2" runat="server" Text="様式第２－４号附表（その２）" />
+    <asp:Button ID="様02_4F2N" runat="server" Text="様式第２－４号附表（その２）続き" />
+    <asp:Button ID="様02_4F1" runat="server" Text="様式第２－４号附表（その１）" />
+    <asp:Button ID="様02_4F1N" runat="server" Text="様式第２－４号附表（その１）続き" />
+    <asp:Button ID="様02_4F3" runat="server" Text="様式第２－４号附表（その３）" />
+    <asp:Button ID="様02_4F3N" runat="server" Text="様式第２－４号附表（その３）続き" />
+    <asp:Button ID="様02_4F4" runat="server" Text="様式第２－４号附表（その４）" />
+    <asp:Button ID="様02_4F4N" runat="server" Text="様式第２－４号附表（その４）続き" />
+    <asp:Button ID="様02_5F1" runat="server" Text="様式第２－５号附表（その１）" />
+    <asp:Button ID="様02_5F1N" runat="server" Text="様式第２－５号附表（その１）続き" />
+    <asp:Button ID="様02_5F2" runat="server" Text="様式第２－５号附表（その２）" />
+    <asp:Button ID="様02_1" runat="server" Text="様式第２－１号" />
+    <asp:Button ID="様02_2" runat="server" Text="様式第２－２号" />
+    <asp:Button ID="様02_3" runat="server" Text="様式第２－３号" />
+    <asp:Button ID="様02_4" runat="server" Text="様式第２－４号" />
+    <asp:Button ID="様02_5" runat="server" Text="様式第２－５号" />
+    <asp:Button ID="様01" runat="server" Text="様式第２" />
+    <asp:Button ID="様03" runat="server" Text="様式第７" />
     <asp:Label ID="有無Y02_1F2" runat="server" />
     <asp:Label ID="有無Y02_1F2N" runat="server" />
     <asp:Label ID="有無Y02_1F1" runat="server" />
@@ -146,60 +146,60 @@
     <asp:Label ID="有無Y02_4" runat="server" />
     <asp:Label ID="有無Y02_5" runat="server" />
     <asp:Label ID="有無Y01" runat="server" />
-    <asp:Label ID="有無Y03" runat="server" />
-    <asp:CheckBox ID="SEL_001" runat="server" />
-    <asp:CheckBox ID="SEL_002" runat="server" />
-    <asp:CheckBox ID="SEL_003" runat="server" />
-    <asp:CheckBox ID="SEL_004" runat="server" />
-    <asp:CheckBox ID="SEL_005" runat="server" />
-    <asp:CheckBox ID="SEL_006" runat="server" />
-    <asp:CheckBox ID="SEL_007" runat="server" />
-    <asp:CheckBox ID="SEL_008" runat="server" />
-    <asp:CheckBox ID="SEL_009" runat="server" />
-    <asp:CheckBox ID="SEL_010" runat="server" />
-    <asp:CheckBox ID="SEL_011" runat="server" />
-    <asp:CheckBox ID="SEL_012" runat="server" />
-    <asp:CheckBox ID="SEL_013" runat="server" />
-    <asp:CheckBox ID="SEL_014" runat="server" />
-    <asp:CheckBox ID="SEL_015" runat="server" />
-    <asp:CheckBox ID="SEL_016" runat="server" />
-    <asp:CheckBox ID="SEL_017" runat="server" />
-    <asp:CheckBox ID="SEL_018" runat="server" />
-    <asp:CheckBox ID="SEL_019" runat="server" />
-    <asp:CheckBox ID="SEL_020" runat="server" />
-    <asp:CheckBox ID="SEL_021" runat="server" />
-    <asp:CheckBox ID="SEL_022" runat="server" />
-    <asp:CheckBox ID="SEL_023" runat="server" />
-    <asp:CheckBox ID="SEL_024" runat="server" />
-    <asp:CheckBox ID="SEL_034" runat="server" />
-    <asp:CheckBox ID="SEL_035" runat="server" />
-    <asp:CheckBox ID="SEL_036" runat="server" />
-    <asp:CheckBox ID="SEL_037" runat="server" />
-    <asp:CheckBox ID="SEL_038" runat="server" />
-    <asp:CheckBox ID="SEL_039" runat="server" />
-    <asp:CheckBox ID="SEL_040" runat="server" />
-    <asp:CheckBox ID="SEL_041" runat="server" />
-    <asp:CheckBox ID="SEL_025" runat="server" />
-    <asp:CheckBox ID="SEL_026" runat="server" />
-    <asp:CheckBox ID="SEL_027" runat="server" />
-    <asp:CheckBox ID="SEL_028" runat="server" />
-    <asp:CheckBox ID="SEL_029" runat="server" />
-    <asp:CheckBox ID="SEL_030" runat="server" />
-    <asp:CheckBox ID="SEL_042" runat="server" />
-    <asp:CheckBox ID="SEL_031" runat="server" />
-    <asp:CheckBox ID="SEL_032" runat="server" />
-    <asp:CheckBox ID="SEL_033" runat="server" />
+    <asp:Label ID="有無Y03" runat="server" /><br />
+    <asp:CheckBox ID="SEL_001" runat="server" AutoPostBack="true" Text="様式第２－１号附表（その２）" /><br />
+    <asp:CheckBox ID="SEL_002" runat="server" AutoPostBack="true" Text="様式第２－１号附表（その２）続き" /><br />
+    <asp:CheckBox ID="SEL_003" runat="server" AutoPostBack="true" Text="様式第２－１号附表（その１）" /><br />
+    <asp:CheckBox ID="SEL_004" runat="server" AutoPostBack="true" Text="様式第２－１号附表（その１）続き" /><br />
+    <asp:CheckBox ID="SEL_005" runat="server" AutoPostBack="true" Text="様式第２－１号附表（その３）" /><br />
+    <asp:CheckBox ID="SEL_006" runat="server" AutoPostBack="true" Text="様式第２－１号附表（その３）続き" /><br />
+    <asp:CheckBox ID="SEL_007" runat="server" AutoPostBack="true" Text="様式第２－１号附表（その４）" /><br />
+    <asp:CheckBox ID="SEL_008" runat="server" AutoPostBack="true" Text="様式第２－１号附表（その４）続き" /><br />
+    <asp:CheckBox ID="SEL_009" runat="server" AutoPostBack="true" Text="様式第２－２号附表（その２）" /><br />
+    <asp:CheckBox ID="SEL_010" runat="server" AutoPostBack="true" Text="様式第２－２号附表（その２）続き" /><br />
+    <asp:CheckBox ID="SEL_011" runat="server" AutoPostBack="true" Text="様式第２－２号附表（その１）" /><br />
+    <asp:CheckBox ID="SEL_012" runat="server" AutoPostBack="true" Text="様式第２－２号附表（その１）続き" /><br />
+    <asp:CheckBox ID="SEL_013" runat="server" AutoPostBack="true" Text="様式第２－２号附表（その３）" /><br />
+    <asp:CheckBox ID="SEL_014" runat="server" AutoPostBack="true" Text="様式第２－２号附表（その３）続き" /><br />
+    <asp:CheckBox ID="SEL_015" runat="server" AutoPostBack="true" Text="様式第２－２号附表（その４）" /><br />
+    <asp:CheckBox ID="SEL_016" runat="server" AutoPostBack="true" Text="様式第２－２号附表（その４）続き" /><br />
+    <asp:CheckBox ID="SEL_017" runat="server" AutoPostBack="true" Text="様式第２－３号附表（その２）" /><br />
+    <asp:CheckBox ID="SEL_018" runat="server" AutoPostBack="true" Text="様式第２－３号附表（その２）続き" /><br />
+    <asp:CheckBox ID="SEL_019" runat="server" AutoPostBack="true" Text="様式第２－３号附表（その１）" /><br />
+    <asp:CheckBox ID="SEL_020" runat="server" AutoPostBack="true" Text="様式第２－３号附表（その１）続き" /><br />
+    <asp:CheckBox ID="SEL_021" runat="server" AutoPostBack="true" Text="様式第２－３号附表（その３）" /><br />
+    <asp:CheckBox ID="SEL_022" runat="server" AutoPostBack="true" Text="様式第２－３号附表（その３）続き" /><br />
+    <asp:CheckBox ID="SEL_023" runat="server" AutoPostBack="true" Text="様式第２－３号附表（その４）" /><br />
+    <asp:CheckBox ID="SEL_024" runat="server" AutoPostBack="true" Text="様式第２－３号附表（その４）続き" /><br />
+    <asp:CheckBox ID="SEL_034" runat="server" AutoPostBack="true" Text="様式第２－４号附表（その２）" /><br />
+    <asp:CheckBox ID="SEL_035" runat="server" AutoPostBack="true" Text="様式第２－４号附表（その２）続き" /><br />
+    <asp:CheckBox ID="SEL_036" runat="server" AutoPostBack="true" Text="様式第２－４号附表（その１）" /><br />
+    <asp:CheckBox ID="SEL_037" runat="server" AutoPostBack="true" Text="様式第２－４号附表（その１）続き" /><br />
+    <asp:CheckBox ID="SEL_038" runat="server" AutoPostBack="true" Text="様式第２－４号附表（その３）" /><br />
+    <asp:CheckBox ID="SEL_039" runat="server" AutoPostBack="true" Text="様式第２－４号附表（その３）続き" /><br />
+    <asp:CheckBox ID="SEL_040" runat="server" AutoPostBack="true" Text="様式第２－４号附表（その４）" /><br />
+    <asp:CheckBox ID="SEL_041" runat="server" AutoPostBack="true" Text="様式第２－４号附表（その４）続き" /><br />
+    <asp:CheckBox ID="SEL_025" runat="server" AutoPostBack="true" Text="様式第２－５号附表（その１）" /><br />
+    <asp:CheckBox ID="SEL_026" runat="server" AutoPostBack="true" Text="様式第２－５号附表（その１）続き" /><br />
+    <asp:CheckBox ID="SEL_027" runat="server" AutoPostBack="true" Text="様式第２－５号附表（その２）" /><br />
+    <asp:CheckBox ID="SEL_028" runat="server" AutoPostBack="true" Text="様式第２－１号" /><br />
+    <asp:CheckBox ID="SEL_029" runat="server" AutoPostBack="true" Text="様式第２－２号" /><br />
+    <asp:CheckBox ID="SEL_030" runat="server" AutoPostBack="true" Text="様式第２－３号" /><br />
+    <asp:CheckBox ID="SEL_042" runat="server" AutoPostBack="true" Text="様式第２－４号" /><br />
+    <asp:CheckBox ID="SEL_031" runat="server" AutoPostBack="true" Text="様式第２－５号" /><br />
+    <asp:CheckBox ID="SEL_032" runat="server" AutoPostBack="true" Text="様式第２" /><br />
+    <asp:CheckBox ID="SEL_033" runat="server" AutoPostBack="true" Text="様式第７" /><br />
     <asp:Button ID="様式選択" runat="server" Text="様式選択" />
     <asp:CheckBox ID="複保" runat="server" />
     <asp:Button ID="複数保険者設定" runat="server" Text="複数保険者設定" />
     <asp:Button ID="一括処理" runat="server" Text="一括処理" />
     <asp:UpdatePanel ID="UpdatePanel2" runat="server"><ContentTemplate></ContentTemplate></asp:UpdatePanel>
-    <asp:Button ID="DummyButton" runat="server" Text="DummyButton" />
+    <asp:Button ID="DummyButton" runat="server" Text="DummyButton" style="display:none" />
     <ajaxToolkit:ModalPopupExtender ID="実行中" runat="server" TargetControlID="DummyButton" PopupControlID="実行中Dialog" />
     <asp:Panel ID="実行中Dialog" runat="server"></asp:Panel>
     <asp:Panel ID="panel99" runat="server"></asp:Panel>
     <asp:Image ID="Image2" runat="server" />
-    <asp:Button ID="Button3" runat="server" Text="Button3" />
+    <asp:Button ID="Button3" runat="server" Text="Button3" style="display:none" />
     <asp:HiddenField ID="userid" runat="server" />
     <asp:HiddenField ID="menu" runat="server" />
     <asp:HiddenField ID="年度_SV" runat="server" />

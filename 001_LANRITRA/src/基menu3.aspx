@@ -4,7 +4,7 @@
 <head runat="server"><title></title></head>
 <body>
   <form id="form1" runat="server">
-    <asp:Button ID="ButtonDefault" runat="server" Text="ButtonDefault" />
+    <asp:Button ID="ButtonDefault" runat="server" Text="ButtonDefault" style="display:none" />
     <asp:Label ID="Label1" runat="server" />
     <asp:Label ID="Label7" runat="server" />
     <asp:Label ID="Label9" runat="server" />
@@ -29,9 +29,9 @@
     <asp:TextBox ID="保険者状況" runat="server" />
     <asp:Label ID="ﾁｪｯｸ日時" runat="server" />
     <asp:Label ID="印刷日時" runat="server" />
-    <asp:RadioButton ID="処理1" runat="server" GroupName="処理" />
-    <asp:RadioButton ID="処理2" runat="server" GroupName="処理" />
-    <asp:RadioButton ID="処理3" runat="server" GroupName="処理" />
+    <asp:RadioButton ID="処理1" runat="server" Text="集計処理" GroupName="処理" />
+    <asp:RadioButton ID="処理2" runat="server" Text="印刷処理" GroupName="処理" />
+    <asp:RadioButton ID="処理3" runat="server" Text="計算式表示" GroupName="処理" />
     <asp:TextBox ID="状況1" runat="server" />
     <asp:TextBox ID="状況2" runat="server" />
     <asp:TextBox ID="状況3" runat="server" />
