@@ -129,8 +129,16 @@ Public Class Part001FormsTests
         For Each button In buttons
             OpenForm(s, button)
             Assert.Contains("画.aspx", Page(s))
-            s.Post(Nothing, "登録ボタン")
+            ' The first field a user can type in (none where every value comes from the 附表 or is computed).
+            Dim field = Regex.Matches(s.Html, "<input[^>]*>").Cast(Of Match).Select(Function(m) m.Value).
+                Where(Function(i) i.Contains("type=""text""") AndAlso Not i.Contains("readonly") AndAlso Not i.Contains("disabled")).
+                Select(Function(i) Regex.Match(i, "name=""([^""]+)""").Groups(1).Value).FirstOrDefault()
+            s.Post(If(field Is Nothing, Nothing, New Dictionary(Of String, String) From {{field, "7"}}), "登録ボタン")
             Assert.True(Alerts(s).Contains("入力したデータを登録しました"), button & " " & Page(s) & ": " & Alerts(s))
+            If field IsNot Nothing Then
+                s.Get(s.Url.AbsolutePath)
+                Assert.True(s.Value(field) = "7", button & " " & field & ": " & s.Value(field))
+            End If
             s.Post(Nothing, "戻るボタン")
             AtMenu(s)
         Next
@@ -169,13 +177,20 @@ Public Class Part001FormsTests
         Dim one = New iTextSharp.text.pdf.PdfReader(s.Bytes).NumberOfPages
         Assert.Equal("1", SiteFixture.Scalar("kl001", "SELECT 印刷Ｆ FROM 調状況Ｆ WHERE " & Key & " AND div = 'K'"))
 
+        ' Ticking a form posts back by itself: the button turns to 選択処理 and prints only the ticked form.
         s.Get(Menu)
         Shori(s, 4)
-        Dim ticks As New Dictionary(Of String, String)
-        For i = 1 To 42
-            ticks("SEL_" & i.ToString("000")) = "on"
-        Next
-        s.Post(ticks, "一括処理")
+        Assert.Contains("__doPostBack", Regex.Match(s.Html, "<input[^>]*id=""SEL_032""[^>]*>").Value)
+        s.Post(New Dictionary(Of String, String) From {{"SEL_032", "on"}, {"__EVENTTARGET", "SEL_032"}})
+        Assert.Equal("選択処理", s.Value("一括処理"))
+        Assert.Contains("選択印刷処理を行いますか", s.Html)
+        s.Post(Nothing, "一括処理")
+        Print(s)
+        Assert.Equal(one, New iTextSharp.text.pdf.PdfReader(s.Bytes).NumberOfPages)
+
+        s.Get(Menu)
+        Shori(s, 4)
+        s.Post(Nothing, "一括処理")
         Print(s)
         Assert.Equal("application/pdf", s.ContentType)
         Assert.True(New iTextSharp.text.pdf.PdfReader(s.Bytes).NumberOfPages > one)

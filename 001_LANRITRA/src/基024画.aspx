@@ -193,27 +193,27 @@
     <asp:Label ID="Label219" runat="server" />
     <asp:Label ID="Label220" runat="server" />
     <asp:TextBox ID="H071" runat="server" />
-    <asp:TextBox ID="H078" runat="server" />
-    <asp:TextBox ID="H079" runat="server" />
-    <asp:TextBox ID="H080" runat="server" />
+    <asp:TextBox ID="H078" runat="server" ReadOnly="true" />
+    <asp:TextBox ID="H079" runat="server" ReadOnly="true" />
+    <asp:TextBox ID="H080" runat="server" ReadOnly="true" />
     <asp:Label ID="Label231" runat="server" />
     <asp:Label ID="Label232" runat="server" />
     <asp:Label ID="Label233" runat="server" />
     <asp:Label ID="Label234" runat="server" />
     <asp:Label ID="Label235" runat="server" />
     <asp:TextBox ID="H071A" runat="server" />
-    <asp:TextBox ID="H078A" runat="server" />
-    <asp:TextBox ID="H079A" runat="server" />
-    <asp:TextBox ID="H080A" runat="server" />
+    <asp:TextBox ID="H078A" runat="server" ReadOnly="true" />
+    <asp:TextBox ID="H079A" runat="server" ReadOnly="true" />
+    <asp:TextBox ID="H080A" runat="server" ReadOnly="true" />
     <asp:Label ID="Label240" runat="server" />
     <asp:Label ID="Label241" runat="server" />
     <asp:Label ID="Label242" runat="server" />
     <asp:Label ID="Label243" runat="server" />
     <asp:Label ID="Label244" runat="server" />
     <asp:TextBox ID="H081" runat="server" />
-    <asp:TextBox ID="H088" runat="server" />
-    <asp:TextBox ID="H089" runat="server" />
-    <asp:TextBox ID="H090" runat="server" />
+    <asp:TextBox ID="H088" runat="server" ReadOnly="true" />
+    <asp:TextBox ID="H089" runat="server" ReadOnly="true" />
+    <asp:TextBox ID="H090" runat="server" ReadOnly="true" />
     <asp:Label ID="Label249" runat="server" />
     <asp:Label ID="Label251" runat="server" />
     <asp:Label ID="Label252" runat="server" />
@@ -221,9 +221,9 @@
     <asp:Label ID="Label254" runat="server" />
     <asp:Label ID="Label255" runat="server" />
     <asp:TextBox ID="H081A" runat="server" />
-    <asp:TextBox ID="H088A" runat="server" />
-    <asp:TextBox ID="H089A" runat="server" />
-    <asp:TextBox ID="H090A" runat="server" />
+    <asp:TextBox ID="H088A" runat="server" ReadOnly="true" />
+    <asp:TextBox ID="H089A" runat="server" ReadOnly="true" />
+    <asp:TextBox ID="H090A" runat="server" ReadOnly="true" />
     <asp:Label ID="Label260" runat="server" />
     <asp:Label ID="Label267" runat="server" />
     <asp:Label ID="Label268" runat="server" />
@@ -231,9 +231,9 @@
     <asp:Label ID="Label270" runat="server" />
     <asp:Label ID="Label271" runat="server" />
     <asp:TextBox ID="H081B" runat="server" />
-    <asp:TextBox ID="H088B" runat="server" />
-    <asp:TextBox ID="H089B" runat="server" />
-    <asp:TextBox ID="H090B" runat="server" />
+    <asp:TextBox ID="H088B" runat="server" ReadOnly="true" />
+    <asp:TextBox ID="H089B" runat="server" ReadOnly="true" />
+    <asp:TextBox ID="H090B" runat="server" ReadOnly="true" />
     <asp:Label ID="Label291" runat="server" />
     <asp:Label ID="Label299" runat="server" />
     <asp:Label ID="Label305" runat="server" />
@@ -291,23 +291,23 @@
     <asp:Label ID="Label360" runat="server" />
     <asp:Label ID="Label361" runat="server" />
     <asp:Label ID="Label362" runat="server" />
-    <asp:TextBox ID="H091" runat="server" />
-    <asp:TextBox ID="H091A" runat="server" />
-    <asp:TextBox ID="H092" runat="server" />
-    <asp:TextBox ID="H092A" runat="server" />
-    <asp:TextBox ID="H092B" runat="server" />
+    <asp:TextBox ID="H091" runat="server" ReadOnly="true" />
+    <asp:TextBox ID="H091A" runat="server" ReadOnly="true" />
+    <asp:TextBox ID="H092" runat="server" ReadOnly="true" />
+    <asp:TextBox ID="H092A" runat="server" ReadOnly="true" />
+    <asp:TextBox ID="H092B" runat="server" ReadOnly="true" />
     <asp:TextBox ID="H093" runat="server" />
-    <asp:TextBox ID="H094" runat="server" />
-    <asp:TextBox ID="H094A" runat="server" />
-    <asp:TextBox ID="H095" runat="server" />
-    <asp:TextBox ID="H095A" runat="server" />
-    <asp:TextBox ID="H095B" runat="server" />
+    <asp:TextBox ID="H094" runat="server" ReadOnly="true" />
+    <asp:TextBox ID="H094A" runat="server" ReadOnly="true" />
+    <asp:TextBox ID="H095" runat="server" ReadOnly="true" />
+    <asp:TextBox ID="H095A" runat="server" ReadOnly="true" />
+    <asp:TextBox ID="H095B" runat="server" ReadOnly="true" />
     <asp:TextBox ID="H096" runat="server" />
-    <asp:TextBox ID="H097" runat="server" />
-    <asp:TextBox ID="H097A" runat="server" />
-    <asp:TextBox ID="H098" runat="server" />
-    <asp:TextBox ID="H098A" runat="server" />
-    <asp:TextBox ID="H098B" runat="server" />
+    <asp:TextBox ID="H097" runat="server" ReadOnly="true" />
+    <asp:TextBox ID="H097A" runat="server" ReadOnly="true" />
+    <asp:TextBox ID="H098" runat="server" ReadOnly="true" />
+    <asp:TextBox ID="H098A" runat="server" ReadOnly="true" />
+    <asp:TextBox ID="H098B" runat="server" ReadOnly="true" />
     <asp:TextBox ID="H099" runat="server" />
     <asp:TextBox ID="H100" runat="server" />
     <asp:Label ID="Label373" runat="server" />
@@ -349,23 +349,23 @@
     <asp:Label ID="Label420" runat="server" />
     <asp:Label ID="Label421" runat="server" />
     <asp:Label ID="Label422" runat="server" />
-    <asp:TextBox ID="H111" runat="server" />
-    <asp:TextBox ID="H111A" runat="server" />
-    <asp:TextBox ID="H112" runat="server" />
-    <asp:TextBox ID="H112A" runat="server" />
-    <asp:TextBox ID="H112B" runat="server" />
+    <asp:TextBox ID="H111" runat="server" ReadOnly="true" />
+    <asp:TextBox ID="H111A" runat="server" ReadOnly="true" />
+    <asp:TextBox ID="H112" runat="server" ReadOnly="true" />
+    <asp:TextBox ID="H112A" runat="server" ReadOnly="true" />
+    <asp:TextBox ID="H112B" runat="server" ReadOnly="true" />
     <asp:TextBox ID="H113" runat="server" />
-    <asp:TextBox ID="H114" runat="server" />
-    <asp:TextBox ID="H114A" runat="server" />
-    <asp:TextBox ID="H115" runat="server" />
-    <asp:TextBox ID="H115A" runat="server" />
-    <asp:TextBox ID="H115B" runat="server" />
+    <asp:TextBox ID="H114" runat="server" ReadOnly="true" />
+    <asp:TextBox ID="H114A" runat="server" ReadOnly="true" />
+    <asp:TextBox ID="H115" runat="server" ReadOnly="true" />
+    <asp:TextBox ID="H115A" runat="server" ReadOnly="true" />
+    <asp:TextBox ID="H115B" runat="server" ReadOnly="true" />
     <asp:TextBox ID="H116" runat="server" />
-    <asp:TextBox ID="H117" runat="server" />
-    <asp:TextBox ID="H117A" runat="server" />
-    <asp:TextBox ID="H118" runat="server" />
-    <asp:TextBox ID="H118A" runat="server" />
-    <asp:TextBox ID="H118B" runat="server" />
+    <asp:TextBox ID="H117" runat="server" ReadOnly="true" />
+    <asp:TextBox ID="H117A" runat="server" ReadOnly="true" />
+    <asp:TextBox ID="H118" runat="server" ReadOnly="true" />
+    <asp:TextBox ID="H118A" runat="server" ReadOnly="true" />
+    <asp:TextBox ID="H118B" runat="server" ReadOnly="true" />
     <asp:TextBox ID="H119" runat="server" />
     <asp:TextBox ID="H120" runat="server" />
     <asp:Label ID="Label433" runat="server" />
