@@ -190,7 +190,7 @@
     <asp:CheckBox ID="SEL_032" runat="server" AutoPostBack="true" Text="様式第２" /><br />
     <asp:CheckBox ID="SEL_033" runat="server" AutoPostBack="true" Text="様式第７" /><br />
     <asp:Button ID="様式選択" runat="server" Text="様式選択" />
-    <asp:CheckBox ID="複保" runat="server" />
+    <asp:CheckBox ID="複保" runat="server" AutoPostBack="true" Text="複数保険者処理" />
     <asp:Button ID="複数保険者設定" runat="server" Text="複数保険者設定" />
     <asp:Button ID="一括処理" runat="server" Text="一括処理" />
     <asp:UpdatePanel ID="UpdatePanel2" runat="server"><ContentTemplate></ContentTemplate></asp:UpdatePanel>
