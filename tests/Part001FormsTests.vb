@@ -133,11 +133,11 @@ Public Class Part001FormsTests
             Dim field = Regex.Matches(s.Html, "<input[^>]*>").Cast(Of Match).Select(Function(m) m.Value).
                 Where(Function(i) i.Contains("type=""text""") AndAlso Not i.Contains("readonly") AndAlso Not i.Contains("disabled")).
                 Select(Function(i) Regex.Match(i, "name=""([^""]+)""").Groups(1).Value).FirstOrDefault()
-            s.Post(If(field Is Nothing, Nothing, New Dictionary(Of String, String) From {{field, "7"}}), "登録ボタン")
+            s.Post(If(field Is Nothing, Nothing, New Dictionary(Of String, String) From {{field, "1"}}), "登録ボタン")
             Assert.True(Alerts(s).Contains("入力したデータを登録しました"), button & " " & Page(s) & ": " & Alerts(s))
             If field IsNot Nothing Then
                 s.Get(s.Url.AbsolutePath)
-                Assert.True(s.Value(field) = "7", button & " " & field & ": " & s.Value(field))
+                Assert.True(s.Value(field) = "1", button & " " & field & ": " & s.Value(field))
             End If
             s.Post(Nothing, "戻るボタン")
             AtMenu(s)
