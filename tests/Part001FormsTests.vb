@@ -163,6 +163,15 @@ Public Class Part001FormsTests
         s.Post(Nothing, "ﾁｪｯｸボタン")
         Assert.Equal("", s.Value("K0013MK"))
         Assert.Equal("○", Errors("K020001"))
+
+        ' A 附表 column that names its insurer (typed on その２続, carried to その１続) is checked too (K1F1001).
+        s.Get(Menu)
+        OpenForm(s, "様02_1F2N")
+        s.Post(New Dictionary(Of String, String) From {{"H01001", "二番町"}}, "登録ボタン")
+        s.Get(Menu)
+        OpenForm(s, "様02_1F1N")
+        s.Post(Nothing, "ﾁｪｯｸボタン")
+        Assert.False(String.IsNullOrEmpty(Errors("K1F1001")), Alerts(s))
     End Sub
 
     <Fact>
