@@ -78,18 +78,8 @@ Partial Public Class 産FMENU1
             FD.CNTWK更()
 
             '読込対象（ﾈｯﾄﾜｰｸＦ DIV='S'）：この保険者
-            Using con As New OdbcConnection("DSN=" & Session("DSN") & ";UID=kokuho;PWD=kokuho")
-                con.Open()
-                For Each sql As String In {"DELETE FROM ﾈｯﾄﾜｰｸＦ WHERE NENDO = ? AND TCD = ? AND HCD = ? AND DIV = 'S'",
-                                           "INSERT INTO ﾈｯﾄﾜｰｸＦ (NENDO, TCD, HCD, DIV, 読込Ｆ) VALUES (?, ?, ?, 'S', 1)"}
-                    Using cmd As New OdbcCommand(sql, con)
-                        cmd.Parameters.Add("NENDO", OdbcType.Date).Value = pm.gﾈﾝﾄﾞ
-                        cmd.Parameters.Add("TCD", OdbcType.Int).Value = pm.gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ
-                        cmd.Parameters.Add("HCD", OdbcType.Int).Value = pm.gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ
-                        cmd.ExecuteNonQuery()
-                    End Using
-                Next
-            End Using
+            保険者SQL("DELETE FROM ﾈｯﾄﾜｰｸＦ WHERE NENDO = ? AND TCD = ? AND HCD = ? AND DIV = 'S'")
+            保険者SQL("INSERT INTO ﾈｯﾄﾜｰｸＦ (NENDO, TCD, HCD, DIV, 読込Ｆ) VALUES (?, ?, ?, 'S', 1)")
 
             ky.FMENU1R.Initialize()
             ky.FMENU1R.KILLBUF = {upName}
