@@ -122,10 +122,9 @@ Public Class Part005Tests
         Assert.Equal("application/pdf", s.ContentType)
         Assert.StartsWith("/pdf/Pdfg001", s.Url.AbsolutePath)
         Assert.True(File.Exists(Path.Combine(SiteFixture.RunDir, "pdf", Path.GetFileName(s.Url.AbsolutePath))))
-        Dim text = SiteFixture.PdfText(s.Bytes)
-        Assert.Contains("|一番市|", text)
-        Assert.Contains("|500|", text)
-        Assert.Contains("|700|", text)
+        Assert.Equal({"一番市"}, SiteFixture.PdfCells(s.Bytes, "hm1_hnm"))
+        Assert.Equal({"500"}, SiteFixture.PdfCells(s.Bytes, "tb1_j0116"))
+        Assert.Equal({"700"}, SiteFixture.PdfCells(s.Bytes, "tb2_j0147"))
         s.Get("/ALLANEX" & Year & "/JCMENU2.aspx")
         Assert.Contains(Date.Today.ToString("M月d日 "), s.Value("印刷日時"))
 
@@ -144,12 +143,12 @@ Public Class Part005Tests
         Assert.Contains("window.open('進行状況JIT.aspx'", s.Html)
         s.Get("進行状況JIT.aspx")
         Assert.Equal("application/pdf", s.ContentType.ToLowerInvariant())
-        Assert.Contains("|一番市|", SiteFixture.PdfText(s.Bytes))
-        Assert.Contains("|10:20:30|", SiteFixture.PdfText(s.Bytes))
+        Assert.Equal({"一番市"}, SiteFixture.PdfCells(s.Bytes, "hm1_hnm"))
+        Assert.Equal({"10:20:30"}, SiteFixture.PdfCells(s.Bytes, "tb1_印刷時間"))
         s.Get("JC01印.aspx")
         Assert.Equal("application/pdf", s.ContentType.ToLowerInvariant())
-        Assert.Contains("|500|", SiteFixture.PdfText(s.Bytes))
-        Assert.Contains("|700|", SiteFixture.PdfText(s.Bytes))
+        Assert.Equal({"500"}, SiteFixture.PdfCells(s.Bytes, "tb1_j0116"))
+        Assert.Equal({"700"}, SiteFixture.PdfCells(s.Bytes, "tb2_j0147"))
     End Sub
 
     <Fact>

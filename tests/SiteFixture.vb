@@ -37,7 +37,7 @@ Public Class SiteFixture
     End Sub
 
     ''' <summary>The text a PDF of the ReportViewer stand-in shows (IPA Gothic, Identity-H): the glyphs
-    ''' read back through the fonts' ToUnicode maps, one text block after another, each ended by "|".</summary>
+    ''' read back through the fonts' ToUnicode maps, one line after another, each ended by "|".</summary>
     Public Shared Function PdfText(pdf As Byte()) As String
         Dim r As New iTextSharp.text.pdf.PdfReader(pdf)
         Dim map As New Dictionary(Of Integer, Char)
@@ -63,12 +63,17 @@ Public Class SiteFixture
                             Dim c As Char
                             If map.TryGetValue(b(k) * 256 + b(k + 1), c) Then text.Append(c)
                         Next
-                    Case "ET"
-                        text.Append("|")
+                    Case "ET", "Td", "TD", "T*"
+                        If text.Length > 0 AndAlso text(text.Length - 1) <> "|"c Then text.Append("|")
                 End Select
             Loop
         Next
         Return text.ToString()
+    End Function
+
+    ''' <summary>The values of one data column in the stand-in's PDF (a row prints name=value pairs), row by row.</summary>
+    Public Shared Function PdfCells(pdf As Byte(), column As String) As String()
+        Return Regex.Matches(PdfText(pdf), "(?<=^|\||  )" & Regex.Escape(column) & "=(.*?)(?=  |\|)").Cast(Of Match).Select(Function(m) m.Groups(1).Value).ToArray()
     End Function
 
     Private Shared Function Script(name As String) As String

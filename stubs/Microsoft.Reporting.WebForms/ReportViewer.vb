@@ -1,7 +1,8 @@
 ' Stand-in for Microsoft.Reporting.WebForms (the ReportViewer control of Microsoft's report renderer,
 ' which no registry serves). The renderer is not rebuilt: LocalReport.Render("PDF") returns a plain PDF,
 ' made with iTextSharp, that names the report (ReportPath), lists the parameters, and shows each data
-' source as a table of its rows. The .rdlc layouts are not read. Only the members the parts call.
+' source's rows, one paragraph a row with its columns as name=value (readable at any width). The .rdlc
+' layouts are not read. Only the members the parts call.
 
 Namespace Microsoft.Reporting.WebForms
 
@@ -83,19 +84,10 @@ Namespace Microsoft.Reporting.WebForms
                 For Each source As ReportDataSource In DataSources
                     Dim table As DataTable = AsTable(source.Value)
                     doc.Add(New Paragraph(source.Name & " (" & If(table Is Nothing, 0, table.Rows.Count) & ")", font))
-                    If table Is Nothing OrElse table.Columns.Count = 0 Then Continue For
-                    Dim grid As New PdfPTable(table.Columns.Count)
-                    grid.WidthPercentage = 100
-                    grid.HeaderRows = 1
-                    For Each column As DataColumn In table.Columns
-                        grid.AddCell(New Phrase(column.ColumnName, font))
-                    Next
+                    If table Is Nothing Then Continue For
                     For Each row As DataRow In table.Rows
-                        For Each value As Object In row.ItemArray
-                            grid.AddCell(New Phrase(Convert.ToString(value), font))
-                        Next
+                        doc.Add(New Paragraph(String.Join("  ", table.Columns.Cast(Of DataColumn).Select(Function(c) c.ColumnName & "=" & Convert.ToString(row(c)))), font))
                     Next
-                    doc.Add(grid)
                 Next
                 If DataSources.Count = 0 AndAlso mParameters.Count = 0 Then doc.Add(New Paragraph(" ", font))
                 doc.Close()
