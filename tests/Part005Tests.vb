@@ -36,10 +36,10 @@ Public Class Part005Tests
         Return d
     End Function
 
-    ''' <summary>JcFDMENU1: uploads the file with 実行, answers the YesNo popup's 「はい」
-    ''' (Button4): 態読込選.</summary>
-    Private Shared Sub Upload(s As WebClientSession, name As String, content As Byte())
-        s.PostFile(Nothing, "FileUp県", name, content, "事業月報保険者")
+    ''' <summary>JcFDMENU1: uploads the file (and moreFiles, chosen with it in the one box) with 実行,
+    ''' answers the YesNo popup's 「はい」 (Button4): 態読込選.</summary>
+    Private Shared Sub Upload(s As WebClientSession, name As String, content As Byte(), Optional moreFiles As IDictionary(Of String, Byte()) = Nothing)
+        s.PostFile(Nothing, "FileUp県", name, content, "事業月報保険者", moreFiles)
         Assert.Equal("「実態調査」データ入力処理を行います。", s.Value("YesNoMes"))
         s.Post(Nothing, "Button4")
     End Sub
@@ -72,13 +72,13 @@ Public Class Part005Tests
     End Sub
 
     <Fact>
-    Public Sub DataLoad_ReadsTheFileIntoTheTablesAndMovesIt_RefusesAnotherYear()
-        SiteFixture.Execute("kl001", "DELETE FROM jcy0101; DELETE FROM jcy0102; DELETE FROM 月年有無表 WHERE div = 3; DELETE FROM 状況F WHERE div = 'T'; DELETE FROM log情報;")
+    Public Sub DataLoad_ReadsTwoInsurersFilesOfOnePostIntoTheTablesAndMovesThem_RefusesAnotherYear()
+        SiteFixture.Execute("kl000", "DELETE FROM jcy0101; DELETE FROM jcy0102; DELETE FROM 月年有無表 WHERE div = 3; DELETE FROM 状況F WHERE div = 'T'; DELETE FROM log情報;")
         Dim up = Path.Combine(SiteFixture.RunDir, "up")
         For Each f In Directory.GetFiles(up)
             File.Delete(f)
         Next
-        Dim s = JcMenu("hoken001", "pass001")
+        Dim s = JcMenu("ken13", "pass13")
         s.Post(Nothing, "データ入出力")
 
         Upload(s, "KJ_R05001_HS.txt", JcFile("2023", "001"))
@@ -86,22 +86,23 @@ Public Class Part005Tests
         Assert.Equal("", s.Value("HCD101"))
         s.Post(Nothing, "読込中止")
 
-        Upload(s, "KJ_R06001_HS.txt", JcFile(Year, "001"))
-        Assert.Equal("001", s.Value("HCD101"))
-        Assert.Equal("一番市", s.Value("HNM101"))
-        s.Post(Fields("SEL101", "on"), "読込開始")
+        Upload(s, "KJ_R06001_HS.txt", JcFile(Year, "001"), New Dictionary(Of String, Byte()) From {{"KJ_R06002_HS.txt", JcFile(Year, "002")}})
+        Assert.Equal({"001 一番市", "002 二番町"}, {s.Value("HCD101") & " " & s.Value("HNM101"), s.Value("HCD102") & " " & s.Value("HNM102")}.OrderBy(Function(x) x).ToArray())
+        s.Post(Fields("SEL101", "on", "SEL102", "on"), "読込開始")
         Assert.Equal("読込処理", s.Value("処理"))
         s.Post(Nothing, "Button3")
         Assert.Equal("「実態調査」データ入力処理が完了しました。", s.Value("MSG_STR"))
 
-        Assert.Equal("1000000", SiteFixture.Scalar("kl001", $"SELECT j0116 FROM jcy0101 WHERE nendo = '{Year}-01-01' AND tcd = 13 AND hcd = 1"))
-        Assert.Equal("100", SiteFixture.Scalar("kl001", $"SELECT j0147 FROM jcy0102 WHERE nendo = '{Year}-01-01' AND tcd = 13 AND hcd = 1"))
-        Assert.Equal("1", SiteFixture.Scalar("kl001", $"SELECT 完了f FROM 状況F WHERE nendo = '{Year}-01-01' AND hcd = 1 AND div = 'T'"))
-        Assert.Equal("1", SiteFixture.Scalar("kl001", $"SELECT flg01 FROM 月年有無表 WHERE nendo = '{Year}-01-01' AND hcd = 1 AND div = 3"))
-        Assert.Equal("1", SiteFixture.Scalar("kl001", "SELECT count(*) FROM log情報 WHERE 動作内容 = 'データ入力処理（正常終了）'"))
-        Assert.NotEqual("0", SiteFixture.Scalar("kl001", "SELECT count(*) FROM log情報 WHERE 動作内容 = 'データ入力：年度違い:KJ_R05001_HS.txt'"))
-        Assert.True(File.Exists(Path.Combine(SiteFixture.RunDir, "comp", "KJ_R06001_HS.txt")))
-        Assert.False(File.Exists(Path.Combine(up, "KJ_R06001_HS.txt")))
+        Assert.Equal("1:1000000 2:1000000", SiteFixture.Scalar("kl000", $"SELECT string_agg(hcd || ':' || j0116, ' ' ORDER BY hcd) FROM jcy0101 WHERE nendo = '{Year}-01-01' AND tcd = 13"))
+        Assert.Equal("1:100 2:100", SiteFixture.Scalar("kl000", $"SELECT string_agg(hcd || ':' || j0147, ' ' ORDER BY hcd) FROM jcy0102 WHERE nendo = '{Year}-01-01' AND tcd = 13"))
+        Assert.Equal("1:1 2:1", SiteFixture.Scalar("kl000", $"SELECT string_agg(hcd || ':' || 完了f, ' ' ORDER BY hcd) FROM 状況F WHERE nendo = '{Year}-01-01' AND div = 'T'"))
+        Assert.Equal("1:1 2:1", SiteFixture.Scalar("kl000", $"SELECT string_agg(hcd || ':' || flg01, ' ' ORDER BY hcd) FROM 月年有無表 WHERE nendo = '{Year}-01-01' AND div = 3"))
+        Assert.Equal("1", SiteFixture.Scalar("kl000", "SELECT count(*) FROM log情報 WHERE 動作内容 = 'データ入力処理（正常終了）'"))
+        Assert.NotEqual("0", SiteFixture.Scalar("kl000", "SELECT count(*) FROM log情報 WHERE 動作内容 = 'データ入力：年度違い:KJ_R05001_HS.txt'"))
+        For Each name In {"KJ_R06001_HS.txt", "KJ_R06002_HS.txt"}
+            Assert.True(File.Exists(Path.Combine(SiteFixture.RunDir, "comp", name)))
+            Assert.False(File.Exists(Path.Combine(up, name)))
+        Next
     End Sub
 
     ''' <summary>JTPRINT as the browser runs it: the page's script posts it back to ?subdisp=true.</summary>

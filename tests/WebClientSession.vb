@@ -31,10 +31,11 @@ Public Class WebClientSession
         Return PostForm(FormFields(fields, button, imageButton))
     End Function
 
-    ''' <summary>Posts back with an uploaded file in the named FileUpload, as multipart with the
-    ''' field names in UTF-8, as a browser sends them.</summary>
+    ''' <summary>Posts back with an uploaded file (and moreFiles, as a FileUpload with multiple sends them)
+    ''' in the named FileUpload, as multipart with the field names in UTF-8, as a browser sends them.</summary>
     Public Function PostFile(fields As IDictionary(Of String, String), fileField As String, fileName As String,
-                             content As Byte(), Optional button As String = Nothing) As String
+                             content As Byte(), Optional button As String = Nothing,
+                             Optional moreFiles As IDictionary(Of String, Byte()) = Nothing) As String
         Dim boundary = "----test" & Guid.NewGuid().ToString("N")
         Dim body As New MemoryStream()
         Dim write = Sub(s As String)
@@ -44,10 +45,13 @@ Public Class WebClientSession
         For Each pair In FormFields(fields, button, Nothing)
             write("--" & boundary & vbCrLf & "Content-Disposition: form-data; name=""" & pair.Key & """" & vbCrLf & vbCrLf & pair.Value & vbCrLf)
         Next
-        write("--" & boundary & vbCrLf & "Content-Disposition: form-data; name=""" & fileField & """; filename=""" & fileName & """" & vbCrLf &
-              "Content-Type: application/octet-stream" & vbCrLf & vbCrLf)
-        body.Write(content, 0, content.Length)
-        write(vbCrLf & "--" & boundary & "--" & vbCrLf)
+        For Each f In {New KeyValuePair(Of String, Byte())(fileName, content)}.Concat(If(moreFiles, New Dictionary(Of String, Byte())))
+            write("--" & boundary & vbCrLf & "Content-Disposition: form-data; name=""" & fileField & """; filename=""" & f.Key & """" & vbCrLf &
+                  "Content-Type: application/octet-stream" & vbCrLf & vbCrLf)
+            body.Write(f.Value, 0, f.Value.Length)
+            write(vbCrLf)
+        Next
+        write("--" & boundary & "--" & vbCrLf)
         Dim action = FormAction()
         Dim bytes = body.ToArray()
         Return Send(Function()

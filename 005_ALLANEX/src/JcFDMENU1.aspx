@@ -31,7 +31,7 @@
     <asp:ScriptManager ID="ScriptManager1" runat="server" />
     <asp:UpdatePanel ID="UpdatePanel1" runat="server"><ContentTemplate></ContentTemplate></asp:UpdatePanel>
     <asp:Label ID="Label20" runat="server" />
-    <asp:FileUpload ID="FileUp県" runat="server" />
+    <asp:FileUpload ID="FileUp県" runat="server" multiple="multiple" />
     <asp:UpdatePanel ID="UpdatePanel3" runat="server"><ContentTemplate></ContentTemplate></asp:UpdatePanel>
     <asp:Label ID="Label9" runat="server" />
     <asp:Label ID="HCD" runat="server" />

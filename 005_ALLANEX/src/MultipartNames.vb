@@ -32,14 +32,16 @@ Public Class MultipartNames
         readOnlyFlag.SetValue(form, True)
 
         Dim files As HttpFileCollection = request.Files
-        Dim baseGet As MethodInfo = GetType(NameObjectCollectionBase).GetMethod("BaseGet", BindingFlags.Instance Or BindingFlags.NonPublic, Nothing, {GetType(String)}, Nothing)
         Dim baseRemove As MethodInfo = GetType(NameObjectCollectionBase).GetMethod("BaseRemove", BindingFlags.Instance Or BindingFlags.NonPublic)
         Dim baseAdd As MethodInfo = GetType(NameObjectCollectionBase).GetMethod("BaseAdd", BindingFlags.Instance Or BindingFlags.NonPublic)
         readOnlyFlag.SetValue(files, False)
-        For Each key As String In files.AllKeys.Where(Function(k) Misread(k)).ToList()
-            Dim file As Object = baseGet.Invoke(files, {key})
+        ' A FileUpload with multiple posts several files under one name: every one is kept.
+        For Each key As String In files.AllKeys.Where(Function(k) Misread(k)).Distinct().ToList()
+            Dim posted = Enumerable.Range(0, files.Count).Where(Function(i) files.GetKey(i) = key).Select(Function(i) files(i)).ToList()
             baseRemove.Invoke(files, {key})
-            baseAdd.Invoke(files, {Encoding.UTF8.GetString(latin1.GetBytes(key)), file})
+            For Each file As HttpPostedFile In posted
+                baseAdd.Invoke(files, {Encoding.UTF8.GetString(latin1.GetBytes(key)), file})
+            Next
         Next
         readOnlyFlag.SetValue(files, True)
     End Sub
