@@ -1,7 +1,7 @@
 <%@ Page Language="C#" AutoEventWireup="false" Inherits="ALLANEX.KLMENU" %>
 <!DOCTYPE html>
 <html>
-<head runat="server"><title>メニュー</title><style>.aspNetDisabled { opacity: .35; }</style></head>
+<head runat="server"><title>メニュー</title><style>.aspNetDisabled { opacity: .35; pointer-events: none; }</style></head>
 <body>
 <form id="form1" runat="server">
   <asp:Label ID="lbTodoufuken" runat="server" Text="" />
