@@ -5,7 +5,8 @@
 <head runat="server"><title></title>
 <script type="text/javascript">
   // From 001's 基FMENU1: MSG_KBN "1" shows MSG_STR; 処理 "ダウンロード" (after Button2 made the archive)
-  // goes on through the hidden Button3. YesNo2 (output): 「はい」 runs the output through Button2.
+  // goes on through the hidden Button3, and is cleared once clicked (the answer to a download is the
+  // file, so the page stays). YesNo2 (output): 「はい」 runs the output through Button2.
   window.onload = function () {
     var kbn = document.getElementById("MSG_KBN");
     if (kbn && kbn.value === "1") {
@@ -15,6 +16,7 @@
     var shori = document.getElementById("処理");
     if (shori && shori.value === "ダウンロード") {
       document.getElementById("Button3").click();
+      shori.value = "";
     }
   };
   function 作成はい() {
