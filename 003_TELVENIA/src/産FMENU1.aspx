@@ -4,9 +4,9 @@
 <html>
 <head runat="server"><title></title>
 <script type="text/javascript">
-  // From 001's 基FMENU1: MSG_KBN "1" shows MSG_STR; 処理 "ダウンロード" (after Button2 made the archive)
-  // goes on through the hidden Button3, and is cleared once clicked (the answer to a download is the
-  // file, so the page stays). YesNo2 (output): 「はい」 runs the output through Button2.
+  // From 001's 基FMENU1: MSG_KBN "1" shows MSG_STR; 処理 "ダウンロード" (after Button2 made the archive) or
+  // "読込処理" (the return from NET読選) goes on through the hidden Button3, and is cleared once clicked (the
+  // answer to a download is the file, so the page stays). YesNo2 (output): 「はい」 runs the output through Button2.
   window.onload = function () {
     var kbn = document.getElementById("MSG_KBN");
     if (kbn && kbn.value === "1") {
@@ -14,7 +14,7 @@
       alert(document.getElementById("MSG_STR").value);
     }
     var shori = document.getElementById("処理");
-    if (shori && shori.value === "ダウンロード") {
+    if (shori && (shori.value === "ダウンロード" || shori.value === "読込処理")) {
       document.getElementById("Button3").click();
       shori.value = "";
     }
@@ -52,6 +52,7 @@
     <asp:HiddenField ID="処理" runat="server" />
     <asp:HiddenField ID="MSG_STR" runat="server" />
     <asp:HiddenField ID="MSG_KBN" runat="server" />
+    <asp:HiddenField ID="運用" runat="server" />
   </form>
 </body>
 </html>

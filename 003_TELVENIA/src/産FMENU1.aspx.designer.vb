@@ -31,5 +31,6 @@ Partial Public Class 産FMENU1
     Protected WithEvents 処理 As Global.System.Web.UI.WebControls.HiddenField
     Protected WithEvents MSG_STR As Global.System.Web.UI.WebControls.HiddenField
     Protected WithEvents MSG_KBN As Global.System.Web.UI.WebControls.HiddenField
+    Protected WithEvents 運用 As Global.System.Web.UI.WebControls.HiddenField
 
 End Class

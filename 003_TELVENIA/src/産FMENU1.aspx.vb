@@ -22,6 +22,12 @@ Partial Public Class 産FMENU1
             TNAME.Text = cm.Refer("都道府県ﾏｽﾀ", "TNM", "TCD = " & pm.gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ, "")
             HCD.Text = pm.gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ.ToString("000")
             HNAME.Text = cm.Refer("保険者マスタ", "HNM", "TCD = " & pm.gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ & " AND HCD = " & pm.gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ, "")
+            運用.Value = cm.Refer("運用環境", "SYSTEM", "", "")
+            '読込選択（NET読選）からの戻り：ページのスクリプトが Button3 へ
+            If Session("NET読選") IsNot Nothing Then
+                Session.Remove("NET読選")
+                処理.Value = "読込処理"
+            End If
             '読込処理（HK実行中）からの戻り
             If Session("産FMENU1R") IsNot Nothing Then
                 ky.FMENU1R = Session("産FMENU1R")
@@ -38,6 +44,18 @@ Partial Public Class 産FMENU1
     End Sub
 
     Protected Sub 市町村読込実行_Click(sender As Object, e As EventArgs) Handles 市町村読込実行.Click
+        If 運用.Value = "2" Then                                    '都道府県：保険者の報告（UpPath、選んだファイルもそこへ：未FMENU1 の 県読込チェック）を選ぶ
+            Dim upKen As String = Path.GetFileName(FileUp市.FileName)
+            If upKen <> "" Then
+                If Not upKen.ToLower().StartsWith("chs") Or upKen.Length <> 16 Then
+                    MSG_STR.Value = "正しいファイルを選択して下さい。"
+                    MSG_KBN.Value = "1"
+                    Exit Sub
+                End If
+                FileUp市.PostedFile.SaveAs(Path.GetFullPath(Path.Combine(ConfigurationManager.AppSettings("UpPath"), upKen)))
+            End If
+            Server.Transfer("NET読選.aspx")
+        End If
         Dim PATH_Work As String = ConfigurationManager.AppSettings("WorkPath")
         Dim WW_TCD As String = pm.gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ.ToString("00")
         Dim WW_HCD As String = pm.gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ.ToString("000")
@@ -174,6 +192,14 @@ Partial Public Class 産FMENU1
 
     '作った圧縮ファイルを都道府県へ報告（UpPath へ置き、未FMENU1 の 未SFPD1 のとおり完了Ｆ＝ﾌﾛｯﾋﾟｨＦと報告日時）か、ダウンロード
     Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
+        If 処理.Value = "読込処理" Then                             '読込選択の後：選ばれた報告を連結して HK実行中（運用 2）
+            処理.Value = ""
+            If 読込前_処理() Then
+                cm.CyouLog_Put(pm.guserid, pm.gﾈﾝﾄﾞ, pm.gﾈﾝﾄﾞ, "全保険者", "産前産後", "読込処理", "")
+                Response.Redirect("HK実行中.aspx?P=I1,2,0,0," & TNAME.Text, False)
+            End If
+            Exit Sub
+        End If
         Dim wFile As String = Session("産FMENU1出")
         If 処理.Value <> "ダウンロード" Or wFile Is Nothing Then Exit Sub
         処理.Value = ""
@@ -198,6 +224,93 @@ Partial Public Class 産FMENU1
         Response.TransmitFile(wFile)
         Response.End()
     End Sub
+
+    '読込選択で選ばれた保険者（ﾈｯﾄﾜｰｸＦ DIV='S' 読込Ｆ＝1）の報告を UpPath から作業フォルダへ解凍し、一つのフォルダへ
+    '連結して（同名のファイルは後ろへ足す：基FMENU1 の 読込前_処理 と同じ）、制御ファイルを読んで Session("産FMENU1R") に置く
+    Private Function 読込前_処理() As Boolean
+        Dim PATH_Up As String = ConfigurationManager.AppSettings("UpPath")
+        Dim PATH_Work As String = ConfigurationManager.AppSettings("WorkPath")
+        Dim PATH_Folder1 As String = "IN_" & pm.gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ.ToString("00") & "000_" & Date.Now.ToString("yyyyMMdd_HHmmssfff")
+        Dim enc As Encoding = Encoding.GetEncoding(932)
+        Dim 報告 As New List(Of String)
+        Dim 読込 As New List(Of String)
+        Dim FD As New FPDCLASSck
+        Try
+            Using con As New OdbcConnection("DSN=" & Session("DSN") & ";UID=kokuho;PWD=kokuho"),
+                  cmd As New OdbcCommand("SELECT 圧縮ファイル FROM ﾈｯﾄﾜｰｸＦ WHERE NENDO = ? AND TCD = ? AND HCD BETWEEN 1 AND 887 AND DIV = 'S' AND 読込Ｆ = 1 ORDER BY HCD", con)
+                cmd.Parameters.Add("NENDO", OdbcType.Date).Value = pm.gﾈﾝﾄﾞ
+                cmd.Parameters.Add("TCD", OdbcType.Int).Value = pm.gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ
+                con.Open()
+                Using dr As OdbcDataReader = cmd.ExecuteReader()
+                    While dr.Read()
+                        報告.Add(Path.GetFileName(dr("圧縮ファイル").ToString()))
+                    End While
+                End Using
+            End Using
+            If 報告.Count = 0 Then
+                MSG_STR.Value = "保険者を選択して下さい。"
+                MSG_KBN.Value = "1"
+                Return False
+            End If
+            For Each wName As String In 報告
+                '最初の報告は PATH_Folder1 へ、後の報告は別のフォルダへ解凍して PATH_Folder1 へ連結
+                Dim Folder As String = If(読込.Count = 0, PATH_Folder1, PATH_Folder1 & "_" & 読込.Count)
+                If Path.GetExtension(wName).ToLower() = ".zip" Then
+                    System.IO.Compression.ZipFile.ExtractToDirectory(Path.Combine(PATH_Up, wName), Path.Combine(PATH_Work, Folder), enc)
+                Else
+                    Dim PRC As System.Diagnostics.Process = System.Diagnostics.Process.Start(Server.MapPath("./") & "/bin/LHA32.EXE",
+                        """e"" ""-a1 -r2 -jp0 -c1 -m1 -n1"" """ & Path.GetFullPath(Path.Combine(PATH_Up, wName)) & """ """ & Path.GetFullPath(Path.Combine(PATH_Work, Folder)) & """")
+                    PRC.WaitForExit()
+                    If PRC.ExitCode <> 0 Then
+                        cm.CyouLog_Put(pm.guserid, pm.gﾈﾝﾄﾞ, pm.gﾈﾝﾄﾞ, TNAME.Text, "産前産後", "データ入力：LHA解凍エラー:" & wName, "")
+                        Continue For
+                    End If
+                End If
+                読込.Add(wName)
+                If Folder <> PATH_Folder1 Then
+                    For Each f As FileInfo In New DirectoryInfo(Path.Combine(PATH_Work, Folder)).EnumerateFiles("*.*", SearchOption.AllDirectories)
+                        If File.Exists(Path.Combine(PATH_Work, PATH_Folder1, f.Name)) Then
+                            File.AppendAllText(Path.Combine(PATH_Work, PATH_Folder1, f.Name), File.ReadAllText(f.FullName, enc), enc)
+                        Else
+                            f.CopyTo(Path.Combine(PATH_Work, PATH_Folder1, f.Name))
+                        End If
+                    Next
+                    Directory.Delete(Path.Combine(PATH_Work, Folder), True)
+                End If
+            Next
+            If 読込.Count = 0 Then
+                MSG_STR.Value = "読込に失敗しました。"
+                MSG_KBN.Value = "1"
+                Return False
+            End If
+
+            FD.Open(Session("DSN"))
+            FD.WORK_SET("0")
+            If FD.産CNT1入(Path.Combine(PATH_Work, PATH_Folder1, "CSCONTL")) = False Then
+                MSG_STR.Value = "産前産後のデータではありません。確認して下さい。"
+                MSG_KBN.Value = "1"
+                Return False
+            End If
+            FD.産CNT2入(Path.Combine(PATH_Work, PATH_Folder1, "CSCONTL"))
+            FD.CNTWK更()
+
+            ky.FMENU1R.Initialize()
+            ky.FMENU1R.KILLBUF = 読込.ToArray()
+            ky.FMENU1R.IN_CNT = 読込.Count - 1
+            ky.FMENU1R.pPath = PATH_Work
+            ky.FMENU1R.pFold1 = PATH_Folder1
+            ky.FMENU1R.CONTLWK = FD.CONTLWK
+            Session("産FMENU1R") = ky.FMENU1R
+            Return True
+        Catch ex As Exception
+            cm.CyouLog_Put(pm.guserid, pm.gﾈﾝﾄﾞ, pm.gﾈﾝﾄﾞ, TNAME.Text, "産前産後", "データ入力処理（失敗）", "")
+            MSG_STR.Value = ex.Message
+            MSG_KBN.Value = "1"
+            Return False
+        Finally
+            If FD.DBC IsNot Nothing Then FD.Close()
+        End Try
+    End Function
 
     'この保険者・年度への SQL（パラメータは NENDO, TCD, HCD の順）、最初の値を返す
     Private Function 保険者SQL(ByVal pSql As String) As Object

@@ -57,6 +57,12 @@ Partial Public Class 産menu3
                 End Using
             End Using
             処理1.Checked = True
+
+            '運用環境：都道府県（未menu3 と同じ。産FMENU1 の読込は保険者の報告を選んで読む）
+            Dim odbc As New OdbcDbIf
+            odbc.Connect("kokuho", "kokuho", "kokuho", -1)
+            odbc.ExecuteSql("UPDATE 運用環境 SET SYSTEM = 2;", -1)
+            odbc.Disconnect()
         End If
     End Sub
 
