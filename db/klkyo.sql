@@ -82,6 +82,7 @@ CREATE TABLE klsyslock (
 INSERT INTO kluser (id, pass, name, tcd, hcd, ken, gap, klgetu, klnen, klhen, kljis, klbet2, allanex,
                     chkiban, elnorix, telvenia, chjigyo, chhen, gyomu, nofu)
 VALUES ('hoken001', 'pass001', '保険者一', 13, 1, '0', '0', '1', '1', '1', '1', '1', '1', '1', '1', '1', '1', '1', '1', '1'),
+       ('hoken002', 'pass002', '保険者二', 13, 2, '0', '0', '1', '1', '1', '1', '1', '1', '1', '1', '1', '1', '1', '1', '1'),
        ('ken13',    'pass13',  '東京都担当', 13, 0, '1', '0', '1', '1', '1', '1', '1', '1', '1', '1', '1', '1', '1', '1', '1');
 
 INSERT INTO klnendo VALUES (1, '2099', '2099', '2099', '2099', '2099', '2099', '2099', '2099', '2099', '2099', '2099', '2099', '2099', '2099');

@@ -1,7 +1,8 @@
 ''' <summary>
 ''' 003_TELVENIA (産前産後) at the prefecture (ken13, working in kl000): its menu 産menu3 from KLMENU, the
 ''' insurers' entry through 保険者処理, the choice of insurers to sum, the summary and its print (産繰印),
-''' and the national exchange (産FMENU2), each run as a user would.
+''' the national exchange (産FMENU2) and the reading of the insurers' reports (産FMENU1, NET読選), each run
+''' as a user would.
 ''' </summary>
 <Collection("Site")>
 Public Class Part003PrefectureTests
@@ -85,5 +86,70 @@ Public Class Part003PrefectureTests
         Assert.Equal("1:7.00", Q("SELECT string_agg(保険者番号 || ':' || s011, ',') FROM 繰入金額S"))
         Assert.Equal("1:7.00,3.00", Q("SELECT string_agg(保険者番号 || ':' || s023 || ',' || s024, ';') FROM 繰入金額表S"))
         Assert.Equal("0:7.00,3.00", Q("SELECT string_agg(保険者番号 || ':' || s123 || ',' || s124, ';') FROM 繰入金額計S"))
+    End Sub
+
+    ''' <summary>
+    ''' Insurers 1 and 2 each report their forms through their own 産FMENU1 (都道府県へ報告); the prefecture's
+    ''' 読込 (運用 2, which 産menu3 sets) lists their archives in NET読選, and the two chosen are joined and
+    ''' read by HK実行中 in mode 2: the forms arrive, the prefecture's status row is reset and the
+    ''' archives move from UpPath to CompPath.
+    ''' </summary>
+    <Fact>
+    Public Sub Import_TwoInsurersReport_ThePrefectureReadsTheChosenArchives()
+        Forms()
+        SiteFixture.Execute("kl000", "UPDATE 運用環境 SET system = 1; DELETE FROM 調状県Ｆ WHERE div = 'S';" &
+            "INSERT INTO 調状県Ｆ (nendo, tcd, hcd, div, 集計Ｆ, 完了Ｆ) VALUES ('2024-01-01', 13, 0, 'S', 1, 1)")
+        For Each x In {New With {.Hcd = 1, .S011 = 7}, New With {.Hcd = 2, .S011 = 5}}
+            SiteFixture.Execute("kl00" & x.Hcd, $"DELETE FROM 繰入金額S WHERE 保険者番号 = {x.Hcd}; DELETE FROM 産様式選択表 WHERE hcd = {x.Hcd};" &
+                $"INSERT INTO 繰入金額S (年度, 都道府県番号, 保険者番号, s011) VALUES ('2024-01-01', 13, {x.Hcd}, {x.S011});" &
+                $"INSERT INTO 産様式選択表 VALUES ('2024-01-01', 13, {x.Hcd}, 1, 1, 1, 3, 'Y07')")
+            Dim i As New WebClientSession()
+            i.Get("KLKYO/Login.aspx")
+            i.Post(Part003Tests.F("txtUser", "hoken00" & x.Hcd, "txtPswd", "pass00" & x.Hcd), "btnLogin")
+            Sanzen(i)
+            i.Post(Part003Tests.F("処理", "処理4"), "様繰入")
+            i.Post(Nothing, "データ入出力")
+            i.Post(Nothing, "事業月報保険者")
+            i.Post(Nothing, "Button2")
+            i.Post(Nothing, "Button3")
+            Assert.Equal("県への報告を行いました。", i.Value("MSG_STR"))
+        Next
+
+        Dim s = Start()
+        s.Post(Part003Tests.F("HCD", "1"), "保険者処理")
+        s.Post(Nothing, "データ入出力")
+        s.Post(Nothing, "市町村読込実行")
+        Assert.Equal("001有,002有", s.Value("HCD101") & s.Value("圧縮有無101") & "," & s.Value("HCD102") & s.Value("圧縮有無102"))
+        s.Post(Part003Tests.F("読込Ｆ101", "on", "読込Ｆ102", "on"), "実行ボタン")
+        s.Post(Nothing, "Button3")
+        For i As Integer = 1 To 60
+            If Not Part003Tests.PathOf(s).EndsWith("/HK実行中.aspx") Then Exit For
+            s.Post(Part003Tests.F("__EVENTTARGET", "Timer1"))
+            Threading.Thread.Sleep(1000)
+        Next
+        Assert.Equal("「産前産後」データ入力処理が完了しました。", s.Value("MSG_STR"))
+        Assert.Equal("1:7.00,2:5.00", Q("SELECT string_agg(保険者番号 || ':' || s011, ',' ORDER BY 保険者番号) FROM 繰入金額S"))
+        Assert.Equal("0,0", Q("SELECT 集計Ｆ || ',' || 完了Ｆ FROM 調状県Ｆ WHERE div = 'S'"))
+        For Each lzh In {"chs130012024.lzh", "chs130022024.lzh"}
+            Assert.False(File.Exists(Path.Combine(SiteFixture.RunDir, "up", lzh)), lzh)
+            Assert.True(File.Exists(Path.Combine(SiteFixture.RunDir, "comp", lzh)), lzh)
+        Next
+    End Sub
+
+    ''' <summary>At the prefecture's 読込: an upload not named as a report is refused; with no archive chosen,
+    ''' 実行 comes back asking for an insurer.</summary>
+    <Fact>
+    Public Sub ImportRule_AWronglyNamedUploadIsRefused_NothingChosenAsksForAnInsurer()
+        Dim s = Start()
+        s.Post(Part003Tests.F("HCD", "1"), "保険者処理")
+        s.Post(Nothing, "データ入出力")
+        s.PostFile(Nothing, "FileUp市", "CS2413001.lzh", {0}, "市町村読込実行")
+        Assert.Equal("正しいファイルを選択して下さい。", s.Value("MSG_STR"))
+        Assert.False(File.Exists(Path.Combine(SiteFixture.RunDir, "up", "CS2413001.lzh")))
+        s.Post(Nothing, "市町村読込実行")
+        s.Post(Part003Tests.F("読込Ｆ101", Nothing, "読込Ｆ102", Nothing, "読込Ｆ103", Nothing), "実行ボタン")
+        s.Post(Nothing, "Button3")
+        Assert.EndsWith("/産FMENU1.aspx", Part003Tests.PathOf(s))
+        Assert.Equal("保険者を選択して下さい。", s.Value("MSG_STR"))
     End Sub
 End Class
