@@ -114,19 +114,43 @@ Public Class Part003Tests
     End Sub
 
     <Fact>
-    Public Sub Print_SprintPrintsTheForm_ThePrintPagesArePdfs()
+    Public Sub Print_SprintPrintsTheForm_ThePrintPagesShowItsValues()
         Forms()
+        SiteFixture.Execute("kl001", "UPDATE 様式7S SET s011 = '七' WHERE 保険者番号 = 1; UPDATE 様式2S SET s011 = '二' WHERE 保険者番号 = 1; UPDATE 繰入金額S SET s011 = 12 WHERE 保険者番号 = 1")
         Dim s = Start()
         s.Post(F("処理", "処理4"), "様07")
         Assert.Contains("SPRINT.aspx?P=S", s.Html)
         Assert.Equal("1", Q("SELECT 印刷Ｆ FROM 調状況Ｆ WHERE hcd = 1 AND div = 'S'"))
         s.Get("SPRINT.aspx?P=S")
         s.Post(Nothing)
-        Assert.True(IsPdf(s))
-        For Each page In {"/TELVENIA2024/産02印.aspx", "/TELVENIA2024/産繰入金額印.aspx"}
-            s.Get(page)
-            Assert.True(IsPdf(s), page)
+        Assert.Equal({"七"}, SiteFixture.PdfCells(s.Bytes, "tb1_s011"))
+        For Each page In {"/TELVENIA2024/産02印.aspx,二", "/TELVENIA2024/産繰入金額印.aspx,12.00"}
+            s.Get(page.Split(","c)(0))
+            Assert.Equal({page.Split(","c)(1)}, SiteFixture.PdfCells(s.Bytes, "tb1_s011"))
         Next
+    End Sub
+
+    <Fact>
+    Public Sub PrintAndOutput_ForANewYear_TakeTheFormsTheMenuFlagged()
+        SiteFixture.Execute("kl001", "DELETE FROM 産様式選択表 WHERE nendo = '2025-01-01'; DELETE FROM 繰入金額S WHERE 年度 = '2025-01-01';" &
+            "DELETE FROM 様式2S WHERE 年度 = '2025-01-01'; DELETE FROM 様式7S WHERE 年度 = '2025-01-01';" &
+            "INSERT INTO 様式2S (年度, 都道府県番号, 保険者番号, s011) VALUES ('2025-01-01', 13, 1, '新年度');")
+        Dim s = Start("2025")
+        Assert.Equal("0,1,0,Y02", Q("SELECT y繰入金額 || ',' || y02 || ',' || y07 || ',' || 最終様式 FROM 産様式選択表 WHERE nendo = '2025-01-01' AND hcd = 1"))
+        s.Post(F("処理", "処理4"), "様02")
+        Dim menu = s.Html, menuUrl = s.Url                      'the print opens in its own window; the menu stays
+        s.Get("SPRINT.aspx?P=S")
+        s.Post(Nothing)
+        Assert.Equal({"新年度"}, SiteFixture.PdfCells(s.Bytes, "tb1_s011"))
+
+        s.Html = menu : s.Url = menuUrl
+        s.Post(Nothing, "データ入出力")
+        s.Post(F("出力先", "出力先2"), "事業月報保険者")
+        s.Post(Nothing, "Button2")
+        s.Post(Nothing, "Button3")
+        Dim packed = Directory.GetDirectories(Path.Combine(SiteFixture.RunDir, "work"), "OUT_13001_*").Max()
+        Assert.Equal({"CS02000", "CSCONTL"}, Directory.GetFiles(packed, "CS*").Select(Function(f) Path.GetFileName(f)).OrderBy(Function(n) n, StringComparer.Ordinal))
+        Assert.StartsWith("""020012513001"",""新年度""", File.ReadAllText(Path.Combine(packed, "CS02000"), Encoding.GetEncoding(932)))
     End Sub
 
     <Fact>
