@@ -24,9 +24,9 @@ Public Class Part003PrefectureTests
         Return s
     End Function
 
-    ''' <summary>No 産前産後 forms at the prefecture yet, no insurer chosen to sum.</summary>
+    ''' <summary>No 産前産後 forms at the prefecture yet, no insurer chosen to sum, no status row.</summary>
     Private Shared Sub Forms()
-        SiteFixture.Execute("kl000", "DELETE FROM 繰入金額S; DELETE FROM 様式2S; DELETE FROM 様式7S; DELETE FROM 県集計保険者 WHERE div = 'S';")
+        SiteFixture.Execute("kl000", "DELETE FROM 繰入金額S; DELETE FROM 様式2S; DELETE FROM 様式7S; DELETE FROM 県集計保険者 WHERE div = 'S'; DELETE FROM 調状県Ｆ WHERE div = 'S';")
     End Sub
 
     <Fact>
@@ -47,21 +47,34 @@ Public Class Part003PrefectureTests
 
         s.Post(Nothing, "集計保険者選択")
         Assert.EndsWith("/産集計選択.aspx", Part003Tests.PathOf(s))
-        s.Post(Part003Tests.F("ADD$0", "1", "ADD$1", "2"), "実行")
+        s.Post(Part003Tests.F("ADD$2", Nothing), "実行")                 'every insurer starts chosen: 三番村 unchecked
         Assert.EndsWith("/産menu3.aspx", Part003Tests.PathOf(s))
         Assert.Equal("1,1,0", Q("SELECT string_agg(集計sel01::text, ',' ORDER BY hcd) FROM 県集計保険者 WHERE div = 'S'"))
 
         s.Post(Part003Tests.F("処理", "処理1"), "県01")
         Assert.Contains("集計処理が完了しました。", s.Html)
+        Assert.Equal("1,1,1,0,", Q("SELECT 集計Ｆ || ',' || 印刷Ｆ || ',' || ﾌﾛｯﾋﾟｨＦ || ',' || 完了Ｆ || ',' || COALESCE(印刷日付::text, '') FROM 調状県Ｆ WHERE div = 'S' AND hcd = 0"))
         s.Post(Part003Tests.F("処理", "処理2"), "県01")
         Assert.Contains("SPRINT.aspx?P=SK", s.Html)
+        Assert.Equal("1", Q("SELECT count(*) FROM 調状県Ｆ WHERE div = 'S' AND hcd = 0 AND 印刷日付 = CURRENT_DATE"))
         s.Get("SPRINT.aspx?P=SK")
         s.Post(Nothing)
-        Dim text = SiteFixture.PdfText(s.Bytes).Replace("|", "")
-        Assert.Contains("一番市", text)
-        Assert.Contains("二番町", text)
-        Assert.Contains("310.00", text)   '繰入金額計S S123 = 10 + 300
-        Assert.Contains("41.00", text)    'S124 = 1 + 40
+        Assert.Equal({"一番市", "二番町"}, SiteFixture.PdfCells(s.Bytes, "hm1_hnm"))
+        Assert.Equal({"10.00", "300.00"}, SiteFixture.PdfCells(s.Bytes, "tb1_s023"))
+        Assert.Equal({"310.00", "310.00"}, SiteFixture.PdfCells(s.Bytes, "tb2_s123"))   '10 + 300
+        Assert.Equal({"41.00", "41.00"}, SiteFixture.PdfCells(s.Bytes, "tb2_s124"))     '1 + 40
+        Assert.Equal({"1", "1"}, SiteFixture.PdfCells(s.Bytes, "jm1_印刷f"))
+    End Sub
+
+    <Fact>
+    Public Sub Sum_BeforeAnyChoiceOfInsurers_SumsThemAll()
+        Forms()
+        SiteFixture.Execute("kl000", "INSERT INTO 繰入金額S (年度, 都道府県番号, 保険者番号, s011) VALUES ('2024-01-01', 13, 1, 1), ('2024-01-01', 13, 2, 20), ('2024-01-01', 13, 3, 300);")
+        Dim s = Start()
+        s.Post(Part003Tests.F("処理", "処理1"), "県01")
+        Assert.Contains("集計処理が完了しました。", s.Html)
+        Assert.Equal("1,2,3", Q("SELECT string_agg(保険者番号::text, ',' ORDER BY 保険者番号) FROM 繰入金額表S"))
+        Assert.Equal("321.00", Q("SELECT s123 FROM 繰入金額計S"))
     End Sub
 
     <Fact>

@@ -7,6 +7,7 @@ Partial Public Class 産menu3
 
     Dim cm As New ClsCommon
     Dim pm As ClsCommon.Param_Struct = New ClsCommon.Param_Struct()
+    Dim san As New ClsSan
     Const StHcd全 = 1
     Const EdHcd全 = 887
 
@@ -57,6 +58,8 @@ Partial Public Class 産menu3
                 End Using
             End Using
             処理1.Checked = True
+            san.産集計選択作成(pm.gﾈﾝﾄﾞ, pm.gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ)              '集計する保険者（はじめは全て）と都道府県の状況の行（未menu3 と同じ）
+            san.産SK作(pm.gﾈﾝﾄﾞ, pm.gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ)
         End If
     End Sub
 
@@ -77,6 +80,7 @@ Partial Public Class 産menu3
                 sm.産繰集1()
                 sm.産繰集2()
                 sm.産繰集3()
+                san.産SK集(pm.gﾈﾝﾄﾞ, pm.gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ)
                 cm.CyouLog_Put(pm.guserid, pm.gﾈﾝﾄﾞ, pm.gﾈﾝﾄﾞ, TNM.Text, "産前産後", "集計処理（繰入金額集計表）", "")
                 JMsgBox("集計処理", "集計処理が完了しました。")
             Catch ex As Exception
@@ -88,6 +92,7 @@ Partial Public Class 産menu3
         End If
         If 処理2.Checked Then                                       '印刷処理
             Window_Open("SPRINT.aspx?P=SK", "繰入金額集計表")
+            san.産SK印(pm.gﾈﾝﾄﾞ, pm.gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ)
             cm.CyouLog_Put(pm.guserid, pm.gﾈﾝﾄﾞ, pm.gﾈﾝﾄﾞ, TNM.Text, "産前産後", "印刷処理（繰入金額集計表）", "")
         End If
     End Sub
