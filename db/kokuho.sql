@@ -190,8 +190,6 @@ INSERT INTO 産様式選択表 VALUES ('2024-01-01', 13, 1, 1, 1, 1, 3, 'Y07');
 INSERT INTO 様式2s (年度, 都道府県番号, 保険者番号) VALUES ('2024-01-01', 13, 1);
 INSERT INTO 様式7s (年度, 都道府県番号, 保険者番号) VALUES ('2024-01-01', 13, 1);
 INSERT INTO 繰入金額s (年度, 都道府県番号, 保険者番号) VALUES ('2024-01-01', 13, 1);
--- The prefecture's table that 産繰印 prints (ClsSumm remakes it from 産menu3's 集計処理).
-INSERT INTO 繰入金額表s (年度, 都道府県番号, 保険者番号, s023, s024, s025) VALUES ('2024-01-01', 13, 1, 30, 40, 6);
 INSERT INTO errmast VALUES ('2024-01-01', 'ES02001', 1, 'S013', 'ES02001 のチェック'),
                            ('2024-01-01', 'ES07001', 1, 'S013', 'ES07001 のチェック'),
                            ('2024-01-01', 'ES07002', 1, 'S034', 'ES07002 のチェック'),
