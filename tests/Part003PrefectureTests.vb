@@ -114,8 +114,7 @@ Public Class Part003PrefectureTests
             "INSERT INTO 調状県Ｆ (nendo, tcd, hcd, div, 集計Ｆ, 完了Ｆ) VALUES ('2024-01-01', 13, 0, 'S', 1, 1)")
         For Each x In {New With {.Hcd = 1, .S011 = 7}, New With {.Hcd = 2, .S011 = 5}}
             SiteFixture.Execute("kl00" & x.Hcd, $"DELETE FROM 繰入金額S WHERE 保険者番号 = {x.Hcd}; DELETE FROM 産様式選択表 WHERE hcd = {x.Hcd};" &
-                $"INSERT INTO 繰入金額S (年度, 都道府県番号, 保険者番号, s011) VALUES ('2024-01-01', 13, {x.Hcd}, {x.S011});" &
-                $"INSERT INTO 産様式選択表 VALUES ('2024-01-01', 13, {x.Hcd}, 1, 1, 1, 3, 'Y07')")
+                $"INSERT INTO 繰入金額S (年度, 都道府県番号, 保険者番号, s011) VALUES ('2024-01-01', 13, {x.Hcd}, {x.S011})")
             Dim i As New WebClientSession()
             i.Get("KLKYO/Login.aspx")
             i.Post(Part003Tests.F("txtUser", "hoken00" & x.Hcd, "txtPswd", "pass00" & x.Hcd), "btnLogin")
