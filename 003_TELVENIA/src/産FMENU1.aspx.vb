@@ -36,6 +36,12 @@ Partial Public Class 産FMENU1
                 Session.Remove("産FMENU1R")
             End If
             出力先1.Checked = True
+            If 運用.Value = "2" Then                                '都道府県はダウンロードのみ（未FMENU1 と同じ）
+                出力先1.Checked = False
+                出力先2.Checked = True
+                出力先1.Enabled = False
+                出力先2.Enabled = False
+            End If
         End If
     End Sub
 
