@@ -19,6 +19,7 @@
     var shori = document.getElementById("処理");
     if (shori && (shori.value === "ダウンロード" || shori.value === "読込処理" || shori.value === "読込後処理")) {
       document.getElementById("Button3").click();
+      shori.value = "";
     }
   };
   function 読込はい() {

@@ -19,6 +19,7 @@
         document.getElementById("実行中Dialog").style.display = "block";
       }
       document.getElementById("Button3").click();
+      shori.value = "";
     }
   };
 </script>

@@ -15,6 +15,7 @@
     var shori = document.getElementById("処理");
     if (shori && (shori.value === "出力処理" || shori.value === "ダウンロード")) {
       document.getElementById("Button3").click();
+      shori.value = "";
     }
   };
 </script>
