@@ -36,6 +36,19 @@ Public Class Part002Tests
         Next
     End Sub
 
+    ''' <summary>The window the page opens (MPRINT), as the browser runs it: requested, then posted back once by
+    ''' its script; gives the PDF it sends. The page that opened it stays as it was.</summary>
+    Private Shared Function Printed(s As WebClientSession) As Byte()
+        Dim page = s.Html, url = s.Url
+        s.Get(Regex.Match(page, "window\.open\('([^']*)'").Groups(1).Value)
+        s.Post(Nothing)
+        Assert.Equal("application/pdf", s.ContentType)
+        Dim pdf = s.Bytes
+        s.Html = page
+        s.Url = url
+        Return pdf
+    End Function
+
     Private Shared Function Q(db As String, sql As String) As String
         Return SiteFixture.Scalar(db, sql)
     End Function
@@ -104,26 +117,37 @@ Public Class Part002Tests
     End Sub
 
     <Fact>
-    Public Sub ErrorList_DetailAndAllErrorsOpenThePrintWindow()
+    Public Sub ErrorList_DetailPrintsTheFormsChecks_AllErrorsPrintsOnlyTheMarkedOnes()
         Forms(80)
         Dim s = Start("hoken001", "pass001")
         s.Post(F("処理区分", "処理3"), "一括処理")
         Tick(s, "/MCHECK.aspx")
         s.Post(Nothing, "詳細002")
-        Assert.Contains("window.open('MPRINT.aspx?P=ERR2','エラー印刷'", s.Html)
+        Assert.Equal({"EM07001", "EM07002", "EM07003", "EM07004"}, SiteFixture.PdfCells(Printed(s), "tb1_errcd"))
         s.Post(Nothing, "全エラー2")
-        Assert.Contains("window.open('MPRINT.aspx?P=ERR2','エラー印刷'", s.Html)
+        Assert.Equal({"EM07003"}, SiteFixture.PdfCells(Printed(s), "tb1_errcd"))
     End Sub
 
     <Fact>
     Public Sub Report_Fmenu1HandsTheChmArchiveItWroteToThePrefecture()
         Forms(90)
-        SiteFixture.Execute("kl001", "UPDATE 調状況Ｆ SET ﾌﾛｯﾋﾟｨＦ = 1 WHERE hcd = 1 AND div = 'M'")
+        SiteFixture.Execute("kl001", "UPDATE 調状況Ｆ SET 印刷Ｆ = 1, ﾌﾛｯﾋﾟｨＦ = 1 WHERE hcd = 1 AND div = 'M'")
+        Dim reported = Path.Combine(SiteFixture.RunDir, "up", "chm130012024.lzh")
+        File.Delete(reported)
         Dim s = Start("hoken001", "pass001")
         s.Post(Nothing, "データ入出力")
-        s.PostFile(Nothing, "FileUp市", "chm130012024.lzh", Encoding.ASCII.GetBytes("lzh"), "報告ボタン")
+        s.Post(F("出力先", "出力先2"), "事業月報保険者")
+        s.Post(Nothing, "Button2")
+        Dim page = s.Html
+        s.Post(Nothing, "Button3")
+        Dim lzh = s.Bytes
+        Assert.Equal("-lh5-", Encoding.ASCII.GetString(lzh, 2, 5))
+
+        s.Html = page
+        s.PostFile(F("処理", ""), "FileUp市", "chm130012024.lzh", lzh, "報告ボタン")
         Assert.Equal("県への報告を行いました。", s.Value("MSG_STR"))
-        Assert.True(File.Exists(Path.Combine(SiteFixture.RunDir, "up", "chm130012024.lzh")))
+        Assert.Equal(lzh, File.ReadAllBytes(reported))
+        Assert.Equal("t", Q("kl001", "SELECT 報告日付 = current_date FROM 調状況Ｆ WHERE hcd = 1 AND div = 'M'"))
     End Sub
 
     <Fact>
