@@ -915,6 +915,9 @@ INSERT INTO errmast VALUES ('2024-01-01', 'K1F1001', 1, '', 'K1F1001 のチェ�
        ('2024-01-01', 'K3F1010', 1, '', 'K3F1010 のチェック'),
        ('2024-01-01', 'K3F1011', 1, '', 'K3F1011 のチェック'),
        ('2024-01-01', 'K3F1015', 1, '', 'K3F1015 のチェック');
+-- The checks read errmast by year: the codes above for every year KLMENU offers (2015 to next year).
+INSERT INTO errmast SELECT make_date(y, 1, 1), errcd, level, 対象項目, ﾁｪｯｸ内容
+    FROM errmast, generate_series(2015, extract(year FROM current_date)::integer + 1) AS y WHERE y <> 2024;
 
 -- ==== 004_GALDATEC ====
 -- Progress of each insurer's work (DIV G: monthly, N: yearly, H/T/J/C ...) and of the prefecture,
