@@ -269,7 +269,7 @@ Public Class Part001ExchangeTests
         s.Post(Nothing, "Button3")
         Assert.Equal("9", s.Value("確認番号"))
         s.Post(Nothing, "Button2")
-        Assert.Contains("確認01", s.Html)
+        Assert.Equal({"001", "×", ""}, {s.Value("HCD01"), s.Value("ERR01"), s.Value("HCD02")})
         s.Post(Nothing, "終了")
         Assert.EndsWith("/基FMENU2.aspx", Page(s))
         Assert.Equal("ERR確認処理", s.Value("処理"))

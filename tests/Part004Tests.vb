@@ -116,14 +116,42 @@ Public Class Part004Tests
         End Try
     End Sub
 
+    ''' <summary>The prefecture's output check of 未就学児 (未FMENU2) in 2025 ends, at 「チェック内容を表示しますか？」,
+    ''' on HCD選択 with the insurers it checked and their marks; 確認 opens ERR様 for one, 終了 leads back.</summary>
     <Fact>
-    Public Sub HcdChoice_ListsTheInsurersWithTheirCheckResults()
-        SiteFixture.Execute("kl001", "DELETE FROM gnerr; INSERT INTO gnerr (tcd, hcd, 正誤) VALUES (13, 1, '×'), (13, 2, '△'), (13, 3, '○');")
-        Dim s = Hojyo("hoken001", "pass001")
-        s.Get("HCD選択.aspx")
-        Assert.Equal({"001", "002", "003"}, {s.Value("HCD01"), s.Value("HCD02"), s.Value("HCD03")})
-        Assert.Equal({"×", "△", "○"}, {s.Value("ERR01"), s.Value("ERR02"), s.Value("ERR03")})
+    Public Sub HcdChoice_ListsTheInsurersThePrefecturesCheckMarked_EndLeadsBackToTheOutput()
+        SiteFixture.Execute("kl000", "DELETE FROM 様式2M WHERE 年度 = '2025-01-01'; DELETE FROM 様式7M WHERE 年度 = '2025-01-01'; DELETE FROM 県集計保険者 WHERE nendo = '2025-01-01' AND div = 'M';" &
+            "DELETE FROM 調状県Ｆ WHERE nendo = '2025-01-01' AND div = 'M'; INSERT INTO 調状県Ｆ (nendo, tcd, hcd, div, ﾌﾛｯﾋﾟｨＦ) VALUES ('2025-01-01', 13, 0, 'M', 1);" &
+            "INSERT INTO 様式2M (年度, 都道府県番号, 保険者番号, m013, m019) VALUES ('2025-01-01', 13, 1, NULL, '一番市'), ('2025-01-01', 13, 2, '2025-07-31', '二番町');")
+        Dim s As New WebClientSession()
+        s.Get("KLKYO/Login.aspx")
+        s.Post(New Dictionary(Of String, String) From {{"txtUser", "ken13"}, {"txtPswd", "pass13"}}, "btnLogin")
+        s.Post(New Dictionary(Of String, String) From {{"dlNendo", "2025/01/01 0:00:00"}}, imageButton:="btnMishu")
+        s.Post(Nothing, "集計保険者選択")
+        s.Post(New Dictionary(Of String, String) From {{"ADD01", "on"}, {"ADD02", "on"}, {"ADD03", Nothing}}, "実行")
+        s.Post(Nothing, "データ入出力")
+        s.Post(Nothing, "事業月報保険者")
+        s.Post(Nothing, "Button2")                   ' はい: 「全保険者での「集計」がされていませんが」 (insurer 3 is not chosen)
+        s.Post(Nothing, "Button2")                   ' はい: 「未就学児均等割データの作成を行います。」
+        s.Post(Nothing, "Button3")                   ' 処理 チェック処理: MCHECK
+        For i As Integer = 1 To 60
+            If Not Uri.UnescapeDataString(s.Url.AbsolutePath).EndsWith("/MCHECK.aspx") Then Exit For
+            Threading.Thread.Sleep(1000)
+            s.Post(New Dictionary(Of String, String) From {{"__EVENTTARGET", "Timer1"}})
+        Next
+        s.Post(Nothing, "Button3")                   ' チェック表示: 「チェック内容を表示しますか？」
+        s.Post(Nothing, "Button2")
+        Assert.Equal({"001", "002", ""}, {s.Value("HCD01"), s.Value("HCD02"), s.Value("HCD03")})
+        Assert.Equal({"×", "○"}, {s.Value("ERR01"), s.Value("ERR02")})
         Assert.Equal("二番町", s.Value("HNM02"))
+
+        s.Post(Nothing, "確認01")
+        Assert.EndsWith("/ERR様.aspx", Uri.UnescapeDataString(s.Url.AbsolutePath))
+        Assert.Equal({"様式第２", "×"}, {s.Value("様式001"), s.Value("正誤001")})
+        s.Post(Nothing, "終了")
+        s.Post(Nothing, "終了")
+        Assert.EndsWith("/未FMENU2.aspx", Uri.UnescapeDataString(s.Url.AbsolutePath))
+        Assert.Equal("ERR確認処理", s.Value("処理"))
     End Sub
 
     <Fact>

@@ -133,7 +133,12 @@ Public Class HCD選択
         Try
             sqlcm.Connect("kokuho", "kokuho", "kokuho", -1)
 
-            Rd = sqlcm.ExecuteSql2(SqlState, -1)
+            ' The checks of 001 (gskbn1 K) and 002 (M) write CHERR; GNERR is for the other menus.
+            If gskbn1 = "K" Or gskbn1 = "M" Then
+                Rd = CHERR_Read()
+            Else
+                Rd = sqlcm.ExecuteSql2(SqlState, -1)
+            End If
             If Rd.HasRows = True Then
                 Do While Rd.Read()
                     'データ確認
@@ -168,9 +173,11 @@ Public Class HCD選択
                     ' Quotes are doubled so a name containing an apostrophe still forms a valid
                     ' SQL literal.
                     SqlState = SqlState & ",'" & Replace(dbhnm, "'", "''") & "'"                  ',hnm
-                    ' Any × row for the insurer wins, then any △ row. The insurer gets ○ only when
-                    ' GNERR has neither.
-                    If cm.Exist(1, "×", "GNERR", "正誤", dbKey) Then
+                    ' CHERR_Read gives the mark itself. In GNERR any × row for the insurer wins, then
+                    ' any △ row; the insurer gets ○ only when GNERR has neither.
+                    If gskbn1 = "K" Or gskbn1 = "M" Then
+                        dbVal = Rd("正誤")
+                    ElseIf cm.Exist(1, "×", "GNERR", "正誤", dbKey) Then
                         dbVal = "×"
                     Else
                         If cm.Exist(1, "△", "GNERR", "正誤", dbKey) Then
@@ -197,6 +204,20 @@ Public Class HCD選択
         End Try
         Return bRtn
 
+    End Function
+    ''' <summary>
+    ''' The insurers that the part's check (001's codes K…, 002's EM…) wrote in CHERR for the year,
+    ''' each with × when any row has ×, else △ when any has △, else ○.
+    ''' </summary>
+    Private Function CHERR_Read() As OdbcDataReader
+        Dim con As New OdbcConnection("DSN=" & If(Session("DSN"), "kokuho") & ";UID=kokuho;PWD=kokuho")
+        Dim cmd As New OdbcCommand("Select TCD, HCD, Case When bool_or(正誤 = '×') Then '×' When bool_or(正誤 = '△') Then '△' Else '○' End As 正誤" &
+                                   " From CHERR Where TCD = ? And NENDO = ? And ERRCD Like ? Group By TCD, HCD Order By HCD", con)
+        cmd.Parameters.Add("TCD", OdbcType.Int).Value = gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ
+        cmd.Parameters.Add("NENDO", OdbcType.Date).Value = gﾈﾝﾄﾞ
+        cmd.Parameters.Add("ERRCD", OdbcType.VarChar).Value = If(gskbn1 = "K", "K%", "EM%")
+        con.Open()
+        Return cmd.ExecuteReader(CommandBehavior.CloseConnection)
     End Function
     Private Function Sql_Select_Set() As String
         Dim SqlState As String = ""
@@ -367,8 +388,9 @@ Public Class HCD選択
                 End If
             Case "GCHK4.aspx"
                 Response.Redirect(gmenu)
-            Case "基MENU3.aspx"
-                ' 001's output check (基FMENU2): back to 基FMENU2 (gmenu3), which goes on to the output.
+            Case "基MENU3.aspx", "未MENU3.aspx"
+                ' The output checks of 001 (基FMENU2) and 002 (未FMENU2): back to that page (gmenu3),
+                ' which goes on to the output.
                 Response.Redirect(gmenu3)
             Case "NMENU11.aspx"
                 Response.Redirect(gmenu)
