@@ -154,6 +154,24 @@ Public Class Part004Tests
         Assert.Equal("ERR確認処理", s.Value("処理"))
     End Sub
 
+    ''' <summary>実態調査削除 of insurer 1's 様式１: its row goes, its progress is recounted (更新/ﾁｪｯｸ off),
+    ''' and insurer 2, whose data stays, keeps its print and completion.</summary>
+    <Fact>
+    Public Sub SurveyDelete_DeletesTheInsurersForm_RecountsTheProgressFromTheNewCounts()
+        SiteFixture.Execute("kl001", "DELETE FROM jcy0101; DELETE FROM jcy0102; DELETE FROM 月年有無表 WHERE div = 3; DELETE FROM 状況F WHERE div = 'T';" &
+            "INSERT INTO jcy0101 (nendo, tcd, hcd) VALUES ('2024-01-01', 13, 1), ('2024-01-01', 13, 2);" &
+            "INSERT INTO 月年有無表 (nendo, tcd, hcd, div, flg01, total) VALUES ('2024-01-01', 13, 1, 3, 1, 1), ('2024-01-01', 13, 2, 3, 1, 1);" &
+            "INSERT INTO 状況F (nendo, tcd, hcd, div, 更新f, ﾁｪｯｸf, 印刷f, 完了f, 印刷日付) VALUES ('2024-01-01', 13, 1, 'T', 1, 1, 1, 1, '2024-05-01'), ('2024-01-01', 13, 2, 'T', 1, 1, 1, 1, '2024-05-01');")
+        Dim s = Hojyo("hoken001", "pass001")
+        s.Post(Nothing, "実態調査削除")
+        Tick(s, "CHK_Y01")
+        s.Post(Nothing, "削除実行")
+        Assert.Equal("実態調査データ削除が終了しました。", s.Value("MSG_STR"))
+        Assert.Equal("2", SiteFixture.Scalar("kl001", "SELECT string_agg(hcd::text, ',') FROM jcy0101"))
+        Assert.Equal("0,0", SiteFixture.Scalar("kl001", "SELECT concat_ws(',', 更新f, ﾁｪｯｸf) FROM 状況F WHERE div = 'T' AND hcd = 1"))
+        Assert.Equal("1,1,2024-05-01", SiteFixture.Scalar("kl001", "SELECT concat_ws(',', 印刷f, 完了f, 印刷日付) FROM 状況F WHERE div = 'T' AND hcd = 2"))
+    End Sub
+
     <Fact>
     Public Sub SystemLock_HidesTheDeleteButtonsOfALockedPeriod()
         AddUser("lock004", "0", "2")

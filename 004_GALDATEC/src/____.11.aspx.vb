@@ -240,6 +240,9 @@ Public Class 実態削除
                     End If
                 End If
             Next
+            ' The deletes are committed before the recount, so that UpdateJyoukyouF, which reads
+            ' 月年有無表 on a connection of its own (cm.Refer2), sees what UpdateGetsunenUmu wrote.
+            db.CommitTransaction()
 
             If (UpdateGetsunenUmu(db, Integer.Parse(TCD_INI.Value), Integer.Parse(HCD_INI.Value), Date.Parse(NENDOS.Value), Date.Parse(NENDOE.Value), 1, g選択)) Then
                 UpdateJyoukyouF(db, Integer.Parse(TCD_INI.Value), Integer.Parse(HCD_INI.Value), Date.Parse(NENDOS.Value), Date.Parse(NENDOE.Value), g選択)
@@ -249,10 +252,8 @@ Public Class 実態削除
             End If
 
             If (String.IsNullOrEmpty(ErrMsg)) Then
-                db.CommitTransaction()
                 MSG_STR.Value = "実態調査データ削除が終了しました。" : MSG_KBN.Value = "1"
             Else
-                db.RollbackTransaction()
                 cm.LogWrite(String.Format("{0} {1}", MethodBase.GetCurrentMethod.Name, ErrMsg))
                 MSG_STR.Value = "実態調査データ削除は行えませんでした。" : MSG_KBN.Value = "1"
             End If
