@@ -86,14 +86,18 @@ Public Class Part004Tests
     End Sub
 
     <Fact>
-    Public Sub OperationLog_OpensAsAPdf()
-        SiteFixture.Execute("kl001", "INSERT INTO log情報 (id, nendo, tuki, hnm, 業務, 動作内容, 日付, 時間) VALUES ('hoken001', '2024', '', '一番市', '事業月報', 'テスト', to_char(now(), 'YYYY/MM/DD'), '10:00:00');")
+    Public Sub OperationLog_PrintsTheLastTwoMonthsNewestFirst()
+        SiteFixture.Execute("kl001", "DELETE FROM log情報; INSERT INTO log情報 (id, nendo, tuki, hnm, 業務, 動作内容, 日付, 時間) VALUES" &
+            " ('hoken001', '2024', '', '一番市', '事業月報', '朝の削除', to_char(now(), 'YYYY/MM/DD'), '10:00:00')," &
+            " ('hoken001', '2024', '', '一番市', '事業月報', '昼の削除', to_char(now(), 'YYYY/MM/DD'), '12:00:00')," &
+            " ('hoken001', '2024', '', '一番市', '事業月報', '三月前の削除', to_char(now() - interval '3 months', 'YYYY/MM/DD'), '10:00:00');")
         Dim s = Hojyo("hoken001", "pass001")
         s.Post(Nothing, "動作ログ")
         Assert.Contains("window.open('LOG一覧.aspx'", s.Html)
         s.Get("LOG一覧.aspx")
         Assert.Equal("application/pdf", s.ContentType.ToLowerInvariant())
-        Assert.Equal("%PDF", Encoding.ASCII.GetString(s.Bytes, 0, 4))
+        Assert.Equal({"昼の削除", "朝の削除"}, SiteFixture.PdfCells(s.Bytes, "tb1_動作内容"))
+        Assert.Equal({"2", "2"}, SiteFixture.PdfCells(s.Bytes, "tb1_number"))
     End Sub
 
     <Fact>
