@@ -86,14 +86,18 @@ Public Class Part004Tests
     End Sub
 
     <Fact>
-    Public Sub OperationLog_OpensAsAPdf()
-        SiteFixture.Execute("kl001", "INSERT INTO log情報 (id, nendo, tuki, hnm, 業務, 動作内容, 日付, 時間) VALUES ('hoken001', '2024', '', '一番市', '事業月報', 'テスト', to_char(now(), 'YYYY/MM/DD'), '10:00:00');")
+    Public Sub OperationLog_PrintsTheLastTwoMonthsNewestFirst()
+        SiteFixture.Execute("kl001", "DELETE FROM log情報; INSERT INTO log情報 (id, nendo, tuki, hnm, 業務, 動作内容, 日付, 時間) VALUES" &
+            " ('hoken001', '2024', '', '一番市', '事業月報', '朝の削除', to_char(now(), 'YYYY/MM/DD'), '10:00:00')," &
+            " ('hoken001', '2024', '', '一番市', '事業月報', '昼の削除', to_char(now(), 'YYYY/MM/DD'), '12:00:00')," &
+            " ('hoken001', '2024', '', '一番市', '事業月報', '三月前の削除', to_char(now() - interval '3 months', 'YYYY/MM/DD'), '10:00:00');")
         Dim s = Hojyo("hoken001", "pass001")
         s.Post(Nothing, "動作ログ")
         Assert.Contains("window.open('LOG一覧.aspx'", s.Html)
         s.Get("LOG一覧.aspx")
         Assert.Equal("application/pdf", s.ContentType.ToLowerInvariant())
-        Assert.Equal("%PDF", Encoding.ASCII.GetString(s.Bytes, 0, 4))
+        Assert.Equal({"昼の削除", "朝の削除"}, SiteFixture.PdfCells(s.Bytes, "tb1_動作内容"))
+        Assert.Equal({"2", "2"}, SiteFixture.PdfCells(s.Bytes, "tb1_number"))
     End Sub
 
     <Fact>
@@ -116,14 +120,60 @@ Public Class Part004Tests
         End Try
     End Sub
 
+    ''' <summary>The prefecture's output check of 未就学児 (未FMENU2) in 2025 ends, at 「チェック内容を表示しますか？」,
+    ''' on HCD選択 with the insurers it checked and their marks; 確認 opens ERR様 for one, 終了 leads back.</summary>
     <Fact>
-    Public Sub HcdChoice_ListsTheInsurersWithTheirCheckResults()
-        SiteFixture.Execute("kl001", "DELETE FROM gnerr; INSERT INTO gnerr (tcd, hcd, 正誤) VALUES (13, 1, '×'), (13, 2, '△'), (13, 3, '○');")
-        Dim s = Hojyo("hoken001", "pass001")
-        s.Get("HCD選択.aspx")
-        Assert.Equal({"001", "002", "003"}, {s.Value("HCD01"), s.Value("HCD02"), s.Value("HCD03")})
-        Assert.Equal({"×", "△", "○"}, {s.Value("ERR01"), s.Value("ERR02"), s.Value("ERR03")})
+    Public Sub HcdChoice_ListsTheInsurersThePrefecturesCheckMarked_EndLeadsBackToTheOutput()
+        SiteFixture.Execute("kl000", "DELETE FROM 様式2M WHERE 年度 = '2025-01-01'; DELETE FROM 様式7M WHERE 年度 = '2025-01-01'; DELETE FROM 県集計保険者 WHERE nendo = '2025-01-01' AND div = 'M';" &
+            "DELETE FROM 調状県Ｆ WHERE nendo = '2025-01-01' AND div = 'M'; INSERT INTO 調状県Ｆ (nendo, tcd, hcd, div, ﾌﾛｯﾋﾟｨＦ) VALUES ('2025-01-01', 13, 0, 'M', 1);" &
+            "INSERT INTO 様式2M (年度, 都道府県番号, 保険者番号, m013, m019) VALUES ('2025-01-01', 13, 1, NULL, '一番市'), ('2025-01-01', 13, 2, '2025-07-31', '二番町');")
+        Dim s As New WebClientSession()
+        s.Get("KLKYO/Login.aspx")
+        s.Post(New Dictionary(Of String, String) From {{"txtUser", "ken13"}, {"txtPswd", "pass13"}}, "btnLogin")
+        s.Post(New Dictionary(Of String, String) From {{"dlNendo", "2025/01/01 0:00:00"}}, imageButton:="btnMishu")
+        s.Post(Nothing, "集計保険者選択")
+        s.Post(New Dictionary(Of String, String) From {{"ADD01", "on"}, {"ADD02", "on"}, {"ADD03", Nothing}}, "実行")
+        s.Post(Nothing, "データ入出力")
+        s.Post(Nothing, "事業月報保険者")
+        s.Post(Nothing, "Button2")                   ' はい: 「全保険者での「集計」がされていませんが」 (insurer 3 is not chosen)
+        s.Post(Nothing, "Button2")                   ' はい: 「未就学児均等割データの作成を行います。」
+        s.Post(Nothing, "Button3")                   ' 処理 チェック処理: MCHECK
+        For i As Integer = 1 To 60
+            If Not Uri.UnescapeDataString(s.Url.AbsolutePath).EndsWith("/MCHECK.aspx") Then Exit For
+            Threading.Thread.Sleep(1000)
+            s.Post(New Dictionary(Of String, String) From {{"__EVENTTARGET", "Timer1"}})
+        Next
+        s.Post(Nothing, "Button3")                   ' チェック表示: 「チェック内容を表示しますか？」
+        s.Post(Nothing, "Button2")
+        Assert.Equal({"001", "002", ""}, {s.Value("HCD01"), s.Value("HCD02"), s.Value("HCD03")})
+        Assert.Equal({"×", "○"}, {s.Value("ERR01"), s.Value("ERR02")})
         Assert.Equal("二番町", s.Value("HNM02"))
+
+        s.Post(Nothing, "確認01")
+        Assert.EndsWith("/ERR様.aspx", Uri.UnescapeDataString(s.Url.AbsolutePath))
+        Assert.Equal({"様式第２", "×"}, {s.Value("様式001"), s.Value("正誤001")})
+        s.Post(Nothing, "終了")
+        s.Post(Nothing, "終了")
+        Assert.EndsWith("/未FMENU2.aspx", Uri.UnescapeDataString(s.Url.AbsolutePath))
+        Assert.Equal("ERR確認処理", s.Value("処理"))
+    End Sub
+
+    ''' <summary>実態調査削除 of insurer 1's 様式１: its row goes, its progress is recounted (更新/ﾁｪｯｸ off),
+    ''' and insurer 2, whose data stays, keeps its print and completion.</summary>
+    <Fact>
+    Public Sub SurveyDelete_DeletesTheInsurersForm_RecountsTheProgressFromTheNewCounts()
+        SiteFixture.Execute("kl001", "DELETE FROM jcy0101; DELETE FROM jcy0102; DELETE FROM 月年有無表 WHERE div = 3; DELETE FROM 状況F WHERE div = 'T';" &
+            "INSERT INTO jcy0101 (nendo, tcd, hcd) VALUES ('2024-01-01', 13, 1), ('2024-01-01', 13, 2);" &
+            "INSERT INTO 月年有無表 (nendo, tcd, hcd, div, flg01, total) VALUES ('2024-01-01', 13, 1, 3, 1, 1), ('2024-01-01', 13, 2, 3, 1, 1);" &
+            "INSERT INTO 状況F (nendo, tcd, hcd, div, 更新f, ﾁｪｯｸf, 印刷f, 完了f, 印刷日付) VALUES ('2024-01-01', 13, 1, 'T', 1, 1, 1, 1, '2024-05-01'), ('2024-01-01', 13, 2, 'T', 1, 1, 1, 1, '2024-05-01');")
+        Dim s = Hojyo("hoken001", "pass001")
+        s.Post(Nothing, "実態調査削除")
+        Tick(s, "CHK_Y01")
+        s.Post(Nothing, "削除実行")
+        Assert.Equal("実態調査データ削除が終了しました。", s.Value("MSG_STR"))
+        Assert.Equal("2", SiteFixture.Scalar("kl001", "SELECT string_agg(hcd::text, ',') FROM jcy0101"))
+        Assert.Equal("0,0", SiteFixture.Scalar("kl001", "SELECT concat_ws(',', 更新f, ﾁｪｯｸf) FROM 状況F WHERE div = 'T' AND hcd = 1"))
+        Assert.Equal("1,1,2024-05-01", SiteFixture.Scalar("kl001", "SELECT concat_ws(',', 印刷f, 完了f, 印刷日付) FROM 状況F WHERE div = 'T' AND hcd = 2"))
     End Sub
 
     <Fact>
