@@ -98,6 +98,31 @@ Public Class Part001ExchangeTests
         Return Regex.Match(s.Html, "window\.open\('([^']*)'").Groups(1).Value
     End Function
 
+    Private Shared Function RunFile(folder As String, name As String) As String
+        Return Path.Combine(SiteFixture.RunDir, folder, name)
+    End Function
+
+    ''' <summary>The insurer's uploads that 基FMENU1 keeps in WorkPath (DATA_…) until the import or いいえ deletes them.</summary>
+    Private Shared Function Uploads() As String()
+        Return Directory.GetFiles(Path.Combine(SiteFixture.RunDir, "work"), "DATA_*")
+    End Function
+
+    ''' <summary>Insurer 2's (二番町) archive as its report would bring it: the files of insurer 1's last
+    ''' export with insurer 2's number and name, packed with lha.</summary>
+    Private Shared Function SecondInsurersArchive() As Byte()
+        Dim folder = Newest("work", "OUT_13001_*")
+        Dim dir = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "chh13002-" & SiteFixture.Port)).FullName
+        Dim sjis = Encoding.GetEncoding(932)
+        For Each name In {"CHCONTL", "CH02000"}
+            File.WriteAllText(Path.Combine(dir, name), File.ReadAllText(Path.Combine(folder, name), sjis).Replace("2413001""", "2413002""").Replace(",13,001,", ",13,002,").Replace("一番市", "二番町"), sjis)
+        Next
+        File.Delete(Path.Combine(dir, "chh130022024.lzh"))
+        Using p = Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo("lha", "aq chh130022024.lzh CHCONTL CH02000") With {.WorkingDirectory = dir, .UseShellExecute = False})
+            p.WaitForExit()
+        End Using
+        Return File.ReadAllBytes(Path.Combine(dir, "chh130022024.lzh"))
+    End Function
+
     ''' <summary>集計保険者選択: only the given insurers are summed.</summary>
     Private Shared Sub ChooseInsurers(s As WebClientSession, ParamArray hcds As Integer())
         s.Post(Nothing, "集計保険者選択")
@@ -187,12 +212,16 @@ Public Class Part001ExchangeTests
         Assert.Equal("「保険基盤」データ入力処理が完了しました。", s.Value("MSG_STR"))
         Assert.Equal("一番市", SiteFixture.Scalar("kl000", "SELECT h011 FROM 様式1H WHERE " & FormKey))
         Assert.Equal("1", SiteFixture.Scalar("kl000", "SELECT 完了Ｆ FROM 調状況Ｆ WHERE " & Key & " AND div = 'K'"))
+        Assert.False(File.Exists(RunFile("up", Archive)))
+        Assert.Equal(bytes, File.ReadAllBytes(RunFile("comp", Archive)))
     End Sub
 
-    ''' <summary>The insurer reads its own archive back (運用 1: FileUp市, saved under WorkPath as DATA_…).</summary>
+    ''' <summary>The insurer reads its own archive back (運用 1: FileUp市, saved under WorkPath as DATA_…); the
+    ''' popup's いいえ deletes the upload, and so does the import.</summary>
     <Fact>
     Public Sub Import_InsurerReadsItsOwnArchiveBack()
         InsurerForm()
+        Array.ForEach(Uploads(), AddressOf File.Delete)
         Dim s = CheckedInsurer()
         Export(s, "出力先2")
         Dim bytes = s.Bytes
@@ -200,11 +229,44 @@ Public Class Part001ExchangeTests
         s.Get("基FMENU1.aspx")
         s.Post(Fields("入出", "入出2", "__EVENTTARGET", "入出2"))
         s.PostFile(Fields("圧縮ファイル", Nothing), "FileUp市", Archive, bytes, "事業月報保険者")
+        Assert.Single(Uploads())
+        s.Post(Nothing, "Button5")
+        Assert.Empty(Uploads())
+        s.PostFile(Fields("圧縮ファイル", Nothing), "FileUp市", Archive, bytes, "事業月報保険者")
         Assert.Equal("読込選択", s.Value("YES処理"))
         ChooseArchive(s, "kl001")
         Ticks(s, "HK実行中.aspx")
         Assert.Equal("「保険基盤」データ入力処理が完了しました。", s.Value("MSG_STR"))
         Assert.Equal("一番市", SiteFixture.Scalar("kl001", "SELECT h011 FROM 様式1H WHERE " & FormKey))
+        Assert.Empty(Uploads())
+    End Sub
+
+    ''' <summary>The prefecture reads two insurers' archives at once (insurer 1's report, insurer 2's upload): the
+    ''' second's files are joined to the first's (the work folder that HK実行中 reads holds each insurer's lines
+    ''' once); both archives leave up/ for comp/.</summary>
+    <Fact>
+    Public Sub Import_TwoArchivesAreJoinedEachInsurerOnce()
+        InsurerForm()
+        Dim s = CheckedInsurer()
+        Export(s, "出力先1")
+        Dim second = SecondInsurersArchive()
+        SiteFixture.Execute("kl000", "DELETE FROM 様式1H WHERE 年度 = '2024-01-01' AND 都道府県番号 = 13; DELETE FROM ﾈｯﾄﾜｰｸＦ WHERE nendo = '2024-01-01' AND tcd = 13;")
+        s = PrefectureFmenu1()
+        s.PostFile(Fields("出力先", Nothing, "圧縮ファイル", Nothing), "FileUp県", "chh130022024.lzh", second, "事業月報保険者")
+        s.Post(Nothing, "Button4")
+        Assert.Equal("002", s.Value("HCD102"))
+        s.Post(Fields("読込Ｆ101", "on", "読込Ｆ102", "on"), "実行ボタン")
+        s.Post(Nothing, "Button3")
+        Assert.Equal("読込後処理", s.Value("処理"))
+        Dim joined = File.ReadAllLines(Path.Combine(Newest("work", "IN_*"), "CH02000"), Encoding.GetEncoding(932))
+        Assert.Equal({"020012413001", "020022413001", "020032413001", "020012413002", "020022413002", "020032413002"},
+                     joined.Select(Function(line) line.Split(","c)(0).Trim(""""c)))
+        s.Post(Nothing, "Button3")
+        Ticks(s, "HK実行中.aspx")
+        Assert.Equal("「保険基盤」データ入力処理が完了しました。", s.Value("MSG_STR"))
+        Assert.Equal("一番市,二番町", SiteFixture.Scalar("kl000", "SELECT string_agg(h011, ',' ORDER BY 保険者番号) FROM 様式1H WHERE 年度 = '2024-01-01' AND 都道府県番号 = 13"))
+        Assert.False(File.Exists(RunFile("up", Archive)) OrElse File.Exists(RunFile("up", "chh130022024.lzh")))
+        Assert.Equal(second, File.ReadAllBytes(RunFile("comp", "chh130022024.lzh")))
     End Sub
 
     ''' <summary>様式2H/24H at the prefecture for insurer 1 (種別 1) and 2 (種別 2), no 附表 chosen.</summary>
@@ -291,12 +353,17 @@ Public Class Part001ExchangeTests
         s.PostFile(noBox, "FileUp県", "CH202313.lzh", national, "事業月報保険者")
         Assert.Equal("2024年度の保険基盤データではありません。", s.Value("MSG_STR"))
         s.PostFile(noBox, "FileUp県", "CH202413.lzh", national, "事業月報保険者")
+        s.Post(Nothing, "Button4")
+        Assert.False(File.Exists(RunFile("up", "CH202413.lzh")))
+        s.PostFile(noBox, "FileUp県", "CH202413.lzh", national, "事業月報保険者")
         Assert.Equal("50", s.Value("確認番号"))
         s.Post(Nothing, "Button2")
         Assert.Equal("読込処理", s.Value("処理"))
         s.Post(Nothing, "Button3")
         Assert.Equal("「保険基盤」データ入力処理が完了しました。", s.Value("MSG_STR"))
         Assert.Equal("100", SiteFixture.Scalar("kl000", "SELECT h093 FROM 様式2H WHERE " & FormKey))
+        Assert.False(File.Exists(RunFile("up", "CH202413.lzh")))
+        Assert.Equal(national, File.ReadAllBytes(RunFile("comp", "CH202413.lzh")))
     End Sub
 
     <Fact>

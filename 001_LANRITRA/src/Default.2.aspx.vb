@@ -169,7 +169,7 @@ Partial Public Class 基FMENU2
                             'UPファイルの移動＆削除
                             file = arrFiles(CInt(i))
                             System.IO.File.Copy(PATH_SAV & "\" & file.ToString, 保存パス & "\" & file.ToString, True)
-                            System.IO.File.Delete(PATH_SAV & "\" & file.ToString)
+                            System.IO.File.Delete(System.IO.Path.Combine(PATH_SAV, file.ToString))
                         Next i
 
                         If Obln仮トラン = True Then

@@ -659,9 +659,9 @@ Public Class HK実行中
                     delfile = KILLBUF(i)
                     If Dsn = "2" Then
                         IO.File.Copy(up & "\" & delfile, cp & "\" & delfile, True)
-                        IO.File.Delete(up & "\" & delfile)
+                        IO.File.Delete(IO.Path.Combine(up, delfile))
                     Else
-                        IO.File.Delete(pPath & "\" & delfile)
+                        IO.File.Delete(IO.Path.Combine(pPath, delfile))
                     End If
                 Next
                 IO.Directory.Delete(pPath & "\" & pFold1, True)      'データ削除時(INPUT)

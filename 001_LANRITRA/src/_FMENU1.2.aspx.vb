@@ -142,12 +142,12 @@ Partial Public Class 基FMENU1
 
             ElseIf Session("基FMENU1_FILE") IsNot Nothing Then
                 ' Files uploaded in an earlier round are deleted from disk when the page is
-                ' reopened. Each path is PATH & "\" & FNAME.
+                ' reopened. Each path is PATH and FNAME joined by Path.Combine.
                 ky.UPFILE = DirectCast(Session("基FMENU1_FILE"), tag_FILE())
                 If ky.UPFILE IsNot Nothing Then
                     For i As Integer = 0 To ky.UPFILE.Length - 1
-                        If System.IO.File.Exists(ky.UPFILE(i).PATH + "\" + ky.UPFILE(i).FNAME) = True Then
-                            System.IO.File.Delete(ky.UPFILE(i).PATH + "\" + ky.UPFILE(i).FNAME)
+                        If System.IO.File.Exists(System.IO.Path.Combine(ky.UPFILE(i).PATH, ky.UPFILE(i).FNAME)) = True Then
+                            System.IO.File.Delete(System.IO.Path.Combine(ky.UPFILE(i).PATH, ky.UPFILE(i).FNAME))
                         End If
                     Next
                 End If

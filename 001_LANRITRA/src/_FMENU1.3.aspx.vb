@@ -391,9 +391,9 @@ Partial Public Class 基FMENU1
                 '取込んだデータ(一覧)が存在する場合、削除する。
                 If ky.UPFILE IsNot Nothing Then
                     For IX As Integer = 0 To ky.UPFILE.Length - 1
-                        If File.Exists(ky.UPFILE(IX).PATH & "\" & ky.UPFILE(IX).FNAME) Then
+                        If File.Exists(Path.Combine(ky.UPFILE(IX).PATH, ky.UPFILE(IX).FNAME)) Then
                             'ファイルをサーバーから削除する
-                            File.Delete(ky.UPFILE(IX).PATH & "\" & ky.UPFILE(IX).FNAME)
+                            File.Delete(Path.Combine(ky.UPFILE(IX).PATH, ky.UPFILE(IX).FNAME))
                         End If
                     Next IX
                 End If

@@ -198,7 +198,7 @@ Partial Public Class 基FMENU1
                             sr1.Close()
                             ' The old file is deleted first, so the appending writer below starts
                             ' an empty file and writes the joined text once.
-                            System.IO.File.Delete(wkPath & "\" & pfold1 & "\" & file.Name)
+                            System.IO.File.Delete(System.IO.Path.Combine(wkPath, pfold1, file.Name))
 
                             sr2 = New System.IO.StreamReader(wkPath & "\" & Folder & "\" & file.Name, encS)
                             buf2 = sr2.ReadToEnd()

@@ -302,16 +302,16 @@ Partial Public Class 基FMENU2
                 ' are removed when the user returns to this menu.
                 UPFILE = CType(Session("基FMENU2_FILE"), tag_FILE())
                 If Not UPFILE Is Nothing Then
-                    ' An empty array skips the loop. Each file path is built as PATH + "\" +
-                    ' FNAME, so PATH is expected without a trailing separator.
+                    ' An empty array skips the loop. Each file path is PATH and FNAME joined by
+                    ' Path.Combine.
                     For i As Integer = 0 To UPFILE.Length - 1
                         ' File.Exists returns False when the file or its directory is already
                         ' gone, so files removed earlier are skipped without raising an error.
-                        If System.IO.File.Exists(UPFILE(i).PATH + "\" + UPFILE(i).FNAME) Then
+                        If System.IO.File.Exists(System.IO.Path.Combine(UPFILE(i).PATH, UPFILE(i).FNAME)) Then
                             ' If a delete throws, for example because the file is locked, the
                             ' Session.Remove below is skipped. The list then stays in the session
                             ' and is tried again on the next first load.
-                            System.IO.File.Delete(UPFILE(i).PATH + "\" + UPFILE(i).FNAME)
+                            System.IO.File.Delete(System.IO.Path.Combine(UPFILE(i).PATH, UPFILE(i).FNAME))
                         End If
                     Next
                 End If

@@ -268,8 +268,8 @@ Partial Public Class 基FMENU2
                 UPFILE = Session("基FDMENU2_FILE")
                 If UPFILE IsNot Nothing Then
                     For i As Integer = 0 To UPFILE.Length - 1
-                        If System.IO.File.Exists(UPFILE(i).PATH & "\" & UPFILE(i).FNAME) Then
-                            System.IO.File.Delete(UPFILE(i).PATH & "\" & UPFILE(i).FNAME)
+                        If System.IO.File.Exists(System.IO.Path.Combine(UPFILE(i).PATH, UPFILE(i).FNAME)) Then
+                            System.IO.File.Delete(System.IO.Path.Combine(UPFILE(i).PATH, UPFILE(i).FNAME))
                         End If
                     Next
                 End If
