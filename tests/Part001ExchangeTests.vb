@@ -136,7 +136,8 @@ Public Class Part001ExchangeTests
     <Fact>
     Public Sub BatchCheck_RunsInTheBackgroundShowsProgressAndLandsOnTheErrorList_KSCK1CompletesIt()
         InsurerForm()
-        SiteFixture.Execute("kl001", "UPDATE 調状況Ｆ SET ﾌﾛｯﾋﾟｨＦ = 0, 印刷Ｆ = 0, ﾁｪｯｸ日付 = NULL WHERE " & Key & " AND div = 'K';")
+        ' The forms are entered (ﾁｪｯｸＦ 1, as the last form's save leaves it): the error print lists such insurers only.
+        SiteFixture.Execute("kl001", "DELETE FROM 調状況Ｆ WHERE " & Key & " AND div = 'K'; INSERT INTO 調状況Ｆ (nendo, tcd, hcd, div, 画面Ｆ, ﾁｪｯｸＦ) VALUES ('2024-01-01', 13, 1, 'K', 1, 1);")
         Dim s = Kiban()
         s.Get("KCHECK.aspx?P=K1,0")
         s.Post(Fields("__EVENTTARGET", "Timer1"))
@@ -149,7 +150,8 @@ Public Class Part001ExchangeTests
         s.Post(Nothing, "全エラー1")
         s.Get("MPRINT.aspx?P=ERR2")
         s.Post(Nothing, "ExeBtn")
-        Assert.Equal("application/pdf", s.ContentType.ToLowerInvariant())
+        Assert.Equal(SiteFixture.Scalar("kl001", "SELECT string_agg(errcd, ',' ORDER BY kbn, errcd) FROM cherr WHERE " & Key).Split(","c),
+                     SiteFixture.PdfCells(s.Bytes, "tb1_errcd"))
 
         s.Get("/LANRITRA2024/ERR様.aspx")
         s.Post(Nothing, "終了")
@@ -368,16 +370,20 @@ Public Class Part001ExchangeTests
 
     <Fact>
     Public Sub Menu3Lists_OpenTheFormChoiceAndProgressPdfs()
+        PrefectureForms()
+        SiteFixture.Execute("kl000", "DELETE FROM 調状況Ｆ WHERE nendo = '2024-01-01' AND tcd = 13 AND div = 'K';" &
+            "INSERT INTO 調状況Ｆ (nendo, tcd, hcd, div, 完了Ｆ) VALUES ('2024-01-01', 13, 1, 'K', 1), ('2024-01-01', 13, 2, 'K', 0);")
         Dim s = Kiban("ken13", "pass13")
         s.Post(Nothing, "様式選択一覧")
         Assert.Equal("基様印刷.aspx", Opened(s))
         s.Get(Opened(s))
-        Assert.Equal("application/pdf", s.ContentType.ToLowerInvariant())
+        Assert.Equal({"一番市", "二番町"}, SiteFixture.PdfCells(s.Bytes, "hm1_hnm"))
         s.Get("/LANRITRA2024/基menu3.aspx")
         s.Post(Nothing, "進行状況一覧")
         Assert.Equal("進行状況保基.aspx", Opened(s))
         s.Get(Opened(s))
-        Assert.Equal("application/pdf", s.ContentType.ToLowerInvariant())
+        Assert.Equal({"一番市", "二番町"}, SiteFixture.PdfCells(s.Bytes, "hm1_hnm"))
+        Assert.Equal({"1", "0"}, SiteFixture.PdfCells(s.Bytes, "完了Ｆ"))
     End Sub
 
     ''' <summary>The insurer's files: CHCONTL names the year, prefecture and insurer; each form record is
