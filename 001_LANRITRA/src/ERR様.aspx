@@ -5,7 +5,7 @@
 <body>
   <form id="form1" runat="server">
     <asp:ScriptManager ID="ScriptManager1" runat="server" />
-    <asp:Button ID="ButtonDefault" runat="server" Text="ButtonDefault" />
+    <asp:Button ID="ButtonDefault" runat="server" Text="ButtonDefault" style="display:none" />
     <asp:Label ID="見出し" runat="server" />
     <asp:Label ID="Label4" runat="server" />
     <asp:Label ID="Label5" runat="server" />
