@@ -87,8 +87,8 @@ Partial Public Class 基menu1
     Private Sub Button3_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button3.Click
 
         ' Button3 acts as a two-step cycle driven by 処理. "出力処理" (set by CSVFILE_NAME_SET) builds
-        ' the CSV, which sets "ダウンロード" so the next postback sends the file. The value is cleared
-        ' before acting so a later postback does not repeat the step.
+        ' the CSV, which sets "ダウンロード" so the next postback sends the file. The answer to that
+        ' postback is the file, so the page script clears 処理 in the browser once it has clicked.
         If 処理.Value = "ダウンロード" Then
             処理.Value = ""
 

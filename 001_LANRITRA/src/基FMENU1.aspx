@@ -6,7 +6,9 @@
 <script type="text/javascript">
   // The code's state in hidden fields: MSG_KBN "1" shows MSG_STR; 処理 "ダウンロード" (after Button2 made
   // the archive), "読込処理" (the YesNo popup's 「はい」, or the return from NET読選) and "読込後処理"
-  // (after the unpacking) go on through the hidden Button3, a full postback.
+  // (after the unpacking) go on through the hidden Button3, a full postback; 処理 is cleared once the
+  // click is made (the answer to the download is the file, not a new page, so the field would keep
+  // its value and a later postback would send the file again).
   // YesNo (read): 「はい」 goes to NET読選 through Button4 where the network selection is on
   // (運用環境.NETSELECT "1"), else straight to the load; 「いいえ」 drops the uploaded file through Button5.
   // YesNo2 (create): 「はい」 runs the output through Button2; 「いいえ」 closes the popup.
@@ -19,6 +21,7 @@
     var shori = document.getElementById("処理");
     if (shori && (shori.value === "ダウンロード" || shori.value === "読込処理" || shori.value === "読込後処理")) {
       document.getElementById("Button3").click();
+      shori.value = "";
     }
   };
   function 読込はい() {

@@ -6,7 +6,9 @@
 <script type="text/javascript">
   // The code's state in hidden fields: MSG_KBN "1" shows MSG_STR; a step left in 処理 (チェック処理,
   // チェック表示, ERR確認処理, 出力処理, ダウンロード, 読込処理) goes on through the hidden Button3, a full
-  // postback. The 確認YesNo popup's 「はい」 posts Button2, 「いいえ」 Button4 (both read 確認番号).
+  // postback; 処理 is cleared once the click is made (the answer to the download is the file, not a new
+  // page, so the field would keep its value and a later postback would send the file again). The
+  // 確認YesNo popup's 「はい」 posts Button2, 「いいえ」 Button4 (both read 確認番号).
   window.onload = function () {
     var kbn = document.getElementById("MSG_KBN");
     if (kbn && kbn.value === "1") {
@@ -19,6 +21,7 @@
         document.getElementById("実行中Dialog").style.display = "block";
       }
       document.getElementById("Button3").click();
+      shori.value = "";
     }
   };
 </script>

@@ -5,7 +5,9 @@
 <head runat="server"><title></title>
 <script type="text/javascript">
   // Hidden fields the code fills on a postback: MSG_KBN "1" shows MSG_STR; 処理 "出力処理" asks for
-  // the CSV to be built and "ダウンロード" for it to be sent, both through the hidden Button3.
+  // the CSV to be built and "ダウンロード" for it to be sent, both through the hidden Button3. 処理 is
+  // cleared once the click is made: the answer to the download is the file, not a new page, so the
+  // field would keep its value and a later postback would send the file again.
   window.onload = function () {
     var kbn = document.getElementById("MSG_KBN");
     if (kbn && kbn.value === "1") {
@@ -15,6 +17,7 @@
     var shori = document.getElementById("処理");
     if (shori && (shori.value === "出力処理" || shori.value === "ダウンロード")) {
       document.getElementById("Button3").click();
+      shori.value = "";
     }
   };
 </script>
