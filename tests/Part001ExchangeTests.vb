@@ -358,6 +358,11 @@ Public Class Part001ExchangeTests
         s.Post(Nothing, "Button4")
         Assert.False(File.Exists(RunFile("up", "CH202413.lzh")))
         s.PostFile(noBox, "FileUp県", "CH202413.lzh", national, "事業月報保険者")
+        s.Get("/LANRITRA2024/基menu3.aspx")                  ' left unanswered: the menu's next opening drops it
+        s.Post(Nothing, "データ入出力")
+        Assert.False(File.Exists(RunFile("up", "CH202413.lzh")))
+        s.Post(Fields("入出", "入出2", "__EVENTTARGET", "入出2"))
+        s.PostFile(noBox, "FileUp県", "CH202413.lzh", national, "事業月報保険者")
         Assert.Equal("50", s.Value("確認番号"))
         s.Post(Nothing, "Button2")
         Assert.Equal("読込処理", s.Value("処理"))

@@ -322,8 +322,8 @@ Partial Public Class 基FMENU1
                 Sql_Tran = False
                 FD.DBC.RollbackTransaction()
             End If
-            If System.IO.Directory.Exists(wkPath & "\" & pfold1) = True Then
-                System.IO.Directory.Delete(wkPath & "\" & pfold1, True)
+            If System.IO.Directory.Exists(System.IO.Path.Combine(wkPath, pfold1)) = True Then
+                System.IO.Directory.Delete(System.IO.Path.Combine(wkPath, pfold1), True)
             End If
             MSG_STR.Value = ex.Message
             MSG_KBN.Value = "1"

@@ -297,10 +297,10 @@ Partial Public Class 基FMENU2
                 ' and not again on a reload.
                 Session.Remove("HCD選択")
                 処理.Value = "ERR確認処理"
-            ElseIf Not Session("基FMENU2_FILE") Is Nothing Then
+            ElseIf Not Session("基FDMENU2_FILE") Is Nothing Then
                 ' The session entry holds the list of files uploaded earlier. Their copies on disk
                 ' are removed when the user returns to this menu.
-                UPFILE = CType(Session("基FMENU2_FILE"), tag_FILE())
+                UPFILE = CType(Session("基FDMENU2_FILE"), tag_FILE())
                 If Not UPFILE Is Nothing Then
                     ' An empty array skips the loop. Each file path is PATH and FNAME joined by
                     ' Path.Combine.
@@ -317,7 +317,7 @@ Partial Public Class 基FMENU2
                 End If
                 ' The list is removed even when UPFILE was Nothing, so the same files are not
                 ' processed twice.
-                Session.Remove("基FMENU2_FILE")
+                Session.Remove("基FDMENU2_FILE")
             ElseIf gCHK = "1" Then
                 ' The flag is cleared before the check step is shown, so the step is requested
                 ' once per load.
