@@ -91,15 +91,7 @@ Partial Public Class 産FMENU1
                 End If
             End If
 
-            FD.Open(Session("DSN"))
-            FD.WORK_SET("0")
-            If FD.産CNT1入(Path.Combine(PATH_Work, PATH_Folder1, "CSCONTL")) = False Then
-                MSG_STR.Value = "産前産後のデータではありません。確認して下さい。"
-                MSG_KBN.Value = "1"
-                Exit Sub
-            End If
-            FD.産CNT2入(Path.Combine(PATH_Work, PATH_Folder1, "CSCONTL"))
-            FD.CNTWK更()
+            If Not 制御読込(FD, Path.Combine(PATH_Work, PATH_Folder1, "CSCONTL")) Then Exit Sub
 
             '読込対象（ﾈｯﾄﾜｰｸＦ DIV='S'）：この保険者
             保険者SQL("DELETE FROM ﾈｯﾄﾜｰｸＦ WHERE NENDO = ? AND TCD = ? AND HCD = ? AND DIV = 'S'")
@@ -290,15 +282,7 @@ Partial Public Class 産FMENU1
                 Return False
             End If
 
-            FD.Open(Session("DSN"))
-            FD.WORK_SET("0")
-            If FD.産CNT1入(Path.Combine(PATH_Work, PATH_Folder1, "CSCONTL")) = False Then
-                MSG_STR.Value = "産前産後のデータではありません。確認して下さい。"
-                MSG_KBN.Value = "1"
-                Return False
-            End If
-            FD.産CNT2入(Path.Combine(PATH_Work, PATH_Folder1, "CSCONTL"))
-            FD.CNTWK更()
+            If Not 制御読込(FD, Path.Combine(PATH_Work, PATH_Folder1, "CSCONTL")) Then Return False
 
             ky.FMENU1R.Initialize()
             ky.FMENU1R.KILLBUF = 読込.ToArray()
@@ -316,6 +300,20 @@ Partial Public Class 産FMENU1
         Finally
             If FD.DBC IsNot Nothing Then FD.Close()
         End Try
+    End Function
+
+    '解凍した制御ファイル（CSCONTL）を FD へ読む。産前産後のものでなければメッセージを出して False
+    Private Function 制御読込(ByVal FD As FPDCLASSck, ByVal pFile As String) As Boolean
+        FD.Open(Session("DSN"))
+        FD.WORK_SET("0")
+        If FD.産CNT1入(pFile) = False Then
+            MSG_STR.Value = "産前産後のデータではありません。確認して下さい。"
+            MSG_KBN.Value = "1"
+            Return False
+        End If
+        FD.産CNT2入(pFile)
+        FD.CNTWK更()
+        Return True
     End Function
 
     'この保険者・年度への SQL（パラメータは NENDO, TCD, HCD の順）、最初の値を返す
