@@ -377,6 +377,10 @@ Public Class HCD選択
                 Response.Redirect(gmenu)
             Case "GMENU21.aspx"
                 Response.Redirect(gmenu3)
+            Case "基MENU2.aspx", "未MENU2.aspx"
+                ' The checks of several insurers (複保) of 001 and 002: on to KSCK2 (gmenu3), which
+                ' confirms the chosen insurers.
+                Response.Redirect(gmenu3)
             Case "GMENU31.aspx"
                 ' For the monthly menu, the prefecture-level row (HCD 0, DIV G) is checked. A
                 ' print flag of 1 returns to gmenu, anything else goes to gmenu3.
