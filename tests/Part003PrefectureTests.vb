@@ -164,4 +164,16 @@ Public Class Part003PrefectureTests
         Assert.EndsWith("/産FMENU1.aspx", Part003Tests.PathOf(s))
         Assert.Equal("保険者を選択して下さい。", s.Value("MSG_STR"))
     End Sub
+
+    ''' <summary>A report that the prefecture uploads at 読込 and leaves with 中断 on NET読選 is gone from UpPath.</summary>
+    <Fact>
+    Public Sub ImportUpload_LeftWithStop_IsRemovedFromUpPath()
+        Dim s = Start()
+        s.Post(Part003Tests.F("HCD", "1"), "保険者処理")
+        s.Post(Nothing, "データ入出力")
+        s.PostFile(Nothing, "FileUp市", "chs130032024.lzh", {0}, "市町村読込実行")
+        Assert.Equal("003有", s.Value("HCD103") & s.Value("圧縮有無103"))
+        s.Post(Nothing, "中断ボタン")
+        Assert.False(File.Exists(Path.Combine(SiteFixture.RunDir, "up", "chs130032024.lzh")))
+    End Sub
 End Class

@@ -27,6 +27,11 @@ Partial Public Class 産FMENU1
             If Session("NET読選") IsNot Nothing Then
                 Session.Remove("NET読選")
                 処理.Value = "読込処理"
+            ElseIf Session("産FMENU1_FILE") IsNot Nothing Then             '読込選択を中断：選んだファイルを UpPath から消す（未FMENU1 と同じ）
+                For Each f As cls共有.tag_FILE In Session("産FMENU1_FILE")
+                    If File.Exists(Path.Combine(f.PATH, f.FNAME)) Then File.Delete(Path.Combine(f.PATH, f.FNAME))
+                Next
+                Session.Remove("産FMENU1_FILE")
             End If
             '読込処理（HK実行中）からの戻り
             If Session("産FMENU1R") IsNot Nothing Then
@@ -59,6 +64,7 @@ Partial Public Class 産FMENU1
                     Exit Sub
                 End If
                 FileUp市.PostedFile.SaveAs(Path.GetFullPath(Path.Combine(ConfigurationManager.AppSettings("UpPath"), upKen)))
+                Session("産FMENU1_FILE") = {New cls共有.tag_FILE With {.PATH = ConfigurationManager.AppSettings("UpPath"), .FNAME = upKen, .MOTO = upKen}}
             End If
             Server.Transfer("NET読選.aspx")
         End If
@@ -97,13 +103,7 @@ Partial Public Class 産FMENU1
             保険者SQL("DELETE FROM ﾈｯﾄﾜｰｸＦ WHERE NENDO = ? AND TCD = ? AND HCD = ? AND DIV = 'S'")
             保険者SQL("INSERT INTO ﾈｯﾄﾜｰｸＦ (NENDO, TCD, HCD, DIV, 読込Ｆ) VALUES (?, ?, ?, 'S', 1)")
 
-            ky.FMENU1R.Initialize()
-            ky.FMENU1R.KILLBUF = {upName}
-            ky.FMENU1R.IN_CNT = 0
-            ky.FMENU1R.pPath = PATH_Work
-            ky.FMENU1R.pFold1 = PATH_Folder1
-            ky.FMENU1R.CONTLWK = FD.CONTLWK
-            Session("産FMENU1R") = ky.FMENU1R
+            読込設定({upName}, PATH_Work, PATH_Folder1, FD)
         Catch ex As Exception
             cm.CyouLog_Put(pm.guserid, pm.gﾈﾝﾄﾞ, pm.gﾈﾝﾄﾞ, HNAME.Text, "産前産後", "データ入力処理（失敗）", "")
             MSG_STR.Value = ex.Message
@@ -284,13 +284,7 @@ Partial Public Class 産FMENU1
 
             If Not 制御読込(FD, Path.Combine(PATH_Work, PATH_Folder1, "CSCONTL")) Then Return False
 
-            ky.FMENU1R.Initialize()
-            ky.FMENU1R.KILLBUF = 読込.ToArray()
-            ky.FMENU1R.IN_CNT = 読込.Count - 1
-            ky.FMENU1R.pPath = PATH_Work
-            ky.FMENU1R.pFold1 = PATH_Folder1
-            ky.FMENU1R.CONTLWK = FD.CONTLWK
-            Session("産FMENU1R") = ky.FMENU1R
+            読込設定(読込.ToArray(), PATH_Work, PATH_Folder1, FD)
             Return True
         Catch ex As Exception
             cm.CyouLog_Put(pm.guserid, pm.gﾈﾝﾄﾞ, pm.gﾈﾝﾄﾞ, TNAME.Text, "産前産後", "データ入力処理（失敗）", "")
@@ -315,6 +309,17 @@ Partial Public Class 産FMENU1
         FD.CNTWK更()
         Return True
     End Function
+
+    'HK実行中へ渡す読込の情報（消すファイル、作業フォルダ、制御ファイル）を Session("産FMENU1R") に置く
+    Private Sub 読込設定(ByVal pKill() As String, ByVal pPath As String, ByVal pFold1 As String, ByVal FD As FPDCLASSck)
+        ky.FMENU1R.Initialize()
+        ky.FMENU1R.KILLBUF = pKill
+        ky.FMENU1R.IN_CNT = pKill.Length - 1
+        ky.FMENU1R.pPath = pPath
+        ky.FMENU1R.pFold1 = pFold1
+        ky.FMENU1R.CONTLWK = FD.CONTLWK
+        Session("産FMENU1R") = ky.FMENU1R
+    End Sub
 
     'この保険者・年度への SQL（パラメータは NENDO, TCD, HCD の順）、最初の値を返す
     Private Function 保険者SQL(ByVal pSql As String) As Object
