@@ -308,6 +308,36 @@ Public Class Part001ExchangeTests
         Assert.EndsWith("/基MENU2.aspx", Page(s))
     End Sub
 
+    ''' <summary>The prefecture's check of several insurers (基MENU2: 複保, 複数選択 1 and 2, 一括処理) ends on HCD選択
+    ''' (001 ×, 002 ○); its 終了 opens KSCK2, whose チェック完了 marks the chosen insurers done (ﾁｪｯｸ未Ｆ where ×)
+    ''' and leaves insurer 3, not chosen, as it was.</summary>
+    <Fact>
+    Public Sub SeveralInsurersCheck_HcdChoiceEndsOnKSCK2_WhichCompletesTheChosenInsurers()
+        PrefectureForms()
+        SiteFixture.Execute("kl000", "UPDATE 様式2H SET h041 = 9 WHERE 保険者番号 = 1; DELETE FROM 調状況Ｆ WHERE nendo = '2024-01-01' AND tcd = 13 AND div = 'K';" &
+            "INSERT INTO 調状況Ｆ (nendo, tcd, hcd, div) VALUES ('2024-01-01', 13, 1, 'K'), ('2024-01-01', 13, 2, 'K'), ('2024-01-01', 13, 3, 'K');")
+        Try
+            Dim s = Kiban("ken13", "pass13")
+            s.Post(Nothing, "保険者処理")
+            s.Post(Fields("複保", "on", "__EVENTTARGET", "複保"))
+            s.Post(Fields("複保", "on"), "複数保険者設定")
+            s.Post(Fields("SEL01", "on", "SEL02", "on"), "終了")
+            s.Post(Fields("複保", "on", "処理区分", "処理3", "__EVENTTARGET", "処理3"))
+            s.Post(Fields("複保", "on", "処理区分", "処理3"), "一括処理")
+            Ticks(s, "KCHECK.aspx")
+            Assert.Equal({"001", "×", "002", "○", ""}, {s.Value("HCD01"), s.Value("ERR01"), s.Value("HCD02"), s.Value("ERR02"), s.Value("HCD03")})
+            s.Post(Nothing, "終了")
+            Assert.EndsWith("/KSCK2.aspx", Page(s))
+            s.Post(Fields("チェック完了", "on"), "終了")
+            Assert.EndsWith("/基MENU2.aspx", Page(s))
+            Dim today = Date.Today.ToString("yyyy-MM-dd")
+            Assert.Equal("1:1,1,1,1," & today & " 2:1,1,1,0," & today & " 3:0,0,0,0", SiteFixture.Scalar("kl000",
+                "SELECT string_agg(hcd || ':' || concat_ws(',', 印刷Ｆ, ﾌﾛｯﾋﾟｨＦ, 完了Ｆ, ﾁｪｯｸ未Ｆ, ﾁｪｯｸ日付), ' ' ORDER BY hcd) FROM 調状況Ｆ WHERE nendo = '2024-01-01' AND tcd = 13 AND div = 'K'"))
+        Finally
+            SiteFixture.Execute("kl000", "UPDATE 保険者マスタ SET sel = 0;")
+        End Try
+    End Sub
+
     <Fact>
     Public Sub Fmenu2_ChecksAndDownloadsTheNationalFile_ReadsItBack_RefusesAnotherYear()
         PrefectureForms()
