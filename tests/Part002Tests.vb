@@ -261,6 +261,33 @@ Public Class Part002Tests
     End Sub
 
     <Fact>
+    Public Sub Prefecture_ChecksTheInsurersChosenIn複数選択_Ksck2MarksOnlyThemDone()
+        SiteFixture.Execute("kl000", "UPDATE 保険者マスタ SET sel = 0; DELETE FROM 繰入金額; DELETE FROM 様式2M; DELETE FROM 様式7M; DELETE FROM 調状況Ｆ WHERE div = 'M';" &
+            "INSERT INTO 繰入金額 (年度, 都道府県番号, 保険者番号, m011, m012, m013, m014, m021, m022, m023, m024) SELECT '2024-01-01', 13, n, 100, 50, 30, 20, 10, 5, 3, 2 FROM generate_series(1, 2) n;" &
+            "INSERT INTO 様式2M (年度, 都道府県番号, 保険者番号, m013, m019) SELECT '2024-01-01', 13, n, '2024-07-31', 'x' FROM generate_series(1, 2) n;" &
+            "INSERT INTO 様式7M (年度, 都道府県番号, 保険者番号, m013, m019, m031, m036) VALUES ('2024-01-01', 13, 1, '2024-07-31', 'x', '2024-08-31', 80), ('2024-01-01', 13, 2, '2024-07-31', 'x', '2024-08-31', 90);" &
+            "INSERT INTO 調状況Ｆ (nendo, tcd, hcd, div) SELECT '2024-01-01', 13, n, 'M' FROM generate_series(1, 3) n;")
+        Try
+            Dim s = Start("ken13", "pass13")
+            s.Post(Nothing, "保険者処理")
+            s.Post(F("複保", "on", "__EVENTTARGET", "複保"))
+            s.Post(Nothing, "複数保険者設定")
+            s.Post(F("SEL01", "on", "SEL02", "on"), "終了")
+            s.Post(F("処理区分", "処理3", "__EVENTTARGET", "処理3"))
+            s.Post(Nothing, "一括処理")
+            Tick(s, "/MCHECK.aspx")
+            Assert.Equal("×,○", s.Value("ERR01") & "," & s.Value("ERR02"))
+            s.Post(Nothing, "終了")
+            Assert.EndsWith("/KSCK2.aspx", PathOf(s))
+            s.Post(F("チェック完了", "on"), "終了")
+            Assert.EndsWith("/未MENU2.aspx", PathOf(s))
+            Assert.Equal("1,1,1,1,1,t;2,1,1,1,0,t;3,0,0,0,0,f", Q("kl000", "SELECT string_agg(concat_ws(',', hcd, 印刷Ｆ, ﾌﾛｯﾋﾟｨＦ, 完了Ｆ, ﾁｪｯｸ未Ｆ, ﾁｪｯｸ日付 IS NOT DISTINCT FROM current_date), ';' ORDER BY hcd) FROM 調状況Ｆ WHERE div = 'M'"))
+        Finally
+            SiteFixture.Execute("kl000", "UPDATE 保険者マスタ SET sel = 0;")
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub CheckRule_M037NotZeroIsMarkedAndLeavesTheCheckUndone()
         Forms(80)
         Dim s = Start("hoken001", "pass001")
