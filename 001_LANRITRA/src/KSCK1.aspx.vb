@@ -57,8 +57,9 @@ Public Class KSCK1
     Protected Sub 終了_Click(sender As Object, e As EventArgs) Handles 終了.Click
         ' When unchecked, no record is touched, but the page still returns to the menu.
         If チェック完了.Checked = True Then
-            ' gSEL = 0 limits the update to the session insurer; after the check of several insurers
-            ' (gskbn2 F, here as KSCK2) 1 to those chosen in 複数選択 (SEL = 1); only HCD 1 to 299.
+            ' gSEL = 0 limits the update to the session insurer. After the check of several insurers
+            ' (gskbn2 F, whose record leads here as KSCK2) gSEL = 1 takes those chosen in 複数選択
+            ' (SEL = 1). Either way only within the HCD range 1 to 299.
             Call 保険者CHKnn実施(gﾈﾝﾄﾞ, gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ, gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ, IIf(gskbn2 = "F", 1, 0), 1, 299)
         End If
 '       ﾒﾆｭｰ表示

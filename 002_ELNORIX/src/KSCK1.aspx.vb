@@ -59,9 +59,9 @@ Public Class KSCK1
 
         ' Unchecked, nothing is written, but the page still returns to the menu.
         If チェック完了.Checked = True Then
-            ' 0 restricts the run to the session's own insurer; after the check of several insurers
-            ' (gskbn2 F, here as KSCK2) 1 to those chosen in 複数選択 (SEL = 1); 1 to 299 is the HCD
-            ' range applied unless that insurer is 900 to 998.
+            ' 0 restricts the run to the session's own insurer. After the check of several insurers
+            ' (gskbn2 F, whose record leads here as KSCK2) 1 takes those chosen in 複数選択 (SEL = 1).
+            ' 1 to 299 is the HCD range applied unless that insurer is 900 to 998.
             w(gﾈﾝﾄﾞ, gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ, gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ, IIf(gskbn2 = "F", 1, 0), 1, 299)
         End If
         Response.Redirect(gmenu)

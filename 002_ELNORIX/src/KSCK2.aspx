@@ -4,6 +4,7 @@
 <head runat="server"><title></title></head>
 <body>
   <form id="form1" runat="server">
+    <%-- KSCK1's page again, for the check of several insurers (HCD選択's 終了, gskbn2 F). --%>
     <asp:ScriptManager ID="ScriptManager1" runat="server" />
     <asp:Button ID="ButtonDefault" runat="server" Text="ButtonDefault" style="display:none" />
     <asp:Label ID="Label1" runat="server" />
