@@ -148,32 +148,24 @@ Public Class Part003PrefectureTests
         Next
     End Sub
 
-    ''' <summary>At the prefecture's 読込: an upload not named as a report is refused; with no archive chosen,
-    ''' 実行 comes back asking for an insurer.</summary>
+    ''' <summary>At the prefecture's 読込: an upload not named as a report is refused; a report uploaded and left
+    ''' with 中断 on NET読選 is gone from UpPath; with no archive chosen, 実行 comes back asking for an insurer.</summary>
     <Fact>
-    Public Sub ImportRule_AWronglyNamedUploadIsRefused_NothingChosenAsksForAnInsurer()
+    Public Sub ImportRule_AWronglyNamedUploadIsRefused_OneLeftWithStopIsRemoved_NothingChosenAsksForAnInsurer()
         Dim s = Start()
         s.Post(Part003Tests.F("HCD", "1"), "保険者処理")
         s.Post(Nothing, "データ入出力")
         s.PostFile(Nothing, "FileUp市", "CS2413001.lzh", {0}, "市町村読込実行")
         Assert.Equal("正しいファイルを選択して下さい。", s.Value("MSG_STR"))
         Assert.False(File.Exists(Path.Combine(SiteFixture.RunDir, "up", "CS2413001.lzh")))
+        s.PostFile(Nothing, "FileUp市", "chs130032024.lzh", {0}, "市町村読込実行")
+        Assert.Equal("003有", s.Value("HCD103") & s.Value("圧縮有無103"))
+        s.Post(Nothing, "中断ボタン")
+        Assert.False(File.Exists(Path.Combine(SiteFixture.RunDir, "up", "chs130032024.lzh")))
         s.Post(Nothing, "市町村読込実行")
         s.Post(Part003Tests.F("読込Ｆ101", Nothing, "読込Ｆ102", Nothing, "読込Ｆ103", Nothing), "実行ボタン")
         s.Post(Nothing, "Button3")
         Assert.EndsWith("/産FMENU1.aspx", Part003Tests.PathOf(s))
         Assert.Equal("保険者を選択して下さい。", s.Value("MSG_STR"))
-    End Sub
-
-    ''' <summary>A report that the prefecture uploads at 読込 and leaves with 中断 on NET読選 is gone from UpPath.</summary>
-    <Fact>
-    Public Sub ImportUpload_LeftWithStop_IsRemovedFromUpPath()
-        Dim s = Start()
-        s.Post(Part003Tests.F("HCD", "1"), "保険者処理")
-        s.Post(Nothing, "データ入出力")
-        s.PostFile(Nothing, "FileUp市", "chs130032024.lzh", {0}, "市町村読込実行")
-        Assert.Equal("003有", s.Value("HCD103") & s.Value("圧縮有無103"))
-        s.Post(Nothing, "中断ボタン")
-        Assert.False(File.Exists(Path.Combine(SiteFixture.RunDir, "up", "chs130032024.lzh")))
     End Sub
 End Class
