@@ -149,7 +149,8 @@ Public Class Part003PrefectureTests
     End Sub
 
     ''' <summary>At the prefecture's 読込: an upload not named as a report is refused; a report uploaded and left
-    ''' with 中断 on NET読選 is gone from UpPath; with no archive chosen, 実行 comes back asking for an insurer.</summary>
+    ''' with 中断 on NET読選 is gone from UpPath; with no archive chosen, 実行 comes back asking for an insurer, and
+    ''' the report uploaded and left unticked stays in UpPath when 産FMENU1 is opened again.</summary>
     <Fact>
     Public Sub ImportRule_AWronglyNamedUploadIsRefused_OneLeftWithStopIsRemoved_NothingChosenAsksForAnInsurer()
         Dim s = Start()
@@ -162,10 +163,14 @@ Public Class Part003PrefectureTests
         Assert.Equal("003有", s.Value("HCD103") & s.Value("圧縮有無103"))
         s.Post(Nothing, "中断ボタン")
         Assert.False(File.Exists(Path.Combine(SiteFixture.RunDir, "up", "chs130032024.lzh")))
-        s.Post(Nothing, "市町村読込実行")
+        s.PostFile(Nothing, "FileUp市", "chs130032024.lzh", {0}, "市町村読込実行")
         s.Post(Part003Tests.F("読込Ｆ101", Nothing, "読込Ｆ102", Nothing, "読込Ｆ103", Nothing), "実行ボタン")
         s.Post(Nothing, "Button3")
         Assert.EndsWith("/産FMENU1.aspx", Part003Tests.PathOf(s))
         Assert.Equal("保険者を選択して下さい。", s.Value("MSG_STR"))
+        s.Post(Nothing, "終了")
+        s.Post(Nothing, "データ入出力")
+        Assert.True(File.Exists(Path.Combine(SiteFixture.RunDir, "up", "chs130032024.lzh")))
+        File.Delete(Path.Combine(SiteFixture.RunDir, "up", "chs130032024.lzh"))
     End Sub
 End Class

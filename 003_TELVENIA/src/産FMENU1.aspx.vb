@@ -226,6 +226,7 @@ Partial Public Class 産FMENU1
     '読込選択で選ばれた保険者（ﾈｯﾄﾜｰｸＦ DIV='S' 読込Ｆ＝1）の報告を UpPath から作業フォルダへ解凍し、一つのフォルダへ
     '連結して（同名のファイルは後ろへ足す：基FMENU1 の 読込前_処理 と同じ）、制御ファイルを読んで Session("産FMENU1R") に置く
     Private Function 読込前_処理() As Boolean
+        Session.Remove("産FMENU1_FILE")                             '読込むので、中断の削除からは外す（未FMENU1 と同じ）
         Dim PATH_Up As String = ConfigurationManager.AppSettings("UpPath")
         Dim PATH_Work As String = ConfigurationManager.AppSettings("WorkPath")
         Dim PATH_Folder1 As String = "IN_" & pm.gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ.ToString("00") & "000_" & Date.Now.ToString("yyyyMMdd_HHmmssfff")
