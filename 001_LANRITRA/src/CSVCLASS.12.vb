@@ -143,28 +143,28 @@ Partial Public Class CSVCLASS
 
                     ' The H010xx text values are quoted only when present. An empty field is still
                     ' written so later columns do not shift.
-                    MyRec = MyRec & "," & If(Not IsDBNull(RS("tb1_H01001")) AndAlso RS("tb1_H01001").Length > 0, """" & RS("tb1_H01001") & """", "")
+                    MyRec = MyRec & "," & If(Not IsDBNull(RS("tb1_H01001")) AndAlso RS("tb1_H01001").Length > 0, """" & Replace(CStr(RS("tb1_H01001")), """", """""") & """", "")
                     MyRec = MyRec & "," & RS("tb1_H05601")
                     MyRec = MyRec & "," & RS("tb1_H05701")
                     MyRec = MyRec & "," & RS("tb1_H05801")
                     MyRec = MyRec & "," & RS("tb1_H05901")
                     MyRec = MyRec & "," & RS("tb1_H06001")
 
-                    MyRec = MyRec & "," & If(Not IsDBNull(RS("tb1_H01002")) AndAlso RS("tb1_H01002").Length > 0, """" & RS("tb1_H01002") & """", "")
+                    MyRec = MyRec & "," & If(Not IsDBNull(RS("tb1_H01002")) AndAlso RS("tb1_H01002").Length > 0, """" & Replace(CStr(RS("tb1_H01002")), """", """""") & """", "")
                     MyRec = MyRec & "," & RS("tb1_H05602")
                     MyRec = MyRec & "," & RS("tb1_H05702")
                     MyRec = MyRec & "," & RS("tb1_H05802")
                     MyRec = MyRec & "," & RS("tb1_H05902")
                     MyRec = MyRec & "," & RS("tb1_H06002")
 
-                    MyRec = MyRec & "," & If(Not IsDBNull(RS("tb1_H01003")) AndAlso RS("tb1_H01003").Length > 0, """" & RS("tb1_H01003") & """", "")
+                    MyRec = MyRec & "," & If(Not IsDBNull(RS("tb1_H01003")) AndAlso RS("tb1_H01003").Length > 0, """" & Replace(CStr(RS("tb1_H01003")), """", """""") & """", "")
                     MyRec = MyRec & "," & RS("tb1_H05603")
                     MyRec = MyRec & "," & RS("tb1_H05703")
                     MyRec = MyRec & "," & RS("tb1_H05803")
                     MyRec = MyRec & "," & RS("tb1_H05903")
                     MyRec = MyRec & "," & RS("tb1_H06003")
 
-                    MyRec = MyRec & "," & If(Not IsDBNull(RS("tb1_H01004")) AndAlso RS("tb1_H01004").Length > 0, """" & RS("tb1_H01004") & """", "")
+                    MyRec = MyRec & "," & If(Not IsDBNull(RS("tb1_H01004")) AndAlso RS("tb1_H01004").Length > 0, """" & Replace(CStr(RS("tb1_H01004")), """", """""") & """", "")
                     MyRec = MyRec & "," & RS("tb1_H05604")
                     MyRec = MyRec & "," & RS("tb1_H05704")
                     MyRec = MyRec & "," & RS("tb1_H05804")
@@ -188,6 +188,7 @@ Partial Public Class CSVCLASS
         Catch ex As Exception
             ' The method name is prefixed, and the original exception is kept as the inner
             ' exception.
+            OUTCNT = 0
             Throw New Exception("基21F2CSV出力 " + ex.Message, ex)
         Finally
             ' flgOpen is cleared after the normal Close, so the writer is closed exactly once on
@@ -205,7 +206,7 @@ Partial Public Class CSVCLASS
                 CHKCNT = CHKCNT + OUTCNT
             End If
 
-            RS.Dispose()
+            If RS IsNot Nothing Then RS.Dispose()
         End Try
 
         基21F2CSV出力 = True
