@@ -243,7 +243,7 @@ Partial Public Class CSVCLASS
                     ' The text field of each group is quoted only when it is non-null and
                     ' non-empty; otherwise the field is left empty. All other fields are written
                     ' unquoted.
-                    wkSTR = wkSTR & "," & If(Not IsDBNull(RS11("tb1_H01001")) AndAlso RS11("tb1_H01001").Length > 0, """" & RS11("tb1_H01001") & """", "")
+                    wkSTR = wkSTR & "," & If(Not IsDBNull(RS11("tb1_H01001")) AndAlso RS11("tb1_H01001").Length > 0, """" & Replace(CStr(RS11("tb1_H01001")), """", """""") & """", "")
                     wkSTR = wkSTR & "," & RS11("tb1_H07101")
                     ' Int drops the fraction by rounding down: 3.7 gives 3 and -3.7 gives -4.
                     wkSTR = wkSTR & "," & Int(RS11("tb1_H07801"))
@@ -262,7 +262,7 @@ Partial Public Class CSVCLASS
                     wkSTR = wkSTR & "," & RS11("tb2_H10901")
                     wkSTR = wkSTR & "," & RS11("tb2_H11001")
 
-                    wkSTR = wkSTR & "," & If(Not IsDBNull(RS11("tb1_H01002")) AndAlso RS11("tb1_H01002").Length > 0, """" & RS11("tb1_H01002") & """", "")
+                    wkSTR = wkSTR & "," & If(Not IsDBNull(RS11("tb1_H01002")) AndAlso RS11("tb1_H01002").Length > 0, """" & Replace(CStr(RS11("tb1_H01002")), """", """""") & """", "")
                     wkSTR = wkSTR & "," & RS11("tb1_H07102")
                     wkSTR = wkSTR & "," & Int(RS11("tb1_H07802"))
                     wkSTR = wkSTR & "," & Int(RS11("tb1_H07902"))
@@ -280,7 +280,7 @@ Partial Public Class CSVCLASS
                     wkSTR = wkSTR & "," & RS11("tb2_H10902")
                     wkSTR = wkSTR & "," & RS11("tb2_H11002")
 
-                    wkSTR = wkSTR & "," & If(Not IsDBNull(RS11("tb1_H01003")) AndAlso RS11("tb1_H01003").Length > 0, """" & RS11("tb1_H01003") & """", "")
+                    wkSTR = wkSTR & "," & If(Not IsDBNull(RS11("tb1_H01003")) AndAlso RS11("tb1_H01003").Length > 0, """" & Replace(CStr(RS11("tb1_H01003")), """", """""") & """", "")
                     wkSTR = wkSTR & "," & RS11("tb1_H07103")
                     wkSTR = wkSTR & "," & Int(RS11("tb1_H07803"))
                     wkSTR = wkSTR & "," & Int(RS11("tb1_H07903"))
@@ -298,7 +298,7 @@ Partial Public Class CSVCLASS
                     wkSTR = wkSTR & "," & RS11("tb2_H10903")
                     wkSTR = wkSTR & "," & RS11("tb2_H11003")
 
-                    wkSTR = wkSTR & "," & If(Not IsDBNull(RS11("tb1_H01004")) AndAlso RS11("tb1_H01004").Length > 0, """" & RS11("tb1_H01004") & """", "")
+                    wkSTR = wkSTR & "," & If(Not IsDBNull(RS11("tb1_H01004")) AndAlso RS11("tb1_H01004").Length > 0, """" & Replace(CStr(RS11("tb1_H01004")), """", """""") & """", "")
                     wkSTR = wkSTR & "," & RS11("tb1_H07104")
                     wkSTR = wkSTR & "," & Int(RS11("tb1_H07804"))
                     wkSTR = wkSTR & "," & Int(RS11("tb1_H07904"))
@@ -334,11 +334,11 @@ Partial Public Class CSVCLASS
             If (FILEFLG) Then
                 destFile.Close()
             End If
-            ' A file holding only the header is deleted. Otherwise the rows are added to CHKCNT,
-            ' which accumulates across calls.
-            If (OUTCNT = 0 And File.Exists(pPATH)) Then
+            ' A file holding only the header, or one left incomplete by an exception, is deleted.
+            ' Otherwise the rows are added to CHKCNT, which accumulates across calls.
+            If ((OUTCNT = 0 Or FILEFLG) And File.Exists(pPATH)) Then
                 File.Delete(pPATH)
-            Else
+            ElseIf Not FILEFLG Then
                 CHKCNT = CHKCNT + OUTCNT
             End If
             ' The reader is disposed last, on both the success and the failure path.
