@@ -429,7 +429,7 @@ Partial Public Class CSVCLASS
                     ' nor empty; otherwise the field is left blank with no quotes, so null and
                     ' empty look the same in the file. The fields that follow are appended without
                     ' quotes.
-                    OutLine &= "," & If(IsDBNull(objRsData("tb1_H01001")) = False AndAlso objRsData("tb1_H01001").Length > 0, """" & objRsData("tb1_H01001") & """", "")
+                    OutLine &= "," & If(IsDBNull(objRsData("tb1_H01001")) = False AndAlso objRsData("tb1_H01001").Length > 0, """" & Replace(CStr(objRsData("tb1_H01001")), """", """""") & """", "")
                     OutLine &= "," & objRsData("tb1_H09101")
                     OutLine &= "," & objRsData("tb1_H09201")
                     OutLine &= "," & objRsData("tb2_H11201")
@@ -462,7 +462,7 @@ Partial Public Class CSVCLASS
                     OutLine &= "," & objRsData("tb3_H19801")
                     OutLine &= "," & objRsData("tb2_H13901")
                     OutLine &= "," & objRsData("tb2_H14001")
-                    OutLine &= "," & If(IsDBNull(objRsData("tb1_H01002")) = False AndAlso objRsData("tb1_H01002").Length > 0, """" & objRsData("tb1_H01002") & """", "")
+                    OutLine &= "," & If(IsDBNull(objRsData("tb1_H01002")) = False AndAlso objRsData("tb1_H01002").Length > 0, """" & Replace(CStr(objRsData("tb1_H01002")), """", """""") & """", "")
                     OutLine &= "," & objRsData("tb1_H09102")
                     OutLine &= "," & objRsData("tb1_H09202")
                     OutLine &= "," & objRsData("tb2_H11202")
@@ -495,7 +495,7 @@ Partial Public Class CSVCLASS
                     OutLine &= "," & objRsData("tb3_H19802")
                     OutLine &= "," & objRsData("tb2_H13902")
                     OutLine &= "," & objRsData("tb2_H14002")
-                    OutLine &= "," & If(IsDBNull(objRsData("tb1_H01003")) = False AndAlso objRsData("tb1_H01003").Length > 0, """" & objRsData("tb1_H01003") & """", "")
+                    OutLine &= "," & If(IsDBNull(objRsData("tb1_H01003")) = False AndAlso objRsData("tb1_H01003").Length > 0, """" & Replace(CStr(objRsData("tb1_H01003")), """", """""") & """", "")
                     OutLine &= "," & objRsData("tb1_H09103")
                     OutLine &= "," & objRsData("tb1_H09203")
                     OutLine &= "," & objRsData("tb2_H11203")
@@ -528,7 +528,7 @@ Partial Public Class CSVCLASS
                     OutLine &= "," & objRsData("tb3_H19803")
                     OutLine &= "," & objRsData("tb2_H13903")
                     OutLine &= "," & objRsData("tb2_H14003")
-                    OutLine &= "," & If(IsDBNull(objRsData("tb1_H01004")) = False AndAlso objRsData("tb1_H01004").Length > 0, """" & objRsData("tb1_H01004") & """", "")
+                    OutLine &= "," & If(IsDBNull(objRsData("tb1_H01004")) = False AndAlso objRsData("tb1_H01004").Length > 0, """" & Replace(CStr(objRsData("tb1_H01004")), """", """""") & """", "")
                     OutLine &= "," & objRsData("tb1_H09104")
                     OutLine &= "," & objRsData("tb1_H09204")
                     OutLine &= "," & objRsData("tb2_H11204")
@@ -608,8 +608,9 @@ Partial Public Class CSVCLASS
 
         Catch ex As System.Exception
             ' The method name is prefixed to the message and the original exception is kept as the
-            ' inner exception. Finally still closes and, when OUTCNT is 0, deletes the file before
-            ' this exception leaves the method.
+            ' inner exception. OUTCNT is set to 0, so Finally still closes and deletes the file
+            ' before this exception leaves the method.
+            OUTCNT = 0
             Throw New Exception("基21F4CSV出力 " & ex.Message, ex)
         Finally
 
@@ -622,8 +623,8 @@ Partial Public Class CSVCLASS
             End If
             '出力件数が0件ならファイルを削除
             If OUTCNT = 0 And File.Exists(pPATH) Then
-                ' This runs in Finally, so it also clears the header-only file when an exception
-                ' ends the method before any data row was written.
+                ' This runs in Finally, so it also clears the header-only or partly written file
+                ' when an exception ends the method.
                 File.Delete(pPATH)
             Else
                 ' CHKCNT accumulates across calls. Only a call that wrote at least one row adds to
@@ -631,7 +632,9 @@ Partial Public Class CSVCLASS
                 CHKCNT += OUTCNT
             End If
 
-            objRsData.Dispose()
+            If objRsData IsNot Nothing Then
+                objRsData.Dispose()
+            End If
 
         End Try
 
