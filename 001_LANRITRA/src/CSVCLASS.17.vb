@@ -428,7 +428,7 @@ Partial Public Class CSVCLASS
                     ' A NULL or zero-length H010 value leaves an empty field with no quotes, and
                     ' any other value is wrapped in quotes. AndAlso keeps .Length from being
                     ' evaluated on DBNull. H01002 to H01004 follow the same rule.
-                    tmp = tmp & "," & If(Not IsDBNull(dr("tb1_H01001")) AndAlso dr("tb1_H01001").Length > 0, """" & dr("tb1_H01001") & """", "")
+                    tmp = tmp & "," & If(Not IsDBNull(dr("tb1_H01001")) AndAlso dr("tb1_H01001").Length > 0, """" & Replace(CStr(dr("tb1_H01001")), """", """""") & """", "")
                     ' The remaining fields are appended as returned and unquoted, in the same
                     ' order as the header labels.
                     tmp = tmp & "," & dr("tb1_H09101")
@@ -463,7 +463,7 @@ Partial Public Class CSVCLASS
                     tmp = tmp & "," & dr("tb3_H19801")
                     tmp = tmp & "," & dr("tb2_H13901")
                     tmp = tmp & "," & dr("tb2_H14001")
-                    tmp = tmp & "," & If(Not IsDBNull(dr("tb1_H01002")) AndAlso dr("tb1_H01002").Length > 0, """" & dr("tb1_H01002") & """", "")
+                    tmp = tmp & "," & If(Not IsDBNull(dr("tb1_H01002")) AndAlso dr("tb1_H01002").Length > 0, """" & Replace(CStr(dr("tb1_H01002")), """", """""") & """", "")
                     tmp = tmp & "," & dr("tb1_H09102")
                     tmp = tmp & "," & dr("tb1_H09202")
                     tmp = tmp & "," & dr("tb2_H11202")
@@ -496,7 +496,7 @@ Partial Public Class CSVCLASS
                     tmp = tmp & "," & dr("tb3_H19802")
                     tmp = tmp & "," & dr("tb2_H13902")
                     tmp = tmp & "," & dr("tb2_H14002")
-                    tmp = tmp & "," & If(Not IsDBNull(dr("tb1_H01003")) AndAlso dr("tb1_H01003").Length > 0, """" & dr("tb1_H01003") & """", "")
+                    tmp = tmp & "," & If(Not IsDBNull(dr("tb1_H01003")) AndAlso dr("tb1_H01003").Length > 0, """" & Replace(CStr(dr("tb1_H01003")), """", """""") & """", "")
                     tmp = tmp & "," & dr("tb1_H09103")
                     tmp = tmp & "," & dr("tb1_H09203")
                     tmp = tmp & "," & dr("tb2_H11203")
@@ -529,7 +529,7 @@ Partial Public Class CSVCLASS
                     tmp = tmp & "," & dr("tb3_H19803")
                     tmp = tmp & "," & dr("tb2_H13903")
                     tmp = tmp & "," & dr("tb2_H14003")
-                    tmp = tmp & "," & If(Not IsDBNull(dr("tb1_H01004")) AndAlso dr("tb1_H01004").Length > 0, """" & dr("tb1_H01004") & """", "")
+                    tmp = tmp & "," & If(Not IsDBNull(dr("tb1_H01004")) AndAlso dr("tb1_H01004").Length > 0, """" & Replace(CStr(dr("tb1_H01004")), """", """""") & """", "")
                     tmp = tmp & "," & dr("tb1_H09104")
                     tmp = tmp & "," & dr("tb1_H09204")
                     tmp = tmp & "," & dr("tb2_H11204")
@@ -615,9 +615,9 @@ Partial Public Class CSVCLASS
             If DelFlg = True Then
                 CsvFile.Close()
             End If
-            ' A run that wrote no data rows leaves no file behind. This check also runs on the
-            ' error path.
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            ' A run that wrote no data rows, or that failed part way, leaves no file behind. This
+            ' check also runs on the error path.
+            If (OUTCNT = 0 Or DelFlg = True) And System.IO.File.Exists(pPATH) Then
                 System.IO.File.Delete(pPATH)
             Else
                 ' CHKCNT is never reset here, so it totals the rows of every export whose file was
