@@ -480,7 +480,7 @@ Partial Public Class CSVCLASS
                     ' H010 columns are text. A value with content is wrapped in double quotes, and
                     ' an empty string leaves the field empty. The same rule is repeated for
                     ' H01002, H01003 and H01004.
-                    STRLIN += "," & If(Not IsDBNull(RS("tb1_H01001")) And RS("tb1_H01001").Length > 0, """" & RS("tb1_H01001") & """", "")
+                    STRLIN += "," & If(Not IsDBNull(RS("tb1_H01001")) AndAlso RS("tb1_H01001").Length > 0, """" & Replace(CStr(RS("tb1_H01001")), """", """""") & """", "")
                     ' The remaining columns are written unquoted, as the reader's value converts
                     ' to text.
                     STRLIN += "," & RS("tb1_H01101")
@@ -527,7 +527,7 @@ Partial Public Class CSVCLASS
                     ' The A group starts here, fed by the ...02 columns. The ...03 columns feed B
                     ' and the ...04 columns feed C, each in the same column order as the first
                     ' group.
-                    STRLIN += "," & If(Not IsDBNull(RS("tb1_H01002")) And RS("tb1_H01002").Length > 0, """" & RS("tb1_H01002") & """", "")
+                    STRLIN += "," & If(Not IsDBNull(RS("tb1_H01002")) AndAlso RS("tb1_H01002").Length > 0, """" & Replace(CStr(RS("tb1_H01002")), """", """""") & """", "")
                     STRLIN += "," & RS("tb1_H01102")
                     STRLIN += "," & RS("tb1_H01202")
                     STRLIN += "," & RS("tb1_H01302")
@@ -564,7 +564,7 @@ Partial Public Class CSVCLASS
                     STRLIN += "," & RS("tb3_H11402")
                     STRLIN += "," & RS("tb3_H11502")
                     STRLIN += "," & RS("tb3_H11602")
-                    STRLIN += "," & If(Not IsDBNull(RS("tb1_H01003")) And RS("tb1_H01003").Length > 0, """" & RS("tb1_H01003") & """", "")
+                    STRLIN += "," & If(Not IsDBNull(RS("tb1_H01003")) AndAlso RS("tb1_H01003").Length > 0, """" & Replace(CStr(RS("tb1_H01003")), """", """""") & """", "")
                     STRLIN += "," & RS("tb1_H01103")
                     STRLIN += "," & RS("tb1_H01203")
                     STRLIN += "," & RS("tb1_H01303")
@@ -601,7 +601,7 @@ Partial Public Class CSVCLASS
                     STRLIN += "," & RS("tb3_H11403")
                     STRLIN += "," & RS("tb3_H11503")
                     STRLIN += "," & RS("tb3_H11603")
-                    STRLIN += "," & If(Not IsDBNull(RS("tb1_H01004")) And RS("tb1_H01004").Length > 0, """" & RS("tb1_H01004") & """", "")
+                    STRLIN += "," & If(Not IsDBNull(RS("tb1_H01004")) AndAlso RS("tb1_H01004").Length > 0, """" & Replace(CStr(RS("tb1_H01004")), """", """""") & """", "")
                     STRLIN += "," & RS("tb1_H01104")
                     STRLIN += "," & RS("tb1_H01204")
                     STRLIN += "," & RS("tb1_H01304")
@@ -691,6 +691,7 @@ Partial Public Class CSVCLASS
         Catch ex As Exception
             ' The message is prefixed with the function name, and the original exception is kept
             ' as InnerException. The file cleanup in Finally still runs.
+            OUTCNT = 0
             Throw New Exception("基22F1CSV出力 " & ex.Message, ex)
         Finally
             ' The writer must be closed before File.Delete below, because the open handle would
@@ -699,8 +700,8 @@ Partial Public Class CSVCLASS
             '件数セット
             If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True Then
                 ' This also runs after a failure. When no row was counted, the header-only file is
-                ' removed. A run that fails after writing rows keeps the partial file, and its
-                ' count is still added below.
+                ' removed. A run that fails after writing rows has OUTCNT set to 0 in Catch, so its
+                ' partial file is removed as well and nothing is added below.
                 System.IO.File.Delete(pPATH)
             Else
                 ' CHKCNT is never reset in this function. It adds up the row counts of every call
