@@ -67,6 +67,9 @@ Partial Public Class CSVCLASS
             ' one.
             Throw New Exception("Exist1 " & ex.Message, ex)
         Finally
+            If RS IsNot Nothing Then
+                RS.Close()
+            End If
         End Try
     End Function
     ''' <summary>
@@ -108,6 +111,9 @@ Partial Public Class CSVCLASS
         Catch ex As Exception
             Throw New Exception("Exist2 " & ex.Message, ex)
         Finally
+            If RS IsNot Nothing Then
+                RS.Close()
+            End If
         End Try
     End Function
     ''' <summary>
@@ -148,6 +154,9 @@ Partial Public Class CSVCLASS
         Catch ex As Exception
             Throw New Exception("Exist3 " & ex.Message, ex)
         Finally
+            If RS IsNot Nothing Then
+                RS.Close()
+            End If
         End Try
     End Function
     ''' <summary>
@@ -177,8 +186,7 @@ Partial Public Class CSVCLASS
         Dim ANS As Boolean = False
 
         Dim 条件1 As String = 条件
-        条件1 = 条件1.Replace("and", "AND")
-        条件1 = 条件1.Replace("And", "AND")
+        条件1 = Regex.Replace(条件1, "\band\b", "AND", RegexOptions.IgnoreCase)
 
         Try
             ITEM(0, 0) = 項目
