@@ -147,7 +147,7 @@ Partial Public Class CSVCLASS
                     sGYO += "," & DR("tb1_H001")
                     ' Text items are quoted only when non-null and non-empty. Otherwise the field
                     ' is left blank rather than written as "".
-                    sGYO += "," & (If(Not IsDBNull(DR("tb1_H01001")) AndAlso DR("tb1_H01001").Length > 0, """" & DR("tb1_H01001") & """", ""))
+                    sGYO += "," & (If(Not IsDBNull(DR("tb1_H01001")) AndAlso DR("tb1_H01001").Length > 0, """" & Replace(CStr(DR("tb1_H01001")), """", """""") & """", ""))
 
                     sGYO += "," & DR("tb1_H05601")
                     sGYO += "," & DR("tb1_H05701")
@@ -155,7 +155,7 @@ Partial Public Class CSVCLASS
                     sGYO += "," & DR("tb1_H05901")
                     sGYO += "," & DR("tb1_H06001")
 
-                    sGYO += "," & (If(Not IsDBNull(DR("tb1_H01002")) AndAlso DR("tb1_H01002").Length > 0, """" & DR("tb1_H01002") & """", ""))
+                    sGYO += "," & (If(Not IsDBNull(DR("tb1_H01002")) AndAlso DR("tb1_H01002").Length > 0, """" & Replace(CStr(DR("tb1_H01002")), """", """""") & """", ""))
 
                     sGYO += "," & DR("tb1_H05602")
                     sGYO += "," & DR("tb1_H05702")
@@ -163,7 +163,7 @@ Partial Public Class CSVCLASS
                     sGYO += "," & DR("tb1_H05902")
                     sGYO += "," & DR("tb1_H06002")
 
-                    sGYO += "," & (If(Not IsDBNull(DR("tb1_H01003")) AndAlso DR("tb1_H01003").Length > 0, """" & DR("tb1_H01003") & """", ""))
+                    sGYO += "," & (If(Not IsDBNull(DR("tb1_H01003")) AndAlso DR("tb1_H01003").Length > 0, """" & Replace(CStr(DR("tb1_H01003")), """", """""") & """", ""))
 
                     sGYO += "," & DR("tb1_H05603")
                     sGYO += "," & DR("tb1_H05703")
@@ -171,7 +171,7 @@ Partial Public Class CSVCLASS
                     sGYO += "," & DR("tb1_H05903")
                     sGYO += "," & DR("tb1_H06003")
 
-                    sGYO += "," & (If(Not IsDBNull(DR("tb1_H01004")) AndAlso DR("tb1_H01004").Length > 0, """" & DR("tb1_H01004") & """", ""))
+                    sGYO += "," & (If(Not IsDBNull(DR("tb1_H01004")) AndAlso DR("tb1_H01004").Length > 0, """" & Replace(CStr(DR("tb1_H01004")), """", """""") & """", ""))
 
                     sGYO += "," & DR("tb1_H05604")
                     sGYO += "," & DR("tb1_H05704")
@@ -199,6 +199,7 @@ Partial Public Class CSVCLASS
 
             ' The function name is added to the message, and the original error stays as the inner
             ' exception.
+            OUTCNT = 0
             Throw New Exception("基22F2続CSV出力 " & ex.Message, ex)
 
         Finally
@@ -216,7 +217,9 @@ Partial Public Class CSVCLASS
                 CHKCNT += OUTCNT
             End If
 
-            DR.Dispose()
+            If DR IsNot Nothing Then
+                DR.Dispose()
+            End If
 
         End Try
 
