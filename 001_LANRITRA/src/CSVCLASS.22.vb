@@ -221,7 +221,7 @@ Partial Public Class CSVCLASS
                     ' The H01 columns are quoted only when they are not null and not empty, and
                     ' become an empty field otherwise. AndAlso makes sure Length is never read on
                     ' DBNull.
-                    oneLine &= "," & If((Not IsDBNull(r.Item("tb1_H01001")) AndAlso r.Item("tb1_H01001").Length > 0), ("""" & r.Item("tb1_H01001") & """"), "")
+                    oneLine &= "," & If((Not IsDBNull(r.Item("tb1_H01001")) AndAlso r.Item("tb1_H01001").Length > 0), ("""" & Replace(CStr(r.Item("tb1_H01001")), """", """""") & """"), "")
                     oneLine &= "," & r.Item("tb1_H07101")
                     ' Int drops the fraction toward negative infinity, for example 2.7 gives 2 and
                     ' -1.5 gives -2. Columns without Int are written as returned.
@@ -240,7 +240,7 @@ Partial Public Class CSVCLASS
                     oneLine &= "," & r.Item("tb2_H10801")
                     oneLine &= "," & r.Item("tb2_H10901")
                     oneLine &= "," & r.Item("tb2_H11001")
-                    oneLine &= "," & If((Not IsDBNull(r.Item("tb1_H01002")) AndAlso r.Item("tb1_H01002").Length > 0), ("""" & r.Item("tb1_H01002") & """"), "")
+                    oneLine &= "," & If((Not IsDBNull(r.Item("tb1_H01002")) AndAlso r.Item("tb1_H01002").Length > 0), ("""" & Replace(CStr(r.Item("tb1_H01002")), """", """""") & """"), "")
                     oneLine &= "," & r.Item("tb1_H07102")
                     oneLine &= "," & Int(r.Item("tb1_H07802"))
                     oneLine &= "," & Int(r.Item("tb1_H07902"))
@@ -257,7 +257,7 @@ Partial Public Class CSVCLASS
                     oneLine &= "," & r.Item("tb2_H10802")
                     oneLine &= "," & r.Item("tb2_H10902")
                     oneLine &= "," & r.Item("tb2_H11002")
-                    oneLine &= "," & If((Not IsDBNull(r.Item("tb1_H01003")) AndAlso r.Item("tb1_H01003").Length > 0), ("""" & r.Item("tb1_H01003") & """"), "")
+                    oneLine &= "," & If((Not IsDBNull(r.Item("tb1_H01003")) AndAlso r.Item("tb1_H01003").Length > 0), ("""" & Replace(CStr(r.Item("tb1_H01003")), """", """""") & """"), "")
                     oneLine &= "," & r.Item("tb1_H07103")
                     oneLine &= "," & Int(r.Item("tb1_H07803"))
                     oneLine &= "," & Int(r.Item("tb1_H07903"))
@@ -274,7 +274,7 @@ Partial Public Class CSVCLASS
                     oneLine &= "," & r.Item("tb2_H10803")
                     oneLine &= "," & r.Item("tb2_H10903")
                     oneLine &= "," & r.Item("tb2_H11003")
-                    oneLine &= "," & If((Not IsDBNull(r.Item("tb1_H01004")) AndAlso r.Item("tb1_H01004").Length > 0), ("""" & r.Item("tb1_H01004") & """"), "")
+                    oneLine &= "," & If((Not IsDBNull(r.Item("tb1_H01004")) AndAlso r.Item("tb1_H01004").Length > 0), ("""" & Replace(CStr(r.Item("tb1_H01004")), """", """""") & """"), "")
                     oneLine &= "," & r.Item("tb1_H07104")
                     oneLine &= "," & Int(r.Item("tb1_H07804"))
                     oneLine &= "," & Int(r.Item("tb1_H07904"))
@@ -302,6 +302,7 @@ Partial Public Class CSVCLASS
             flgERR = False
         Catch ex As Exception
             ' Wraps the error with the method name and keeps the original as the inner exception.
+            OUTCNT = 0
             Throw New Exception("基22F3CSV出力 " & ex.Message, ex)
         Finally
             If flgERR = True Then
@@ -314,7 +315,7 @@ Partial Public Class CSVCLASS
             Else
                 CHKCNT += OUTCNT
             End If
-            r.Dispose()
+            If r IsNot Nothing Then r.Dispose()
         End Try
 
         基22F3CSV出力 = True
