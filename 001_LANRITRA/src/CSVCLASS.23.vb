@@ -223,7 +223,7 @@ Partial Public Class CSVCLASS
                     wk = wk & ",""" & Refer("保険者マスタ", "HNM", "TCD=" & rsdata("tb1_都道府県番号") & " AND " & "HCD" & "=" & rsdata("tb1_保険者番号")) & """"           '市町村名
                     ' The text field is quoted only when it is non-null and non-empty. Otherwise
                     ' the column is left empty, so the column count does not change.
-                    wk = wk & "," & If(Not IsDBNull(rsdata("tb1_H01001")) AndAlso rsdata("tb1_H01001").Length > 0, """" & rsdata("tb1_H01001") & """", "")       '#070
+                    wk = wk & "," & If(Not IsDBNull(rsdata("tb1_H01001")) AndAlso rsdata("tb1_H01001").Length > 0, """" & Replace(CStr(rsdata("tb1_H01001")), """", """""") & """", "")       '#070
                     wk = wk & "," & rsdata("tb1_H07101")              '#071
                     ' Int drops the fraction by rounding down: 12.7 becomes 12 and -1.5 becomes
                     ' -2. Fields without Int are written exactly as the reader returns them.
@@ -242,7 +242,7 @@ Partial Public Class CSVCLASS
                     wk = wk & "," & rsdata("tb2_H10801")              '#108
                     wk = wk & "," & rsdata("tb2_H10901")              '#109
                     wk = wk & "," & rsdata("tb2_H11001")              '#110
-                    wk = wk & "," & If(Not IsDBNull(rsdata("tb1_H01002")) AndAlso rsdata("tb1_H01002").Length > 0, """" & rsdata("tb1_H01002") & """", "")       '#070A
+                    wk = wk & "," & If(Not IsDBNull(rsdata("tb1_H01002")) AndAlso rsdata("tb1_H01002").Length > 0, """" & Replace(CStr(rsdata("tb1_H01002")), """", """""") & """", "")       '#070A
                     wk = wk & "," & rsdata("tb1_H07102")              '#071A
                     wk = wk & "," & Int(rsdata("tb1_H07802"))           '#078A
                     wk = wk & "," & Int(rsdata("tb1_H07902"))           '#079A
@@ -259,7 +259,7 @@ Partial Public Class CSVCLASS
                     wk = wk & "," & rsdata("tb2_H10802")              '#108A
                     wk = wk & "," & rsdata("tb2_H10902")              '#109A
                     wk = wk & "," & rsdata("tb2_H11002")              '#110A
-                    wk = wk & "," & If(Not IsDBNull(rsdata("tb1_H01003")) AndAlso rsdata("tb1_H01003").Length > 0, """" & rsdata("tb1_H01003") & """", "")       '#070B
+                    wk = wk & "," & If(Not IsDBNull(rsdata("tb1_H01003")) AndAlso rsdata("tb1_H01003").Length > 0, """" & Replace(CStr(rsdata("tb1_H01003")), """", """""") & """", "")       '#070B
                     wk = wk & "," & rsdata("tb1_H07103")              '#071B
                     wk = wk & "," & Int(rsdata("tb1_H07803"))           '#078B
                     wk = wk & "," & Int(rsdata("tb1_H07903"))           '#079B
@@ -276,7 +276,7 @@ Partial Public Class CSVCLASS
                     wk = wk & "," & rsdata("tb2_H10803")              '#108B
                     wk = wk & "," & rsdata("tb2_H10903")              '#109B
                     wk = wk & "," & rsdata("tb2_H11003")              '#110B
-                    wk = wk & "," & If(Not IsDBNull(rsdata("tb1_H01004")) AndAlso rsdata("tb1_H01004").Length > 0, """" & rsdata("tb1_H01004") & """", "")       '#070C
+                    wk = wk & "," & If(Not IsDBNull(rsdata("tb1_H01004")) AndAlso rsdata("tb1_H01004").Length > 0, """" & Replace(CStr(rsdata("tb1_H01004")), """", """""") & """", "")       '#070C
                     wk = wk & "," & rsdata("tb1_H07104")              '#071C
                     wk = wk & "," & Int(rsdata("tb1_H07804"))           '#078C
                     wk = wk & "," & Int(rsdata("tb1_H07904"))           '#079C
@@ -308,6 +308,7 @@ Partial Public Class CSVCLASS
         Catch ex As Exception
             ' The method name is added to the message and the original exception is kept as the
             ' inner one. The Finally block still runs before the error leaves.
+            OUTCNT = 0
             Throw New Exception("基22F3続CSV出力 " & ex.Message, ex)
         Finally
             ' The writer is closed here only when the normal path did not close it. This avoids a
@@ -315,15 +316,15 @@ Partial Public Class CSVCLASS
             If ﾌｧｲﾙｵｰﾌﾟﾝ = TRUE Then
                 objStreamWriter.Close()
             End If
-            ' This runs after a rethrown error as well. When no data row was written, the file is
-            ' deleted, so a header-only file never remains. Otherwise this call's rows are added
-            ' to CHKCNT.
+            ' This runs after a rethrown error as well. When no data row was written, or an error
+            ' occurred, the file is deleted, so a header-only or partial file never remains.
+            ' Otherwise this call's rows are added to CHKCNT.
             If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
             End If
-            rsdata.Dispose()
+            If rsdata IsNot Nothing Then rsdata.Dispose()
         End Try
 
         基22F3続CSV出力 = True
