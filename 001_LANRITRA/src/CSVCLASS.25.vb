@@ -422,7 +422,7 @@ Partial Public Class CSVCLASS
                     ' the field is left empty with no quotes. The remaining columns are numeric
                     ' and are appended unquoted, and a null value concatenated with & becomes an
                     ' empty field.
-                    OUT_DATA &= "," & If(Not IsDBNull(ODR.Item("tb1_H01001")) AndAlso ODR.Item("tb1_H01001").Length > 0, Chr(34) & ODR.Item("tb1_H01001") & Chr(34), "")
+                    OUT_DATA &= "," & If(Not IsDBNull(ODR.Item("tb1_H01001")) AndAlso ODR.Item("tb1_H01001").Length > 0, Chr(34) & Replace(CStr(ODR.Item("tb1_H01001")), """", """""") & Chr(34), "")
                     ' The order of the next 32 values must match the header labels #091 to #140
                     ' exactly, including the interleaving of tb1, tb2 and tb3 columns.
                     OUT_DATA &= "," & ODR.Item("tb1_H09101")
@@ -460,7 +460,7 @@ Partial Public Class CSVCLASS
 
                     ' The second block repeats the first block's pattern with suffix 02 and lines
                     ' up with the A headers.
-                    OUT_DATA &= "," & If(Not IsDBNull(ODR.Item("tb1_H01002")) AndAlso ODR.Item("tb1_H01002").Length > 0, Chr(34) & ODR.Item("tb1_H01002") & Chr(34), "")
+                    OUT_DATA &= "," & If(Not IsDBNull(ODR.Item("tb1_H01002")) AndAlso ODR.Item("tb1_H01002").Length > 0, Chr(34) & Replace(CStr(ODR.Item("tb1_H01002")), """", """""") & Chr(34), "")
                     OUT_DATA &= "," & ODR.Item("tb1_H09102")
                     OUT_DATA &= "," & ODR.Item("tb1_H09202")
                     OUT_DATA &= "," & ODR.Item("tb2_H11202")
@@ -495,7 +495,7 @@ Partial Public Class CSVCLASS
                     OUT_DATA &= "," & ODR.Item("tb2_H14002")
                     ' The third block has suffix 03 and lines up with the C-less B headers, i.e.
                     ' the B block.
-                    OUT_DATA &= "," & If(Not IsDBNull(ODR.Item("tb1_H01003")) AndAlso ODR.Item("tb1_H01003").Length > 0, Chr(34) & ODR.Item("tb1_H01003") & Chr(34), "")
+                    OUT_DATA &= "," & If(Not IsDBNull(ODR.Item("tb1_H01003")) AndAlso ODR.Item("tb1_H01003").Length > 0, Chr(34) & Replace(CStr(ODR.Item("tb1_H01003")), """", """""") & Chr(34), "")
                     OUT_DATA &= "," & ODR.Item("tb1_H09103")
                     OUT_DATA &= "," & ODR.Item("tb1_H09203")
                     OUT_DATA &= "," & ODR.Item("tb2_H11203")
@@ -529,7 +529,7 @@ Partial Public Class CSVCLASS
                     OUT_DATA &= "," & ODR.Item("tb2_H13903")
                     OUT_DATA &= "," & ODR.Item("tb2_H14003")
                     ' The fourth block has suffix 04 and lines up with the C headers.
-                    OUT_DATA &= "," & If(Not IsDBNull(ODR.Item("tb1_H01004")) AndAlso ODR.Item("tb1_H01004").Length > 0, Chr(34) & ODR.Item("tb1_H01004") & Chr(34), "")
+                    OUT_DATA &= "," & If(Not IsDBNull(ODR.Item("tb1_H01004")) AndAlso ODR.Item("tb1_H01004").Length > 0, Chr(34) & Replace(CStr(ODR.Item("tb1_H01004")), """", """""") & Chr(34), "")
                     OUT_DATA &= "," & ODR.Item("tb1_H09104")
                     OUT_DATA &= "," & ODR.Item("tb1_H09204")
                     OUT_DATA &= "," & ODR.Item("tb2_H11204")
@@ -607,21 +607,24 @@ Partial Public Class CSVCLASS
         Catch ex As Exception
             ' The method name is prefixed to the message, and the original exception is kept as
             ' the inner exception.
+            OUTCNT = 0
             Throw New Exception("基22F4続CSV出力 " & ex.Message, ex)
         Finally
             If ERRSW = True Then
                 writer.Close()
             End If
             ' With no data rows, the file is deleted even though its header was written. The same
-            ' happens when a failure occurs before the first row. If a failure occurs after some
-            ' rows, the partial file is kept and its rows are still added to CHKCNT.
+            ' happens when a failure occurs, even after some rows, because Catch sets OUTCNT to 0;
+            ' nothing is then added to CHKCNT.
             If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
                 IO.File.Delete(pPATH)
             Else
                 ' CHKCNT is never reset here, so it accumulates row counts across calls.
                 CHKCNT += OUTCNT
             End If
-            ODR.Dispose()
+            If ODR IsNot Nothing Then
+                ODR.Dispose()
+            End If
         End Try
         基22F4続CSV出力 = True
     End Function
