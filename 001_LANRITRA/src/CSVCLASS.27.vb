@@ -305,7 +305,7 @@ Partial Public Class CSVCLASS
                     ' The first field of each block is quoted only when it is neither null nor
                     ' empty; otherwise the field is left empty with no quotes. The remaining
                     ' fields are appended without quotes.
-                    OUTSTR = OUTSTR & "," & If(Not IsDBNull(dr("tb1_H01001")) AndAlso dr("tb1_H01001").Length > 0, """" & dr("tb1_H01001") & """", "")
+                    OUTSTR = OUTSTR & "," & If(Not IsDBNull(dr("tb1_H01001")) AndAlso dr("tb1_H01001").Length > 0, """" & Replace(CStr(dr("tb1_H01001")), """", """""") & """", "")
                     OUTSTR = OUTSTR & "," & dr("tb1_H01101")
                     OUTSTR = OUTSTR & "," & dr("tb1_H01201")
                     OUTSTR = OUTSTR & "," & dr("tb1_H01301")
@@ -329,7 +329,7 @@ Partial Public Class CSVCLASS
                     ' header.
                     OUTSTR = OUTSTR & "," & dr("tb1_H04101")
 
-                    OUTSTR = OUTSTR & "," & If(Not IsDBNull(dr("tb1_H01002")) AndAlso dr("tb1_H01002").Length > 0, """" & dr("tb1_H01002") & """", "")
+                    OUTSTR = OUTSTR & "," & If(Not IsDBNull(dr("tb1_H01002")) AndAlso dr("tb1_H01002").Length > 0, """" & Replace(CStr(dr("tb1_H01002")), """", """""") & """", "")
                     OUTSTR = OUTSTR & "," & dr("tb1_H01102")
                     OUTSTR = OUTSTR & "," & dr("tb1_H01202")
                     OUTSTR = OUTSTR & "," & dr("tb1_H01302")
@@ -351,7 +351,7 @@ Partial Public Class CSVCLASS
                     OUTSTR = OUTSTR & "," & dr("tb2_H06002")
                     OUTSTR = OUTSTR & "," & dr("tb1_H04102")
 
-                    OUTSTR = OUTSTR & "," & If(Not IsDBNull(dr("tb1_H01003")) AndAlso dr("tb1_H01003").Length > 0, """" & dr("tb1_H01003") & """", "")
+                    OUTSTR = OUTSTR & "," & If(Not IsDBNull(dr("tb1_H01003")) AndAlso dr("tb1_H01003").Length > 0, """" & Replace(CStr(dr("tb1_H01003")), """", """""") & """", "")
                     OUTSTR = OUTSTR & "," & dr("tb1_H01103")
                     OUTSTR = OUTSTR & "," & dr("tb1_H01203")
                     OUTSTR = OUTSTR & "," & dr("tb1_H01303")
@@ -373,7 +373,7 @@ Partial Public Class CSVCLASS
                     OUTSTR = OUTSTR & "," & dr("tb2_H06003")
                     OUTSTR = OUTSTR & "," & dr("tb1_H04103")
 
-                    OUTSTR = OUTSTR & "," & If(Not IsDBNull(dr("tb1_H01004")) AndAlso dr("tb1_H01004").Length > 0, """" & dr("tb1_H01004") & """", "")
+                    OUTSTR = OUTSTR & "," & If(Not IsDBNull(dr("tb1_H01004")) AndAlso dr("tb1_H01004").Length > 0, """" & Replace(CStr(dr("tb1_H01004")), """", """""") & """", "")
                     OUTSTR = OUTSTR & "," & dr("tb1_H01104")
                     OUTSTR = OUTSTR & "," & dr("tb1_H01204")
                     OUTSTR = OUTSTR & "," & dr("tb1_H01304")
@@ -439,10 +439,10 @@ Partial Public Class CSVCLASS
 
             If IsOpen Then mySw.Close()
             ' When no data rows were written, the header-only file is deleted. This also happens
-            ' when an error occurs before the first row. Otherwise the rows are added to the
-            ' running total in CHKCNT.
-            If OUTCNT = 0 And File.Exists(pPATH) = True Then
-                File.Delete(pPATH)
+            ' when an error occurs before the writer was closed in the Try block, whatever the
+            ' row count. Otherwise the rows are added to the running total in CHKCNT.
+            If OUTCNT = 0 Or IsOpen Then
+                If File.Exists(pPATH) = True Then File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
             End If
