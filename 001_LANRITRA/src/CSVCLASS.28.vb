@@ -131,25 +131,25 @@ Partial Public Class CSVCLASS
                     OUTSTR += "," & READER("tb1_H001")
                     ' Text fields are quoted only when present and non-empty; null or empty gives
                     ' an empty field. Numeric fields are written unquoted.
-                    OUTSTR += "," & If(Not IsDBNull(READER("tb1_H01001")) AndAlso READER("tb1_H01001").Length > 0, """" & READER("tb1_H01001") & """", "")
+                    OUTSTR += "," & If(Not IsDBNull(READER("tb1_H01001")) AndAlso READER("tb1_H01001").Length > 0, """" & Replace(CStr(READER("tb1_H01001")), """", """""") & """", "")
                     OUTSTR += "," & READER("tb1_H05601")
                     OUTSTR += "," & READER("tb1_H05701")
                     OUTSTR += "," & READER("tb1_H05801")
                     OUTSTR += "," & READER("tb1_H05901")
                     OUTSTR += "," & READER("tb1_H06001")
-                    OUTSTR += "," & If(Not IsDBNull(READER("tb1_H01002")) AndAlso READER("tb1_H01002").Length > 0, """" & READER("tb1_H01002") & """", "")
+                    OUTSTR += "," & If(Not IsDBNull(READER("tb1_H01002")) AndAlso READER("tb1_H01002").Length > 0, """" & Replace(CStr(READER("tb1_H01002")), """", """""") & """", "")
                     OUTSTR += "," & READER("tb1_H05602")
                     OUTSTR += "," & READER("tb1_H05702")
                     OUTSTR += "," & READER("tb1_H05802")
                     OUTSTR += "," & READER("tb1_H05902")
                     OUTSTR += "," & READER("tb1_H06002")
-                    OUTSTR += "," & If(Not IsDBNull(READER("tb1_H01003")) AndAlso READER("tb1_H01003").Length > 0, """" & READER("tb1_H01003") & """", "")
+                    OUTSTR += "," & If(Not IsDBNull(READER("tb1_H01003")) AndAlso READER("tb1_H01003").Length > 0, """" & Replace(CStr(READER("tb1_H01003")), """", """""") & """", "")
                     OUTSTR += "," & READER("tb1_H05603")
                     OUTSTR += "," & READER("tb1_H05703")
                     OUTSTR += "," & READER("tb1_H05803")
                     OUTSTR += "," & READER("tb1_H05903")
                     OUTSTR += "," & READER("tb1_H06003")
-                    OUTSTR += "," & If(Not IsDBNull(READER("tb1_H01004")) AndAlso READER("tb1_H01004").Length > 0, """" & READER("tb1_H01004") & """", "")
+                    OUTSTR += "," & If(Not IsDBNull(READER("tb1_H01004")) AndAlso READER("tb1_H01004").Length > 0, """" & Replace(CStr(READER("tb1_H01004")), """", """""") & """", "")
                     OUTSTR += "," & READER("tb1_H05604")
                     OUTSTR += "," & READER("tb1_H05704")
                     OUTSTR += "," & READER("tb1_H05804")
@@ -176,22 +176,25 @@ Partial Public Class CSVCLASS
 
         Catch ex As Exception
             ' Keeps the original exception as the inner exception and prefixes the method name.
+            OUTCNT = 0
             Throw New Exception("基23F2CSV出力 " & ex.Message, ex)
         Finally
             If fileopen Then
                 objWriter.Close()
             End If
 
-            ' This also runs after a failure. With no data rows the file is deleted, even though
-            ' the header was written; otherwise this call's row count is added to the running
-            ' CHKCNT.
+            ' This also runs after a failure, which sets OUTCNT to 0. With no data rows, or after a
+            ' failure, the file is deleted, even though the header was written; otherwise this
+            ' call's row count is added to the running CHKCNT.
             If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
             End If
 
-            READER.Dispose()
+            If READER IsNot Nothing Then
+                READER.Dispose()
+            End If
         End Try
 
         ' Every normal path returns True; failures are thrown instead.
