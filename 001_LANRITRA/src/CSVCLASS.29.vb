@@ -167,7 +167,7 @@ Partial Public Class CSVCLASS
                     outSTR += ","
                     ' A text field is quoted only when it is neither null nor empty. Otherwise the
                     ' field stays blank.
-                    outSTR += If(IsDBNull(RS("tb1_H01001")) = False AndAlso RS("tb1_H01001").Length > 0, """" & RS("tb1_H01001") & """", "")
+                    outSTR += If(IsDBNull(RS("tb1_H01001")) = False AndAlso RS("tb1_H01001").Length > 0, """" & Replace(CStr(RS("tb1_H01001")), """", """""") & """", "")
                     outSTR += "," & RS("tb1_H07101")
                     ' Int rounds down, for example 12.7 becomes 12 and -1.5 becomes -2. The H071
                     ' and H081 fields are written unchanged.
@@ -180,7 +180,7 @@ Partial Public Class CSVCLASS
                     outSTR += "," & Int(RS("tb1_H09001"))
 
                     outSTR += ","
-                    outSTR += If(IsDBNull(RS("tb1_H01002")) = False AndAlso RS("tb1_H01002").Length > 0, """" & RS("tb1_H01002") & """", "")
+                    outSTR += If(IsDBNull(RS("tb1_H01002")) = False AndAlso RS("tb1_H01002").Length > 0, """" & Replace(CStr(RS("tb1_H01002")), """", """""") & """", "")
                     outSTR += "," & RS("tb1_H07102")
                     outSTR += "," & Int(RS("tb1_H07802"))
                     outSTR += "," & Int(RS("tb1_H07902"))
@@ -191,7 +191,7 @@ Partial Public Class CSVCLASS
                     outSTR += "," & Int(RS("tb1_H09002"))
 
                     outSTR += ","
-                    outSTR += If(IsDBNull(RS("tb1_H01003")) = False AndAlso RS("tb1_H01003").Length > 0, """" & RS("tb1_H01003") & """", "")
+                    outSTR += If(IsDBNull(RS("tb1_H01003")) = False AndAlso RS("tb1_H01003").Length > 0, """" & Replace(CStr(RS("tb1_H01003")), """", """""") & """", "")
                     outSTR += "," & RS("tb1_H07103")
                     outSTR += "," & Int(RS("tb1_H07803"))
                     outSTR += "," & Int(RS("tb1_H07903"))
@@ -202,7 +202,7 @@ Partial Public Class CSVCLASS
                     outSTR += "," & Int(RS("tb1_H09003"))
 
                     outSTR += ","
-                    outSTR += If(IsDBNull(RS("tb1_H01004")) = False AndAlso RS("tb1_H01004").Length > 0, """" & RS("tb1_H01004") & """", "")
+                    outSTR += If(IsDBNull(RS("tb1_H01004")) = False AndAlso RS("tb1_H01004").Length > 0, """" & Replace(CStr(RS("tb1_H01004")), """", """""") & """", "")
                     outSTR += "," & RS("tb1_H07104")
                     outSTR += "," & Int(RS("tb1_H07804"))
                     outSTR += "," & Int(RS("tb1_H07904"))
@@ -226,19 +226,22 @@ Partial Public Class CSVCLASS
         Catch ex As Exception
             ' The method name is prefixed to the message, and the original exception is kept as
             ' the inner one.
+            OUTCNT = 0
             Throw New Exception("基23F3CSV出力 " & ex.Message, ex)
         Finally
             If SW基 = True Then
                 f1.Close()
             End If
-            ' This also runs after an exception. A header-only file is deleted. Rows written
-            ' before a failure stay in the file and are added to CHKCNT.
+            ' This also runs after an exception. A header-only file is deleted. A failure sets
+            ' OUTCNT to 0 in Catch, so a partly written file is deleted too and not counted.
             If OUTCNT = 0 And File.Exists(pPATH) = True Then
                 File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
             End If
-            RS.Dispose()
+            If RS IsNot Nothing Then
+                RS.Dispose()
+            End If
         End Try
 
         基23F3CSV出力 = True
