@@ -156,7 +156,7 @@ RTN:        '-------------------------------------------------------------------
                     strSORT = strSORT & "," & """" & Refer("保険者マスタ", "HNM", "TCD=" & dr_H23("tb1_都道府県番号") & " AND " & "HCD" & "=" & dr_H23("tb1_保険者番号")) & """"
                     ' The text column is quoted only when it is non-null and non-empty; otherwise
                     ' the field is left empty with no quotes.
-                    strSORT = strSORT & "," & If(IsDBNull(dr_H23("tb1_H01001")) = False AndAlso dr_H23("tb1_H01001").Length > 0, """" & dr_H23("tb1_H01001") & """", "")
+                    strSORT = strSORT & "," & If(IsDBNull(dr_H23("tb1_H01001")) = False AndAlso dr_H23("tb1_H01001").Length > 0, """" & Replace(CStr(dr_H23("tb1_H01001")), """", """""") & """", "")
 
                     ' The H071 and H081 columns are written as stored. The other counts go through
                     ' Int, which rounds down (2.7 gives 2, -2.5 gives -3).
@@ -170,7 +170,7 @@ RTN:        '-------------------------------------------------------------------
                     strSORT = strSORT & "," & Int(dr_H23("tb1_H09001"))
 
 
-                    strSORT = strSORT & "," & If(IsDBNull(dr_H23("tb1_H01002")) = False AndAlso dr_H23("tb1_H01002").Length > 0, """" & dr_H23("tb1_H01002") & """", "")
+                    strSORT = strSORT & "," & If(IsDBNull(dr_H23("tb1_H01002")) = False AndAlso dr_H23("tb1_H01002").Length > 0, """" & Replace(CStr(dr_H23("tb1_H01002")), """", """""") & """", "")
                     strSORT = strSORT & "," & dr_H23("tb1_H07102")
                     strSORT = strSORT & "," & Int(dr_H23("tb1_H07802"))
                     strSORT = strSORT & "," & Int(dr_H23("tb1_H07902"))
@@ -181,7 +181,7 @@ RTN:        '-------------------------------------------------------------------
                     strSORT = strSORT & "," & Int(dr_H23("tb1_H09002"))
 
 
-                    strSORT = strSORT & "," & If(IsDBNull(dr_H23("tb1_H01003")) = False AndAlso dr_H23("tb1_H01003").Length > 0, """" & dr_H23("tb1_H01003") & """", "")
+                    strSORT = strSORT & "," & If(IsDBNull(dr_H23("tb1_H01003")) = False AndAlso dr_H23("tb1_H01003").Length > 0, """" & Replace(CStr(dr_H23("tb1_H01003")), """", """""") & """", "")
                     strSORT = strSORT & "," & dr_H23("tb1_H07103")
                     strSORT = strSORT & "," & Int(dr_H23("tb1_H07803"))
                     strSORT = strSORT & "," & Int(dr_H23("tb1_H07903"))
@@ -192,7 +192,7 @@ RTN:        '-------------------------------------------------------------------
                     strSORT = strSORT & "," & Int(dr_H23("tb1_H09003"))
 
 
-                    strSORT = strSORT & "," & If(IsDBNull(dr_H23("tb1_H01004")) = False AndAlso dr_H23("tb1_H01004").Length > 0, """" & dr_H23("tb1_H01004") & """", "")
+                    strSORT = strSORT & "," & If(IsDBNull(dr_H23("tb1_H01004")) = False AndAlso dr_H23("tb1_H01004").Length > 0, """" & Replace(CStr(dr_H23("tb1_H01004")), """", """""") & """", "")
                     strSORT = strSORT & "," & dr_H23("tb1_H07104")
                     strSORT = strSORT & "," & Int(dr_H23("tb1_H07804"))
                     strSORT = strSORT & "," & Int(dr_H23("tb1_H07904"))
@@ -226,6 +226,7 @@ RTN:        '-------------------------------------------------------------------
         Catch ex As Exception
             ' The message is prefixed with the method name, and the original exception is kept as
             ' the inner exception.
+            OUTCNT = 0
             Throw New Exception("基23F3続CSV出力 " & ex.Message, ex)
 
         Finally
@@ -233,12 +234,13 @@ RTN:        '-------------------------------------------------------------------
                 sw.Close()
             End If
 
-            ' This runs in Finally, so it also runs after an exception. With no data rows the
-            ' header-only file is deleted; otherwise this call's row count is added to CHKCNT,
+            ' This runs in Finally, so it also runs after an exception, which sets OUTCNT to 0.
+            ' With no data rows, or after a failure, the file is deleted; otherwise this call's
+            ' row count is added to CHKCNT,
             ' which is never reset here, so it totals across calls.
             If OUTCNT = 0 And File.Exists(pPATH) = True Then File.Delete(pPATH) Else CHKCNT = CHKCNT + OUTCNT
 
-            dr_H23.Dispose()
+            If dr_H23 IsNot Nothing Then dr_H23.Dispose()
 
         End Try
 
