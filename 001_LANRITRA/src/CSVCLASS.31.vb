@@ -286,7 +286,7 @@ Partial Public Class CSVCLASS
                     ' The text column is quoted only when it is non-NULL and non-empty. Otherwise
                     ' the field stays empty with no quotes. The same rule applies to H01002 to
                     ' H01004.
-                    WW_RW = WW_RW & "," & If(Not IsDBNull(WW_Reader("tb1_H01001")) AndAlso WW_Reader("tb1_H01001").Length > 0, """" & WW_Reader("tb1_H01001") & """", "")
+                    WW_RW = WW_RW & "," & If(Not IsDBNull(WW_Reader("tb1_H01001")) AndAlso WW_Reader("tb1_H01001").Length > 0, """" & Replace(CStr(WW_Reader("tb1_H01001")), """", """""") & """", "")
                     WW_RW = WW_RW & "," & WW_Reader("tb1_H09101")
                     WW_RW = WW_RW & "," & WW_Reader("tb1_H09201")
                     WW_RW = WW_RW & "," & WW_Reader("tb1_H09301")
@@ -307,7 +307,7 @@ Partial Public Class CSVCLASS
                     WW_RW = WW_RW & "," & WW_Reader("tb2_H13801")
                     WW_RW = WW_RW & "," & WW_Reader("tb2_H13901")
                     WW_RW = WW_RW & "," & WW_Reader("tb2_H14001")
-                    WW_RW = WW_RW & "," & If(Not IsDBNull(WW_Reader("tb1_H01002")) AndAlso WW_Reader("tb1_H01002").Length > 0, """" & WW_Reader("tb1_H01002") & """", "")
+                    WW_RW = WW_RW & "," & If(Not IsDBNull(WW_Reader("tb1_H01002")) AndAlso WW_Reader("tb1_H01002").Length > 0, """" & Replace(CStr(WW_Reader("tb1_H01002")), """", """""") & """", "")
                     WW_RW = WW_RW & "," & WW_Reader("tb1_H09102")
                     WW_RW = WW_RW & "," & WW_Reader("tb1_H09202")
                     WW_RW = WW_RW & "," & WW_Reader("tb1_H09302")
@@ -328,7 +328,7 @@ Partial Public Class CSVCLASS
                     WW_RW = WW_RW & "," & WW_Reader("tb2_H13802")
                     WW_RW = WW_RW & "," & WW_Reader("tb2_H13902")
                     WW_RW = WW_RW & "," & WW_Reader("tb2_H14002")
-                    WW_RW = WW_RW & "," & If(Not IsDBNull(WW_Reader("tb1_H01003")) AndAlso WW_Reader("tb1_H01003").Length > 0, """" & WW_Reader("tb1_H01003") & """", "")
+                    WW_RW = WW_RW & "," & If(Not IsDBNull(WW_Reader("tb1_H01003")) AndAlso WW_Reader("tb1_H01003").Length > 0, """" & Replace(CStr(WW_Reader("tb1_H01003")), """", """""") & """", "")
                     WW_RW = WW_RW & "," & WW_Reader("tb1_H09103")
                     WW_RW = WW_RW & "," & WW_Reader("tb1_H09203")
                     WW_RW = WW_RW & "," & WW_Reader("tb1_H09303")
@@ -349,7 +349,7 @@ Partial Public Class CSVCLASS
                     WW_RW = WW_RW & "," & WW_Reader("tb2_H13803")
                     WW_RW = WW_RW & "," & WW_Reader("tb2_H13903")
                     WW_RW = WW_RW & "," & WW_Reader("tb2_H14003")
-                    WW_RW = WW_RW & "," & If(Not IsDBNull(WW_Reader("tb1_H01004")) AndAlso WW_Reader("tb1_H01004").Length > 0, """" & WW_Reader("tb1_H01004") & """", "")
+                    WW_RW = WW_RW & "," & If(Not IsDBNull(WW_Reader("tb1_H01004")) AndAlso WW_Reader("tb1_H01004").Length > 0, """" & Replace(CStr(WW_Reader("tb1_H01004")), """", """""") & """", "")
                     WW_RW = WW_RW & "," & WW_Reader("tb1_H09104")
                     WW_RW = WW_RW & "," & WW_Reader("tb1_H09204")
                     WW_RW = WW_RW & "," & WW_Reader("tb1_H09304")
@@ -401,6 +401,7 @@ Partial Public Class CSVCLASS
         Catch ex As Exception
             ' The message is prefixed with the method name, and the original is kept as the inner
             ' exception. Callers never see False; failure arrives only as an exception.
+            OUTCNT = 0
             Throw New Exception("基23F4CSV出力 " & ex.Message, ex)
 
         Finally
@@ -408,14 +409,16 @@ Partial Public Class CSVCLASS
                 WW_FILEsw.Close()
             End If
             ' This also runs after an exception. A file with only the header (OUTCNT = 0) is
-            ' deleted. If some rows were written before a failure, that file is kept and its rows
-            ' are still added to CHKCNT. When no file exists, 0 is added.
+            ' deleted. A failure sets OUTCNT to 0 in Catch, so a file with some rows written before
+            ' it is deleted too and nothing is added to CHKCNT. When no file exists, 0 is added.
             If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
             End If
-            WW_Reader.Dispose()
+            If WW_Reader IsNot Nothing Then
+                WW_Reader.Dispose()
+            End If
 
         End Try
 
