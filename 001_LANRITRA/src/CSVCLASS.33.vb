@@ -618,7 +618,7 @@ Partial Public Class CSVCLASS
                     ' DBNull nor zero-length. Otherwise an empty unquoted field is written.
                     ' AndAlso keeps Length from being evaluated on DBNull. Length is resolved
                     ' late-bound, so this column has to come back as text.
-                    strCSV = strCSV & "," & If((Not IsDBNull(readerM("tb1_H01001")) AndAlso readerM("tb1_H01001").Length > 0), ControlChars.Quote & readerM("tb1_H01001") & ControlChars.Quote, "")
+                    strCSV = strCSV & "," & If((Not IsDBNull(readerM("tb1_H01001")) AndAlso readerM("tb1_H01001").Length > 0), ControlChars.Quote & Replace(CStr(readerM("tb1_H01001")), """", """""") & ControlChars.Quote, "")
                     strCSV = strCSV & "," & readerM("tb1_H01101")
                     strCSV = strCSV & "," & readerM("tb1_H01201")
                     strCSV = strCSV & "," & readerM("tb1_H01301")
@@ -676,7 +676,7 @@ Partial Public Class CSVCLASS
 
                     ' Second numbered block (suffix 02). It feeds the "#nnnA" header columns,
                     ' starting again with the quoted H010 field.
-                    strCSV = strCSV & "," & If((Not IsDBNull(readerM("tb1_H01002")) AndAlso readerM("tb1_H01002").Length > 0), ControlChars.Quote & readerM("tb1_H01002") & ControlChars.Quote, "")
+                    strCSV = strCSV & "," & If((Not IsDBNull(readerM("tb1_H01002")) AndAlso readerM("tb1_H01002").Length > 0), ControlChars.Quote & Replace(CStr(readerM("tb1_H01002")), """", """""") & ControlChars.Quote, "")
                     strCSV = strCSV & "," & readerM("tb1_H01102")
                     strCSV = strCSV & "," & readerM("tb1_H01202")
                     strCSV = strCSV & "," & readerM("tb1_H01302")
@@ -730,7 +730,7 @@ Partial Public Class CSVCLASS
                     strCSV = strCSV & "," & readerM("tb3_H11602")
 
                     ' Third numbered block (suffix 03). It feeds the "#nnnB" header columns.
-                    strCSV = strCSV & "," & If((Not IsDBNull(readerM("tb1_H01003")) AndAlso readerM("tb1_H01003").Length > 0), ControlChars.Quote & readerM("tb1_H01003") & ControlChars.Quote, "")
+                    strCSV = strCSV & "," & If((Not IsDBNull(readerM("tb1_H01003")) AndAlso readerM("tb1_H01003").Length > 0), ControlChars.Quote & Replace(CStr(readerM("tb1_H01003")), """", """""") & ControlChars.Quote, "")
                     strCSV = strCSV & "," & readerM("tb1_H01103")
                     strCSV = strCSV & "," & readerM("tb1_H01203")
                     strCSV = strCSV & "," & readerM("tb1_H01303")
@@ -784,7 +784,7 @@ Partial Public Class CSVCLASS
                     strCSV = strCSV & "," & readerM("tb3_H11603")
 
                     ' Fourth numbered block (suffix 04). It feeds the "#nnnC" header columns.
-                    strCSV = strCSV & "," & If((Not IsDBNull(readerM("tb1_H01004")) AndAlso readerM("tb1_H01004").Length > 0), ControlChars.Quote & readerM("tb1_H01004") & ControlChars.Quote, "")
+                    strCSV = strCSV & "," & If((Not IsDBNull(readerM("tb1_H01004")) AndAlso readerM("tb1_H01004").Length > 0), ControlChars.Quote & Replace(CStr(readerM("tb1_H01004")), """", """""") & ControlChars.Quote, "")
                     strCSV = strCSV & "," & readerM("tb1_H01104")
                     strCSV = strCSV & "," & readerM("tb1_H01204")
                     strCSV = strCSV & "," & readerM("tb1_H01304")
@@ -901,8 +901,9 @@ Partial Public Class CSVCLASS
 
         Catch ex As Exception
             ' The error is rethrown with the method name prefixed and the original kept as the
-            ' inner exception. Finally still runs, so the file is closed and deleted or counted
-            ' before the caller sees the error.
+            ' inner exception. OUTCNT is set to 0 and Finally still runs, so the file is closed and
+            ' deleted before the caller sees the error.
+            OUTCNT = 0
             Throw New Exception("基24F1CSV出力 " & ex.Message, ex)
         Finally
             ' The writer has to be closed before the delete below. StreamWriter keeps the file
@@ -913,8 +914,8 @@ Partial Public Class CSVCLASS
             End If
 
             ' A run that found no rows has written only the header, so the file is removed and
-            ' CHKCNT is unchanged. When rows were written, OUTCNT is added to CHKCNT. That
-            ' includes a run that failed partway, which keeps its partial file.
+            ' CHKCNT is unchanged. When rows were written, OUTCNT is added to CHKCNT. A run that
+            ' failed partway has OUTCNT set to 0 in Catch, so its partial file is removed too.
             If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True Then
                 System.IO.File.Delete(pPATH)
             Else
@@ -923,7 +924,9 @@ Partial Public Class CSVCLASS
             End If
 
             'リソースを解放する
-            readerM.Dispose()
+            If readerM IsNot Nothing Then
+                readerM.Dispose()
+            End If
         End Try
 
         基24F1CSV出力 = True
