@@ -580,7 +580,7 @@ Partial Public Class CSVCLASS
                     ' Only the first item of each group is quoted, and only when it holds a
                     ' non-empty value. NULL or an empty string gives a bare empty field. AndAlso
                     ' keeps Length from being read on DBNull.
-                    strOUT += "," & If(Not IsDBNull(MaxPnoDs.Item("tb1_H01001")) AndAlso MaxPnoDs.Item("tb1_H01001").Length > 0, """" & MaxPnoDs.Item("tb1_H01001") & """", "")
+                    strOUT += "," & If(Not IsDBNull(MaxPnoDs.Item("tb1_H01001")) AndAlso MaxPnoDs.Item("tb1_H01001").Length > 0, """" & Replace(CStr(MaxPnoDs.Item("tb1_H01001")), """", """""") & """", "")
                     strOUT += "," & MaxPnoDs.Item("tb1_H01101")
                     strOUT += "," & MaxPnoDs.Item("tb1_H01201")
                     strOUT += "," & MaxPnoDs.Item("tb1_H01301")
@@ -632,7 +632,7 @@ Partial Public Class CSVCLASS
 
                     ' This uses the same quoting rule as the first item of the 01 group, for the A
                     ' group.
-                    strOUT += "," & If(Not IsDBNull(MaxPnoDs.Item("tb1_H01002")) AndAlso MaxPnoDs.Item("tb1_H01002").Length > 0, """" & MaxPnoDs.Item("tb1_H01002") & """", "")
+                    strOUT += "," & If(Not IsDBNull(MaxPnoDs.Item("tb1_H01002")) AndAlso MaxPnoDs.Item("tb1_H01002").Length > 0, """" & Replace(CStr(MaxPnoDs.Item("tb1_H01002")), """", """""") & """", "")
                     strOUT += "," & MaxPnoDs.Item("tb1_H01102")
                     strOUT += "," & MaxPnoDs.Item("tb1_H01202")
                     strOUT += "," & MaxPnoDs.Item("tb1_H01302")
@@ -682,7 +682,7 @@ Partial Public Class CSVCLASS
 
                     ' This uses the same quoting rule as the first item of the 01 group, for the B
                     ' group.
-                    strOUT += "," & If(Not IsDBNull(MaxPnoDs.Item("tb1_H01003")) AndAlso MaxPnoDs.Item("tb1_H01003").Length > 0, """" & MaxPnoDs.Item("tb1_H01003") & """", "")
+                    strOUT += "," & If(Not IsDBNull(MaxPnoDs.Item("tb1_H01003")) AndAlso MaxPnoDs.Item("tb1_H01003").Length > 0, """" & Replace(CStr(MaxPnoDs.Item("tb1_H01003")), """", """""") & """", "")
                     strOUT += "," & MaxPnoDs.Item("tb1_H01103")
                     strOUT += "," & MaxPnoDs.Item("tb1_H01203")
                     strOUT += "," & MaxPnoDs.Item("tb1_H01303")
@@ -732,7 +732,7 @@ Partial Public Class CSVCLASS
 
                     ' This uses the same quoting rule as the first item of the 01 group, for the C
                     ' group.
-                    strOUT += "," & If(Not IsDBNull(MaxPnoDs.Item("tb1_H01004")) AndAlso MaxPnoDs.Item("tb1_H01004").Length > 0, """" & MaxPnoDs.Item("tb1_H01004") & """", "")
+                    strOUT += "," & If(Not IsDBNull(MaxPnoDs.Item("tb1_H01004")) AndAlso MaxPnoDs.Item("tb1_H01004").Length > 0, """" & Replace(CStr(MaxPnoDs.Item("tb1_H01004")), """", """""") & """", "")
                     strOUT += "," & MaxPnoDs.Item("tb1_H01104")
                     strOUT += "," & MaxPnoDs.Item("tb1_H01204")
                     strOUT += "," & MaxPnoDs.Item("tb1_H01304")
@@ -842,6 +842,7 @@ Partial Public Class CSVCLASS
             ' The message gets the method name as a prefix, and the original exception is kept as
             ' InnerException. Because the exception is rethrown, the Return below is skipped on
             ' failure.
+            OUTCNT = 0
             Throw New Exception("基24F1続CSV出力 " & ex.Message, ex)
         Finally
             ' The writer has to be closed before the delete below. File.Delete fails on a file
@@ -858,7 +859,9 @@ Partial Public Class CSVCLASS
                 CHKCNT += OUTCNT
             End If
 
-            MaxPnoDs.Dispose()
+            If MaxPnoDs IsNot Nothing Then
+                MaxPnoDs.Dispose()
+            End If
 
         End Try
         ' Every normal exit returns True. Failures leave through the exception above, so the False
