@@ -150,28 +150,28 @@ Partial Public Class CSVCLASS
                     rln += "," & RS1("tb1_H001")
                     ' These text fields are quoted only when present and non-empty; otherwise the
                     ' field is left empty.
-                    rln += "," & If(Not IsDBNull(RS1("tb1_H01001")) AndAlso RS1("tb1_H01001").Length > 0, """" & RS1("tb1_H01001") & """", "")
+                    rln += "," & If(Not IsDBNull(RS1("tb1_H01001")) AndAlso RS1("tb1_H01001").Length > 0, """" & Replace(CStr(RS1("tb1_H01001")), """", """""") & """", "")
                     rln += "," & RS1("tb1_H05601")
                     rln += "," & RS1("tb1_H06601")
                     rln += "," & RS1("tb1_H05701")
                     rln += "," & RS1("tb1_H05801")
                     rln += "," & RS1("tb1_H05901")
                     rln += "," & RS1("tb1_H06001")
-                    rln += "," & If(Not IsDBNull(RS1("tb1_H01002")) AndAlso RS1("tb1_H01002").Length > 0, """" & RS1("tb1_H01002") & """", "")
+                    rln += "," & If(Not IsDBNull(RS1("tb1_H01002")) AndAlso RS1("tb1_H01002").Length > 0, """" & Replace(CStr(RS1("tb1_H01002")), """", """""") & """", "")
                     rln += "," & RS1("tb1_H05602")
                     rln += "," & RS1("tb1_H06602")
                     rln += "," & RS1("tb1_H05702")
                     rln += "," & RS1("tb1_H05802")
                     rln += "," & RS1("tb1_H05902")
                     rln += "," & RS1("tb1_H06002")
-                    rln += "," & If(Not IsDBNull(RS1("tb1_H01003")) AndAlso RS1("tb1_H01003").Length > 0, """" & RS1("tb1_H01003") & """", "")
+                    rln += "," & If(Not IsDBNull(RS1("tb1_H01003")) AndAlso RS1("tb1_H01003").Length > 0, """" & Replace(CStr(RS1("tb1_H01003")), """", """""") & """", "")
                     rln += "," & RS1("tb1_H05603")
                     rln += "," & RS1("tb1_H06603")
                     rln += "," & RS1("tb1_H05703")
                     rln += "," & RS1("tb1_H05803")
                     rln += "," & RS1("tb1_H05903")
                     rln += "," & RS1("tb1_H06003")
-                    rln += "," & If(Not IsDBNull(RS1("tb1_H01004")) AndAlso RS1("tb1_H01004").Length > 0, """" & RS1("tb1_H01004") & """", "")
+                    rln += "," & If(Not IsDBNull(RS1("tb1_H01004")) AndAlso RS1("tb1_H01004").Length > 0, """" & Replace(CStr(RS1("tb1_H01004")), """", """""") & """", "")
                     rln += "," & RS1("tb1_H05604")
                     rln += "," & RS1("tb1_H06604")
                     rln += "," & RS1("tb1_H05704")
@@ -197,20 +197,23 @@ Partial Public Class CSVCLASS
 
         Catch ex As Exception
             ' Prefixes the function name and keeps the original exception as the inner one.
+            OUTCNT = 0
             Throw New Exception("基24F2続CSV出力 " & ex.Message, ex)
 
         Finally
             If fileOpened Then
                 sw.Close()
             End If
-            ' Also runs after an error. A header-only file is deleted; otherwise the written rows,
-            ' e.g. 3, are added to CHKCNT, even when an error stopped the export partway.
+            ' Also runs after an error, which sets OUTCNT to 0. A header-only or partly written
+            ' file is deleted; otherwise the written rows, e.g. 3, are added to CHKCNT.
             If OUTCNT = 0 And File.Exists(pPATH) Then
                 File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
             End If
-            RS1.Dispose()
+            If RS1 IsNot Nothing Then
+                RS1.Dispose()
+            End If
         End Try
 
         基24F2続CSV出力 = True
