@@ -282,7 +282,7 @@ Partial Public Class CSVCLASS
                     vLine &= "," & """" & Refer("保険者マスタ", "HNM", "TCD=" & RS.Item("tb1_都道府県番号") & " AND " & "HCD" & "=" & RS.Item("tb1_保険者番号")) & """"
                     ' Free text is quoted only when present. NULL or an empty string leaves the
                     ' field empty and unquoted, so the column count stays the same.
-                    vLine &= "," & If(Not (IsDBNull(RS.Item("tb1_H01001"))) AndAlso RS.Item("tb1_H01001").Length > 0, """" & RS.Item("tb1_H01001") & """", "")
+                    vLine &= "," & If(Not (IsDBNull(RS.Item("tb1_H01001"))) AndAlso RS.Item("tb1_H01001").Length > 0, """" & Replace(CStr(RS.Item("tb1_H01001")), """", """""") & """", "")
                     ' Fields wrapped in Int are written as whole numbers, floored, so 12.7 gives
                     ' 12 and -0.5 gives -1. The other fields go out as the driver returns them.
                     vLine &= "," & RS.Item("tb1_H07101")
@@ -307,7 +307,7 @@ Partial Public Class CSVCLASS
                     vLine &= "," & RS.Item("tb2_H11001")
                     ' Block 02, written under the header codes with suffix A, in the same layout
                     ' as block 01.
-                    vLine &= "," & If(Not (IsDBNull(RS.Item("tb1_H01002"))) AndAlso RS.Item("tb1_H01002").Length > 0, """" & RS.Item("tb1_H01002") & """", "")   'H01002
+                    vLine &= "," & If(Not (IsDBNull(RS.Item("tb1_H01002"))) AndAlso RS.Item("tb1_H01002").Length > 0, """" & Replace(CStr(RS.Item("tb1_H01002")), """", """""") & """", "")   'H01002
                     vLine &= "," & RS.Item("tb1_H07102")
                     vLine &= "," & Int(RS.Item("tb1_H07802"))
                     vLine &= "," & Int(RS.Item("tb1_H07902"))
@@ -329,7 +329,7 @@ Partial Public Class CSVCLASS
                     vLine &= "," & RS.Item("tb2_H10902")
                     vLine &= "," & RS.Item("tb2_H11002")
                     ' Block 03, written under the header codes with suffix B.
-                    vLine &= "," & If(Not (IsDBNull(RS.Item("tb1_H01003"))) AndAlso RS.Item("tb1_H01003").Length > 0, """" & RS.Item("tb1_H01003") & """", "")  'H01003
+                    vLine &= "," & If(Not (IsDBNull(RS.Item("tb1_H01003"))) AndAlso RS.Item("tb1_H01003").Length > 0, """" & Replace(CStr(RS.Item("tb1_H01003")), """", """""") & """", "")  'H01003
                     vLine &= "," & RS.Item("tb1_H07103")
                     vLine &= "," & Int(RS.Item("tb1_H07803"))
                     vLine &= "," & Int(RS.Item("tb1_H07903"))
@@ -351,7 +351,7 @@ Partial Public Class CSVCLASS
                     vLine &= "," & RS.Item("tb2_H10903")
                     vLine &= "," & RS.Item("tb2_H11003")
                     ' Block 04, written under the header codes with suffix C.
-                    vLine &= "," & If(Not (IsDBNull(RS.Item("tb1_H01004"))) AndAlso RS.Item("tb1_H01004").Length > 0, """" & RS.Item("tb1_H01004") & """", "")  'H01004
+                    vLine &= "," & If(Not (IsDBNull(RS.Item("tb1_H01004"))) AndAlso RS.Item("tb1_H01004").Length > 0, """" & Replace(CStr(RS.Item("tb1_H01004")), """", """""") & """", "")  'H01004
                     vLine &= "," & RS.Item("tb1_H07104")
                     vLine &= "," & Int(RS.Item("tb1_H07804"))
                     vLine &= "," & Int(RS.Item("tb1_H07904"))
@@ -386,6 +386,7 @@ Partial Public Class CSVCLASS
         Catch ex As Exception
             ' The function name is prefixed to the message and the original exception is kept as
             ' inner, so callers see which export failed.
+            OUTCNT = 0
             Throw New Exception("基24F3CSV出力 " & ex.Message, ex)
         Finally
             ' The writer must be closed before the delete below, or the open handle blocks
@@ -396,15 +397,17 @@ Partial Public Class CSVCLASS
             End If
 
             ' A file holding only the header line is removed, so callers find no file when nothing
-            ' matched. This Finally also runs when the Catch rethrows, so a failure before the
-            ' first row deletes the file too. Written rows are added to the running total CHKCNT.
+            ' matched. This Finally also runs when the Catch rethrows after setting OUTCNT to 0, so
+            ' a failure deletes the file too. Written rows are added to the running total CHKCNT.
             If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
             End If
 
-            RS.Dispose()
+            If RS IsNot Nothing Then
+                RS.Dispose()
+            End If
         End Try
 
 
