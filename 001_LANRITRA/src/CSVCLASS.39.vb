@@ -318,7 +318,7 @@ Partial Public Class CSVCLASS
                     ' otherwise the field is left blank, with no quotes. Length is resolved
                     ' late-bound, so the column has to come back as a string. The same rule is
                     ' repeated for H01002, H01003 and H01004.
-                    OutLine = OutLine & "," & If(Not IsDBNull(datareader1("tb1_H01001")) AndAlso datareader1("tb1_H01001").Length > 0, """" & datareader1("tb1_H01001") & """", "")
+                    OutLine = OutLine & "," & If(Not IsDBNull(datareader1("tb1_H01001")) AndAlso datareader1("tb1_H01001").Length > 0, """" & Replace(CStr(datareader1("tb1_H01001")), """", """""") & """", "")
                     ' Numeric fields are appended unquoted, in whatever form the late-bound &
                     ' operator renders the value.
                     OutLine = OutLine & "," & datareader1("tb1_H09101")
@@ -359,7 +359,7 @@ Partial Public Class CSVCLASS
                     OutLine = OutLine & "," & datareader1("tb3_H19801")
                     OutLine = OutLine & "," & datareader1("tb2_H13901")
                     OutLine = OutLine & "," & datareader1("tb2_H14001")
-                    OutLine = OutLine & "," & If(Not IsDBNull(datareader1("tb1_H01002")) AndAlso datareader1("tb1_H01002").Length > 0, """" & datareader1("tb1_H01002") & """", "")
+                    OutLine = OutLine & "," & If(Not IsDBNull(datareader1("tb1_H01002")) AndAlso datareader1("tb1_H01002").Length > 0, """" & Replace(CStr(datareader1("tb1_H01002")), """", """""") & """", "")
                     OutLine = OutLine & "," & datareader1("tb1_H09102")
                     OutLine = OutLine & "," & datareader1("tb1_H21102")
                     OutLine = OutLine & "," & datareader1("tb1_H09202")
@@ -398,7 +398,7 @@ Partial Public Class CSVCLASS
                     OutLine = OutLine & "," & datareader1("tb3_H19802")
                     OutLine = OutLine & "," & datareader1("tb2_H13902")
                     OutLine = OutLine & "," & datareader1("tb2_H14002")
-                    OutLine = OutLine & "," & If(Not IsDBNull(datareader1("tb1_H01003")) AndAlso datareader1("tb1_H01003").Length > 0, """" & datareader1("tb1_H01003") & """", "")
+                    OutLine = OutLine & "," & If(Not IsDBNull(datareader1("tb1_H01003")) AndAlso datareader1("tb1_H01003").Length > 0, """" & Replace(CStr(datareader1("tb1_H01003")), """", """""") & """", "")
                     OutLine = OutLine & "," & datareader1("tb1_H09103")
                     OutLine = OutLine & "," & datareader1("tb1_H21103")
                     OutLine = OutLine & "," & datareader1("tb1_H09203")
@@ -437,7 +437,7 @@ Partial Public Class CSVCLASS
                     OutLine = OutLine & "," & datareader1("tb3_H19803")
                     OutLine = OutLine & "," & datareader1("tb2_H13903")
                     OutLine = OutLine & "," & datareader1("tb2_H14003")
-                    OutLine = OutLine & "," & If(Not IsDBNull(datareader1("tb1_H01004")) AndAlso datareader1("tb1_H01004").Length > 0, """" & datareader1("tb1_H01004") & """", "")
+                    OutLine = OutLine & "," & If(Not IsDBNull(datareader1("tb1_H01004")) AndAlso datareader1("tb1_H01004").Length > 0, """" & Replace(CStr(datareader1("tb1_H01004")), """", """""") & """", "")
                     OutLine = OutLine & "," & datareader1("tb1_H09104")
                     OutLine = OutLine & "," & datareader1("tb1_H21104")
                     OutLine = OutLine & "," & datareader1("tb1_H09204")
@@ -531,8 +531,9 @@ Partial Public Class CSVCLASS
 
         Catch ex As Exception
             ' The message is prefixed with the method name, and the original exception is kept as
-            ' InnerException. Finally still closes the writer and then deletes or counts the file
-            ' before the exception leaves.
+            ' InnerException. OUTCNT is set to 0, so Finally still closes the writer and then
+            ' deletes the file before the exception leaves.
+            OUTCNT = 0
             Throw New Exception("基24F4CSV出力 " & ex.Message, ex)
 
         Finally
@@ -548,8 +549,8 @@ Partial Public Class CSVCLASS
 
             ' This runs on success and on error alike. OUTCNT counts data rows only, so a file
             ' holding just the header is removed and adds nothing to CHKCNT. If an exception comes
-            ' after some rows were written, the partial file is kept and those rows are still
-            ' added to CHKCNT.
+            ' after some rows were written, Catch has set OUTCNT to 0, so the partial file is
+            ' removed too and nothing is added to CHKCNT.
             If OUTCNT = 0 And File.Exists(pPATH) = True Then
                 File.Delete(pPATH)
             Else
@@ -557,8 +558,10 @@ Partial Public Class CSVCLASS
 
             End If
 
-            ' The reader is disposed on both the normal path and the error path.
-            datareader1.Dispose()
+            ' The reader is disposed on both the normal path and the error path, when it was opened.
+            If datareader1 IsNot Nothing Then
+                datareader1.Dispose()
+            End If
 
         End Try
 
