@@ -383,16 +383,20 @@ Partial Public Class CSVCLASS
             If writeFlag = True Then
                 OS.Close()
             End If
-            ' A header-only file is deleted, and so is a file that failed before any row was
-            ' written. Because the open overwrote any earlier file, no file is left at pPATH in
+            ' A header-only file is deleted, and so is any file whose write did not complete.
+            ' Because the open overwrote any earlier file, no file is left at pPATH in
             ' either case.
-            If (OUTCNT = 0 And System.IO.File.Exists(pPATH) = True) Then
-                System.IO.File.Delete(pPATH)
+            If (writeFlag = True Or OUTCNT = 0) Then
+                If System.IO.File.Exists(pPATH) = True Then
+                    System.IO.File.Delete(pPATH)
+                End If
             Else
                 ' Only counts from kept files are added to the running total.
                 CHKCNT += OUTCNT
             End If
-            R.Dispose()
+            If R IsNot Nothing Then
+                R.Dispose()
+            End If
         End Try
         '==============================================================================================================
 
