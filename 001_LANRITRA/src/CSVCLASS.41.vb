@@ -212,67 +212,67 @@ Partial Public Class CSVCLASS
                     ' quoted when present and non-empty, and a null or empty value becomes an
                     ' empty unquoted field. All other answer columns are written without quotes.
                     OutString = OutString & "," & If(Not IsDBNull(READ_Renamed("tb1_A01001")) AndAlso _
-                                                                 READ_Renamed("tb1_A01001").Length > 0, """" & READ_Renamed("tb1_A01001") & """", "")
+                                                                 READ_Renamed("tb1_A01001").Length > 0, """" & Replace(CStr(READ_Renamed("tb1_A01001")), """", """""") & """", "")
                     OutString = OutString & "," & READ_Renamed("tb1_A03101")
                     OutString = OutString & "," & READ_Renamed("tb1_A03201")
                     OutString = OutString & "," & If(Not IsDBNull(READ_Renamed("tb1_A01601")) AndAlso _
-                                                                 READ_Renamed("tb1_A01601").Length > 0, """" & READ_Renamed("tb1_A01601") & """", "")
+                                                                 READ_Renamed("tb1_A01601").Length > 0, """" & Replace(CStr(READ_Renamed("tb1_A01601")), """", """""") & """", "")
                     OutString = OutString & "," & READ_Renamed("tb1_A03701")
                     OutString = OutString & "," & READ_Renamed("tb1_A03801")
                     OutString = OutString & "," & If(Not IsDBNull(READ_Renamed("tb1_A01301")) AndAlso _
-                                                                 READ_Renamed("tb1_A01301").Length > 0, """" & READ_Renamed("tb1_A01301") & """", "")
+                                                                 READ_Renamed("tb1_A01301").Length > 0, """" & Replace(CStr(READ_Renamed("tb1_A01301")), """", """""") & """", "")
                     OutString = OutString & "," & READ_Renamed("tb1_A03401")
                     OutString = OutString & "," & READ_Renamed("tb1_A03501")
                     OutString = OutString & "," & If(Not IsDBNull(READ_Renamed("tb1_A01901")) AndAlso _
-                                                                 READ_Renamed("tb1_A01901").Length > 0, """" & READ_Renamed("tb1_A01901") & """", "")
+                                                                 READ_Renamed("tb1_A01901").Length > 0, """" & Replace(CStr(READ_Renamed("tb1_A01901")), """", """""") & """", "")
                     OutString = OutString & "," & READ_Renamed("tb1_A03901")
                     OutString = OutString & "," & READ_Renamed("tb1_A04001")
                     OutString = OutString & "," & If(Not IsDBNull(READ_Renamed("tb1_A01002")) AndAlso _
-                                                                 READ_Renamed("tb1_A01002").Length > 0, """" & READ_Renamed("tb1_A01002") & """", "")
+                                                                 READ_Renamed("tb1_A01002").Length > 0, """" & Replace(CStr(READ_Renamed("tb1_A01002")), """", """""") & """", "")
                     OutString = OutString & "," & READ_Renamed("tb1_A03102")
                     OutString = OutString & "," & READ_Renamed("tb1_A03202")
                     OutString = OutString & "," & If(Not IsDBNull(READ_Renamed("tb1_A01602")) AndAlso _
-                                                                 READ_Renamed("tb1_A01602").Length > 0, """" & READ_Renamed("tb1_A01602") & """", "")
+                                                                 READ_Renamed("tb1_A01602").Length > 0, """" & Replace(CStr(READ_Renamed("tb1_A01602")), """", """""") & """", "")
                     OutString = OutString & "," & READ_Renamed("tb1_A03702")
                     OutString = OutString & "," & READ_Renamed("tb1_A03802")
                     OutString = OutString & "," & If(Not IsDBNull(READ_Renamed("tb1_A01302")) AndAlso _
-                                                                 READ_Renamed("tb1_A01302").Length > 0, """" & READ_Renamed("tb1_A01302") & """", "")
+                                                                 READ_Renamed("tb1_A01302").Length > 0, """" & Replace(CStr(READ_Renamed("tb1_A01302")), """", """""") & """", "")
                     OutString = OutString & "," & READ_Renamed("tb1_A03402")
                     OutString = OutString & "," & READ_Renamed("tb1_A03502")
                     OutString = OutString & "," & If(Not IsDBNull(READ_Renamed("tb1_A01902")) AndAlso _
-                                                                 READ_Renamed("tb1_A01902").Length > 0, """" & READ_Renamed("tb1_A01902") & """", "")
+                                                                 READ_Renamed("tb1_A01902").Length > 0, """" & Replace(CStr(READ_Renamed("tb1_A01902")), """", """""") & """", "")
                     OutString = OutString & "," & READ_Renamed("tb1_A03902")
                     OutString = OutString & "," & READ_Renamed("tb1_A04002")
                     OutString = OutString & "," & If(Not IsDBNull(READ_Renamed("tb1_A01003")) AndAlso _
-                                                                 READ_Renamed("tb1_A01003").Length > 0, """" & READ_Renamed("tb1_A01003") & """", "")
+                                                                 READ_Renamed("tb1_A01003").Length > 0, """" & Replace(CStr(READ_Renamed("tb1_A01003")), """", """""") & """", "")
                     OutString = OutString & "," & READ_Renamed("tb1_A03103")
                     OutString = OutString & "," & READ_Renamed("tb1_A03203")
                     OutString = OutString & "," & If(Not IsDBNull(READ_Renamed("tb1_A01603")) AndAlso _
-                                                                 READ_Renamed("tb1_A01603").Length > 0, """" & READ_Renamed("tb1_A01603") & """", "")
+                                                                 READ_Renamed("tb1_A01603").Length > 0, """" & Replace(CStr(READ_Renamed("tb1_A01603")), """", """""") & """", "")
                     OutString = OutString & "," & READ_Renamed("tb1_A03703")
                     OutString = OutString & "," & READ_Renamed("tb1_A03803")
                     OutString = OutString & "," & If(Not IsDBNull(READ_Renamed("tb1_A01303")) AndAlso _
-                                                                 READ_Renamed("tb1_A01303").Length > 0, """" & READ_Renamed("tb1_A01303") & """", "")
+                                                                 READ_Renamed("tb1_A01303").Length > 0, """" & Replace(CStr(READ_Renamed("tb1_A01303")), """", """""") & """", "")
                     OutString = OutString & "," & READ_Renamed("tb1_A03403")
                     OutString = OutString & "," & READ_Renamed("tb1_A03503")
                     OutString = OutString & "," & If(Not IsDBNull(READ_Renamed("tb1_A01903")) AndAlso _
-                                                                 READ_Renamed("tb1_A01903").Length > 0, """" & READ_Renamed("tb1_A01903") & """", "")
+                                                                 READ_Renamed("tb1_A01903").Length > 0, """" & Replace(CStr(READ_Renamed("tb1_A01903")), """", """""") & """", "")
                     OutString = OutString & "," & READ_Renamed("tb1_A03903")
                     OutString = OutString & "," & READ_Renamed("tb1_A04003")
                     OutString = OutString & "," & If(Not IsDBNull(READ_Renamed("tb1_A01004")) AndAlso _
-                                                                 READ_Renamed("tb1_A01004").Length > 0, """" & READ_Renamed("tb1_A01004") & """", "")
+                                                                 READ_Renamed("tb1_A01004").Length > 0, """" & Replace(CStr(READ_Renamed("tb1_A01004")), """", """""") & """", "")
                     OutString = OutString & "," & READ_Renamed("tb1_A03104")
                     OutString = OutString & "," & READ_Renamed("tb1_A03204")
                     OutString = OutString & "," & If(Not IsDBNull(READ_Renamed("tb1_A01604")) AndAlso _
-                                                                 READ_Renamed("tb1_A01604").Length > 0, """" & READ_Renamed("tb1_A01604") & """", "")
+                                                                 READ_Renamed("tb1_A01604").Length > 0, """" & Replace(CStr(READ_Renamed("tb1_A01604")), """", """""") & """", "")
                     OutString = OutString & "," & READ_Renamed("tb1_A03704")
                     OutString = OutString & "," & READ_Renamed("tb1_A03804")
                     OutString = OutString & "," & If(Not IsDBNull(READ_Renamed("tb1_A01304")) AndAlso _
-                                                                 READ_Renamed("tb1_A01304").Length > 0, """" & READ_Renamed("tb1_A01304") & """", "")
+                                                                 READ_Renamed("tb1_A01304").Length > 0, """" & Replace(CStr(READ_Renamed("tb1_A01304")), """", """""") & """", "")
                     OutString = OutString & "," & READ_Renamed("tb1_A03404")
                     OutString = OutString & "," & READ_Renamed("tb1_A03504")
                     OutString = OutString & "," & If(Not IsDBNull(READ_Renamed("tb1_A01904")) AndAlso _
-                                                                 READ_Renamed("tb1_A01904").Length > 0, """" & READ_Renamed("tb1_A01904") & """", "")
+                                                                 READ_Renamed("tb1_A01904").Length > 0, """" & Replace(CStr(READ_Renamed("tb1_A01904")), """", """""") & """", "")
                     OutString = OutString & "," & READ_Renamed("tb1_A03904")
                     OutString = OutString & "," & READ_Renamed("tb1_A04004")
                     OutString = OutString & "," & READ_Renamed("tb1_A041")
@@ -300,6 +300,7 @@ Partial Public Class CSVCLASS
         Catch ex As Exception
             ' The function name is prepended to the message, and the original exception is kept as
             ' the inner exception.
+            OUTCNT = 0
             Throw New Exception("基25F1CSV出力 " & ex.Message, ex)
         Finally
             ' Reached only when the writer was opened but not yet closed, which means an exception
@@ -307,15 +308,17 @@ Partial Public Class CSVCLASS
             If CloseFlg = True Then
                 objWriter.Close()
             End If
-            ' A file holding only the header is deleted. This includes runs where the query failed
-            ' after OUTCNT was reset. Otherwise the rows written, even from a run that failed
-            ' partway, are added to CHKCNT and the file is kept.
+            ' A file holding only the header is deleted, and so is one from a run that failed,
+            ' because Catch sets OUTCNT to 0. Otherwise the rows written are added to CHKCNT and
+            ' the file is kept.
             If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
             End If
-            READ_Renamed.Dispose()
+            If READ_Renamed IsNot Nothing Then
+                READ_Renamed.Dispose()
+            End If
         End Try
 
         基25F1CSV出力 = True
