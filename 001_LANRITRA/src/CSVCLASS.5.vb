@@ -419,11 +419,11 @@ Partial Public Class CSVCLASS
                 WSTREAM.Close()
             End If
 
-            ' A file with only a header is removed, whether there were no matching rows or the
-            ' query threw. File.Exists guards the case where the file is already gone.
-            If OUTCNT = 0 And System.IO.File.Exists(WCSVFILE) Then
+            ' A file with only a header, or one cut short by an exception, is removed. File.Exists
+            ' guards the case where the file is already gone.
+            If (OUTCNT = 0 Or exist_flg) And System.IO.File.Exists(WCSVFILE) Then
                 System.IO.File.Delete(WCSVFILE)
-            Else
+            ElseIf Not exist_flg Then
                 ' CHKCNT is never reset here. It accumulates rows across calls, so the caller owns
                 ' its starting value.
                 CHKCNT = CHKCNT + OUTCNT
