@@ -250,20 +250,23 @@ Partial Public Class CSVCLASS
         Catch ex As Exception
             ' The function name is added to the message, and the original exception is kept as the
             ' inner one.
+            OUTCNT = 0
             Throw New Exception("基23CSV出力 " & ex.Message, ex)
         Finally
             If WW_ERR Then
                 WW_lod_strem.Close()
             End If
-            ' This also runs after an exception. If no rows were written, the file is deleted,
-            ' even one holding only the header. Otherwise the rows written so far are added to
-            ' CHKCNT and the file is kept.
+            ' This also runs after an exception, which sets OUTCNT to 0. If no rows were written
+            ' or the export failed, the file is deleted, even one holding only the header.
+            ' Otherwise the rows written are added to CHKCNT and the file is kept.
             If OUTCNT = 0 And File.Exists(pPATH) Then
                 File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
             End If
-            DR.Dispose()
+            If DR IsNot Nothing Then
+                DR.Dispose()
+            End If
         End Try
 
 
