@@ -89,10 +89,10 @@ Partial Public Class CSVCLASS
                     ' other value is wrapped in quotes.
                     wDATA = wDATA & "," & If(Not IsDBNull(myReader("tb1_H011")) _
                                                                    AndAlso myReader("tb1_H011").Length > 0,
-                                                                    """" & myReader("tb1_H011") & """", "")
+                                                                    """" & Replace(CStr(myReader("tb1_H011")), """", """""") & """", "")
                     wDATA = wDATA & "," & If(Not IsDBNull(myReader("tb1_H012A")) _
                                                                    AndAlso myReader("tb1_H012A").Length > 0,
-                                                                    """" & myReader("tb1_H012A") & """", "")
+                                                                    """" & Replace(CStr(myReader("tb1_H012A")), """", """""") & """", "")
                     If Not IsDBNull(myReader("tb1_H013")) Then
                         wDATA += ",""" & GetWareki2(myReader("tb1_H013"), "ggJJ年ZM月ZD日") & """"
                     Else
@@ -102,19 +102,19 @@ Partial Public Class CSVCLASS
                     End If
                     wDATA = wDATA & "," & If(Not IsDBNull(myReader("tb1_H017")) _
                                                                    AndAlso myReader("tb1_H017").Length > 0,
-                                                                    """" & myReader("tb1_H017") & """", "")
+                                                                    """" & Replace(CStr(myReader("tb1_H017")), """", """""") & """", "")
                     wDATA = wDATA & "," & If(Not IsDBNull(myReader("tb1_H018")) _
                                                                    AndAlso myReader("tb1_H018").Length > 0,
-                                                                    """" & myReader("tb1_H018") & """", "")
+                                                                    """" & Replace(CStr(myReader("tb1_H018")), """", """""") & """", "")
                     wDATA = wDATA & "," & If(Not IsDBNull(myReader("tb1_H019")) _
                                                                    AndAlso myReader("tb1_H019").Length > 0,
-                                                                    """" & myReader("tb1_H019") & """", "")
+                                                                    """" & Replace(CStr(myReader("tb1_H019")), """", """""") & """", "")
                     wDATA = wDATA & "," & If(Not IsDBNull(myReader("tb1_H020")) _
                                                                    AndAlso myReader("tb1_H020").Length > 0,
-                                                                    """" & myReader("tb1_H020") & """", "")
+                                                                    """" & Replace(CStr(myReader("tb1_H020")), """", """""") & """", "")
                     wDATA = wDATA & "," & If(Not IsDBNull(myReader("tb1_H021")) _
                                                                    AndAlso myReader("tb1_H021").Length > 0,
-                                                                    """" & myReader("tb1_H021") & """", "")
+                                                                    """" & Replace(CStr(myReader("tb1_H021")), """", """""") & """", "")
 
                     ' These values are written unquoted, exactly as the reader returns them.
                     wDATA = wDATA & "," & myReader("tb1_H031")
@@ -131,18 +131,19 @@ Partial Public Class CSVCLASS
         Catch ex As Exception
             ' The method name is added to the message, and the original exception is kept as the
             ' inner exception.
+            OUTCNT = 0
             Throw New Exception("基2CSV出力 " & ex.Message, ex)
         Finally
             If OUTCSV_open = True Then objFileWriter.Close()
             ' A file holding only the header row is deleted. Only files that keep data rows add
-            ' their count to CHKCNT. This also runs after an exception, so a failure partway
-            ' through keeps the rows already written and adds them to CHKCNT.
+            ' their count to CHKCNT. This also runs after an exception, which sets OUTCNT to 0,
+            ' so a failure partway through deletes the file and adds nothing to CHKCNT.
             If OUTCNT = 0 And File.Exists(pPATH) = True Then
                 File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
             End If
-            myReader.Dispose()
+            If myReader IsNot Nothing Then myReader.Dispose()
         End Try
         基2CSV出力 = True
     End Function
@@ -219,10 +220,10 @@ Partial Public Class CSVCLASS
                     wDATA += ",""" & Refer("保険者マスタ", "HNM", "TCD=" & myReader("tb1_都道府県番号") & " AND " & "HCD" & "=" & myReader("tb1_保険者番号")) & """"
                     wDATA = wDATA & "," & If(Not IsDBNull(myReader("tb1_H011")) _
                                                                    AndAlso myReader("tb1_H011").Length > 0,
-                                                                    """" & myReader("tb1_H011") & """", "")
+                                                                    """" & Replace(CStr(myReader("tb1_H011")), """", """""") & """", "")
                     wDATA = wDATA & "," & If(Not IsDBNull(myReader("tb1_H012A")) _
                                                                    AndAlso myReader("tb1_H012A").Length > 0,
-                                                                    """" & myReader("tb1_H012A") & """", "")
+                                                                    """" & Replace(CStr(myReader("tb1_H012A")), """", """""") & """", "")
                     If Not IsDBNull(myReader("tb1_H013")) Then
                         wDATA += ",""" & GetWareki2(myReader("tb1_H013"), "ggJJ年ZM月ZD日") & """"
                     Else
@@ -230,19 +231,19 @@ Partial Public Class CSVCLASS
                     End If
                     wDATA = wDATA & "," & If(Not IsDBNull(myReader("tb1_H017")) _
                                                                    AndAlso myReader("tb1_H017").Length > 0,
-                                                                    """" & myReader("tb1_H017") & """", "")
+                                                                    """" & Replace(CStr(myReader("tb1_H017")), """", """""") & """", "")
                     wDATA = wDATA & "," & If(Not IsDBNull(myReader("tb1_H018")) _
                                                                    AndAlso myReader("tb1_H018").Length > 0,
-                                                                    """" & myReader("tb1_H018") & """", "")
+                                                                    """" & Replace(CStr(myReader("tb1_H018")), """", """""") & """", "")
                     wDATA = wDATA & "," & If(Not IsDBNull(myReader("tb1_H019")) _
                                                                    AndAlso myReader("tb1_H019").Length > 0,
-                                                                    """" & myReader("tb1_H019") & """", "")
+                                                                    """" & Replace(CStr(myReader("tb1_H019")), """", """""") & """", "")
                     wDATA = wDATA & "," & If(Not IsDBNull(myReader("tb1_H020")) _
                                                                    AndAlso myReader("tb1_H020").Length > 0,
-                                                                    """" & myReader("tb1_H020") & """", "")
+                                                                    """" & Replace(CStr(myReader("tb1_H020")), """", """""") & """", "")
                     wDATA = wDATA & "," & If(Not IsDBNull(myReader("tb1_H021")) _
                                                                    AndAlso myReader("tb1_H021").Length > 0,
-                                                                    """" & myReader("tb1_H021") & """", "")
+                                                                    """" & Replace(CStr(myReader("tb1_H021")), """", """""") & """", "")
 
                     ' A NULL date writes the same blank placeholder as H013, keeping the columns
                     ' aligned.
@@ -264,6 +265,7 @@ Partial Public Class CSVCLASS
             OUTCSV_open = False
             Exit Try
         Catch ex As Exception
+            OUTCNT = 0
             Throw New Exception("基7CSV出力 " & ex.Message, ex)
         Finally
             If OUTCSV_open = True Then objFileWriter.Close()
@@ -272,7 +274,7 @@ Partial Public Class CSVCLASS
             Else
                 CHKCNT = CHKCNT + OUTCNT
             End If
-            myReader.Dispose()
+            If myReader IsNot Nothing Then myReader.Dispose()
         End Try
         基7CSV出力 = True
     End Function
