@@ -228,9 +228,9 @@ Partial Public Class CSVCLASS
                 SYYYY = DBCR("SDATE")
                 SYYYY = SYYYY.Substring(0, 4)
                 YYYY = (Integer.Parse(pDate.Substring(0, 4)) - Integer.Parse(SYYYY) + 1).ToString("00")
-                ' Month is read from characters 5-6 of pDate, so the input needs a separator at
-                ' position 4. "2020/03/15" gives the era year followed by "03".
-                GetWarekiYM = "  " & GENGO & " " & YYYY & pDate.Substring(5, 2)
+                ' Month is taken from the parsed date, so "2020/3/15" gives the era year followed
+                ' by "03", as "2020/03/15" does.
+                GetWarekiYM = "  " & GENGO & " " & YYYY & CYYYY.Substring(4, 2)
             End If
 
             Exit Function
@@ -551,6 +551,8 @@ Partial Public Class CSVCLASS
             DBCR.Dispose()
         Catch ex As Exception
             Throw New Exception("Refer", ex)
+        Finally
+            If DBCR IsNot Nothing Then DBCR.Dispose()
         End Try
     End Function
 
@@ -586,6 +588,8 @@ Partial Public Class CSVCLASS
             DBCR.Dispose()
         Catch ex As Exception
             Throw New Exception("Refer2 " & ex.Message, ex)
+        Finally
+            If DBCR IsNot Nothing Then DBCR.Dispose()
         End Try
     End Function
 
