@@ -496,7 +496,7 @@ Partial Public Class CSVCLASS
                     ' Only the H010 items are wrapped in double quotes, and only when they are
                     ' neither NULL nor empty; otherwise the field is left empty and unquoted. All
                     ' other values are written as read, without quotes.
-                    OutLine += "," & If(Not IsDBNull(RdTmp("tb1_H01001")) AndAlso (RdTmp("tb1_H01001")).Length > 0, """" & RdTmp("tb1_H01001") & """", "")
+                    OutLine += "," & If(Not IsDBNull(RdTmp("tb1_H01001")) AndAlso (RdTmp("tb1_H01001")).Length > 0, """" & Replace(CStr(RdTmp("tb1_H01001")), """", """""") & """", "")
                     OutLine += "," & RdTmp("tb1_H01101")
                     OutLine += "," & RdTmp("tb1_H01201")
                     OutLine += "," & RdTmp("tb1_H01301")
@@ -538,7 +538,7 @@ Partial Public Class CSVCLASS
 
                     ' From here the ...02 columns fill the #...A headers, in the same 37-item
                     ' order as the first block.
-                    OutLine += "," & If(Not IsDBNull(RdTmp("tb1_H01002")) AndAlso (RdTmp("tb1_H01002")).Length > 0, """" & RdTmp("tb1_H01002") & """", "")
+                    OutLine += "," & If(Not IsDBNull(RdTmp("tb1_H01002")) AndAlso (RdTmp("tb1_H01002")).Length > 0, """" & Replace(CStr(RdTmp("tb1_H01002")), """", """""") & """", "")
                     OutLine += "," & RdTmp("tb1_H01102")
                     OutLine += "," & RdTmp("tb1_H01202")
                     OutLine += "," & RdTmp("tb1_H01302")
@@ -577,7 +577,7 @@ Partial Public Class CSVCLASS
                     OutLine += "," & RdTmp("tb3_H11602")
 
                     ' The ...03 columns fill the #...B headers in the same order.
-                    OutLine += "," & If(Not IsDBNull(RdTmp("tb1_H01003")) AndAlso (RdTmp("tb1_H01003")).Length > 0, """" & RdTmp("tb1_H01003") & """", "")
+                    OutLine += "," & If(Not IsDBNull(RdTmp("tb1_H01003")) AndAlso (RdTmp("tb1_H01003")).Length > 0, """" & Replace(CStr(RdTmp("tb1_H01003")), """", """""") & """", "")
                     OutLine += "," & RdTmp("tb1_H01103")
                     OutLine += "," & RdTmp("tb1_H01203")
                     OutLine += "," & RdTmp("tb1_H01303")
@@ -616,7 +616,7 @@ Partial Public Class CSVCLASS
                     OutLine += "," & RdTmp("tb3_H11603")
 
                     ' The ...04 columns fill the #...C headers in the same order.
-                    OutLine += "," & If(Not IsDBNull(RdTmp("tb1_H01004")) AndAlso (RdTmp("tb1_H01004")).Length > 0, """" & RdTmp("tb1_H01004") & """", "")
+                    OutLine += "," & If(Not IsDBNull(RdTmp("tb1_H01004")) AndAlso (RdTmp("tb1_H01004")).Length > 0, """" & Replace(CStr(RdTmp("tb1_H01004")), """", """""") & """", "")
                     OutLine += "," & RdTmp("tb1_H01104")
                     OutLine += "," & RdTmp("tb1_H01204")
                     OutLine += "," & RdTmp("tb1_H01304")
@@ -705,6 +705,7 @@ Partial Public Class CSVCLASS
         Catch ex As Exception
             ' The method name is prefixed to the message and the original exception is kept as
             ' InnerException, so callers can tell which export failed.
+            OUTCNT = 0
             Throw New Exception("基21F1CSV出力 " & ex.Message, ex)
         Finally
             ' The writer must be closed before the File.Exists and File.Delete below, because an
@@ -714,10 +715,9 @@ Partial Public Class CSVCLASS
                 objFS.Close()
             End If
 
-            ' This also runs after a failure, so a run that fails before the first data row leaves
-            ' no file, while one that fails later keeps the partial file and still adds its rows
-            ' to CHKCNT. Only data rows count, so a file holding just the header row is deleted
-            ' and CHKCNT is left unchanged.
+            ' This also runs after a failure, which sets OUTCNT to 0, so a run that fails leaves
+            ' no file, even a partial one, and adds nothing to CHKCNT. Only data rows count, so a
+            ' file holding just the header row is deleted and CHKCNT is left unchanged.
             If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
 
                 System.IO.File.Delete(pPATH)
@@ -725,7 +725,9 @@ Partial Public Class CSVCLASS
                 CHKCNT = CHKCNT + OUTCNT
             End If
 
-            RdTmp.Dispose()
+            If RdTmp IsNot Nothing Then
+                RdTmp.Dispose()
+            End If
         End Try
 
         基21F1CSV出力 = True
