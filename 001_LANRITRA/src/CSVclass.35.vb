@@ -153,7 +153,7 @@ Partial Public Class CSVCLASS
                     ' A text column is quoted only when it holds something. NULL or empty gives an
                     ' empty field rather than "".
                     pOUTREC = pOUTREC & "," & If(Not IsDBNull(DR("tb1_H01001")) _
-                                                        AndAlso DR("tb1_H01001").Length > 0, """" & DR("tb1_H01001") & """", "")
+                                                        AndAlso DR("tb1_H01001").Length > 0, """" & Replace(CStr(DR("tb1_H01001")), """", """""") & """", "")
                     pOUTREC = pOUTREC & "," & DR("tb1_H05601")
                     pOUTREC = pOUTREC & "," & DR("tb1_H06601")
                     pOUTREC = pOUTREC & "," & DR("tb1_H05701")
@@ -161,7 +161,7 @@ Partial Public Class CSVCLASS
                     pOUTREC = pOUTREC & "," & DR("tb1_H05901")
                     pOUTREC = pOUTREC & "," & DR("tb1_H06001")
                     pOUTREC = pOUTREC & "," & If(Not IsDBNull(DR("tb1_H01002")) _
-                                                        AndAlso DR("tb1_H01002").Length > 0, """" & DR("tb1_H01002") & """", "")
+                                                        AndAlso DR("tb1_H01002").Length > 0, """" & Replace(CStr(DR("tb1_H01002")), """", """""") & """", "")
                     pOUTREC = pOUTREC & "," & DR("tb1_H05602")
                     pOUTREC = pOUTREC & "," & DR("tb1_H06602")
                     pOUTREC = pOUTREC & "," & DR("tb1_H05702")
@@ -169,7 +169,7 @@ Partial Public Class CSVCLASS
                     pOUTREC = pOUTREC & "," & DR("tb1_H05902")
                     pOUTREC = pOUTREC & "," & DR("tb1_H06002")
                     pOUTREC = pOUTREC & "," & If(Not IsDBNull(DR("tb1_H01003")) _
-                                                        AndAlso DR("tb1_H01003").Length > 0, """" & DR("tb1_H01003") & """", "")
+                                                        AndAlso DR("tb1_H01003").Length > 0, """" & Replace(CStr(DR("tb1_H01003")), """", """""") & """", "")
                     pOUTREC = pOUTREC & "," & DR("tb1_H05603")
                     pOUTREC = pOUTREC & "," & DR("tb1_H06603")
                     pOUTREC = pOUTREC & "," & DR("tb1_H05703")
@@ -177,7 +177,7 @@ Partial Public Class CSVCLASS
                     pOUTREC = pOUTREC & "," & DR("tb1_H05903")
                     pOUTREC = pOUTREC & "," & DR("tb1_H06003")
                     pOUTREC = pOUTREC & "," & If(Not IsDBNull(DR("tb1_H01004")) _
-                                                        AndAlso DR("tb1_H01004").Length > 0, """" & DR("tb1_H01004") & """", "")
+                                                        AndAlso DR("tb1_H01004").Length > 0, """" & Replace(CStr(DR("tb1_H01004")), """", """""") & """", "")
                     pOUTREC = pOUTREC & "," & DR("tb1_H05604")
                     pOUTREC = pOUTREC & "," & DR("tb1_H06604")
                     pOUTREC = pOUTREC & "," & DR("tb1_H05704")
@@ -201,6 +201,7 @@ Partial Public Class CSVCLASS
             FileOpenFlg = False
 
         Catch ex As Exception
+            OUTCNT = 0
             Throw New Exception("基24F2CSV出力 " & ex.Message, ex)
         Finally
             If FileOpenFlg = True Then
@@ -209,7 +210,7 @@ Partial Public Class CSVCLASS
             ' This runs on failure too. If no data row was written, the header-only file is
             ' removed. Otherwise this call's rows are added to the running CHKCNT.
             If OUTCNT = 0 And File.Exists(pPATH) = True Then File.Delete(pPATH) Else CHKCNT = CHKCNT + OUTCNT
-            DR.Dispose()
+            If DR IsNot Nothing Then DR.Dispose()
         End Try
         Return True
     End Function
