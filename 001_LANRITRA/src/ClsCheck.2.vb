@@ -114,8 +114,8 @@ Partial Public Class ClsCheck
                             C_SQL = C_SQL & "," & CHERRW(1, r)          '//都道府県
                             C_SQL = C_SQL & "," & CHERRW(2, r)        '//保険者
                             C_SQL = C_SQL & "," & CHERRW(3, r)             '//単体
-                            C_SQL = C_SQL & "," & CHERRW(3, r)             '//単体
                             C_SQL = C_SQL & "," & level                   '//基礎or単体
+                            C_SQL = C_SQL & ",'" & Replace(CHERRW(4, r), "'", "''") & "'"              '//様式
                             C_SQL = C_SQL & ",'" & Replace(errcd, "'", "''") & "'"              '//様式
                             C_SQL = C_SQL & ",'" & Replace(subject, "'", "''") & "'"         '//項目名
                             C_SQL = C_SQL & ",'" & Replace(naiyou, "'", "''") & "'"        '//項目型
