@@ -88,50 +88,50 @@ Partial Public Class ClsCheck
                     ' shows as "1,234".
                     CHERRW(89, OUTCNT) = Val(cn("tb1_H04101")).ToString("#,0")
                     CHERRW(173, OUTCNT) = "｢1｣･｢2｣･｢3｣"
-                    CHERRW(257, OUTCNT) = If(cn("tb1_H04101") = 1 Or cn("tb1_H04101") = 2 Or cn("tb1_H04101") = 3, "○", "×")
+                    CHERRW(257, OUTCNT) = If(Val(cn("tb1_H04101")) = 1 Or Val(cn("tb1_H04101")) = 2 Or Val(cn("tb1_H04101")) = 3, "○", "×")
 
                     CHERRW(6, OUTCNT) = If(cn("tb1_H01002") <> "", "K1F1002", "")
                     CHERRW(90, OUTCNT) = Val(cn("tb1_H04102")).ToString("#,0")
                     CHERRW(174, OUTCNT) = "｢1｣･｢2｣･｢3｣"
-                    CHERRW(258, OUTCNT) = If(cn("tb1_H04102") = 1 Or cn("tb1_H04102") = 2 Or cn("tb1_H04102") = 3, "○", "×")
+                    CHERRW(258, OUTCNT) = If(Val(cn("tb1_H04102")) = 1 Or Val(cn("tb1_H04102")) = 2 Or Val(cn("tb1_H04102")) = 3, "○", "×")
 
                     CHERRW(7, OUTCNT) = If(cn("tb1_H01003") <> "", "K1F1003", "")
                     CHERRW(91, OUTCNT) = Val(cn("tb1_H04103")).ToString("#,0")
                     CHERRW(175, OUTCNT) = "｢1｣･｢2｣･｢3｣"
-                    CHERRW(259, OUTCNT) = If(cn("tb1_H04103") = 1 Or cn("tb1_H04103") = 2 Or cn("tb1_H04103") = 3, "○", "×")
+                    CHERRW(259, OUTCNT) = If(Val(cn("tb1_H04103")) = 1 Or Val(cn("tb1_H04103")) = 2 Or Val(cn("tb1_H04103")) = 3, "○", "×")
 
                     CHERRW(8, OUTCNT) = If(cn("tb1_H01004") <> "", "K1F1004", "")
                     CHERRW(92, OUTCNT) = Val(cn("tb1_H04104")).ToString("#,0")
                     CHERRW(176, OUTCNT) = "｢1｣･｢2｣･｢3｣"
-                    CHERRW(260, OUTCNT) = If(cn("tb1_H04104") = 1 Or cn("tb1_H04104") = 2 Or cn("tb1_H04104") = 3, "○", "×")
+                    CHERRW(260, OUTCNT) = If(Val(cn("tb1_H04104")) = 1 Or Val(cn("tb1_H04104")) = 2 Or Val(cn("tb1_H04104")) = 3, "○", "×")
 
                     ' Presence of this item is keyed on the row's H01001 entry, not on H02201
                     ' itself.
                     CHERRW(12, OUTCNT) = If(cn("tb1_H01001") <> "", "K1F1008", "")
                     CHERRW(96, OUTCNT) = Val(cn("tb1_H02201")).ToString("#,0")
                     CHERRW(180, OUTCNT) = "０　～ １００"
-                    CHERRW(264, OUTCNT) = If(cn("tb1_H02201") >= 0 And cn("tb1_H02201") <= 100, "○", "×")
+                    CHERRW(264, OUTCNT) = If(Val(cn("tb1_H02201")) >= 0 And Val(cn("tb1_H02201")) <= 100, "○", "×")
 
                     CHERRW(13, OUTCNT) = If(cn("tb1_H01002") <> "", "K1F1009", "")
                     CHERRW(97, OUTCNT) = Val(cn("tb1_H02202")).ToString("#,0")
                     CHERRW(181, OUTCNT) = "０　～ １００"
-                    CHERRW(265, OUTCNT) = If(cn("tb1_H02202") >= 0 And cn("tb1_H02202") <= 100, "○", "×")
+                    CHERRW(265, OUTCNT) = If(Val(cn("tb1_H02202")) >= 0 And Val(cn("tb1_H02202")) <= 100, "○", "×")
 
                     CHERRW(14, OUTCNT) = If(cn("tb1_H01003") <> "", "K1F1010", "")
                     CHERRW(98, OUTCNT) = Val(cn("tb1_H02203")).ToString("#,0")
                     CHERRW(182, OUTCNT) = "０　～ １００"
-                    CHERRW(266, OUTCNT) = If(cn("tb1_H02203") >= 0 And cn("tb1_H02203") <= 100, "○", "×")
+                    CHERRW(266, OUTCNT) = If(Val(cn("tb1_H02203")) >= 0 And Val(cn("tb1_H02203")) <= 100, "○", "×")
 
                     CHERRW(15, OUTCNT) = If(cn("tb1_H01004") <> "", "K1F1011", "")
                     CHERRW(99, OUTCNT) = Val(cn("tb1_H02204")).ToString("#,0")
                     CHERRW(183, OUTCNT) = "０　～ １００"
-                    CHERRW(267, OUTCNT) = If(cn("tb1_H02204") >= 0 And cn("tb1_H02204") <= 100, "○", "×")
+                    CHERRW(267, OUTCNT) = If(Val(cn("tb1_H02204")) >= 0 And Val(cn("tb1_H02204")) <= 100, "○", "×")
 
                     ' The total row is listed if any of the four rows has an entry.
                     CHERRW(19, OUTCNT) = If(cn("tb1_H01001") <> "" Or cn("tb1_H01002") <> "" Or cn("tb1_H01003") <> "" Or cn("tb1_H01004") <> "", "K1F1015", "")
                     CHERRW(103, OUTCNT) = Val(cn("tb1_H022I")).ToString("#,0")
                     CHERRW(187, OUTCNT) = "０　～ １００"
-                    CHERRW(271, OUTCNT) = If(cn("tb1_H022I") >= 0 And cn("tb1_H022I") <= 100, "○", "×")
+                    CHERRW(271, OUTCNT) = If(Val(cn("tb1_H022I")) >= 0 And Val(cn("tb1_H022I")) <= 100, "○", "×")
 
                 Loop
             End If
