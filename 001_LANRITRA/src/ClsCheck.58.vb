@@ -35,6 +35,10 @@ Partial Public Class 基024F1続画
 
             ' Clear the markers that this method can set again, so a field that now passes does
             ' not keep an "ERR" from an earlier postback.
+            K041MK.Text = ""
+            K041AMK.Text = ""
+            K041BMK.Text = ""
+            K041CMK.Text = ""
             K022MK.Text = ""
             K022AMK.Text = ""
             K022BMK.Text = ""
