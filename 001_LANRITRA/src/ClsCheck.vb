@@ -99,7 +99,7 @@ Partial Public Class ClsCheck
         Catch ex As System.Exception
             Throw New Exception("GetWareki " + ex.Message, ex)
         Finally
-            myReader2.Dispose()
+            If myReader2 IsNot Nothing Then myReader2.Dispose()
         End Try
         GetWareki = ret
     End Function
@@ -123,13 +123,13 @@ Partial Public Class ClsCheck
                 Gengo_Y = myReader2.Item("GENGO")
                 wYear = myReader2.Item("SDATE")
                 wYear = wYear.Substring(0, 4) '和暦起算
-                wYear = (Integer.Parse(pDate.Substring(0, 4)) - Integer.Parse(wYear) + 1).ToString("00")
-                ret = "  " & Gengo_Y & " " & wYear & pDate.Substring(5, 2)
+                wYear = (Integer.Parse(sDate.Substring(0, 4)) - Integer.Parse(wYear) + 1).ToString("00")
+                ret = "  " & Gengo_Y & " " & wYear & sDate.Substring(4, 2)
             End If
         Catch ex As System.Exception
             Throw New Exception("GetWarekiYM " + ex.Message, ex)
         Finally
-            myReader2.Dispose()
+            If myReader2 IsNot Nothing Then myReader2.Dispose()
         End Try
         Return ret
     End Function
@@ -166,7 +166,7 @@ Partial Public Class ClsCheck
         Catch ex As System.Exception
             Throw New Exception("GetWarekiYM " + ex.Message, ex)
         Finally
-            myReader2.Dispose()
+            If myReader2 IsNot Nothing Then myReader2.Dispose()
         End Try
         Return ret
     End Function
@@ -254,6 +254,8 @@ Partial Public Class ClsCheck
             myReader2.Dispose()
         Catch ex As Exception
             Throw New Exception("Refer", ex)
+        Finally
+            If myReader2 IsNot Nothing Then myReader2.Dispose()
         End Try
         Return ret
     End Function
@@ -287,12 +289,14 @@ Partial Public Class ClsCheck
                 '該当レコードが１件以上発見された場合
                 myReader2.Read()
 
-                ret = CDec(myReader2(0))
+                If Not IsDBNull(myReader2(0)) Then ret = CDec(myReader2(0))
 
             End If
             myReader2.Dispose()
         Catch ex As Exception
             Throw New Exception("Refer2 " + ex.Message, ex)
+        Finally
+            If myReader2 IsNot Nothing Then myReader2.Dispose()
         End Try
         Return ret
     End Function
@@ -380,7 +384,7 @@ Partial Public Class ClsCheck
         Catch ex As Exception
             Throw New Exception("Exist1 " + ex.Message, ex)
         Finally
-            myReader.Dispose()
+            If myReader IsNot Nothing Then myReader.Dispose()
         End Try
         Return FncReturn
     End Function
@@ -428,7 +432,7 @@ Partial Public Class ClsCheck
         Catch ex As Exception
             Throw New Exception("Exist2 " + ex.Message, ex)
         Finally
-            myReader.Dispose()
+            If myReader IsNot Nothing Then myReader.Dispose()
         End Try
         Return FncReturn
     End Function
@@ -476,7 +480,7 @@ Partial Public Class ClsCheck
         Catch ex As Exception
             Throw New Exception("Exist3 " + ex.Message, ex)
         Finally
-            myReader.Dispose()
+            If myReader IsNot Nothing Then myReader.Dispose()
         End Try
         Return FncReturn
     End Function
