@@ -252,7 +252,7 @@ Partial Public Class ClsKousin
             ' inner exception.
             Throw New Exception("基021F3更 " & ex.Message, ex)
         Finally
-            Call RdOdb.Dispose()
+            If RdOdb IsNot Nothing Then RdOdb.Dispose()
         End Try
 
         Return rtn
