@@ -376,7 +376,7 @@ Partial Public Class ClsKousin
             Throw New Exception("基021F3続更 " + ex.Message, ex)
 
         Finally
-            dR.Dispose()
+            If dR IsNot Nothing Then dR.Dispose()
 
         End Try
 
