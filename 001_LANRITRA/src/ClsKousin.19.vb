@@ -142,7 +142,7 @@ Partial Public Class ClsKousin
             ' method name and keeping the original as its inner exception.
             Throw New Exception("基022F2更 " & ex.Message, ex)
         Finally
-            thisrec.Dispose()
+            If thisrec IsNot Nothing Then thisrec.Dispose()
         End Try
         Return blnRet
 
@@ -270,7 +270,7 @@ Partial Public Class ClsKousin
         Catch ex As Exception
             Throw New Exception("基022F2続更 " & ex.Message, ex)
         Finally
-            thisrec.Dispose()
+            If thisrec IsNot Nothing Then thisrec.Dispose()
         End Try
         Return blnRet
 
