@@ -624,7 +624,7 @@ Partial Public Class ClsKousin
             ' name prefixed and the original kept as InnerException. Callers never receive False.
             Throw New Exception("基024F1更 " & ex.Message, ex)
         Finally
-            dwH.Dispose()
+            If dwH IsNot Nothing Then dwH.Dispose()
         End Try
 
         Return rtn
