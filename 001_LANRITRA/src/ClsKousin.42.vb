@@ -191,6 +191,8 @@ Partial Public Class ClsKousin
             myReader.Dispose()
         Catch ex As Exception
             Throw New Exception("Refer " & ex.Message, ex)
+        Finally
+            If myReader IsNot Nothing Then myReader.Dispose()
         End Try
         Refer = RET
     End Function
@@ -215,7 +217,7 @@ Partial Public Class ClsKousin
             myReader = db.ExecuteSql2(SQL)
             If myReader.HasRows Then
                 myReader.Read()
-                Refer2 = myReader.Item(0)
+                If Not myReader.IsDBNull(0) Then Refer2 = myReader.Item(0)
             Else
             End If
             myReader.Dispose()
@@ -246,13 +248,14 @@ Partial Public Class ClsKousin
             myReader = db.ExecuteSql2(strSQL, -1)
             If myReader.HasRows Then
                 myReader.Read()
-                Refer3 = myReader.Item(0)
+                If Not myReader.IsDBNull(0) Then Refer3 = myReader.Item(0)
             Else
             End If
-            db.Disconnect()
-            myReader.Dispose()
         Catch ex As Exception
             Throw New Exception("Refer3 " & ex.Message, ex)
+        Finally
+            If myReader IsNot Nothing Then myReader.Dispose()
+            db.Disconnect()
         End Try
     End Function
     ''' <summary>
