@@ -279,7 +279,7 @@ Partial Public Class ClsKousin
             ' False from a failure.
             Throw New Exception("基023更 " + ex.Message, ex)
         Finally
-            dr2.Dispose()
+            If dr2 IsNot Nothing Then dr2.Dispose()
         End Try
 
         ' Whenever this returns normally, it returns True, including when no rows matched.
