@@ -55,6 +55,7 @@ Public Class ClsMaek
 
         KIB前 = False
         Dim dbReader As OdbcDataReader = Nothing
+        Dim w_dbReader As OdbcDataReader = Nothing
         Dim w_Sql As String = ""
 
         w_Sql = "Select"
@@ -97,7 +98,7 @@ Public Class ClsMaek
                 w_Sql += "   And 保険者番号 =" & dbReader("HCD")
                 w_Sql += ";"
 
-                Dim w_dbReader As OdbcDataReader = db.ExecuteSql2(w_Sql, -1)
+                w_dbReader = db.ExecuteSql2(w_Sql, -1)
                 ' Inserts only when no row exists for this year, prefecture and insurer, so a
                 ' rerun adds no duplicates.
                 If w_dbReader.HasRows = False Then
@@ -152,6 +153,8 @@ Public Class ClsMaek
         Catch ex As Exception
             Throw New Exception("KIB前", ex)
         Finally
+            If w_dbReader IsNot Nothing Then w_dbReader.Dispose()
+            If dbReader IsNot Nothing Then dbReader.Dispose()
         End Try
 
     End Function
