@@ -129,6 +129,8 @@ Partial Public Class ClsPrintk
                     writer.AddPage(ip)
                 Next
                 If IsNothing(pdfRd2.AcroForm) Then
+                    pdfRd2.Close()
+                    pdfRd2 = Nothing
                 Else
                     ' Form fields are carried over only from inputs that have an AcroForm.
                     writer.CopyAcroForm(pdfRd2)
@@ -140,6 +142,11 @@ Partial Public Class ClsPrintk
                 IO.File.Delete(pPdf(i))
             Next
             ' The result is published only after every input has been merged.
+            If IsNothing(writer) = True Then
+                gPdfFile = ""
+                gPdfFileUrl = ""
+                Return Pdf_Add
+            End If
             gPdfFile = PdfPath & "/" & pFile
             gPdfFileUrl = PdfUrl & "/" & pFile
 
