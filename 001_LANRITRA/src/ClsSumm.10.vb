@@ -65,6 +65,7 @@ Partial Public Class ClsSumm
         Catch ex As Exception
             Throw New Exception("Refer " & ex.Message, ex)
         Finally
+            If myReader1 IsNot Nothing Then myReader1.Dispose()
 
         End Try
 
@@ -92,13 +93,14 @@ Partial Public Class ClsSumm
             myReader1 = db.ExecuteSql2(mySql)
             If myReader1.HasRows Then
                 myReader1.Read()
-                RET = CDec(myReader1(0))
+                If Not myReader1.IsDBNull(0) Then RET = CDec(myReader1(0))
             End If
             myReader1.Dispose()
 
         Catch ex As Exception
             Throw New Exception("Refer2 " & ex.Message, ex)
         Finally
+            If myReader1 IsNot Nothing Then myReader1.Dispose()
 
         End Try
 
