@@ -178,9 +178,9 @@ Partial Public Class ClsSumm
                     usql += ",X0903 =  " & to0206 + to0502 + to0602 + to0702 + to0802
                     usql += ",X0906 =  " & to0905
                     ' X0905 is read as stored, as last written by 基安更2, while X0906 is the new
-                    ' to0905. Unlike 基安更2, X09_8 is not part of this sum. Example: 100 + 200 + 300
+                    ' to0905. As in 基安更2, X09_8 is part of this sum. Example: 100 + 200 + 300 + 0
                     ' = 600, halved to 300.
-                    usql += ",X10 =  " & String.Format("{0:0}", cm.Round((Reader("tb1_X0904") + Reader("tb1_X0905") + to0905) * 1 / 2, 0, 1))
+                    usql += ",X10 =  " & String.Format("{0:0}", cm.Round((Reader("tb1_X0904") + Reader("tb1_X0905") + to0905 + Reader("tb1_X09_8")) * 1 / 2, 0, 1))
                     usql += " where PKSEQ = " & Reader("tb1_PKSEQ") & ";"
                     db.ExecuteSql(usql)
                 End While
