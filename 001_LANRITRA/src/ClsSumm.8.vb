@@ -53,7 +53,7 @@ Partial Public Class ClsSumm
             ' inner exception.
             Throw New Exception("基安集1 " & ex.Message, ex)
         Finally
-            rs.Dispose()
+            If rs IsNot Nothing Then rs.Dispose()
         End Try
 
         Return ret
@@ -150,7 +150,7 @@ Partial Public Class ClsSumm
         Catch ex As Exception
             Throw New Exception("基安集2 " & ex.Message, ex)
         Finally
-            rs.Dispose()
+            If rs IsNot Nothing Then rs.Dispose()
         End Try
 
         Return ret
