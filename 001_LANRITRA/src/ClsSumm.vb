@@ -168,7 +168,7 @@ Partial Public Class ClsSumm
         Catch ex As Exception
             Throw New Exception("基安作 " + ex.Message, ex)
         Finally
-            drRd.Dispose()
+            If drRd IsNot Nothing Then drRd.Dispose()
         End Try
     End Function
 
@@ -271,7 +271,7 @@ Partial Public Class ClsSumm
         Catch ex As Exception
             Throw New Exception("基安更1 " + ex.Message, ex)
         Finally
-            drRd.Dispose()
+            If drRd IsNot Nothing Then drRd.Dispose()
         End Try
     End Function
 
