@@ -83,6 +83,7 @@ Partial Public Class 基FMENU2
             fp = System.Diagnostics.Process.Start(System.Web.HttpContext.Current.Server.MapPath("./") + "/bin/LHA32.EXE", Proc_Str & " " & Arg_Str & " " & ARG1 & " " & ARG2)
             fp.WaitForExit()
             result = fp.ExitCode
+            fp.Dispose()
             If result <> 0 Then
                 'エラーの時、処理を終了する。
                 ヘルプ情報 = ヘルプ情報 + 1
@@ -175,6 +176,7 @@ Partial Public Class 基FMENU2
                         If Obln仮トラン = True Then
                             Obln仮トラン = False
                             FPD記.DBC.CommitTransaction()
+                            読込処理 = True
                         End If
                         cm.CyouLog_Put(Me.userid.Value, Me.年度_SV.Value, Me.年度_SV.Value, Me.TNAME.Text, "保険基盤", "データ入力処理　都道府県レイアウト（正常終了）", "")
                         Me.MSG_STR.Value = "「保険基盤」データ入力処理が完了しました。"
@@ -206,6 +208,9 @@ Partial Public Class 基FMENU2
                 FPD記.Close()
             End If
             実行中.Hide()
+            If System.IO.Directory.Exists(PATH_WRK & "\" & LHA_DIR) Then
+                System.IO.Directory.Delete(PATH_WRK & "\" & LHA_DIR, True)
+            End If
         End Try
 
         Return 読込処理
@@ -479,7 +484,9 @@ Partial Public Class 基FMENU2
             Throw New Exception("基FPDLOG " + ex.Message, ex)
 
         Finally
-            基Dr.Dispose()
+            If 基Dr IsNot Nothing Then
+                基Dr.Dispose()
+            End If
         End Try
     End Function
     Private Function F基安定計1(ByVal FD As FPDCLASSck, ByVal NENDO As String) As Boolean
