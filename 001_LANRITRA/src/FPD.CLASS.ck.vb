@@ -18,7 +18,7 @@ Partial Public Class FPDCLASSck
     '                                       2018/5/22   v3.0 H30診療分追加
     '==============================================================================================================
     Public Function 基023国WKIN(gFILE As String) As Boolean
-        Dim parser As TextFieldParser
+        Dim parser As TextFieldParser = Nothing
         Dim RET As Boolean = False
 
         Dim pcnt As Integer = -1
@@ -177,6 +177,9 @@ Partial Public Class FPDCLASSck
             ' InnerException.
             Throw New Exception("基023国WKIN " + ex.Message, ex)
         Finally
+            If parser IsNot Nothing Then
+                parser.Close()
+            End If
         End Try
 
         Return RET
