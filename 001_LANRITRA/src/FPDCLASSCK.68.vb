@@ -97,15 +97,15 @@ Partial Public Class FPDCLASSck
             ' The writer is still open only when an exception skipped the close above; it must be
             ' closed first so the delete below can remove the file.
             If WW_ERR = True Then WW_SW.Close()
-            ' A file with no row from this call is deleted even if it existed before; otherwise
-            ' the rows written, including those before a failure, are added to CHKCNT.
-            If (OUTCNT = 0 And File.Exists(pPATH) = True) Then
+            ' A file left empty by this call is deleted; lines earlier calls appended to it stay.
+            ' Otherwise the rows written, including those before a failure, are added to CHKCNT.
+            If (OUTCNT = 0 And File.Exists(pPATH) = True) AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 ' CHKCNT is never reset here and totals rows across calls.
                 CHKCNT += OUTCNT
             End If
-            dr.Dispose()
+            If dr IsNot Nothing Then dr.Dispose()
         End Try
 
         ' True on every normal return; failure is reported only by the exception.
@@ -184,14 +184,14 @@ Partial Public Class FPDCLASSck
             Throw New Exception("基FD021F103 " & ex.Message, ex)
         Finally
             If WW_ERR = True Then WW_SW.Close()
-            ' A file with no row from this call is deleted; otherwise the rows written are added
+            ' A file left empty by this call is deleted; otherwise the rows written are added
             ' to CHKCNT.
-            If (OUTCNT = 0 And File.Exists(pPATH) = True) Then
+            If (OUTCNT = 0 And File.Exists(pPATH) = True) AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
             End If
-            dr.Dispose()
+            If dr IsNot Nothing Then dr.Dispose()
         End Try
 
         RTN = True
@@ -284,14 +284,14 @@ Partial Public Class FPDCLASSck
             Throw New Exception("基FD021F104 " & ex.Message, ex)
         Finally
             If WW_ERR = True Then WW_SW.Close()
-            ' A file with no row from this call is deleted; otherwise the rows written are added
+            ' A file left empty by this call is deleted; otherwise the rows written are added
             ' to CHKCNT.
-            If (OUTCNT = 0 And File.Exists(pPATH) = True) Then
+            If (OUTCNT = 0 And File.Exists(pPATH) = True) AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
             End If
-            dr.Dispose()
+            If dr IsNot Nothing Then dr.Dispose()
         End Try
 
         RTN = True
@@ -369,14 +369,14 @@ Partial Public Class FPDCLASSck
             Throw New Exception("基FD021F105 " & ex.Message, ex)
         Finally
             If WW_ERR = True Then WW_SW.Close()
-            ' A file with no row from this call is deleted; otherwise the rows written are added
+            ' A file left empty by this call is deleted; otherwise the rows written are added
             ' to CHKCNT.
-            If (OUTCNT = 0 And File.Exists(pPATH) = True) Then
+            If (OUTCNT = 0 And File.Exists(pPATH) = True) AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
             End If
-            dr.Dispose()
+            If dr IsNot Nothing Then dr.Dispose()
         End Try
 
         RTN = True
@@ -454,14 +454,14 @@ Partial Public Class FPDCLASSck
             Throw New Exception("基FD021F106 " & ex.Message, ex)
         Finally
             If WW_ERR = True Then WW_SW.Close()
-            ' A file with no row from this call is deleted; otherwise the rows written are added
+            ' A file left empty by this call is deleted; otherwise the rows written are added
             ' to CHKCNT.
-            If (OUTCNT = 0 And File.Exists(pPATH) = True) Then
+            If (OUTCNT = 0 And File.Exists(pPATH) = True) AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
             End If
-            dr.Dispose()
+            If dr IsNot Nothing Then dr.Dispose()
         End Try
 
         RTN = True
