@@ -148,7 +148,7 @@ Partial Public Class FPDCLASSck
                     strLINE &= "," & Val(pHCD).ToString("000")
                     ' The text field is quoted only when non-empty; an empty value leaves an empty
                     ' field.
-                    strLINE &= "," & If(DR("tb1_H01001") <> "", """" & DR("tb1_H01001") & """", "")
+                    strLINE &= "," & If(DR("tb1_H01001") <> "", """" & DR("tb1_H01001").ToString().Replace("""", """""") & """", "")
                     ' Val writes the numeric value, so "012" becomes 12.
                     strLINE &= "," & Val(DR("tb1_H07101"))
                     strLINE &= "," & Val(DR("tb1_H07801"))
@@ -166,7 +166,7 @@ Partial Public Class FPDCLASSck
                     strLINE &= "," & Val(DR("tb2_H10801"))
                     strLINE &= "," & Val(DR("tb2_H10901"))
                     strLINE &= "," & Val(DR("tb2_H11001"))
-                    strLINE &= "," & If(DR("tb1_H01002") <> "", """" & DR("tb1_H01002") & """", "")
+                    strLINE &= "," & If(DR("tb1_H01002") <> "", """" & DR("tb1_H01002").ToString().Replace("""", """""") & """", "")
                     strLINE &= "," & Val(DR("tb1_H07102"))
                     strLINE &= "," & Val(DR("tb1_H07802"))
                     strLINE &= "," & Val(DR("tb1_H07902"))
@@ -183,7 +183,7 @@ Partial Public Class FPDCLASSck
                     strLINE &= "," & Val(DR("tb2_H10802"))
                     strLINE &= "," & Val(DR("tb2_H10902"))
                     strLINE &= "," & Val(DR("tb2_H11002"))
-                    strLINE &= "," & If(DR("tb1_H01003") <> "", """" & DR("tb1_H01003") & """", "")
+                    strLINE &= "," & If(DR("tb1_H01003") <> "", """" & DR("tb1_H01003").ToString().Replace("""", """""") & """", "")
                     strLINE &= "," & Val(DR("tb1_H07103"))
                     strLINE &= "," & Val(DR("tb1_H07803"))
                     strLINE &= "," & Val(DR("tb1_H07903"))
@@ -200,7 +200,7 @@ Partial Public Class FPDCLASSck
                     strLINE &= "," & Val(DR("tb2_H10803"))
                     strLINE &= "," & Val(DR("tb2_H10903"))
                     strLINE &= "," & Val(DR("tb2_H11003"))
-                    strLINE &= "," & If(DR("tb1_H01004") <> "", """" & DR("tb1_H01004") & """", "")
+                    strLINE &= "," & If(DR("tb1_H01004") <> "", """" & DR("tb1_H01004").ToString().Replace("""", """""") & """", "")
                     strLINE &= "," & Val(DR("tb1_H07104"))
                     strLINE &= "," & Val(DR("tb1_H07804"))
                     strLINE &= "," & Val(DR("tb1_H07904"))
@@ -241,7 +241,9 @@ Partial Public Class FPDCLASSck
             Else
                 CHKCNT += OUTCNT
             End If
-            DR.Dispose()
+            If DR IsNot Nothing Then
+                DR.Dispose()
+            End If
         End Try
 
         Return retValue
