@@ -300,15 +300,17 @@ Partial Public Class FPDCLASSck
             End If
 
             ' The writer is already closed here, so the file can be deleted. An export with no
-            ' rows leaves no file behind and does not change CHKCNT. Any other export adds its
-            ' rows to the running total.
-            If OUTCNT = 0 And File.Exists(pPATH) Then
+            ' rows, or one that fails, leaves no file behind and does not change CHKCNT. A
+            ' completed export adds its rows to the running total.
+            If (OUTCNT = 0 Or 基FD021国 = False) And File.Exists(pPATH) Then
                 File.Delete(pPATH)
-            Else
+            ElseIf 基FD021国 = True Then
                 CHKCNT = CHKCNT + OUTCNT
             End If
 
-            readcmd1.Dispose()
+            If readcmd1 IsNot Nothing Then
+                readcmd1.Dispose()
+            End If
 
         End Try
 
