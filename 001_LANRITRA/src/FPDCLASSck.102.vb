@@ -143,7 +143,7 @@ Partial Public Class FPDCLASSck
                 CHKCNT = CHKCNT + OUTCNT
             End If
 
-            RS2.Dispose()
+            If RS2 IsNot Nothing Then RS2.Dispose()
 
         End Try
 
@@ -250,15 +250,15 @@ Partial Public Class FPDCLASSck
             End If
 
 
-            ' Decided on this call's OUTCNT alone. With no rows here, the whole file is deleted,
-            ' including lines appended to the same path by earlier calls.
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True Then
+            ' With no rows here, the file is deleted only while it is empty, so lines appended to
+            ' the same path by earlier calls are kept.
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
             End If
 
-            RS2.Dispose()
+            If RS2 IsNot Nothing Then RS2.Dispose()
 
         End Try
 
@@ -363,15 +363,14 @@ Partial Public Class FPDCLASSck
                 sw.Close()
             End If
 
-            ' As in 基FD02202, this call's OUTCNT alone decides; zero rows here deletes the whole
-            ' file at pPATH.
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True Then
+            ' As in 基FD02202, zero rows here deletes the file at pPATH only while it is empty.
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
             End If
 
-            RS2.Dispose()
+            If RS2 IsNot Nothing Then RS2.Dispose()
 
         End Try
 
@@ -491,14 +490,14 @@ Partial Public Class FPDCLASSck
                 sw.Close()
             End If
 
-            ' As in 基FD02202, zero rows here deletes the whole file at pPATH.
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True Then
+            ' As in 基FD02202, zero rows here deletes the file at pPATH only while it is empty.
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
             End If
 
-            RS2.Dispose()
+            If RS2 IsNot Nothing Then RS2.Dispose()
 
         End Try
 
@@ -603,14 +602,14 @@ Partial Public Class FPDCLASSck
                 sw.Close()
             End If
 
-            ' As in 基FD02202, zero rows here deletes the whole file at pPATH.
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True Then
+            ' As in 基FD02202, zero rows here deletes the file at pPATH only while it is empty.
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
             End If
 
-            RS2.Dispose()
+            If RS2 IsNot Nothing Then RS2.Dispose()
 
         End Try
 
