@@ -101,16 +101,16 @@ Partial Public Class FPDCLASSck
             If bOpen Then
                 WW_FL.Close()
             End If
-            ' A call that writes no rows deletes the whole file at pPATH, including lines appended
-            ' to the same path by earlier calls. Otherwise this call's count is added to CHKCNT.
+            ' A call that writes no rows deletes the file at pPATH only when it is empty, so lines
+            ' appended to the same path by earlier calls are kept. Otherwise this call's count is added to CHKCNT.
             ' This runs even when an exception is being rethrown, so a partly written file with at
             ' least one row is kept and counted.
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
             End If
-            dr2.Dispose()
+            If dr2 IsNot Nothing Then dr2.Dispose()
         End Try
 
         ' The function returns True whenever it returns at all. Failures reach the caller only as
@@ -190,12 +190,12 @@ Partial Public Class FPDCLASSck
             If bOpen Then
                 WW_FL.Close()
             End If
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
             End If
-            dr2.Dispose()
+            If dr2 IsNot Nothing Then dr2.Dispose()
         End Try
 
         Rtn = True
@@ -272,12 +272,12 @@ Partial Public Class FPDCLASSck
             If bOpen Then
                 WW_FL.Close()
             End If
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
             End If
-            dr2.Dispose()
+            If dr2 IsNot Nothing Then dr2.Dispose()
         End Try
 
         Rtn = True
@@ -354,12 +354,12 @@ Partial Public Class FPDCLASSck
             If bOpen Then
                 WW_FL.Close()
             End If
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
             End If
-            dr2.Dispose()
+            If dr2 IsNot Nothing Then dr2.Dispose()
         End Try
 
         Rtn = True
@@ -436,12 +436,12 @@ Partial Public Class FPDCLASSck
             If bOpen Then
                 WW_FL.Close()
             End If
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
             End If
-            dr2.Dispose()
+            If dr2 IsNot Nothing Then dr2.Dispose()
         End Try
 
         Rtn = True
