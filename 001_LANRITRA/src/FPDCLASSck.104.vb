@@ -101,16 +101,16 @@ Partial Public Class FPDCLASSck
             If 処理中 Then
                 sw.Close()
             End If
-            ' With no rows written, the whole file is deleted, including lines earlier exports
-            ' appended to it. This also runs after a failure, so a file holding some rows is kept
+            ' With no rows written, the file is deleted only while it is empty, so lines earlier
+            ' exports appended to it are kept. This also runs after a failure, so a file holding some rows is kept
             ' and those rows are counted.
-            If OUTCNT = 0 And File.Exists(pPATH) Then
+            If OUTCNT = 0 And File.Exists(pPATH) AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
             End If
 
-            dr.Dispose()
+            If dr IsNot Nothing Then dr.Dispose()
 
         End Try
         RTN = True
@@ -206,13 +206,13 @@ Partial Public Class FPDCLASSck
             If 処理中 Then
                 sw.Close()
             End If
-            If OUTCNT = 0 And File.Exists(pPATH) Then
+            If OUTCNT = 0 And File.Exists(pPATH) AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
             End If
 
-            dr.Dispose()
+            If dr IsNot Nothing Then dr.Dispose()
 
         End Try
         RTN = True
@@ -300,13 +300,13 @@ Partial Public Class FPDCLASSck
             If 処理中 Then
                 sw.Close()
             End If
-            If OUTCNT = 0 And File.Exists(pPATH) Then
+            If OUTCNT = 0 And File.Exists(pPATH) AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
             End If
 
-            dr.Dispose()
+            If dr IsNot Nothing Then dr.Dispose()
 
         End Try
         RTN = True
@@ -402,13 +402,13 @@ Partial Public Class FPDCLASSck
             If 処理中 Then
                 sw.Close()
             End If
-            If OUTCNT = 0 And File.Exists(pPATH) Then
+            If OUTCNT = 0 And File.Exists(pPATH) AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
             End If
 
-            dr.Dispose()
+            If dr IsNot Nothing Then dr.Dispose()
 
         End Try
         RTN = True
@@ -494,13 +494,13 @@ Partial Public Class FPDCLASSck
             If 処理中 Then
                 sw.Close()
             End If
-            If OUTCNT = 0 And File.Exists(pPATH) Then
+            If OUTCNT = 0 And File.Exists(pPATH) AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
             End If
 
-            dr.Dispose()
+            If dr IsNot Nothing Then dr.Dispose()
 
         End Try
         RTN = True
