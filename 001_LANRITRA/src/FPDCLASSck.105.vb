@@ -13,7 +13,7 @@ Partial Public Class FPDCLASSck
 
         ' Writes one CSV line for each row of 様式22HF12 that matches the year, prefecture and
         ' insurer, using the four count columns chosen by pINDX. It returns True, and it deletes
-        ' the file at pPATH if no line was written.
+        ' the file at pPATH if no line was written and the file is empty.
         Dim RS As OdbcDataReader = Nothing
         Dim SQLtxt As String = ""
         Dim WK_RECEIPT As String = ""
@@ -121,9 +121,9 @@ Partial Public Class FPDCLASSck
         Finally
             If fst = True Then objSw.Close()
 
-            ' The delete removes the whole file at pPATH, so lines that earlier calls appended to
-            ' the same path are lost when this call writes none.
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            ' The file at pPATH is deleted only while it is empty, so lines that earlier calls
+            ' appended to the same path are kept when this call writes none.
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 ' This branch is also reached when no line was written and no file exists, and
@@ -131,7 +131,7 @@ Partial Public Class FPDCLASSck
                 CHKCNT = CHKCNT + OUTCNT
             End If
 
-            RS.Dispose()
+            If RS IsNot Nothing Then RS.Dispose()
         End Try
 bye:
 
@@ -229,15 +229,15 @@ bye:
 
             If fst = True Then objSw.Close()
 
-            ' As in 基FD022F105, this deletes the whole file, including lines earlier calls
-            ' appended, when this call wrote none.
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            ' As in 基FD022F105, this deletes the file only while it is empty, keeping lines
+            ' earlier calls appended, when this call wrote none.
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
             End If
 
-            RS.Dispose()
+            If RS IsNot Nothing Then RS.Dispose()
         End Try
 bye:
 
@@ -341,15 +341,15 @@ bye:
 
             If fst = True Then objSw.Close()
 
-            ' The whole file is deleted when this call wrote no line, even if earlier calls
-            ' appended to it.
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            ' The file is deleted when this call wrote no line and it is empty, so lines earlier
+            ' calls appended to it stay.
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
             End If
 
-            RS.Dispose()
+            If RS IsNot Nothing Then RS.Dispose()
         End Try
 bye:
 
@@ -440,13 +440,13 @@ bye:
 
             If fst = True Then objSw.Close()
 
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
             End If
 
-            RS.Dispose()
+            If RS IsNot Nothing Then RS.Dispose()
         End Try
 bye:
 
@@ -535,15 +535,15 @@ bye:
 
             If fst = True Then objSw.Close()
 
-            ' The whole file is deleted when this call wrote no line, even if earlier calls
-            ' appended to it.
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            ' The file is deleted when this call wrote no line and it is empty, so lines earlier
+            ' calls appended to it stay.
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
             End If
 
-            RS.Dispose()
+            If RS IsNot Nothing Then RS.Dispose()
         End Try
 bye:
 
