@@ -268,7 +268,7 @@ Partial Public Class FPDCLASSck
                     ' Only the H010 text column of each group is wrapped in double quotes, and
                     ' only when it is not empty. An empty value leaves the field blank with no
                     ' quotes.
-                    EditWork += "," & If(R1("tb1_H01001") <> "", """" & R1("tb1_H01001") & """", "")
+                    EditWork += "," & If(R1("tb1_H01001") <> "", """" & R1("tb1_H01001").ToString().Replace("""", """""") & """", "")
                     ' The CSV order differs from the select order. Each of the four suffix groups
                     ' 01 to 04 is laid out as: tb1 H010 to H022, tb2 H023 to H026, tb3 H093 to
                     ' H096, tb2 H053 to H060, tb1 H041, tb2 H063 to H066, then tb3 H113 to H116. A
@@ -310,7 +310,7 @@ Partial Public Class FPDCLASSck
                     EditWork += "," & R1("tb3_H11501")
                     EditWork += "," & R1("tb3_H11601")
                     ' Second group, suffix 02, in the same layout as the first.
-                    EditWork += "," & If(R1("tb1_H01002") <> "", """" & R1("tb1_H01002") & """", "")
+                    EditWork += "," & If(R1("tb1_H01002") <> "", """" & R1("tb1_H01002").ToString().Replace("""", """""") & """", "")
                     EditWork += "," & R1("tb1_H01102")
                     EditWork += "," & R1("tb1_H01202")
                     EditWork += "," & R1("tb1_H01302")
@@ -348,7 +348,7 @@ Partial Public Class FPDCLASSck
                     EditWork += "," & R1("tb3_H11502")
                     EditWork += "," & R1("tb3_H11602")
                     ' Third group, suffix 03, in the same layout.
-                    EditWork += "," & If(R1("tb1_H01003") <> "", """" & R1("tb1_H01003") & """", "")
+                    EditWork += "," & If(R1("tb1_H01003") <> "", """" & R1("tb1_H01003").ToString().Replace("""", """""") & """", "")
                     EditWork += "," & R1("tb1_H01103")
                     EditWork += "," & R1("tb1_H01203")
                     EditWork += "," & R1("tb1_H01303")
@@ -386,7 +386,7 @@ Partial Public Class FPDCLASSck
                     EditWork += "," & R1("tb3_H11503")
                     EditWork += "," & R1("tb3_H11603")
                     ' Fourth group, suffix 04, in the same layout.
-                    EditWork += "," & If(R1("tb1_H01004") <> "", """" & R1("tb1_H01004") & """", "")
+                    EditWork += "," & If(R1("tb1_H01004") <> "", """" & R1("tb1_H01004").ToString().Replace("""", """""") & """", "")
                     EditWork += "," & R1("tb1_H01104")
                     EditWork += "," & R1("tb1_H01204")
                     EditWork += "," & R1("tb1_H01304")
@@ -459,7 +459,7 @@ Partial Public Class FPDCLASSck
                     EditWork += "," & R1("tb3_H115I")
                     EditWork += "," & R1("tb3_H116I")
                     writer.WriteLine(CNM_CUT(EditWork))
-                    ' One count per line written. Nothing else changes OUTCNT.
+                    ' One count per line written. The Finally block resets it after an exception.
                     OUTCNT += 1
                 Loop
             End If
@@ -480,16 +480,18 @@ Partial Public Class FPDCLASSck
             If Fsw = True Then
                 '異常終了時にここにくるため、ファイルオープンしたままのはず　クローズ後削除する
                 writer.Close()
+                OUTCNT = 0
             End If
-            ' This block runs after both success and failure. With no rows written the file is
-            ' deleted. Otherwise its row count is added to CHKCNT, including rows written before
-            ' an exception, and that partial file stays on disk.
+            ' This block runs after both success and failure. With no rows written, or after an
+            ' exception, the file is deleted. Otherwise its row count is added to CHKCNT.
             If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
             End If
-            R1.Dispose()
+            If R1 IsNot Nothing Then
+                R1.Dispose()
+            End If
         End Try
 
         Exit Function
