@@ -131,7 +131,7 @@ Partial Public Class FPDCLASSck
 
                     ' Only this first figure is quoted; the rest go out as the reader returns
                     ' them.
-                    OFILE &= ",""" & DBR("tb1_H010") & """" '10'
+                    OFILE &= ",""" & DBR("tb1_H010").ToString().Replace("""", """""") & """" '10'
                     OFILE &= "," & DBR("tb1_H011") '11'
                     OFILE &= "," & DBR("tb1_H012") '12'
                     OFILE &= "," & DBR("tb1_H013") '13'
@@ -162,9 +162,9 @@ Partial Public Class FPDCLASSck
                 sw.Close()
             End If
             'Add 2017/02/20
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
-                ' Deletes the whole file whenever this call wrote no lines, including any lines
-                ' added by earlier calls. If a row fails partway through, OUTCNT is already above
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
+                ' Deletes the file only when this call wrote no lines and the file is empty, so
+                ' lines added by earlier calls stay. If a row fails partway through, OUTCNT is already above
                 ' 0, so the file stays and the partial count is added to CHKCNT.
                 System.IO.File.Delete(pPATH)
             Else
@@ -276,7 +276,7 @@ Partial Public Class FPDCLASSck
                 sw.Close()
             End If
             'Add 2017/02/20
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 'Add 2017/06/29 期間抽出
@@ -385,7 +385,7 @@ Partial Public Class FPDCLASSck
                 sw.Close()
             End If
             'Add 2017/02/20
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 'Add 2017/06/29 期間抽出
@@ -512,7 +512,7 @@ Partial Public Class FPDCLASSck
                 sw.Close()
             End If
             'Add 2017/02/20
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 'Add 2017/06/29 期間抽出
