@@ -120,15 +120,15 @@ Partial Public Class FPDCLASSck
             If ERRNO = True Then
                 sw.Close()
             End If
-            ' When this call wrote no rows, the whole file is deleted, including lines that
-            ' earlier calls appended to the same path. Otherwise this call's rows are added to
+            ' When this call wrote no rows and the file is empty, it is deleted; lines that
+            ' earlier calls appended to the same path are kept. Otherwise this call's rows are added to
             ' CHKCNT.
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
             End If
-            RS1.Dispose()
+            If RS1 IsNot Nothing Then RS1.Dispose()
         End Try
 
         ' Reached only when no exception escapes, so failure is never reported as False.
@@ -223,14 +223,14 @@ Partial Public Class FPDCLASSck
             If ERRNO = True Then
                 sw.Close()
             End If
-            ' Same rule as above: no rows deletes the whole appended file, otherwise CHKCNT grows
+            ' Same rule as above: no rows deletes the appended file only while empty, otherwise CHKCNT grows
             ' by this call's rows.
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
             End If
-            RS1.Dispose()
+            If RS1 IsNot Nothing Then RS1.Dispose()
         End Try
 
         Return True
@@ -337,14 +337,14 @@ Partial Public Class FPDCLASSck
             If ERRNO = True Then
                 sw.Close()
             End If
-            ' Same rule as above: no rows deletes the whole appended file, otherwise CHKCNT grows
+            ' Same rule as above: no rows deletes the appended file only while empty, otherwise CHKCNT grows
             ' by this call's rows.
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
             End If
-            RS1.Dispose()
+            If RS1 IsNot Nothing Then RS1.Dispose()
         End Try
 
         Return True
@@ -431,14 +431,14 @@ Partial Public Class FPDCLASSck
             If ERRNO = True Then
                 sw.Close()
             End If
-            ' Same rule as above: no rows deletes the whole appended file, otherwise CHKCNT grows
+            ' Same rule as above: no rows deletes the appended file only while empty, otherwise CHKCNT grows
             ' by this call's rows.
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
             End If
-            RS1.Dispose()
+            If RS1 IsNot Nothing Then RS1.Dispose()
         End Try
 
         Return True
@@ -525,14 +525,14 @@ Partial Public Class FPDCLASSck
             If ERRNO = True Then
                 sw.Close()
             End If
-            ' Same rule as above: no rows deletes the whole appended file, otherwise CHKCNT grows
+            ' Same rule as above: no rows deletes the appended file only while empty, otherwise CHKCNT grows
             ' by this call's rows.
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
             End If
-            RS1.Dispose()
+            If RS1 IsNot Nothing Then RS1.Dispose()
         End Try
 
         Return True
