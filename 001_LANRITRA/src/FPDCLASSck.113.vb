@@ -39,8 +39,7 @@ Partial Public Class FPDCLASSck
         RTN = False
         Dim enc As System.Text.Encoding = System.Text.Encoding.GetEncoding(932)
         ' The file is opened for appending before the query runs. If this call then writes no
-        ' rows, the Finally block deletes the whole file, including lines an earlier call
-        ' appended.
+        ' rows and the file is still empty, the Finally block deletes it.
         Dim sw As StreamWriter = New StreamWriter(pPATH, True, enc)
         ' bl stays True until the normal Close, so the Finally block closes the writer only when
         ' the Try did not get that far.
@@ -99,8 +98,8 @@ Partial Public Class FPDCLASSck
                 sw.Close()
             End If
             ' OUTCNT holds only this call's rows, while CHKCNT keeps the total across calls. An
-            ' empty result removes the file instead of adding to the count.
-            If OUTCNT = 0 And File.Exists(pPATH) = True Then
+            ' empty result removes the file when it holds no lines, instead of adding to the count.
+            If OUTCNT = 0 And File.Exists(pPATH) = True AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -182,9 +181,8 @@ Partial Public Class FPDCLASSck
             If bl = True Then
                 sw.Close()
             End If
-            ' If no rows were written, the file is deleted, even if an earlier call had appended
-            ' to it.
-            If OUTCNT = 0 And File.Exists(pPATH) = True Then
+            ' If no rows were written and the file holds no lines, the file is deleted.
+            If OUTCNT = 0 And File.Exists(pPATH) = True AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -266,9 +264,8 @@ Partial Public Class FPDCLASSck
             If bl = True Then
                 sw.Close()
             End If
-            ' If no rows were written, the file is deleted, even if an earlier call had appended
-            ' to it.
-            If OUTCNT = 0 And File.Exists(pPATH) = True Then
+            ' If no rows were written and the file holds no lines, the file is deleted.
+            If OUTCNT = 0 And File.Exists(pPATH) = True AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
