@@ -258,7 +258,7 @@ Partial Public Class FPDCLASSck
                     strLine += "," & Val(MyHcd).ToString("000")
                     ' The first field of each of the four groups is the only quoted text. An empty
                     ' value leaves a bare empty field rather than "".
-                    strLine += "," & If(dr("tb1_H01001") <> "", """" & dr("tb1_H01001") & """", "")
+                    strLine += "," & If(dr("tb1_H01001") <> "", """" & dr("tb1_H01001").ToString().Replace("""", """""") & """", "")
 
                     ' The output column order is the file layout and differs from the select
                     ' order. The tb3 H093–H096 fields sit between tb2 H026 and H053, and tb1 H041
@@ -302,7 +302,7 @@ Partial Public Class FPDCLASSck
                     strLine += "," & dr("tb3_H11601")
 
                     ' Same 37-field layout as the first group, for suffix 02.
-                    strLine += "," & If(dr("tb1_H01002") <> "", """" & dr("tb1_H01002") & """", "")
+                    strLine += "," & If(dr("tb1_H01002") <> "", """" & dr("tb1_H01002").ToString().Replace("""", """""") & """", "")
 
                     strLine += "," & dr("tb1_H01102")
                     strLine += "," & dr("tb1_H01202")
@@ -342,7 +342,7 @@ Partial Public Class FPDCLASSck
                     strLine += "," & dr("tb3_H11602")
 
                     ' Same 37-field layout, for suffix 03.
-                    strLine += "," & If(dr("tb1_H01003") <> "", """" & dr("tb1_H01003") & """", "")
+                    strLine += "," & If(dr("tb1_H01003") <> "", """" & dr("tb1_H01003").ToString().Replace("""", """""") & """", "")
 
                     strLine += "," & dr("tb1_H01103")
                     strLine += "," & dr("tb1_H01203")
@@ -382,7 +382,7 @@ Partial Public Class FPDCLASSck
                     strLine += "," & dr("tb3_H11603")
 
                     ' Same 37-field layout, for suffix 04.
-                    strLine += "," & If(dr("tb1_H01004") <> "", """" & dr("tb1_H01004") & """", "")
+                    strLine += "," & If(dr("tb1_H01004") <> "", """" & dr("tb1_H01004").ToString().Replace("""", """""") & """", "")
 
                     strLine += "," & dr("tb1_H01104")
                     strLine += "," & dr("tb1_H01204")
@@ -484,7 +484,9 @@ Partial Public Class FPDCLASSck
             Else
                 CHKCNT += OUTCNT
             End If
-            dr.Dispose()
+            If dr IsNot Nothing Then
+                dr.Dispose()
+            End If
         End Try
     End Function
 
