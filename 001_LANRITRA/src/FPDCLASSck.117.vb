@@ -79,10 +79,10 @@ Partial Public Class FPDCLASSck
                 File1.Close()
             End If
 
-            ' If nothing was written, the whole file is deleted, including lines appended to the
-            ' same path by earlier calls. This also runs while an exception is being rethrown, so
+            ' If nothing was written and the file is still empty, the file is deleted. This also
+            ' runs while an exception is being rethrown, so
             ' rows written before the failure still add to CHKCNT.
-            If OUTCNT = 0 And File.Exists(pPATH) Then
+            If OUTCNT = 0 And File.Exists(pPATH) AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -159,7 +159,7 @@ Partial Public Class FPDCLASSck
                     OutD &= """" & "2F2" & GYOD & NENDO.ToString("yyyy").Substring(2, 2) & Val(odr("tb1_都道府県番号")).ToString("00") & HHOK3 & """"
                     ' H010 is written quoted as text. The remaining fields are written as unquoted
                     ' numbers.
-                    OutD &= ",""" & odr("tb1_H010") & """"
+                    OutD &= ",""" & odr("tb1_H010").ToString().Replace("""", """""") & """"
                     OutD &= "," & odr("tb1_H056")
                     OutD &= "," & odr("tb1_H057")
                     OutD &= "," & odr("tb1_H058")
@@ -180,7 +180,7 @@ Partial Public Class FPDCLASSck
                 File1.Close()
             End If
 
-            If OUTCNT = 0 And File.Exists(pPATH) Then
+            If OUTCNT = 0 And File.Exists(pPATH) AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -267,7 +267,7 @@ Partial Public Class FPDCLASSck
                 File1.Close()
             End If
 
-            If OUTCNT = 0 And File.Exists(pPATH) Then
+            If OUTCNT = 0 And File.Exists(pPATH) AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
