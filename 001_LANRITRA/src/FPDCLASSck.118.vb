@@ -172,25 +172,25 @@ Partial Public Class FPDCLASSck
                     OT = OT & "," & ODR("tb1_H001")
                     ' Text fields are quoted only when not empty. Numeric fields go through Val,
                     ' so an empty value is written as 0.
-                    OT = OT & "," & If(ODR("tb1_H01001") <> "", """" & ODR("tb1_H01001") & """", "")
+                    OT = OT & "," & If(ODR("tb1_H01001") <> "", """" & ODR("tb1_H01001").ToString().Replace("""", """""") & """", "")
                     OT = OT & "," & Val(ODR("tb1_H05601"))
                     OT = OT & "," & Val(ODR("tb1_H05701"))
                     OT = OT & "," & Val(ODR("tb1_H05801"))
                     OT = OT & "," & Val(ODR("tb1_H05901"))
                     OT = OT & "," & Val(ODR("tb1_H06001"))
-                    OT = OT & "," & If(ODR("tb1_H01002") <> "", """" & ODR("tb1_H01002") & """", "")
+                    OT = OT & "," & If(ODR("tb1_H01002") <> "", """" & ODR("tb1_H01002").ToString().Replace("""", """""") & """", "")
                     OT = OT & "," & Val(ODR("tb1_H05602"))
                     OT = OT & "," & Val(ODR("tb1_H05702"))
                     OT = OT & "," & Val(ODR("tb1_H05802"))
                     OT = OT & "," & Val(ODR("tb1_H05902"))
                     OT = OT & "," & Val(ODR("tb1_H06002"))
-                    OT = OT & "," & If(ODR("tb1_H01003") <> "", """" & ODR("tb1_H01003") & """", "")
+                    OT = OT & "," & If(ODR("tb1_H01003") <> "", """" & ODR("tb1_H01003").ToString().Replace("""", """""") & """", "")
                     OT = OT & "," & Val(ODR("tb1_H05603"))
                     OT = OT & "," & Val(ODR("tb1_H05703"))
                     OT = OT & "," & Val(ODR("tb1_H05803"))
                     OT = OT & "," & Val(ODR("tb1_H05903"))
                     OT = OT & "," & Val(ODR("tb1_H06003"))
-                    OT = OT & "," & If(ODR("tb1_H01004") <> "", """" & ODR("tb1_H01004") & """", "")
+                    OT = OT & "," & If(ODR("tb1_H01004") <> "", """" & ODR("tb1_H01004").ToString().Replace("""", """""") & """", "")
                     OT = OT & "," & Val(ODR("tb1_H05604"))
                     OT = OT & "," & Val(ODR("tb1_H05704"))
                     OT = OT & "," & Val(ODR("tb1_H05804"))
@@ -226,7 +226,7 @@ Partial Public Class FPDCLASSck
             Else
                 CHKCNT = CHKCNT + OUTCNT
             End If
-            ODR.Dispose()
+            If ODR IsNot Nothing Then ODR.Dispose()
 
         End Try
 
@@ -298,14 +298,14 @@ Partial Public Class FPDCLASSck
         Finally
 
             If OPST = True Then sw.Close()
-            ' The writer appends. A call that writes no rows therefore deletes the whole file,
-            ' including lines written to it by earlier calls.
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True Then
+            ' The writer appends. A call that writes no rows deletes the file only when it is
+            ' still empty, so lines written to it by earlier calls are kept.
+            If OUTCNT = 0 AndAlso System.IO.File.Exists(pPATH) = True AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
             End If
-            ODR.Dispose()
+            If ODR IsNot Nothing Then ODR.Dispose()
 
         End Try
         基FD022F2続01 = True
@@ -373,7 +373,7 @@ Partial Public Class FPDCLASSck
                              & """"
                     ' Only the H010 field is quoted here. The other values are written as read,
                     ' without Val.
-                    OT = OT & ",""" & ODR("tb1_H010") & """"
+                    OT = OT & ",""" & ODR("tb1_H010").ToString().Replace("""", """""") & """"
                     OT = OT & "," & ODR("tb1_H056")
                     OT = OT & "," & ODR("tb1_H057")
                     OT = OT & "," & ODR("tb1_H058")
@@ -394,14 +394,14 @@ Partial Public Class FPDCLASSck
         Finally
 
             If OPST = True Then sw.Close()
-            ' As in 基FD022F2続01, an empty result deletes the appended file together with its
-            ' earlier contents.
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True Then
+            ' As in 基FD022F2続01, an empty result deletes the appended file only when it is
+            ' still empty.
+            If OUTCNT = 0 AndAlso System.IO.File.Exists(pPATH) = True AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
             End If
-            ODR.Dispose()
+            If ODR IsNot Nothing Then ODR.Dispose()
 
         End Try
         基FD022F2続02 = True
