@@ -11,6 +11,7 @@ Partial Public Class FPDCLASSck
     '基021F2国入力 ************************************************************************/
     Public Function 基021F2国WKIN(ByVal gFILE As String) As Boolean
         Dim ret As Boolean = False
+        Dim cFl As TextFieldParser = Nothing
         Try
             If System.IO.File.Exists(gFILE) = False Then
                 Return False
@@ -22,7 +23,7 @@ Partial Public Class FPDCLASSck
 
             '文字エンコードを指定
             Dim Sjis As Encoding = Encoding.GetEncoding(932)
-            Dim cFl As TextFieldParser = New TextFieldParser(gFILE, Sjis)
+            cFl = New TextFieldParser(gFILE, Sjis)
             cFl.TextFieldType = FieldType.Delimited
             cFl.SetDelimiters(",")
 
@@ -91,6 +92,7 @@ Partial Public Class FPDCLASSck
                 様式21HF2WK(203, iX + mixPos) = strWork1(32).TrimEnd.Replace(Chr(34), "")
 
             Loop
+            If iX < 0 Then ReDim Preserve 様式21HF2WK(300, mixPos - 1)
             cFl.Close()
 
             If iX >= 0 Then
@@ -100,6 +102,9 @@ Partial Public Class FPDCLASSck
         Catch ex As Exception
             Throw New Exception("基021F2国WKIN " & ex.Message, ex)
         Finally
+            If cFl IsNot Nothing Then
+                cFl.Close()
+            End If
         End Try
         Return ret
     End Function
