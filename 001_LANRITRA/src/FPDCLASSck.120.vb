@@ -110,28 +110,28 @@ Partial Public Class FPDCLASSck
                     wSTR &= "," & RS("tb1_H001")
                     ' A non-empty text is wrapped in double quotes. An empty one leaves nothing
                     ' between the commas.
-                    wSTR &= "," & If(RS("tb1_H01001") <> "", """" & RS("tb1_H01001") & """", "")
+                    wSTR &= "," & If(RS("tb1_H01001") <> "", """" & RS("tb1_H01001").ToString().Replace("""", """""") & """", "")
                     wSTR &= "," & CStr(Val(RS("tb1_H05601")))
                     wSTR &= "," & CStr(Val(RS("tb1_H05701")))
                     wSTR &= "," & CStr(Val(RS("tb1_H05801")))
                     wSTR &= "," & CStr(Val(RS("tb1_H05901")))
                     wSTR &= "," & CStr(Val(RS("tb1_H06001")))
 
-                    wSTR &= "," & If(RS("tb1_H01002") <> "", """" & RS("tb1_H01002") & """", "")
+                    wSTR &= "," & If(RS("tb1_H01002") <> "", """" & RS("tb1_H01002").ToString().Replace("""", """""") & """", "")
                     wSTR &= "," & CStr(Val(RS("tb1_H05602")))
                     wSTR &= "," & CStr(Val(RS("tb1_H05702")))
                     wSTR &= "," & CStr(Val(RS("tb1_H05802")))
                     wSTR &= "," & CStr(Val(RS("tb1_H05902")))
                     wSTR &= "," & CStr(Val(RS("tb1_H06002")))
 
-                    wSTR &= "," & If(RS("tb1_H01003") <> "", """" & RS("tb1_H01003") & """", "")
+                    wSTR &= "," & If(RS("tb1_H01003") <> "", """" & RS("tb1_H01003").ToString().Replace("""", """""") & """", "")
                     wSTR &= "," & CStr(Val(RS("tb1_H05603")))
                     wSTR &= "," & CStr(Val(RS("tb1_H05703")))
                     wSTR &= "," & CStr(Val(RS("tb1_H05803")))
                     wSTR &= "," & CStr(Val(RS("tb1_H05903")))
                     wSTR &= "," & CStr(Val(RS("tb1_H06003")))
 
-                    wSTR &= "," & If(RS("tb1_H01004") <> "", """" & RS("tb1_H01004") & """", "")
+                    wSTR &= "," & If(RS("tb1_H01004") <> "", """" & RS("tb1_H01004").ToString().Replace("""", """""") & """", "")
                     wSTR &= "," & CStr(Val(RS("tb1_H05604")))
                     wSTR &= "," & CStr(Val(RS("tb1_H05704")))
                     wSTR &= "," & CStr(Val(RS("tb1_H05804")))
@@ -173,7 +173,7 @@ Partial Public Class FPDCLASSck
             Else
                 CHKCNT += OUTCNT
             End If
-            RS.Dispose()
+            If RS IsNot Nothing Then RS.Dispose()
             RS = Nothing
 
         End Try
@@ -247,7 +247,7 @@ Partial Public Class FPDCLASSck
                     ' prefecture (two digits) and the insurer code (three digits). For p行=5, year
                     ' 2021, prefecture 13 and insurer 7 it gives "2F3052113007".
                     wSTR &= """2F3" & wKEY_ & wDATE.ToString("yyyy").Substring(2, 2) & Val(RS("tb1_都道府県番号")).ToString("00") & wHCD2 & """"
-                    wSTR &= ",""" & RS("tb1_H010") & """"
+                    wSTR &= ",""" & RS("tb1_H010").ToString().Replace("""", """""") & """"
                     ' Fix truncates toward zero, so 3.7 becomes 3 and -3.7 becomes -3.
                     wSTR &= "," & Fix(RS("tb1_H071"))
                     wSTR &= "," & Fix(RS("tb1_H078"))
@@ -270,12 +270,12 @@ Partial Public Class FPDCLASSck
                 oFile.Close()
             End If
             If OUTCNT = 0 And
-                   System.IO.File.Exists(pPATH) = True Then
+                   System.IO.File.Exists(pPATH) = True AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
             End If
-            RS.Dispose()
+            If RS IsNot Nothing Then RS.Dispose()
             RS = Nothing
 
         End Try
@@ -361,12 +361,12 @@ Partial Public Class FPDCLASSck
                 oFile.Close()
             End If
             If OUTCNT = 0 And
-                   System.IO.File.Exists(pPATH) = True Then
+                   System.IO.File.Exists(pPATH) = True AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
             End If
-            RS.Dispose()
+            If RS IsNot Nothing Then RS.Dispose()
             RS = Nothing
 
         End Try
