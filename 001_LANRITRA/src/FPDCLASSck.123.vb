@@ -147,7 +147,7 @@ Partial Public Class FPDCLASSck
                     WW_DATA &= "," & Val(csv_HCD).ToString("000")
                     ' Text fields are quoted only when non-empty. An empty value leaves a blank
                     ' field, so every line keeps the same column count.
-                    WW_DATA &= "," & If(READ_DR("tb1_H01001") <> "", """" & READ_DR("tb1_H01001") & """", "")
+                    WW_DATA &= "," & If(READ_DR("tb1_H01001") <> "", """" & READ_DR("tb1_H01001").ToString().Replace("""", """""") & """", "")
                     ' Val turns an empty or non-numeric figure into 0. Each block of four writes
                     ' the text field, eight tb1 figures, then eight tb2 figures, for 72 fields in
                     ' total including the flag.
@@ -167,7 +167,7 @@ Partial Public Class FPDCLASSck
                     WW_DATA &= "," & Val(READ_DR("tb2_H10801"))
                     WW_DATA &= "," & Val(READ_DR("tb2_H10901"))
                     WW_DATA &= "," & Val(READ_DR("tb2_H11001"))
-                    WW_DATA &= "," & If(READ_DR("tb1_H01002") <> "", """" & READ_DR("tb1_H01002") & """", "")
+                    WW_DATA &= "," & If(READ_DR("tb1_H01002") <> "", """" & READ_DR("tb1_H01002").ToString().Replace("""", """""") & """", "")
                     WW_DATA &= "," & Val(READ_DR("tb1_H07102"))
                     WW_DATA &= "," & Val(READ_DR("tb1_H07802"))
                     WW_DATA &= "," & Val(READ_DR("tb1_H07902"))
@@ -184,7 +184,7 @@ Partial Public Class FPDCLASSck
                     WW_DATA &= "," & Val(READ_DR("tb2_H10802"))
                     WW_DATA &= "," & Val(READ_DR("tb2_H10902"))
                     WW_DATA &= "," & Val(READ_DR("tb2_H11002"))
-                    WW_DATA &= "," & If(READ_DR("tb1_H01003") <> "", """" & READ_DR("tb1_H01003") & """", "")
+                    WW_DATA &= "," & If(READ_DR("tb1_H01003") <> "", """" & READ_DR("tb1_H01003").ToString().Replace("""", """""") & """", "")
                     WW_DATA &= "," & Val(READ_DR("tb1_H07103"))
                     WW_DATA &= "," & Val(READ_DR("tb1_H07803"))
                     WW_DATA &= "," & Val(READ_DR("tb1_H07903"))
@@ -201,7 +201,7 @@ Partial Public Class FPDCLASSck
                     WW_DATA &= "," & Val(READ_DR("tb2_H10803"))
                     WW_DATA &= "," & Val(READ_DR("tb2_H10903"))
                     WW_DATA &= "," & Val(READ_DR("tb2_H11003"))
-                    WW_DATA &= "," & If(READ_DR("tb1_H01004") <> "", """" & READ_DR("tb1_H01004") & """", "")
+                    WW_DATA &= "," & If(READ_DR("tb1_H01004") <> "", """" & READ_DR("tb1_H01004").ToString().Replace("""", """""") & """", "")
                     WW_DATA &= "," & Val(READ_DR("tb1_H07104"))
                     WW_DATA &= "," & Val(READ_DR("tb1_H07804"))
                     WW_DATA &= "," & Val(READ_DR("tb1_H07904"))
