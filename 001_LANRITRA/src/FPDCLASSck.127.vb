@@ -7,8 +7,8 @@ Partial Public Class FPDCLASSck
 #Region "処理月数詳細情報取得サブルーチン"
     ''' <summary>
     ''' Appends one CSV line per 様式22HF4 row matching year, prefecture and insurer to pPATH. It
-    ''' throws a wrapped exception on failure. When nothing is written, the file at pPATH is
-    ''' deleted.
+    ''' throws a wrapped exception on failure. When nothing is written and the file at pPATH is
+    ''' empty, it is deleted.
     ''' </summary>
     Public Function 基FD022F401(ByVal pPATH As String, pINDX As Integer, p行 As Integer,
                ByVal pﾈﾝﾄﾞ As String, ByVal pﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ As String, ByVal pﾎｹﾝｼｬﾊﾞﾝｺﾞｳ As String) As Boolean
@@ -52,7 +52,7 @@ Partial Public Class FPDCLASSck
         WW_END1 = True
         Try
             ' This is reset inside Try, so a failing query leaves it at 0 and the Finally block
-            ' deletes pPATH.
+            ' deletes pPATH when it is empty.
             OUTCNT = 0
             dbRD = DBC.ExecuteSql2(strSQL)
             If dbRD.HasRows = True Then
@@ -77,7 +77,7 @@ Partial Public Class FPDCLASSck
                     strOUT &= """" & "2F4" & w_行 & w被ニュウゲツ.ToString("yyyy").Substring(2, 2) & Val(dbRD("tb1_都道府県番号")).ToString("00") & w被保険者番号_3桁 & """"
 
                     ' H010 is the only value written in quotes. The other values are written bare.
-                    strOUT &= ",""" & dbRD("tb1_H010") & """"
+                    strOUT &= ",""" & dbRD("tb1_H010").ToString().Replace("""", """""") & """"
                     strOUT &= "," & dbRD("tb1_H091")
                     strOUT &= "," & dbRD("tb1_H092")
                     strOUT &= "," & dbRD("tb1_H093")
@@ -108,9 +108,9 @@ Partial Public Class FPDCLASSck
             If WW_END1 = True Then
                 wFile.Close()
             End If
-            ' The file was opened for append, so deleting it on zero rows also removes any lines
-            ' an earlier call put at the same path.
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            ' The file was opened for append, so on zero rows it is deleted only when empty,
+            ' keeping any lines an earlier call put at the same path.
+            If OUTCNT = 0 AndAlso System.IO.File.Exists(pPATH) AndAlso (New System.IO.FileInfo(pPATH)).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -199,7 +199,7 @@ exitPROC:
             If WW_END1 = True Then
                 wFile.Close()
             End If
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -288,7 +288,7 @@ exitPROC:
             If WW_END1 = True Then
                 wFile.Close()
             End If
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -389,7 +389,7 @@ exitPROC:
             If WW_END1 = True Then
                 wFile.Close()
             End If
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -479,7 +479,7 @@ exitPROC:
             If WW_END1 = True Then
                 wFile.Close()
             End If
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
