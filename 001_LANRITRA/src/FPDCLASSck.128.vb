@@ -93,10 +93,10 @@ Partial Public Class FPDCLASSck
             If FL Then
                 sw.Close()
             End If
-            ' When no record was written, the whole file is deleted, including any lines appended
-            ' to pPATH by earlier calls. Otherwise the count is added to CHKCNT, even after a
+            ' When no record was written and the file is empty, it is deleted; lines appended to
+            ' pPATH by earlier calls are kept. Otherwise the count is added to CHKCNT, even after a
             ' failure part-way through.
-            If OUTCNT = 0 And IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And IO.File.Exists(pPATH) AndAlso New IO.FileInfo(pPATH).Length = 0 Then
                 IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -187,7 +187,7 @@ Partial Public Class FPDCLASSck
             If FL Then
                 sw.Close()
             End If
-            If OUTCNT = 0 And IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And IO.File.Exists(pPATH) AndAlso New IO.FileInfo(pPATH).Length = 0 Then
                 IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -267,7 +267,7 @@ Partial Public Class FPDCLASSck
             If FL Then
                 sw.Close()
             End If
-            If OUTCNT = 0 And IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And IO.File.Exists(pPATH) AndAlso New IO.FileInfo(pPATH).Length = 0 Then
                 IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -347,7 +347,7 @@ Partial Public Class FPDCLASSck
             If FL Then
                 sw.Close()
             End If
-            If OUTCNT = 0 And IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And IO.File.Exists(pPATH) AndAlso New IO.FileInfo(pPATH).Length = 0 Then
                 IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -435,7 +435,7 @@ Partial Public Class FPDCLASSck
             If FL Then
                 sw.Close()
             End If
-            If OUTCNT = 0 And IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And IO.File.Exists(pPATH) AndAlso New IO.FileInfo(pPATH).Length = 0 Then
                 IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
