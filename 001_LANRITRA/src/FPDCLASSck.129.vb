@@ -75,12 +75,12 @@ Partial Public Class FPDCLASSck
 
         Finally
             If FileWriteON = True Then objWriter.Close()
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
             End If
-            objReader.Dispose()
+            If objReader IsNot Nothing Then objReader.Dispose()
         End Try
         Return True
     End Function
@@ -159,12 +159,12 @@ Partial Public Class FPDCLASSck
 
         Finally
             If FileWriteON = True Then objWriter.Close()
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
             End If
-            objReader.Dispose()
+            If objReader IsNot Nothing Then objReader.Dispose()
         End Try
 
         Return True
