@@ -194,6 +194,8 @@ Partial Public Class FPDCLASSck
 
         基021F32国WKIN = False
 
+        Dim parser As Microsoft.VisualBasic.FileIO.TextFieldParser = Nothing
+
         Try
 
             If Not File.Exists(gFILE) Then
@@ -205,7 +207,7 @@ Partial Public Class FPDCLASSck
 
             ' Code page 932 is Shift-JIS, the encoding of the input files.
             Dim SJIS As Encoding = Encoding.GetEncoding(932)
-            Dim parser As New Microsoft.VisualBasic.FileIO.TextFieldParser(gFILE, SJIS)
+            parser = New Microsoft.VisualBasic.FileIO.TextFieldParser(gFILE, SJIS)
 
             ' 区切り方が 区切り文字 を指定
             parser.TextFieldType = FileIO.FieldType.Delimited
@@ -296,6 +298,7 @@ Partial Public Class FPDCLASSck
 
             End While
 
+            If 行数 < 0 Then ReDim Preserve 様式21HF32WK(300, 分割数 - 1)
             parser.Close()
 
             ' The method returns True only if the file held at least one record.
@@ -308,6 +311,9 @@ Partial Public Class FPDCLASSck
         Catch ex As Exception
             Throw New Exception("基021F32国WKIN " & ex.Message, ex)
         Finally
+            If parser IsNot Nothing Then
+                parser.Close()
+            End If
         End Try
 
     End Function
