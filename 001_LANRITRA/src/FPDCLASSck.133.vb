@@ -89,9 +89,9 @@ Partial Public Class FPDCLASSck
             If fOPEN = True Then
                 OutCsv.Close()
             End If
-            ' A call that writes no rows deletes the file at pPATH, including lines earlier calls
-            ' appended to it.
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            ' A call that writes no rows deletes the file at pPATH only when it is empty, so lines
+            ' earlier calls appended to it are kept.
+            If OUTCNT = 0 AndAlso System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 ' CHKCNT keeps adding across calls and is never reset here.
@@ -178,7 +178,7 @@ Partial Public Class FPDCLASSck
             If fOPEN = True Then
                 OutCsv.Close()
             End If
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 AndAlso System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
