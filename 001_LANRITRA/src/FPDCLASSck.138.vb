@@ -148,7 +148,8 @@ Partial Public Class FPDCLASSck
         ' Code page 932 is Shift-JIS, the encoding of the output file.
         Dim ENC As System.Text.Encoding = System.Text.Encoding.GetEncoding(932)
         ' The writer is created before the query runs, so any existing file at pPATH is truncated
-        ' even if the query then fails. The empty file is removed in Finally.
+        ' even if the query then fails. The empty file, or the partial one an exception leaves, is
+        ' removed in Finally.
         Dim sw = New StreamWriter(pPATH, False, ENC)
         sqlerr = True
 
@@ -302,12 +303,14 @@ Partial Public Class FPDCLASSck
             If sqlerr = True Then
                 sw.Close()
             End If
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If (OUTCNT = 0 Or sqlerr = True) And System.IO.File.Exists(pPATH) Then
                 System.IO.File.Delete(pPATH)
-            Else
+            ElseIf sqlerr = False Then
                 CHKCNT += OUTCNT
             End If
-            RS.Dispose()
+            If RS IsNot Nothing Then
+                RS.Dispose()
+            End If
         End Try
     End Function
 
