@@ -97,15 +97,15 @@ Partial Public Class FPDCLASSck
             If FileOpenf = True Then
                 sw.Close()
             End If
-            ' When no record was written, the file is deleted, even if it already held lines from
-            ' earlier calls that appended to the same path. Otherwise this call's count is added
-            ' to CHKCNT, and that happens even when an exception stopped the loop partway.
-            If OUTCNT = 0 And IO.File.Exists(pPATH) Then
+            ' When no record was written, the file is deleted only while it is still empty, so lines
+            ' that earlier calls appended to the same path are kept. Otherwise this call's count is
+            ' added to CHKCNT, and that happens even when an exception stopped the loop partway.
+            If OUTCNT = 0 And IO.File.Exists(pPATH) AndAlso New IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
             End If
-            cn.Dispose()
+            If cn IsNot Nothing Then cn.Dispose()
         End Try
 
         ' This always returns True when it returns at all. Failures reach the caller only as
@@ -181,12 +181,12 @@ Partial Public Class FPDCLASSck
             If FileOpenf = True Then
                 sw.Close()
             End If
-            If OUTCNT = 0 And IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And IO.File.Exists(pPATH) AndAlso New IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
             End If
-            cn.Dispose()
+            If cn IsNot Nothing Then cn.Dispose()
         End Try
 
         ret = True
@@ -262,12 +262,12 @@ Partial Public Class FPDCLASSck
             If FileOpenf = True Then
                 sw.Close()
             End If
-            If OUTCNT = 0 And IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And IO.File.Exists(pPATH) AndAlso New IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
             End If
-            cn.Dispose()
+            If cn IsNot Nothing Then cn.Dispose()
         End Try
 
         ret = True
@@ -341,12 +341,12 @@ Partial Public Class FPDCLASSck
             If FileOpenf = True Then
                 sw.Close()
             End If
-            If OUTCNT = 0 And IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And IO.File.Exists(pPATH) AndAlso New IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
             End If
-            cn.Dispose()
+            If cn IsNot Nothing Then cn.Dispose()
         End Try
 
         ret = True
@@ -416,12 +416,12 @@ Partial Public Class FPDCLASSck
             If FileOpenf = True Then
                 sw.Close()
             End If
-            If OUTCNT = 0 And IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And IO.File.Exists(pPATH) AndAlso New IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
             End If
-            cn.Dispose()
+            If cn IsNot Nothing Then cn.Dispose()
         End Try
 
         ret = True
