@@ -126,11 +126,11 @@ Partial Public Class FPDCLASSck
             'うしろ処理
             If flgOpen Then outFile.Close()	'異常の時にはここでクローズ
             ' Close runs before this check because an open file cannot be deleted. The writer
-            ' appends, so a call that writes no rows deletes the whole file, including rows an
-            ' earlier call added to the same path. If an exception comes after some rows were
+            ' appends, so a call that writes no rows deletes the file only when it is still empty,
+            ' keeping rows an earlier call added to the same path. If an exception comes after some rows were
             ' written, OUTCNT is above zero. The partial file is then kept and counted in CHKCNT
             ' before the exception reaches the caller.
-            If (Me.OUTCNT = 0 And System.IO.File.Exists(pPATH)) Then
+            If (Me.OUTCNT = 0 AndAlso System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0) Then
                 System.IO.File.Delete(pPATH)	'データＯＵＴがないときはファイル削除
             Else
                 Me.CHKCNT += Me.OUTCNT
@@ -248,7 +248,7 @@ Partial Public Class FPDCLASSck
         Finally
             'うしろ処理
             If flgOpen Then outFile.Close()	'異常の時にはここでクローズ
-            If (Me.OUTCNT = 0 And System.IO.File.Exists(pPATH)) Then
+            If (Me.OUTCNT = 0 AndAlso System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0) Then
                 System.IO.File.Delete(pPATH)	'データＯＵＴがないときはファイル削除
             Else
                 Me.CHKCNT += Me.OUTCNT
@@ -356,7 +356,7 @@ Partial Public Class FPDCLASSck
         Finally
             'うしろ処理
             If flgOpen Then outFile.Close()	'異常の時にはここでクローズ
-            If (Me.OUTCNT = 0 And System.IO.File.Exists(pPATH)) Then
+            If (Me.OUTCNT = 0 AndAlso System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0) Then
                 System.IO.File.Delete(pPATH)	'データＯＵＴがないときはファイル削除
             Else
                 Me.CHKCNT += Me.OUTCNT
@@ -459,7 +459,7 @@ Partial Public Class FPDCLASSck
         Finally
             'うしろ処理
             If flgOpen Then outFile.Close()	'異常の時にはここでクローズ
-            If (Me.OUTCNT = 0 And System.IO.File.Exists(pPATH)) Then
+            If (Me.OUTCNT = 0 AndAlso System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0) Then
                 System.IO.File.Delete(pPATH)	'データＯＵＴがないときはファイル削除
             Else
                 Me.CHKCNT += Me.OUTCNT
