@@ -41,13 +41,13 @@ Partial Public Class FPDCLASSck
                 Dim w都道府県番号 As String = 入力WK(22, i)
                 Dim w保険者番号 As String = 入力WK(23, i)
 
-                ' VB's And does not short-circuit, so CDbl on row 24 and the ワーク参照2 lookup run for
-                ' every record, even when row 25 is not "3F1". A non-numeric row 24 therefore
-                ' aborts the whole import.
-                If 入力WK(25, i) = "3F1" And
-                        (CDbl(入力WK(24, i)) = 9 Or CDbl(入力WK(24, i)) = 10) And
+                ' AndAlso short-circuits, so CDbl on row 24 and the ワーク参照2 lookup run only when
+                ' row 25 is "3F1". A non-numeric row 24 on such a record still aborts the whole
+                ' import.
+                If 入力WK(25, i) = "3F1" AndAlso
+                        (CDbl(入力WK(24, i)) = 9 Or CDbl(入力WK(24, i)) = 10) AndAlso
                         ワーク参照2("CONTL",
-                          "SEL", "NENDO = " & 入力WK(21, i) & " AND TCD = " & 入力WK(22, i) & " AND HCD = " & 入力WK(23, i),
+                          "SEL", "NENDO = " & 数値項目_143(入力WK(21, i)) & " AND TCD = " & 数値項目_143(入力WK(22, i)) & " AND HCD = " & 数値項目_143(入力WK(23, i)),
                           0) = 1 Then
 
                     Dim wKanma As String = ""
@@ -92,10 +92,10 @@ Partial Public Class FPDCLASSck
                     End If
                     ' 省令8条 is appended to the 様式23HF01 statement, so it is written only for type 9
                     ' records.
-                    wsql &= wKanma & "省令8条 = '" & ワーク参照2("CONTL",
+                    wsql &= wKanma & "省令8条 = '" & Strings.Replace(CStr(ワーク参照2("CONTL",
                                                         "算定省令",
-                                                        "NENDO=" & w年度 & " AND TCD=" & w都道府県番号 & " AND HCD=" & w保険者番号,
-                                                        0) & "'" : wKanma = ","
+                                                        "NENDO=" & 数値項目_143(w年度) & " AND TCD=" & 数値項目_143(w都道府県番号) & " AND HCD=" & 数値項目_143(w保険者番号),
+                                                        0)), "'", "''") & "'" : wKanma = ","
                     wsql &= " WHERE "
                     wsql &= "年度 = '" & wFrom年度.Replace("'", "''") & "'"
                     wsql &= " AND 都道府県番号 = " & 数値項目_143(入力WK(22, i))
