@@ -318,7 +318,9 @@ Partial Public Class FPDCLASSck
             Else
                 CHKCNT = CHKCNT + OUTCNT
             End If
-            RS.Dispose()
+            If RS IsNot Nothing Then
+                RS.Dispose()
+            End If
         End Try
     End Function
 
