@@ -115,10 +115,10 @@ Partial Public Class FPDCLASSck
             If FileWk = True Then
                 sw.Close()
             End If
-            ' Deletes the whole file when this call wrote nothing, including lines that earlier
-            ' calls appended to the same path. Lines written before a failure stay in the file and
-            ' still count toward CHKCNT.
-            If OUTCNT = 0 And IO.File.Exists(pPATH) Then
+            ' Deletes the file only when this call wrote nothing and the file is still empty, so
+            ' lines that earlier calls appended to the same path stay. Lines written before a
+            ' failure stay in the file and still count toward CHKCNT.
+            If OUTCNT = 0 And IO.File.Exists(pPATH) AndAlso New IO.FileInfo(pPATH).Length = 0 Then
                 IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -233,7 +233,7 @@ Partial Public Class FPDCLASSck
             If FileWk = True Then
                 sw.Close()
             End If
-            If OUTCNT = 0 And IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And IO.File.Exists(pPATH) AndAlso New IO.FileInfo(pPATH).Length = 0 Then
                 IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -345,7 +345,7 @@ Partial Public Class FPDCLASSck
             If FileWk = True Then
                 sw.Close()
             End If
-            If OUTCNT = 0 And IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And IO.File.Exists(pPATH) AndAlso New IO.FileInfo(pPATH).Length = 0 Then
                 IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -452,7 +452,7 @@ Partial Public Class FPDCLASSck
             If FileWk = True Then
                 sw.Close()
             End If
-            If OUTCNT = 0 And IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And IO.File.Exists(pPATH) AndAlso New IO.FileInfo(pPATH).Length = 0 Then
                 IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
