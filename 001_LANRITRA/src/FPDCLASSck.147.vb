@@ -98,13 +98,15 @@ Partial Public Class FPDCLASSck
                 objStreamWriter.Close()
             End If
             'ファイル存在チェック
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 '出力件数ゼロ件でファイルあり
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
             End If
-            objReader.Dispose()
+            If objReader IsNot Nothing Then
+                objReader.Dispose()
+            End If
         End Try
         Return True
 
@@ -214,13 +216,15 @@ Partial Public Class FPDCLASSck
                 objStreamWriter.Close()
             End If
             'ファイル存在チェック
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 '出力件数ゼロ件でファイルあり
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
             End If
-            objReader.Dispose()
+            If objReader IsNot Nothing Then
+                objReader.Dispose()
+            End If
         End Try
         Return True
 
@@ -331,13 +335,15 @@ Partial Public Class FPDCLASSck
                 objStreamWriter.Close()
             End If
             'ファイル存在チェック
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 '出力件数ゼロ件でファイルあり
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
             End If
-            objReader.Dispose()
+            If objReader IsNot Nothing Then
+                objReader.Dispose()
+            End If
         End Try
         Return True
 
