@@ -274,7 +274,7 @@ Partial Public Class FPDCLASSck
             Else
                 CHKCNT = CHKCNT + OUTCNT
             End If
-            OBJCOM.Dispose()
+            If OBJCOM IsNot Nothing Then OBJCOM.Dispose()
         End Try
 
     End Function
@@ -319,8 +319,8 @@ Partial Public Class FPDCLASSck
         'ＣＳＶ　ファイルオープン
         Dim enc As Encoding
         enc = Encoding.GetEncoding(932)      'Shift-JIS
-        ' True appends. If this call finds no rows, its Finally block deletes the whole file,
-        ' including rows appended by earlier calls.
+        ' True appends. If this call finds no rows, its Finally block deletes the file only
+        ' while it is still empty, so rows appended by earlier calls are kept.
         Dim sw As StreamWriter = New StreamWriter(pPATH, True, enc)
         bolFILEOPEN = True
 
@@ -363,12 +363,12 @@ Partial Public Class FPDCLASSck
             If bolFILEOPEN = True Then
                 Call sw.Close()
             End If
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 AndAlso System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
             End If
-            OBJCOM.Dispose()
+            If OBJCOM IsNot Nothing Then OBJCOM.Dispose()
         End Try
 
         ' The function returns True on every normal exit. Failures surface only as exceptions.
@@ -472,13 +472,13 @@ Partial Public Class FPDCLASSck
             If bolFILEOPEN = True Then
                 Call sw.Close()
             End If
-            ' Same rule as 基FD023F2続01: an empty result deletes the shared append file.
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            ' Same rule as 基FD023F2続01: an empty result deletes the shared append file only while it is empty.
+            If OUTCNT = 0 AndAlso System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
             End If
-            OBJCOM.Dispose()
+            If OBJCOM IsNot Nothing Then OBJCOM.Dispose()
         End Try
 
         Return True
