@@ -9,6 +9,7 @@ Partial Public Class FPDCLASSck
     Function 基021F3国WKIN(ByVal gFILE As String) As Boolean
 
         基021F3国WKIN = False
+        Dim stream As Microsoft.VisualBasic.FileIO.TextFieldParser = Nothing
 
         Try
             If System.IO.File.Exists(gFILE) = False Then
@@ -18,7 +19,7 @@ Partial Public Class FPDCLASSck
             Dim gIDX1 As Integer = -1
             Dim gIDX2 As Integer = 0
             Dim enc As System.Text.Encoding = System.Text.Encoding.GetEncoding(932)
-            Dim stream As New Microsoft.VisualBasic.FileIO.TextFieldParser(gFILE, enc)
+            stream = New Microsoft.VisualBasic.FileIO.TextFieldParser(gFILE, enc)
             stream.TextFieldType = Microsoft.VisualBasic.FileIO.FieldType.Delimited
             stream.SetDelimiters(",")
             If 様式21HF3WK Is Nothing Then
@@ -90,6 +91,9 @@ Partial Public Class FPDCLASSck
                 様式21HF3WK(178, gIDX1 + gIDX2) = wkstring(61).TrimEnd().Replace("""", "")           '⑪円
                 様式21HF3WK(187, gIDX1 + gIDX2) = wkstring(62).TrimEnd().Replace("""", "")           '⑫円
             Loop
+            If gIDX1 < 0 Then
+                ReDim Preserve 様式21HF3WK(300, gIDX2 - 1)
+            End If
             stream.Close()
             If gIDX1 >= 0 Then
                 基021F3国WKIN = True
@@ -98,6 +102,7 @@ Partial Public Class FPDCLASSck
         Catch ex As Exception
             Throw New Exception("基021F3国WKIN " & ex.Message, ex)
         Finally
+            If stream IsNot Nothing Then stream.Close()
         End Try
     End Function
     '-------------------------------------------------------------------------------
