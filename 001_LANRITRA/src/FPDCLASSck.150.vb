@@ -233,8 +233,8 @@ Partial Public Class FPDCLASSck
         Finally
             If SW_SW = True Then objFile.Close()
             ' The file was opened for appending, so a call with no matching row deletes the file
-            ' even if earlier calls wrote rows to it.
-            If OUTCNT = 0 And File.Exists(pPATH) Then
+            ' only when it is still empty, keeping rows earlier calls wrote to it.
+            If OUTCNT = 0 And File.Exists(pPATH) AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -317,7 +317,7 @@ p_exit:
             Throw New Exception("基FD023F302 " & ex.Message, ex)
         Finally
             If SW_SW = True Then objFile.Close()
-            If OUTCNT = 0 And File.Exists(pPATH) Then
+            If OUTCNT = 0 And File.Exists(pPATH) AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -389,7 +389,7 @@ p_exit:
             Throw New Exception("基FD023F303 " & ex.Message, ex)
         Finally
             If SW_SW = True Then objFile.Close()
-            If OUTCNT = 0 And File.Exists(pPATH) Then
+            If OUTCNT = 0 And File.Exists(pPATH) AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
