@@ -466,7 +466,9 @@ Partial Public Class FPDCLASSck
             Else
                 CHKCNT += OUTCNT
             End If
-            mySR.Dispose()
+            If mySR IsNot Nothing Then
+                mySR.Dispose()
+            End If
         End Try
 
     End Function
