@@ -113,13 +113,13 @@ Partial Public Class FPDCLASSck
                 ioFILE.Close()
             End If
 
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
             End If
 
-            rsDATA.Dispose()
+            If rsDATA IsNot Nothing Then rsDATA.Dispose()
 
         End Try
 
@@ -220,13 +220,13 @@ Partial Public Class FPDCLASSck
                 ioFILE.Close()
             End If
 
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
             End If
 
-            rsDATA.Dispose()
+            If rsDATA IsNot Nothing Then rsDATA.Dispose()
 
         End Try
 
@@ -313,13 +313,13 @@ Partial Public Class FPDCLASSck
                 ioFILE.Close()
             End If
 
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
             End If
 
-            rsDATA.Dispose()
+            If rsDATA IsNot Nothing Then rsDATA.Dispose()
 
         End Try
 
