@@ -198,7 +198,9 @@ Partial Public Class FPDCLASSck
             Else
                 CHKCNT = CHKCNT + OUTCNT
             End If
-            DR.Dispose()
+            If DR IsNot Nothing Then
+                DR.Dispose()
+            End If
         End Try
         Return rtn
     End Function
@@ -297,12 +299,14 @@ Partial Public Class FPDCLASSck
             If bOpen = True Then
                 sw.Close()
             End If
-            If OUTCNT = 0 And IO.File.Exists(pPATH) = True Then
+            If OUTCNT = 0 And IO.File.Exists(pPATH) = True AndAlso New IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
             End If
-            DR.Dispose()
+            If DR IsNot Nothing Then
+                DR.Dispose()
+            End If
         End Try
 
         基FD023F401 = True
@@ -390,12 +394,14 @@ Partial Public Class FPDCLASSck
             If bOpen = True Then
                 sw.Close()
             End If
-            If OUTCNT = 0 And IO.File.Exists(pPATH) = True Then
+            If OUTCNT = 0 And IO.File.Exists(pPATH) = True AndAlso New IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
             End If
-            DR.Dispose()
+            If DR IsNot Nothing Then
+                DR.Dispose()
+            End If
         End Try
 
         基FD023F402 = True
