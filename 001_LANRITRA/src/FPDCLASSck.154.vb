@@ -105,9 +105,9 @@ Partial Public Class FPDCLASSck
             If wCSVhead = True Then
                 sw.Close()
             End If
-            ' A call that wrote no rows deletes the whole file at pPATH, including lines appended
-            ' earlier.
-            If OUTCNT = 0 And File.Exists(pPATH) = True Then
+            ' A call that wrote no rows deletes the file at pPATH only when it is still empty, so
+            ' lines appended earlier are kept.
+            If OUTCNT = 0 And File.Exists(pPATH) = True AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -209,7 +209,7 @@ Partial Public Class FPDCLASSck
             If wCSVhead = True Then
                 sw.Close()
             End If
-            If OUTCNT = 0 And File.Exists(pPATH) = True Then
+            If OUTCNT = 0 And File.Exists(pPATH) = True AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
