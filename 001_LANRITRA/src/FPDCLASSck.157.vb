@@ -109,10 +109,10 @@ Partial Public Class FPDCLASSck
             If SW_OPEN = True Then
                 SW.Close()
             End If
-            ' When this call wrote no line, the whole file is deleted, including any lines earlier
-            ' calls appended to the same path. If an error occurs after some lines were written,
+            ' When this call wrote no line and the file is empty, the file is deleted; lines that
+            ' earlier calls appended to the same path are kept. If an error occurs after some lines were written,
             ' those lines stay and still count toward CHKCNT.
-            If OUTCNT = 0 And File.Exists(pPATH) Then File.Delete(pPATH) Else CHKCNT += OUTCNT
+            If OUTCNT = 0 And File.Exists(pPATH) AndAlso New FileInfo(pPATH).Length = 0 Then File.Delete(pPATH) Else CHKCNT += OUTCNT
             If RS IsNot Nothing Then RS.Dispose()
         End Try
         基FD023F4続01 = True
@@ -194,7 +194,7 @@ Partial Public Class FPDCLASSck
             If SW_OPEN = True Then
                 SW.Close()
             End If
-            If OUTCNT = 0 And File.Exists(pPATH) Then File.Delete(pPATH) Else CHKCNT += OUTCNT
+            If OUTCNT = 0 And File.Exists(pPATH) AndAlso New FileInfo(pPATH).Length = 0 Then File.Delete(pPATH) Else CHKCNT += OUTCNT
             If RS IsNot Nothing Then RS.Dispose()
         End Try
         基FD023F4続02 = True
@@ -276,7 +276,7 @@ Partial Public Class FPDCLASSck
             If SW_OPEN = True Then
                 SW.Close()
             End If
-            If OUTCNT = 0 And File.Exists(pPATH) Then File.Delete(pPATH) Else CHKCNT += OUTCNT
+            If OUTCNT = 0 And File.Exists(pPATH) AndAlso New FileInfo(pPATH).Length = 0 Then File.Delete(pPATH) Else CHKCNT += OUTCNT
             If RS IsNot Nothing Then RS.Dispose()
         End Try
         基FD023F4続03 = True
@@ -357,7 +357,7 @@ Partial Public Class FPDCLASSck
             If SW_OPEN = True Then
                 SW.Close()
             End If
-            If OUTCNT = 0 And File.Exists(pPATH) Then File.Delete(pPATH) Else CHKCNT += OUTCNT
+            If OUTCNT = 0 And File.Exists(pPATH) AndAlso New FileInfo(pPATH).Length = 0 Then File.Delete(pPATH) Else CHKCNT += OUTCNT
             If RS IsNot Nothing Then RS.Dispose()
         End Try
         基FD023F4続04 = True
