@@ -23,7 +23,7 @@ Partial Public Class FPDCLASSck
                     WW_INS += "UPDATE 様式23HF04N"
                     WW_INS += "   SET "
                     If 入力WK(24, WW_CNT) = gNO1 Then
-                        WW_INS += WW_SS & "H010" & gINDX.ToString("00") & " = '" & 入力WK(1, WW_CNT) & "'" : WW_SS = "," '年度
+                        WW_INS += WW_SS & "H010" & gINDX.ToString("00") & " = '" & Replace(CStr(入力WK(1, WW_CNT)), "'", "''") & "'" : WW_SS = "," '年度
                     End If
                     If 入力WK(24, WW_CNT) = gNO1 Then
                         WW_INS += WW_SS & "H091" & gINDX.ToString("00") & " = " & 入力WK(2, WW_CNT) : WW_SS = "," '都道府県番号
@@ -56,7 +56,7 @@ Partial Public Class FPDCLASSck
                         WW_INS += WW_SS & "H100" & gINDX.ToString("00") & " = " & 入力WK(11, WW_CNT) : WW_SS = "," 'EMAIL
                     End If
                     WW_INS += " WHERE "
-                    WW_INS += "年度 = '" & WW_NENDO & "'"
+                    WW_INS += "年度 = '" & WW_NENDO.Replace("'", "''") & "'"
                     WW_INS += " AND 都道府県番号 = " & 入力WK(22, WW_CNT)
                     WW_INS += " AND 保険者番号 = " & 入力WK(23, WW_CNT)
                     If 入力WK(24, WW_CNT) = gNO1 Then
