@@ -238,6 +238,7 @@ Partial Public Class FPDCLASSck
     ''' fields. A missing file returns False and leaves the table untouched.
     ''' </summary>
     Function 基021F42国WKIN(gFILE As String) As Boolean
+        Dim parser As Microsoft.VisualBasic.FileIO.TextFieldParser = Nothing
         Try
             If File.Exists(gFILE) = False Then
                 基021F42国WKIN = False
@@ -251,7 +252,7 @@ Partial Public Class FPDCLASSck
 
 
             Dim sjisEnc As System.Text.Encoding = System.Text.Encoding.GetEncoding(932)
-            Dim parser As New Microsoft.VisualBasic.FileIO.TextFieldParser( _
+            parser = New Microsoft.VisualBasic.FileIO.TextFieldParser( _
                 gFILE, sjisEnc)
 
             parser.TextFieldType =
@@ -448,17 +449,18 @@ Partial Public Class FPDCLASSck
 
 
             Loop
+            If リード < 0 Then ReDim Preserve 様式21HF42WK(300, RECCOU - 1)
             parser.Close()
 
-            ' Returns True only when at least one line was read. An empty file still leaves one
-            ' record slot with all fields Nothing and returns False.
+            ' Returns True only when at least one line was read. An empty file gives back the
+            ' record slot added above and returns False.
             If リード >= 0 Then
                 基021F42国WKIN = True
             End If
         Catch ex As Exception
             Throw New Exception("基021F42国WKIN " & ex.Message, ex)
         Finally
-
+            If parser IsNot Nothing Then parser.Close()
         End Try
     End Function
 
