@@ -91,10 +91,10 @@ Partial Public Class FPDCLASSck
             ' exception still releases the file before the delete below.
             If DataRowFlag Then sw.Close()
             ' Runs after the writer is closed, so an open handle does not block the delete. With
-            ' zero rows the whole file at pPATH is deleted, including lines appended by earlier
-            ' calls. Otherwise the count is added to CHKCNT, even when the loop stopped on an
-            ' error.
-            If OUTCNT = 0 And (File.Exists(pPATH)) Then
+            ' zero rows the file at pPATH is deleted only when it is empty, so lines appended by
+            ' earlier calls are kept. Otherwise the count is added to CHKCNT, even when the loop
+            ' stopped on an error.
+            If OUTCNT = 0 AndAlso File.Exists(pPATH) AndAlso FileLen(pPATH) = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -170,7 +170,7 @@ Partial Public Class FPDCLASSck
             Throw New Exception("基FD02419 " & ex.Message, ex)
         Finally
             If DataRowFlag Then sw.Close()
-            If OUTCNT = 0 And (File.Exists(pPATH)) Then
+            If OUTCNT = 0 AndAlso File.Exists(pPATH) AndAlso FileLen(pPATH) = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -246,7 +246,7 @@ Partial Public Class FPDCLASSck
             Throw New Exception("基FD02420 " & ex.Message, ex)
         Finally
             If DataRowFlag Then sw.Close()
-            If OUTCNT = 0 And (File.Exists(pPATH)) Then
+            If OUTCNT = 0 AndAlso File.Exists(pPATH) AndAlso FileLen(pPATH) = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -316,7 +316,7 @@ Partial Public Class FPDCLASSck
             Throw New Exception("基FD02421 " & ex.Message, ex)
         Finally
             If DataRowFlag Then sw.Close()
-            If OUTCNT = 0 And (File.Exists(pPATH)) Then
+            If OUTCNT = 0 AndAlso File.Exists(pPATH) AndAlso FileLen(pPATH) = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
