@@ -12,6 +12,7 @@ Partial Public Class FPDCLASSck
     ''' </summary>
     Public Function 基024国WKIN(gFILE As String) As Boolean
         基024国WKIN = False
+        Dim objCSVFile As Microsoft.VisualBasic.FileIO.TextFieldParser = Nothing
         Try
             ' A missing file returns False without touching the table.
             If System.IO.File.Exists(gFILE) = False Then Exit Function
@@ -21,7 +22,7 @@ Partial Public Class FPDCLASSck
             ' Code page 932 is Shift-JIS. The file must use this encoding or Japanese text will be
             ' garbled.
             Dim sj As System.Text.Encoding = System.Text.Encoding.GetEncoding(932)
-            Dim objCSVFile As New Microsoft.VisualBasic.FileIO.TextFieldParser(gFILE, sj)
+            objCSVFile = New Microsoft.VisualBasic.FileIO.TextFieldParser(gFILE, sj)
             objCSVFile.TextFieldType = FieldType.Delimited
             objCSVFile.SetDelimiters(",")
 
@@ -62,7 +63,7 @@ Partial Public Class FPDCLASSck
 
                 ' intI starts at -1, so the first record gets 0 and reuses the column added before
                 ' the loop. Each later record adds one more column here. If the file has no
-                ' records, that pre-added column stays in the table with Nothing in every slot.
+                ' records, that pre-added column is removed after the loop.
                 intI += 1
                 If intI > 0 Then
                     ReDim Preserve 様式24H0WK(300, 様式24H0WK.GetLength(1))
@@ -190,9 +191,12 @@ Partial Public Class FPDCLASSck
                 様式24H0WK(113, intI + intV) = tmp(113).TrimEnd().Replace(ControlChars.Quote, "")
             Loop
 
+            ' An empty file gives back the column added before the loop.
+            If intI < 0 Then ReDim Preserve 様式24H0WK(300, intV - 1)
+
             objCSVFile.Close()
             ' True only when this file gave at least one record. A missing file or an empty file
-            ' both return False. An empty file still leaves its extra column behind.
+            ' both return False.
             If intI >= 0 Then 基024国WKIN = True
 
         Catch ex As Exception
@@ -200,6 +204,7 @@ Partial Public Class FPDCLASSck
             ' exception. Columns added before the failure stay in the shared table.
             Throw New Exception("基024国WKIN " + ex.Message, ex)
         Finally
+            If objCSVFile IsNot Nothing Then objCSVFile.Close()
         End Try
     End Function
 #End Region
