@@ -163,18 +163,18 @@ Partial Public Class FPDCLASSck
 
             If FileOpen Then sw.Close()
 
-            ' A call that writes no rows deletes the whole file at pPATH, including lines earlier
-            ' calls appended to it. This also runs while an exception is being rethrown, so a
-            ' failure before the first row removes the file, while a failure after some rows still
-            ' adds the partial count to CHKCNT.
-            If OUTCNT = 0 And File.Exists(pPATH) Then
+            ' A call that writes no rows deletes the file at pPATH only while it is still empty, so
+            ' lines earlier calls appended to it are kept. This also runs while an exception is
+            ' being rethrown, so a failure before the first row removes an empty file, while a
+            ' failure after some rows still adds the partial count to CHKCNT.
+            If OUTCNT = 0 And File.Exists(pPATH) AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
 
             End If
 
-            DR.Dispose()
+            If DR IsNot Nothing Then DR.Dispose()
 
         End Try
 
@@ -300,14 +300,14 @@ Partial Public Class FPDCLASSck
 
             If FileOpen Then sw.Close()
 
-            If OUTCNT = 0 And File.Exists(pPATH) Then
+            If OUTCNT = 0 And File.Exists(pPATH) AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
 
             End If
 
-            DR.Dispose()
+            If DR IsNot Nothing Then DR.Dispose()
 
         End Try
 
@@ -418,14 +418,14 @@ Partial Public Class FPDCLASSck
 
             If FileOpen Then sw.Close()
 
-            If OUTCNT = 0 And File.Exists(pPATH) Then
+            If OUTCNT = 0 And File.Exists(pPATH) AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
 
             End If
 
-            DR.Dispose()
+            If DR IsNot Nothing Then DR.Dispose()
 
         End Try
 
@@ -548,14 +548,14 @@ Partial Public Class FPDCLASSck
 
             If FileOpen Then sw.Close()
 
-            If OUTCNT = 0 And File.Exists(pPATH) Then
+            If OUTCNT = 0 And File.Exists(pPATH) AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
 
             End If
 
-            DR.Dispose()
+            If DR IsNot Nothing Then DR.Dispose()
 
         End Try
 
