@@ -26,10 +26,10 @@ Partial Public Class FPDCLASSck
                 Dim 都道府県番号 As String = 入力WK(22, i)
                 Dim 保険者番号 As String = 入力WK(23, i)
                 ' A string compared with 25–30 is converted to a number, so a non-numeric section
-                ' cell throws. Only rows where the form is "4F1" and ワーク参照2 on SEL returns 1 are
+                ' cell on a "4F1" row throws. Only rows where the form is "4F1" and ワーク参照2 on SEL returns 1 are
                 ' written.
-                If 入力WK(25, i) = "4F1" And
-            (入力WK(24, i) = 25 Or 入力WK(24, i) = 26 Or 入力WK(24, i) = 27 Or 入力WK(24, i) = 28 Or 入力WK(24, i) = 29 Or 入力WK(24, i) = 30) And
+                If 入力WK(25, i) = "4F1" AndAlso
+            (入力WK(24, i) = 25 Or 入力WK(24, i) = 26 Or 入力WK(24, i) = 27 Or 入力WK(24, i) = 28 Or 入力WK(24, i) = 29 Or 入力WK(24, i) = 30) AndAlso
             ワーク参照2("CONTL", "SEL", "NENDO = " & 入力WK(21, i) & " AND TCD = " & 入力WK(22, i) & " AND HCD = " & 入力WK(23, i), 0) = 1 Then
                     Dim カンマ As String = ""
 
