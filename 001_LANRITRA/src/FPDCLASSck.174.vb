@@ -329,7 +329,7 @@ Partial Public Class FPDCLASSck
                     ' The first item of each block is wrapped in double quotes only when it is not
                     ' empty, and an empty value is written as a bare empty field. Every other
                     ' field in the line is written unquoted, exactly as read.
-                    PRINT_DATA1 &= "," & If(RS("tb1_H01001") <> "", """" & RS("tb1_H01001") & """", "")
+                    PRINT_DATA1 &= "," & If(RS("tb1_H01001").ToString() <> "", """" & RS("tb1_H01001") & """", "")
                     PRINT_DATA1 &= "," & RS("tb1_H01101")
                     PRINT_DATA1 &= "," & RS("tb1_H01201")
                     PRINT_DATA1 &= "," & RS("tb1_H01301")
@@ -376,7 +376,7 @@ Partial Public Class FPDCLASSck
                     PRINT_DATA1 &= "," & RS("tb3_H11601")
                     ' Block 02 begins here, with the same quoting rule for its first item and the
                     ' same column order as block 01.
-                    PRINT_DATA1 &= "," & If(RS("tb1_H01002") <> "", """" & RS("tb1_H01002") & """", "")
+                    PRINT_DATA1 &= "," & If(RS("tb1_H01002").ToString() <> "", """" & RS("tb1_H01002") & """", "")
                     PRINT_DATA1 &= "," & RS("tb1_H01102")
                     PRINT_DATA1 &= "," & RS("tb1_H01202")
                     PRINT_DATA1 &= "," & RS("tb1_H01302")
@@ -422,7 +422,7 @@ Partial Public Class FPDCLASSck
                     PRINT_DATA1 &= "," & RS("tb3_H11502")
                     PRINT_DATA1 &= "," & RS("tb3_H11602")
                     ' Block 03 begins here, with the same quoting rule and column order.
-                    PRINT_DATA1 &= "," & If(RS("tb1_H01003") <> "", """" & RS("tb1_H01003") & """", "")
+                    PRINT_DATA1 &= "," & If(RS("tb1_H01003").ToString() <> "", """" & RS("tb1_H01003") & """", "")
                     PRINT_DATA1 &= "," & RS("tb1_H01103")
                     PRINT_DATA1 &= "," & RS("tb1_H01203")
                     PRINT_DATA1 &= "," & RS("tb1_H01303")
@@ -468,7 +468,7 @@ Partial Public Class FPDCLASSck
                     PRINT_DATA1 &= "," & RS("tb3_H11503")
                     PRINT_DATA1 &= "," & RS("tb3_H11603")
                     ' Block 04 begins here, with the same quoting rule and column order.
-                    PRINT_DATA1 &= "," & If(RS("tb1_H01004") <> "", """" & RS("tb1_H01004") & """", "")
+                    PRINT_DATA1 &= "," & If(RS("tb1_H01004").ToString() <> "", """" & RS("tb1_H01004") & """", "")
                     PRINT_DATA1 &= "," & RS("tb1_H01104")
                     PRINT_DATA1 &= "," & RS("tb1_H01204")
                     PRINT_DATA1 &= "," & RS("tb1_H01304")
@@ -590,7 +590,7 @@ Partial Public Class FPDCLASSck
             Else
                 CHKCNT += OUTCNT
             End If
-            RS.Dispose()
+            If RS IsNot Nothing Then RS.Dispose()
         End Try
 
     End Function
