@@ -11,6 +11,7 @@ Partial Public Class FPDCLASSck
     Public Function 基024F1国WKIN(ByVal gFILE As String) As Boolean
         基024F1国WKIN = False
 
+        Dim tfp As Microsoft.VisualBasic.FileIO.TextFieldParser = Nothing
         Try
             If System.IO.File.Exists(gFILE) = False Then
                 基024F1国WKIN = False
@@ -26,7 +27,7 @@ Partial Public Class FPDCLASSck
             Dim CHRCD As System.Text.Encoding = System.Text.Encoding.GetEncoding(932)
             '2016/02/10 ADD 機能拡張№16 End
 
-            Dim tfp As New Microsoft.VisualBasic.FileIO.TextFieldParser(gFILE, CHRCD)
+            tfp = New Microsoft.VisualBasic.FileIO.TextFieldParser(gFILE, CHRCD)
 
             tfp.TextFieldType = FileIO.FieldType.Delimited
             tfp.SetDelimiters(",")
@@ -40,7 +41,7 @@ Partial Public Class FPDCLASSck
             Else
                 ' Appending to an earlier load adds one empty slot, and SC points at it. For
                 ' example, with 5 rows already held, the table grows to 6 and the first new row
-                ' goes to index 5. If this file has no rows, that slot keeps Nothing entries.
+                ' goes to index 5. If this file has no rows, that slot is given back after the loop.
                 ReDim Preserve 様式24HF01WK(300, 様式24HF01WK.GetLength(1))
                 SC = 様式24HF01WK.GetLength(1) - 1
             End If
@@ -151,6 +152,7 @@ Partial Public Class FPDCLASSck
                 様式24HF01WK(194, SC + COB) = COLS(193).TrimEnd(" ").Replace("""", "")
 
             Loop
+            If COB < 0 Then ReDim Preserve 様式24HF01WK(300, SC - 1)
             tfp.Close()
             ' True only when at least one row was read, so an empty file returns False.
             If COB >= 0 Then
@@ -162,6 +164,9 @@ Partial Public Class FPDCLASSck
             ' Rethrown with the method name prefixed, keeping the original as the inner exception.
             Throw New Exception("基024F1国WKIN " + ex.Message, ex)
         Finally
+            If tfp IsNot Nothing Then
+                tfp.Close()
+            End If
         End Try
 
     End Function
