@@ -11,6 +11,7 @@ Partial Public Class FPDCLASSck
     Public Function 基024F12国WKIN(ByVal gFILE As String) As Boolean
 
         基024F12国WKIN = False
+        Dim MyReader As Microsoft.VisualBasic.FileIO.TextFieldParser = Nothing
 
         Try
 
@@ -25,7 +26,7 @@ Partial Public Class FPDCLASSck
             ' Code page 932 is Shift-JIS, the encoding of the exported file.
             Dim enc As System.Text.Encoding = System.Text.Encoding.GetEncoding(932)
 
-            Dim MyReader As New Microsoft.VisualBasic.FileIO.TextFieldParser(gFILE, enc)
+            MyReader = New Microsoft.VisualBasic.FileIO.TextFieldParser(gFILE, enc)
             MyReader.TextFieldType = FileIO.FieldType.Delimited
             MyReader.SetDelimiters(",")
 
@@ -159,11 +160,12 @@ Partial Public Class FPDCLASSck
                 様式24HF012WK(217, reccnt + NoDataCnt) = strAry(216).TrimEnd.Replace("""", "")
                 様式24HF012WK(218, reccnt + NoDataCnt) = strAry(217).TrimEnd.Replace("""", "")
             Loop
+            If reccnt < 0 Then ReDim Preserve 様式24HF012WK(300, NoDataCnt - 1)
 
             MyReader.Close()
 
-            ' True only when at least one record was read. An empty file gives False, but the row
-            ' slot added above remains.
+            ' True only when at least one record was read. An empty file gives False, and the row
+            ' slot added above is given back.
             If reccnt >= 0 Then 基024F12国WKIN = True
 
         Catch ex As Exception
@@ -171,6 +173,7 @@ Partial Public Class FPDCLASSck
             ' as the inner exception.
             Throw New Exception("基024F12国WKIN " & ex.Message, ex)
         Finally
+            If MyReader IsNot Nothing Then MyReader.Close()
         End Try
 
     End Function
