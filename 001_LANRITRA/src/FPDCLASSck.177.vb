@@ -234,7 +234,7 @@ US:
     '    基024F13国WKIN()
     '***********************************************
     Public Function 基024F13国WKIN(ByVal gFILE As String) As Boolean
-        Dim objCSV As Microsoft.VisualBasic.FileIO.TextFieldParser
+        Dim objCSV As Microsoft.VisualBasic.FileIO.TextFieldParser = Nothing
         Dim j As Integer = -1
         Dim mCnt As Integer = 0
         Dim i As Integer
@@ -387,10 +387,10 @@ US:
                 様式24HF013WK(226, j + mCnt) = st(225).TrimEnd().Replace("""", "")
 
             End While
+            If j < 0 Then ReDim Preserve 様式24HF013WK(300, mCnt - 1)
             objCSV.Close()
 
-            ' A file with no records returns False. The array has still grown by one row, and all
-            ' its entries are Nothing.
+            ' A file with no records returns False, and the row added above is given back.
             If j >= 0 Then
                 基024F13国WKIN = True
             End If
@@ -400,6 +400,7 @@ US:
             ' InnerException.
             Throw New Exception("基024F13国WKIN " & ex.Message, ex)
         Finally
+            If objCSV IsNot Nothing Then objCSV.Close()
         End Try
     End Function
 
