@@ -318,8 +318,8 @@ Partial Public Class FPDCLASSck
                 sw.Close()
             End If
             ' This also runs after an exception. A partial count is then added to CHKCNT. With
-            ' zero rows, the whole file is deleted, including lines appended by earlier calls.
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            ' zero rows, the file is deleted only when it holds no lines.
+            If OUTCNT = 0 AndAlso System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
