@@ -54,7 +54,7 @@ Partial Public Class FPDCLASSck
         廃止 = True
         Try
             ' The count is reset before the query, so a failed query leaves it at 0 and the
-            ' Finally block deletes the file.
+            ' Finally block deletes the file if it is empty.
             OUTCNT = 0
             dr = DBC.ExecuteSql2(SSSQL)
             If dr.HasRows = True Then
@@ -112,9 +112,10 @@ Partial Public Class FPDCLASSck
             If 廃止 Then
                 sw.Close()
             End If
-            ' Because the writer appends, a zero count deletes the whole file, including lines
-            ' written by earlier calls on the same path. Otherwise the count is added to CHKCNT.
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            ' Because the writer appends, a zero count deletes the file only when it is empty, so
+            ' lines written by earlier calls on the same path are kept. Otherwise the count is added
+            ' to CHKCNT.
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -204,7 +205,7 @@ Partial Public Class FPDCLASSck
             If 廃止 Then
                 sw.Close()
             End If
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -306,7 +307,7 @@ Partial Public Class FPDCLASSck
             If 廃止 Then
                 sw.Close()
             End If
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -357,8 +358,8 @@ Partial Public Class FPDCLASSck
         '*** Mod End 2020/06/09
 
         基FD024F1続05 = False
-        ' The writer appends here as in the other methods, so a zero count below removes anything
-        ' earlier calls wrote to this path.
+        ' The writer appends here as in the other methods, so a zero count below removes the file
+        ' only while it is empty and keeps anything earlier calls wrote to this path.
         sw = New System.IO.StreamWriter(pPATH, True, enc)
         廃止 = True
         Try
@@ -407,7 +408,7 @@ Partial Public Class FPDCLASSck
             If 廃止 Then
                 sw.Close()
             End If
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
