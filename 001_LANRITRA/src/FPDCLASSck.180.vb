@@ -27,7 +27,7 @@ Partial Public Class FPDCLASSck
 
         ' Single quotes in the year are doubled so the value stays inside the SQL string literal.
         SQL &= "  where tb1.年度='" & Replace(pﾈﾝﾄﾞ, "'", "''") & "'"
-        ' Val turns non-numeric input into 0, which matches no rows and leaves the file deleted.
+        ' Val turns non-numeric input into 0, which matches no rows, so this call writes no lines.
         SQL &= "   and   tb1.都道府県番号=" & Val(pﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ)
         SQL &= "   and   tb1.保険者番号=" & Val(pﾎｹﾝｼｬﾊﾞﾝｺﾞｳ)
 
@@ -38,8 +38,8 @@ Partial Public Class FPDCLASSck
         ' Code page 932 is Shift-JIS, so every line is written in that encoding.
         Dim enc As System.Text.Encoding = System.Text.Encoding.GetEncoding(932)
         ' The writer appends and is opened before the Try, so a failure here skips the Finally. If
-        ' this call writes no lines, the Finally deletes the whole file, including lines appended
-        ' by earlier calls to the same path.
+        ' this call writes no lines, the Finally deletes the file only when it holds no lines at
+        ' all, so lines appended by earlier calls to the same path are kept.
         Dim sw As New System.IO.StreamWriter(pPATH, True, enc)
         existFlg = True
         Try
@@ -110,9 +110,9 @@ Partial Public Class FPDCLASSck
             If existFlg = True Then
                 sw.Close()
             End If
-            ' This runs on success and on failure. A file with no lines from this call is removed.
+            ' This runs on success and on failure. A file left with no lines at all is removed.
             ' Otherwise only this call's lines are added to the running total.
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -218,7 +218,7 @@ Partial Public Class FPDCLASSck
             If existFlg = True Then
                 sw.Close()
             End If
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -324,7 +324,7 @@ Partial Public Class FPDCLASSck
             If existFlg = True Then
                 sw.Close()
             End If
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -415,7 +415,7 @@ Partial Public Class FPDCLASSck
             If existFlg = True Then
                 sw.Close()
             End If
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -514,7 +514,7 @@ Partial Public Class FPDCLASSck
             If existFlg = True Then
                 sw.Close()
             End If
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
