@@ -95,9 +95,9 @@ Partial Public Class FPDCLASSck
                 objFile.Close()
             End If
             ' Runs on failure too. Rows already written before an exception are still added to
-            ' CHKCNT. When none were written, the whole file is deleted, including content from
-            ' earlier calls.
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            ' CHKCNT. When none were written and the file is empty, it is deleted; content from
+            ' earlier calls is kept.
+            If OUTCNT = 0 AndAlso System.IO.File.Exists(pPATH) AndAlso (New System.IO.FileInfo(pPATH)).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
@@ -183,7 +183,7 @@ Partial Public Class FPDCLASSck
             If file_flg = True Then
                 objFile.Close()
             End If
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 AndAlso System.IO.File.Exists(pPATH) AndAlso (New System.IO.FileInfo(pPATH)).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
