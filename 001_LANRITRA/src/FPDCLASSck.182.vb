@@ -375,7 +375,7 @@ Partial Public Class FPDCLASSck
 
                 '編集した都道府県登録されている場合
                 'CSVで取込んだ以外は対象外
-                If CONTL(2, RecCnt) = Val(gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ).ToString("00") And Exist(2, Decimal.Parse(CONTL(3, RecCnt)), "様式24HF01N", "保険者番号", "年度 = '" & Replace(gﾈﾝﾄﾞ, "'", "''") & "' AND 都道府県番号 = " & CONTL(2, RecCnt)) And CONTL(106, RecCnt) = 1 And CONTL(44, RecCnt) = 1 Then
+                If CONTL(2, RecCnt) = Val(gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ).ToString("00") AndAlso Exist(2, Decimal.Parse(CONTL(3, RecCnt)), "様式24HF01N", "保険者番号", "年度 = '" & Replace(gﾈﾝﾄﾞ, "'", "''") & "' AND 都道府県番号 = " & 数値リテラル_182(CONTL(2, RecCnt))) And CONTL(106, RecCnt) = 1 And CONTL(44, RecCnt) = 1 Then
 
                     'INSERT
                     SQLstr = ""
@@ -471,7 +471,7 @@ Partial Public Class FPDCLASSck
 
                 '編集した都道府県登録されている場合
                 'CSVで取込んだ以外は対象外
-                If CONTL(2, RecCnt) = Val(gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ).ToString("00") And Exist(2, Decimal.Parse(CONTL(3, RecCnt)), "様式24HF012N", "保険者番号", "年度 = '" & Replace(gﾈﾝﾄﾞ, "'", "''") & "' AND 都道府県番号 = " & CONTL(2, RecCnt)) And CONTL(106, RecCnt) = 1 And CONTL(44, RecCnt) = 1 Then
+                If CONTL(2, RecCnt) = Val(gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ).ToString("00") AndAlso Exist(2, Decimal.Parse(CONTL(3, RecCnt)), "様式24HF012N", "保険者番号", "年度 = '" & Replace(gﾈﾝﾄﾞ, "'", "''") & "' AND 都道府県番号 = " & 数値リテラル_182(CONTL(2, RecCnt))) And CONTL(106, RecCnt) = 1 And CONTL(44, RecCnt) = 1 Then
 
                     'INSERT
                     SQLstr = ""
@@ -557,7 +557,7 @@ Partial Public Class FPDCLASSck
 
                 '編集した都道府県登録されている場合
                 'CSVで取込んだ以外は対象外
-                If CONTL(2, RecCnt) = Val(gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ).ToString("00") And Exist(2, Decimal.Parse(CONTL(3, RecCnt)), "様式24HF013N", "保険者番号", "年度 = '" & Replace(gﾈﾝﾄﾞ, "'", "''") & "' AND 都道府県番号 = " & CONTL(2, RecCnt)) And CONTL(106, RecCnt) = 1 And CONTL(44, RecCnt) = 1 Then
+                If CONTL(2, RecCnt) = Val(gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ).ToString("00") AndAlso Exist(2, Decimal.Parse(CONTL(3, RecCnt)), "様式24HF013N", "保険者番号", "年度 = '" & Replace(gﾈﾝﾄﾞ, "'", "''") & "' AND 都道府県番号 = " & 数値リテラル_182(CONTL(2, RecCnt))) And CONTL(106, RecCnt) = 1 And CONTL(44, RecCnt) = 1 Then
 
                     'INSERT
                     SQLstr = ""
