@@ -335,7 +335,7 @@ Partial Public Class FPDCLASSck
                     ' when it is not empty; every other field is written as it comes. Columns are
                     ' read by alias name, so output order is set by these lines, not by the SELECT
                     ' list. Renaming an alias there means renaming it here too.
-                    OutRec = OutRec & "," & If(rsRef1("tb1_H01001") <> "", """" & rsRef1("tb1_H01001") & """", "")
+                    OutRec = OutRec & "," & If(rsRef1("tb1_H01001").ToString() <> "", """" & rsRef1("tb1_H01001") & """", "")
                     OutRec = OutRec & "," & rsRef1("tb1_H01101")
                     OutRec = OutRec & "," & rsRef1("tb1_H01201")
                     OutRec = OutRec & "," & rsRef1("tb1_H01301")
@@ -382,7 +382,7 @@ Partial Public Class FPDCLASSck
                     OutRec = OutRec & "," & rsRef1("tb3_H11601")
                     ' The second set starts here. Its fields follow the same order as the first,
                     ' with suffix 02 in place of 01.
-                    OutRec = OutRec & "," & If(rsRef1("tb1_H01002") <> "", """" & rsRef1("tb1_H01002") & """", "")
+                    OutRec = OutRec & "," & If(rsRef1("tb1_H01002").ToString() <> "", """" & rsRef1("tb1_H01002") & """", "")
                     OutRec = OutRec & "," & rsRef1("tb1_H01102")
                     OutRec = OutRec & "," & rsRef1("tb1_H01202")
                     OutRec = OutRec & "," & rsRef1("tb1_H01302")
@@ -428,7 +428,7 @@ Partial Public Class FPDCLASSck
                     OutRec = OutRec & "," & rsRef1("tb3_H11502")
                     OutRec = OutRec & "," & rsRef1("tb3_H11602")
                     ' The third set starts here, with suffix 03, in the same field order.
-                    OutRec = OutRec & "," & If(rsRef1("tb1_H01003") <> "", """" & rsRef1("tb1_H01003") & """", "")
+                    OutRec = OutRec & "," & If(rsRef1("tb1_H01003").ToString() <> "", """" & rsRef1("tb1_H01003") & """", "")
                     OutRec = OutRec & "," & rsRef1("tb1_H01103")
                     OutRec = OutRec & "," & rsRef1("tb1_H01203")
                     OutRec = OutRec & "," & rsRef1("tb1_H01303")
@@ -474,7 +474,7 @@ Partial Public Class FPDCLASSck
                     OutRec = OutRec & "," & rsRef1("tb3_H11503")
                     OutRec = OutRec & "," & rsRef1("tb3_H11603")
                     ' The fourth set starts here, with suffix 04, in the same field order.
-                    OutRec = OutRec & "," & If(rsRef1("tb1_H01004") <> "", """" & rsRef1("tb1_H01004") & """", "")
+                    OutRec = OutRec & "," & If(rsRef1("tb1_H01004").ToString() <> "", """" & rsRef1("tb1_H01004") & """", "")
                     OutRec = OutRec & "," & rsRef1("tb1_H01104")
                     OutRec = OutRec & "," & rsRef1("tb1_H01204")
                     OutRec = OutRec & "," & rsRef1("tb1_H01304")
