@@ -98,7 +98,9 @@ Partial Public Class FPDCLASSck
             Else
                 CHKCNT = CHKCNT + OUTCNT
             End If
-            RS.Dispose()
+            If RS IsNot Nothing Then
+                RS.Dispose()
+            End If
         End Try
 
 
@@ -146,13 +148,13 @@ Partial Public Class FPDCLASSck
                     SR = SR & "UPDATE 様式24HF02"
                     SR = SR & "   SET "
                     If 入力WK(24, II) = 1 Then
-                        SR = SR & wK & "H001 = " & 入力WK(1, II)
+                        SR = SR & wK & "H001 = " & Val(入力WK(1, II))
                         wK = ","
                     End If
                     SR = SR & " WHERE "
                     SR = SR & "年度 = '" & wWAREKI & "'"
-                    SR = SR & " AND 都道府県番号 = " & 入力WK(22, II)
-                    SR = SR & " AND 保険者番号 = " & 入力WK(23, II)
+                    SR = SR & " AND 都道府県番号 = " & Val(入力WK(22, II))
+                    SR = SR & " AND 保険者番号 = " & Val(入力WK(23, II))
 
                     If 入力WK(24, II) = 1 Then
                         wCNT = DBC.ExecuteSql5(SR)
@@ -210,39 +212,39 @@ Partial Public Class FPDCLASSck
                     SR = SR & "UPDATE 様式24HF02"
                     SR = SR & "   SET "
                     If 入力WK(24, II) = gNO1 Then
-                        SR = SR & wK & "H010" & Val(gINDX).ToString("00") & " = '" & 入力WK(1, II) & "'"
+                        SR = SR & wK & "H010" & Val(gINDX).ToString("00") & " = '" & Replace(CStr(入力WK(1, II)), "'", "''") & "'"
                         wK = ","
                     End If
 
                     If 入力WK(24, II) = gNO1 Then
-                        SR = SR & wK & "H056" & Val(gINDX).ToString("00") & " = " & 入力WK(2, II)
+                        SR = SR & wK & "H056" & Val(gINDX).ToString("00") & " = " & Val(入力WK(2, II))
                         wK = ","
                     End If
                     If 入力WK(24, II) = gNO1 Then
-                        SR = SR & wK & "H066" & Val(gINDX).ToString("00") & " = " & 入力WK(3, II)
+                        SR = SR & wK & "H066" & Val(gINDX).ToString("00") & " = " & Val(入力WK(3, II))
                         wK = ","
                     End If
                     If 入力WK(24, II) = gNO1 Then
-                        SR = SR & wK & "H057" & Val(gINDX).ToString("00") & " = " & 入力WK(4, II)
+                        SR = SR & wK & "H057" & Val(gINDX).ToString("00") & " = " & Val(入力WK(4, II))
                         wK = ","
                     End If
                     If 入力WK(24, II) = gNO1 Then
-                        SR = SR & wK & "H058" & Val(gINDX).ToString("00") & " = " & 入力WK(5, II)
+                        SR = SR & wK & "H058" & Val(gINDX).ToString("00") & " = " & Val(入力WK(5, II))
                         wK = ","
                     End If
                     If 入力WK(24, II) = gNO1 Then
-                        SR = SR & wK & "H059" & Val(gINDX).ToString("00") & " = " & 入力WK(6, II)
+                        SR = SR & wK & "H059" & Val(gINDX).ToString("00") & " = " & Val(入力WK(6, II))
                         wK = ","
                     End If
                     If 入力WK(24, II) = gNO1 Then
-                        SR = SR & wK & "H060" & Val(gINDX).ToString("00") & " = " & 入力WK(7, II)
+                        SR = SR & wK & "H060" & Val(gINDX).ToString("00") & " = " & Val(入力WK(7, II))
                         wK = ","
                     End If
 
                     SR = SR & " WHERE "
                     SR = SR & "年度 = '" & wWAREKI & "'"
-                    SR = SR & " AND 都道府県番号 = " & 入力WK(22, II)
-                    SR = SR & " AND 保険者番号 = " & 入力WK(23, II)
+                    SR = SR & " AND 都道府県番号 = " & Val(入力WK(22, II))
+                    SR = SR & " AND 保険者番号 = " & Val(入力WK(23, II))
 
                     If 入力WK(24, II) = gNO1 Then
                         wCNT = DBC.ExecuteSql5(SR)
@@ -302,27 +304,27 @@ Partial Public Class FPDCLASSck
                     SR = SR & "UPDATE 様式24HF02"
                     SR = SR & "   SET "
                     If 入力WK(24, II) = 6 Then
-                        SR = SR & wK & "H056I = " & 入力WK(2, II)
+                        SR = SR & wK & "H056I = " & Val(入力WK(2, II))
                         wK = ","
                     End If
                     If 入力WK(24, II) = 6 Then
-                        SR = SR & wK & "H066I = " & 入力WK(3, II)
+                        SR = SR & wK & "H066I = " & Val(入力WK(3, II))
                         wK = ","
                     End If
                     If 入力WK(24, II) = 6 Then
-                        SR = SR & wK & "H057I = " & 入力WK(4, II)
+                        SR = SR & wK & "H057I = " & Val(入力WK(4, II))
                         wK = ","
                     End If
                     If 入力WK(24, II) = 6 Then
-                        SR = SR & wK & "H058I = " & 入力WK(5, II)
+                        SR = SR & wK & "H058I = " & Val(入力WK(5, II))
                         wK = ","
                     End If
                     If 入力WK(24, II) = 6 Then
-                        SR = SR & wK & "H059I = " & 入力WK(6, II)
+                        SR = SR & wK & "H059I = " & Val(入力WK(6, II))
                         wK = ","
                     End If
                     If 入力WK(24, II) = 6 Then
-                        SR = SR & wK & "H060I = " & 入力WK(7, II)
+                        SR = SR & wK & "H060I = " & Val(入力WK(7, II))
                         wK = ","
                     End If
                     SR = SR & wK & "省令8条 = '" & ワーク参照2("CONTL", "算定省令", "NENDO=" & wYYMMDD & " AND TCD=" & wTCD & " AND HCD=" & wHCD, 0) & "'"
@@ -330,8 +332,8 @@ Partial Public Class FPDCLASSck
 
                     SR = SR & " WHERE "
                     SR = SR & "年度 = '" & wWAREKI & "'"
-                    SR = SR & " AND 都道府県番号 = " & 入力WK(22, II)
-                    SR = SR & " AND 保険者番号 = " & 入力WK(23, II)
+                    SR = SR & " AND 都道府県番号 = " & Val(入力WK(22, II))
+                    SR = SR & " AND 保険者番号 = " & Val(入力WK(23, II))
 
                     If 入力WK(24, II) = 6 Then
                         wCNT = DBC.ExecuteSql5(SR)
