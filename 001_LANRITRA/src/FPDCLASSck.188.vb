@@ -261,6 +261,7 @@ Partial Public Class FPDCLASSck
         Dim rEc As Integer
         Dim enc As Encoding
         Dim w_行 As String
+        Dim objParser As Microsoft.VisualBasic.FileIO.TextFieldParser = Nothing
 
 
         基024F2国WKIN = False
@@ -276,8 +277,6 @@ Partial Public Class FPDCLASSck
             lstart = 0
 
             enc = Encoding.GetEncoding(932)
-
-            Dim objParser As Microsoft.VisualBasic.FileIO.TextFieldParser
 
             objParser = New FileIO.TextFieldParser(gFILE, enc)
 
@@ -377,6 +376,9 @@ Partial Public Class FPDCLASSck
 
                 Loop
 
+                ' An empty file gives back the column added above.
+                If rEc < 0 Then ReDim Preserve 様式24HF02WK(300, lstart - 1)
+
                 .Close()
             End With
 
@@ -388,6 +390,9 @@ Partial Public Class FPDCLASSck
             Throw New Exception("基024F2国WKIN" & " " & ex.Message, ex)
 
         Finally
+            If objParser IsNot Nothing Then
+                objParser.Close()
+            End If
 
         End Try
 
