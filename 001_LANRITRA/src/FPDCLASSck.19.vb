@@ -18,6 +18,7 @@ Partial Public Class FPDCLASSck
         Dim fn As Integer
         Dim tmpSTR As String
         Dim i As Integer
+        Dim tftp As FileIO.TextFieldParser = Nothing
 
         基021F43国WKIN = False
 
@@ -32,7 +33,7 @@ Partial Public Class FPDCLASSck
             t = 0
             ' Code page 932 is Shift_JIS, so the CSV must be in that encoding.
             Dim enc As System.Text.Encoding = System.Text.Encoding.GetEncoding(932)
-            Dim tftp As FileIO.TextFieldParser = New FileIO.TextFieldParser(gFILE, enc)
+            tftp = New FileIO.TextFieldParser(gFILE, enc)
             ' 区切り文字形式を設定
             tftp.TextFieldType = FileIO.FieldType.Delimited
             ' 区切り文字を,に設定
@@ -42,8 +43,8 @@ Partial Public Class FPDCLASSck
                 t = 0
             Else
                 ' This adds one row slot for the first CSV line. With 5 rows already held (0 to
-                ' 4), the table grows to 6 and t = 5. An empty file still adds this slot; its
-                ' cells stay Nothing, and the write loops stop at a Nothing in column 0.
+                ' 4), the table grows to 6 and t = 5. An empty file gives this slot back after
+                ' reading, because the write loops stop at a Nothing in column 0.
                 ReDim Preserve 様式21HF43WK(300, 様式21HF43WK.GetLength(1))
                 t = 様式21HF43WK.GetLength(1) - 1
             End If
@@ -135,6 +136,10 @@ Partial Public Class FPDCLASSck
 
             tftp.Close()
 
+            If s < 0 Then
+                ReDim Preserve 様式21HF43WK(300, t - 1)
+            End If
+
             ' Returns True only when at least one line was read.
             If s >= 0 Then
 
@@ -147,6 +152,7 @@ Partial Public Class FPDCLASSck
             ' the inner one.
             Throw New Exception("基021F43国WKIN " & ex.Message, ex)
         Finally
+            If tftp IsNot Nothing Then tftp.Close()
         End Try
 
     End Function
