@@ -29,7 +29,7 @@ Partial Public Class FPDCLASSck
                     ' The CONTL lookup keys NENDO on pﾈﾝﾄﾞ reformatted as yyyyMMdd, so pﾈﾝﾄﾞ must
                     ' parse as a date. If it does not, Date.Parse throws and the error surfaces
                     ' through the wrapper below.
-                    Dim w_出力順 As Double = ワーク参照2("CONTL", "SEL", String.Format("NENDO='{0}' AND TCD={1} AND HCD={2}", Date.Parse(pﾈﾝﾄﾞ).ToString("yyyyMMdd"), 様式24HF02WK(1, s), 様式24HF02WK(2, s)), 0)
+                    Dim w_出力順 As Double = ワーク参照2("CONTL", "SEL", String.Format("NENDO='{0}' AND TCD={1} AND HCD={2}", Date.Parse(pﾈﾝﾄﾞ).ToString("yyyyMMdd"), Val(様式24HF02WK(1, s)), Val(様式24HF02WK(2, s))), 0)
                     ' Only rows whose output order is 1 and whose field 3 equals 2 are updated.
                     ' All other rows are skipped without any message.
                     If w_出力順 = 1 And 様式24HF02WK(3, s) = 2 Then
@@ -180,8 +180,8 @@ Partial Public Class FPDCLASSck
         blnTRANS = True
 
         Try
-            ' OUTCNT counts only this call's rows. If this call writes nothing, the check at the
-            ' end deletes the whole file, including lines appended by earlier calls.
+            ' OUTCNT counts only this call's rows. If this call writes nothing and the file is
+            ' still empty, the check at the end deletes the file.
             OUTCNT = 0
             OdbcReader = DBC.ExecuteSql2(SQL)
             If OdbcReader.HasRows = True Then
@@ -231,14 +231,14 @@ Partial Public Class FPDCLASSck
                 SW.Close()
             End If
 
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 ' CHKCNT accumulates across calls and is never reset in this class.
                 CHKCNT += OUTCNT
             End If
 
-            OdbcReader.Dispose()
+            If OdbcReader IsNot Nothing Then OdbcReader.Dispose()
         End Try
 
         基FD024F301 = True
@@ -322,13 +322,13 @@ Partial Public Class FPDCLASSck
             End If
 
 
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
             End If
 
-            OdbcReader.Dispose()
+            If OdbcReader IsNot Nothing Then OdbcReader.Dispose()
 
         End Try
 
@@ -411,13 +411,13 @@ Partial Public Class FPDCLASSck
                 SW.Close()
             End If
 
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
             End If
 
-            OdbcReader.Dispose()
+            If OdbcReader IsNot Nothing Then OdbcReader.Dispose()
         End Try
 
         基FD024F303 = True
