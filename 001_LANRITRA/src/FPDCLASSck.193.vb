@@ -13,6 +13,7 @@ Partial Public Class FPDCLASSck
     '****************************************************************
     Public Function 基024F3国WKIN(ByVal gFILE As String) As Boolean
         基024F3国WKIN = False
+        Dim MyReader As FileIO.TextFieldParser = Nothing
 
         Try
             If Not File.Exists(gFILE) Then
@@ -23,7 +24,7 @@ Partial Public Class FPDCLASSck
             Dim ix As Integer = -1  ' データカウンタ
             Dim jx As Integer = 0
             Dim oEnc As System.Text.Encoding = System.Text.Encoding.GetEncoding(932)
-            Dim MyReader As New FileIO.TextFieldParser(gFILE, oEnc)
+            MyReader = New FileIO.TextFieldParser(gFILE, oEnc)
             MyReader.TextFieldType = FileIO.FieldType.Delimited
             MyReader.SetDelimiters(",")
 
@@ -177,6 +178,7 @@ Partial Public Class FPDCLASSck
 
             End While
 
+            If ix < 0 Then ReDim Preserve 様式24HF03WK(300, jx - 1)
             MyReader.Close()
             If ix >= 0 Then
                 基024F3国WKIN = True
@@ -185,6 +187,7 @@ Partial Public Class FPDCLASSck
         Catch ex As Exception
             Throw New Exception("基024F3国WKIN " & ex.Message, ex)
         Finally
+            If MyReader IsNot Nothing Then MyReader.Close()
         End Try
 
     End Function
@@ -365,6 +368,7 @@ Partial Public Class FPDCLASSck
     '****************************************************************
     Public Function 基024F32国WKIN(ByVal gFILE As String) As Boolean
         基024F32国WKIN = False
+        Dim MyReader As FileIO.TextFieldParser = Nothing
 
         Try
             If Not File.Exists(gFILE) Then
@@ -375,7 +379,7 @@ Partial Public Class FPDCLASSck
             Dim ix As Integer = -1  ' データカウンタ
             Dim jx As Integer = 0
             Dim oEnc As System.Text.Encoding = System.Text.Encoding.GetEncoding(932)
-            Dim MyReader As New FileIO.TextFieldParser(gFILE, oEnc)
+            MyReader = New FileIO.TextFieldParser(gFILE, oEnc)
             MyReader.TextFieldType = FileIO.FieldType.Delimited
             MyReader.SetDelimiters(",")
 
@@ -541,6 +545,7 @@ Partial Public Class FPDCLASSck
 
             End While
 
+            If ix < 0 Then ReDim Preserve 様式24HF032WK(300, jx - 1)
             MyReader.Close()
             If ix >= 0 Then
                 基024F32国WKIN = True
@@ -549,6 +554,7 @@ Partial Public Class FPDCLASSck
         Catch ex As Exception
             Throw New Exception("基024F32国WKIN " & ex.Message, ex)
         Finally
+            If MyReader IsNot Nothing Then MyReader.Close()
         End Try
 
     End Function
