@@ -165,7 +165,7 @@ Partial Public Class FPDCLASSck
 
     ''' <summary>
     ''' Appends one CSV line per matching row to pPATH. It returns True whenever no exception
-    ''' escapes, including when nothing was found and the file was deleted.
+    ''' escapes, including when nothing was found and the empty file was deleted.
     ''' </summary>
     Function 基FD024F3続01(pPATH As String, pINDX%, p行%, ByVal pﾈﾝﾄﾞ As String, ByVal pﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ As String, ByVal pﾎｹﾝｼｬﾊﾞﾝｺﾞｳ As String) As Boolean
         Dim mdr As Odbc.OdbcDataReader = Nothing
@@ -257,10 +257,10 @@ Partial Public Class FPDCLASSck
             If OPENflg = True Then
                 objSWF.Close()
             End If
-            ' The file is opened for append, so when this call writes no rows the whole file is
-            ' deleted, including lines earlier calls appended to the same path. Otherwise this
-            ' call's rows are added to CHKCNT.
-            If OUTCNT = 0 And File.Exists(pPATH) = True Then
+            ' The file is opened for append, so when this call writes no rows the file is
+            ' deleted only if it is empty, keeping lines earlier calls appended to the same path.
+            ' Otherwise this call's rows are added to CHKCNT.
+            If OUTCNT = 0 AndAlso File.Exists(pPATH) = True AndAlso (New FileInfo(pPATH)).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -348,7 +348,7 @@ Partial Public Class FPDCLASSck
             If OPENflg = True Then
                 objSWF.Close()
             End If
-            If OUTCNT = 0 And File.Exists(pPATH) = True Then
+            If OUTCNT = 0 AndAlso File.Exists(pPATH) = True AndAlso (New FileInfo(pPATH)).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -436,7 +436,7 @@ Partial Public Class FPDCLASSck
             If OPENflg = True Then
                 objSWF.Close()
             End If
-            If OUTCNT = 0 And File.Exists(pPATH) = True Then
+            If OUTCNT = 0 AndAlso File.Exists(pPATH) = True AndAlso (New FileInfo(pPATH)).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
