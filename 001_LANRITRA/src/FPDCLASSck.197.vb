@@ -184,7 +184,7 @@ Partial Public Class FPDCLASSck
 
                     ' Text columns are quoted only when non-empty, and an empty value leaves an
                     ' empty field with no quotes.
-                    STRLIN &= "," & If(RS("tb1_H01001") <> "", """" & RS("tb1_H01001") & """", "")
+                    STRLIN &= "," & If(RS("tb1_H01001").ToString() <> "", """" & RS("tb1_H01001") & """", "")
 
                     ' Val turns empty or non-numeric values into 0, so numeric columns are never
                     ' blank.
@@ -228,7 +228,7 @@ Partial Public Class FPDCLASSck
 
                     STRLIN &= "," & Val(RS("tb2_H11001"))
 
-                    STRLIN &= "," & If(RS("tb1_H01002") <> "", """" & RS("tb1_H01002") & """", "")
+                    STRLIN &= "," & If(RS("tb1_H01002").ToString() <> "", """" & RS("tb1_H01002") & """", "")
 
                     STRLIN &= "," & Val(RS("tb1_H07102"))
 
@@ -270,7 +270,7 @@ Partial Public Class FPDCLASSck
 
                     STRLIN &= "," & Val(RS("tb2_H11002"))
 
-                    STRLIN &= "," & If(RS("tb1_H01003") <> "", """" & RS("tb1_H01003") & """", "")
+                    STRLIN &= "," & If(RS("tb1_H01003").ToString() <> "", """" & RS("tb1_H01003") & """", "")
 
                     STRLIN &= "," & Val(RS("tb1_H07103"))
 
@@ -312,7 +312,7 @@ Partial Public Class FPDCLASSck
 
                     STRLIN &= "," & Val(RS("tb2_H11003"))
 
-                    STRLIN &= "," & If(RS("tb1_H01004") <> "", """" & RS("tb1_H01004") & """", "")
+                    STRLIN &= "," & If(RS("tb1_H01004").ToString() <> "", """" & RS("tb1_H01004") & """", "")
 
                     STRLIN &= "," & Val(RS("tb1_H07104"))
 
@@ -387,7 +387,7 @@ Partial Public Class FPDCLASSck
             Else
                 CHKCNT = CHKCNT + OUTCNT
             End If
-            RS.Dispose()
+            If RS IsNot Nothing Then RS.Dispose()
         End Try
         Return RET
     End Function
