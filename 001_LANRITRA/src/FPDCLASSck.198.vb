@@ -446,10 +446,10 @@ Partial Public Class FPDCLASSck
             If PFLG Then
                 sw.Close()
             End If
-            ' The writer opens in append mode, so a call that writes no row deletes the whole
-            ' file, including lines earlier calls appended to the same path. Otherwise this call's
-            ' row count is added to CHKCNT.
-            If OUTCNT = 0 And File.Exists(pPATH) Then
+            ' The writer opens in append mode, so a call that writes no row deletes the file only
+            ' when it is still empty, keeping lines earlier calls appended to the same path.
+            ' Otherwise this call's row count is added to CHKCNT.
+            If OUTCNT = 0 AndAlso File.Exists(pPATH) AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
