@@ -6,7 +6,7 @@ Partial Public Class FPDCLASSck
 
     ''' <summary>
     ''' Appends the H112/H115/H118 values of 様式24HF042 for one year, prefecture and insurer to
-    ''' pPATH, then counts them into CHKCNT. An empty result removes the file.
+    ''' pPATH, then counts them into CHKCNT. An empty result removes the file if it holds nothing.
     ''' </summary>
     Public Function 基FD024F402(ByVal pPATH As String, ByVal pINDX As Integer, ByVal p行 As Integer,
                                 ByVal pﾈﾝﾄﾞ As String, ByVal pﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ As String, ByVal pﾎｹﾝｼｬﾊﾞﾝｺﾞｳ As String) As Boolean
@@ -138,13 +138,13 @@ Partial Public Class FPDCLASSck
             End If
             ' Runs even after an exception, so a failed call keeps whatever rows were already
             ' written and still adds them to CHKCNT. The file is deleted only when this call
-            ' wrote nothing, which also removes lines appended to it by earlier calls.
-            If OUTCNT = 0 And File.Exists(pPATH) Then
+            ' wrote nothing and the file is empty, so lines appended by earlier calls are kept.
+            If OUTCNT = 0 AndAlso File.Exists(pPATH) AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
             End If
-            DR.Dispose()
+            If DR IsNot Nothing Then DR.Dispose()
         End Try
 
         ' Every path that does not throw returns True, and the earlier False assignments never
@@ -251,12 +251,12 @@ Partial Public Class FPDCLASSck
             If 書きかけ = True Then
                 sw.Close()
             End If
-            If OUTCNT = 0 And File.Exists(pPATH) Then
+            If OUTCNT = 0 And File.Exists(pPATH) AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
             End If
-            DR.Dispose()
+            If DR IsNot Nothing Then DR.Dispose()
         End Try
 
         Return True
@@ -377,12 +377,12 @@ Partial Public Class FPDCLASSck
             If 書きかけ = True Then
                 sw.Close()
             End If
-            If OUTCNT = 0 And File.Exists(pPATH) Then
+            If OUTCNT = 0 And File.Exists(pPATH) AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
             End If
-            DR.Dispose()
+            If DR IsNot Nothing Then DR.Dispose()
         End Try
 
         Return True
@@ -487,12 +487,12 @@ Partial Public Class FPDCLASSck
             If 書きかけ = True Then
                 sw.Close()
             End If
-            If OUTCNT = 0 And File.Exists(pPATH) Then
+            If OUTCNT = 0 And File.Exists(pPATH) AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
             End If
-            DR.Dispose()
+            If DR IsNot Nothing Then DR.Dispose()
         End Try
 
         Return True
