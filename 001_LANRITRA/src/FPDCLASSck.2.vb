@@ -75,10 +75,11 @@ Partial Public Class FPDCLASSck
                     pRetv = ""
                 End If
             End If
-            myReader.Dispose()
 
         Catch ex As Exception
             Throw New Exception("Refer", ex)
+        Finally
+            If myReader IsNot Nothing Then myReader.Dispose()
         End Try
 
         Return pRetv
@@ -111,7 +112,7 @@ Partial Public Class FPDCLASSck
             '1行のみ（0行もある!）
             If myReader.HasRows Then
                 myReader.Read()
-                Refer2 = myReader.Item(0)
+                If Not myReader.IsDBNull(0) Then Refer2 = myReader.Item(0)
             End If
             myReader.Dispose()
 
@@ -191,6 +192,7 @@ Partial Public Class FPDCLASSck
         Catch ex As Exception
             Throw New Exception("Exist1 " & ex.Message, ex)
         Finally
+            If myReader IsNot Nothing Then myReader.Dispose()
         End Try
 
         Return retv
@@ -228,6 +230,7 @@ Partial Public Class FPDCLASSck
         Catch ex As Exception
             Throw New Exception("Exist2 " & ex.Message, ex)
         Finally
+            If myReader IsNot Nothing Then myReader.Dispose()
         End Try
 
         Return retv
@@ -264,6 +267,7 @@ Partial Public Class FPDCLASSck
         Catch ex As Exception
             Throw New Exception("Exist3 " & ex.Message, ex)
         Finally
+            If myReader IsNot Nothing Then myReader.Dispose()
         End Try
 
         Return retv
@@ -284,8 +288,7 @@ Partial Public Class FPDCLASSck
         Dim PX2 As Integer = 0
         Dim wk条件1 As String = 条件
 
-        wk条件1 = wk条件1.Replace("and", "AND")
-        wk条件1 = wk条件1.Replace("And", "AND")
+        wk条件1 = Regex.Replace(wk条件1, "\band\b", "AND", RegexOptions.IgnoreCase)
 
         Try
             WKKAKU(0, 0) = 項目 : WKKAKU(0, 1) = 値 : WKN = 1
