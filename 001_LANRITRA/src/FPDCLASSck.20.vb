@@ -6,6 +6,7 @@ Partial Public Class FPDCLASSck
 
     Public Function 基021F4国WKIN(ByVal gFILE As String) As Boolean
         基021F4国WKIN = False
+        Dim MyReader As Microsoft.VisualBasic.FileIO.TextFieldParser = Nothing
         Try
             If File.Exists(gFILE) = False Then
                 Exit Function
@@ -17,7 +18,7 @@ Partial Public Class FPDCLASSck
 
             ' Code page 932 is Shift-JIS.
             Dim enc As System.Text.Encoding = System.Text.Encoding.GetEncoding(932)
-            Dim MyReader As New Microsoft.VisualBasic.FileIO.TextFieldParser(gFILE, enc)
+            MyReader = New Microsoft.VisualBasic.FileIO.TextFieldParser(gFILE, enc)
 
             MyReader.TextFieldType = FieldType.Delimited
             MyReader.SetDelimiters(",")
@@ -114,6 +115,8 @@ Partial Public Class FPDCLASSck
                 様式21HF4WK(201, RECCNT + RECSU) = WK_CSV(143).TrimEnd.Replace("""", "")
                 様式21HF4WK(202, RECCNT + RECSU) = WK_CSV(144).TrimEnd.Replace("""", "")
             End While
+            ' An empty file gives back the row slot added above.
+            If RECCNT < 0 Then ReDim Preserve 様式21HF4WK(300, RECSU - 1)
             MyReader.Close()
             ' Returns True only if at least one row was read. A missing file returns False and
             ' leaves the table unchanged.
@@ -126,6 +129,7 @@ Partial Public Class FPDCLASSck
             ' inner exception.
             Throw New Exception("基021F4国WKIN " & ex.Message, ex)
         Finally
+            If MyReader IsNot Nothing Then MyReader.Close()
         End Try
     End Function
     Public Function 基021F4国WK_DIV(ByVal gDIV As String) As Boolean
