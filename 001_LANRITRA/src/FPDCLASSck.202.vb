@@ -313,7 +313,7 @@ Exit_sb:
             Else
                 CHKCNT += OUTCNT
             End If
-            R_dr.Dispose()
+            If R_dr IsNot Nothing Then R_dr.Dispose()
 
         End Try
         基FD024F418 = True
