@@ -8,6 +8,7 @@ Partial Public Class FPDCLASSck
 #Region " 基本情報４国時WK IN"
     Public Function 基024F4国WKIN(ByVal gFILE As String) As Boolean
         基024F4国WKIN = False
+        Dim headCsv As TextFieldParser = Nothing
         Try
 
             If System.IO.File.Exists(gFILE) = False Then
@@ -18,7 +19,7 @@ Partial Public Class FPDCLASSck
             Dim DBL As Integer = 0
             ' Code page 932 reads the file as Shift-JIS.
             Dim aa As System.Text.Encoding = System.Text.Encoding.GetEncoding(932)
-            Dim headCsv As New TextFieldParser(gFILE, aa)
+            headCsv = New TextFieldParser(gFILE, aa)
 
             headCsv.TextFieldType = FieldType.Delimited
             headCsv.SetDelimiters(",") '区切り文字を指定
@@ -151,8 +152,11 @@ Partial Public Class FPDCLASSck
             headCsv.Close()
             ' Returns True only if at least one CSV line was read. A missing file returns False
             ' without throwing.
+            ' An empty file gives back the column added above.
             If MAX >= 0 Then
                 基024F4国WKIN = True
+            Else
+                ReDim Preserve 様式24HF04WK(300, DBL - 1)
             End If
 
         Catch ex As Exception
@@ -161,6 +165,9 @@ Partial Public Class FPDCLASSck
             Throw New Exception("基024F4国WKIN " & ex.Message, ex)
 
         Finally
+            If headCsv IsNot Nothing Then
+                headCsv.Close()
+            End If
 
         End Try
     End Function
