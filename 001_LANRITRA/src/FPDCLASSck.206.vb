@@ -23,6 +23,8 @@ Partial Public Class FPDCLASSck
 
         基024F42国WKIN = False
 
+        Dim MyFile As Microsoft.VisualBasic.FileIO.TextFieldParser = Nothing
+
         Try
 
             ' A missing file returns False and leaves the table untouched.
@@ -39,7 +41,7 @@ Partial Public Class FPDCLASSck
             ' Code page 932 is Shift-JIS, the encoding of the input file.
             Dim sjis As System.Text.Encoding = System.Text.Encoding.GetEncoding(932)
 
-            Dim MyFile As New Microsoft.VisualBasic.FileIO.TextFieldParser(gFILE, sjis)
+            MyFile = New Microsoft.VisualBasic.FileIO.TextFieldParser(gFILE, sjis)
             MyFile.TextFieldType = FileIO.FieldType.Delimited
             MyFile.SetDelimiters(",")
 
@@ -53,8 +55,7 @@ Partial Public Class FPDCLASSck
             Else
                 ' Adds one slot after the existing records. With 5 existing records (0 to 4), the
                 ' table grows to 6 and wREC becomes 5, so new rows are appended and never
-                ' overwrite earlier ones. An empty file still leaves this added slot, with Nothing
-                ' in every field.
+                ' overwrite earlier ones. An empty file gives this slot back after the loop.
                 ReDim Preserve 様式24HF042WK(300, 様式24HF042WK.GetLength(1)) '初期化
                 wREC = 様式24HF042WK.GetLength(1) - 1
             End If
@@ -204,6 +205,7 @@ Partial Public Class FPDCLASSck
 
             End While
 
+            If Reccnt < 0 Then ReDim Preserve 様式24HF042WK(300, wREC - 1)
             MyFile.Close()
 
             ' Returns True only if at least one row was read, so an empty file returns False.
@@ -217,7 +219,9 @@ Partial Public Class FPDCLASSck
             ' inner exception.
             Throw New Exception(cFTN & " " & ex.Message, ex)
         Finally
-
+            If MyFile IsNot Nothing Then
+                MyFile.Close()
+            End If
         End Try
 
     End Function
