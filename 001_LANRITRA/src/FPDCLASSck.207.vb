@@ -233,6 +233,7 @@ Partial Public Class FPDCLASSck
 
     Public Function 基024F43国WKIN(ByVal gFILE As String) As Boolean
         基024F43国WKIN = False
+        Dim objStreamReader As Microsoft.VisualBasic.FileIO.TextFieldParser = Nothing
         Try
 
             If Not System.IO.File.Exists(gFILE) Then
@@ -243,7 +244,7 @@ Partial Public Class FPDCLASSck
             Dim I As Integer = 0
             Dim MS932 As System.Text.Encoding = System.Text.Encoding.GetEncoding(932)
             Dim wCsvFname As String = gFILE
-            Dim objStreamReader As New Microsoft.VisualBasic.FileIO.TextFieldParser(wCsvFname, MS932)
+            objStreamReader = New Microsoft.VisualBasic.FileIO.TextFieldParser(wCsvFname, MS932)
             objStreamReader.TextFieldType = FileIO.FieldType.Delimited
             objStreamReader.SetDelimiters(",")
 
@@ -307,6 +308,7 @@ Partial Public Class FPDCLASSck
                 様式24HF043WK(197, reccnt + I) = strbuf(196).TrimEnd.Replace("""", "")
 
             End While
+            If reccnt < 0 Then ReDim Preserve 様式24HF043WK(300, I - 1)
             objStreamReader.Close()
             If reccnt >= 0 Then
                 基024F43国WKIN = True
@@ -315,6 +317,7 @@ Partial Public Class FPDCLASSck
         Catch ex As Exception
             Throw New Exception("基024F43国WKIN " & ex.Message, ex)
         Finally
+            If objStreamReader IsNot Nothing Then objStreamReader.Close()
         End Try
     End Function
 
