@@ -296,7 +296,7 @@ Partial Public Class FPDCLASSck
                     strOUT += "," & Val(保険者番号).ToString("000")
 
                     '市区町村コード３
-                    strOUT = strOUT & "," & If(dtlRD("tb1_H01001") <> "", """" & dtlRD("tb1_H01001") & """", "")
+                    strOUT = strOUT & "," & If(dtlRD("tb1_H01001").ToString() <> "", """" & dtlRD("tb1_H01001") & """", "")
                     '期別A
                     strOUT += "," & Val(dtlRD("tb1_H09101"))
                     '期別A(一般)
@@ -375,7 +375,7 @@ Partial Public Class FPDCLASSck
                     strOUT += "," & Val(dtlRD("tb3_H19801"))
 
                     '追加要介護
-                    strOUT = strOUT & "," & If(dtlRD("tb1_H01002") <> "", """" & dtlRD("tb1_H01002") & """", "")
+                    strOUT = strOUT & "," & If(dtlRD("tb1_H01002").ToString() <> "", """" & dtlRD("tb1_H01002") & """", "")
                     '期別A
                     strOUT += "," & Val(dtlRD("tb1_H09102"))
                     '期別A(一般)
@@ -454,7 +454,7 @@ Partial Public Class FPDCLASSck
                     strOUT += "," & Val(dtlRD("tb3_H19802"))
 
                     '後期高齢者
-                    strOUT = strOUT & "," & If(dtlRD("tb1_H01003") <> "", """" & dtlRD("tb1_H01003") & """", "")
+                    strOUT = strOUT & "," & If(dtlRD("tb1_H01003").ToString() <> "", """" & dtlRD("tb1_H01003") & """", "")
                     '期別A
                     strOUT += "," & Val(dtlRD("tb1_H09103"))
                     '期別A(一般)
@@ -533,7 +533,7 @@ Partial Public Class FPDCLASSck
                     strOUT += "," & Val(dtlRD("tb3_H19803"))
 
                     '未加入障害
-                    strOUT = strOUT & "," & If(dtlRD("tb1_H01004") <> "", """" & dtlRD("tb1_H01004") & """", "")
+                    strOUT = strOUT & "," & If(dtlRD("tb1_H01004").ToString() <> "", """" & dtlRD("tb1_H01004") & """", "")
                     '期別A
                     strOUT += "," & Val(dtlRD("tb1_H09104"))
                     '期別A(一般)
@@ -721,7 +721,9 @@ Partial Public Class FPDCLASSck
             Else
                 CHKCNT = CHKCNT + OUTCNT
             End If
-            dtlRD.Dispose()
+            If dtlRD IsNot Nothing Then
+                dtlRD.Dispose()
+            End If
         End Try
 
 
