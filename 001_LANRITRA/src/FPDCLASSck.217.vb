@@ -102,15 +102,15 @@ Partial Public Class FPDCLASSck
             If LOGCHK = True Then
                 sw.Close()
             End If
-            ' When this call wrote no rows, the file at pPATH is deleted. Otherwise this call's
-            ' count is added to CHKCNT.
-            If OUTCNT = 0 And File.Exists(pPATH) Then
+            ' When this call wrote no rows and the file at pPATH is empty, it is deleted.
+            ' Otherwise this call's count is added to CHKCNT.
+            If OUTCNT = 0 AndAlso File.Exists(pPATH) AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
             End If
 
-            RS.Dispose()
+            If RS IsNot Nothing Then RS.Dispose()
         End Try
         基FD02513 = True
     End Function
@@ -186,13 +186,13 @@ Partial Public Class FPDCLASSck
             If LOGCHK = True Then
                 sw.Close()
             End If
-            If OUTCNT = 0 And File.Exists(pPATH) Then
+            If OUTCNT = 0 AndAlso File.Exists(pPATH) AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
             End If
 
-            RS.Dispose()
+            If RS IsNot Nothing Then RS.Dispose()
         End Try
         基FD02514 = True
     End Function
@@ -276,13 +276,13 @@ Partial Public Class FPDCLASSck
             If LOGCHK = True Then
                 sw.Close()
             End If
-            If OUTCNT = 0 And File.Exists(pPATH) Then
+            If OUTCNT = 0 AndAlso File.Exists(pPATH) AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
             End If
 
-            RS.Dispose()
+            If RS IsNot Nothing Then RS.Dispose()
         End Try
         基FD02515 = True
     End Function
@@ -358,13 +358,13 @@ Partial Public Class FPDCLASSck
             If LOGCHK = True Then
                 sw.Close()
             End If
-            If OUTCNT = 0 And File.Exists(pPATH) Then
+            If OUTCNT = 0 AndAlso File.Exists(pPATH) AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
             End If
 
-            RS.Dispose()
+            If RS IsNot Nothing Then RS.Dispose()
         End Try
         基FD02516 = True
     End Function
@@ -440,13 +440,13 @@ Partial Public Class FPDCLASSck
             If LOGCHK = True Then
                 sw.Close()
             End If
-            If OUTCNT = 0 And File.Exists(pPATH) Then
+            If OUTCNT = 0 AndAlso File.Exists(pPATH) AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
             End If
 
-            RS.Dispose()
+            If RS IsNot Nothing Then RS.Dispose()
         End Try
         基FD02517 = True
     End Function
@@ -522,13 +522,13 @@ Partial Public Class FPDCLASSck
             If LOGCHK = True Then
                 sw.Close()
             End If
-            If OUTCNT = 0 And File.Exists(pPATH) Then
+            If OUTCNT = 0 AndAlso File.Exists(pPATH) AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
             End If
 
-            RS.Dispose()
+            If RS IsNot Nothing Then RS.Dispose()
         End Try
         基FD02518 = True
     End Function
