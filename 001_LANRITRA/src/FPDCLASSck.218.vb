@@ -96,14 +96,17 @@ Partial Public Class FPDCLASSck
                 sW.Close()
             End If
             ' File.Delete removes the whole file, not just this call's output. Because the writer
-            ' appends, lines that earlier calls wrote to the same pPATH are lost when this item
-            ' finds no rows. When rows were written, the count is added to CHKCNT instead.
-            If OUTCNT = 0 And IO.File.Exists(pPATH) Then
+            ' appends, the file is deleted only while it is still empty, so lines that earlier calls
+            ' wrote to the same pPATH are kept. When rows were written, the count is added to CHKCNT
+            ' instead.
+            If OUTCNT = 0 And IO.File.Exists(pPATH) AndAlso New IO.FileInfo(pPATH).Length = 0 Then
                 IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
             End If
-            RS.Dispose()
+            If RS IsNot Nothing Then
+                RS.Dispose()
+            End If
         End Try
         基FD02519 = True
 
@@ -177,7 +180,7 @@ Partial Public Class FPDCLASSck
             If bFlag = True Then
                 sW.Close()
             End If
-            If OUTCNT = 0 And IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And IO.File.Exists(pPATH) AndAlso New IO.FileInfo(pPATH).Length = 0 Then
                 IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -258,7 +261,7 @@ Partial Public Class FPDCLASSck
             If bFlag = True Then
                 sW.Close()
             End If
-            If OUTCNT = 0 And IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And IO.File.Exists(pPATH) AndAlso New IO.FileInfo(pPATH).Length = 0 Then
                 IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -344,7 +347,7 @@ Partial Public Class FPDCLASSck
             If bFlag = True Then
                 sW.Close()
             End If
-            If OUTCNT = 0 And IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And IO.File.Exists(pPATH) AndAlso New IO.FileInfo(pPATH).Length = 0 Then
                 IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -425,7 +428,7 @@ Partial Public Class FPDCLASSck
             If bFlag = True Then
                 sW.Close()
             End If
-            If OUTCNT = 0 And IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And IO.File.Exists(pPATH) AndAlso New IO.FileInfo(pPATH).Length = 0 Then
                 IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -505,7 +508,7 @@ Partial Public Class FPDCLASSck
             If bFlag = True Then
                 sW.Close()
             End If
-            If OUTCNT = 0 And IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And IO.File.Exists(pPATH) AndAlso New IO.FileInfo(pPATH).Length = 0 Then
                 IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
