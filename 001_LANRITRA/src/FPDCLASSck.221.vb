@@ -112,59 +112,59 @@ Partial Public Class FPDCLASSck
                     OutDATA = OutDATA & "," & Val(wHCD).ToString("000")
                     ' Text fields are quoted only when non-empty. An empty value leaves nothing
                     ' between the commas.
-                    OutDATA = OutDATA & "," & If(dr("tb1_A01001") <> "", """" & dr("tb1_A01001") & """", "")
+                    OutDATA = OutDATA & "," & If(dr("tb1_A01001").ToString() <> "", """" & dr("tb1_A01001") & """", "")
                     ' Val turns an empty or non-numeric value into 0, so numeric fields are never
                     ' blank.
                     OutDATA = OutDATA & "," & Val(dr("tb1_A03101"))
                     OutDATA = OutDATA & "," & Val(dr("tb1_A03201"))
-                    OutDATA = OutDATA & "," & If(dr("tb1_A01601") <> "", """" & dr("tb1_A01601") & """", "")
+                    OutDATA = OutDATA & "," & If(dr("tb1_A01601").ToString() <> "", """" & dr("tb1_A01601") & """", "")
                     OutDATA = OutDATA & "," & Val(dr("tb1_A03701"))
                     OutDATA = OutDATA & "," & Val(dr("tb1_A03801"))
-                    OutDATA = OutDATA & "," & If(dr("tb1_A01301") <> "", """" & dr("tb1_A01301") & """", "")
+                    OutDATA = OutDATA & "," & If(dr("tb1_A01301").ToString() <> "", """" & dr("tb1_A01301") & """", "")
                     OutDATA = OutDATA & "," & Val(dr("tb1_A03401"))
                     OutDATA = OutDATA & "," & Val(dr("tb1_A03501"))
-                    OutDATA = OutDATA & "," & If(dr("tb1_A01901") <> "", """" & dr("tb1_A01901") & """", "")
+                    OutDATA = OutDATA & "," & If(dr("tb1_A01901").ToString() <> "", """" & dr("tb1_A01901") & """", "")
                     OutDATA = OutDATA & "," & Val(dr("tb1_A03901"))
                     OutDATA = OutDATA & "," & Val(dr("tb1_A04001"))
 
                     ' Each group repeats the same twelve-field pattern for suffixes 01 to 04. The
                     ' order must match the form layout.
-                    OutDATA = OutDATA & "," & If(dr("tb1_A01002") <> "", """" & dr("tb1_A01002") & """", "")
+                    OutDATA = OutDATA & "," & If(dr("tb1_A01002").ToString() <> "", """" & dr("tb1_A01002") & """", "")
                     OutDATA = OutDATA & "," & Val(dr("tb1_A03102"))
                     OutDATA = OutDATA & "," & Val(dr("tb1_A03202"))
-                    OutDATA = OutDATA & "," & If(dr("tb1_A01602") <> "", """" & dr("tb1_A01602") & """", "")
+                    OutDATA = OutDATA & "," & If(dr("tb1_A01602").ToString() <> "", """" & dr("tb1_A01602") & """", "")
                     OutDATA = OutDATA & "," & Val(dr("tb1_A03702"))
                     OutDATA = OutDATA & "," & Val(dr("tb1_A03802"))
-                    OutDATA = OutDATA & "," & If(dr("tb1_A01302") <> "", """" & dr("tb1_A01302") & """", "")
+                    OutDATA = OutDATA & "," & If(dr("tb1_A01302").ToString() <> "", """" & dr("tb1_A01302") & """", "")
                     OutDATA = OutDATA & "," & Val(dr("tb1_A03402"))
                     OutDATA = OutDATA & "," & Val(dr("tb1_A03502"))
-                    OutDATA = OutDATA & "," & If(dr("tb1_A01902") <> "", """" & dr("tb1_A01902") & """", "")
+                    OutDATA = OutDATA & "," & If(dr("tb1_A01902").ToString() <> "", """" & dr("tb1_A01902") & """", "")
                     OutDATA = OutDATA & "," & Val(dr("tb1_A03902"))
                     OutDATA = OutDATA & "," & Val(dr("tb1_A04002"))
 
-                    OutDATA = OutDATA & "," & If(dr("tb1_A01003") <> "", """" & dr("tb1_A01003") & """", "")
+                    OutDATA = OutDATA & "," & If(dr("tb1_A01003").ToString() <> "", """" & dr("tb1_A01003") & """", "")
                     OutDATA = OutDATA & "," & Val(dr("tb1_A03103"))
                     OutDATA = OutDATA & "," & Val(dr("tb1_A03203"))
-                    OutDATA = OutDATA & "," & If(dr("tb1_A01603") <> "", """" & dr("tb1_A01603") & """", "")
+                    OutDATA = OutDATA & "," & If(dr("tb1_A01603").ToString() <> "", """" & dr("tb1_A01603") & """", "")
                     OutDATA = OutDATA & "," & Val(dr("tb1_A03703"))
                     OutDATA = OutDATA & "," & Val(dr("tb1_A03803"))
-                    OutDATA = OutDATA & "," & If(dr("tb1_A01303") <> "", """" & dr("tb1_A01303") & """", "")
+                    OutDATA = OutDATA & "," & If(dr("tb1_A01303").ToString() <> "", """" & dr("tb1_A01303") & """", "")
                     OutDATA = OutDATA & "," & Val(dr("tb1_A03403"))
                     OutDATA = OutDATA & "," & Val(dr("tb1_A03503"))
-                    OutDATA = OutDATA & "," & If(dr("tb1_A01903") <> "", """" & dr("tb1_A01903") & """", "")
+                    OutDATA = OutDATA & "," & If(dr("tb1_A01903").ToString() <> "", """" & dr("tb1_A01903") & """", "")
                     OutDATA = OutDATA & "," & Val(dr("tb1_A03903"))
                     OutDATA = OutDATA & "," & Val(dr("tb1_A04003"))
 
-                    OutDATA = OutDATA & "," & If(dr("tb1_A01004") <> "", """" & dr("tb1_A01004") & """", "")
+                    OutDATA = OutDATA & "," & If(dr("tb1_A01004").ToString() <> "", """" & dr("tb1_A01004") & """", "")
                     OutDATA = OutDATA & "," & Val(dr("tb1_A03104"))
                     OutDATA = OutDATA & "," & Val(dr("tb1_A03204"))
-                    OutDATA = OutDATA & "," & If(dr("tb1_A01604") <> "", """" & dr("tb1_A01604") & """", "")
+                    OutDATA = OutDATA & "," & If(dr("tb1_A01604").ToString() <> "", """" & dr("tb1_A01604") & """", "")
                     OutDATA = OutDATA & "," & Val(dr("tb1_A03704"))
                     OutDATA = OutDATA & "," & Val(dr("tb1_A03804"))
-                    OutDATA = OutDATA & "," & If(dr("tb1_A01304") <> "", """" & dr("tb1_A01304") & """", "")
+                    OutDATA = OutDATA & "," & If(dr("tb1_A01304").ToString() <> "", """" & dr("tb1_A01304") & """", "")
                     OutDATA = OutDATA & "," & Val(dr("tb1_A03404"))
                     OutDATA = OutDATA & "," & Val(dr("tb1_A03504"))
-                    OutDATA = OutDATA & "," & If(dr("tb1_A01904") <> "", """" & dr("tb1_A01904") & """", "")
+                    OutDATA = OutDATA & "," & If(dr("tb1_A01904").ToString() <> "", """" & dr("tb1_A01904") & """", "")
                     OutDATA = OutDATA & "," & Val(dr("tb1_A03904"))
                     OutDATA = OutDATA & "," & Val(dr("tb1_A04004"))
 
@@ -199,7 +199,7 @@ Partial Public Class FPDCLASSck
             If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True _
                 Then System.IO.File.Delete(pPATH) _
             Else CHKCNT += OUTCNT
-            dr.Dispose()
+            If dr IsNot Nothing Then dr.Dispose()
         End Try
     End Function
 #End Region
