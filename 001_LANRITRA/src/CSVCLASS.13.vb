@@ -159,28 +159,28 @@ Partial Public Class CSVCLASS
 
                     ' The H010xx text columns are quoted only when not null and not empty. All
                     ' other columns are written unquoted.
-                    T_W = T_W & "," & If(Not IsDBNull(RS("tb1_H01001")) AndAlso RS("tb1_H01001").Length > 0, """" & RS("tb1_H01001") & """", "")
+                    T_W = T_W & "," & If(Not IsDBNull(RS("tb1_H01001")) AndAlso RS("tb1_H01001").Length > 0, """" & Replace(CStr(RS("tb1_H01001")), """", """""") & """", "")
                     T_W = T_W & "," & RS("tb1_H05601")
                     T_W = T_W & "," & RS("tb1_H05701")
                     T_W = T_W & "," & RS("tb1_H05801")
                     T_W = T_W & "," & RS("tb1_H05901")
                     T_W = T_W & "," & RS("tb1_H06001")
 
-                    T_W = T_W & "," & If(Not IsDBNull(RS("tb1_H01002")) AndAlso RS("tb1_H01002").Length > 0, """" & RS("tb1_H01002") & """", "")
+                    T_W = T_W & "," & If(Not IsDBNull(RS("tb1_H01002")) AndAlso RS("tb1_H01002").Length > 0, """" & Replace(CStr(RS("tb1_H01002")), """", """""") & """", "")
                     T_W = T_W & "," & RS("tb1_H05602")
                     T_W = T_W & "," & RS("tb1_H05702")
                     T_W = T_W & "," & RS("tb1_H05802")
                     T_W = T_W & "," & RS("tb1_H05902")
                     T_W = T_W & "," & RS("tb1_H06002")
 
-                    T_W = T_W & "," & If(Not IsDBNull(RS("tb1_H01003")) AndAlso RS("tb1_H01003").Length > 0, """" & RS("tb1_H01003") & """", "")
+                    T_W = T_W & "," & If(Not IsDBNull(RS("tb1_H01003")) AndAlso RS("tb1_H01003").Length > 0, """" & Replace(CStr(RS("tb1_H01003")), """", """""") & """", "")
                     T_W = T_W & "," & RS("tb1_H05603")
                     T_W = T_W & "," & RS("tb1_H05703")
                     T_W = T_W & "," & RS("tb1_H05803")
                     T_W = T_W & "," & RS("tb1_H05903")
                     T_W = T_W & "," & RS("tb1_H06003")
 
-                    T_W = T_W & "," & If(Not IsDBNull(RS("tb1_H01004")) AndAlso RS("tb1_H01004").Length > 0, """" & RS("tb1_H01004") & """", "")
+                    T_W = T_W & "," & If(Not IsDBNull(RS("tb1_H01004")) AndAlso RS("tb1_H01004").Length > 0, """" & Replace(CStr(RS("tb1_H01004")), """", """""") & """", "")
                     T_W = T_W & "," & RS("tb1_H05604")
                     T_W = T_W & "," & RS("tb1_H05704")
                     T_W = T_W & "," & RS("tb1_H05804")

@@ -249,7 +249,7 @@ Partial Public Class CSVCLASS
                     RECdata = RECdata & COMMA & DQ & Refer("保険者マスタ", "HNM", "TCD=" & DBR("tb1_都道府県番号") & " AND " & "HCD" & "=" & DBR("tb1_保険者番号")) & DQ
 
                     '#070
-                    RECdata = RECdata & COMMA & If(Not IsDBNull(DBR("tb1_H01001")) AndAlso DBR("tb1_H01001").Length > 0, DQ & DBR("tb1_H01001") & DQ, "")
+                    RECdata = RECdata & COMMA & If(Not IsDBNull(DBR("tb1_H01001")) AndAlso DBR("tb1_H01001").Length > 0, DQ & Replace(CStr(DBR("tb1_H01001")), """", """""") & DQ, "")
                     ' In each group only the first field is text. It is quoted when present and
                     ' left as an empty field when NULL or empty.
                     RECdata = RECdata & COMMA & DBR("tb1_H07101")
@@ -272,7 +272,7 @@ Partial Public Class CSVCLASS
                     RECdata = RECdata & COMMA & DBR("tb2_H11001")
 
                     '#070A
-                    RECdata = RECdata & COMMA & If(Not IsDBNull(DBR("tb1_H01002")) AndAlso DBR("tb1_H01002").Length > 0, DQ & DBR("tb1_H01002") & DQ, "")
+                    RECdata = RECdata & COMMA & If(Not IsDBNull(DBR("tb1_H01002")) AndAlso DBR("tb1_H01002").Length > 0, DQ & Replace(CStr(DBR("tb1_H01002")), """", """""") & DQ, "")
                     RECdata = RECdata & COMMA & DBR("tb1_H07102")
                     RECdata = RECdata & COMMA & Int(DBR("tb1_H07802"))
                     RECdata = RECdata & COMMA & Int(DBR("tb1_H07902"))
@@ -291,7 +291,7 @@ Partial Public Class CSVCLASS
                     RECdata = RECdata & COMMA & DBR("tb2_H11002")
 
                     '#070B
-                    RECdata = RECdata & COMMA & If(Not IsDBNull(DBR("tb1_H01003")) AndAlso DBR("tb1_H01003").Length > 0, DQ & DBR("tb1_H01003") & DQ, "")
+                    RECdata = RECdata & COMMA & If(Not IsDBNull(DBR("tb1_H01003")) AndAlso DBR("tb1_H01003").Length > 0, DQ & Replace(CStr(DBR("tb1_H01003")), """", """""") & DQ, "")
                     RECdata = RECdata & COMMA & DBR("tb1_H07103")
                     RECdata = RECdata & COMMA & Int(DBR("tb1_H07803"))
                     RECdata = RECdata & COMMA & Int(DBR("tb1_H07903"))
@@ -310,7 +310,7 @@ Partial Public Class CSVCLASS
                     RECdata = RECdata & COMMA & DBR("tb2_H11003")
 
                     '#070C
-                    RECdata = RECdata & COMMA & If(Not IsDBNull(DBR("tb1_H01004")) AndAlso DBR("tb1_H01004").Length > 0, DQ & DBR("tb1_H01004") & DQ, "")
+                    RECdata = RECdata & COMMA & If(Not IsDBNull(DBR("tb1_H01004")) AndAlso DBR("tb1_H01004").Length > 0, DQ & Replace(CStr(DBR("tb1_H01004")), """", """""") & DQ, "")
                     RECdata = RECdata & COMMA & DBR("tb1_H07104")
                     RECdata = RECdata & COMMA & Int(DBR("tb1_H07804"))
                     RECdata = RECdata & COMMA & Int(DBR("tb1_H07904"))

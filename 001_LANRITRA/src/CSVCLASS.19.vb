@@ -473,7 +473,7 @@ Partial Public Class CSVCLASS
                                         "HCD" & "=" & dr("tb1_保険者番号"))) & """"
 
                     '' ""で出力する必要あり
-                    wRec = wRec & "," & If(Not IsDBNull(dr("tb1_H01001")) AndAlso dr("tb1_H01001").Length > 0, """" & dr("tb1_H01001") & """", "")
+                    wRec = wRec & "," & If(Not IsDBNull(dr("tb1_H01001")) AndAlso dr("tb1_H01001").Length > 0, """" & Replace(CStr(dr("tb1_H01001")), """", """""") & """", "")
                     ' Apart from the first, quoted column of each block, values are written
                     ' unquoted, as the reader returns them. A null concatenates as an empty string
                     ' and gives an empty field.
@@ -517,7 +517,7 @@ Partial Public Class CSVCLASS
                     wRec = wRec & "," & dr("tb3_H11601")
 
                     '' ""で出力する必要あり
-                    wRec = wRec & "," & If(Not IsDBNull(dr("tb1_H01002")) AndAlso dr("tb1_H01002").Length > 0, """" & dr("tb1_H01002") & """", "")
+                    wRec = wRec & "," & If(Not IsDBNull(dr("tb1_H01002")) AndAlso dr("tb1_H01002").Length > 0, """" & Replace(CStr(dr("tb1_H01002")), """", """""") & """", "")
                     wRec = wRec & "," & dr("tb1_H01102")
                     wRec = wRec & "," & dr("tb1_H01202")
                     wRec = wRec & "," & dr("tb1_H01302")
@@ -556,7 +556,7 @@ Partial Public Class CSVCLASS
                     wRec = wRec & "," & dr("tb3_H11602")
 
                     '' ""で出力する必要あり
-                    wRec = wRec & "," & If(Not IsDBNull(dr("tb1_H01003")) AndAlso dr("tb1_H01003").Length > 0, """" & dr("tb1_H01003") & """", "")
+                    wRec = wRec & "," & If(Not IsDBNull(dr("tb1_H01003")) AndAlso dr("tb1_H01003").Length > 0, """" & Replace(CStr(dr("tb1_H01003")), """", """""") & """", "")
                     wRec = wRec & "," & dr("tb1_H01103")
                     wRec = wRec & "," & dr("tb1_H01203")
                     wRec = wRec & "," & dr("tb1_H01303")
@@ -595,7 +595,7 @@ Partial Public Class CSVCLASS
                     wRec = wRec & "," & dr("tb3_H11603")
 
                     '' ""で出力する必要あり
-                    wRec = wRec & "," & If(Not IsDBNull(dr("tb1_H01004")) AndAlso dr("tb1_H01004").Length > 0, """" & dr("tb1_H01004") & """", "")
+                    wRec = wRec & "," & If(Not IsDBNull(dr("tb1_H01004")) AndAlso dr("tb1_H01004").Length > 0, """" & Replace(CStr(dr("tb1_H01004")), """", """""") & """", "")
                     wRec = wRec & "," & dr("tb1_H01104")
                     wRec = wRec & "," & dr("tb1_H01204")
                     wRec = wRec & "," & dr("tb1_H01304")

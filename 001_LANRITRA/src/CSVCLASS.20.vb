@@ -153,7 +153,7 @@ Partial Public Class CSVCLASS
                     w += "," & DBDR("tb1_H001")
                     ' The text field is quoted only when it is not null and not empty. Otherwise
                     ' the field is left empty.
-                    w += "," & IIf((Not IsDBNull(DBDR("tb1_H01001"))) AndAlso DBDR("tb1_H01001").Length > 0, クォーテーション & DBDR("tb1_H01001") & クォーテーション, "")
+                    w += "," & IIf((Not IsDBNull(DBDR("tb1_H01001"))) AndAlso DBDR("tb1_H01001").Length > 0, クォーテーション & Replace(Convert.ToString(DBDR("tb1_H01001")), """", """""") & クォーテーション, "")
 
                     w += "," & DBDR("tb1_H05601")
                     w += "," & DBDR("tb1_H05701")
@@ -161,7 +161,7 @@ Partial Public Class CSVCLASS
                     w += "," & DBDR("tb1_H05901")
                     w += "," & DBDR("tb1_H06001")
 
-                    w += "," & IIf((Not IsDBNull(DBDR("tb1_H01002"))) AndAlso DBDR("tb1_H01002").Length > 0, クォーテーション & DBDR("tb1_H01002") & クォーテーション, "")
+                    w += "," & IIf((Not IsDBNull(DBDR("tb1_H01002"))) AndAlso DBDR("tb1_H01002").Length > 0, クォーテーション & Replace(Convert.ToString(DBDR("tb1_H01002")), """", """""") & クォーテーション, "")
 
                     w += "," & DBDR("tb1_H05602")
                     w += "," & DBDR("tb1_H05702")
@@ -169,7 +169,7 @@ Partial Public Class CSVCLASS
                     w += "," & DBDR("tb1_H05902")
                     w += "," & DBDR("tb1_H06002")
 
-                    w += "," & IIf((Not IsDBNull(DBDR("tb1_H01003"))) AndAlso DBDR("tb1_H01003").Length > 0, クォーテーション & DBDR("tb1_H01003") & クォーテーション, "")
+                    w += "," & IIf((Not IsDBNull(DBDR("tb1_H01003"))) AndAlso DBDR("tb1_H01003").Length > 0, クォーテーション & Replace(Convert.ToString(DBDR("tb1_H01003")), """", """""") & クォーテーション, "")
 
                     w += "," & DBDR("tb1_H05603")
                     w += "," & DBDR("tb1_H05703")
@@ -177,7 +177,7 @@ Partial Public Class CSVCLASS
                     w += "," & DBDR("tb1_H05903")
                     w += "," & DBDR("tb1_H06003")
 
-                    w += "," & IIf((Not IsDBNull(DBDR("tb1_H01004"))) AndAlso DBDR("tb1_H01004").Length > 0, クォーテーション & DBDR("tb1_H01004") & クォーテーション, "")
+                    w += "," & IIf((Not IsDBNull(DBDR("tb1_H01004"))) AndAlso DBDR("tb1_H01004").Length > 0, クォーテーション & Replace(Convert.ToString(DBDR("tb1_H01004")), """", """""") & クォーテーション, "")
 
                     w += "," & DBDR("tb1_H05604")
                     w += "," & DBDR("tb1_H05704")

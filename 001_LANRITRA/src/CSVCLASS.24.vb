@@ -430,7 +430,7 @@ Partial Public Class CSVCLASS
                     ' Item returns Object, so Length is bound at run time. A null or empty value
                     ' writes an empty field with no quotes; any other value is written as quoted
                     ' text.
-                    strWRK = strWRK & "," & If(Not IsDBNull(DR1.Item("tb1_H01001")) AndAlso DR1.Item("tb1_H01001").Length > 0, """" & DR1.Item("tb1_H01001") & """", "")
+                    strWRK = strWRK & "," & If(Not IsDBNull(DR1.Item("tb1_H01001")) AndAlso DR1.Item("tb1_H01001").Length > 0, """" & Replace(CStr(DR1.Item("tb1_H01001")), """", """""") & """", "")
                     ' Numeric columns are written unquoted, as they come from the reader.
                     strWRK = strWRK & "," & DR1.Item("tb1_H09101")
                     strWRK = strWRK & "," & DR1.Item("tb1_H09201")
@@ -465,7 +465,7 @@ Partial Public Class CSVCLASS
                     strWRK = strWRK & "," & DR1.Item("tb2_H13901")
                     strWRK = strWRK & "," & DR1.Item("tb2_H14001")
 
-                    strWRK = strWRK & "," & If(Not IsDBNull(DR1.Item("tb1_H01002")) AndAlso DR1.Item("tb1_H01002").Length > 0, """" & DR1.Item("tb1_H01002") & """", "")
+                    strWRK = strWRK & "," & If(Not IsDBNull(DR1.Item("tb1_H01002")) AndAlso DR1.Item("tb1_H01002").Length > 0, """" & Replace(CStr(DR1.Item("tb1_H01002")), """", """""") & """", "")
                     strWRK = strWRK & "," & DR1.Item("tb1_H09102")
                     strWRK = strWRK & "," & DR1.Item("tb1_H09202")
                     strWRK = strWRK & "," & DR1.Item("tb2_H11202")
@@ -499,7 +499,7 @@ Partial Public Class CSVCLASS
                     strWRK = strWRK & "," & DR1.Item("tb2_H13902")
                     strWRK = strWRK & "," & DR1.Item("tb2_H14002")
 
-                    strWRK = strWRK & "," & If(Not IsDBNull(DR1.Item("tb1_H01003")) AndAlso DR1.Item("tb1_H01003").Length > 0, """" & DR1.Item("tb1_H01003") & """", "")
+                    strWRK = strWRK & "," & If(Not IsDBNull(DR1.Item("tb1_H01003")) AndAlso DR1.Item("tb1_H01003").Length > 0, """" & Replace(CStr(DR1.Item("tb1_H01003")), """", """""") & """", "")
                     strWRK = strWRK & "," & DR1.Item("tb1_H09103")
                     strWRK = strWRK & "," & DR1.Item("tb1_H09203")
                     strWRK = strWRK & "," & DR1.Item("tb2_H11203")
@@ -533,7 +533,7 @@ Partial Public Class CSVCLASS
                     strWRK = strWRK & "," & DR1.Item("tb2_H13903")
                     strWRK = strWRK & "," & DR1.Item("tb2_H14003")
 
-                    strWRK = strWRK & "," & If(Not IsDBNull(DR1.Item("tb1_H01004")) AndAlso DR1.Item("tb1_H01004").Length > 0, """" & DR1.Item("tb1_H01004") & """", "")
+                    strWRK = strWRK & "," & If(Not IsDBNull(DR1.Item("tb1_H01004")) AndAlso DR1.Item("tb1_H01004").Length > 0, """" & Replace(CStr(DR1.Item("tb1_H01004")), """", """""") & """", "")
                     strWRK = strWRK & "," & DR1.Item("tb1_H09104")
                     strWRK = strWRK & "," & DR1.Item("tb1_H09204")
                     strWRK = strWRK & "," & DR1.Item("tb2_H11204")

@@ -307,7 +307,7 @@ Partial Public Class CSVCLASS
                     ' The first value of each block is quoted only when it is non-null and
                     ' non-empty; otherwise the field is left empty. The other values are written
                     ' unquoted.
-                    A1 = A1 & "," & If(Not IsDBNull(objReader("tb1_H01001")) AndAlso objReader("tb1_H01001").Length > 0, """" & objReader("tb1_H01001") & """", "")
+                    A1 = A1 & "," & If(Not IsDBNull(objReader("tb1_H01001")) AndAlso objReader("tb1_H01001").Length > 0, """" & Replace(CStr(objReader("tb1_H01001")), """", """""") & """", "")
                     A1 = A1 & "," & objReader("tb1_H01101")
                     A1 = A1 & "," & objReader("tb1_H01201")
                     A1 = A1 & "," & objReader("tb1_H01301")
@@ -329,7 +329,7 @@ Partial Public Class CSVCLASS
                     A1 = A1 & "," & objReader("tb2_H06001")
                     A1 = A1 & "," & objReader("tb1_H04101")
 
-                    A1 = A1 & "," & If(Not IsDBNull(objReader("tb1_H01002")) AndAlso objReader("tb1_H01002").Length > 0, """" & objReader("tb1_H01002") & """", "")
+                    A1 = A1 & "," & If(Not IsDBNull(objReader("tb1_H01002")) AndAlso objReader("tb1_H01002").Length > 0, """" & Replace(CStr(objReader("tb1_H01002")), """", """""") & """", "")
                     A1 = A1 & "," & objReader("tb1_H01102")
                     A1 = A1 & "," & objReader("tb1_H01202")
                     A1 = A1 & "," & objReader("tb1_H01302")
@@ -351,7 +351,7 @@ Partial Public Class CSVCLASS
                     A1 = A1 & "," & objReader("tb2_H06002")
                     A1 = A1 & "," & objReader("tb1_H04102")
 
-                    A1 = A1 & "," & If(Not IsDBNull(objReader("tb1_H01003")) AndAlso objReader("tb1_H01003").Length > 0, """" & objReader("tb1_H01003") & """", "")
+                    A1 = A1 & "," & If(Not IsDBNull(objReader("tb1_H01003")) AndAlso objReader("tb1_H01003").Length > 0, """" & Replace(CStr(objReader("tb1_H01003")), """", """""") & """", "")
                     A1 = A1 & "," & objReader("tb1_H01103")
                     A1 = A1 & "," & objReader("tb1_H01203")
                     A1 = A1 & "," & objReader("tb1_H01303")
@@ -373,7 +373,7 @@ Partial Public Class CSVCLASS
                     A1 = A1 & "," & objReader("tb2_H06003")
                     A1 = A1 & "," & objReader("tb1_H04103")
 
-                    A1 = A1 & "," & If(Not IsDBNull(objReader("tb1_H01004")) AndAlso objReader("tb1_H01004").Length > 0, """" & objReader("tb1_H01004") & """", "")
+                    A1 = A1 & "," & If(Not IsDBNull(objReader("tb1_H01004")) AndAlso objReader("tb1_H01004").Length > 0, """" & Replace(CStr(objReader("tb1_H01004")), """", """""") & """", "")
                     A1 = A1 & "," & objReader("tb1_H01104")
                     A1 = A1 & "," & objReader("tb1_H01204")
                     A1 = A1 & "," & objReader("tb1_H01304")

@@ -297,7 +297,7 @@ Partial Public Class CSVCLASS
                     ' The first text column of each group is quoted only when it is non-null and
                     ' non-empty; otherwise the field is left empty, not "".
                     wLin &= ","
-                    wLin &= If(Not IsDBNull(RS.Item("tb1_H01001")) AndAlso RS.Item("tb1_H01001").Length > 0, """" & RS.Item("tb1_H01001") & """", "")
+                    wLin &= If(Not IsDBNull(RS.Item("tb1_H01001")) AndAlso RS.Item("tb1_H01001").Length > 0, """" & Replace(CStr(RS.Item("tb1_H01001")), """", """""") & """", "")
                     ' Measures are appended unquoted. A DBNull value concatenates as an empty
                     ' string, so the field count stays the same.
                     wLin &= "," & RS.Item("tb1_H09101")
@@ -321,7 +321,7 @@ Partial Public Class CSVCLASS
                     wLin &= "," & RS.Item("tb2_H13901")
                     wLin &= "," & RS.Item("tb2_H14001")
                     wLin &= ","
-                    wLin &= If(Not IsDBNull(RS.Item("tb1_H01002")) AndAlso RS.Item("tb1_H01002").Length > 0, """" & RS.Item("tb1_H01002") & """", "")
+                    wLin &= If(Not IsDBNull(RS.Item("tb1_H01002")) AndAlso RS.Item("tb1_H01002").Length > 0, """" & Replace(CStr(RS.Item("tb1_H01002")), """", """""") & """", "")
                     wLin &= "," & RS.Item("tb1_H09102")
                     wLin &= "," & RS.Item("tb1_H09202")
                     wLin &= "," & RS.Item("tb1_H09302")
@@ -343,7 +343,7 @@ Partial Public Class CSVCLASS
                     wLin &= "," & RS.Item("tb2_H13902")
                     wLin &= "," & RS.Item("tb2_H14002")
                     wLin &= ","
-                    wLin &= If(Not IsDBNull(RS.Item("tb1_H01003")) AndAlso RS.Item("tb1_H01003").Length > 0, """" & RS.Item("tb1_H01003") & """", "")
+                    wLin &= If(Not IsDBNull(RS.Item("tb1_H01003")) AndAlso RS.Item("tb1_H01003").Length > 0, """" & Replace(CStr(RS.Item("tb1_H01003")), """", """""") & """", "")
                     wLin &= "," & RS.Item("tb1_H09103")
                     wLin &= "," & RS.Item("tb1_H09203")
                     wLin &= "," & RS.Item("tb1_H09303")
@@ -365,7 +365,7 @@ Partial Public Class CSVCLASS
                     wLin &= "," & RS.Item("tb2_H13903")
                     wLin &= "," & RS.Item("tb2_H14003")
                     wLin &= ","
-                    wLin &= If(Not IsDBNull(RS.Item("tb1_H01004")) AndAlso RS.Item("tb1_H01004").Length > 0, """" & RS.Item("tb1_H01004") & """", "")
+                    wLin &= If(Not IsDBNull(RS.Item("tb1_H01004")) AndAlso RS.Item("tb1_H01004").Length > 0, """" & Replace(CStr(RS.Item("tb1_H01004")), """", """""") & """", "")
                     wLin &= "," & RS.Item("tb1_H09104")
                     wLin &= "," & RS.Item("tb1_H09204")
                     wLin &= "," & RS.Item("tb1_H09304")

@@ -267,7 +267,7 @@ Partial Public Class CSVCLASS
                     strWRK = strWRK & "," & Val(rs("tb1_保険者番号")).ToString("000")
                     strWRK = strWRK & "," & """" & Refer("保険者マスタ", "HNM", "TCD=" & rs("tb1_都道府県番号") & " AND " & "HCD" & "=" & rs("tb1_保険者番号")) & """"
                     'tb1_H**
-                    strWRK = strWRK & "," & If(Not IsDBNull(rs("tb1_H01001")) AndAlso rs("tb1_H01001").Length > 0, """" & rs("tb1_H01001") & """", "")
+                    strWRK = strWRK & "," & If(Not IsDBNull(rs("tb1_H01001")) AndAlso rs("tb1_H01001").Length > 0, """" & Replace(CStr(rs("tb1_H01001")), """", """""") & """", "")
                     ' Fields written without Int go out exactly as the reader returns them.
                     strWRK = strWRK & "," & rs("tb1_H07101")
                     ' Int rounds down toward negative infinity, so 12.7 becomes 12 and -12.7
@@ -295,7 +295,7 @@ Partial Public Class CSVCLASS
                     strWRK = strWRK & "," & rs("tb2_H10901")
                     strWRK = strWRK & "," & rs("tb2_H11001")
                     'tb1_H**A
-                    strWRK = strWRK & "," & If(Not IsDBNull(rs("tb1_H01002")) AndAlso rs("tb1_H01002").Length > 0, """" & rs("tb1_H01002") & """", "")
+                    strWRK = strWRK & "," & If(Not IsDBNull(rs("tb1_H01002")) AndAlso rs("tb1_H01002").Length > 0, """" & Replace(CStr(rs("tb1_H01002")), """", """""") & """", "")
                     strWRK = strWRK & "," & rs("tb1_H07102")
                     strWRK = strWRK & "," & Int(rs("tb1_H07802"))
                     strWRK = strWRK & "," & Int(rs("tb1_H07902"))
@@ -320,7 +320,7 @@ Partial Public Class CSVCLASS
                     strWRK = strWRK & "," & rs("tb2_H10902")
                     strWRK = strWRK & "," & rs("tb2_H11002")
                     'tb1_H**B
-                    strWRK = strWRK & "," & If(Not IsDBNull(rs("tb1_H01003")) AndAlso rs("tb1_H01003").Length > 0, """" & rs("tb1_H01003") & """", "")
+                    strWRK = strWRK & "," & If(Not IsDBNull(rs("tb1_H01003")) AndAlso rs("tb1_H01003").Length > 0, """" & Replace(CStr(rs("tb1_H01003")), """", """""") & """", "")
                     strWRK = strWRK & "," & rs("tb1_H07103")
                     strWRK = strWRK & "," & Int(rs("tb1_H07803"))
                     strWRK = strWRK & "," & Int(rs("tb1_H07903"))
@@ -345,7 +345,7 @@ Partial Public Class CSVCLASS
                     strWRK = strWRK & "," & rs("tb2_H10903")
                     strWRK = strWRK & "," & rs("tb2_H11003")
                     'tb1_H**C
-                    strWRK = strWRK & "," & If(Not IsDBNull(rs("tb1_H01004")) AndAlso rs("tb1_H01004").Length > 0, """" & rs("tb1_H01004") & """", "")
+                    strWRK = strWRK & "," & If(Not IsDBNull(rs("tb1_H01004")) AndAlso rs("tb1_H01004").Length > 0, """" & Replace(CStr(rs("tb1_H01004")), """", """""") & """", "")
                     strWRK = strWRK & "," & rs("tb1_H07104")
                     strWRK = strWRK & "," & Int(rs("tb1_H07804"))
                     strWRK = strWRK & "," & Int(rs("tb1_H07904"))

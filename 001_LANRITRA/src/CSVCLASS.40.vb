@@ -505,7 +505,7 @@ Partial Public Class CSVCLASS
                     WW_LINEstr += ",""" & Refer("保険者マスタ", "HNM", "TCD=" & rsｃｓｖ("tb1_都道府県番号") & " AND " & "HCD" & "=" & rsｃｓｖ("tb1_保険者番号")) & """"
 
                     '### #090：同年度分高額療養費等-高額該当返還額（人数） 
-                    WW_LINEstr += "," & If(Not IsDBNull(rsｃｓｖ("tb1_H01001")) AndAlso rsｃｓｖ("tb1_H01001").Length > 0, """" & rsｃｓｖ("tb1_H01001") & """", "")
+                    WW_LINEstr += "," & If(Not IsDBNull(rsｃｓｖ("tb1_H01001")) AndAlso rsｃｓｖ("tb1_H01001").Length > 0, """" & Replace(CStr(rsｃｓｖ("tb1_H01001")), """", """""") & """", "")
                     WW_LINEstr += "," & rsｃｓｖ("tb1_H09101")
                     WW_LINEstr += "," & rsｃｓｖ("tb1_H21101")
                     WW_LINEstr += "," & rsｃｓｖ("tb1_H09201")
@@ -546,7 +546,7 @@ Partial Public Class CSVCLASS
                     WW_LINEstr += "," & rsｃｓｖ("tb2_H14001")
 
                     '*********** ①同年度分高額療養費等　  ***********
-                    WW_LINEstr += "," & If(Not IsDBNull(rsｃｓｖ("tb1_H01002")) AndAlso rsｃｓｖ("tb1_H01002").Length > 0, """" & rsｃｓｖ("tb1_H01002") & """", "")
+                    WW_LINEstr += "," & If(Not IsDBNull(rsｃｓｖ("tb1_H01002")) AndAlso rsｃｓｖ("tb1_H01002").Length > 0, """" & Replace(CStr(rsｃｓｖ("tb1_H01002")), """", """""") & """", "")
                     WW_LINEstr += "," & rsｃｓｖ("tb1_H09102")
                     WW_LINEstr += "," & rsｃｓｖ("tb1_H21102")
                     WW_LINEstr += "," & rsｃｓｖ("tb1_H09202")
@@ -587,7 +587,7 @@ Partial Public Class CSVCLASS
                     WW_LINEstr += "," & rsｃｓｖ("tb2_H14002")
 
                     '*********** ②過年度分高額療養費等　  ***********
-                    WW_LINEstr += "," & If(Not IsDBNull(rsｃｓｖ("tb1_H01003")) AndAlso rsｃｓｖ("tb1_H01003").Length > 0, """" & rsｃｓｖ("tb1_H01003") & """", "")
+                    WW_LINEstr += "," & If(Not IsDBNull(rsｃｓｖ("tb1_H01003")) AndAlso rsｃｓｖ("tb1_H01003").Length > 0, """" & Replace(CStr(rsｃｓｖ("tb1_H01003")), """", """""") & """", "")
                     WW_LINEstr += "," & rsｃｓｖ("tb1_H09103")
                     WW_LINEstr += "," & rsｃｓｖ("tb1_H21103")
                     WW_LINEstr += "," & rsｃｓｖ("tb1_H09203")
@@ -628,7 +628,7 @@ Partial Public Class CSVCLASS
                     WW_LINEstr += "," & rsｃｓｖ("tb2_H14003")
 
                     '*********** ③合計　  ***********
-                    WW_LINEstr += "," & If(Not IsDBNull(rsｃｓｖ("tb1_H01004")) AndAlso rsｃｓｖ("tb1_H01004").Length > 0, """" & rsｃｓｖ("tb1_H01004") & """", "")
+                    WW_LINEstr += "," & If(Not IsDBNull(rsｃｓｖ("tb1_H01004")) AndAlso rsｃｓｖ("tb1_H01004").Length > 0, """" & Replace(CStr(rsｃｓｖ("tb1_H01004")), """", """""") & """", "")
                     WW_LINEstr += "," & rsｃｓｖ("tb1_H09104")
                     WW_LINEstr += "," & rsｃｓｖ("tb1_H21104")
                     WW_LINEstr += "," & rsｃｓｖ("tb1_H09204")

@@ -204,55 +204,55 @@ Partial Public Class CSVCLASS
                     ' The #010, #016, #013 and #019 columns are quoted only when they hold a
                     ' non-null, non-empty value. Otherwise the field is left empty, with no
                     ' quotes. The other item columns are written unquoted, as read.
-                    strBuf = strBuf & "," & If((Not IsDBNull(OdbcReader("tb1_A01001")) AndAlso OdbcReader("tb1_A01001").Length > 0), """" & OdbcReader("tb1_A01001") & """", "")       '#010
+                    strBuf = strBuf & "," & If((Not IsDBNull(OdbcReader("tb1_A01001")) AndAlso OdbcReader("tb1_A01001").Length > 0), """" & Replace(CStr(OdbcReader("tb1_A01001")), """", """""") & """", "")       '#010
                     strBuf = strBuf & "," & OdbcReader("tb1_A03101")       '#031
                     strBuf = strBuf & "," & OdbcReader("tb1_A03201")       '#032
-                    strBuf = strBuf & "," & If((Not IsDBNull(OdbcReader("tb1_A01601")) AndAlso OdbcReader("tb1_A01601").Length > 0), """" & OdbcReader("tb1_A01601") & """", "")       '#016
+                    strBuf = strBuf & "," & If((Not IsDBNull(OdbcReader("tb1_A01601")) AndAlso OdbcReader("tb1_A01601").Length > 0), """" & Replace(CStr(OdbcReader("tb1_A01601")), """", """""") & """", "")       '#016
                     strBuf = strBuf & "," & OdbcReader("tb1_A03701")       '#037
                     strBuf = strBuf & "," & OdbcReader("tb1_A03801")       '#038
-                    strBuf = strBuf & "," & If((Not IsDBNull(OdbcReader("tb1_A01301")) AndAlso OdbcReader("tb1_A01301").Length > 0), """" & OdbcReader("tb1_A01301") & """", "")       '#013
+                    strBuf = strBuf & "," & If((Not IsDBNull(OdbcReader("tb1_A01301")) AndAlso OdbcReader("tb1_A01301").Length > 0), """" & Replace(CStr(OdbcReader("tb1_A01301")), """", """""") & """", "")       '#013
                     strBuf = strBuf & "," & OdbcReader("tb1_A03401")       '#034
                     strBuf = strBuf & "," & OdbcReader("tb1_A03501")       '#035
-                    strBuf = strBuf & "," & If((Not IsDBNull(OdbcReader("tb1_A01901")) AndAlso OdbcReader("tb1_A01901").Length > 0), """" & OdbcReader("tb1_A01901") & """", "")       '#019
+                    strBuf = strBuf & "," & If((Not IsDBNull(OdbcReader("tb1_A01901")) AndAlso OdbcReader("tb1_A01901").Length > 0), """" & Replace(CStr(OdbcReader("tb1_A01901")), """", """""") & """", "")       '#019
                     strBuf = strBuf & "," & OdbcReader("tb1_A03901")       '#039
                     strBuf = strBuf & "," & OdbcReader("tb1_A04001")       '#040
 
-                    strBuf = strBuf & "," & If((Not IsDBNull(OdbcReader("tb1_A01002")) AndAlso OdbcReader("tb1_A01002").Length > 0), """" & OdbcReader("tb1_A01002") & """", "")       '#010A
+                    strBuf = strBuf & "," & If((Not IsDBNull(OdbcReader("tb1_A01002")) AndAlso OdbcReader("tb1_A01002").Length > 0), """" & Replace(CStr(OdbcReader("tb1_A01002")), """", """""") & """", "")       '#010A
                     strBuf = strBuf & "," & OdbcReader("tb1_A03102")       '#031A
                     strBuf = strBuf & "," & OdbcReader("tb1_A03202")       '#032A
-                    strBuf = strBuf & "," & If((Not IsDBNull(OdbcReader("tb1_A01602")) AndAlso OdbcReader("tb1_A01602").Length > 0), """" & OdbcReader("tb1_A01602") & """", "")       '#016A
+                    strBuf = strBuf & "," & If((Not IsDBNull(OdbcReader("tb1_A01602")) AndAlso OdbcReader("tb1_A01602").Length > 0), """" & Replace(CStr(OdbcReader("tb1_A01602")), """", """""") & """", "")       '#016A
                     strBuf = strBuf & "," & OdbcReader("tb1_A03702")       '#037A
                     strBuf = strBuf & "," & OdbcReader("tb1_A03802")       '#038A
-                    strBuf = strBuf & "," & If((Not IsDBNull(OdbcReader("tb1_A01302")) AndAlso OdbcReader("tb1_A01302").Length > 0), """" & OdbcReader("tb1_A01302") & """", "")       '#013A
+                    strBuf = strBuf & "," & If((Not IsDBNull(OdbcReader("tb1_A01302")) AndAlso OdbcReader("tb1_A01302").Length > 0), """" & Replace(CStr(OdbcReader("tb1_A01302")), """", """""") & """", "")       '#013A
                     strBuf = strBuf & "," & OdbcReader("tb1_A03402")       '#034A
                     strBuf = strBuf & "," & OdbcReader("tb1_A03502")       '#035A
-                    strBuf = strBuf & "," & If((Not IsDBNull(OdbcReader("tb1_A01902")) AndAlso OdbcReader("tb1_A01902").Length > 0), """" & OdbcReader("tb1_A01902") & """", "")       '#019A
+                    strBuf = strBuf & "," & If((Not IsDBNull(OdbcReader("tb1_A01902")) AndAlso OdbcReader("tb1_A01902").Length > 0), """" & Replace(CStr(OdbcReader("tb1_A01902")), """", """""") & """", "")       '#019A
                     strBuf = strBuf & "," & OdbcReader("tb1_A03902")       '#039A
                     strBuf = strBuf & "," & OdbcReader("tb1_A04002")       '#040A
 
-                    strBuf = strBuf & "," & If((Not IsDBNull(OdbcReader("tb1_A01003")) AndAlso OdbcReader("tb1_A01003").Length > 0), """" & OdbcReader("tb1_A01003") & """", "")       '#010B
+                    strBuf = strBuf & "," & If((Not IsDBNull(OdbcReader("tb1_A01003")) AndAlso OdbcReader("tb1_A01003").Length > 0), """" & Replace(CStr(OdbcReader("tb1_A01003")), """", """""") & """", "")       '#010B
                     strBuf = strBuf & "," & OdbcReader("tb1_A03103")       '#031B
                     strBuf = strBuf & "," & OdbcReader("tb1_A03203")       '#032B
-                    strBuf = strBuf & "," & If((Not IsDBNull(OdbcReader("tb1_A01603")) AndAlso OdbcReader("tb1_A01603").Length > 0), """" & OdbcReader("tb1_A01603") & """", "")       '#016B
+                    strBuf = strBuf & "," & If((Not IsDBNull(OdbcReader("tb1_A01603")) AndAlso OdbcReader("tb1_A01603").Length > 0), """" & Replace(CStr(OdbcReader("tb1_A01603")), """", """""") & """", "")       '#016B
                     strBuf = strBuf & "," & OdbcReader("tb1_A03703")       '#037B
                     strBuf = strBuf & "," & OdbcReader("tb1_A03803")       '#038B
-                    strBuf = strBuf & "," & If((Not IsDBNull(OdbcReader("tb1_A01303")) AndAlso OdbcReader("tb1_A01303").Length > 0), """" & OdbcReader("tb1_A01303") & """", "")       '#013B
+                    strBuf = strBuf & "," & If((Not IsDBNull(OdbcReader("tb1_A01303")) AndAlso OdbcReader("tb1_A01303").Length > 0), """" & Replace(CStr(OdbcReader("tb1_A01303")), """", """""") & """", "")       '#013B
                     strBuf = strBuf & "," & OdbcReader("tb1_A03403")       '#034B
                     strBuf = strBuf & "," & OdbcReader("tb1_A03503")       '#035B
-                    strBuf = strBuf & "," & If((Not IsDBNull(OdbcReader("tb1_A01903")) AndAlso OdbcReader("tb1_A01903").Length > 0), """" & OdbcReader("tb1_A01903") & """", "")       '#019B
+                    strBuf = strBuf & "," & If((Not IsDBNull(OdbcReader("tb1_A01903")) AndAlso OdbcReader("tb1_A01903").Length > 0), """" & Replace(CStr(OdbcReader("tb1_A01903")), """", """""") & """", "")       '#019B
                     strBuf = strBuf & "," & OdbcReader("tb1_A03903")       '#039B
                     strBuf = strBuf & "," & OdbcReader("tb1_A04003")       '#040B
 
-                    strBuf = strBuf & "," & If((Not IsDBNull(OdbcReader("tb1_A01004")) AndAlso OdbcReader("tb1_A01004").Length > 0), """" & OdbcReader("tb1_A01004") & """", "")       '#010C
+                    strBuf = strBuf & "," & If((Not IsDBNull(OdbcReader("tb1_A01004")) AndAlso OdbcReader("tb1_A01004").Length > 0), """" & Replace(CStr(OdbcReader("tb1_A01004")), """", """""") & """", "")       '#010C
                     strBuf = strBuf & "," & OdbcReader("tb1_A03104")       '#031C
                     strBuf = strBuf & "," & OdbcReader("tb1_A03204")       '#032C
-                    strBuf = strBuf & "," & If((Not IsDBNull(OdbcReader("tb1_A01604")) AndAlso OdbcReader("tb1_A01604").Length > 0), """" & OdbcReader("tb1_A01604") & """", "")       '#016C
+                    strBuf = strBuf & "," & If((Not IsDBNull(OdbcReader("tb1_A01604")) AndAlso OdbcReader("tb1_A01604").Length > 0), """" & Replace(CStr(OdbcReader("tb1_A01604")), """", """""") & """", "")       '#016C
                     strBuf = strBuf & "," & OdbcReader("tb1_A03704")       '#037C
                     strBuf = strBuf & "," & OdbcReader("tb1_A03804")       '#038C
-                    strBuf = strBuf & "," & If((Not IsDBNull(OdbcReader("tb1_A01304")) AndAlso OdbcReader("tb1_A01304").Length > 0), """" & OdbcReader("tb1_A01304") & """", "")       '#013C
+                    strBuf = strBuf & "," & If((Not IsDBNull(OdbcReader("tb1_A01304")) AndAlso OdbcReader("tb1_A01304").Length > 0), """" & Replace(CStr(OdbcReader("tb1_A01304")), """", """""") & """", "")       '#013C
                     strBuf = strBuf & "," & OdbcReader("tb1_A03404")       '#034C
                     strBuf = strBuf & "," & OdbcReader("tb1_A03504")       '#035C
-                    strBuf = strBuf & "," & If((Not IsDBNull(OdbcReader("tb1_A01904")) AndAlso OdbcReader("tb1_A01904").Length > 0), """" & OdbcReader("tb1_A01904") & """", "")       '#019C
+                    strBuf = strBuf & "," & If((Not IsDBNull(OdbcReader("tb1_A01904")) AndAlso OdbcReader("tb1_A01904").Length > 0), """" & Replace(CStr(OdbcReader("tb1_A01904")), """", """""") & """", "")       '#019C
                     strBuf = strBuf & "," & OdbcReader("tb1_A03904")       '#039C
                     strBuf = strBuf & "," & OdbcReader("tb1_A04004")       '#040C
 

@@ -476,7 +476,7 @@ Partial Public Class CSVCLASS
                     ' zero-length value becomes an empty field with no quotes, so the comma count
                     ' stays fixed. All other fields are appended unquoted as they come from the
                     ' reader.
-                    strOUT = strOUT & "," & If(Not IsDBNull(sREADER("tb1_H01001")) AndAlso sREADER("tb1_H01001").Length > 0, """" & sREADER("tb1_H01001") & """", "")
+                    strOUT = strOUT & "," & If(Not IsDBNull(sREADER("tb1_H01001")) AndAlso sREADER("tb1_H01001").Length > 0, """" & Replace(CStr(sREADER("tb1_H01001")), """", """""") & """", "")
                     strOUT = strOUT & "," & sREADER("tb1_H01101")
                     strOUT = strOUT & "," & sREADER("tb1_H01201")
                     strOUT = strOUT & "," & sREADER("tb1_H01301")
@@ -516,7 +516,7 @@ Partial Public Class CSVCLASS
                     strOUT = strOUT & "," & sREADER("tb3_H11601")
                     ' The A group starts here. Same field order as the first group, with ..02
                     ' columns.
-                    strOUT = strOUT & "," & If(Not IsDBNull(sREADER("tb1_H01002")) AndAlso sREADER("tb1_H01002").Length > 0, """" & sREADER("tb1_H01002") & """", "")
+                    strOUT = strOUT & "," & If(Not IsDBNull(sREADER("tb1_H01002")) AndAlso sREADER("tb1_H01002").Length > 0, """" & Replace(CStr(sREADER("tb1_H01002")), """", """""") & """", "")
                     strOUT = strOUT & "," & sREADER("tb1_H01102")
                     strOUT = strOUT & "," & sREADER("tb1_H01202")
                     strOUT = strOUT & "," & sREADER("tb1_H01302")
@@ -554,7 +554,7 @@ Partial Public Class CSVCLASS
                     strOUT = strOUT & "," & sREADER("tb3_H11502")
                     strOUT = strOUT & "," & sREADER("tb3_H11602")
                     ' The B group, with ..03 columns.
-                    strOUT = strOUT & "," & If(Not IsDBNull(sREADER("tb1_H01003")) AndAlso sREADER("tb1_H01003").Length > 0, """" & sREADER("tb1_H01003") & """", "")
+                    strOUT = strOUT & "," & If(Not IsDBNull(sREADER("tb1_H01003")) AndAlso sREADER("tb1_H01003").Length > 0, """" & Replace(CStr(sREADER("tb1_H01003")), """", """""") & """", "")
                     strOUT = strOUT & "," & sREADER("tb1_H01103")
                     strOUT = strOUT & "," & sREADER("tb1_H01203")
                     strOUT = strOUT & "," & sREADER("tb1_H01303")
@@ -592,7 +592,7 @@ Partial Public Class CSVCLASS
                     strOUT = strOUT & "," & sREADER("tb3_H11503")
                     strOUT = strOUT & "," & sREADER("tb3_H11603")
                     ' The C group, with ..04 columns.
-                    strOUT = strOUT & "," & If(Not IsDBNull(sREADER("tb1_H01004")) AndAlso sREADER("tb1_H01004").Length > 0, """" & sREADER("tb1_H01004") & """", "")
+                    strOUT = strOUT & "," & If(Not IsDBNull(sREADER("tb1_H01004")) AndAlso sREADER("tb1_H01004").Length > 0, """" & Replace(CStr(sREADER("tb1_H01004")), """", """""") & """", "")
                     strOUT = strOUT & "," & sREADER("tb1_H01104")
                     strOUT = strOUT & "," & sREADER("tb1_H01204")
                     strOUT = strOUT & "," & sREADER("tb1_H01304")
