@@ -209,6 +209,7 @@ Partial Public Class CSVCLASS
 
             ' The method name is prefixed and the original exception is kept as the inner
             ' exception.
+            OUTCNT = 0
             Throw New Exception("基21F2続CSV出力 " + ex.Message, ex)
         Finally
 

@@ -344,14 +344,15 @@ Partial Public Class CSVCLASS
         Catch ex As Exception
             ' The original exception is kept as the inner exception. Finally still runs, and the
             ' return of True is not reached.
+            OUTCNT = 0
             Throw New Exception("基21F3CSV出力 " & ex.Message, ex)
         Finally
             If fl21F3 = True Then
                 SW.Close()
             End If
             ' With no data rows, the header-only file is removed. This also happens when an
-            ' exception occurs before the first row. If the failure comes after some rows, the
-            ' partial file stays and its rows are still added to CHKCNT.
+            ' exception occurs, because Catch sets OUTCNT to 0: a partial file is removed too and
+            ' nothing is added to CHKCNT.
             If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
                 System.IO.File.Delete(pPATH)
             Else

@@ -681,14 +681,14 @@ Partial Public Class CSVCLASS
             ' The method name is put in front of the message, and the original exception is kept
             ' as the inner one. Finally still runs, so the writer is closed and the reader
             ' disposed before the exception leaves.
+            OUTCNT = 0
             Throw New Exception("基22F1続CSV出力 " & ex.Message, ex)
         Finally
             If wFlg = True Then
                 sw.Close()
             End If
-            ' A file holding only the header is deleted. If a failure comes after some rows were
-            ' written, OUTCNT is above 0, so the partial file stays and its rows are still added
-            ' to CHKCNT.
+            ' A file holding only the header is deleted. A failure sets OUTCNT to 0 in Catch, so a
+            ' partly written file is deleted too and nothing is added to CHKCNT.
             If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
                 System.IO.File.Delete(pPATH)
             Else

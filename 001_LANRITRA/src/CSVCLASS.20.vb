@@ -208,6 +208,7 @@ Partial Public Class CSVCLASS
         Catch ex As Exception
             ' The method name is added to the message. The original exception is kept as the inner
             ' one.
+            OUTCNT = 0
             Throw New Exception("基22F2CSV出力 " & ex.Message, ex)
         Finally
             ' F is still True only if an exception came before the normal Close, so the writer is
@@ -219,7 +220,8 @@ Partial Public Class CSVCLASS
             End If
 
             ' This also runs after an exception. A file with only the header is deleted, and no
-            ' rows are added to CHKCNT. A partly written file is kept and its rows are counted.
+            ' rows are added to CHKCNT. A failure sets OUTCNT to 0 in Catch, so a partly written
+            ' file is deleted too and its rows are not counted.
             If OUTCNT = 0 And File.Exists(pPATH) = True Then
                 File.Delete(pPATH)
             Else

@@ -616,15 +616,15 @@ Partial Public Class CSVCLASS
         Catch ex As Exception
             ' The new exception carries the method name and keeps the original as InnerException.
             ' Finally still runs before the exception leaves the method.
+            OUTCNT = 0
             Throw New Exception("基22F4CSV出力 " & ex.Message, ex)
         Finally
             If bolFILEOPEN Then
                 objFile.Close()
             End If
             ' A file that received only the header is deleted, because OUTCNT counts data rows
-            ' alone. This also runs after an exception. A failure before the first row leaves no
-            ' file. A failure after some rows keeps the partial file and still adds those rows to
-            ' CHKCNT.
+            ' alone. This also runs after an exception, which sets OUTCNT to 0, so a failure
+            ' leaves no file, even after some rows, and adds nothing to CHKCNT.
             If OUTCNT = 0 And (System.IO.File.Exists(pPATH)) Then
                 System.IO.File.Delete(pPATH)
             Else

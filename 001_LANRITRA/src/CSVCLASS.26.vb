@@ -435,14 +435,15 @@ Partial Public Class CSVCLASS
             ' The method name is prefixed to the message, and the original exception is kept as
             ' the inner exception. Because the error is rethrown, callers see an exception rather
             ' than a False return.
+            OUTCNT = 0
             Throw New Exception("基23F1CSV出力 " & ex.Message, ex)
         Finally
             If IsOpen = True Then
                 fi.Close()
             End If
-            ' This also runs after an error. A file with rows written before the failure is kept
-            ' and those rows are added to CHKCNT, and then the exception still propagates. Only a
-            ' file holding just the header row is deleted.
+            ' This also runs after an error, which sets OUTCNT to 0, so a file with rows written
+            ' before the failure is deleted, nothing is added to CHKCNT, and then the exception
+            ' still propagates. A file holding just the header row is deleted as well.
             If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True Then
                 System.IO.File.Delete(pPATH)
             Else

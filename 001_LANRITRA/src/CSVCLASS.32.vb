@@ -418,14 +418,15 @@ Partial Public Class CSVCLASS
         Catch ex As Exception
             ' The method name is prefixed to the message, and the original exception is kept as
             ' the inner exception.
+            OUTCNT = 0
             Throw New Exception("基23F4続CSV出力 " & ex.Message, ex)
         Finally
             If FILOPNF = True Then
                 writer.Close()
             End If
             ' This also runs after an exception. With no data rows, the header-only file is
-            ' deleted. Otherwise the file is kept, even if partly written, and its row count is
-            ' added to CHKCNT.
+            ' deleted, and so is a partly written one, as Catch sets OUTCNT to 0. Otherwise the
+            ' file is kept and its row count is added to CHKCNT.
             If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True Then
                 System.IO.File.Delete(pPATH)
             Else

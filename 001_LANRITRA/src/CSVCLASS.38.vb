@@ -386,6 +386,7 @@ Partial Public Class CSVCLASS
         Catch ex As Exception
             ' The method name is prefixed to the message and the original exception is kept as
             ' InnerException. Failures reach the caller only as exceptions.
+            OUTCNT = 0
             Throw New Exception("基24F3続CSV出力 " & ex.Message, ex)
         Finally
             'クローズ処理()
@@ -397,12 +398,11 @@ Partial Public Class CSVCLASS
 
             'OUTCNT = 0の場合、ファイルを削除する
             If OUTCNT = 0 And IO.File.Exists(pPATH) Then
-                ' This also runs when an exception is propagating. A failure before the first row
-                ' was written therefore leaves no file behind.
+                ' This also runs when an exception is propagating, which sets OUTCNT to 0. A
+                ' failure therefore leaves no file behind, even after some rows.
                 IO.File.Delete(pPATH)
             Else
-                ' When some rows were written before an exception, the partial file is kept and
-                ' those rows are still added to CHKCNT.
+                ' Only a run that completed keeps its file and adds its rows to CHKCNT.
                 CHKCNT = CHKCNT + OUTCNT
             End If
 

@@ -722,6 +722,7 @@ Partial Public Class CSVCLASS
         Catch ex As Exception
             ' The method name is prefixed to the message, and the original exception is kept as
             ' InnerException.
+            OUTCNT = 0
             Throw New Exception("基24F4続CSV出力 " & ex.Message, ex)
         Finally
             ' csv is True from the moment the writer opens until the normal Close, so the writer

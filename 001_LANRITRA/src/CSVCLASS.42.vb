@@ -279,14 +279,15 @@ Partial Public Class CSVCLASS
         Catch ex As Exception
             ' Failures reach the caller as an exception prefixed with the function name, with the
             ' original kept as the inner exception. On success the function returns True.
+            OUTCNT = 0
             Throw New Exception("基25F1続CSV出力 " & ex.Message, ex)
         Finally
             If ER_FLAG Then
                 writer.Close()
             End If
-            ' This also runs after an exception. If no rows were written, the file holds only the
-            ' header and is deleted. Otherwise the rows written so far are added to the running
-            ' total CHKCNT.
+            ' This also runs after an exception, which sets OUTCNT to 0. If no rows were written,
+            ' or the export failed, the file is deleted. Otherwise the rows written are added to
+            ' the running total CHKCNT.
             If OUTCNT = 0 And File.Exists(pPATH) = True Then
                 File.Delete(pPATH)
             Else

@@ -629,12 +629,13 @@ Partial Public Class CSVCLASS
         Catch ex As Exception
             ' The message gets the function name as a prefix, and the original exception is kept
             ' as the inner exception.
+            OUTCNT = 0
             Throw New Exception("基25F2CSV出力 " & ex.Message, ex)
         Finally
             If bolOpen Then inpFILE.Close()
-            ' This also runs when an exception was thrown. The file is removed only when no data
-            ' line was counted, so a run that fails after some lines keeps the partial file and
-            ' still adds those lines to CHKCNT.
+            ' This also runs when an exception was thrown. The file is removed when no data line
+            ' was counted; Catch sets OUTCNT to 0, so a run that fails after some lines removes its
+            ' partial file too and adds nothing to CHKCNT.
             If OUTCNT = 0 And (IO.File.Exists(pPATH)) Then
                 IO.File.Delete(pPATH)
             Else

@@ -426,8 +426,9 @@ Partial Public Class CSVCLASS
 
         Catch ex As Exception
             ' The method name is put in front of the message and the cause is kept as the inner
-            ' exception. The Finally block still runs first, so the file is closed, and deleted if
-            ' it holds no data rows, before the caller sees the error.
+            ' exception. OUTCNT is set to 0 and the Finally block still runs first, so the file is
+            ' closed and deleted before the caller sees the error.
+            OUTCNT = 0
             Throw New Exception("基24CSV出力 " & ex.Message, ex)
         Finally
             ' This is true only when the Try block ended before its own Close, that is, when an
@@ -437,8 +438,8 @@ Partial Public Class CSVCLASS
             End If
             ' After the header, the file always has content, so the row count, not the file size,
             ' decides deletion. This check must come after the writer is closed, because an open
-            ' writer keeps the file locked. When a failure comes after some rows were written, the
-            ' partial file is kept and its rows are still added to CHKCNT.
+            ' writer keeps the file locked. A failure sets OUTCNT to 0 in Catch, so a partly
+            ' written file is deleted too and nothing is added to CHKCNT.
             If (OUTCNT = 0 And System.IO.File.Exists(pPATH) = True) Then
                 System.IO.File.Delete(pPATH)
             Else

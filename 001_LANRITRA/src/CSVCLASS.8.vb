@@ -392,6 +392,7 @@ Partial Public Class CSVCLASS
         Catch ex As Exception
             ' The function name is prefixed to the message. The original exception is kept as
             ' InnerException.
+            OUTCNT = 0
             Throw New Exception("基25CSV出力 " & ex.Message, ex)
         Finally
             ' This closes the writer only when the Try exited by an exception before the normal
@@ -400,9 +401,9 @@ Partial Public Class CSVCLASS
                 objWriter.Close()
             End If
 
-            ' Because of this check, an empty result never leaves a file behind. If a failure
-            ' happens after at least one row, OUTCNT is above 0, so the partial file stays and its
-            ' rows are still added to CHKCNT.
+            ' Because of this check, an empty result never leaves a file behind. A failure sets
+            ' OUTCNT to 0 in Catch, so a partly written file is deleted too and nothing is added
+            ' to CHKCNT.
             If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
                 System.IO.File.Delete(pPATH)
             Else

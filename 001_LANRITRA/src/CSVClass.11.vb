@@ -684,6 +684,7 @@ Partial Public Class CSVCLASS
         Catch ex As Exception
             ' The method name is prefixed to the message, and the original exception is kept as
             ' the inner exception.
+            OUTCNT = 0
             Throw New Exception("基21F1続CSV出力 " & ex.Message, ex)
         Finally
             ' This close runs only when an exception left the writer open. The file must be closed
@@ -692,13 +693,12 @@ Partial Public Class CSVCLASS
                 sw.Close()
             End If
             ' "And" evaluates both sides. The file is deleted whenever no data line was written,
-            ' whether the query was empty or it failed before the first row. If an exception
-            ' occurs after at least one row, the partial file is kept.
+            ' whether the query was empty or it failed. Catch sets OUTCNT to 0, so a partial
+            ' file is deleted too.
             If OUTCNT = 0 And IO.File.Exists(pPATH) Then
                 IO.File.Delete(pPATH)
             Else
-                ' CHKCNT adds up written rows across calls. It is added to even when an exception
-                ' follows some written rows.
+                ' CHKCNT adds up written rows across calls, only from runs that completed.
                 CHKCNT += OUTCNT
             End If
             ' sREADER is still Nothing if the exception came before the query ran.

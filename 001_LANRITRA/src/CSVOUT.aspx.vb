@@ -198,6 +198,7 @@ Partial Public Class CSVCLASS
 
         Catch ex As Exception
             ' The function name is added to the message, and the inner exception is kept.
+            OUTCNT = 0
             Throw New Exception("基23F2続CSV出力 " & ex.Message, ex)
         Finally
             ' Closes the writer only when an exception skipped the close above, so it is never
