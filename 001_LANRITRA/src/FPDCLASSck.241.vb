@@ -216,6 +216,7 @@ Partial Public Class FPDCLASSck
     Public Function 基安定国WKIN(ByVal gFILE As String) As Boolean
         ' Returns False for a missing file and True when at least one line was read. An empty file
         ' returns False, yet the array still gains one column.
+        Dim MyReader As Microsoft.VisualBasic.FileIO.TextFieldParser = Nothing
         Try
 
             If System.IO.File.Exists(gFILE) = False Then
@@ -225,7 +226,7 @@ Partial Public Class FPDCLASSck
             Dim CNT As Integer = -1
             Dim COL As Integer = 0
             Dim oSjisEnc As Encoding = Encoding.GetEncoding(932)
-            Dim MyReader As New Microsoft.VisualBasic.FileIO.TextFieldParser(gFILE, oSjisEnc)
+            MyReader = New Microsoft.VisualBasic.FileIO.TextFieldParser(gFILE, oSjisEnc)
 
             MyReader.TextFieldType = FileIO.FieldType.Delimited
             MyReader.SetDelimiters(",")
@@ -341,6 +342,7 @@ Partial Public Class FPDCLASSck
 
             Throw New Exception("基安定国WKIN " & ex.Message, ex)
         Finally
+            If MyReader IsNot Nothing Then MyReader.Close()
         End Try
     End Function
 
