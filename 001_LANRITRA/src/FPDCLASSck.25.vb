@@ -17,6 +17,7 @@ Partial Public Class FPDCLASSck
       Dim wRec As Integer
       Dim RecordCount As Integer
       Dim intCNT As Integer                         'INPUT ﾌｧｲﾙの項目ｶｳﾝﾀ
+      Dim MyReader As Microsoft.VisualBasic.FileIO.TextFieldParser = Nothing
 
       Try
          基022F12国WKIN = False
@@ -35,7 +36,7 @@ Partial Public Class FPDCLASSck
          Dim enc As Encoding = Encoding.GetEncoding(932)  '932はShift JISのこと
          ' A malformed line raises from ReadFields and ends up in the Catch below, leaving rows
          ' read so far in the table.
-         Dim MyReader As New Microsoft.VisualBasic.FileIO.TextFieldParser(gFILE, enc)
+         MyReader = New Microsoft.VisualBasic.FileIO.TextFieldParser(gFILE, enc)
          MyReader.TextFieldType = FieldType.Delimited
          MyReader.SetDelimiters(",")
 
@@ -43,8 +44,8 @@ Partial Public Class FPDCLASSck
          ' dimension. The first dimension stays fixed at 301 slots (0 to 300), and the highest
          ' slot written below is 263.
          If 様式22HF12WK Is Nothing Then
-            ' If the file has no lines, this column is still allocated, its cells stay Nothing and
-            ' the function returns False.
+            ' If the file has no lines, this column is given back after the loop and the function
+            ' returns False.
             ReDim 様式22HF12WK(300, 0)
             wRec = 0
          Else
@@ -266,6 +267,7 @@ Partial Public Class FPDCLASSck
             様式22HF12WK(263, RecordCount + wRec) = wFields(181).TrimEnd.Replace("""", "")
 
          Loop
+         If RecordCount < 0 Then ReDim Preserve 様式22HF12WK(300, wRec - 1)
          ' True is returned only when at least one line was read.
          MyReader.Close()
 
@@ -279,6 +281,8 @@ Partial Public Class FPDCLASSck
          ' The message is prefixed with the function name and the original exception is kept as
          ' InnerException.
          Throw New Exception("基022F12国WKIN " & ex.Message, ex)
+      Finally
+         If MyReader IsNot Nothing Then MyReader.Close()
       End Try
    End Function
 
