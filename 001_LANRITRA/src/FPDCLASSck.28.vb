@@ -15,6 +15,7 @@ Partial Public Class FPDCLASSck
         ' Returns False when the file is absent, and the caller handles that case. It also returns
         ' False when the file has no lines at all.
         Dim R As Boolean = False
+        Dim MyReader As Microsoft.VisualBasic.FileIO.TextFieldParser = Nothing
         Try
             If System.IO.File.Exists(gFILE) = False Then
                 '呼出し元で処理
@@ -25,7 +26,7 @@ Partial Public Class FPDCLASSck
             ' Code page 932 is Shift_JIS. The CSV must be in that encoding, or the Japanese text
             ' will not decode.
             Dim Encod As System.Text.Encoding = System.Text.Encoding.GetEncoding(932)
-            Dim MyReader As New Microsoft.VisualBasic.FileIO.TextFieldParser(gFILE, Encod)
+            MyReader = New Microsoft.VisualBasic.FileIO.TextFieldParser(gFILE, Encod)
             MyReader.TextFieldType = FileIO.FieldType.Delimited
             MyReader.SetDelimiters(",")
             ' A first load starts with a single empty record. Later loads add one column and point
@@ -147,6 +148,8 @@ Partial Public Class FPDCLASSck
                 '79:Ｈ１１６ＩT
                     様式22HF13WK(79, rec + ix) = str(185).TrimEnd.Replace("""", "")
             End While
+            ' An empty file gives back the record added above.
+            If rec < 0 Then ReDim Preserve 様式22HF13WK(300, ix - 1)
             MyReader.Close()
             ' rec is still -1 only when no line was read.
             If rec >= 0 Then
@@ -157,6 +160,7 @@ Partial Public Class FPDCLASSck
             ' the inner exception.
             Throw New Exception("基022F13国WKIN " & ex.Message, ex)
         Finally
+            If MyReader IsNot Nothing Then MyReader.Close()
         End Try
         Return R
     End Function
