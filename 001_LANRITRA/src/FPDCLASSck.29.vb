@@ -10,6 +10,7 @@ Partial Public Class FPDCLASSck
     Public Function 基022F1国WKIN(ByVal gFILE As String) As Boolean
 
         Dim WW_ENCODING As Encoding
+        Dim tf As TextFieldParser = Nothing
 
         基022F1国WKIN = False
 
@@ -23,7 +24,7 @@ Partial Public Class FPDCLASSck
             Dim WW_CNT2 As Integer = 0
             ' Code page 932 is Shift-JIS, the encoding of the export.
             WW_ENCODING = Encoding.GetEncoding(932)
-            Dim tf As New TextFieldParser(gFILE, WW_ENCODING)
+            tf = New TextFieldParser(gFILE, WW_ENCODING)
 
             tf.TextFieldType = FieldType.Delimited
             tf.SetDelimiters(",")
@@ -141,9 +142,10 @@ Partial Public Class FPDCLASSck
                 様式22HF1WK(229, WW_CNT + WW_CNT2) = WW_Line(160).TrimEnd().Replace(Chr(34), "") '種類（数字４）
                 様式22HF1WK(231, WW_CNT + WW_CNT2) = WW_Line(161).TrimEnd().Replace(Chr(34), "") '種類（数字４）
             End While
+            If WW_CNT < 0 Then ReDim Preserve 様式22HF1WK(300, WW_CNT2 - 1)
             tf.Close()
-            ' True only when at least one record was read. An empty file returns False, but the
-            ' column added above stays in place as a blank column.
+            ' True only when at least one record was read. An empty file returns False, and the
+            ' column added above is given back.
             If WW_CNT >= 0 Then
                 基022F1国WKIN = True
                 Exit Function
@@ -155,6 +157,7 @@ Partial Public Class FPDCLASSck
             ' inner exception.
             Throw New Exception("基022F1国WKIN " & ex.Message, ex)
         Finally
+            If tf IsNot Nothing Then tf.Close()
         End Try
 
     End Function
