@@ -13,6 +13,7 @@ Partial Public Class FPDCLASSck
     '***************************************************************************
     Public Function 基022F2国WKIN(ByVal gFILE As String) As Boolean
         基022F2国WKIN = False
+        Dim fld As Microsoft.VisualBasic.FileIO.TextFieldParser = Nothing
 
         Try
 
@@ -29,7 +30,7 @@ Partial Public Class FPDCLASSck
 
             ' Code page 932 is Shift_JIS; the CSV is decoded with it.
             Dim enc As System.Text.Encoding = System.Text.Encoding.GetEncoding(932)
-            Dim fld As New Microsoft.VisualBasic.FileIO.TextFieldParser(gFILE, enc)
+            fld = New Microsoft.VisualBasic.FileIO.TextFieldParser(gFILE, enc)
 
             fld.TextFieldType = FileIO.FieldType.Delimited
             fld.SetDelimiters(",")
@@ -115,6 +116,8 @@ Partial Public Class FPDCLASSck
 
             Loop
 
+            ' An empty file gives back the column added above.
+            If gRECORD < 0 Then ReDim Preserve 様式22HF2WK(300, Kidx - 1)
             fld.Close()
 
             ' True only when at least one record was read.
@@ -128,6 +131,7 @@ Partial Public Class FPDCLASSck
             ' as the inner exception.
             Throw New Exception("基022F2国WKIN " + ex.Message, ex)
         Finally
+            If fld IsNot Nothing Then fld.Close()
         End Try
     End Function
 
