@@ -256,6 +256,7 @@ Partial Public Class FPDCLASSck
         Dim NCNT As Integer = -1
         Dim NRCP As Integer = 0
         Dim strIN() As String
+        Dim muRDR As Microsoft.VisualBasic.FileIO.TextFieldParser = Nothing
 
         Try
 
@@ -267,7 +268,7 @@ Partial Public Class FPDCLASSck
                 ' Code page 932 is Shift_JIS. A file in another encoding would be read as garbled
                 ' text.
                 Dim objEnc As System.Text.Encoding = System.Text.Encoding.GetEncoding(932)
-                Dim muRDR As Microsoft.VisualBasic.FileIO.TextFieldParser = New Microsoft.VisualBasic.FileIO.TextFieldParser(gFILE, objEnc)
+                muRDR = New Microsoft.VisualBasic.FileIO.TextFieldParser(gFILE, objEnc)
                 muRDR.TextFieldType = FileIO.FieldType.Delimited
                 muRDR.SetDelimiters(",")
 
@@ -279,7 +280,7 @@ Partial Public Class FPDCLASSck
                 Else
                     ' One column is added up front for the first record. With 5 existing rows the
                     ' array grows to 6 and NRCP is 5, so the first record goes to row 5. If the
-                    ' file has no records, this added row stays with every cell set to Nothing.
+                    ' file has no records, this added row is given back after the loop.
                     ReDim Preserve 様式22HF32WK(300, 様式22HF32WK.GetLength(1))
                     NRCP = 様式22HF32WK.GetLength(1) - 1
                 End If
@@ -371,6 +372,7 @@ Partial Public Class FPDCLASSck
 
                 End While
 
+                If NCNT < 0 Then ReDim Preserve 様式22HF32WK(300, NRCP - 1)
                 muRDR.Close()
 
                 ' True only when at least one record was read.
@@ -385,6 +387,7 @@ Partial Public Class FPDCLASSck
         Catch ex As Exception
             Throw New Exception("基022F32国WKIN " & ex.Message, ex)
         Finally
+            If muRDR IsNot Nothing Then muRDR.Close()
         End Try
 
     End Function
