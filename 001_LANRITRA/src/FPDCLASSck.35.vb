@@ -4,6 +4,7 @@ Partial Public Class FPDCLASSck
     'テキストファイルをワークテーブルへ(CSV想定)  (旧名―基022F3国WKIN 旧番号---203)
     Public Function 基022F3国WKIN(ByVal gFILE As String) As Boolean
         Dim ret As Boolean = False
+        Dim objReader As Microsoft.VisualBasic.FileIO.TextFieldParser = Nothing
         Try
             'ファイル存在チェック
             If System.IO.File.Exists(gFILE) = False Then
@@ -13,7 +14,7 @@ Partial Public Class FPDCLASSck
             'CSVファイルOPEN
             Dim r As Integer = -1
             Dim COL As Integer = 0
-            Dim objReader As New Microsoft.VisualBasic.FileIO.TextFieldParser(
+            objReader = New Microsoft.VisualBasic.FileIO.TextFieldParser(
                   gFILE, System.Text.Encoding.GetEncoding(932))
             objReader.TextFieldType = FileIO.FieldType.Delimited  '区切り文字形式を指定
             objReader.SetDelimiters(",")  '区切り文字を指定
@@ -79,11 +80,13 @@ Partial Public Class FPDCLASSck
                 様式22HF3WK(178, r + COL) = WK(61).TrimEnd(vbNullChar).Replace("""", "") '諸給与_W(６月目)
                 様式22HF3WK(187, r + COL) = WK(62).TrimEnd(vbNullChar).Replace("""", "") '諸給与_W(７月目)
             Loop
+            If r < 0 Then ReDim Preserve 様式22HF3WK(300, COL - 1)
             objReader.Close()       'CSVファイルCLOSE
             If r >= 0 Then ret = True
         Catch ex As Exception
             Throw New Exception("基022F3国WKIN " & ex.Message, ex)
         Finally
+            If objReader IsNot Nothing Then objReader.Close()
         End Try
         Return ret
     End Function
