@@ -189,6 +189,7 @@ exitr:
 
     Public Function 基022F42国WKIN(ByVal gFILE As String) As Boolean
         基022F42国WKIN = False
+        Dim mReadTxt As Microsoft.VisualBasic.FileIO.TextFieldParser = Nothing
         Try
             ' A missing file returns False and leaves the table as it was.
             If File.Exists(gFILE) = False Then
@@ -200,7 +201,7 @@ exitr:
             Dim mWKGYO As Integer = 0
             ' Code page 932 is the Japanese Shift_JIS encoding the file is written in.
             Dim mCEncoding As Encoding = Encoding.GetEncoding(932)
-            Dim mReadTxt As New Microsoft.VisualBasic.FileIO.TextFieldParser(gFILE, mCEncoding)
+            mReadTxt = New Microsoft.VisualBasic.FileIO.TextFieldParser(gFILE, mCEncoding)
 
             With mReadTxt
                 .TextFieldType = FileIO.FieldType.Delimited    '区切り文字形式
@@ -212,7 +213,7 @@ exitr:
                     ' One empty row is added and writing starts there, so a new file is appended
                     ' after the rows already held. With 5 rows held, the length becomes 6, mWKGYO
                     ' is 5, the first record goes to index 5 and the next to 6. If the file has no
-                    ' records, this added row keeps Nothing in every slot.
+                    ' records, this added row is given back after the loop.
                     ReDim Preserve 様式22HF42WK(300, 様式22HF42WK.GetLength(1)) : mWKGYO = 様式22HF42WK.GetLength(1) - 1
                 End If
 
@@ -341,6 +342,7 @@ exitr:
                     様式22HF42WK(268, mROW + mWKGYO) = mWORK(163).TrimEnd.Replace("""", "")
                 Loop
             End With
+            If mROW < 0 Then ReDim Preserve 様式22HF42WK(300, mWKGYO - 1)
             mReadTxt.Close()
 
             ' The result is True only when at least one record was read, so an empty file returns
@@ -350,7 +352,7 @@ exitr:
         Catch ex As Exception
             Throw New Exception("基022F42国WKIN " & ex.Message, ex)
         Finally
-
+            If mReadTxt IsNot Nothing Then mReadTxt.Close()
         End Try
 exitr:
 
