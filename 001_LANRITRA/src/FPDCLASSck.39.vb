@@ -15,6 +15,7 @@ Partial Public Class FPDCLASSck
     ' **************************************************************************************************
     Public Function 基022F43国WKIN(ByVal gFILE As String) As Boolean
         基022F43国WKIN = False
+        Dim parser As Microsoft.VisualBasic.FileIO.TextFieldParser = Nothing
 
         Try
 
@@ -29,7 +30,7 @@ Partial Public Class FPDCLASSck
             Dim WRECNT As Integer = 0
             ' Code page 932 is Shift_JIS, so the CSV must use that encoding.
             Dim enc As System.Text.Encoding = System.Text.Encoding.GetEncoding(932)
-            Dim parser As New Microsoft.VisualBasic.FileIO.TextFieldParser(gFILE, enc)
+            parser = New Microsoft.VisualBasic.FileIO.TextFieldParser(gFILE, enc)
 
             parser.TextFieldType = FileIO.FieldType.Delimited
             parser.SetDelimiters(",")
@@ -124,10 +125,11 @@ Partial Public Class FPDCLASSck
 
             Loop
 
+            If RCNT < 0 Then ReDim Preserve 様式22HF43WK(300, WRECNT - 1)
             parser.Close()
 
-            ' True only when at least one line was read. An empty file still adds one blank column
-            ' when the table already exists.
+            ' True only when at least one line was read. An empty file gives back the column added
+            ' above.
             If RCNT >= 0 Then
                 '該当
                 基022F43国WKIN = True
@@ -137,7 +139,7 @@ Partial Public Class FPDCLASSck
             ' is kept as the inner exception.
             Throw New Exception("基022F43国WKIN " + ex.Message, ex)
         Finally
-
+            If parser IsNot Nothing Then parser.Close()
         End Try
 
     End Function
