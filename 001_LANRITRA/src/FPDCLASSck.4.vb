@@ -252,6 +252,7 @@ Partial Public Class FPDCLASSck
     Public Function FD市IN(gFILE As String) As Boolean
 
         FD市IN = False
+        Dim tfp As FileIO.TextFieldParser = Nothing
 
         Try
 
@@ -267,7 +268,7 @@ Partial Public Class FPDCLASSck
                System.Text.Encoding.GetEncoding(932)
 
             'CSVファイルをOpenする
-            Dim tfp As New FileIO.TextFieldParser(gFILE, enc)
+            tfp = New FileIO.TextFieldParser(gFILE, enc)
             '区切り形式であることを明示する
             tfp.TextFieldType = FieldType.Delimited
             'デリミタがカンマであることを明示する
@@ -342,6 +343,7 @@ Partial Public Class FPDCLASSck
             Loop
 
             '■始末
+            If W_No < 0 Then ReDim Preserve 入力WK(300, XIBASE - 1)
             tfp.Close()
 
             If W_No >= 0 Then
@@ -351,6 +353,7 @@ Partial Public Class FPDCLASSck
         Catch ex As Exception
             Throw New Exception("FD市IN " + ex.Message, ex)
         Finally
+            If tfp IsNot Nothing Then tfp.Close()
         End Try
     End Function
     Public Function FD算定更(gDIV As String) As Boolean
