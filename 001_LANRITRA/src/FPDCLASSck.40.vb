@@ -12,6 +12,7 @@ Partial Public Class FPDCLASSck
     ''' </summary>
     Function 基022F4国WKIN(ByVal gFILE As String) As Boolean
         Dim retValue As Boolean = False
+        Dim objFile As FileIO.TextFieldParser = Nothing
 
         Try
             If File.Exists(gFILE) = False Then
@@ -25,7 +26,7 @@ Partial Public Class FPDCLASSck
 
                 ' Code page 932 is Shift-JIS.
                 Dim Enc As System.Text.Encoding = System.Text.Encoding.GetEncoding(932)
-                Dim objFile As New FileIO.TextFieldParser(gFILE, Enc)
+                objFile = New FileIO.TextFieldParser(gFILE, Enc)
                 objFile.TextFieldType = FieldType.Delimited
                 objFile.SetDelimiters(",")
 
@@ -127,6 +128,7 @@ Partial Public Class FPDCLASSck
                     様式22HF4WK(201, mCount + Col_cnt) = wrkBufin(143).TrimEnd.Replace(ControlChars.Quote, "")
                     様式22HF4WK(202, mCount + Col_cnt) = wrkBufin(144).TrimEnd.Replace(ControlChars.Quote, "")
                 Loop
+                If mCount < 0 Then ReDim Preserve 様式22HF4WK(300, Col_cnt - 1)
                 objFile.Close()
 
                 ' 全体で1件以上あった場合
@@ -142,7 +144,7 @@ Partial Public Class FPDCLASSck
             ' inner exception.
             Throw New Exception("基022F4国WKIN " + ex.Message, ex)
         Finally
-
+            If objFile IsNot Nothing Then objFile.Close()
         End Try
 
         Return retValue
