@@ -21,6 +21,7 @@ Partial Public Class FPDCLASSck
     '************************************************************************************************
     Public Function 基022国WKIN(ByVal gFILE As String) As Boolean
         基022国WKIN = False
+        Dim objCSV As Microsoft.VisualBasic.FileIO.TextFieldParser = Nothing
         Try
             ' A missing file returns False and leaves the table untouched.
             If File.Exists(gFILE) = False Then Exit Function
@@ -30,7 +31,7 @@ Partial Public Class FPDCLASSck
             Dim i As Integer = 0
             ' Code page 932 is Shift-JIS, the encoding of the work file.
             Dim SJIS As System.Text.Encoding = System.Text.Encoding.GetEncoding(932)
-            Dim objCSV As New Microsoft.VisualBasic.FileIO.TextFieldParser(gFILE, SJIS)
+            objCSV = New Microsoft.VisualBasic.FileIO.TextFieldParser(gFILE, SJIS)
             objCSV.TextFieldType = Microsoft.VisualBasic.FileIO.FieldType.Delimited
             objCSV.SetDelimiters(",")
             ' One row column is reserved before any line is read. If the file turns out to be
@@ -188,6 +189,7 @@ Partial Public Class FPDCLASSck
             ' as the inner exception.
             Throw New Exception("基022国WKIN " & ex.Message, ex)
         Finally
+            If objCSV IsNot Nothing Then objCSV.Close()
         End Try
     End Function
 #End Region
