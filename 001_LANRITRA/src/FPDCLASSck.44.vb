@@ -189,6 +189,7 @@ Partial Public Class FPDCLASSck
     '********************************************************************
     Public Function 基023F12国WKIN(ByVal gFILE As String) As Boolean
         基023F12国WKIN = False
+        Dim parser As Microsoft.VisualBasic.FileIO.TextFieldParser = Nothing
 
         Try
 
@@ -208,7 +209,7 @@ Partial Public Class FPDCLASSck
                 System.Text.Encoding.GetEncoding(932)
 
             ' テキストフィールドパーサーオブジェクトの生成
-            Dim parser As New Microsoft.VisualBasic.FileIO. _
+            parser = New Microsoft.VisualBasic.FileIO. _
                                 TextFieldParser(gFILE, enc)
 
             ' フィールドの種類を区切り文字形式に設定()
@@ -326,6 +327,7 @@ Partial Public Class FPDCLASSck
 
             End While
 
+            If wCSVCNT < 0 Then ReDim Preserve 様式23HF012W(300, wHCNT - 1)
             parser.Close()
 
             ' True only when at least one line was read; an empty file returns False.
@@ -338,7 +340,7 @@ Partial Public Class FPDCLASSck
         Catch ex As Exception
             Throw New Exception("基023F12国WKIN " & ex.Message, ex)
         Finally
-
+            If parser IsNot Nothing Then parser.Close()
         End Try
     End Function
     '********************************************************************
