@@ -233,6 +233,7 @@ Partial Public Class FPDCLASSck
     ''' <returns></returns>
     Public Function 基023F1国WKIN(ByVal gFILE As String) As Boolean
         基023F1国WKIN = False
+        Dim parser As FileIO.TextFieldParser = Nothing
 
         Try
             ' A missing file returns False without touching the table.
@@ -244,7 +245,7 @@ Partial Public Class FPDCLASSck
             ' Code page 932 is Shift-JIS, which the input file is expected to use.
             Dim Sjis As System.Text.Encoding = System.Text.Encoding.GetEncoding(932)
             '2.TextFieldParserオブジェクトを作成
-            Dim parser As New FileIO.TextFieldParser(gFILE, Sjis)
+            parser = New FileIO.TextFieldParser(gFILE, Sjis)
 
             '3.フィールドが文字で区切られているとする
             parser.TextFieldType = FileIO.FieldType.Delimited
@@ -431,16 +432,17 @@ Partial Public Class FPDCLASSck
                 様式23HF01WK(231, cnt + wsize) = itm(97).TrimEnd.Replace("""", "")
 
             End While
+            If cnt < 0 Then ReDim Preserve 様式23HF01WK(300, wsize - 1)
             parser.Close()
 
-            ' True only when at least one line was read. An empty file still leaves the one slot
-            ' added before the loop, with its fields left as Nothing.
+            ' True only when at least one line was read. An empty file gives back the one slot
+            ' added before the loop.
             If cnt >= 0 Then 基023F1国WKIN = True
 
         Catch ex As Exception
             Throw New Exception("基023F1国WKIN " & ex.Message, ex)
         Finally
-
+            If parser IsNot Nothing Then parser.Close()
         End Try
     End Function
 
