@@ -8,7 +8,7 @@ Partial Public Class FPDCLASSck
 
     Public Function 基023F2国WKIN(ByVal gFILE As String) As Boolean
 
-        Dim fp As TextFieldParser
+        Dim fp As TextFieldParser = Nothing
 
         Dim rbuf As String
         Dim wkbuf As String
@@ -112,6 +112,7 @@ Partial Public Class FPDCLASSck
                 様式23HF02WK(203, idx + cols) = recs2(32).TrimEnd.Replace(Chr(34), "")
 
             Loop
+            If idx < 0 Then ReDim Preserve 様式23HF02WK(300, cols - 1)
             fp.Close()
 
             If idx >= 0 Then
@@ -124,6 +125,7 @@ Partial Public Class FPDCLASSck
             Throw New Exception("基023F2国WKIN " & ex.Message, ex)
 
         Finally
+            If fp IsNot Nothing Then fp.Close()
         End Try
 
     End Function
