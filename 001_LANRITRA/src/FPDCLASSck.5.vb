@@ -8,6 +8,7 @@ Partial Public Class FPDCLASSck
 
     Public Function 基01国WKIN(ByVal gFILE As String) As Boolean
         基01国WKIN = False
+        Dim objParser As Microsoft.VisualBasic.FileIO.TextFieldParser = Nothing
         Try
             'CSV存在ﾁｪｯｸ
             If File.Exists(gFILE) = False Then Exit Function
@@ -16,7 +17,6 @@ Partial Public Class FPDCLASSck
             Dim pidx, pIDX_NUM As Integer
             Dim P01(), wp01 As String
             Dim sr As StreamReader
-            Dim objParser As Microsoft.VisualBasic.FileIO.TextFieldParser
             Dim sEncode As System.Text.Encoding = System.Text.Encoding.GetEncoding(932)  'Shift-JIS
             'ファイルオープン
             objParser = New Microsoft.VisualBasic.FileIO.TextFieldParser(gFILE, sEncode)
@@ -86,7 +86,7 @@ Partial Public Class FPDCLASSck
         Catch ex As Exception
             Throw New Exception("基01国WKIN " & ex.Message, ex)
         Finally
-
+            If objParser IsNot Nothing Then objParser.Close()
         End Try
     End Function
     Public Function 基01国入(ByVal pﾈﾝﾄﾞ As String) As Boolean
@@ -167,6 +167,7 @@ Partial Public Class FPDCLASSck
     End Function
     Public Function 基021F12国WKIN(ByVal gFILE As String) As Boolean
         基021F12国WKIN = False
+        Dim objParser As Microsoft.VisualBasic.FileIO.TextFieldParser = Nothing
         Try
             'CSV存在ﾁｪｯｸ
             If File.Exists(gFILE) = False Then Exit Function
@@ -175,7 +176,6 @@ Partial Public Class FPDCLASSck
             Dim pidx, pIDX_NUM As Integer
             Dim P01(), wp01 As String
             Dim sr As StreamReader
-            Dim objParser As Microsoft.VisualBasic.FileIO.TextFieldParser
             Dim sEncode As System.Text.Encoding = System.Text.Encoding.GetEncoding(932)  'Shift-JIS
             'ファイルオープン
             objParser = New Microsoft.VisualBasic.FileIO.TextFieldParser(gFILE, sEncode)
@@ -302,6 +302,7 @@ Partial Public Class FPDCLASSck
                 様式21HF12WK(263, pidx + pIDX_NUM) = P01(181).TrimEnd().Replace("""", "")
             End While
 
+            If pidx < 0 Then ReDim Preserve 様式21HF12WK(300, pIDX_NUM - 1)
             objParser.Close()
             If pidx >= 0 Then
                 基021F12国WKIN = True
@@ -309,7 +310,7 @@ Partial Public Class FPDCLASSck
         Catch ex As Exception
             Throw New Exception("基021F12国WKIN " & ex.Message, ex)
         Finally
-
+            If objParser IsNot Nothing Then objParser.Close()
         End Try
     End Function
 
