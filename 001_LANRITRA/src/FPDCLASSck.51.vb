@@ -155,6 +155,7 @@ Partial Public Class FPDCLASSck
         基023F42国WKIN = False
         Dim DNO As Integer = -1
         Dim i As Integer = 0
+        Dim reader As FileIO.TextFieldParser = Nothing
         Try
             If Not File.Exists(gFILE) Then
                 基023F42国WKIN = False
@@ -164,8 +165,7 @@ Partial Public Class FPDCLASSck
             ' Code page 932 is Shift-JIS.
             Dim ff As System.Text.Encoding = System.Text.Encoding.GetEncoding(932)
 
-            Dim reader As FileIO.TextFieldParser =
-            New FileIO.TextFieldParser(gFILE, ff)
+            reader = New FileIO.TextFieldParser(gFILE, ff)
 
             'FileIO.FieldTypeを設定（Delimited区切り形式）
             reader.TextFieldType = FileIO.FieldType.Delimited
@@ -181,7 +181,7 @@ Partial Public Class FPDCLASSck
             Else
                 ' Later calls add one slot after the existing records. i points at that new slot,
                 ' so the first line read lands there (DNO + i with DNO = 0). If the file is empty,
-                ' this slot stays blank but is still added.
+                ' this slot is given back after the loop.
                 ReDim Preserve 様式23HF042W(300, 様式23HF042W.GetLength(1))
                 i = 様式23HF042W.GetLength(1) - 1
             End If
@@ -271,8 +271,8 @@ Partial Public Class FPDCLASSck
                 様式23HF042W(153, DNO + i) = CS(106).TrimEnd.Replace("""", "")
             End While
 
-            ' The reader is closed only on this path. When an exception is rethrown, this line is
-            ' not reached.
+            If DNO < 0 Then ReDim Preserve 様式23HF042W(300, i - 1)
+            ' When an exception is rethrown, Finally closes the reader instead.
             reader.Close()
             ' DNO is still -1 when the file had no lines, so the method returns False.
             If DNO >= 0 Then
@@ -284,7 +284,7 @@ Partial Public Class FPDCLASSck
         Catch Ex As Exception
             Throw New Exception("基023F42国WKIN " & Ex.Message, Ex)
         Finally
-
+            If reader IsNot Nothing Then reader.Close()
         End Try
 
     End Function
