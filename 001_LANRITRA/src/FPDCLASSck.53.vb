@@ -165,6 +165,7 @@ Partial Public Class FPDCLASSck
         ' Starts at -1 and counts records read from 0. After the loop, 0 or more means at least
         ' one record was stored.
         Dim positioni As Integer    ''テキストから取込み判定（保険者番号が取得できたら＝１以上）
+        Dim fp As Microsoft.VisualBasic.FileIO.TextFieldParser = Nothing
 
         Try
             ' A missing file returns False without touching the array.
@@ -179,7 +180,7 @@ Partial Public Class FPDCLASSck
             ' Code page 932 is Shift_JIS. A file in another encoding gives wrong characters rather
             ' than an error.
             Dim myEncoding1 As System.Text.Encoding = System.Text.Encoding.GetEncoding(932)
-            Dim fp As New Microsoft.VisualBasic.FileIO.TextFieldParser(gFILE, myEncoding1)
+            fp = New Microsoft.VisualBasic.FileIO.TextFieldParser(gFILE, myEncoding1)
 
             fp.TextFieldType = Microsoft.VisualBasic.FileIO.FieldType.Delimited
 
@@ -195,8 +196,8 @@ Partial Public Class FPDCLASSck
                 ReDim Preserve 様式23HF04WK(300, 様式23HF04WK.GetLength(1))
                 ' New records start right after the existing columns. With 5 columns (0-4), the
                 ' array grows to 6 and the first record lands in column 5, the next in column 6.
-                ' The column is added before any line is read, so an empty file still leaves one
-                ' extra column whose rows are Nothing.
+                ' The column is added before any line is read; an empty file gives it back after
+                ' the loop.
                 int上期先頭 = 様式23HF04WK.GetLength(1) - 1
             End If
             ' CSV fields map to rows with a stride of nine: fields 6-13 go to rows 31-94, 24-34 to
@@ -413,6 +414,7 @@ Partial Public Class FPDCLASSck
                 様式23HF04WK(202, positioni + int上期先頭) = strBUF(96).TrimEnd.Replace(Chr(34), "")
             Loop
 
+            If positioni < 0 Then ReDim Preserve 様式23HF04WK(300, int上期先頭 - 1)
             fp.Close()
 
 
@@ -425,7 +427,7 @@ Partial Public Class FPDCLASSck
             Throw New Exception("基023F4国WKIN " + ex.Message, ex)
 
         Finally
-
+            If fp IsNot Nothing Then fp.Close()
         End Try
 
     End Function
