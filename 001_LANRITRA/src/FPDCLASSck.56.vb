@@ -6,6 +6,7 @@ Partial Public Class FPDCLASSck
 
     Public Function 基025F1国WKIN(ByVal gFILE As String) As Boolean
         基025F1国WKIN = False
+        Dim pr As FileIO.TextFieldParser = Nothing
 
         Try
             If System.IO.File.Exists(gFILE) = False Then
@@ -17,7 +18,6 @@ Partial Public Class FPDCLASSck
 
             Dim enc As System.Text.Encoding = System.Text.Encoding.GetEncoding(932)
             '基025F1国
-            Dim pr As FileIO.TextFieldParser
             pr = New FileIO.TextFieldParser(gFILE, enc)
 
             pr.TextFieldType = FileIO.FieldType.Delimited
@@ -129,6 +129,7 @@ Partial Public Class FPDCLASSck
 
             End While
 
+            If rCnt < 0 Then ReDim Preserve 様式24HF1WK(300, col - 1)
             pr.Close()
 
             If rCnt >= 0 Then
@@ -138,7 +139,7 @@ Partial Public Class FPDCLASSck
         Catch ex As Exception
             Throw New Exception("基025F1国WKIN " & ex.Message, ex)
         Finally
-
+            If pr IsNot Nothing Then pr.Close()
         End Try
 
     End Function
