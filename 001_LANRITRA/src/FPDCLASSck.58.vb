@@ -15,6 +15,7 @@ Partial Public Class FPDCLASSck
         ' table must already have this row bound, because ReDim Preserve throws if any dimension
         ' but the last changes.
         Dim MaxRow As Integer = 300
+        Dim parser As FileIO.TextFieldParser = Nothing
 
         Try
 
@@ -32,7 +33,7 @@ Partial Public Class FPDCLASSck
             Dim texts As Encoding = Encoding.GetEncoding(932)
             ' Code page 932 is Shift-JIS. TextFieldParser handles quoted fields, so a comma inside
             ' quotes stays part of the field.
-            Dim parser As New FileIO.TextFieldParser(gFILE, texts)
+            parser = New FileIO.TextFieldParser(gFILE, texts)
 
             parser.TextFieldType = FileIO.FieldType.Delimited
             parser.SetDelimiters(",")
@@ -268,7 +269,7 @@ Partial Public Class FPDCLASSck
             ' The original exception is kept as InnerException.
             Throw New Exception("基025F2国WKIN " + ex.Message, ex)
         Finally
-
+            If parser IsNot Nothing Then parser.Close()
         End Try
 
         ' Reached when the file exists but yields no records.
