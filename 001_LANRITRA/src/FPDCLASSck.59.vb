@@ -14,6 +14,7 @@ Partial Public Class FPDCLASSck
         Dim wRecCNT As Integer = -1
         Dim wColCNT As Integer = 0
         Dim Ret As Boolean = False
+        Dim MyReader As Microsoft.VisualBasic.FileIO.TextFieldParser = Nothing
 
         基025国WKIN = False
 
@@ -29,7 +30,7 @@ Partial Public Class FPDCLASSck
             ' encoding would garble the Japanese text.
             wEnc = System.Text.Encoding.GetEncoding(932)
 
-            Dim MyReader As New Microsoft.VisualBasic.FileIO.TextFieldParser(gFILE, wEnc)
+            MyReader = New Microsoft.VisualBasic.FileIO.TextFieldParser(gFILE, wEnc)
 
             ' Fields are split on commas by TextFieldParser, which also handles fields wrapped in
             ' quotes.
@@ -200,6 +201,7 @@ Partial Public Class FPDCLASSck
             ' already added to the table are not rolled back.
             Throw New Exception("基025国WKIN " & ex.Message, ex)
         Finally
+            If MyReader IsNot Nothing Then MyReader.Close()
         End Try
 
         Exit Function
