@@ -297,6 +297,7 @@ Partial Public Class FPDCLASSck
     'Change 2014/02/05
     Public Function 基03国WKIN(ByVal gFILE As String) As Boolean
         基03国WKIN = False
+        Dim TextReader As FileIO.TextFieldParser = Nothing
 
         Try
 
@@ -316,7 +317,7 @@ Partial Public Class FPDCLASSck
             ' Code page 932 is Shift-JIS.
             Dim Encord As System.Text.Encoding = System.Text.Encoding.GetEncoding(932)
 
-            Dim TextReader As New FileIO.TextFieldParser(gFILE, Encord)
+            TextReader = New FileIO.TextFieldParser(gFILE, Encord)
 
             TextReader.TextFieldType = FileIO.FieldType.Delimited
 
@@ -424,7 +425,7 @@ Partial Public Class FPDCLASSck
             Throw New Exception("基03国WKIN " + ex.Message, ex)
 
         Finally
-
+            If TextReader IsNot Nothing Then TextReader.Close()
         End Try
 
     End Function
