@@ -9,6 +9,7 @@ Partial Public Class FPDCLASSck
     ''' </summary>
     Public Function 基021F13国WKIN(ByVal gFILE As String) As Boolean
         Dim Rtn As Boolean = False
+        Dim tp As Microsoft.VisualBasic.FileIO.TextFieldParser = Nothing
         Try
             If System.IO.File.Exists(gFILE) = False Then
                 Return Rtn
@@ -17,13 +18,12 @@ Partial Public Class FPDCLASSck
             Dim readCntS As Integer = 0
             ' &H3A4 is code page 932, Shift-JIS.
             Dim sjis = System.Text.Encoding.GetEncoding(&H3A4)
-            Dim tp As New Microsoft.VisualBasic.FileIO.TextFieldParser(gFILE, sjis)
+            tp = New Microsoft.VisualBasic.FileIO.TextFieldParser(gFILE, sjis)
             tp.TextFieldType = FileIO.FieldType.Delimited
             tp.SetDelimiters(",")
             Dim strCSVData() As String
-            ' A missing table gets one blank slot. If the file then holds no data, that slot keeps
-            ' every column Nothing and the method returns False; the update loops stop at such a
-            ' slot.
+            ' A missing table gets one blank slot. If the file then holds no data, that slot is
+            ' given back after the loop and the method returns False.
             If 様式21HF13WK Is Nothing Then
                 ReDim 様式21HF13WK(300, 0)
                 readCntS = 0
@@ -110,9 +110,10 @@ Partial Public Class FPDCLASSck
                 様式21HF13WK(78, readCnt + readCntS) = ss(184).TrimEnd().Replace(Chr(&H22), "") '184,
                 様式21HF13WK(79, readCnt + readCntS) = ss(185).TrimEnd().Replace(Chr(&H22), "") '185,
             Loop
+            If readCnt < 0 Then ReDim Preserve 様式21HF13WK(300, readCntS - 1)
             tp.Close()
-            ' Returns True only when at least one row was read. An empty file returns False but
-            ' still leaves the slot added above.
+            ' Returns True only when at least one row was read. An empty file returns False and
+            ' gives back the slot added above.
             If readCnt >= 0 Then
                 Rtn = True
             End If
@@ -122,6 +123,7 @@ Partial Public Class FPDCLASSck
             ' missing file is not an error and returns False.
             Throw New Exception("基021F13国WKIN " + ex.Message, ex)
         Finally
+            If tp IsNot Nothing Then tp.Close()
         End Try
         Return Rtn
     End Function
