@@ -22,6 +22,7 @@ Partial Public Class FPDCLASSck
         Dim strSPSコード As String
 
         Dim wkurl As String
+        Dim reader As Microsoft.VisualBasic.FileIO.TextFieldParser = Nothing
 
         Try
             strFileName = gFILE
@@ -35,7 +36,6 @@ Partial Public Class FPDCLASSck
             Dim nrec As Integer = -1
 
             Dim flCsv As Encoding
-            Dim reader As Microsoft.VisualBasic.FileIO.TextFieldParser
             Dim buf As String() = Nothing
 
             Dim 基021F1国WK() As String
@@ -171,6 +171,9 @@ Partial Public Class FPDCLASSck
                 様式21HF1WK(231, nrec + w_cnt) = READ_DATA(161).TrimEnd.Replace("""", "") '機能
             End While
 
+            ' An empty file gives back the row reserved above.
+            If nrec < 0 Then ReDim Preserve 様式21HF1WK(300, w_cnt - 1)
+
             'TextFieldParserオブジェクトを閉じる
             reader.Close()
 
@@ -185,6 +188,7 @@ Partial Public Class FPDCLASSck
         Catch ex As Exception
             Throw New Exception("基021F1国WKIN " & ex.Message, ex)
         Finally
+            If reader IsNot Nothing Then reader.Close()
         End Try
 
     End Function
