@@ -252,6 +252,7 @@ Partial Public Class FPDCLASSck
     ''' <remarks></remarks>
     Public Function 基023F3国WKIN(ByVal gFILE As String) As Boolean
         基023F3国WKIN = False
+        Dim TXT As Microsoft.VisualBasic.FileIO.TextFieldParser = Nothing
         Try
             ' A missing file returns False without throwing. Every other failure is rethrown.
             If System.IO.File.Exists(gFILE) = False Then
@@ -269,14 +270,14 @@ Partial Public Class FPDCLASSck
 
             ' Code page 932 is Shift-JIS.
             Dim enc As System.Text.Encoding = System.Text.Encoding.GetEncoding(932)
-            Dim TXT As Microsoft.VisualBasic.FileIO.TextFieldParser = New Microsoft.VisualBasic.FileIO.TextFieldParser(gFILE, enc)
+            TXT = New Microsoft.VisualBasic.FileIO.TextFieldParser(gFILE, enc)
             TXT.TextFieldType = FileIO.FieldType.Delimited
             TXT.SetDelimiters(",")
 
             ' The first load allocates one row slot for the first record. A later load adds one
             ' slot and sets C to point at it, so new records are appended after the existing rows.
-            ' If the file has no records, the added slot keeps its Nothing cells and the function
-            ' returns False.
+            ' If the file has no records, the added slot is given back after the loop and the
+            ' function returns False.
             If Me.様式23HF03WK Is Nothing Then
                 ReDim Me.様式23HF03WK(MAXC - 1, 0)
                 C = 0
@@ -361,6 +362,7 @@ Partial Public Class FPDCLASSck
                 Me.様式23HF03WK(193, R + C) = TXTARY(39).TrimEnd.Replace(ControlChars.Quote, "")
             Loop
 
+            If R < 0 Then ReDim Preserve Me.様式23HF03WK(MAXC - 1, C - 1)
             TXT.Close()
 
             ' True only when at least one record was read.
@@ -370,6 +372,7 @@ Partial Public Class FPDCLASSck
         Catch ex As Exception
             Throw New Exception("基023F3国WKIN " & ex.Message, ex)
         Finally
+            If TXT IsNot Nothing Then TXT.Close()
         End Try
     End Function
 
