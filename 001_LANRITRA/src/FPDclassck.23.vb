@@ -12,6 +12,7 @@ Partial Public Class FPDCLASSck
     Public Function 基021国WKIN(ByVal gFILE As String) As Boolean
 
         基021国WKIN = False
+        Dim Parser As FileIO.TextFieldParser = Nothing
         Try
             ' A missing file returns False without throwing, the same result as a file with no
             ' lines.
@@ -26,7 +27,7 @@ Partial Public Class FPDCLASSck
             ' be garbled.
             Dim enc As System.Text.Encoding = System.Text.Encoding.GetEncoding(932)
 
-            Dim Parser As New FileIO.TextFieldParser(gFILE, enc)
+            Parser = New FileIO.TextFieldParser(gFILE, enc)
             Parser.TextFieldType = FileIO.FieldType.Delimited
 
             '区切り文字はコンマ
@@ -195,6 +196,7 @@ Partial Public Class FPDCLASSck
             ' inner one.
             Throw New Exception("基021国WKIN " & ex.Message, ex)
         Finally
+            If Parser IsNot Nothing Then Parser.Close()
         End Try
     End Function
 
