@@ -236,7 +236,7 @@ Partial Public Class FPDCLASSck
                 sw.Close()
             End If
 
-            If OUTCNT = 0 And IO.File.Exists(pPATH) = True Then
+            If OUTCNT = 0 And IO.File.Exists(pPATH) = True AndAlso New IO.FileInfo(pPATH).Length = 0 Then
                 IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -324,7 +324,7 @@ Partial Public Class FPDCLASSck
                 sw.Close()
             End If
 
-            If OUTCNT = 0 And IO.File.Exists(pPATH) = True Then
+            If OUTCNT = 0 And IO.File.Exists(pPATH) = True AndAlso New IO.FileInfo(pPATH).Length = 0 Then
                 IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -412,7 +412,7 @@ Partial Public Class FPDCLASSck
                 sw.Close()
             End If
 
-            If OUTCNT = 0 And IO.File.Exists(pPATH) = True Then
+            If OUTCNT = 0 And IO.File.Exists(pPATH) = True AndAlso New IO.FileInfo(pPATH).Length = 0 Then
                 IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -499,7 +499,7 @@ Partial Public Class FPDCLASSck
                 sw.Close()
             End If
 
-            If OUTCNT = 0 And IO.File.Exists(pPATH) = True Then
+            If OUTCNT = 0 And IO.File.Exists(pPATH) = True AndAlso New IO.FileInfo(pPATH).Length = 0 Then
                 IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
