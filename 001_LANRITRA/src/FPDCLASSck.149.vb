@@ -96,10 +96,10 @@ Partial Public Class FPDCLASSck
             If HEN03 = True Then
                 sw.Close()
             End If
-            ' This also runs after a failure. With no rows written, the whole file at pPATH is
-            ' deleted, including anything already in it. Otherwise the rows written are added to
-            ' CHKCNT, which this class never resets.
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            ' This also runs after a failure. With no rows written, the file at pPATH is deleted
+            ' only while it is still empty, so lines that earlier calls appended are kept. Otherwise
+            ' the rows written are added to CHKCNT, which this class never resets.
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
