@@ -128,11 +128,11 @@ Partial Public Class FPDCLASSck
             If NEMPTITLE2 Then
                 sw.Close()
             End If
-            ' Because the writer appends, a call that writes no rows deletes the whole file,
-            ' including lines that earlier calls wrote to the same path. This block also runs
-            ' after an exception. A failure before the first row therefore removes the file, and
-            ' rows written before a later failure still count toward CHKCNT.
-            If OUTCNT = 0 And IO.File.Exists(pPATH) Then
+            ' Because the writer appends, a call that writes no rows deletes the file only while it
+            ' is still empty, so lines that earlier calls wrote to the same path are kept. This block
+            ' also runs after an exception. A failure before the first row therefore removes an
+            ' empty file, and rows written before a later failure still count toward CHKCNT.
+            If OUTCNT = 0 And IO.File.Exists(pPATH) AndAlso New IO.FileInfo(pPATH).Length = 0 Then
                 IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -234,9 +234,9 @@ Partial Public Class FPDCLASSck
             If NEMPTITLE2 Then
                 sw.Close()
             End If
-            ' A call that writes no rows deletes the file at pPATH, including lines appended by
-            ' earlier calls.
-            If OUTCNT = 0 And IO.File.Exists(pPATH) Then
+            ' A call that writes no rows deletes the file at pPATH only while it is still empty, so
+            ' lines appended by earlier calls are kept.
+            If OUTCNT = 0 And IO.File.Exists(pPATH) AndAlso New IO.FileInfo(pPATH).Length = 0 Then
                 IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -336,9 +336,9 @@ Partial Public Class FPDCLASSck
             If NEMPTITLE2 Then
                 sw.Close()
             End If
-            ' A call that writes no rows deletes the file at pPATH, including lines appended by
-            ' earlier calls.
-            If OUTCNT = 0 And IO.File.Exists(pPATH) Then
+            ' A call that writes no rows deletes the file at pPATH only while it is still empty, so
+            ' lines appended by earlier calls are kept.
+            If OUTCNT = 0 And IO.File.Exists(pPATH) AndAlso New IO.FileInfo(pPATH).Length = 0 Then
                 IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -438,9 +438,9 @@ Partial Public Class FPDCLASSck
             If NEMPTITLE2 Then
                 sw.Close()
             End If
-            ' A call that writes no rows deletes the file at pPATH, including lines appended by
-            ' earlier calls.
-            If OUTCNT = 0 And IO.File.Exists(pPATH) Then
+            ' A call that writes no rows deletes the file at pPATH only while it is still empty, so
+            ' lines appended by earlier calls are kept.
+            If OUTCNT = 0 And IO.File.Exists(pPATH) AndAlso New IO.FileInfo(pPATH).Length = 0 Then
                 IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -540,9 +540,9 @@ Partial Public Class FPDCLASSck
             If NEMPTITLE2 Then
                 sw.Close()
             End If
-            ' A call that writes no rows deletes the file at pPATH, including lines appended by
-            ' earlier calls.
-            If OUTCNT = 0 And IO.File.Exists(pPATH) Then
+            ' A call that writes no rows deletes the file at pPATH only while it is still empty, so
+            ' lines appended by earlier calls are kept.
+            If OUTCNT = 0 And IO.File.Exists(pPATH) AndAlso New IO.FileInfo(pPATH).Length = 0 Then
                 IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -642,9 +642,9 @@ Partial Public Class FPDCLASSck
             If NEMPTITLE2 Then
                 sw.Close()
             End If
-            ' A call that writes no rows deletes the file at pPATH, including lines appended by
-            ' earlier calls.
-            If OUTCNT = 0 And IO.File.Exists(pPATH) Then
+            ' A call that writes no rows deletes the file at pPATH only while it is still empty, so
+            ' lines appended by earlier calls are kept.
+            If OUTCNT = 0 And IO.File.Exists(pPATH) AndAlso New IO.FileInfo(pPATH).Length = 0 Then
                 IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
