@@ -47,7 +47,7 @@ Partial Public Class FPDCLASSck
         Try
 
             ' Reset inside the Try because the Finally decides on deletion from this value. If the
-            ' query fails, it stays 0 and the file is removed.
+            ' query fails, it stays 0 and the file is removed while it is still empty.
             OUTCNT = 0
             DR = DBC.ExecuteSql2(SSQL)
             If DR.HasRows Then
@@ -110,10 +110,10 @@ Partial Public Class FPDCLASSck
             If blnWriteOpen Then
                 WR.Close()
             End If
-            ' An empty run deletes the whole file at pPATH, including lines appended by earlier
-            ' calls. When rows are written, they are added to CHKCNT even if the loop stopped
-            ' partway through with an error.
-            If (OUTCNT = 0) And File.Exists(pPATH) Then
+            ' An empty run deletes the file at pPATH only while it is still empty, so lines appended
+            ' by earlier calls are kept. When rows are written, they are added to CHKCNT even if the
+            ' loop stopped partway through with an error.
+            If (OUTCNT = 0) And File.Exists(pPATH) AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
@@ -205,7 +205,7 @@ Partial Public Class FPDCLASSck
             If blnWriteOpen Then
                 WR.Close()
             End If
-            If (OUTCNT = 0) And File.Exists(pPATH) Then
+            If (OUTCNT = 0) And File.Exists(pPATH) AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
@@ -293,7 +293,7 @@ Partial Public Class FPDCLASSck
             If blnWriteOpen Then
                 WR.Close()
             End If
-            If (OUTCNT = 0) And File.Exists(pPATH) Then
+            If (OUTCNT = 0) And File.Exists(pPATH) AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
@@ -381,7 +381,7 @@ Partial Public Class FPDCLASSck
             If blnWriteOpen Then
                 WR.Close()
             End If
-            If (OUTCNT = 0) And File.Exists(pPATH) Then
+            If (OUTCNT = 0) And File.Exists(pPATH) AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
@@ -481,7 +481,7 @@ Partial Public Class FPDCLASSck
             If blnWriteOpen Then
                 WR.Close()
             End If
-            If (OUTCNT = 0) And File.Exists(pPATH) Then
+            If (OUTCNT = 0) And File.Exists(pPATH) AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
