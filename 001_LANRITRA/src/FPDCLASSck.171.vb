@@ -102,9 +102,9 @@ Partial Public Class FPDCLASSck
                 wFILE.Close()
             End If
             ' Runs even when an exception is being rethrown. A call that wrote nothing deletes
-            ' pPATH, including content it held before this call. A call that failed partway still
-            ' adds its partial count to CHKCNT.
-            If OUTCNT = 0 And File.Exists(pPATH) = True Then
+            ' pPATH only while it is empty, so content it held before this call is kept. A call
+            ' that failed partway still adds its partial count to CHKCNT.
+            If OUTCNT = 0 And File.Exists(pPATH) = True AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -201,7 +201,7 @@ Partial Public Class FPDCLASSck
             If FC = True Then
                 wFILE.Close()
             End If
-            If OUTCNT = 0 And File.Exists(pPATH) = True Then
+            If OUTCNT = 0 And File.Exists(pPATH) = True AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -237,8 +237,8 @@ Partial Public Class FPDCLASSck
         wSQLSTR &= ",tb2.H080I As tb2_H080I"
         wSQLSTR &= " from 様式24HF012 As tb1 "
         ' Inner join: a record is written only when both tables hold a row with the same year,
-        ' prefecture and insurer. If either is missing, nothing is written and the file is
-        ' deleted.
+        ' prefecture and insurer. If either is missing, nothing is written and an empty file
+        ' is deleted.
         wSQLSTR &= " inner join 様式24HF013 As tb2 On tb1.年度 = tb2.年度 And tb1.都道府県番号 = tb2.都道府県番号 And tb1.保険者番号 = tb2.保険者番号"
         wSQLSTR &= "  where tb1.年度='" & pﾈﾝﾄﾞ.Replace("'", "''") & "'   and   tb1.都道府県番号=" & Val(pﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ) & "   and   tb1.保険者番号=" & Val(pﾎｹﾝｼｬﾊﾞﾝｺﾞｳ)
         ' Columns are qualified with tb1 because both joined tables share these column names.
@@ -303,7 +303,7 @@ Partial Public Class FPDCLASSck
             If FC = True Then
                 wFILE.Close()
             End If
-            If OUTCNT = 0 And File.Exists(pPATH) = True Then
+            If OUTCNT = 0 And File.Exists(pPATH) = True AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -387,7 +387,7 @@ Partial Public Class FPDCLASSck
             If FC = True Then
                 wFILE.Close()
             End If
-            If OUTCNT = 0 And File.Exists(pPATH) = True Then
+            If OUTCNT = 0 And File.Exists(pPATH) = True AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
