@@ -189,7 +189,7 @@ Partial Public Class FPDCLASSck
             If wFlag = True Then
                 writer.Close()
             End If
-            If OUTCNT = 0 And File.Exists(pPATH) = True Then
+            If OUTCNT = 0 And File.Exists(pPATH) = True AndAlso New FileInfo(pPATH).Length = 0 Then
                 'ファイル削除
                 File.Delete(pPATH)
             Else
@@ -281,7 +281,7 @@ Partial Public Class FPDCLASSck
             If wFlag = True Then
                 writer.Close()
             End If
-            If OUTCNT = 0 And File.Exists(pPATH) = True Then
+            If OUTCNT = 0 And File.Exists(pPATH) = True AndAlso New FileInfo(pPATH).Length = 0 Then
                 'ファイル削除
                 File.Delete(pPATH)
             Else
@@ -371,7 +371,7 @@ Partial Public Class FPDCLASSck
             If wFlag = True Then
                 writer.Close()
             End If
-            If OUTCNT = 0 And File.Exists(pPATH) = True Then
+            If OUTCNT = 0 And File.Exists(pPATH) = True AndAlso New FileInfo(pPATH).Length = 0 Then
                 'ファイル削除
                 File.Delete(pPATH)
             Else
