@@ -93,11 +93,11 @@ Partial Public Class FPDCLASSck
             Throw New Exception("基FD024F304 " & myException.Message, myException)
         Finally
             If Exc3F = True Then objFile.Close()
-            ' Runs on success and on failure. When this call wrote no rows, the whole file at
-            ' pPATH is deleted, including lines appended to it before this call. A query error
-            ' also leaves OUTCNT at 0 and so deletes the file. Otherwise the rows are added to
-            ' CHKCNT, which adds up across calls.
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True Then
+            ' Runs on success and on failure. When this call wrote no rows, the file at pPATH is
+            ' deleted only while it is empty, so lines appended to it before this call are kept. A
+            ' query error also leaves OUTCNT at 0 and so deletes an empty file. Otherwise the rows
+            ' are added to CHKCNT, which adds up across calls.
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 Call System.IO.File.Delete(pPATH)   '0件の場合は削除
             Else
                 CHKCNT += OUTCNT
@@ -179,7 +179,7 @@ EXIT_PROC:
             Throw New Exception("基FD024F305 " & myException.Message, myException)
         Finally
             If Exc3F = True Then objFile.Close()
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 Call System.IO.File.Delete(pPATH)   '0件の場合は削除
             Else
                 CHKCNT += OUTCNT
@@ -251,7 +251,7 @@ EXIT_PROC:
             Throw New Exception("基FD024F306 " & myException.Message, myException)
         Finally
             If Exc3F = True Then objFile.Close()
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 Call System.IO.File.Delete(pPATH)   '0件の場合は削除
             Else
                 CHKCNT += OUTCNT
