@@ -95,10 +95,10 @@ Partial Public Class FPDCLASSck
             If sw_OPEN = True Then
                 hWriter.Close()
             End If
-            ' When this call writes no rows, the whole file at pPATH is deleted, including
-            ' anything it held before this call. If a failure comes after some rows were written,
-            ' those rows stay in the file and are still added to CHKCNT.
-            If OUTCNT = 0 And File.Exists(pPATH) = True Then
+            ' When this call writes no rows, the file at pPATH is deleted only while it is empty, so
+            ' anything it held before this call is kept. If a failure comes after some rows were
+            ' written, those rows stay in the file and are still added to CHKCNT.
+            If OUTCNT = 0 And File.Exists(pPATH) = True AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
@@ -178,7 +178,7 @@ Partial Public Class FPDCLASSck
             If sw_OPEN = True Then
                 hWriter.Close()
             End If
-            If OUTCNT = 0 And File.Exists(pPATH) = True Then
+            If OUTCNT = 0 And File.Exists(pPATH) = True AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
@@ -251,7 +251,7 @@ Partial Public Class FPDCLASSck
             If sw_OPEN = True Then
                 hWriter.Close()
             End If
-            If OUTCNT = 0 And File.Exists(pPATH) = True Then
+            If OUTCNT = 0 And File.Exists(pPATH) = True AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
