@@ -109,10 +109,10 @@ Partial Public Class FPDCLASSck
             If FLAG = True Then
                 strFILE.Close()
             End If
-            ' When this call wrote no rows, the whole file at pPATH is deleted, including anything
-            ' earlier calls appended to it. Otherwise this call's rows are added to the running
-            ' CHKCNT.
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            ' When this call wrote no rows, the file at pPATH is deleted only while it is empty, so
+            ' anything earlier calls appended to it is kept. Otherwise this call's rows are added to
+            ' the running CHKCNT.
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -214,7 +214,7 @@ Partial Public Class FPDCLASSck
             If FLAG = True Then
                 strFILE.Close()
             End If
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -301,7 +301,7 @@ Partial Public Class FPDCLASSck
             If FLAG = True Then
                 strFILE.Close()
             End If
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -382,7 +382,7 @@ Partial Public Class FPDCLASSck
             If FLAG = True Then
                 strFILE.Close()
             End If
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
