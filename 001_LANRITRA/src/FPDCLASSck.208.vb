@@ -145,10 +145,10 @@ Partial Public Class FPDCLASSck
             Throw New Exception("基FD024F4続04 " & ex.Message, ex)
         Finally
             If fileFlg = True Then sw.Close()
-            ' With no lines from this call, the whole file is deleted, including any lines earlier
-            ' calls appended to the same path. This also happens when an exception came before the
-            ' first write.
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            ' With no lines from this call, the file is deleted only while it is empty, so lines
+            ' earlier calls appended to the same path are kept. This also happens when an exception
+            ' came before the first write.
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 ' On an exception after some writes, the partial count is still added.
@@ -262,7 +262,7 @@ PROC_EXIT:
             Throw New Exception("基FD024F4続05 " & ex.Message, ex)
         Finally
             If fileFlg = True Then sw.Close()
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
@@ -371,7 +371,7 @@ PROC_EXIT:
             Throw New Exception("基FD024F4続06 " & ex.Message, ex)
         Finally
             If fileFlg = True Then sw.Close()
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
@@ -488,9 +488,9 @@ PROC_EXIT:
             Throw New Exception("基FD024F4続13 " & ex.Message, ex)
         Finally
             If fileFlg = True Then sw.Close()
-            ' As in the other functions, this deletes the whole file at pPATH when this call wrote
-            ' nothing.
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            ' As in the other functions, this deletes the file at pPATH when this call wrote
+            ' nothing and the file is still empty.
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
