@@ -45,7 +45,7 @@ Partial Public Class FPDCLASSck
         Try
 
             ' OUTCNT is a shared field, reset here so the Finally block sees only this call's
-            ' count. If the query throws, it stays 0 and the file is deleted.
+            ' count. If the query throws, it stays 0 and an empty file is deleted.
             OUTCNT = 0
             DR = DBC.ExecuteSql2(strSQL)
 
@@ -108,10 +108,10 @@ Partial Public Class FPDCLASSck
 
         Finally
             If ErrF Then writer.Close()
-            ' Deletes the whole file at pPATH whenever this call wrote nothing, including lines
-            ' appended earlier by other calls to the same path. After a failure mid-loop OUTCNT is
-            ' above 0, so the partial file is kept and counted.
-            If OUTCNT = 0 And File.Exists(pPATH) = True Then
+            ' Deletes the file at pPATH when this call wrote nothing and the file is empty, so lines
+            ' appended earlier by other calls to the same path are kept. After a failure mid-loop
+            ' OUTCNT is above 0, so the partial file is kept and counted.
+            If OUTCNT = 0 And File.Exists(pPATH) = True AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 ' CHKCNT is never reset here; it keeps totalling across calls until the caller
@@ -205,7 +205,7 @@ Partial Public Class FPDCLASSck
 
         Finally
             If ErrF Then writer.Close()
-            If OUTCNT = 0 And File.Exists(pPATH) = True Then
+            If OUTCNT = 0 And File.Exists(pPATH) = True AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
@@ -311,7 +311,7 @@ Partial Public Class FPDCLASSck
 
         Finally
             If ErrF Then writer.Close()
-            If OUTCNT = 0 And File.Exists(pPATH) = True Then
+            If OUTCNT = 0 And File.Exists(pPATH) = True AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
@@ -402,7 +402,7 @@ Partial Public Class FPDCLASSck
 
         Finally
             If ErrF Then writer.Close()
-            If OUTCNT = 0 And File.Exists(pPATH) = True Then
+            If OUTCNT = 0 And File.Exists(pPATH) = True AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
@@ -493,7 +493,7 @@ Partial Public Class FPDCLASSck
 
         Finally
             If ErrF Then writer.Close()
-            If OUTCNT = 0 And File.Exists(pPATH) = True Then
+            If OUTCNT = 0 And File.Exists(pPATH) = True AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
