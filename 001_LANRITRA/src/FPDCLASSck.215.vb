@@ -220,9 +220,9 @@ Partial Public Class FPDCLASSck
                 sw.Close()
             End If
 
-            ' Deleting here removes the entire file, including lines written earlier by other
-            ' record types, whenever this type found no row.
-            If Me.OUTCNT = 0 And System.IO.File.Exists(pPATH) = True Then
+            ' When this type found no row, the file is deleted only while it is empty, so lines
+            ' written earlier by other record types are kept.
+            If Me.OUTCNT = 0 And System.IO.File.Exists(pPATH) = True AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
@@ -315,9 +315,9 @@ Partial Public Class FPDCLASSck
                 sw.Close()
             End If
 
-            ' If this type wrote nothing, the whole shared file is deleted, including earlier
-            ' record types.
-            If Me.OUTCNT = 0 And System.IO.File.Exists(pPATH) = True Then
+            ' If this type wrote nothing, the shared file is deleted only while it is empty, so
+            ' earlier record types are kept.
+            If Me.OUTCNT = 0 And System.IO.File.Exists(pPATH) = True AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
@@ -410,9 +410,9 @@ Partial Public Class FPDCLASSck
                 sw.Close()
             End If
 
-            ' If this type wrote nothing, the whole shared file is deleted, including earlier
-            ' record types.
-            If Me.OUTCNT = 0 And System.IO.File.Exists(pPATH) = True Then
+            ' If this type wrote nothing, the shared file is deleted only while it is empty, so
+            ' earlier record types are kept.
+            If Me.OUTCNT = 0 And System.IO.File.Exists(pPATH) = True AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
@@ -505,9 +505,9 @@ Partial Public Class FPDCLASSck
                 sw.Close()
             End If
 
-            ' If this type wrote nothing, the whole shared file is deleted, including earlier
-            ' record types.
-            If Me.OUTCNT = 0 And System.IO.File.Exists(pPATH) = True Then
+            ' If this type wrote nothing, the shared file is deleted only while it is empty, so
+            ' earlier record types are kept.
+            If Me.OUTCNT = 0 And System.IO.File.Exists(pPATH) = True AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
@@ -600,9 +600,9 @@ Partial Public Class FPDCLASSck
                 sw.Close()
             End If
 
-            ' If this type wrote nothing, the whole shared file is deleted, including earlier
-            ' record types.
-            If Me.OUTCNT = 0 And System.IO.File.Exists(pPATH) = True Then
+            ' If this type wrote nothing, the shared file is deleted only while it is empty, so
+            ' earlier record types are kept.
+            If Me.OUTCNT = 0 And System.IO.File.Exists(pPATH) = True AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
