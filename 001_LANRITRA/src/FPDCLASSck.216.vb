@@ -109,11 +109,11 @@ Partial Public Class FPDCLASSck
             ' The flag is still True only when an exception skipped the normal Close. Either way
             ' the writer is closed once before the file is checked or deleted.
             If bKURIKAESI = True Then sw.Close() '強制ｸﾛｰｽﾞの場合処理
-            ' With no rows written, the whole file is deleted, including anything it held before
-            ' this call. This also happens after an exception raised before the first row.
-            ' Otherwise this call's rows, even a partial count after a failure, join the running
-            ' total CHKCNT.
-            If OUTCNT = 0 And IO.File.Exists(pPATH) = True Then
+            ' With no rows written, the file is deleted only while it is empty, so anything it held
+            ' before this call is kept. This also happens after an exception raised before the first
+            ' row. Otherwise this call's rows, even a partial count after a failure, join the
+            ' running total CHKCNT.
+            If OUTCNT = 0 And IO.File.Exists(pPATH) = True AndAlso New IO.FileInfo(pPATH).Length = 0 Then
                 IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -159,8 +159,8 @@ Partial Public Class FPDCLASSck
 
         基FD02508 = False
         Dim enc As System.Text.Encoding = System.Text.Encoding.GetEncoding(932)
-        ' Append mode, as in 基FD02507: if no rows are written, the whole file is removed,
-        ' including earlier content.
+        ' Append mode, as in 基FD02507: if no rows are written, an empty file is removed and
+        ' earlier content is kept.
         Dim sw As New IO.StreamWriter(pPATH, True, enc)
         bKURIKAESI = True
         Try
@@ -209,8 +209,8 @@ Partial Public Class FPDCLASSck
             Throw New Exception("基FD02508 " & ex.Message, ex)
         Finally
             If bKURIKAESI = True Then sw.Close() '強制ｸﾛｰｽﾞの場合処理
-            ' Deletes the file on zero rows; otherwise adds this call's rows to CHKCNT.
-            If OUTCNT = 0 And IO.File.Exists(pPATH) = True Then
+            ' Deletes an empty file on zero rows; otherwise adds this call's rows to CHKCNT.
+            If OUTCNT = 0 And IO.File.Exists(pPATH) = True AndAlso New IO.FileInfo(pPATH).Length = 0 Then
                 IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -254,8 +254,8 @@ Partial Public Class FPDCLASSck
 
         基FD02509 = False
         Dim enc As System.Text.Encoding = System.Text.Encoding.GetEncoding(932)
-        ' Append mode, as in 基FD02507: if no rows are written, the whole file is removed,
-        ' including earlier content.
+        ' Append mode, as in 基FD02507: if no rows are written, an empty file is removed and
+        ' earlier content is kept.
         Dim sw As New IO.StreamWriter(pPATH, True, enc)
         bKURIKAESI = True
         Try
@@ -303,8 +303,8 @@ Partial Public Class FPDCLASSck
             Throw New Exception("基FD02509 " & ex.Message, ex)
         Finally
             If bKURIKAESI = True Then sw.Close() '強制ｸﾛｰｽﾞの場合処理
-            ' Deletes the file on zero rows; otherwise adds this call's rows to CHKCNT.
-            If OUTCNT = 0 And IO.File.Exists(pPATH) = True Then
+            ' Deletes an empty file on zero rows; otherwise adds this call's rows to CHKCNT.
+            If OUTCNT = 0 And IO.File.Exists(pPATH) = True AndAlso New IO.FileInfo(pPATH).Length = 0 Then
                 IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -348,8 +348,8 @@ Partial Public Class FPDCLASSck
 
         基FD02510 = False
         Dim enc As System.Text.Encoding = System.Text.Encoding.GetEncoding(932)
-        ' Append mode, as in 基FD02507: if no rows are written, the whole file is removed,
-        ' including earlier content.
+        ' Append mode, as in 基FD02507: if no rows are written, an empty file is removed and
+        ' earlier content is kept.
         Dim sw As New IO.StreamWriter(pPATH, True, enc)
         bKURIKAESI = True
         Try
@@ -397,8 +397,8 @@ Partial Public Class FPDCLASSck
             Throw New Exception("基FD02510 " & ex.Message, ex)
         Finally
             If bKURIKAESI = True Then sw.Close() '強制ｸﾛｰｽﾞの場合処理
-            ' Deletes the file on zero rows; otherwise adds this call's rows to CHKCNT.
-            If OUTCNT = 0 And IO.File.Exists(pPATH) = True Then
+            ' Deletes an empty file on zero rows; otherwise adds this call's rows to CHKCNT.
+            If OUTCNT = 0 And IO.File.Exists(pPATH) = True AndAlso New IO.FileInfo(pPATH).Length = 0 Then
                 IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -442,8 +442,8 @@ Partial Public Class FPDCLASSck
 
         基FD02511 = False
         Dim enc As System.Text.Encoding = System.Text.Encoding.GetEncoding(932)
-        ' Append mode, as in 基FD02507: if no rows are written, the whole file is removed,
-        ' including earlier content.
+        ' Append mode, as in 基FD02507: if no rows are written, an empty file is removed and
+        ' earlier content is kept.
         Dim sw As New IO.StreamWriter(pPATH, True, enc)
         bKURIKAESI = True
         Try
@@ -491,8 +491,8 @@ Partial Public Class FPDCLASSck
             Throw New Exception("基FD02511 " & ex.Message, ex)
         Finally
             If bKURIKAESI = True Then sw.Close() '強制ｸﾛｰｽﾞの場合処理
-            ' Deletes the file on zero rows; otherwise adds this call's rows to CHKCNT.
-            If OUTCNT = 0 And IO.File.Exists(pPATH) = True Then
+            ' Deletes an empty file on zero rows; otherwise adds this call's rows to CHKCNT.
+            If OUTCNT = 0 And IO.File.Exists(pPATH) = True AndAlso New IO.FileInfo(pPATH).Length = 0 Then
                 IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -536,8 +536,8 @@ Partial Public Class FPDCLASSck
 
         基FD02512 = False
         Dim enc As System.Text.Encoding = System.Text.Encoding.GetEncoding(932)
-        ' Append mode, as in 基FD02507: if no rows are written, the whole file is removed,
-        ' including earlier content.
+        ' Append mode, as in 基FD02507: if no rows are written, an empty file is removed and
+        ' earlier content is kept.
         Dim sw As New IO.StreamWriter(pPATH, True, enc)
         bKURIKAESI = True
         Try
@@ -585,8 +585,8 @@ Partial Public Class FPDCLASSck
             Throw New Exception("基FD02512 " & ex.Message, ex)
         Finally
             If bKURIKAESI = True Then sw.Close() '強制ｸﾛｰｽﾞの場合処理
-            ' Deletes the file on zero rows; otherwise adds this call's rows to CHKCNT.
-            If OUTCNT = 0 And IO.File.Exists(pPATH) = True Then
+            ' Deletes an empty file on zero rows; otherwise adds this call's rows to CHKCNT.
+            If OUTCNT = 0 And IO.File.Exists(pPATH) = True AndAlso New IO.FileInfo(pPATH).Length = 0 Then
                 IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
