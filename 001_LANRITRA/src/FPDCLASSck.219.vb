@@ -103,10 +103,11 @@ Partial Public Class FPDCLASSck
                 writer.Close()
             End If
 
-            ' When no rows were written, the file is deleted, including any lines it already held,
-            ' because the writer opened it for append. Otherwise this call's count is added to
-            ' CHKCNT, which accumulates across calls while OUTCNT is reset on each call.
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True Then
+            ' When no rows were written, the file is deleted only while it is empty, so lines it
+            ' already held are kept, because the writer opened it for append. Otherwise this call's
+            ' count is added to CHKCNT, which accumulates across calls while OUTCNT is reset on each
+            ' call.
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -216,7 +217,7 @@ Partial Public Class FPDCLASSck
                 writer.Close()
             End If
 
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -325,7 +326,7 @@ Partial Public Class FPDCLASSck
                 writer.Close()
             End If
 
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
