@@ -48,7 +48,7 @@ Partial Public Class FPDCLASSck
             OUTCNT = 0
 
             drfd025 = DBC.ExecuteSql2(sSql)
-            ' With no rows the loop is skipped, OUTCNT stays 0 and the file is deleted below.
+            ' With no rows the loop is skipped, OUTCNT stays 0 and an empty file is deleted below.
             If drfd025.HasRows = True Then
                 'データフィールドを出力エリアにセット
                 Do Until drfd025.Read = False
@@ -93,10 +93,10 @@ Partial Public Class FPDCLASSck
             If fileOpen = True Then
                 sw.Close()
             End If
-            ' Runs even after an exception. When this call wrote no row, the whole file at pPATH
-            ' is deleted, including lines appended to it by earlier calls. Rows written before a
-            ' failure are still added to CHKCNT.
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            ' Runs even after an exception. When this call wrote no row, the file at pPATH is
+            ' deleted only while it is empty, so lines appended to it by earlier calls are kept.
+            ' Rows written before a failure are still added to CHKCNT.
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 ' CHKCNT accumulates across calls and is never reset here.
@@ -175,7 +175,7 @@ Partial Public Class FPDCLASSck
             If fileOpen = True Then
                 sw.Close()
             End If
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
@@ -250,7 +250,7 @@ Partial Public Class FPDCLASSck
             If fileOpen = True Then
                 sw.Close()
             End If
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
@@ -325,7 +325,7 @@ Partial Public Class FPDCLASSck
             If fileOpen = True Then
                 sw.Close()
             End If
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
@@ -400,7 +400,7 @@ Partial Public Class FPDCLASSck
             If fileOpen = True Then
                 sw.Close()
             End If
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
@@ -475,7 +475,7 @@ Partial Public Class FPDCLASSck
             If fileOpen = True Then
                 sw.Close()
             End If
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
