@@ -92,11 +92,11 @@ Partial Public Class FPDCLASSck
             If strocnt = True Then
                 objSW.Close()
             End If
-            ' With no rows written, the whole file at pPATH is deleted, including records that
-            ' earlier calls appended to the same path. This also runs after an exception. A
-            ' failure before the first row removes the file, and a failure later still adds the
-            ' partial count to CHKCNT.
-            If OUTCNT = 0 And File.Exists(pPATH) = True Then
+            ' With no rows written, the file at pPATH is deleted only while it is empty, so records
+            ' that earlier calls appended to the same path are kept. This also runs after an
+            ' exception. A failure before the first row removes an empty file, and a failure later
+            ' still adds the partial count to CHKCNT.
+            If OUTCNT = 0 And File.Exists(pPATH) = True AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)                  'FILE削除
             Else
                 CHKCNT = CHKCNT + OUTCNT
@@ -176,9 +176,9 @@ Partial Public Class FPDCLASSck
             If strocnt = True Then
                 objSW.Close()
             End If
-            ' As in 基FD025F207, an empty result deletes the whole file, including earlier appended
-            ' records.
-            If OUTCNT = 0 And File.Exists(pPATH) = True Then
+            ' As in 基FD025F207, an empty result deletes the file only while it is empty, keeping
+            ' earlier appended records.
+            If OUTCNT = 0 And File.Exists(pPATH) = True AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)                  'FILE削除
             Else
                 CHKCNT = CHKCNT + OUTCNT
@@ -255,7 +255,7 @@ Partial Public Class FPDCLASSck
             If strocnt = True Then
                 objSW.Close()
             End If
-            If OUTCNT = 0 And File.Exists(pPATH) = True Then
+            If OUTCNT = 0 And File.Exists(pPATH) = True AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)                  'FILE削除
             Else
                 CHKCNT = CHKCNT + OUTCNT
@@ -332,7 +332,7 @@ Partial Public Class FPDCLASSck
             If strocnt = True Then
                 objSW.Close()
             End If
-            If OUTCNT = 0 And File.Exists(pPATH) = True Then
+            If OUTCNT = 0 And File.Exists(pPATH) = True AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)                  'FILE削除
             Else
                 CHKCNT = CHKCNT + OUTCNT
@@ -414,7 +414,7 @@ Partial Public Class FPDCLASSck
             If strocnt = True Then
                 objSW.Close()
             End If
-            If OUTCNT = 0 And File.Exists(pPATH) = True Then
+            If OUTCNT = 0 And File.Exists(pPATH) = True AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)                  'FILE削除
             Else
                 CHKCNT = CHKCNT + OUTCNT
