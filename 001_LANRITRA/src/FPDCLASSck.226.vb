@@ -133,10 +133,10 @@ Partial Public Class FPDCLASSck
                 objFileSt.Close()           'ファイルクローズ
             End If
             ' Runs on success and on failure. Because the file was opened for append, a call that
-            ' writes no rows deletes the whole file, including lines that earlier calls added to
-            ' the same path. If a call fails partway through, the rows it already wrote stay in
-            ' the file and are added to CHKCNT.
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            ' writes no rows deletes the file only while it is empty, keeping lines that earlier
+            ' calls added to the same path. If a call fails partway through, the rows it already
+            ' wrote stay in the file and are added to CHKCNT.
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 Call System.IO.File.Delete(pPATH)                   'ファイルを削除
             Else                                    'それ以外は
                 CHKCNT = CHKCNT + OUTCNT                             'トータル出力件数を計算
@@ -245,9 +245,9 @@ Partial Public Class FPDCLASSck
             If WW_FILEopen = True Then
                 objFileSt.Close()           'ファイルクローズ
             End If
-            ' As in 基FD025F212, a call that finds no rows deletes the file even if earlier calls
+            ' As in 基FD025F212, a call that finds no rows deletes the file only if no earlier call
             ' appended lines to it.
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 Call System.IO.File.Delete(pPATH)                   'ファイルを削除
             Else                                    'それ以外は
                 CHKCNT = CHKCNT + OUTCNT                             'トータル出力件数を計算
@@ -354,7 +354,7 @@ Partial Public Class FPDCLASSck
             If WW_FILEopen = True Then
                 objFileSt.Close()           'ファイルクローズ
             End If
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 Call System.IO.File.Delete(pPATH)                   'ファイルを削除
             Else                                    'それ以外は
                 CHKCNT = CHKCNT + OUTCNT                             'トータル出力件数を計算
@@ -461,7 +461,7 @@ Partial Public Class FPDCLASSck
             If WW_FILEopen = True Then
                 objFileSt.Close()           'ファイルクローズ
             End If
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 Call System.IO.File.Delete(pPATH)                   'ファイルを削除
             Else                                    'それ以外は
                 CHKCNT = CHKCNT + OUTCNT                             'トータル出力件数を計算
@@ -568,7 +568,7 @@ Partial Public Class FPDCLASSck
             If WW_FILEopen = True Then
                 objFileSt.Close()           'ファイルクローズ
             End If
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 Call System.IO.File.Delete(pPATH)                   'ファイルを削除
             Else                                    'それ以外は
                 CHKCNT = CHKCNT + OUTCNT                             'トータル出力件数を計算
@@ -676,7 +676,7 @@ Partial Public Class FPDCLASSck
             If WW_FILEopen = True Then
                 objFileSt.Close()           'ファイルクローズ
             End If
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 Call System.IO.File.Delete(pPATH)                   'ファイルを削除
             Else                                    'それ以外は
                 CHKCNT = CHKCNT + OUTCNT                             'トータル出力件数を計算
