@@ -62,7 +62,7 @@ Partial Public Class FPDCLASSck
 
             'SJISでファイルへ書き込む
             rsw = DBC.ExecuteSql2(wSQL)
-            ' With no rows OUTCNT stays 0, and the Finally deletes the file.
+            ' With no rows OUTCNT stays 0, and the Finally deletes the file if it is empty.
             If (rsw.HasRows = True) Then
                 Do While (rsw.Read())
 
@@ -123,10 +123,10 @@ Partial Public Class FPDCLASSck
                 oFile.Close()
             End If
 
-            ' This runs even after an exception. If no line was written this call, the whole file
-            ' is deleted, including lines appended by earlier calls. Otherwise any partial count
-            ' is still added to CHKCNT.
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            ' This runs even after an exception. If no line was written this call, the file is
+            ' deleted only while it is empty, so lines appended by earlier calls are kept. Otherwise
+            ' any partial count is still added to CHKCNT.
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -227,7 +227,7 @@ Partial Public Class FPDCLASSck
             End If
 
             ' The same delete-or-count rule as in 基FD025F218 applies to every record code.
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -329,7 +329,7 @@ Partial Public Class FPDCLASSck
                 oFile.Close()
             End If
 
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -430,7 +430,7 @@ Partial Public Class FPDCLASSck
                 oFile.Close()
             End If
 
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -536,7 +536,7 @@ Partial Public Class FPDCLASSck
                 oFile.Close()
             End If
 
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
