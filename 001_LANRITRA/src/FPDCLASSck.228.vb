@@ -91,10 +91,10 @@ Partial Public Class FPDCLASSck
             If WW_ERR Then
                 writer.Close()
             End If
-            ' Because the file is opened for append, a call that writes no rows deletes the whole
-            ' file, including lines appended by earlier calls to the same path. If the loop fails
-            ' part way, the rows already written still count toward CHKCNT.
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True Then
+            ' Because the file is opened for append, a call that writes no rows deletes the file
+            ' only while it is empty, keeping lines appended by earlier calls to the same path. If
+            ' the loop fails part way, the rows already written still count toward CHKCNT.
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -173,7 +173,7 @@ Partial Public Class FPDCLASSck
             If WW_ERR Then
                 writer.Close()
             End If
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -250,7 +250,7 @@ Partial Public Class FPDCLASSck
             If WW_ERR Then
                 writer.Close()
             End If
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -327,7 +327,7 @@ Partial Public Class FPDCLASSck
             If WW_ERR Then
                 writer.Close()
             End If
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -404,7 +404,7 @@ Partial Public Class FPDCLASSck
             If WW_ERR Then
                 writer.Close()
             End If
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -481,7 +481,7 @@ Partial Public Class FPDCLASSck
             If WW_ERR Then
                 writer.Close()
             End If
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
