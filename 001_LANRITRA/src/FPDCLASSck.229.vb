@@ -97,9 +97,10 @@ Partial Public Class FPDCLASSck
             If swFileOpen Then
                 sw.Close()
             End If
-            ' An empty result deletes the whole file at pPATH, including rows from earlier
-            ' appends. The writer has to be closed first, or the open handle blocks the delete.
-            If OUTCNT = 0 And File.Exists(pPATH) Then
+            ' An empty result deletes the file at pPATH only while it is empty, keeping rows from
+            ' earlier appends. The writer has to be closed first, or the open handle blocks the
+            ' delete.
+            If OUTCNT = 0 And File.Exists(pPATH) AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 ' This also runs after an exception, so any rows written before the failure still
@@ -183,9 +184,9 @@ Partial Public Class FPDCLASSck
             If swFileOpen Then
                 sw.Close()
             End If
-            ' An empty result deletes the whole file at pPATH. The writer is already closed by
-            ' this point.
-            If OUTCNT = 0 And File.Exists(pPATH) Then
+            ' An empty result deletes the file at pPATH only while the file is empty. The writer is
+            ' already closed by this point.
+            If OUTCNT = 0 And File.Exists(pPATH) AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
@@ -265,9 +266,9 @@ Partial Public Class FPDCLASSck
             If swFileOpen Then
                 sw.Close()
             End If
-            ' An empty result deletes the whole file at pPATH. The writer is already closed by
-            ' this point.
-            If OUTCNT = 0 And File.Exists(pPATH) Then
+            ' An empty result deletes the file at pPATH only while the file is empty. The writer is
+            ' already closed by this point.
+            If OUTCNT = 0 And File.Exists(pPATH) AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
@@ -347,9 +348,9 @@ Partial Public Class FPDCLASSck
             If swFileOpen Then
                 sw.Close()
             End If
-            ' An empty result deletes the whole file at pPATH. The writer is already closed by
-            ' this point.
-            If OUTCNT = 0 And File.Exists(pPATH) Then
+            ' An empty result deletes the file at pPATH only while the file is empty. The writer is
+            ' already closed by this point.
+            If OUTCNT = 0 And File.Exists(pPATH) AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
@@ -431,9 +432,9 @@ Partial Public Class FPDCLASSck
             If swFileOpen Then
                 sw.Close()
             End If
-            ' An empty result deletes the whole file at pPATH. The writer is already closed by
-            ' this point.
-            If OUTCNT = 0 And File.Exists(pPATH) Then
+            ' An empty result deletes the file at pPATH only while the file is empty. The writer is
+            ' already closed by this point.
+            If OUTCNT = 0 And File.Exists(pPATH) AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
