@@ -94,10 +94,10 @@ Partial Public Class FPDCLASSck
             If OPENFLG = True Then
                 oLogW.Close()
             End If
-            ' An empty result deletes the file, including lines appended to it by earlier calls.
+            ' An empty result deletes the file only while it is empty, keeping earlier calls' lines.
             ' Otherwise this call's rows are added to CHKCNT, even when an exception stopped the
             ' loop part way.
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -169,7 +169,7 @@ Partial Public Class FPDCLASSck
             If OPENFLG = True Then
                 oLogW.Close()
             End If
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -240,7 +240,7 @@ Partial Public Class FPDCLASSck
             If OPENFLG = True Then
                 oLogW.Close()
             End If
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -311,7 +311,7 @@ Partial Public Class FPDCLASSck
             If OPENFLG = True Then
                 oLogW.Close()
             End If
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -382,7 +382,7 @@ Partial Public Class FPDCLASSck
             If OPENFLG = True Then
                 oLogW.Close()
             End If
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -453,7 +453,7 @@ Partial Public Class FPDCLASSck
             If OPENFLG = True Then
                 oLogW.Close()
             End If
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
