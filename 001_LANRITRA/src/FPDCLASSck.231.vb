@@ -56,7 +56,7 @@ Partial Public Class FPDCLASSck
             'CSV出力
             OUTCNT = 0
             ' OUTCNT is reset just before the query, so if the query fails the count is 0 and
-            ' Finally removes the file.
+            ' Finally removes the file if it is empty.
             RECEDR = DBC.ExecuteSql2(strSQL)
             If RECEDR.HasRows = True Then
                 Do Until RECEDR.Read <> True
@@ -110,10 +110,10 @@ Partial Public Class FPDCLASSck
             ' The writer must be closed before the delete below, because the open handle would
             ' block File.Delete.
             If SW1 = True Then objReader.Close()
-            ' If this call wrote nothing, the whole file at pPATH is deleted, including lines that
-            ' earlier calls appended. If the loop fails partway, the partial lines stay and are
-            ' added to CHKCNT.
-            If OUTCNT = 0 And File.Exists(pPATH) = True Then
+            ' If this call wrote nothing, the file at pPATH is deleted only while it is empty, so
+            ' lines that earlier calls appended are kept. If the loop fails partway, the partial
+            ' lines stay and are added to CHKCNT.
+            If OUTCNT = 0 And File.Exists(pPATH) = True AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
@@ -199,7 +199,7 @@ Partial Public Class FPDCLASSck
             Throw New Exception("基FD025F241 " & ex.Message, ex)
         Finally
             If SW1 = True Then objReader.Close()
-            If OUTCNT = 0 And File.Exists(pPATH) = True Then
+            If OUTCNT = 0 And File.Exists(pPATH) = True AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
@@ -283,7 +283,7 @@ Partial Public Class FPDCLASSck
             Throw New Exception("基FD025F242 " & ex.Message, ex)
         Finally
             If SW1 = True Then objReader.Close()
-            If OUTCNT = 0 And File.Exists(pPATH) = True Then
+            If OUTCNT = 0 And File.Exists(pPATH) = True AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
@@ -367,7 +367,7 @@ Partial Public Class FPDCLASSck
             Throw New Exception("基FD025F243 " & ex.Message, ex)
         Finally
             If SW1 = True Then objReader.Close()
-            If OUTCNT = 0 And File.Exists(pPATH) = True Then
+            If OUTCNT = 0 And File.Exists(pPATH) = True AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
@@ -453,7 +453,7 @@ Partial Public Class FPDCLASSck
             Throw New Exception("基FD025F244 " & ex.Message, ex)
         Finally
             If SW1 = True Then objReader.Close()
-            If OUTCNT = 0 And File.Exists(pPATH) = True Then
+            If OUTCNT = 0 And File.Exists(pPATH) = True AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
