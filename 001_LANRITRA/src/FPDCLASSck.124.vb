@@ -76,7 +76,7 @@ Partial Public Class FPDCLASSck
                     STR1 = ""
                     STR1 = STR1 & """" & "2F7" & STR_GYO & pYY.ToString("yyyy").Substring(2, 2) & Val(RtnSQLReader("tb1_都道府県番号")).ToString("00") & STR_HCD & """"
                     ' This column is quoted as text. The columns after it are written unquoted.
-                    STR1 = STR1 & ",""" & RtnSQLReader("tb1_H010") & """"
+                    STR1 = STR1 & ",""" & RtnSQLReader("tb1_H010").ToString().Replace("""", """""") & """"
                     ' Fix drops the fraction toward zero, so 12.7 is written as 12 and -12.7 as
                     ' -12.
                     STR1 = STR1 & "," & Fix(RtnSQLReader("tb1_H071"))
