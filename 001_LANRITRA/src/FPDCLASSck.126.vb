@@ -145,7 +145,7 @@ Partial Public Class FPDCLASSck
                     ' Each of the four blocks (suffix 01 to 04) holds one text field, eight tb1
                     ' numbers and eight tb2 numbers. An empty text field is written with no
                     ' quotes. With the three key fields and the flag, each line has 72 fields.
-                    wLINE = wLINE & "," & If(WW_SERCH("tb1_H01001") <> "", """" & WW_SERCH("tb1_H01001") & """", "")
+                    wLINE = wLINE & "," & If(WW_SERCH("tb1_H01001") <> "", """" & WW_SERCH("tb1_H01001").ToString().Replace("""", """""") & """", "")
                     ' Val reads leading digits only, so an empty or non-numeric value becomes 0
                     ' and "12a" becomes 12.
                     wLINE += "," & Val(WW_SERCH("tb1_H07101"))
@@ -164,7 +164,7 @@ Partial Public Class FPDCLASSck
                     wLINE += "," & Val(WW_SERCH("tb2_H10801"))
                     wLINE += "," & Val(WW_SERCH("tb2_H10901"))
                     wLINE += "," & Val(WW_SERCH("tb2_H11001"))
-                    wLINE = wLINE & "," & If(WW_SERCH("tb1_H01002") <> "", """" & WW_SERCH("tb1_H01002") & """", "")
+                    wLINE = wLINE & "," & If(WW_SERCH("tb1_H01002") <> "", """" & WW_SERCH("tb1_H01002").ToString().Replace("""", """""") & """", "")
                     wLINE += "," & Val(WW_SERCH("tb1_H07102"))
                     wLINE += "," & Val(WW_SERCH("tb1_H07802"))
                     wLINE += "," & Val(WW_SERCH("tb1_H07902"))
@@ -181,7 +181,7 @@ Partial Public Class FPDCLASSck
                     wLINE += "," & Val(WW_SERCH("tb2_H10802"))
                     wLINE += "," & Val(WW_SERCH("tb2_H10902"))
                     wLINE += "," & Val(WW_SERCH("tb2_H11002"))
-                    wLINE = wLINE & "," & If(WW_SERCH("tb1_H01003") <> "", """" & WW_SERCH("tb1_H01003") & """", "")
+                    wLINE = wLINE & "," & If(WW_SERCH("tb1_H01003") <> "", """" & WW_SERCH("tb1_H01003").ToString().Replace("""", """""") & """", "")
                     wLINE += "," & Val(WW_SERCH("tb1_H07103"))
                     wLINE += "," & Val(WW_SERCH("tb1_H07803"))
                     wLINE += "," & Val(WW_SERCH("tb1_H07903"))
@@ -198,7 +198,7 @@ Partial Public Class FPDCLASSck
                     wLINE += "," & Val(WW_SERCH("tb2_H10803"))
                     wLINE += "," & Val(WW_SERCH("tb2_H10903"))
                     wLINE += "," & Val(WW_SERCH("tb2_H11003"))
-                    wLINE = wLINE & "," & If(WW_SERCH("tb1_H01004") <> "", """" & WW_SERCH("tb1_H01004") & """", "")
+                    wLINE = wLINE & "," & If(WW_SERCH("tb1_H01004") <> "", """" & WW_SERCH("tb1_H01004").ToString().Replace("""", """""") & """", "")
                     wLINE += "," & Val(WW_SERCH("tb1_H07104"))
                     wLINE += "," & Val(WW_SERCH("tb1_H07804"))
                     wLINE += "," & Val(WW_SERCH("tb1_H07904"))
