@@ -86,7 +86,7 @@ Partial Public Class FPDCLASSck
                     strWrite &= """2F8" & gyou & nendo.ToString("yyyy").Substring(2, 2) & Val(RS("tb1_都道府県番号")).ToString("00") & hokenshaNo2 & """"
 
                     '事業内容
-                    strWrite &= ",""" & RS("tb1_H010") & """"
+                    strWrite &= ",""" & RS("tb1_H010").ToString().Replace("""", """""") & """"
                     '事業名
                     strWrite &= "," & RS("tb1_H091")
                     '事業主体
