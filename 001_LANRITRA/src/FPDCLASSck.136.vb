@@ -266,7 +266,7 @@ Partial Public Class FPDCLASSck
                     WW &= "," & Val(W出力保険者番号).ToString("000")
                     ' A text field is wrapped in double quotes only when it is non-empty. An empty
                     ' value leaves an empty field between the commas.
-                    WW &= "," & If(READER("tb1_H01001") <> "", """" & READER("tb1_H01001") & """", "")
+                    WW &= "," & If(READER("tb1_H01001") <> "", """" & READER("tb1_H01001").ToString().Replace("""", """""") & """", "")
                     ' Val keeps only a leading number and gives 0 for text that does not start
                     ' with one. Numbers are written unpadded, in Double's string form.
                     WW &= "," & Val(READER("tb1_H09101"))
@@ -307,7 +307,7 @@ Partial Public Class FPDCLASSck
                     WW &= "," & Val(READER("tb3_H19801"))
                     ' The second group repeats the first group's layout for the columns ending in
                     ' 02. The later groups do the same for 03 and 04.
-                    WW &= "," & If(READER("tb1_H01002") <> "", """" & READER("tb1_H01002") & """", "")
+                    WW &= "," & If(READER("tb1_H01002") <> "", """" & READER("tb1_H01002").ToString().Replace("""", """""") & """", "")
                     WW &= "," & Val(READER("tb1_H09102"))
                     WW &= "," & Val(READER("tb1_H09202"))
                     WW &= "," & Val(READER("tb1_H09302"))
@@ -341,7 +341,7 @@ Partial Public Class FPDCLASSck
                     WW &= "," & Val(READER("tb3_H19502"))
                     WW &= "," & Val(READER("tb3_H19802"))
                     ' Third group, columns ending in 03, in the same layout.
-                    WW &= "," & If(READER("tb1_H01003") <> "", """" & READER("tb1_H01003") & """", "")
+                    WW &= "," & If(READER("tb1_H01003") <> "", """" & READER("tb1_H01003").ToString().Replace("""", """""") & """", "")
                     WW &= "," & Val(READER("tb1_H09103"))
                     WW &= "," & Val(READER("tb1_H09203"))
                     WW &= "," & Val(READER("tb1_H09303"))
@@ -375,7 +375,7 @@ Partial Public Class FPDCLASSck
                     WW &= "," & Val(READER("tb3_H19503"))
                     WW &= "," & Val(READER("tb3_H19803"))
                     ' Fourth group, columns ending in 04, in the same layout.
-                    WW &= "," & If(READER("tb1_H01004") <> "", """" & READER("tb1_H01004") & """", "")
+                    WW &= "," & If(READER("tb1_H01004") <> "", """" & READER("tb1_H01004").ToString().Replace("""", """""") & """", "")
                     WW &= "," & Val(READER("tb1_H09104"))
                     WW &= "," & Val(READER("tb1_H09204"))
                     WW &= "," & Val(READER("tb1_H09304"))
