@@ -247,13 +247,13 @@ Partial Public Class FPDCLASSck
                     MAKE_CSV = MAKE_CSV & """CTL01" & wNENDO.ToString("yy") & Val(OdbcDataReader("tb1_TCD")).ToString("00") & Val(wHNO).ToString("000") & """"
                     MAKE_CSV = MAKE_CSV & cSep & Val(OdbcDataReader("tb1_TCD")).ToString("00")                '保険者都道府県番号
                     MAKE_CSV = MAKE_CSV & cSep & Val(wHNO).ToString("000")                                    '保険者番号
-                    MAKE_CSV = MAKE_CSV & ",""" & If(IsDBNull(wHNM) Or wHNM = " ", "", wHNM) & """"          '保険者名
-                    MAKE_CSV = MAKE_CSV & ",""" & If(IsDBNull(wCNM) Or wCNM = " ", "", wCNM) & """"          '現保険者名
-                    MAKE_CSV = MAKE_CSV & ",""" & If(IsDBNull(w省令_8条) Or w省令_8条 = " ", "", w省令_8条) & """"          '省令8条
-                    MAKE_CSV = MAKE_CSV & ",""" & If(IsDBNull(wH017) Or wH017 = " ", "", wH017) & """"         'H017
-                    MAKE_CSV = MAKE_CSV & ",""" & If(IsDBNull(wH018) Or wH018 = " ", "", wH018) & """"         'H018
-                    MAKE_CSV = MAKE_CSV & ",""" & If(IsDBNull(wH020) Or wH020 = " ", "", wH020) & """"         'H020
-                    MAKE_CSV = MAKE_CSV & ",""" & If(IsDBNull(wH021) Or wH021 = " ", "", wH021) & """"         'H021
+                    MAKE_CSV = MAKE_CSV & ",""" & If(IsDBNull(wHNM) Or wHNM = " ", "", wHNM).ToString().Replace("""", """""") & """"          '保険者名
+                    MAKE_CSV = MAKE_CSV & ",""" & If(IsDBNull(wCNM) Or wCNM = " ", "", wCNM).ToString().Replace("""", """""") & """"          '現保険者名
+                    MAKE_CSV = MAKE_CSV & ",""" & If(IsDBNull(w省令_8条) Or w省令_8条 = " ", "", w省令_8条).ToString().Replace("""", """""") & """"          '省令8条
+                    MAKE_CSV = MAKE_CSV & ",""" & If(IsDBNull(wH017) Or wH017 = " ", "", wH017).ToString().Replace("""", """""") & """"         'H017
+                    MAKE_CSV = MAKE_CSV & ",""" & If(IsDBNull(wH018) Or wH018 = " ", "", wH018).ToString().Replace("""", """""") & """"         'H018
+                    MAKE_CSV = MAKE_CSV & ",""" & If(IsDBNull(wH020) Or wH020 = " ", "", wH020).ToString().Replace("""", """""") & """"         'H020
+                    MAKE_CSV = MAKE_CSV & ",""" & If(IsDBNull(wH021) Or wH021 = " ", "", wH021).ToString().Replace("""", """""") & """"         'H021
                     objSW.WriteLine(CNM_CUT(MAKE_CSV))                      'ﾚｺｰﾄﾞの書込み
                     OUTCNT = OUTCNT + 1
                 End While
