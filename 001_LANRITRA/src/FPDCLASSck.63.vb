@@ -82,18 +82,18 @@ Partial Public Class FPDCLASSck
                     ' p1 needs 年度 to convert to Date.
                     BUFSTR &= """" & "02001" & p1.ToString("yyyy").Substring(2, 2) & Val(cn("tb1_都道府県番号")).ToString("00") & p4 & """"
                     ' A single space stored in the column is written as an empty quoted field.
-                    BUFSTR &= ",""" & If(IsDBNull(cn("tb1_H011")) OrElse cn("tb1_H011") = " ", "", cn("tb1_H011")) & """"
+                    BUFSTR &= ",""" & If(IsDBNull(cn("tb1_H011")) OrElse cn("tb1_H011") = " ", "", cn("tb1_H011")).ToString().Replace("""", """""") & """"
                     ' Unlike the other text fields, a null or empty H012A leaves the field empty
                     ' and unquoted.
-                    BUFSTR &= "," & If(Not IsDBNull(cn("tb1_H012A")) AndAlso cn("tb1_H012A").Length() > 0, """" & cn("tb1_H012A") & """", "")
+                    BUFSTR &= "," & If(Not IsDBNull(cn("tb1_H012A")) AndAlso cn("tb1_H012A").Length() > 0, """" & cn("tb1_H012A").ToString().Replace("""", """""") & """", "")
                     ' A null H013 writes 0 for each of the three date parts.
                     BUFSTR &= "," & If(Not IsDBNull(cn("tb1_H013")), Val(GetWareki2(cn("tb1_H013"), "JJ")), 0)
                     BUFSTR &= "," & If(Not IsDBNull(cn("tb1_H013")), Val(GetWareki2(cn("tb1_H013"), "MM")), 0)
                     BUFSTR &= "," & If(Not IsDBNull(cn("tb1_H013")), Val(GetWareki2(cn("tb1_H013"), "DD")), 0)
-                    BUFSTR &= ",""" & If(IsDBNull(cn("tb1_H017")) OrElse cn("tb1_H017") = " ", "", cn("tb1_H017")) & """"
-                    BUFSTR &= ",""" & If(IsDBNull(cn("tb1_H018")) OrElse cn("tb1_H018") = " ", "", cn("tb1_H018")) & """"
-                    BUFSTR &= ",""" & If(IsDBNull(cn("tb1_H019")) OrElse cn("tb1_H019") = " ", "", cn("tb1_H019")) & """"
-                    BUFSTR &= ",""" & If(IsDBNull(cn("tb1_H020")) OrElse cn("tb1_H020") = " ", "", cn("tb1_H020")) & """"
+                    BUFSTR &= ",""" & If(IsDBNull(cn("tb1_H017")) OrElse cn("tb1_H017") = " ", "", cn("tb1_H017")).ToString().Replace("""", """""") & """"
+                    BUFSTR &= ",""" & If(IsDBNull(cn("tb1_H018")) OrElse cn("tb1_H018") = " ", "", cn("tb1_H018")).ToString().Replace("""", """""") & """"
+                    BUFSTR &= ",""" & If(IsDBNull(cn("tb1_H019")) OrElse cn("tb1_H019") = " ", "", cn("tb1_H019")).ToString().Replace("""", """""") & """"
+                    BUFSTR &= ",""" & If(IsDBNull(cn("tb1_H020")) OrElse cn("tb1_H020") = " ", "", cn("tb1_H020")).ToString().Replace("""", """""") & """"
                     sw.WriteLine(CNM_CUT(BUFSTR))
                     OUTCNT = OUTCNT + 1
                 End While
@@ -179,7 +179,7 @@ Partial Public Class FPDCLASSck
 
                     BUFSTR = ""
                     BUFSTR &= """" & "02002" & p1.ToString("yyyy").Substring(2, 2) & Val(cn("tb1_都道府県番号")).ToString("00") & p4 & """"
-                    BUFSTR &= ",""" & If(IsDBNull(cn("tb1_H021")) OrElse cn("tb1_H021") = " ", "", cn("tb1_H021")) & """"
+                    BUFSTR &= ",""" & If(IsDBNull(cn("tb1_H021")) OrElse cn("tb1_H021") = " ", "", cn("tb1_H021")).ToString().Replace("""", """""") & """"
                     sw.WriteLine(CNM_CUT(BUFSTR))
                     OUTCNT = OUTCNT + 1
                 End While
