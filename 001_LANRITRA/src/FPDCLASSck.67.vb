@@ -394,7 +394,7 @@ Step_end:
                     ' "1F1052313007".
                     strDATA = """" & TCD1 & wkR & WW_NENDO.ToString("yyyy").Substring(2, 2) & Val(dbReader("tb1_都道府県番号")).ToString("00") & WK_SIKIBETU & """"
                     ' Only H010 is written as a quoted text field; the rest are unquoted.
-                    strDATA = strDATA & ",""" & dbReader("tb1_H010") & """"
+                    strDATA = strDATA & ",""" & dbReader("tb1_H010").ToString().Replace("""", """""") & """"
                     strDATA = strDATA & "," & dbReader("tb1_H011")
                     strDATA = strDATA & "," & dbReader("tb1_H012")
                     strDATA = strDATA & "," & dbReader("tb1_H013")
