@@ -253,7 +253,7 @@ Partial Public Class FPDCLASSck
                     ' H063 to H066, then tb3 H113 to H116. The first field of the block is quoted
                     ' only when it is non-empty, and an empty value leaves nothing between the
                     ' commas. Moving or adding a field here shifts every later column in the file.
-                    WW = WW & "," & If(RS("tb1_H01001") <> "", """" & RS("tb1_H01001") & """", "")
+                    WW = WW & "," & If(RS("tb1_H01001") <> "", """" & RS("tb1_H01001").ToString().Replace("""", """""") & """", "")
                     WW = WW & "," & RS("tb1_H01101")
                     WW = WW & "," & RS("tb1_H01201")
                     WW = WW & "," & RS("tb1_H01301")
@@ -290,7 +290,7 @@ Partial Public Class FPDCLASSck
                     WW = WW & "," & RS("tb3_H11401")
                     WW = WW & "," & RS("tb3_H11501")
                     WW = WW & "," & RS("tb3_H11601")
-                    WW = WW & "," & If(RS("tb1_H01002") <> "", """" & RS("tb1_H01002") & """", "")
+                    WW = WW & "," & If(RS("tb1_H01002") <> "", """" & RS("tb1_H01002").ToString().Replace("""", """""") & """", "")
                     WW = WW & "," & RS("tb1_H01102")
                     WW = WW & "," & RS("tb1_H01202")
                     WW = WW & "," & RS("tb1_H01302")
@@ -327,7 +327,7 @@ Partial Public Class FPDCLASSck
                     WW = WW & "," & RS("tb3_H11402")
                     WW = WW & "," & RS("tb3_H11502")
                     WW = WW & "," & RS("tb3_H11602")
-                    WW = WW & "," & If(RS("tb1_H01003") <> "", """" & RS("tb1_H01003") & """", "")
+                    WW = WW & "," & If(RS("tb1_H01003") <> "", """" & RS("tb1_H01003").ToString().Replace("""", """""") & """", "")
                     WW = WW & "," & RS("tb1_H01103")
                     WW = WW & "," & RS("tb1_H01203")
                     WW = WW & "," & RS("tb1_H01303")
@@ -364,7 +364,7 @@ Partial Public Class FPDCLASSck
                     WW = WW & "," & RS("tb3_H11403")
                     WW = WW & "," & RS("tb3_H11503")
                     WW = WW & "," & RS("tb3_H11603")
-                    WW = WW & "," & If(RS("tb1_H01004") <> "", """" & RS("tb1_H01004") & """", "")
+                    WW = WW & "," & If(RS("tb1_H01004") <> "", """" & RS("tb1_H01004").ToString().Replace("""", """""") & """", "")
                     WW = WW & "," & RS("tb1_H01104")
                     WW = WW & "," & RS("tb1_H01204")
                     WW = WW & "," & RS("tb1_H01304")
