@@ -81,7 +81,7 @@ Partial Public Class FPDCLASSck
                     ' makes the key one character longer.
                     strOut = strOut & """" & "1F5" & w行NO文字 & w年度.ToString("yyyy").Substring(2, 2) & Val(obCmd!tb1_都道府県番号).ToString("00") & w保険者番号文字 & """"
                     ' Only H010 is written inside quotes. The other values are written bare.
-                    strOut = strOut & ",""" & obCmd!tb1_H010 & """"
+                    strOut = strOut & ",""" & (obCmd!tb1_H010).ToString().Replace("""", """""") & """"
                     strOut = strOut & "," & obCmd!tb1_H011
                     strOut = strOut & "," & obCmd!tb1_H012
                     strOut = strOut & "," & obCmd!tb1_H013
