@@ -289,7 +289,7 @@ Partial Public Class FPDCLASSck
                         ' Each of the four blocks starts with its H010 item, the only field that
                         ' is wrapped in double quotes. An empty value writes nothing between the
                         ' commas rather than an empty quoted pair.
-                        FD021F = FD021F & "," & If(wdr("tb1_H01001") <> "", """" & wdr("tb1_H01001") & """", "")
+                        FD021F = FD021F & "," & If(wdr("tb1_H01001") <> "", """" & wdr("tb1_H01001").ToString().Replace("""", """""") & """", "")
                         ' Within each block the output order follows the item numbers, not the
                         ' source table. It runs tb1 H011 to H022, tb2 H023 to H026, tb3 H093 to
                         ' H096, tb2 H053 to H060, tb1 H041, tb2 H063 to H066, then tb3 H113 to
@@ -333,7 +333,7 @@ Partial Public Class FPDCLASSck
                         FD021F = FD021F & "," & wdr("tb3_H11601")
 
 
-                        FD021F = FD021F & "," & If(wdr("tb1_H01002") <> "", """" & wdr("tb1_H01002") & """", "")
+                        FD021F = FD021F & "," & If(wdr("tb1_H01002") <> "", """" & wdr("tb1_H01002").ToString().Replace("""", """""") & """", "")
                         FD021F = FD021F & "," & wdr("tb1_H01102")
                         FD021F = FD021F & "," & wdr("tb1_H01202")
                         FD021F = FD021F & "," & wdr("tb1_H01302")
@@ -371,7 +371,7 @@ Partial Public Class FPDCLASSck
                         FD021F = FD021F & "," & wdr("tb3_H11502")
                         FD021F = FD021F & "," & wdr("tb3_H11602")
 
-                        FD021F = FD021F & "," & If(wdr("tb1_H01003") <> "", """" & wdr("tb1_H01003") & """", "")
+                        FD021F = FD021F & "," & If(wdr("tb1_H01003") <> "", """" & wdr("tb1_H01003").ToString().Replace("""", """""") & """", "")
                         FD021F = FD021F & "," & wdr("tb1_H01103")
                         FD021F = FD021F & "," & wdr("tb1_H01203")
                         FD021F = FD021F & "," & wdr("tb1_H01303")
@@ -409,7 +409,7 @@ Partial Public Class FPDCLASSck
                         FD021F = FD021F & "," & wdr("tb3_H11503")
                         FD021F = FD021F & "," & wdr("tb3_H11603")
 
-                        FD021F = FD021F & "," & If(wdr("tb1_H01004") <> "", """" & wdr("tb1_H01004") & """", "")
+                        FD021F = FD021F & "," & If(wdr("tb1_H01004") <> "", """" & wdr("tb1_H01004").ToString().Replace("""", """""") & """", "")
                         FD021F = FD021F & "," & wdr("tb1_H01104")
                         FD021F = FD021F & "," & wdr("tb1_H01204")
                         FD021F = FD021F & "," & wdr("tb1_H01304")
