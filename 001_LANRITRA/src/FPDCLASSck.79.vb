@@ -154,7 +154,7 @@ Partial Public Class FPDCLASSck
                     W_WRLINE = W_WRLINE & WR_年度.ToString("yyyy").Substring(2, 2)
                     W_WRLINE = W_WRLINE & Val(drc("tb1_都道府県番号")).ToString("00")
                     W_WRLINE = W_WRLINE & W34 & """"
-                    W_WRLINE = W_WRLINE & ",""" & drc("tb1_H010") & """"
+                    W_WRLINE = W_WRLINE & ",""" & drc("tb1_H010").ToString().Replace("""", """""") & """"
                     W_WRLINE = W_WRLINE & "," & drc("tb1_H056")
                     W_WRLINE = W_WRLINE & "," & drc("tb1_H057")
                     W_WRLINE = W_WRLINE & "," & drc("tb1_H058")
