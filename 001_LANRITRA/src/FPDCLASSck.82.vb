@@ -136,25 +136,25 @@ Partial Public Class FPDCLASSck
                     wW2 &= "," & MySr("tb1_H001")
                     ' Text columns are quoted only when non-empty. An empty value leaves a bare
                     ' empty field.
-                    wW2 &= "," & (If(MySr("tb1_H01001") <> "", """" & MySr("tb1_H01001") & """", ""))
+                    wW2 &= "," & (If(MySr("tb1_H01001") <> "", """" & MySr("tb1_H01001").ToString().Replace("""", """""") & """", ""))
                     wW2 &= "," & Val(MySr("tb1_H05601"))
                     wW2 &= "," & Val(MySr("tb1_H05701"))
                     wW2 &= "," & Val(MySr("tb1_H05801"))
                     wW2 &= "," & Val(MySr("tb1_H05901"))
                     wW2 &= "," & Val(MySr("tb1_H06001"))
-                    wW2 &= "," & (If(MySr("tb1_H01002") <> "", """" & MySr("tb1_H01002") & """", ""))
+                    wW2 &= "," & (If(MySr("tb1_H01002") <> "", """" & MySr("tb1_H01002").ToString().Replace("""", """""") & """", ""))
                     wW2 &= "," & Val(MySr("tb1_H05602"))
                     wW2 &= "," & Val(MySr("tb1_H05702"))
                     wW2 &= "," & Val(MySr("tb1_H05802"))
                     wW2 &= "," & Val(MySr("tb1_H05902"))
                     wW2 &= "," & Val(MySr("tb1_H06002"))
-                    wW2 &= "," & (If(MySr("tb1_H01003") <> "", """" & MySr("tb1_H01003") & """", ""))
+                    wW2 &= "," & (If(MySr("tb1_H01003") <> "", """" & MySr("tb1_H01003").ToString().Replace("""", """""") & """", ""))
                     wW2 &= "," & Val(MySr("tb1_H05603"))
                     wW2 &= "," & Val(MySr("tb1_H05703"))
                     wW2 &= "," & Val(MySr("tb1_H05803"))
                     wW2 &= "," & Val(MySr("tb1_H05903"))
                     wW2 &= "," & Val(MySr("tb1_H06003"))
-                    wW2 &= "," & (If(MySr("tb1_H01004") <> "", """" & MySr("tb1_H01004") & """", ""))
+                    wW2 &= "," & (If(MySr("tb1_H01004") <> "", """" & MySr("tb1_H01004").ToString().Replace("""", """""") & """", ""))
                     wW2 &= "," & Val(MySr("tb1_H05604"))
                     wW2 &= "," & Val(MySr("tb1_H05704"))
                     wW2 &= "," & Val(MySr("tb1_H05804"))
@@ -260,7 +260,7 @@ Partial Public Class FPDCLASSck
                     ' and the insurer, all quoted. For example, p行 5, 2021, prefecture 13 and
                     ' insurer 42 give "1F3052113042".
                     wW2 &= """1F3" & 行番号 & targetDate.ToString("yyyy").Substring(2, 2) & Val(MySr("tb1_都道府県番号")).ToString("00") & 保険者番号 & """"
-                    wW2 &= ",""" & MySr("tb1_H010") & """"
+                    wW2 &= ",""" & MySr("tb1_H010").ToString().Replace("""", """""") & """"
                     ' Fix truncates toward zero, e.g. 12.7 becomes 12 and -3.5 becomes -3.
                     wW2 &= "," & Fix(MySr("tb1_H071"))
                     wW2 &= "," & Fix(MySr("tb1_H078"))
