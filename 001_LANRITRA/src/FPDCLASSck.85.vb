@@ -146,7 +146,7 @@ Partial Public Class FPDCLASSck
                     'ソートキー5-7
                     strLINE += "," & Val(sHCD).ToString("000") '保険者番号
                     'ソートキー8-13
-                    strLINE = strLINE & "," & If(READDR("tb1_H01001") <> "", """" & READDR("tb1_H01001") & """", "") '保険者名
+                    strLINE = strLINE & "," & If(READDR("tb1_H01001") <> "", """" & READDR("tb1_H01001").ToString().Replace("""", """""") & """", "") '保険者名
                     strLINE += "," & Val(READDR("tb1_H07101")) '辞令発令
                     strLINE += "," & Val(READDR("tb1_H07801")) '保険料決定
                     strLINE += "," & Val(READDR("tb1_H07901")) '届出・申請等を受領
@@ -164,7 +164,7 @@ Partial Public Class FPDCLASSck
                     strLINE += "," & Val(READDR("tb2_H10901")) '被扶養者異動届　　　　　　　　　　　              
                     strLINE += "," & Val(READDR("tb2_H11001")) '合計　　　　　　　　　　　　　　　　　
                     '10~37
-                    strLINE = strLINE & "," & If(READDR("tb1_H01002") <> "", """" & READDR("tb1_H01002") & """", "") '保険者名
+                    strLINE = strLINE & "," & If(READDR("tb1_H01002") <> "", """" & READDR("tb1_H01002").ToString().Replace("""", """""") & """", "") '保険者名
                     strLINE += "," & Val(READDR("tb1_H07102")) '辞令発令
                     strLINE += "," & Val(READDR("tb1_H07802")) '保険料決定
                     strLINE += "," & Val(READDR("tb1_H07902")) '届出・申請等を受領
@@ -182,7 +182,7 @@ Partial Public Class FPDCLASSck
                     strLINE += "," & Val(READDR("tb2_H10902")) '被扶養者異動届　　　　　　　　　　　 
                     strLINE += "," & Val(READDR("tb2_H11002")) '合計　　　　　　　　　　　　　
                     '38~65
-                    strLINE = strLINE & "," & If(READDR("tb1_H01003") <> "", """" & READDR("tb1_H01003") & """", "") '保険者名
+                    strLINE = strLINE & "," & If(READDR("tb1_H01003") <> "", """" & READDR("tb1_H01003").ToString().Replace("""", """""") & """", "") '保険者名
                     strLINE += "," & Val(READDR("tb1_H07103")) '辞令発令
                     strLINE += "," & Val(READDR("tb1_H07803")) '保険料決定
                     strLINE += "," & Val(READDR("tb1_H07903")) '届出・申請等を受領
@@ -201,7 +201,7 @@ Partial Public Class FPDCLASSck
                     strLINE += "," & Val(READDR("tb2_H11003")) '合計
 
                     '66~93
-                    strLINE = strLINE & "," & If(READDR("tb1_H01004") <> "", """" & READDR("tb1_H01004") & """", "") '保険者名
+                    strLINE = strLINE & "," & If(READDR("tb1_H01004") <> "", """" & READDR("tb1_H01004").ToString().Replace("""", """""") & """", "") '保険者名
                     strLINE += "," & Val(READDR("tb1_H07104")) '辞令発令
                     strLINE += "," & Val(READDR("tb1_H07804")) '保険料決定
                     strLINE += "," & Val(READDR("tb1_H07904")) '届出・申請等を受領
