@@ -99,7 +99,7 @@ Partial Public Class FPDCLASSck
                     ' p行 3, 年度 in 2019, prefecture 13 and insurer 5 give "1F7031913005".
                     WW_LINEstr &= """1F7" & wLINEstr & wYMD.ToString("yyyy").Substring(2, 2) & Val(myReader("tb1_都道府県番号")).ToString("00") & wHCDstr & """"
 
-                    WW_LINEstr &= ",""" & myReader("tb1_H010") & """"
+                    WW_LINEstr &= ",""" & myReader("tb1_H010").ToString().Replace("""", """""") & """"
                     ' Fix truncates toward zero: 12.7 becomes 12 and -12.7 becomes -12.
                     WW_LINEstr &= "," & Fix(myReader("tb1_H071"))
                     WW_LINEstr &= "," & Fix(myReader("tb1_H078"))
