@@ -84,7 +84,7 @@ Partial Public Class FPDCLASSck
                     ' convert with CDate, and only its year is used.
                     wk = wk & Chr(34) & "1F4" & YYY & dtt.ToString("yyyy").Substring(2, 2) & Val(READER("tb1_都道府県番号")).ToString("00") & Youchk & Chr(34)
                     ' Only H010 is written quoted as text. The remaining values are written bare.
-                    wk = wk & ",""" & READER("tb1_H010") & """"
+                    wk = wk & ",""" & READER("tb1_H010").ToString().Replace("""", """""") & """"
                     wk = wk & "," & READER("tb1_H091")
                     wk = wk & "," & READER("tb1_H092")
                     wk = wk & "," & READER("tb1_H093")
