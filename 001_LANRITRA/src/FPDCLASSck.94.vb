@@ -112,7 +112,7 @@ Partial Public Class FPDCLASSck
                     wIDX = 2
                     ' Only this field is quoted among the row's values, so it is read as text. The
                     ' data fields after it are written bare.
-                    wstr = wstr & ",""" & DR("tb1_H010") & """"
+                    wstr = wstr & ",""" & DR("tb1_H010").ToString().Replace("""", """""") & """"
 
 
 
