@@ -289,7 +289,7 @@ Partial Public Class FPDCLASSck
                     wCSV = wCSV & "," & Val(wHCD).ToString("000")                       '保険者番号
                     ' A name is wrapped in double quotes only when it is not empty. An empty name
                     ' leaves an empty field with no quotes.
-                    wCSV = wCSV & "," & If(cmd("tb1_H01001") <> "", """" & cmd("tb1_H01001") & """", "")     'H01001保険者名_基本
+                    wCSV = wCSV & "," & If(cmd("tb1_H01001") <> "", """" & cmd("tb1_H01001").ToString().Replace("""", """""") & """", "")     'H01001保険者名_基本
                     ' Every answer column goes through Val. Empty or non-numeric text is written
                     ' as 0, so a blank answer and a 0 answer look the same. Numbers also lose
                     ' their padding, so "03" becomes 3.
@@ -332,7 +332,7 @@ Partial Public Class FPDCLASSck
                     ' This starts the second block, with the same 33-field layout as the first:
                     ' the name, ten tb1 fields, then the same tb2 and tb3 sequence, all taken from
                     ' the columns ending in 02.
-                    wCSV = wCSV & "," & If(cmd("tb1_H01002") <> "", """" & cmd("tb1_H01002") & """", "")     'H01002保険者名_個別
+                    wCSV = wCSV & "," & If(cmd("tb1_H01002") <> "", """" & cmd("tb1_H01002").ToString().Replace("""", """""") & """", "")     'H01002保険者名_個別
                     wCSV = wCSV & "," & Val(cmd("tb1_H09102"))                                  'H09102保健事業計画_個別_①データヘルス計画中間年度(策定時)
                     wCSV = wCSV & "," & Val(cmd("tb1_H09202"))                                  'H09202保健事業計画_個別_②第2期データヘルス計画中間年度(見直し後)
                     wCSV = wCSV & "," & Val(cmd("tb1_H09302"))                                  'H09302保健事業計画_個別_③特定健康診査等実施計画期間中の最終年度
@@ -367,7 +367,7 @@ Partial Public Class FPDCLASSck
                     wCSV = wCSV & "," & Val(cmd("tb3_H19802"))                                  'H19802保健事業計画_外部委託リスクの有無_後国_⑥次期データヘルス計画初年度_基本的事項に整合
                     ' This starts the third block, with the same 33-field layout, taken from the
                     ' columns ending in 03.
-                    wCSV = wCSV & "," & If(cmd("tb1_H01003") <> "", """" & cmd("tb1_H01003") & """", "")     'H01003保険者名_国保
+                    wCSV = wCSV & "," & If(cmd("tb1_H01003") <> "", """" & cmd("tb1_H01003").ToString().Replace("""", """""") & """", "")     'H01003保険者名_国保
                     wCSV = wCSV & "," & Val(cmd("tb1_H09103"))                                  'H09103保健事業計画_国保_①データヘルス計画中間年度(策定時)
                     wCSV = wCSV & "," & Val(cmd("tb1_H09203"))                                  'H09203保健事業計画_国保_②第2期データヘルス計画中間年度(見直し後)
                     wCSV = wCSV & "," & Val(cmd("tb1_H09303"))                                  'H09303保健事業計画_国保_③特定健康診査等実施計画期間中の最終年度
@@ -402,7 +402,7 @@ Partial Public Class FPDCLASSck
                     wCSV = wCSV & "," & Val(cmd("tb3_H19803"))                                  'H19803保健事業計画_外部委託リスクの有無_後国_⑥次期データヘルス計画初年度_基本的事項に整合
                     ' This starts the fourth block, with the same 33-field layout, taken from the
                     ' columns ending in 04.
-                    wCSV = wCSV & "," & If(cmd("tb1_H01004") <> "", """" & cmd("tb1_H01004") & """", "")     'H01004保険者名_後国
+                    wCSV = wCSV & "," & If(cmd("tb1_H01004") <> "", """" & cmd("tb1_H01004").ToString().Replace("""", """""") & """", "")     'H01004保険者名_後国
                     wCSV = wCSV & "," & Val(cmd("tb1_H09104"))                                  'H09104保健事業計画_後国_①データヘルス計画中間年度(策定時)
                     wCSV = wCSV & "," & Val(cmd("tb1_H09204"))                                  'H09204保健事業計画_後国_②第2期データヘルス計画中間年度(見直し後)
                     wCSV = wCSV & "," & Val(cmd("tb1_H09304"))                                  'H09304保健事業計画_後国_③特定健康診査等実施計画期間中の最終年度
