@@ -109,9 +109,9 @@ Partial Public Class FPDCLASSck
             If appendFlg = True Then
                 sWriter.Close()
             End If
-            ' Deletes the whole file whenever this call wrote no record, including anything
+            ' Deletes the file when this call wrote no record and it is empty, keeping anything
             ' appended to pPATH earlier. Otherwise this call's count is added to CHKCNT.
-            If OUTCNT = 0 And File.Exists(pPATH) = True Then    '***** y4.12.2(汎用改善) *****
+            If OUTCNT = 0 And File.Exists(pPATH) = True AndAlso New FileInfo(pPATH).Length = 0 Then    '***** y4.12.2(汎用改善) *****
                 File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -201,7 +201,7 @@ Partial Public Class FPDCLASSck
             If appendFlg = True Then
                 sWriter.Close()
             End If
-            If OUTCNT = 0 And File.Exists(pPATH) = True Then    '***** y4.12.2(汎用改善) *****
+            If OUTCNT = 0 And File.Exists(pPATH) = True AndAlso New FileInfo(pPATH).Length = 0 Then    '***** y4.12.2(汎用改善) *****
                 File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -291,7 +291,7 @@ Partial Public Class FPDCLASSck
             If appendFlg = True Then
                 sWriter.Close()
             End If
-            If OUTCNT = 0 And File.Exists(pPATH) = True Then    '***** y4.12.2(汎用改善) *****
+            If OUTCNT = 0 And File.Exists(pPATH) = True AndAlso New FileInfo(pPATH).Length = 0 Then    '***** y4.12.2(汎用改善) *****
                 File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
