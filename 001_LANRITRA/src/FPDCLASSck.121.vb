@@ -109,10 +109,10 @@ Partial Public Class FPDCLASSck
             If FileOpenFlg = True Then
                 sw.Close()
             End If
-            ' Because the writer appends, a call that writes no rows deletes the whole file,
-            ' including lines an earlier call wrote to pPATH. A failed query also lands here with
+            ' Because the writer appends, a call that writes no rows deletes the file only while
+            ' it is empty, keeping lines an earlier call wrote to pPATH. A failed query also lands here with
             ' OUTCNT at 0.
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 ' If the loop fails partway, the rows already written stay in the file and are
@@ -210,7 +210,7 @@ Partial Public Class FPDCLASSck
             If FileOpenFlg = True Then
                 sw.Close()
             End If
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -298,7 +298,7 @@ Partial Public Class FPDCLASSck
             If FileOpenFlg = True Then
                 sw.Close()
             End If
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
