@@ -104,10 +104,10 @@ Partial Public Class FPDCLASSck
             If Flg_FileOpen = True Then
                 FileOBJ.Close()
             End If
-            ' When this call wrote no row, the whole file at pPATH is deleted, including any lines
-            ' earlier calls had appended to it; this runs even when the loop failed. Otherwise the
+            ' When this call wrote no row, the file at pPATH is deleted only while it is empty,
+            ' keeping any lines earlier calls had appended to it; this runs even when the loop failed. Otherwise the
             ' rows are added to CHKCNT.
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
@@ -196,7 +196,7 @@ Partial Public Class FPDCLASSck
             If Flg_FileOpen = True Then
                 FileOBJ.Close()
             End If
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
@@ -285,7 +285,7 @@ Partial Public Class FPDCLASSck
             If Flg_FileOpen = True Then
                 FileOBJ.Close()
             End If
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
@@ -372,7 +372,7 @@ Partial Public Class FPDCLASSck
             If Flg_FileOpen = True Then
                 FileOBJ.Close()
             End If
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
@@ -445,7 +445,7 @@ Partial Public Class FPDCLASSck
             If Flg_FileOpen = True Then
                 FileOBJ.Close()
             End If
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
