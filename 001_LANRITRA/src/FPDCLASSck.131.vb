@@ -125,10 +125,10 @@ Partial Public Class FPDCLASSck
             ' Closes the writer only if the normal path did not already close it, so it is never
             ' closed twice.
             If fOpenFlg = True Then FILEstream.Close()
-            ' This runs on success and on failure alike. When this call wrote no lines, the whole
-            ' file is deleted, including any lines an earlier call appended. If an exception hits
+            ' This runs on success and on failure alike. When this call wrote no lines, the file
+            ' is deleted only while it is empty, keeping any lines an earlier call appended. If an exception hits
             ' after some rows, the partial file is kept and its lines are still added to CHKCNT.
-            If OUTCNT = 0 And File.Exists(pPATH) = True Then
+            If OUTCNT = 0 And File.Exists(pPATH) = True AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -232,7 +232,7 @@ Partial Public Class FPDCLASSck
             If fOpenFlg = True Then FILEstream.Close()
             ' Deletes the file, earlier appended lines included, when this call wrote none;
             ' otherwise the lines are added to CHKCNT.
-            If OUTCNT = 0 And File.Exists(pPATH) = True Then
+            If OUTCNT = 0 And File.Exists(pPATH) = True AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -332,7 +332,7 @@ Partial Public Class FPDCLASSck
         Finally
             If fOpenFlg = True Then FILEstream.Close()
             ' Same delete-or-count rule as the other exports.
-            If OUTCNT = 0 And File.Exists(pPATH) = True Then
+            If OUTCNT = 0 And File.Exists(pPATH) = True AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -440,7 +440,7 @@ Partial Public Class FPDCLASSck
         Finally
             If fOpenFlg = True Then FILEstream.Close()
             ' Same delete-or-count rule as the other exports.
-            If OUTCNT = 0 And File.Exists(pPATH) = True Then
+            If OUTCNT = 0 And File.Exists(pPATH) = True AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -539,7 +539,7 @@ Partial Public Class FPDCLASSck
         Finally
             If fOpenFlg = True Then FILEstream.Close()
             ' Same delete-or-count rule as the other exports.
-            If OUTCNT = 0 And File.Exists(pPATH) = True Then
+            If OUTCNT = 0 And File.Exists(pPATH) = True AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
