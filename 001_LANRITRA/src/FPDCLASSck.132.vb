@@ -123,10 +123,10 @@ Partial Public Class FPDCLASSck
                 objWriter.Close()
             End If
 
-            ' OUTCNT counts only this call's rows, so a file that already held rows from earlier
-            ' calls is also deleted when this call writes none. The writer is closed above first,
+            ' OUTCNT counts only this call's rows; a file that already held rows from earlier
+            ' calls is kept when this call writes none, and only an empty one is deleted. The writer is closed above first,
             ' because an open file cannot be deleted.
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 ' CHKCNT is never reset here, so it keeps the total rows over every call on this
@@ -248,7 +248,7 @@ err1:
                 objWriter.Close()
             End If
 
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
@@ -356,7 +356,7 @@ err1:
                 objWriter.Close()
             End If
 
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
@@ -462,7 +462,7 @@ err1:
                 objWriter.Close()
             End If
 
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
@@ -577,7 +577,7 @@ err1:
                 objWriter.Close()
             End If
 
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
