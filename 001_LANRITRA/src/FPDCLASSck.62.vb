@@ -41,7 +41,7 @@ Partial Public Class FPDCLASSck
 
         Dim enc As System.Text.Encoding = System.Text.Encoding.GetEncoding(932)
         ' Append mode keeps existing content. If this run writes no lines, the delete in Finally
-        ' removes the whole file, including earlier content.
+        ' removes the file only while it is empty, so earlier content stays.
         Dim sw As New System.IO.StreamWriter(pPATH, True, enc)
 
         ' Stays True until the normal close, so Finally closes the writer only on failure and
@@ -137,7 +137,7 @@ Partial Public Class FPDCLASSck
         Finally
             If WW_ERR_SW = True Then sw.Close()
             'ＣＳＶがゼロ件の場合は、ファイルを削除する。
-            If (OUTCNT = 0) And (System.IO.File.Exists(pPATH)) Then
+            If (OUTCNT = 0) And (System.IO.File.Exists(pPATH)) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 ' CHKCNT is never reset here, so it totals lines across calls. After a mid-loop
