@@ -194,7 +194,7 @@ Partial Public Class FPDCLASSck
             If logical = True Then
                 sw.Close()
             End If
-            If OUTCNT = 0 And IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And IO.File.Exists(pPATH) AndAlso New IO.FileInfo(pPATH).Length = 0 Then
                 IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
@@ -278,7 +278,7 @@ Partial Public Class FPDCLASSck
             If logical = True Then
                 sw.Close()
             End If
-            If OUTCNT = 0 And IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And IO.File.Exists(pPATH) AndAlso New IO.FileInfo(pPATH).Length = 0 Then
                 IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
