@@ -129,10 +129,10 @@ Partial Public Class FPDCLASSck
             ' the file locked. After a normal close the flag is already False, so the writer is
             ' not closed twice.
             If WK_FILE_OPEN_FLG = True Then sw.Close()
-            ' Deleting removes the whole file at pPATH, including records that earlier calls
-            ' appended to it. OUTCNT is reset to 0 before the query, so a failing query also
-            ' deletes the file.
-            If OUTCNT = 0 And File.Exists(pPATH) = True Then
+            ' The file at pPATH is deleted only while it is empty, so records that earlier calls
+            ' appended to it stay. OUTCNT is reset to 0 before the query, so a failing query also
+            ' deletes an empty file.
+            If OUTCNT = 0 And File.Exists(pPATH) = True AndAlso New FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 ' This also runs while an exception is being rethrown, so CHKCNT includes rows
@@ -233,8 +233,8 @@ Partial Public Class FPDCLASSck
             Throw New Exception("基FD02105 " & ex.Message, ex)
         Finally
             If WK_FILE_OPEN_FLG = True Then sw.Close()
-            ' Same rule as in 基FD02104: deleting removes everything already appended to pPATH.
-            If OUTCNT = 0 And File.Exists(pPATH) = True Then
+            ' Same rule as in 基FD02104: only an empty file is deleted, so earlier lines stay.
+            If OUTCNT = 0 And File.Exists(pPATH) = True AndAlso New FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
@@ -331,8 +331,8 @@ Partial Public Class FPDCLASSck
             Throw New Exception("基FD02106 " & ex.Message, ex)
         Finally
             If WK_FILE_OPEN_FLG = True Then sw.Close()
-            ' Same rule as in 基FD02104: deleting removes everything already appended to pPATH.
-            If OUTCNT = 0 And File.Exists(pPATH) = True Then
+            ' Same rule as in 基FD02104: only an empty file is deleted, so earlier lines stay.
+            If OUTCNT = 0 And File.Exists(pPATH) = True AndAlso New FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
@@ -429,8 +429,8 @@ Partial Public Class FPDCLASSck
             Throw New Exception("基FD02107 " & ex.Message, ex)
         Finally
             If WK_FILE_OPEN_FLG = True Then sw.Close()
-            ' Same rule as in 基FD02104: deleting removes everything already appended to pPATH.
-            If OUTCNT = 0 And File.Exists(pPATH) = True Then
+            ' Same rule as in 基FD02104: only an empty file is deleted, so earlier lines stay.
+            If OUTCNT = 0 And File.Exists(pPATH) = True AndAlso New FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
@@ -528,8 +528,8 @@ Partial Public Class FPDCLASSck
             Throw New Exception("基FD02108 " & ex.Message, ex)
         Finally
             If WK_FILE_OPEN_FLG = True Then sw.Close()
-            ' Same rule as in 基FD02104: deleting removes everything already appended to pPATH.
-            If OUTCNT = 0 And File.Exists(pPATH) = True Then
+            ' Same rule as in 基FD02104: only an empty file is deleted, so earlier lines stay.
+            If OUTCNT = 0 And File.Exists(pPATH) = True AndAlso New FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
