@@ -110,9 +110,9 @@ Partial Public Class FPDCLASSck
                 sw.Close()
             End If
             'エラーなし　OUTCNT=0 削除
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
-                ' A file that got no lines from this call is deleted, even if earlier appends had
-                ' already written to it. An exception before the first row also ends up here.
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
+                ' A file that got no lines from this call is deleted while it is still empty; lines
+                ' earlier appends wrote stay. An exception before the first row also ends up here.
                 System.IO.File.Delete(pPATH)
             Else
                 ' Lines written before an exception stay in the file and are still counted.
@@ -212,7 +212,7 @@ Partial Public Class FPDCLASSck
                 sw.Close()
             End If
             'エラーなし　OUTCNT=0 削除
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
@@ -309,7 +309,7 @@ Partial Public Class FPDCLASSck
                 sw.Close()
             End If
             'エラーなし　OUTCNT=0 削除
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
@@ -424,7 +424,7 @@ Partial Public Class FPDCLASSck
                 sw.Close()
             End If
             'エラーなし　OUTCNT=0 削除
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
@@ -531,7 +531,7 @@ Partial Public Class FPDCLASSck
                 sw.Close()
             End If
             'エラーなし　OUTCNT=0 削除
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
