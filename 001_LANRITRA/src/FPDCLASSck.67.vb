@@ -123,11 +123,11 @@ Partial Public Class FPDCLASSck
             If SW_Strat = True Then
                 fi.Close()
             End If
-            ' Because the file is opened for append, a call that writes no rows deletes the whole
-            ' file, including records earlier calls appended to it. This block also runs when an
+            ' Because the file is opened for append, a call that writes no rows deletes the file
+            ' only while it is empty, keeping records earlier calls appended to it. This block also runs when an
             ' exception is thrown, so rows written before a failure are kept and still added to
             ' CHKCNT.
-            If OUTCNT = 0 And IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And IO.File.Exists(pPATH) AndAlso New IO.FileInfo(pPATH).Length = 0 Then
                 IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
@@ -222,9 +222,9 @@ Step_end:
             If SW_Strat = True Then
                 fi.Close()
             End If
-            ' A zero-row call deletes the appended file, including earlier records; otherwise this
+            ' A zero-row call deletes the appended file only while empty, keeping earlier records; otherwise this
             ' call's count is added to the running total.
-            If OUTCNT = 0 And IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And IO.File.Exists(pPATH) AndAlso New IO.FileInfo(pPATH).Length = 0 Then
                 IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
@@ -309,9 +309,9 @@ Step_end:
             If SW_Strat = True Then
                 fi.Close()
             End If
-            ' A zero-row call deletes the appended file, including earlier records; otherwise this
+            ' A zero-row call deletes the appended file only while empty, keeping earlier records; otherwise this
             ' call's count is added to the running total.
-            If OUTCNT = 0 And IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And IO.File.Exists(pPATH) AndAlso New IO.FileInfo(pPATH).Length = 0 Then
                 IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
@@ -422,9 +422,9 @@ Step_end:
             If SW_Strat = True Then
                 fi.Close()
             End If
-            ' A zero-row call deletes the appended file, including earlier records; otherwise this
+            ' A zero-row call deletes the appended file only while empty, keeping earlier records; otherwise this
             ' call's count is added to the running total.
-            If OUTCNT = 0 And IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And IO.File.Exists(pPATH) AndAlso New IO.FileInfo(pPATH).Length = 0 Then
                 IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
