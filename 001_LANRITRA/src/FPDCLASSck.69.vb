@@ -115,10 +115,10 @@ Partial Public Class FPDCLASSck
             If bBodyOpenFLG = True Then
                 objSW.Close()
             End If
-            ' With no rows written, the file at pPATH is deleted, including any lines it held
-            ' before this call, because it was opened for append. Otherwise the count is added to
+            ' With no rows written, the file at pPATH is deleted only while it is empty, so lines it
+            ' held before this call, which opened it for append, stay. Otherwise the count is added to
             ' CHKCNT, which nothing here resets.
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -205,7 +205,7 @@ Partial Public Class FPDCLASSck
             If bBodyOpenFLG = True Then
                 objSW.Close()
             End If
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -291,7 +291,7 @@ Partial Public Class FPDCLASSck
             If bBodyOpenFLG = True Then
                 objSW.Close()
             End If
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -384,7 +384,7 @@ Partial Public Class FPDCLASSck
             If bBodyOpenFLG = True Then
                 objSW.Close()
             End If
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -470,7 +470,7 @@ Partial Public Class FPDCLASSck
             If bBodyOpenFLG = True Then
                 objSW.Close()
             End If
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
