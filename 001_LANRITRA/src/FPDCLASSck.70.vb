@@ -113,10 +113,10 @@ Partial Public Class FPDCLASSck
             If OPEN_FLG Then
                 sw.Close()
             End If
-            ' Deletes the whole file when this call wrote no lines, including lines appended to
-            ' the same path by earlier calls, and also after an exception. Otherwise the count is
+            ' Deletes the file when this call wrote no lines and it is empty, also after an
+            ' exception; lines appended to the same path by earlier calls stay. Otherwise the count is
             ' added to CHKCNT, which accumulates across calls.
-            If OUTCNT = 0 And File.Exists(pPATH) = True Then
+            If OUTCNT = 0 And File.Exists(pPATH) = True AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
