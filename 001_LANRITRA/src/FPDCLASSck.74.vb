@@ -113,10 +113,10 @@ Partial Public Class FPDCLASSck
                 DestFile.Close()
             End If
 
-            ' A call that writes no rows deletes the file at pPATH. Otherwise its row count is
+            ' A call that writes no rows deletes the file at pPATH while it is empty. Otherwise its row count is
             ' added to CHKCNT. This runs in Finally, so it also happens after an exception,
             ' using the rows counted up to that point.
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -198,7 +198,7 @@ EXIT_PROC:
                 DestFile.Close()
             End If
 
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -279,7 +279,7 @@ EXIT_PROC:
                 DestFile.Close()
             End If
 
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -377,7 +377,7 @@ EXIT_PROC:
                 DestFile.Close()
             End If
 
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
