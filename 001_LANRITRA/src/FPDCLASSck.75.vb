@@ -101,10 +101,10 @@ Partial Public Class FPDCLASSck
             If OutDo = True Then
                 objBufStreamWriter.Close()
             End If
-            ' With no records, the whole file is deleted, including lines appended by earlier
-            ' calls. Otherwise this call's count is added to CHKCNT, even when a failure happens
+            ' With no records, the file is deleted only while it is empty, so lines appended by
+            ' earlier calls stay. Otherwise this call's count is added to CHKCNT, even when a failure happens
             ' after some rows were written.
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -188,7 +188,7 @@ Partial Public Class FPDCLASSck
             If OutDo = True Then
                 objBufStreamWriter.Close()
             End If
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -273,7 +273,7 @@ Partial Public Class FPDCLASSck
             If OutDo = True Then
                 objBufStreamWriter.Close()
             End If
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
