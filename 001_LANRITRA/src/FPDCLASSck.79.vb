@@ -78,7 +78,7 @@ Partial Public Class FPDCLASSck
                 sw.Close()
             End If
             '対象データ０件の場合ファイルを削除する
-            If OUTCNT = 0 And File.Exists(pPATH) = True Then
+            If OUTCNT = 0 And File.Exists(pPATH) = True AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
@@ -175,7 +175,7 @@ Partial Public Class FPDCLASSck
                 sw.Close()
             End If
             '対象データ０件の場合ファイルを削除する
-            If OUTCNT = 0 And File.Exists(pPATH) = True Then
+            If OUTCNT = 0 And File.Exists(pPATH) = True AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
@@ -270,7 +270,7 @@ Partial Public Class FPDCLASSck
                 sw.Close()
             End If
             '対象データ０件の場合ファイルを削除する
-            If OUTCNT = 0 And File.Exists(pPATH) = True Then
+            If OUTCNT = 0 And File.Exists(pPATH) = True AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
