@@ -349,9 +349,9 @@ Partial Public Class FPDCLASSck
 
         Finally
             If flg = True Then neworder.Close()
-            ' The file is opened for append, so a call that reads no rows deletes pPATH together
-            ' with anything earlier calls appended to it.
-            If OUTCNT = 0 And File.Exists(pPATH) Then
+            ' The file is opened for append, so a call that reads no rows deletes pPATH only while
+            ' it is empty, keeping anything earlier calls appended to it.
+            If OUTCNT = 0 And File.Exists(pPATH) AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
@@ -455,9 +455,9 @@ Partial Public Class FPDCLASSck
 
         Finally
             If flg = True Then neworder.Close()
-            ' Same rule as the 01 record: a call with zero rows deletes the whole appended file,
-            ' not just its own part.
-            If OUTCNT = 0 And File.Exists(pPATH) Then
+            ' Same rule as the 01 record: a call with zero rows deletes the appended file only
+            ' while it is empty.
+            If OUTCNT = 0 And File.Exists(pPATH) AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
