@@ -81,7 +81,7 @@ Partial Public Class FPDCLASSck
             If WW_OPEN Then
                 objFile.Close()
             End If
-            If (OUTCNT = 0) And (System.IO.File.Exists(pPATH) = True) Then
+            If (OUTCNT = 0) And (System.IO.File.Exists(pPATH) = True) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
