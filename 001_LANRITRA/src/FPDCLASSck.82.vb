@@ -283,7 +283,7 @@ Partial Public Class FPDCLASSck
             If kan Then
                 SW.Close()
             End If
-            If OUTCNT = 0 And File.Exists(pPATH) Then
+            If OUTCNT = 0 And File.Exists(pPATH) AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -374,7 +374,7 @@ Partial Public Class FPDCLASSck
             If kan Then
                 SW.Close()
             End If
-            If OUTCNT = 0 And File.Exists(pPATH) Then
+            If OUTCNT = 0 And File.Exists(pPATH) AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
