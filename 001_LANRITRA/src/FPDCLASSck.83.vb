@@ -103,10 +103,10 @@ Partial Public Class FPDCLASSck
             If bOPEN = True Then
                 sw.Close()
             End If
-            ' This runs on errors too. If no row was written in this call, the whole file is
-            ' deleted, including lines appended to it earlier. Otherwise this call's rows are
+            ' This runs on errors too. If no row was written in this call, the file is deleted
+            ' only while it is empty, so lines appended to it earlier stay. Otherwise this call's rows are
             ' added to CHKCNT, even when an error stopped the loop partway.
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -195,7 +195,7 @@ Partial Public Class FPDCLASSck
             If bOPEN = True Then
                 sw.Close()
             End If
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -273,7 +273,7 @@ Partial Public Class FPDCLASSck
             If bOPEN = True Then
                 sw.Close()
             End If
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
