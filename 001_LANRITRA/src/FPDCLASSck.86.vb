@@ -128,11 +128,11 @@ Partial Public Class FPDCLASSck
                 objfile.Close()
             End If
 
-            ' The writer opened in append mode, so when this call writes no rows the whole file at
-            ' pPATH is deleted, including rows earlier calls appended to it. Otherwise this call's
+            ' The writer opened in append mode, so when this call writes no rows the file at pPATH
+            ' is deleted only while it is empty, keeping rows earlier calls appended to it. Otherwise this call's
             ' count is added to CHKCNT. This also runs after an exception, with OUTCNT holding the
             ' rows written before it.
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
@@ -240,7 +240,7 @@ Partial Public Class FPDCLASSck
                 objfile.Close()
             End If
 
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
@@ -347,7 +347,7 @@ Partial Public Class FPDCLASSck
                 objfile.Close()
             End If
 
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
@@ -453,7 +453,7 @@ Partial Public Class FPDCLASSck
                 objfile.Close()
             End If
 
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
@@ -552,7 +552,7 @@ Partial Public Class FPDCLASSck
                 objfile.Close()
             End If
 
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
