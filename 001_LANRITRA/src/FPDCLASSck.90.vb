@@ -105,9 +105,9 @@ Partial Public Class FPDCLASSck
                 objWriter.Close()
             End If
             '件数が０件ならファイル削除
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
-                ' Because the writer appends, a file that already held lines is also deleted when
-                ' this call adds none.
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
+                ' Because the writer appends, a file that already held lines is kept when this
+                ' call adds none; only an empty file is deleted.
                 System.IO.File.Delete(pPATH)
             Else
                 ' Only calls that wrote rows add to the running total.
@@ -214,9 +214,9 @@ Partial Public Class FPDCLASSck
                 objWriter.Close()
             End If
             '件数が０件ならファイル削除
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
-                ' Because the writer appends, a file that already held lines is also deleted when
-                ' this call adds none.
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
+                ' Because the writer appends, a file that already held lines is kept when this
+                ' call adds none; only an empty file is deleted.
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
@@ -310,9 +310,9 @@ Partial Public Class FPDCLASSck
                 objWriter.Close()
             End If
             '件数が０件ならファイル削除
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
-                ' Because the writer appends, a file that already held lines is also deleted when
-                ' this call adds none.
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
+                ' Because the writer appends, a file that already held lines is kept when this
+                ' call adds none; only an empty file is deleted.
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
@@ -403,9 +403,9 @@ Partial Public Class FPDCLASSck
                 objWriter.Close()
             End If
             '件数が０件ならファイル削除
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
-                ' Because the writer appends, a file that already held lines is also deleted when
-                ' this call adds none.
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
+                ' Because the writer appends, a file that already held lines is kept when this
+                ' call adds none; only an empty file is deleted.
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
@@ -506,9 +506,9 @@ Partial Public Class FPDCLASSck
                 objWriter.Close()
             End If
             '件数が０件ならファイル削除
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
-                ' Because the writer appends, a file that already held lines is also deleted when
-                ' this call adds none.
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
+                ' Because the writer appends, a file that already held lines is kept when this
+                ' call adds none; only an empty file is deleted.
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
