@@ -171,9 +171,9 @@ Partial Public Class FPDCLASSck
             If flg_out = True Then
                 出力.Close()
             End If
-            ' A call that writes no rows deletes the whole file. Because the writer appends, this
-            ' also removes lines an earlier call put in the same path.
-            If OUTCNT = 0 And IO.File.Exists(pPATH) Then
+            ' A call that writes no rows deletes the file only while it is empty. Because the writer
+            ' appends, lines an earlier call put in the same path stay.
+            If OUTCNT = 0 And IO.File.Exists(pPATH) AndAlso New IO.FileInfo(pPATH).Length = 0 Then
                 IO.File.Delete(pPATH)
             Else
                 ' CHKCNT is a running total across calls and is not reset here. Calls whose file
@@ -327,7 +327,7 @@ Partial Public Class FPDCLASSck
                 出力.Close()
             End If
 
-            If OUTCNT = 0 And IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And IO.File.Exists(pPATH) AndAlso New IO.FileInfo(pPATH).Length = 0 Then
                 IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -476,7 +476,7 @@ Partial Public Class FPDCLASSck
                 出力.Close()
             End If
 
-            If OUTCNT = 0 And IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And IO.File.Exists(pPATH) AndAlso New IO.FileInfo(pPATH).Length = 0 Then
                 IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -636,7 +636,7 @@ Partial Public Class FPDCLASSck
                 出力.Close()
             End If
 
-            If OUTCNT = 0 And IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And IO.File.Exists(pPATH) AndAlso New IO.FileInfo(pPATH).Length = 0 Then
                 IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -786,7 +786,7 @@ Partial Public Class FPDCLASSck
                 出力.Close()
             End If
 
-            If OUTCNT = 0 And IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And IO.File.Exists(pPATH) AndAlso New IO.FileInfo(pPATH).Length = 0 Then
                 IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
