@@ -122,9 +122,9 @@ Partial Public Class FPDCLASSck
                 oWriter.Close()
             End If
 
-            ' pPATH is deleted whenever this call wrote no lines, whatever the file held before it
-            ' was opened for append. Otherwise this call's lines are added to CHKCNT.
-            If (OUTCNT) = 0 And System.IO.File.Exists(pPATH) = True Then
+            ' pPATH is deleted when this call wrote no lines and the file is empty, so lines it held
+            ' before it was opened for append stay. Otherwise this call's lines are added to CHKCNT.
+            If (OUTCNT) = 0 And System.IO.File.Exists(pPATH) = True AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
@@ -237,7 +237,7 @@ Partial Public Class FPDCLASSck
                 oWriter.Close()
             End If
 
-            If (OUTCNT) = 0 And System.IO.File.Exists(pPATH) = True Then
+            If (OUTCNT) = 0 And System.IO.File.Exists(pPATH) = True AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
@@ -340,7 +340,7 @@ Partial Public Class FPDCLASSck
                 oWriter.Close()
             End If
 
-            If (OUTCNT) = 0 And System.IO.File.Exists(pPATH) = True Then
+            If (OUTCNT) = 0 And System.IO.File.Exists(pPATH) = True AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
@@ -443,7 +443,7 @@ Partial Public Class FPDCLASSck
                 oWriter.Close()
             End If
 
-            If (OUTCNT) = 0 And System.IO.File.Exists(pPATH) = True Then
+            If (OUTCNT) = 0 And System.IO.File.Exists(pPATH) = True AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
@@ -555,7 +555,7 @@ Partial Public Class FPDCLASSck
                 oWriter.Close()
             End If
 
-            If (OUTCNT) = 0 And System.IO.File.Exists(pPATH) = True Then
+            If (OUTCNT) = 0 And System.IO.File.Exists(pPATH) = True AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
