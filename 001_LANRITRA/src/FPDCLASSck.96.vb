@@ -111,7 +111,7 @@ Partial Public Class FPDCLASSck
 
             ' Because the writer appends, a call that writes no rows also removes anything earlier
             ' calls wrote to the same path.
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 ' CHKCNT is never reset here and adds up across calls.
@@ -214,7 +214,7 @@ Partial Public Class FPDCLASSck
                 sw.Close()
             End If
 
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
