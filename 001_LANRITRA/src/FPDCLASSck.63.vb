@@ -117,7 +117,7 @@ Partial Public Class FPDCLASSck
                 CHKCNT = CHKCNT + OUTCNT
             End If
 
-            cn.Dispose()
+            If cn IsNot Nothing Then cn.Dispose()
         End Try
         Return True
     End Function
@@ -200,7 +200,7 @@ Partial Public Class FPDCLASSck
                 CHKCNT = CHKCNT + OUTCNT
             End If
 
-            cn.Dispose()
+            If cn IsNot Nothing Then cn.Dispose()
         End Try
         Return True
     End Function
@@ -284,7 +284,7 @@ Partial Public Class FPDCLASSck
                 CHKCNT = CHKCNT + OUTCNT
             End If
 
-            cn.Dispose()
+            If cn IsNot Nothing Then cn.Dispose()
         End Try
         Return True
     End Function
