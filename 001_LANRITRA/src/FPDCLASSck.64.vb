@@ -210,7 +210,7 @@ Partial Public Class FPDCLASSck
                 CHKCNT += OUTCNT
             End If
 
-            DR.Dispose()
+            If DR IsNot Nothing Then DR.Dispose()
         End Try
     End Function
 
@@ -314,7 +314,7 @@ Partial Public Class FPDCLASSck
                 CHKCNT += OUTCNT
             End If
 
-            DR.Dispose()
+            If DR IsNot Nothing Then DR.Dispose()
         End Try
 
         基FD02101 = True
@@ -402,7 +402,7 @@ Partial Public Class FPDCLASSck
                 CHKCNT += OUTCNT
             End If
 
-            DR.Dispose()
+            If DR IsNot Nothing Then DR.Dispose()
         End Try
 
         基FD02102 = True
@@ -490,7 +490,7 @@ Partial Public Class FPDCLASSck
                 CHKCNT += OUTCNT
             End If
 
-            DR.Dispose()
+            If DR IsNot Nothing Then DR.Dispose()
         End Try
 
         基FD02103 = True
