@@ -87,7 +87,7 @@ Partial Public Class FPDCLASSck
                 CHKCNT = CHKCNT + OUTCNT
             End If
             'CLOSE
-            MySelection.Dispose()
+            If MySelection IsNot Nothing Then MySelection.Dispose()
 
 
         End Try
