@@ -192,7 +192,7 @@ Partial Public Class FPDCLASSck
             Else
                 CHKCNT += OUTCNT
             End If
-            MySr.Dispose()
+            If MySr IsNot Nothing Then MySr.Dispose()
         End Try
     End Function
 
@@ -288,7 +288,7 @@ Partial Public Class FPDCLASSck
             Else
                 CHKCNT += OUTCNT
             End If
-            MySr.Dispose()
+            If MySr IsNot Nothing Then MySr.Dispose()
         End Try
 
         Return True
@@ -379,7 +379,7 @@ Partial Public Class FPDCLASSck
             Else
                 CHKCNT += OUTCNT
             End If
-            MySr.Dispose()
+            If MySr IsNot Nothing Then MySr.Dispose()
         End Try
 
         Return True
