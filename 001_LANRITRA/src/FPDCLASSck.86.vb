@@ -139,7 +139,7 @@ Partial Public Class FPDCLASSck
             End If
 
 
-            myReader.Dispose()
+            If myReader IsNot Nothing Then myReader.Dispose()
 
         End Try
 
@@ -247,7 +247,7 @@ Partial Public Class FPDCLASSck
             End If
 
 
-            myReader.Dispose()
+            If myReader IsNot Nothing Then myReader.Dispose()
 
         End Try
 
@@ -354,7 +354,7 @@ Partial Public Class FPDCLASSck
             End If
 
 
-            myReader.Dispose()
+            If myReader IsNot Nothing Then myReader.Dispose()
 
         End Try
 
@@ -460,7 +460,7 @@ Partial Public Class FPDCLASSck
             End If
 
 
-            myReader.Dispose()
+            If myReader IsNot Nothing Then myReader.Dispose()
 
         End Try
 
@@ -559,7 +559,7 @@ Partial Public Class FPDCLASSck
             End If
 
 
-            myReader.Dispose()
+            If myReader IsNot Nothing Then myReader.Dispose()
 
         End Try
 
