@@ -131,7 +131,7 @@ Partial Public Class FPDCLASSck
                 ' call that writes nothing adds nothing to it.
                 CHKCNT = CHKCNT + OUTCNT
             End If
-            READER.Dispose()
+            If READER IsNot Nothing Then READER.Dispose()
         End Try
 
 SKIP:
@@ -224,7 +224,7 @@ SKIP:
             Else
                 CHKCNT = CHKCNT + OUTCNT
             End If
-            READER.Dispose()
+            If READER IsNot Nothing Then READER.Dispose()
         End Try
 
 SKIP:
@@ -316,7 +316,7 @@ SKIP:
             Else
                 CHKCNT = CHKCNT + OUTCNT
             End If
-            READER.Dispose()
+            If READER IsNot Nothing Then READER.Dispose()
         End Try
 
 SKIP:
@@ -417,7 +417,7 @@ SKIP:
             Else
                 CHKCNT = CHKCNT + OUTCNT
             End If
-            READER.Dispose()
+            If READER IsNot Nothing Then READER.Dispose()
         End Try
 
 SKIP:
@@ -509,7 +509,7 @@ SKIP:
             Else
                 CHKCNT = CHKCNT + OUTCNT
             End If
-            READER.Dispose()
+            If READER IsNot Nothing Then READER.Dispose()
         End Try
 
 SKIP:
