@@ -114,7 +114,7 @@ Partial Public Class FPDCLASSck
                 CHKCNT = CHKCNT + OUTCNT
             End If
 
-            RS.Dispose()
+            If RS IsNot Nothing Then RS.Dispose()
         End Try
 
         基FD021F406 = True
@@ -222,7 +222,7 @@ Partial Public Class FPDCLASSck
                 CHKCNT = CHKCNT + OUTCNT
             End If
 
-            RS.Dispose()
+            If RS IsNot Nothing Then RS.Dispose()
         End Try
         基FD021F413 = True
 
@@ -318,7 +318,7 @@ Partial Public Class FPDCLASSck
                 CHKCNT = CHKCNT + OUTCNT
             End If
 
-            RS.Dispose()
+            If RS IsNot Nothing Then RS.Dispose()
         End Try
         基FD021F414 = True
 
@@ -411,7 +411,7 @@ Partial Public Class FPDCLASSck
                 CHKCNT = CHKCNT + OUTCNT
             End If
 
-            RS.Dispose()
+            If RS IsNot Nothing Then RS.Dispose()
         End Try
         基FD021F415 = True
 
@@ -514,7 +514,7 @@ Partial Public Class FPDCLASSck
                 CHKCNT = CHKCNT + OUTCNT
             End If
 
-            RS.Dispose()
+            If RS IsNot Nothing Then RS.Dispose()
         End Try
 
         基FD021F416 = True
