@@ -181,7 +181,7 @@ Partial Public Class FPDCLASSck
                 CHKCNT += OUTCNT
             End If
 
-            DR.Dispose()
+            If DR IsNot Nothing Then DR.Dispose()
 
         End Try
 
@@ -333,7 +333,7 @@ Partial Public Class FPDCLASSck
                 CHKCNT += OUTCNT
             End If
 
-            DR.Dispose()
+            If DR IsNot Nothing Then DR.Dispose()
 
         End Try
 
@@ -482,7 +482,7 @@ Partial Public Class FPDCLASSck
                 CHKCNT += OUTCNT
             End If
 
-            DR.Dispose()
+            If DR IsNot Nothing Then DR.Dispose()
 
         End Try
 
@@ -642,7 +642,7 @@ Partial Public Class FPDCLASSck
                 CHKCNT += OUTCNT
             End If
 
-            DR.Dispose()
+            If DR IsNot Nothing Then DR.Dispose()
 
         End Try
 
@@ -792,7 +792,7 @@ Partial Public Class FPDCLASSck
                 CHKCNT += OUTCNT
             End If
 
-            DR.Dispose()
+            If DR IsNot Nothing Then DR.Dispose()
 
         End Try
 
