@@ -118,7 +118,7 @@ Partial Public Class FPDCLASSck
                 CHKCNT = CHKCNT + OUTCNT
             End If
 
-            DBw1.Dispose()
+            If DBw1 IsNot Nothing Then DBw1.Dispose()
 
         End Try
         基FD021F4続17 = True
@@ -220,7 +220,7 @@ Partial Public Class FPDCLASSck
                 CHKCNT = CHKCNT + OUTCNT
             End If
 
-            DBw1.Dispose()
+            If DBw1 IsNot Nothing Then DBw1.Dispose()
 
         End Try
         基FD021F4続18 = True
