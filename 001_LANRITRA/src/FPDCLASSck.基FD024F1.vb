@@ -117,7 +117,7 @@ Partial Public Class FPDCLASSck
 
             If FileOpen Then sw.Close()
 
-            If OUTCNT = 0 And File.Exists(pPATH) Then
+            If OUTCNT = 0 And File.Exists(pPATH) AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
@@ -235,7 +235,7 @@ Partial Public Class FPDCLASSck
 
             If FileOpen Then sw.Close()
 
-            If OUTCNT = 0 And File.Exists(pPATH) Then
+            If OUTCNT = 0 And File.Exists(pPATH) AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
@@ -348,9 +348,9 @@ Partial Public Class FPDCLASSck
 
             If fst = True Then objSw.Close()
 
-            ' The whole file is deleted when this call wrote no line, even if earlier calls
-            ' appended to it.
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            ' When this call wrote no line, the file is deleted only while it is still empty, so
+            ' lines that earlier calls appended stay.
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
@@ -390,8 +390,8 @@ bye:
         wSQLSTR &= ",tb2.H040I As tb2_H040I"
         wSQLSTR &= " from 様式24HF012 As tb1 "
         ' Inner join: a record is written only when both tables hold a row with the same year,
-        ' prefecture and insurer. If either is missing, nothing is written and the file is
-        ' deleted.
+        ' prefecture and insurer. If either is missing, nothing is written, and the file is
+        ' deleted if it is still empty.
         wSQLSTR &= " inner join 様式24HF013 As tb2 On tb1.年度 = tb2.年度 And tb1.都道府県番号 = tb2.都道府県番号 And tb1.保険者番号 = tb2.保険者番号"
         wSQLSTR &= "  where tb1.年度='" & pﾈﾝﾄﾞ.Replace("'", "''") & "'   and   tb1.都道府県番号=" & Val(pﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ) & "   and   tb1.保険者番号=" & Val(pﾎｹﾝｼｬﾊﾞﾝｺﾞｳ)
         ' Columns are qualified with tb1 because both joined tables share these column names.
@@ -456,7 +456,7 @@ bye:
             If FC = True Then
                 wFILE.Close()
             End If
-            If OUTCNT = 0 And File.Exists(pPATH) = True Then
+            If OUTCNT = 0 And File.Exists(pPATH) = True AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT

@@ -42,7 +42,7 @@ Partial Public Class FPDCLASSck
         fileOpen = True            'ファイルオープン
         Try
             ' Reset here so the Finally counts only this call's rows. If the query itself fails,
-            ' the count stays 0 and the file is deleted.
+            ' the count stays 0 and the file is deleted while it is still empty.
             OUTCNT = 0
             OdbcRd = DBC.ExecuteSql2(strSQL)
             If OdbcRd.HasRows = True Then
@@ -92,10 +92,10 @@ Partial Public Class FPDCLASSck
             ' On the exception path the writer is still open. Closing it first lets the next line
             ' delete the file.
             If fileOpen Then sw2.Close()            'ファイルクローズ
-            ' With no rows the whole file is deleted, including any lines it held before this
-            ' call. Otherwise the count is added to CHKCNT. This also happens when an exception is
+            ' With no rows the file is deleted only while it is still empty, so lines that earlier
+            ' calls appended stay. Otherwise the count is added to CHKCNT. This also happens when an exception is
             ' leaving after some rows were written, and those rows stay in the file.
-            If OUTCNT = 0 And File.Exists(pPATH) = True Then File.Delete(pPATH) Else CHKCNT += OUTCNT '2016/01/08 タイトルのみの場合は削除する
+            If OUTCNT = 0 And File.Exists(pPATH) = True AndAlso New FileInfo(pPATH).Length = 0 Then File.Delete(pPATH) Else CHKCNT += OUTCNT '2016/01/08 タイトルのみの場合は削除する
             If OdbcRd IsNot Nothing Then OdbcRd.Dispose()
         End Try
         Return True
@@ -163,7 +163,7 @@ Partial Public Class FPDCLASSck
             Throw New Exception("基FD02526 " & ex.Message, ex)
         Finally
             If fileOpen Then sw2.Close()            'ファイルクローズ
-            If OUTCNT = 0 And File.Exists(pPATH) = True Then File.Delete(pPATH) Else CHKCNT += OUTCNT '2016/01/08 タイトルのみの場合は削除する
+            If OUTCNT = 0 And File.Exists(pPATH) = True AndAlso New FileInfo(pPATH).Length = 0 Then File.Delete(pPATH) Else CHKCNT += OUTCNT '2016/01/08 タイトルのみの場合は削除する
             If OdbcRd IsNot Nothing Then OdbcRd.Dispose()
         End Try
         Return True
@@ -231,7 +231,7 @@ Partial Public Class FPDCLASSck
             Throw New Exception("基FD02527 " & ex.Message, ex)
         Finally
             If fileOpen Then sw2.Close()            'ファイルクローズ
-            If OUTCNT = 0 And File.Exists(pPATH) = True Then File.Delete(pPATH) Else CHKCNT += OUTCNT '2016/01/08 タイトルのみの場合は削除する
+            If OUTCNT = 0 And File.Exists(pPATH) = True AndAlso New FileInfo(pPATH).Length = 0 Then File.Delete(pPATH) Else CHKCNT += OUTCNT '2016/01/08 タイトルのみの場合は削除する
             If OdbcRd IsNot Nothing Then OdbcRd.Dispose()
         End Try
         Return True
@@ -300,7 +300,7 @@ Partial Public Class FPDCLASSck
             Throw New Exception("基FD02528 " & ex.Message, ex)
         Finally
             If fileOpen Then sw2.Close()            'ファイルクローズ
-            If OUTCNT = 0 And File.Exists(pPATH) = True Then File.Delete(pPATH) Else CHKCNT += OUTCNT '2016/01/08 タイトルのみの場合は削除する
+            If OUTCNT = 0 And File.Exists(pPATH) = True AndAlso New FileInfo(pPATH).Length = 0 Then File.Delete(pPATH) Else CHKCNT += OUTCNT '2016/01/08 タイトルのみの場合は削除する
             If OdbcRd IsNot Nothing Then OdbcRd.Dispose()
         End Try
         Return True
@@ -368,7 +368,7 @@ Partial Public Class FPDCLASSck
             Throw New Exception("基FD02529 " & ex.Message, ex)
         Finally
             If fileOpen Then sw2.Close()            'ファイルクローズ
-            If OUTCNT = 0 And File.Exists(pPATH) = True Then File.Delete(pPATH) Else CHKCNT += OUTCNT '2016/01/08 タイトルのみの場合は削除する
+            If OUTCNT = 0 And File.Exists(pPATH) = True AndAlso New FileInfo(pPATH).Length = 0 Then File.Delete(pPATH) Else CHKCNT += OUTCNT '2016/01/08 タイトルのみの場合は削除する
             If OdbcRd IsNot Nothing Then OdbcRd.Dispose()
         End Try
         Return True
@@ -430,7 +430,7 @@ Partial Public Class FPDCLASSck
             Throw New Exception("基FD02530 " & ex.Message, ex)
         Finally
             If fileOpen Then sw2.Close()            'ファイルクローズ
-            If OUTCNT = 0 And File.Exists(pPATH) = True Then File.Delete(pPATH) Else CHKCNT += OUTCNT '2016/01/08 タイトルのみの場合は削除する
+            If OUTCNT = 0 And File.Exists(pPATH) = True AndAlso New FileInfo(pPATH).Length = 0 Then File.Delete(pPATH) Else CHKCNT += OUTCNT '2016/01/08 タイトルのみの場合は削除する
             If OdbcRd IsNot Nothing Then OdbcRd.Dispose()
         End Try
         Return True
