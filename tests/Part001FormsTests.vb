@@ -172,6 +172,18 @@ Public Class Part001FormsTests
         OpenForm(s, "様02_1F1N")
         s.Post(Nothing, "ﾁｪｯｸボタン")
         Assert.False(String.IsNullOrEmpty(Errors("K1F1001")), Alerts(s))
+
+        ' 2-4 附表(その1)続: the mark of a field put right on the same page goes at the next check.
+        s.Get(Menu)
+        OpenForm(s, "様02_4F2N")
+        s.Post(New Dictionary(Of String, String) From {{"H01001", "二番町"}}, "登録ボタン")
+        s.Get(Menu)
+        OpenForm(s, "様02_4F1N")
+        s.Post(Nothing, "ﾁｪｯｸボタン")
+        Assert.Equal("ERR", s.Value("K041MK"))
+        s.Post(New Dictionary(Of String, String) From {{"H04101", "1"}}, "登録ボタン")
+        s.Post(Nothing, "ﾁｪｯｸボタン")
+        Assert.Equal("", s.Value("K041MK"))
     End Sub
 
     <Fact>
