@@ -341,6 +341,9 @@ Public Class Part001ExchangeTests
     <Fact>
     Public Sub Fmenu2_ChecksAndDownloadsTheNationalFile_ReadsItBack_RefusesAnotherYear()
         PrefectureForms()
+        ' 様式21HF3N (CH1F700.KEN) filled and 様式21HF3 (CH1F300.KEN, read first into the same table) empty.
+        SiteFixture.Execute("kl000", "DELETE FROM 様式21HF3; DELETE FROM 様式21HF3N; DELETE FROM 様式21HF32N;" &
+            "INSERT INTO 様式21HF3N (年度, 都道府県番号, 保険者番号, h07101) VALUES ('2024-01-01', 13, 1, 7); INSERT INTO 様式21HF32N (年度, 都道府県番号, 保険者番号) VALUES ('2024-01-01', 13, 1);")
         SiteFixture.Execute("kl000", "DELETE FROM 調状況Ｆ WHERE " & Key & " AND div = 'K'; INSERT INTO 調状況Ｆ (nendo, tcd, hcd, div, 完了Ｆ) VALUES ('2024-01-01', 13, 1, 'K', 1);")
         Dim s = Kiban("ken13", "pass13")
         ChooseInsurers(s, 1)
@@ -378,7 +381,7 @@ Public Class Part001ExchangeTests
         Assert.Equal("application/octet-stream", s.ContentType)
         Dim national = s.Bytes
 
-        SiteFixture.Execute("kl000", "DELETE FROM 様式2H WHERE 保険者番号 = 1;")
+        SiteFixture.Execute("kl000", "DELETE FROM 様式2H WHERE 保険者番号 = 1; UPDATE 様式21HF3N SET h07101 = 0 WHERE " & FormKey & ";")
         s.Get("基FMENU2.aspx")
         s.Post(Fields("入出", "入出2", "__EVENTTARGET", "入出2"))
         Dim noBox = Fields("圧縮ファイル", Nothing)
@@ -399,6 +402,7 @@ Public Class Part001ExchangeTests
         s.Post(Nothing, "Button3")
         Assert.Equal("「保険基盤」データ入力処理が完了しました。", s.Value("MSG_STR"))
         Assert.Equal("100", SiteFixture.Scalar("kl000", "SELECT h093 FROM 様式2H WHERE " & FormKey))
+        Assert.Equal("7", SiteFixture.Scalar("kl000", "SELECT h07101 FROM 様式21HF3N WHERE " & FormKey))
         Assert.False(File.Exists(RunFile("up", "CH202413.lzh")))
         Assert.Equal(national, File.ReadAllBytes(RunFile("comp", "CH202413.lzh")))
     End Sub
