@@ -52,58 +52,58 @@ Partial Public Class FPDCLASSck
 
                     If CDbl(入力WK(24, C)) = gNO1 Then
                         WS00 = WS00 & WS15 & "H010" & gINDX.ToString("00") &
-                           " = '" & SQL文字化F3(入力WK(1, C)) & "'"                                  '１：有,2：無
+                           " = " & ToSqlTextLiteral(入力WK(1, C))                                  '１：有,2：無
                         WS15 = ","
                     End If
                     If CDbl(入力WK(24, C)) = gNO1 Then
                         WS00 = WS00 & WS15 & "H071" & gINDX.ToString("00") &
-                           " = " & SQL数値化F3(入力WK(2, C))                                      '選択回答
+                           " = " & 数値項目値(入力WK(2, C))                                      '選択回答
                         WS15 = ","
                     End If
                     If CDbl(入力WK(24, C)) = gNO1 Then
                         WS00 = WS00 & WS15 & "H078" & gINDX.ToString("00") &
-                           " = " & SQL数値化F3(入力WK(3, C))                                      '明治40～
+                           " = " & 数値項目値(入力WK(3, C))                                      '明治40～
                         WS15 = ","
                     End If
                     If CDbl(入力WK(24, C)) = gNO1 Then
                         WS00 = WS00 & WS15 & "H079" & gINDX.ToString("00") &
-                           " = " & SQL数値化F3(入力WK(4, C))                                      '平成元～
+                           " = " & 数値項目値(入力WK(4, C))                                      '平成元～
                         WS15 = ","
                     End If
                     If CDbl(入力WK(24, C)) = gNO1 Then
                         WS00 = WS00 & WS15 & "H080" & gINDX.ToString("00") &
-                           " = " & SQL数値化F3(入力WK(5, C))                                      '令和元～
+                           " = " & 数値項目値(入力WK(5, C))                                      '令和元～
                         WS15 = ","
                     End If
                     If CDbl(入力WK(24, C)) = gNO3 Then
                         WS00 = WS00 & WS15 & "H081" & gINDX.ToString("00") &
-                           " = " & SQL数値化F3(入力WK(2, C))                                        '選択回答
+                           " = " & 数値項目値(入力WK(2, C))                                        '選択回答
                         WS15 = ","
                     End If
                     If CDbl(入力WK(24, C)) = gNO3 Then
                         WS00 = WS00 & WS15 & "H088" & gINDX.ToString("00") &
-                           " = " & SQL数値化F3(入力WK(3, C))                                        '明治40～
+                           " = " & 数値項目値(入力WK(3, C))                                        '明治40～
                         WS15 = ","
                     End If
                     If CDbl(入力WK(24, C)) = gNO3 Then
                         WS00 = WS00 & WS15 & "H089" & gINDX.ToString("00") &
-                           " = " & SQL数値化F3(入力WK(4, C))                                        '平成元～
+                           " = " & 数値項目値(入力WK(4, C))                                        '平成元～
                         WS15 = ","
                     End If
                     If CDbl(入力WK(24, C)) = gNO3 Then
                         WS00 = WS00 & WS15 & "H090" & gINDX.ToString("00") &
-                           " = " & SQL数値化F3(入力WK(5, C))                                        '令和元～
+                           " = " & 数値項目値(入力WK(5, C))                                        '令和元～
                         WS15 = ","
                     End If
                     'データセット
-                    WS00 = WS00 & WS15 & "省令8条 = '" &
-                           SQL文字化F3(ワーク参照2("CONTL", "算定省令", "NENDO=" & SQL数値化F3(WS01) & " AND TCD=" &
-                           SQL数値化F3(WS03) & " AND HCD=" & SQL数値化F3(WS04), 0)) & "'"
+                    WS00 = WS00 & WS15 & "省令8条 = " &
+                           ToSqlTextLiteral(ワーク参照2("CONTL", "算定省令", "NENDO=" & 数値項目値(WS01) & " AND TCD=" &
+                           数値項目値(WS03) & " AND HCD=" & 数値項目値(WS04), 0))
                     WS15 = ","
                     WS00 = WS00 & " WHERE "
-                    WS00 = WS00 & "年度 = '" & SQL文字化F3(WS02) & "'"                      '年度
-                    WS00 = WS00 & " AND 都道府県番号 = " & SQL数値化F3(入力WK(22, C))      '都道府県番号
-                    WS00 = WS00 & " AND 保険者番号 = " & SQL数値化F3(入力WK(23, C))        '保険者番号
+                    WS00 = WS00 & "年度 = " & ToSqlTextLiteral(WS02)                      '年度
+                    WS00 = WS00 & " AND 都道府県番号 = " & 数値項目値(入力WK(22, C))      '都道府県番号
+                    WS00 = WS00 & " AND 保険者番号 = " & 数値項目値(入力WK(23, C))        '保険者番号
                     If CDbl(入力WK(24, C)) = gNO1 Or CDbl(入力WK(24, C)) = gNO3 Then
                         Me.DBC.ExecuteSql5(WS00)
                     End If
@@ -113,69 +113,69 @@ Partial Public Class FPDCLASSck
                     WS00 = WS00 & "   SET "
                     If CDbl(入力WK(24, C)) = gNO2 Then
                         WS00 = WS00 & WS15 & "H111" & gINDX.ToString("00") &
-                           " = " & SQL数値化F3(入力WK(2, C))                                      '選択回答
+                           " = " & 数値項目値(入力WK(2, C))                                      '選択回答
                         WS15 = ","
                     End If
                     If CDbl(入力WK(24, C)) = gNO2 Then
                         WS00 = WS00 & WS15 & "H118" & gINDX.ToString("00") &
-                           " = " & SQL数値化F3(入力WK(3, C))                                      '明治40～
+                           " = " & 数値項目値(入力WK(3, C))                                      '明治40～
                         WS15 = ","
                     End If
                     If CDbl(入力WK(24, C)) = gNO2 Then
                         WS00 = WS00 & WS15 & "H119" & gINDX.ToString("00") &
-                           " = " & SQL数値化F3(入力WK(4, C))                                      '平成元～
+                           " = " & 数値項目値(入力WK(4, C))                                      '平成元～
                         WS15 = ","
                     End If
                     If CDbl(入力WK(24, C)) = gNO2 Then
                         WS00 = WS00 & WS15 & "H120" & gINDX.ToString("00") &
-                           " = " & SQL数値化F3(入力WK(5, C))                                      '令和元～
+                           " = " & 数値項目値(入力WK(5, C))                                      '令和元～
                         WS15 = ","
                     End If
                     If CDbl(入力WK(24, C)) = gNO4 Then
                         WS00 = WS00 & WS15 & "H091" & gINDX.ToString("00") &
-                           " = " & SQL数値化F3(入力WK(2, C))                                        '選択回答
+                           " = " & 数値項目値(入力WK(2, C))                                        '選択回答
                         WS15 = ","
                     End If
                     If CDbl(入力WK(24, C)) = gNO4 Then
                         WS00 = WS00 & WS15 & "H098" & gINDX.ToString("00") &
-                           " = " & SQL数値化F3(入力WK(3, C))                                        '明治40～
+                           " = " & 数値項目値(入力WK(3, C))                                        '明治40～
                         WS15 = ","
                     End If
                     If CDbl(入力WK(24, C)) = gNO4 Then
                         WS00 = WS00 & WS15 & "H099" & gINDX.ToString("00") &
-                           " = " & SQL数値化F3(入力WK(4, C))                                        '平成元～
+                           " = " & 数値項目値(入力WK(4, C))                                        '平成元～
                         WS15 = ","
                     End If
                     If CDbl(入力WK(24, C)) = gNO4 Then
                         WS00 = WS00 & WS15 & "H100" & gINDX.ToString("00") &
-                           " = " & SQL数値化F3(入力WK(5, C))                                        '令和元～
+                           " = " & 数値項目値(入力WK(5, C))                                        '令和元～
                         WS15 = ","
                     End If
                     If CDbl(入力WK(24, C)) = gNO5 Then
                         WS00 = WS00 & WS15 & "H101" & gINDX.ToString("00") &
-                           " = " & SQL数値化F3(入力WK(2, C))                                        '選択回答
+                           " = " & 数値項目値(入力WK(2, C))                                        '選択回答
                         WS15 = ","
                     End If
                     If CDbl(入力WK(24, C)) = gNO5 Then
                         WS00 = WS00 & WS15 & "H108" & gINDX.ToString("00") &
-                           " = " & SQL数値化F3(入力WK(3, C))                                        '明治40～
+                           " = " & 数値項目値(入力WK(3, C))                                        '明治40～
                         WS15 = ","
                     End If
                     If CDbl(入力WK(24, C)) = gNO5 Then
                         WS00 = WS00 & WS15 & "H109" & gINDX.ToString("00") &
-                           " = " & SQL数値化F3(入力WK(4, C))                                        '平成元～
+                           " = " & 数値項目値(入力WK(4, C))                                        '平成元～
                         WS15 = ","
                     End If
                     If CDbl(入力WK(24, C)) = gNO5 Then
                         WS00 = WS00 & WS15 & "H110" & gINDX.ToString("00") &
-                           " = " & SQL数値化F3(入力WK(5, C))                                        '令和元～
+                           " = " & 数値項目値(入力WK(5, C))                                        '令和元～
                         WS15 = ","
                     End If
                     'データセット
                     WS00 = WS00 & " WHERE "
-                    WS00 = WS00 & "年度 = '" & SQL文字化F3(WS02) & "'"                    '年度
-                    WS00 = WS00 & " AND 都道府県番号 = " & SQL数値化F3(入力WK(22, C))    '都道府県番号
-                    WS00 = WS00 & " AND 保険者番号 = " & SQL数値化F3(入力WK(23, C))      '保険者番号
+                    WS00 = WS00 & "年度 = " & ToSqlTextLiteral(WS02)                    '年度
+                    WS00 = WS00 & " AND 都道府県番号 = " & 数値項目値(入力WK(22, C))    '都道府県番号
+                    WS00 = WS00 & " AND 保険者番号 = " & 数値項目値(入力WK(23, C))      '保険者番号
                     If CDbl(入力WK(24, C)) = gNO2 Or CDbl(入力WK(24, C)) = gNO4 Or CDbl(入力WK(24, C)) = gNO5 Then
                         Me.DBC.ExecuteSql5(WS00)
                     End If
@@ -220,13 +220,13 @@ Partial Public Class FPDCLASSck
                     WS00 = WS00 & "UPDATE 様式24HF032"
                     WS00 = WS00 & "   SET "
                     If CDbl(入力WK(24, C)) = 21 Then
-                        WS00 = WS00 & WS15 & "入力フラグ = " & SQL数値化F3(入力WK(1, C))
+                        WS00 = WS00 & WS15 & "入力フラグ = " & 数値項目値(入力WK(1, C))
                         WS15 = ","
                     End If
                     WS00 = WS00 & " WHERE "
-                    WS00 = WS00 & "年度 = '" & SQL文字化F3(WS02) & "'"                      '年度
-                    WS00 = WS00 & " AND 都道府県番号 = " & SQL数値化F3(入力WK(22, C))      '都道府県番号
-                    WS00 = WS00 & " AND 保険者番号 = " & SQL数値化F3(入力WK(23, C))        '保険者番号
+                    WS00 = WS00 & "年度 = " & ToSqlTextLiteral(WS02)                      '年度
+                    WS00 = WS00 & " AND 都道府県番号 = " & 数値項目値(入力WK(22, C))      '都道府県番号
+                    WS00 = WS00 & " AND 保険者番号 = " & 数値項目値(入力WK(23, C))        '保険者番号
                     If CDbl(入力WK(24, C)) = 21 Then
                         Me.DBC.ExecuteSql5(WS00)
                     End If
@@ -238,14 +238,6 @@ Partial Public Class FPDCLASSck
         End Try
 
         Return True
-    End Function
-
-    Private Shared Function SQL数値化F3(ByVal v As String) As String
-        Return Decimal.Parse(v, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture).ToString(Globalization.CultureInfo.InvariantCulture)
-    End Function
-
-    Private Shared Function SQL文字化F3(ByVal v As String) As String
-        Return If(v, "").Replace("'", "''")
     End Function
 #End Region
 #Region "その他"

@@ -40,55 +40,55 @@ Partial Public Class FPDCLASSck
                     strSQL = strSQL & "UPDATE 様式24HF04N"
                     strSQL = strSQL & "   SET "
                     If 入力WK(24, pRow) = 25 Then
-                        strSQL = strSQL & strCMM & "H091I = " & 数値文字(入力WK(2, pRow))
+                        strSQL = strSQL & strCMM & "H091I = " & 数値項目値(入力WK(2, pRow))
                         strCMM = ","
                     End If
                     If 入力WK(24, pRow) = 25 Then
-                        strSQL = strSQL & strCMM & "H211I = " & 数値文字(入力WK(3, pRow))
+                        strSQL = strSQL & strCMM & "H211I = " & 数値項目値(入力WK(3, pRow))
                         strCMM = ","
                     End If
                     If 入力WK(24, pRow) = 25 Then
-                        strSQL = strSQL & strCMM & "H092I = " & 数値文字(入力WK(4, pRow))
+                        strSQL = strSQL & strCMM & "H092I = " & 数値項目値(入力WK(4, pRow))
                         strCMM = ","
                     End If
                     If 入力WK(24, pRow) = 25 Then
-                        strSQL = strSQL & strCMM & "H093I = " & 数値文字(入力WK(5, pRow))
+                        strSQL = strSQL & strCMM & "H093I = " & 数値項目値(入力WK(5, pRow))
                         strCMM = ","
                     End If
                     If 入力WK(24, pRow) = 25 Then
-                        strSQL = strSQL & strCMM & "H094I = " & 数値文字(入力WK(6, pRow))
+                        strSQL = strSQL & strCMM & "H094I = " & 数値項目値(入力WK(6, pRow))
                         strCMM = ","
                     End If
                     If 入力WK(24, pRow) = 25 Then
-                        strSQL = strSQL & strCMM & "H212I = " & 数値文字(入力WK(7, pRow))
+                        strSQL = strSQL & strCMM & "H212I = " & 数値項目値(入力WK(7, pRow))
                         strCMM = ","
                     End If
                     If 入力WK(24, pRow) = 25 Then
-                        strSQL = strSQL & strCMM & "H095I = " & 数値文字(入力WK(8, pRow))
+                        strSQL = strSQL & strCMM & "H095I = " & 数値項目値(入力WK(8, pRow))
                         strCMM = ","
                     End If
                     If 入力WK(24, pRow) = 25 Then
-                        strSQL = strSQL & strCMM & "H096I = " & 数値文字(入力WK(9, pRow))
+                        strSQL = strSQL & strCMM & "H096I = " & 数値項目値(入力WK(9, pRow))
                         strCMM = ","
                     End If
                     If 入力WK(24, pRow) = 25 Then
-                        strSQL = strSQL & strCMM & "H097I = " & 数値文字(入力WK(10, pRow))
+                        strSQL = strSQL & strCMM & "H097I = " & 数値項目値(入力WK(10, pRow))
                         strCMM = ","
                     End If
                     If 入力WK(24, pRow) = 25 Then
-                        strSQL = strSQL & strCMM & "H213I = " & 数値文字(入力WK(11, pRow))
+                        strSQL = strSQL & strCMM & "H213I = " & 数値項目値(入力WK(11, pRow))
                         strCMM = ","
                     End If
                     If 入力WK(24, pRow) = 25 Then
-                        strSQL = strSQL & strCMM & "H098I = " & 数値文字(入力WK(12, pRow))
+                        strSQL = strSQL & strCMM & "H098I = " & 数値項目値(入力WK(12, pRow))
                         strCMM = ","
                     End If
                     If 入力WK(24, pRow) = 25 Then
-                        strSQL = strSQL & strCMM & "H099I = " & 数値文字(入力WK(13, pRow))
+                        strSQL = strSQL & strCMM & "H099I = " & 数値項目値(入力WK(13, pRow))
                         strCMM = ","
                     End If
                     If 入力WK(24, pRow) = 25 Then
-                        strSQL = strSQL & strCMM & "H100I = " & 数値文字(入力WK(14, pRow))
+                        strSQL = strSQL & strCMM & "H100I = " & 数値項目値(入力WK(14, pRow))
                         strCMM = ","
                     End If
 
@@ -96,8 +96,8 @@ Partial Public Class FPDCLASSck
                     strCMM = ","
                     strSQL = strSQL & " WHERE "
                     strSQL = strSQL & "年度 = '" & dtNENDO & "'"
-                    strSQL = strSQL & " AND 都道府県番号 = " & 数値文字(入力WK(22, pRow))
-                    strSQL = strSQL & " AND 保険者番号 = " & 数値文字(入力WK(23, pRow))
+                    strSQL = strSQL & " AND 都道府県番号 = " & 数値項目値(入力WK(22, pRow))
+                    strSQL = strSQL & " AND 保険者番号 = " & 数値項目値(入力WK(23, pRow))
 
                     If 入力WK(24, pRow) = 25 Then
                         Dim intCNT As Integer = DBC.ExecuteSql5(strSQL)
@@ -108,85 +108,85 @@ Partial Public Class FPDCLASSck
                     strSQL = strSQL & "UPDATE 様式24HF042N"
                     strSQL = strSQL & "   SET "
                     If 入力WK(24, pRow) = 26 Then
-                        strSQL = strSQL & strCMM & "H112I = " & 数値文字(入力WK(4, pRow))
+                        strSQL = strSQL & strCMM & "H112I = " & 数値項目値(入力WK(4, pRow))
                         strCMM = ","
                     End If
                     If 入力WK(24, pRow) = 26 Then
-                        strSQL = strSQL & strCMM & "H115I = " & 数値文字(入力WK(8, pRow))
+                        strSQL = strSQL & strCMM & "H115I = " & 数値項目値(入力WK(8, pRow))
                         strCMM = ","
                     End If
                     If 入力WK(24, pRow) = 26 Then
-                        strSQL = strSQL & strCMM & "H118I = " & 数値文字(入力WK(12, pRow))
+                        strSQL = strSQL & strCMM & "H118I = " & 数値項目値(入力WK(12, pRow))
                         strCMM = ","
                     End If
                     If 入力WK(24, pRow) = 28 Then
-                        strSQL = strSQL & strCMM & "H131I = " & 数値文字(入力WK(2, pRow))
+                        strSQL = strSQL & strCMM & "H131I = " & 数値項目値(入力WK(2, pRow))
                         strCMM = ","
                     End If
                     If 入力WK(24, pRow) = 28 Then
-                        strSQL = strSQL & strCMM & "H221I = " & 数値文字(入力WK(3, pRow))
+                        strSQL = strSQL & strCMM & "H221I = " & 数値項目値(入力WK(3, pRow))
                         strCMM = ","
                     End If
                     If 入力WK(24, pRow) = 28 Then
-                        strSQL = strSQL & strCMM & "H132I = " & 数値文字(入力WK(4, pRow))
+                        strSQL = strSQL & strCMM & "H132I = " & 数値項目値(入力WK(4, pRow))
                         strCMM = ","
                     End If
                     If 入力WK(24, pRow) = 28 Then
-                        strSQL = strSQL & strCMM & "H133I = " & 数値文字(入力WK(5, pRow))
+                        strSQL = strSQL & strCMM & "H133I = " & 数値項目値(入力WK(5, pRow))
                         strCMM = ","
                     End If
                     If 入力WK(24, pRow) = 28 Then
-                        strSQL = strSQL & strCMM & "H134I = " & 数値文字(入力WK(6, pRow))
+                        strSQL = strSQL & strCMM & "H134I = " & 数値項目値(入力WK(6, pRow))
                         strCMM = ","
                     End If
                     If 入力WK(24, pRow) = 28 Then
-                        strSQL = strSQL & strCMM & "H222I = " & 数値文字(入力WK(7, pRow))
+                        strSQL = strSQL & strCMM & "H222I = " & 数値項目値(入力WK(7, pRow))
                         strCMM = ","
                     End If
                     If 入力WK(24, pRow) = 28 Then
-                        strSQL = strSQL & strCMM & "H135I = " & 数値文字(入力WK(8, pRow))
+                        strSQL = strSQL & strCMM & "H135I = " & 数値項目値(入力WK(8, pRow))
                         strCMM = ","
                     End If
                     If 入力WK(24, pRow) = 28 Then
-                        strSQL = strSQL & strCMM & "H136I = " & 数値文字(入力WK(9, pRow))
+                        strSQL = strSQL & strCMM & "H136I = " & 数値項目値(入力WK(9, pRow))
                         strCMM = ","
                     End If
                     If 入力WK(24, pRow) = 28 Then
-                        strSQL = strSQL & strCMM & "H137I = " & 数値文字(入力WK(10, pRow))
+                        strSQL = strSQL & strCMM & "H137I = " & 数値項目値(入力WK(10, pRow))
                         strCMM = ","
                     End If
                     If 入力WK(24, pRow) = 28 Then
-                        strSQL = strSQL & strCMM & "H223I = " & 数値文字(入力WK(11, pRow))
+                        strSQL = strSQL & strCMM & "H223I = " & 数値項目値(入力WK(11, pRow))
                         strCMM = ","
                     End If
                     If 入力WK(24, pRow) = 28 Then
-                        strSQL = strSQL & strCMM & "H138I = " & 数値文字(入力WK(12, pRow))
+                        strSQL = strSQL & strCMM & "H138I = " & 数値項目値(入力WK(12, pRow))
                         strCMM = ","
                     End If
                     If 入力WK(24, pRow) = 28 Then
-                        strSQL = strSQL & strCMM & "H139I = " & 数値文字(入力WK(13, pRow))
+                        strSQL = strSQL & strCMM & "H139I = " & 数値項目値(入力WK(13, pRow))
                         strCMM = ","
                     End If
                     If 入力WK(24, pRow) = 28 Then
-                        strSQL = strSQL & strCMM & "H140I = " & 数値文字(入力WK(14, pRow))
+                        strSQL = strSQL & strCMM & "H140I = " & 数値項目値(入力WK(14, pRow))
                         strCMM = ","
                     End If
                     If 入力WK(24, pRow) = 29 Then
-                        strSQL = strSQL & strCMM & "H152I = " & 数値文字(入力WK(4, pRow))
+                        strSQL = strSQL & strCMM & "H152I = " & 数値項目値(入力WK(4, pRow))
                         strCMM = ","
                     End If
                     If 入力WK(24, pRow) = 29 Then
-                        strSQL = strSQL & strCMM & "H155I = " & 数値文字(入力WK(8, pRow))
+                        strSQL = strSQL & strCMM & "H155I = " & 数値項目値(入力WK(8, pRow))
                         strCMM = ","
                     End If
                     If 入力WK(24, pRow) = 29 Then
-                        strSQL = strSQL & strCMM & "H158I = " & 数値文字(入力WK(12, pRow))
+                        strSQL = strSQL & strCMM & "H158I = " & 数値項目値(入力WK(12, pRow))
                         strCMM = ","
                     End If
                     strSQL = strSQL & " WHERE "
                     strSQL = strSQL & "年度 = '" & dtNENDO & "'"
-                    strSQL = strSQL & " AND 都道府県番号 = " & 数値文字(入力WK(22, pRow))
-                    strSQL = strSQL & " AND 保険者番号 = " & 数値文字(入力WK(23, pRow))
+                    strSQL = strSQL & " AND 都道府県番号 = " & 数値項目値(入力WK(22, pRow))
+                    strSQL = strSQL & " AND 保険者番号 = " & 数値項目値(入力WK(23, pRow))
 
                     If 入力WK(24, pRow) = 26 Or 入力WK(24, pRow) = 28 Or 入力WK(24, pRow) = 29 Then
                         Dim intCNT As Integer = DBC.ExecuteSql5(strSQL)
@@ -197,33 +197,33 @@ Partial Public Class FPDCLASSck
                     strSQL = strSQL & "UPDATE 様式24HF043N"
                     strSQL = strSQL & "   SET "
                     If 入力WK(24, pRow) = 27 Then
-                        strSQL = strSQL & strCMM & "H172I = " & 数値文字(入力WK(4, pRow))
+                        strSQL = strSQL & strCMM & "H172I = " & 数値項目値(入力WK(4, pRow))
                         strCMM = ","
                     End If
                     If 入力WK(24, pRow) = 27 Then
-                        strSQL = strSQL & strCMM & "H175I = " & 数値文字(入力WK(8, pRow))
+                        strSQL = strSQL & strCMM & "H175I = " & 数値項目値(入力WK(8, pRow))
                         strCMM = ","
                     End If
                     If 入力WK(24, pRow) = 27 Then
-                        strSQL = strSQL & strCMM & "H178I = " & 数値文字(入力WK(12, pRow))
+                        strSQL = strSQL & strCMM & "H178I = " & 数値項目値(入力WK(12, pRow))
                         strCMM = ","
                     End If
                     If 入力WK(24, pRow) = 30 Then
-                        strSQL = strSQL & strCMM & "H192I = " & 数値文字(入力WK(4, pRow))
+                        strSQL = strSQL & strCMM & "H192I = " & 数値項目値(入力WK(4, pRow))
                         strCMM = ","
                     End If
                     If 入力WK(24, pRow) = 30 Then
-                        strSQL = strSQL & strCMM & "H195I = " & 数値文字(入力WK(8, pRow))
+                        strSQL = strSQL & strCMM & "H195I = " & 数値項目値(入力WK(8, pRow))
                         strCMM = ","
                     End If
                     If 入力WK(24, pRow) = 30 Then
-                        strSQL = strSQL & strCMM & "H198I = " & 数値文字(入力WK(12, pRow))
+                        strSQL = strSQL & strCMM & "H198I = " & 数値項目値(入力WK(12, pRow))
                         strCMM = ","
                     End If
                     strSQL = strSQL & " WHERE "
                     strSQL = strSQL & "年度 = '" & dtNENDO & "'"
-                    strSQL = strSQL & " AND 都道府県番号 = " & 数値文字(入力WK(22, pRow))
-                    strSQL = strSQL & " AND 保険者番号 = " & 数値文字(入力WK(23, pRow))
+                    strSQL = strSQL & " AND 都道府県番号 = " & 数値項目値(入力WK(22, pRow))
+                    strSQL = strSQL & " AND 保険者番号 = " & 数値項目値(入力WK(23, pRow))
 
                     If 入力WK(24, pRow) = 27 Or 入力WK(24, pRow) = 30 Then
                         Dim intCNT As Integer = DBC.ExecuteSql5(strSQL)
@@ -496,10 +496,6 @@ Partial Public Class FPDCLASSck
             Throw New Exception("基FD024F43続前 " & ex.Message, ex)
         End Try
 
-    End Function
-
-    Private Function 数値文字(ByVal v As Object) As String
-        Return Decimal.Parse(Convert.ToString(v, Globalization.CultureInfo.InvariantCulture), Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture).ToString(Globalization.CultureInfo.InvariantCulture)
     End Function
 
 End Class

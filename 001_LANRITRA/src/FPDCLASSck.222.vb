@@ -265,26 +265,26 @@ Partial Public Class FPDCLASSck
 
                     wSQLSTR += "UPDATE 様式24HF1N"
                     wSQLSTR += "   SET "
-                    wSQLSTR += wFLD & "A010" & Val(gINDX).ToString("00") & " = '" & FD025F1続_文字値(入力WK(1, ROW)) & "'" : wFLD = ","
-                    wSQLSTR += wFLD & "A031" & Val(gINDX).ToString("00") & " = " & FD025F1続_数値(入力WK(2, ROW)) : wFLD = ","
-                    wSQLSTR += wFLD & "A032" & Val(gINDX).ToString("00") & " = " & FD025F1続_数値(入力WK(3, ROW)) : wFLD = ","
+                    wSQLSTR += wFLD & "A010" & Val(gINDX).ToString("00") & " = " & ToSqlTextLiteral(入力WK(1, ROW)) : wFLD = ","
+                    wSQLSTR += wFLD & "A031" & Val(gINDX).ToString("00") & " = " & 数値項目値(入力WK(2, ROW)) : wFLD = ","
+                    wSQLSTR += wFLD & "A032" & Val(gINDX).ToString("00") & " = " & 数値項目値(入力WK(3, ROW)) : wFLD = ","
 
-                    wSQLSTR += wFLD & "A016" & Val(gINDX).ToString("00") & " = '" & FD025F1続_文字値(入力WK(4, ROW)) & "'" : wFLD = ","
-                    wSQLSTR += wFLD & "A037" & Val(gINDX).ToString("00") & " = " & FD025F1続_数値(入力WK(5, ROW)) : wFLD = ","
-                    wSQLSTR += wFLD & "A038" & Val(gINDX).ToString("00") & " = " & FD025F1続_数値(入力WK(6, ROW)) : wFLD = ","
+                    wSQLSTR += wFLD & "A016" & Val(gINDX).ToString("00") & " = " & ToSqlTextLiteral(入力WK(4, ROW)) : wFLD = ","
+                    wSQLSTR += wFLD & "A037" & Val(gINDX).ToString("00") & " = " & 数値項目値(入力WK(5, ROW)) : wFLD = ","
+                    wSQLSTR += wFLD & "A038" & Val(gINDX).ToString("00") & " = " & 数値項目値(入力WK(6, ROW)) : wFLD = ","
 
-                    wSQLSTR += wFLD & "A013" & Val(gINDX).ToString("00") & " = '" & FD025F1続_文字値(入力WK(7, ROW)) & "'" : wFLD = ","
-                    wSQLSTR += wFLD & "A034" & Val(gINDX).ToString("00") & " = " & FD025F1続_数値(入力WK(8, ROW)) : wFLD = ","
-                    wSQLSTR += wFLD & "A035" & Val(gINDX).ToString("00") & " = " & FD025F1続_数値(入力WK(9, ROW)) : wFLD = ","
+                    wSQLSTR += wFLD & "A013" & Val(gINDX).ToString("00") & " = " & ToSqlTextLiteral(入力WK(7, ROW)) : wFLD = ","
+                    wSQLSTR += wFLD & "A034" & Val(gINDX).ToString("00") & " = " & 数値項目値(入力WK(8, ROW)) : wFLD = ","
+                    wSQLSTR += wFLD & "A035" & Val(gINDX).ToString("00") & " = " & 数値項目値(入力WK(9, ROW)) : wFLD = ","
 
-                    wSQLSTR += wFLD & "A019" & Val(gINDX).ToString("00") & " = '" & FD025F1続_文字値(入力WK(10, ROW)) & "'" : wFLD = ","
-                    wSQLSTR += wFLD & "A039" & Val(gINDX).ToString("00") & " = " & FD025F1続_数値(入力WK(11, ROW)) : wFLD = ","
-                    wSQLSTR += wFLD & "A040" & Val(gINDX).ToString("00") & " = " & FD025F1続_数値(入力WK(12, ROW)) : wFLD = ","
+                    wSQLSTR += wFLD & "A019" & Val(gINDX).ToString("00") & " = " & ToSqlTextLiteral(入力WK(10, ROW)) : wFLD = ","
+                    wSQLSTR += wFLD & "A039" & Val(gINDX).ToString("00") & " = " & 数値項目値(入力WK(11, ROW)) : wFLD = ","
+                    wSQLSTR += wFLD & "A040" & Val(gINDX).ToString("00") & " = " & 数値項目値(入力WK(12, ROW)) : wFLD = ","
 
                     wSQLSTR += " WHERE "
-                    wSQLSTR += "年度 = '" & FD025F1続_文字値(W年度) & "'"
-                    wSQLSTR += " AND 都道府県番号 = " & FD025F1続_数値(入力WK(22, ROW))
-                    wSQLSTR += " AND 保険者番号 = " & FD025F1続_数値(入力WK(23, ROW))
+                    wSQLSTR += "年度 = " & ToSqlTextLiteral(W年度)
+                    wSQLSTR += " AND 都道府県番号 = " & 数値項目値(入力WK(22, ROW))
+                    wSQLSTR += " AND 保険者番号 = " & 数値項目値(入力WK(23, ROW))
 
                     Dim wCNT As Integer = DBC.ExecuteSql5(wSQLSTR)
 
@@ -339,21 +339,21 @@ Partial Public Class FPDCLASSck
 
                     wSQLSTR += "UPDATE 様式24HF1N"
                     wSQLSTR += "   SET "
-                    wSQLSTR += wFLD & "A041 = " & FD025F1続_数値(入力WK(2, ROW)) : wFLD = ","
-                    wSQLSTR += wFLD & "A042 = " & FD025F1続_数値(入力WK(3, ROW)) : wFLD = ","
-                    wSQLSTR += wFLD & "A047 = " & FD025F1続_数値(入力WK(5, ROW)) : wFLD = ","
-                    wSQLSTR += wFLD & "A048 = " & FD025F1続_数値(入力WK(6, ROW)) : wFLD = ","
-                    wSQLSTR += wFLD & "A044 = " & FD025F1続_数値(入力WK(8, ROW)) : wFLD = ","
-                    wSQLSTR += wFLD & "A045 = " & FD025F1続_数値(入力WK(9, ROW)) : wFLD = ","
-                    wSQLSTR += wFLD & "A049 = " & FD025F1続_数値(入力WK(11, ROW)) : wFLD = ","
-                    wSQLSTR += wFLD & "A050 = " & FD025F1続_数値(入力WK(12, ROW)) : wFLD = ","
+                    wSQLSTR += wFLD & "A041 = " & 数値項目値(入力WK(2, ROW)) : wFLD = ","
+                    wSQLSTR += wFLD & "A042 = " & 数値項目値(入力WK(3, ROW)) : wFLD = ","
+                    wSQLSTR += wFLD & "A047 = " & 数値項目値(入力WK(5, ROW)) : wFLD = ","
+                    wSQLSTR += wFLD & "A048 = " & 数値項目値(入力WK(6, ROW)) : wFLD = ","
+                    wSQLSTR += wFLD & "A044 = " & 数値項目値(入力WK(8, ROW)) : wFLD = ","
+                    wSQLSTR += wFLD & "A045 = " & 数値項目値(入力WK(9, ROW)) : wFLD = ","
+                    wSQLSTR += wFLD & "A049 = " & 数値項目値(入力WK(11, ROW)) : wFLD = ","
+                    wSQLSTR += wFLD & "A050 = " & 数値項目値(入力WK(12, ROW)) : wFLD = ","
 
-                    wSQLSTR += wFLD & "省令8条 = '" & FD025F1続_文字値(ワーク参照2("CONTL", "算定省令", "NENDO=" & WORK年度 & " AND TCD=" & wTCD_KEY & " AND HCD=" & wHCD_KEY, 0)) & "'" : wFLD = ","
+                    wSQLSTR += wFLD & "省令8条 = " & ToSqlTextLiteral(ワーク参照2("CONTL", "算定省令", "NENDO=" & WORK年度 & " AND TCD=" & wTCD_KEY & " AND HCD=" & wHCD_KEY, 0)) : wFLD = ","
 
                     wSQLSTR += " WHERE "
-                    wSQLSTR += "年度 = '" & FD025F1続_文字値(W年度) & "'"
-                    wSQLSTR += " AND 都道府県番号 = " & FD025F1続_数値(入力WK(22, ROW))
-                    wSQLSTR += " AND 保険者番号 = " & FD025F1続_数値(入力WK(23, ROW))
+                    wSQLSTR += "年度 = " & ToSqlTextLiteral(W年度)
+                    wSQLSTR += " AND 都道府県番号 = " & 数値項目値(入力WK(22, ROW))
+                    wSQLSTR += " AND 保険者番号 = " & 数値項目値(入力WK(23, ROW))
 
                     Dim wCNT As Integer = DBC.ExecuteSql5(wSQLSTR)
 
@@ -411,18 +411,6 @@ Partial Public Class FPDCLASSck
             Throw New Exception("基FD025F1続削 " & ex.Message, ex)
         End Try
 
-    End Function
-
-    Private Function FD025F1続_文字値(ByVal pVAL As Object) As String
-        Return Convert.ToString(pVAL).Replace("'", "''")
-    End Function
-
-    Private Function FD025F1続_数値(ByVal pVAL As Object) As String
-        Dim wDEC As Decimal
-        If Not Decimal.TryParse(Convert.ToString(pVAL), Globalization.NumberStyles.Number Or Globalization.NumberStyles.AllowExponent, Globalization.CultureInfo.InvariantCulture, wDEC) Then
-            Throw New ArgumentException("数値ではありません: " & Convert.ToString(pVAL))
-        End If
-        Return wDEC.ToString(Globalization.CultureInfo.InvariantCulture)
     End Function
 
 
