@@ -107,7 +107,7 @@ Partial Public Class FPDCLASSck
                 ' count toward CHKCNT.
                 CHKCNT = CHKCNT + OUTCNT
             End If
-            RS.Dispose()
+            If RS IsNot Nothing Then RS.Dispose()
         End Try
 
         基FD025F229 = True
@@ -191,7 +191,7 @@ Partial Public Class FPDCLASSck
             Else
                 CHKCNT = CHKCNT + OUTCNT
             End If
-            RS.Dispose()
+            If RS IsNot Nothing Then RS.Dispose()
         End Try
 
         基FD025F230 = True
@@ -273,7 +273,7 @@ Partial Public Class FPDCLASSck
             Else
                 CHKCNT = CHKCNT + OUTCNT
             End If
-            RS.Dispose()
+            If RS IsNot Nothing Then RS.Dispose()
         End Try
 
         基FD025F231 = True
@@ -355,7 +355,7 @@ Partial Public Class FPDCLASSck
             Else
                 CHKCNT = CHKCNT + OUTCNT
             End If
-            RS.Dispose()
+            If RS IsNot Nothing Then RS.Dispose()
         End Try
 
         基FD025F232 = True
@@ -439,7 +439,7 @@ Partial Public Class FPDCLASSck
             Else
                 CHKCNT = CHKCNT + OUTCNT
             End If
-            RS.Dispose()
+            If RS IsNot Nothing Then RS.Dispose()
         End Try
 
         基FD025F233 = True
