@@ -102,7 +102,7 @@ Partial Public Class FPDCLASSck
             Else
                 CHKCNT += OUTCNT
             End If
-            MDR.Dispose()
+            If MDR IsNot Nothing Then MDR.Dispose()
         End Try
     End Function
     ''' <summary>
@@ -174,7 +174,7 @@ Partial Public Class FPDCLASSck
             Else
                 CHKCNT += OUTCNT
             End If
-            MDR.Dispose()
+            If MDR IsNot Nothing Then MDR.Dispose()
         End Try
     End Function
     ''' <summary>
@@ -245,7 +245,7 @@ Partial Public Class FPDCLASSck
             Else
                 CHKCNT += OUTCNT
             End If
-            MDR.Dispose()
+            If MDR IsNot Nothing Then MDR.Dispose()
         End Try
     End Function
     ''' <summary>
@@ -316,7 +316,7 @@ Partial Public Class FPDCLASSck
             Else
                 CHKCNT += OUTCNT
             End If
-            MDR.Dispose()
+            If MDR IsNot Nothing Then MDR.Dispose()
         End Try
     End Function
     ''' <summary>
@@ -387,7 +387,7 @@ Partial Public Class FPDCLASSck
             Else
                 CHKCNT += OUTCNT
             End If
-            MDR.Dispose()
+            If MDR IsNot Nothing Then MDR.Dispose()
         End Try
     End Function
     ''' <summary>
@@ -458,7 +458,7 @@ Partial Public Class FPDCLASSck
             Else
                 CHKCNT += OUTCNT
             End If
-            MDR.Dispose()
+            If MDR IsNot Nothing Then MDR.Dispose()
         End Try
     End Function
 
