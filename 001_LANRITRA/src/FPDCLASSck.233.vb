@@ -15,9 +15,9 @@ Partial Public Class FPDCLASSck
                 End If
                 If CONTL(106, c) = 1 And CONTL(37, c) = 0 Then
                     ' Column 1 needs at least 8 yyyyMMdd characters. The parsed date is stored
-                    ' back as text in the current culture.
+                    ' back as yyyy/MM/dd text, whatever the current culture.
                     Dim w年度 As String = CONTL(1, c)
-                    年度 = DateTime.Parse(w年度.Substring(0, 4) & "/" & w年度.Substring(4, 2) & "/" & w年度.Substring(6, 2))
+                    年度 = DateTime.Parse(w年度.Substring(0, 4) & "/" & w年度.Substring(4, 2) & "/" & w年度.Substring(6, 2), System.Globalization.CultureInfo.InvariantCulture).ToString("yyyy/MM/dd", System.Globalization.CultureInfo.InvariantCulture)
                     cmd = ""
                     cmd += "DELETE FROM 様式24HF2"
                     cmd += " WHERE "
