@@ -23,10 +23,10 @@ Partial Public Class FPDCLASSck
                 ' are ignored.
                 If CONTL(0, icount) = "" Then Exit For
 
-                ' VB `And` does not short-circuit, so Exist and Decimal.Parse run for every row,
-                ' even other prefectures. A prefecture of "7" compares as "07".
+                ' `AndAlso` short-circuits, so Exist and Decimal.Parse run only for rows
+                ' of this prefecture. A prefecture of "7" compares as "07".
                 If CONTL(2, icount) = Val(gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ).ToString("00") _
-                    And Exist(2, Decimal.Parse(CONTL(3, icount)), "様式24H", "保険者番号", "年度 = '" & Replace(gﾈﾝﾄﾞ, "'", "''") & "' AND 都道府県番号 = " & CONTL(2, icount)) _
+                    AndAlso Exist(2, Decimal.Parse(CONTL(3, icount)), "様式24H", "保険者番号", "年度 = '" & Replace(gﾈﾝﾄﾞ, "'", "''") & "' AND 都道府県番号 = " & CONTL(2, icount)) _
                     And CONTL(106, icount) = 1 _
                     And CONTL(9, icount) = 1 Then
                     'データの追加
