@@ -308,14 +308,15 @@ Partial Public Class FPDCLASSck
             Return True
         Catch ex As Exception
             ' The method name is added to the message and the original exception is kept as the
-            ' inner one. Finally still runs after this.
+            ' inner one. OUTCNT is set to 0, so Finally deletes the partial file.
+            OUTCNT = 0
             Throw New Exception("基FD025国 " & ex.Message, ex)
         Finally
             If outFLAG = True Then
                 sw.Close()
             End If
-            ' If no line was written, the file is deleted, whether the query was empty or the
-            ' first row failed. Otherwise this call's count is added to CHKCNT.
+            ' If no line was written, or the call failed, the file is deleted. Otherwise this
+            ' call's count is added to CHKCNT.
             If OUTCNT = 0 And File.Exists(pPATH) = True Then
                 File.Delete(pPATH)
             Else
