@@ -101,7 +101,7 @@ Partial Public Class FPDCLASSck
                                 ' If the master holds a non-zero OLDHCD for this insurer, that old
                                 ' code is written instead of the current one. A value of "0"
                                 ' counts as no old code.
-                                Dim handan As String = Refer("保険者マスタ", "OLDHCD", "HCD=" & dr("tb1_保険者番号"))
+                                Dim handan As String = Refer("保険者マスタ", "OLDHCD", "TCD=" & dr("tb1_都道府県番号") & " AND " & "HCD=" & dr("tb1_保険者番号"))
                                 If handan = "0" Then
                                     handan = ""
                                 End If
