@@ -43,8 +43,10 @@ Partial Public Class FPDCLASSck
             Next
             tmpstr_H = Split(FDWFLD(set_pos, 1), ",")
             '===================================================================
-            For j = 0 To key.GetLength(0) - 1
+            For i = 0 To tmpstr_H.Length - 1
                 tmpstr_H(i) = tmpstr_H(i).Replace(Chr(34), "")
+            Next
+            For j = 0 To key.GetLength(0) - 1
                 If key(j, 0) = "" Then Exit For
                 For i = 0 To tmpstr_H.Length - 1
                     If key(j, 0) = tmpstr_H(i) Then
