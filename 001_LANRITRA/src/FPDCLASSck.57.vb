@@ -9,7 +9,7 @@ Partial Public Class FPDCLASSck
                 Dim TCD As String = 様式24HF1WK(0, I)
                 Dim icnt As Integer
                 Dim カンマ As String
-                If ワーク参照2("CONTL", "SEL", "NENDO='" & Date.Parse(pﾈﾝﾄﾞ).ToString("yyyyMMdd") & "' AND TCD=" & 様式24HF1WK(1, I) & " AND HCD=" & 様式24HF1WK(2, I), 0) = 1 And 様式24HF1WK(3, I) = 2 Then
+                If ワーク参照2("CONTL", "SEL", "NENDO='" & Date.Parse(pﾈﾝﾄﾞ).ToString("yyyyMMdd") & "' AND TCD=" & Val(様式24HF1WK(1, I)) & " AND HCD=" & Val(様式24HF1WK(2, I)), 0) = 1 And 様式24HF1WK(3, I) = 2 Then
                     カンマ = ""
                     カンマ = ""
                     SQLSTR = ""
