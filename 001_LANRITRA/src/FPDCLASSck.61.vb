@@ -67,7 +67,7 @@ Partial Public Class FPDCLASSck
                 sql &= iSep & "H020 = '" & SQL文字列_61(様式3HWK(12, I)) & "'" : iSep = cSep
                 sql &= iSep & "H021 = '" & SQL文字列_61(様式3HWK(13, I)) & "'" : iSep = cSep
                 If Val(様式3HWK(14, I) <> 0) Then '2019.02.13(府県要望:H020Bの和暦西暦対応)
-                    If Val(様式3HWK(6, I)) >= 20 Then
+                    If Val(様式3HWK(14, I)) >= 20 Then
                         sql &= iSep & "H031 = '" & (Convert.ToDouble(Refer2("WORK変数", "和暦西暦変換変数", "")) + 様式3HWK(14, I)).ToString("0000") &
                         Val(様式3HWK(15, I)).ToString("00") & Val(様式3HWK(16, I)).ToString("00") & "'"
                     Else
@@ -108,6 +108,7 @@ Partial Public Class FPDCLASSck
     '********************************************************************************************
     Public Function 基CNT1入(ByVal gFILE As String) As Boolean
         基CNT1入 = False
+        Dim objTFP As Microsoft.VisualBasic.FileIO.TextFieldParser = Nothing
 
         Dim INDEXNO As Integer = -1                 'CONTLWK(0,INDEXNO)にｾｯﾄするｲﾝﾃﾞｯｸｽ           'INDEX=ｲﾝﾃﾞｯｸｽ
 
@@ -129,7 +130,7 @@ Partial Public Class FPDCLASSck
             Dim enc As Encoding = Encoding.GetEncoding(932)
 
             'CSVファイル読込み
-            Dim objTFP As New Microsoft.VisualBasic.FileIO.TextFieldParser(gFILE, enc)
+            objTFP = New Microsoft.VisualBasic.FileIO.TextFieldParser(gFILE, enc)
 
             objTFP.TextFieldType = Microsoft.VisualBasic.FileIO.FieldType.Delimited
             objTFP.SetDelimiters(",")               'デリミタをセット
@@ -189,6 +190,7 @@ Partial Public Class FPDCLASSck
         Catch ex As Exception
             Throw New Exception("基CNT1入 " & ex.Message, ex)
         Finally
+            If objTFP IsNot Nothing Then objTFP.Close()
         End Try
     End Function
 
@@ -198,7 +200,7 @@ Partial Public Class FPDCLASSck
     Public Function 基CNT1出(ByVal pPATH As String, ByVal pﾈﾝﾄﾞ As String, ByVal pﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ As String, ByVal pﾎｹﾝｼｬﾊﾞﾝｺﾞｳ As String) As Boolean
 
         '20180827 ODBC形式に変更-->
-        Dim OdbcDataReader As System.Data.Odbc.OdbcDataReader
+        Dim OdbcDataReader As System.Data.Odbc.OdbcDataReader = Nothing
         Dim SQL As String = ""
         '<--20180827
 
@@ -234,8 +236,8 @@ Partial Public Class FPDCLASSck
                     Dim wNENDO As DateTime
                     wNENDO = CDate(pﾈﾝﾄﾞ)
                     Dim wHNO As String = If(IsDBNull(OdbcDataReader("tb1_OLDHCD")) = False, If(Val(OdbcDataReader("tb1_OLDHCD")) <> 0, OdbcDataReader("tb1_OLDHCD"), OdbcDataReader("tb1_HCD")), OdbcDataReader("tb1_HCD"))
-                    Dim wHNM As String = OdbcDataReader("tb1_TNM")
-                    Dim wCNM As String = OdbcDataReader("tb1_HNM")
+                    Dim wHNM As String = Convert.ToString(OdbcDataReader("tb1_TNM"))
+                    Dim wCNM As String = Convert.ToString(OdbcDataReader("tb1_HNM"))
                     Dim w省令_8条 As String = Refer("様式1H", "省令8条", "年度='" & pﾈﾝﾄﾞ & "' AND 都道府県番号=" & pﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ & " AND 保険者番号=" & OdbcDataReader("tb1_HCD"))
                     Dim wH017 As String = Refer("様式1H", "H017", "年度='" & pﾈﾝﾄﾞ & "' AND 都道府県番号=" & pﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ & " AND 保険者番号=" & OdbcDataReader("tb1_HCD"))
                     Dim wH018 As String = Refer("様式1H", "H018", "年度='" & pﾈﾝﾄﾞ & "' AND 都道府県番号=" & pﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ & " AND 保険者番号=" & OdbcDataReader("tb1_HCD"))
@@ -266,6 +268,7 @@ Partial Public Class FPDCLASSck
         Catch ex As Exception
             Throw New Exception("基CNT1出 " & ex.Message, ex)
         Finally
+            If OdbcDataReader IsNot Nothing Then OdbcDataReader.Close()
             If FileOpen Then
                 objSW.Close()
             End If
@@ -283,6 +286,7 @@ Partial Public Class FPDCLASSck
     '********************************************************************************************
     Public Function 基CNT2入(ByVal gFILE As String) As Boolean
         基CNT2入 = False
+        Dim objTFP As Microsoft.VisualBasic.FileIO.TextFieldParser = Nothing
 
         Dim INDEXNO As Integer = -1                 'CONTLWK(0,INDEXNO)にｾｯﾄするｲﾝﾃﾞｯｸｽ           'INDEX=ｲﾝﾃﾞｯｸｽ
 
@@ -303,7 +307,7 @@ Partial Public Class FPDCLASSck
             Dim enc As Encoding = Encoding.GetEncoding(932)
 
             'CSVファイル読込み
-            Dim objTFP As New Microsoft.VisualBasic.FileIO.TextFieldParser(gFILE, enc)
+            objTFP = New Microsoft.VisualBasic.FileIO.TextFieldParser(gFILE, enc)
 
             objTFP.TextFieldType = Microsoft.VisualBasic.FileIO.FieldType.Delimited
             objTFP.SetDelimiters(",")               'デリミタをセット
@@ -405,6 +409,7 @@ Partial Public Class FPDCLASSck
         Catch ex As Exception
             Throw New Exception("基CNT2入 " & ex.Message, ex)
         Finally
+            If objTFP IsNot Nothing Then objTFP.Close()
         End Try
     End Function
 
