@@ -135,6 +135,7 @@ Partial Public Class FPDCLASSck
             ' Keeps the original as the inner exception and prefixes the method name.
             Throw New Exception("基CNT2出 " & ex.Message, ex)
         Finally
+            If dr IsNot Nothing Then dr.Close()
             If WW_ERR_SW = True Then sw.Close()
             'ＣＳＶがゼロ件の場合は、ファイルを削除する。
             If (OUTCNT = 0) And (System.IO.File.Exists(pPATH)) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
