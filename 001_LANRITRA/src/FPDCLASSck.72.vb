@@ -41,10 +41,10 @@ Partial Public Class FPDCLASSck
                 Dim TCD As String = 入力WK(22, i)
                 Dim HCD As String = 入力WK(23, i)
 
-                ' And does not short-circuit, so every part runs on every row: column 24 must
-                ' convert to a number even when column 25 is not "1F1", and the ワーク参照2 lookup runs
-                ' each time. The row is used only when that lookup returns 1.
-                If 入力WK(25, i) = "1F1" And (入力WK(24, i) = 25 Or 入力WK(24, i) = 26 Or 入力WK(24, i) = 27 Or 入力WK(24, i) = 28 Or 入力WK(24, i) = 29 Or 入力WK(24, i) = 30) And ワーク参照2("CONTL", "SEL", "NENDO = " & 入力WK(21, i) & " AND TCD = " & 入力WK(22, i) & " AND HCD = " & 入力WK(23, i), 0) = 1 Then
+                ' AndAlso short-circuits: column 24 is converted to a number only when column 25 is
+                ' "1F1", and the ワーク参照2 lookup runs only when the kind is 25 to 30. The row is
+                ' used only when that lookup returns 1.
+                If 入力WK(25, i) = "1F1" AndAlso (入力WK(24, i) = 25 Or 入力WK(24, i) = 26 Or 入力WK(24, i) = 27 Or 入力WK(24, i) = 28 Or 入力WK(24, i) = 29 Or 入力WK(24, i) = 30) AndAlso ワーク参照2("CONTL", "SEL", "NENDO = " & 入力WK(21, i) & " AND TCD = " & 入力WK(22, i) & " AND HCD = " & 入力WK(23, i), 0) = 1 Then
                     Dim kanma As String = ""
                     kanma = ""
                     s = ""
