@@ -355,12 +355,12 @@ Partial Public Class FPDCLASSck
                     strSQL = strSQL & "UPDATE 様式21HF2"
                     strSQL = strSQL & "   SET "
 
-                    If 入力WK(24, i) = gNO1 Then strSQL = strSQL & wkStr & "H010" & Val(gINDX).ToString("00") & " = " & "'" & 入力WK(1, i) & "'" : wkStr = ","
-                    If 入力WK(24, i) = gNO1 Then strSQL = strSQL & wkStr & "H056" & Val(gINDX).ToString("00") & " = " & 入力WK(2, i) : wkStr = ","
-                    If 入力WK(24, i) = gNO1 Then strSQL = strSQL & wkStr & "H057" & Val(gINDX).ToString("00") & " = " & 入力WK(3, i) : wkStr = ","
-                    If 入力WK(24, i) = gNO1 Then strSQL = strSQL & wkStr & "H058" & Val(gINDX).ToString("00") & " = " & 入力WK(4, i) : wkStr = ","
-                    If 入力WK(24, i) = gNO1 Then strSQL = strSQL & wkStr & "H059" & Val(gINDX).ToString("00") & " = " & 入力WK(5, i) : wkStr = ","
-                    If 入力WK(24, i) = gNO1 Then strSQL = strSQL & wkStr & "H060" & Val(gINDX).ToString("00") & " = " & 入力WK(6, i) : wkStr = ","
+                    If 入力WK(24, i) = gNO1 Then strSQL = strSQL & wkStr & "H010" & Val(gINDX).ToString("00") & " = " & ToSqlTextLiteral(入力WK(1, i)) : wkStr = ","
+                    If 入力WK(24, i) = gNO1 Then strSQL = strSQL & wkStr & "H056" & Val(gINDX).ToString("00") & " = " & 数値項目値(入力WK(2, i)) : wkStr = ","
+                    If 入力WK(24, i) = gNO1 Then strSQL = strSQL & wkStr & "H057" & Val(gINDX).ToString("00") & " = " & 数値項目値(入力WK(3, i)) : wkStr = ","
+                    If 入力WK(24, i) = gNO1 Then strSQL = strSQL & wkStr & "H058" & Val(gINDX).ToString("00") & " = " & 数値項目値(入力WK(4, i)) : wkStr = ","
+                    If 入力WK(24, i) = gNO1 Then strSQL = strSQL & wkStr & "H059" & Val(gINDX).ToString("00") & " = " & 数値項目値(入力WK(5, i)) : wkStr = ","
+                    If 入力WK(24, i) = gNO1 Then strSQL = strSQL & wkStr & "H060" & Val(gINDX).ToString("00") & " = " & 数値項目値(入力WK(6, i)) : wkStr = ","
 
 
                     '  WHERE句
