@@ -233,6 +233,7 @@ Partial Public Class FPDCLASSck
 
             基FD021F3国 = True
         Catch ex As Exception
+            OUTCNT = 0
             Throw New Exception("基FD021F3国 " + ex.Message, ex)
         Finally
             If OB = True Then
