@@ -35,7 +35,7 @@ Partial Public Class FPDCLASSck
                     wstrSQL += "UPDATE 様式21HF3N"
                     wstrSQL += "   SET "
                     If (CType(入力WK(24, i), Double)) = gNO1 Then
-                        wstrSQL += wHENKOU & "H010" & Val(gINDX).ToString("00") & " = '" & 入力WK(1, i) & "'"
+                        wstrSQL += wHENKOU & "H010" & Val(gINDX).ToString("00") & " = " & ToSqlTextLiteral(入力WK(1, i))
                         wHENKOU = ","
                     End If
                     If (CType(入力WK(24, i), Double)) = gNO1 Then
