@@ -176,7 +176,7 @@ Partial Public Class FPDCLASSck
         Fileflg = True
         Try
             ' OUTCNT is reset on every call and counts only this call's lines. If the query
-            ' throws, it is still zero, so the Finally block takes the delete path.
+            ' throws, it is still zero, so the Finally block deletes the file if it is empty.
             OUTCNT = 0
             dc = DBC.ExecuteSql2(strSQL)
             If dc.HasRows Then
@@ -228,10 +228,10 @@ Partial Public Class FPDCLASSck
             If Fileflg = True Then
                 sw.Close()
             End If
-            ' When this call wrote no line, the whole file at pPATH is deleted, including lines
-            ' appended to it by earlier calls. Otherwise this call's count is added to CHKCNT,
-            ' which these methods only ever increase.
-            If OUTCNT = 0 And File.Exists(pPATH) Then
+            ' When this call wrote no line and the file at pPATH is empty, the file is deleted,
+            ' so lines appended by earlier calls are kept. Otherwise this call's count is added
+            ' to CHKCNT, which these methods only ever increase.
+            If OUTCNT = 0 AndAlso File.Exists(pPATH) AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
@@ -325,7 +325,7 @@ Partial Public Class FPDCLASSck
             If Fileflg = True Then
                 sw.Close()
             End If
-            If OUTCNT = 0 And File.Exists(pPATH) Then
+            If OUTCNT = 0 AndAlso File.Exists(pPATH) AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
@@ -417,7 +417,7 @@ Partial Public Class FPDCLASSck
             If Fileflg = True Then
                 sw.Close()
             End If
-            If OUTCNT = 0 And File.Exists(pPATH) Then
+            If OUTCNT = 0 AndAlso File.Exists(pPATH) AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
