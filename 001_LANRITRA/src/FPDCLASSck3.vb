@@ -226,7 +226,7 @@ Partial Public Class FPDCLASSck
                 End If
                 If CONTL(106, j) = 1 And CONTL(23, j) = 0 Then
                     Dim 年度 As String = CONTL(1, j)
-                    Dim strNendo As String = Date.Parse(年度.Substring(0, 4) + "/" + 年度.Substring(4, 2) + "/" + 年度.Substring(6, 2))
+                    Dim strNendo As String = Date.Parse(年度.Substring(0, 4) + "/" + 年度.Substring(4, 2) + "/" + 年度.Substring(6, 2), CultureInfo.InvariantCulture).ToString("yyyy/MM/dd", CultureInfo.InvariantCulture)
                     sql = ""
                     sql &= "DELETE FROM 様式22HF4"
                     sql &= " WHERE "
