@@ -353,7 +353,7 @@ Partial Public Class FPDCLASSck
             Else
                 CHKCNT = CHKCNT + OUTCNT
             End If
-            OdrDr.Dispose()
+            If OdrDr IsNot Nothing Then OdrDr.Dispose()
         End Try
 
     End Function
