@@ -349,7 +349,9 @@ Partial Public Class FPDCLASSck
             Else
                 CHKCNT += OUTCNT
             End If
-            WR_HF01.Dispose()
+            If WR_HF01 IsNot Nothing Then
+                WR_HF01.Dispose()
+            End If
         End Try
 
     End Function
