@@ -117,7 +117,7 @@ Partial Public Class FPDCLASSck
                 Me.CHKCNT = Me.CHKCNT + Me.OUTCNT         '全チェック件数
             End If
 
-            READDR.Dispose()
+            If READDR IsNot Nothing Then READDR.Dispose()
 
         End Try
         Return True
@@ -218,7 +218,7 @@ Partial Public Class FPDCLASSck
                 Me.CHKCNT = Me.CHKCNT + Me.OUTCNT         '全チェック件数
             End If
 
-            READDR.Dispose()
+            If READDR IsNot Nothing Then READDR.Dispose()
 
         End Try
         Return True
@@ -332,7 +332,7 @@ Partial Public Class FPDCLASSck
                 Me.CHKCNT = Me.CHKCNT + Me.OUTCNT         '全チェック件数
             End If
 
-            READDR.Dispose()
+            If READDR IsNot Nothing Then READDR.Dispose()
 
         End Try
         Return True
@@ -430,7 +430,7 @@ Partial Public Class FPDCLASSck
                 Me.CHKCNT = Me.CHKCNT + Me.OUTCNT         '全チェック件数
             End If
 
-            READDR.Dispose()
+            If READDR IsNot Nothing Then READDR.Dispose()
 
         End Try
         Return True
@@ -528,7 +528,7 @@ Partial Public Class FPDCLASSck
                 Me.CHKCNT = Me.CHKCNT + Me.OUTCNT         '全チェック件数
             End If
 
-            READDR.Dispose()
+            If READDR IsNot Nothing Then READDR.Dispose()
 
         End Try
         Return True
