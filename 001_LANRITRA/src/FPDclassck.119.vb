@@ -154,7 +154,7 @@ Partial Public Class FPDCLASSck
                     workStr = workStr & "   SET "
                     '変化データ
                     If 入力WK(24, L99) = gNO1 Then
-                        workStr = workStr & HENGE & "H010" & Val(gINDX).ToString("00") & " = '" & 入力WK(1, L99) & "'"
+                        workStr = workStr & HENGE & "H010" & Val(gINDX).ToString("00") & " = " & ToSqlTextLiteral(入力WK(1, L99))
                         HENGE = ","
                     End If
                     If 入力WK(24, L99) = gNO1 Then
