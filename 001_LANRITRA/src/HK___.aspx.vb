@@ -94,7 +94,7 @@ Public Class HK実行中
                 Err_Rtn("実行処理,保険基盤実行処理エラー", str(1))
             End If
             Select Case str(0)
-                Case "0"
+                Case "0", "1", "7"
                 Case "M"
                     lbMess2.Text = "処理状況：" & Val(str(1)) & " / " & Val(str(2))
                     Exit Sub
@@ -160,7 +160,7 @@ Public Class HK実行中
         Dim delfile As String = ""
         Dim sjis As Encoding = Encoding.GetEncoding(932)    'Shift JIS
         If Session.Item("基FMENU1R") Is Nothing Then
-            cm2.TaskWrite("9,セッション異常", "変FMENU1H30.aspx")
+            cm2.TaskWrite("9,セッション異常", pPara(6))
             読込処理 = False
             Exit Function
         End If
@@ -183,11 +183,11 @@ Public Class HK実行中
         Dim Tname = pPara(5)
         Dim TaskName = pPara(6)
         読込処理 = False
-        FD.Open(Tname)
-        FDop = True
-        FD.DBC.BeginTransaction()
-        fTran = True
         Try
+            FD.Open(Tname)
+            FDop = True
+            FD.DBC.BeginTransaction()
+            fTran = True
             FD.CONTL = Nothing
             If IN_CNT > -1 Then
                 FD.WORK_SET("0")
@@ -792,7 +792,7 @@ Public Class HK実行中
         Catch ex As Exception
             Throw New Exception("基SFPD2 " & ex.Message, New Exception())
         Finally
-            dr.Dispose()
+            If dr IsNot Nothing Then dr.Dispose()
         End Try
     End Function
     Private Function 基SFPD4(FD As FPDCLASSck) As Boolean
@@ -922,7 +922,7 @@ Public Class HK実行中
             Throw New Exception("基AN作成 " & ex.Message, ex)
 
         Finally
-            dr.Dispose()
+            If dr IsNot Nothing Then dr.Dispose()
         End Try
     End Function
     Private Function 基AN更新(FD As FPDCLASSck) As Boolean
@@ -1020,6 +1020,7 @@ Public Class HK実行中
                     buf += "   AND TCD   =  " & FD.CONTL(idx(1), Ccnt)
                     buf += "   AND HCD   =  " & FD.CONTL(idx(2), Ccnt)
 
+                    If dr IsNot Nothing Then dr.Dispose()
                     dr = FD.DBC.ExecuteSql2(buf)
                     If dr.HasRows Then
                         While dr.Read = True
@@ -1089,7 +1090,7 @@ Public Class HK実行中
         Catch ex As Exception
             Throw New Exception("基AN更新 " & ex.Message, ex)
         Finally
-            dr.Dispose()
+            If dr IsNot Nothing Then dr.Dispose()
         End Try
     End Function
     Private Function 基様作(FD As FPDCLASSck, NENDO As String, TCD As String, HCD As String) As Boolean
@@ -1174,7 +1175,7 @@ Public Class HK実行中
         Catch ex As Exception
             Throw New Exception("基様作 " & ex.Message, ex)
         Finally
-            dr.Dispose()
+            If dr IsNot Nothing Then dr.Dispose()
         End Try
     End Function
     Private Function 基様FD更(FD As FPDCLASSck, NENDO As String) As Boolean
@@ -1264,7 +1265,7 @@ Public Class HK実行中
         Catch ex As Exception
             Throw New Exception("基様FD更 " & ex.Message, ex)
         Finally
-            dr.Dispose()
+            If dr IsNot Nothing Then dr.Dispose()
         End Try
     End Function
     Private Function 基SKFD2(FD As FPDCLASSck, NENDO As String, TCD As String) As Boolean
@@ -1396,7 +1397,7 @@ Public Class HK実行中
         Catch ex As Exception
             Throw New Exception("基FPDLOG " & ex.Message, ex)
         Finally
-            dr.Dispose()
+            If dr IsNot Nothing Then dr.Dispose()
         End Try
     End Function
 End Class
