@@ -63,7 +63,7 @@ Partial Public Class FPDCLASSck
             OUTCNT = 0
 
             DR = DBC.ExecuteSql2(WHERESTR)
-            ' With no rows nothing is written, OUTCNT stays 0, and Finally deletes the file.
+            ' With no rows nothing is written, OUTCNT stays 0, and Finally deletes the file if it is empty.
             If DR.HasRows Then
 
                 While DR.Read
@@ -117,16 +117,16 @@ Partial Public Class FPDCLASSck
             End If
             '=== 20170419 200行目以降の場合にファイルが閉じられなく上書き保存不許可になる対応 E N D ===
 
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 AndAlso System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 '削除処理
                 System.IO.File.Delete(pPATH)
             Else
-                ' Deletion depends only on this call's OUTCNT, so records appended to the same
-                ' path by earlier calls are removed along with the file. CHKCNT grows only on the
-                ' kept branch, or by zero when the file is already gone.
+                ' The file is deleted only when this call wrote nothing and it is empty, so
+                ' records appended to the same path by earlier calls are kept. CHKCNT grows only on
+                ' the kept branch, or by zero when the file is already gone.
                 CHKCNT += OUTCNT '件数Count
             End If
-            DR.Dispose()
+            If DR IsNot Nothing Then DR.Dispose()
         End Try
         基FD02216 = True
 
@@ -231,13 +231,13 @@ Partial Public Class FPDCLASSck
             End If
             '=== 20170419 200行目以降の場合にファイルが閉じられなく上書き保存不許可になる対応 E N D ===
 
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 AndAlso System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 '削除処理
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT '件数Count
             End If
-            DR.Dispose()
+            If DR IsNot Nothing Then DR.Dispose()
         End Try
         基FD022F101 = True
 
@@ -333,7 +333,7 @@ Partial Public Class FPDCLASSck
             Else
                 CHKCNT += OUTCNT '件数Count
             End If
-            DR.Dispose()
+            If DR IsNot Nothing Then DR.Dispose()
         End Try
         基FD022F102 = True
 
@@ -426,7 +426,7 @@ Partial Public Class FPDCLASSck
             Else
                 CHKCNT += OUTCNT '件数Count
             End If
-            DR.Dispose()
+            If DR IsNot Nothing Then DR.Dispose()
         End Try
         基FD022F103 = True
 
@@ -534,7 +534,7 @@ Partial Public Class FPDCLASSck
             Else
                 CHKCNT += OUTCNT '件数Count
             End If
-            DR.Dispose()
+            If DR IsNot Nothing Then DR.Dispose()
         End Try
         基FD022F104 = True
 
