@@ -193,15 +193,18 @@ Public Class KCHECK
     ''' <param name="pPara"></param>
     Private Function Check_Main(ByVal pPara() As String) As String
         ' K1 and K2 run the update pass and then the check pass, and F2 runs only the check pass.
-        ' For K3 or any other kind nothing runs and no status record is written.
+        ' For K3 or any other kind nothing runs and the error record in msret is written.
         Dim msret As String = "9,パラメーターエラー"
         Select Case pPara(0)
             Case "K1", "K2"
                 Check01(pPara)
             Case "K3"
                 '事務処理誤り 2015.01.06
+                cm2.TaskWrite(msret, pPara(3))
             Case "F2"
                 Check01_Kuni(pPara)
+            Case Else
+                cm2.TaskWrite(msret, pPara(3))
         End Select
         Return msret
     End Function
@@ -1239,14 +1242,15 @@ Public Class KCHECK
                 g有無f(49) = cn.Item("FLG49")
                 g有無f(50) = cn.Item("FLG50")
             End If
-            wKokuho.Disconnect()
-            cn.Dispose()
             Exit Sub
         Catch ex As Exception
             ' On a failure, the flags keep any values assigned before the error and the rest stay
-            ' 0. The caller carries on with those flags.
+            ' 0. The error is passed on to the caller, which records it and stops the run.
             JMsgBox2("有無Set", ex.Message)
+            Throw
         Finally
+            If cn IsNot Nothing Then cn.Dispose()
+            wKokuho.Disconnect()
         End Try
     End Sub
     ''' <summary>
