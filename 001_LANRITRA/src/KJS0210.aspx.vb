@@ -51,7 +51,7 @@ Partial Public Class 基021F1画
             ' "1,234,568", and -1500 becomes "-1,500". The trailing 0 placeholder makes a zero
             ' amount show as "0" rather than an empty string. Grouping keeps repeating past the
             ' groups written in the pattern, so 1234567890 becomes "1,234,567,890".
-            H01301.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01301.Text))
+            H01301.Text = String.Format("{0:#,###,###,##0}", CDec(H01301.Text))
         End If
         '科目
         H01401.Text = StrConv(H01401.Text, VbStrConv.Narrow)
@@ -62,7 +62,7 @@ Partial Public Class 基021F1画
                 ctltmp = H01401
             End If
         Else
-            H01401.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01401.Text))
+            H01401.Text = String.Format("{0:#,###,###,##0}", CDec(H01401.Text))
         End If
         '科目
         H01501.Text = StrConv(H01501.Text, VbStrConv.Narrow)
@@ -73,7 +73,7 @@ Partial Public Class 基021F1画
                 ctltmp = H01501
             End If
         Else
-            H01501.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01501.Text))
+            H01501.Text = String.Format("{0:#,###,###,##0}", CDec(H01501.Text))
         End If
         '科目
         H01101.Text = StrConv(H01101.Text, VbStrConv.Narrow)
@@ -84,7 +84,7 @@ Partial Public Class 基021F1画
                 ctltmp = H01101
             End If
         Else
-            H01101.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01101.Text))
+            H01101.Text = String.Format("{0:#,###,###,##0}", CDec(H01101.Text))
         End If
         '科目
         H01201.Text = StrConv(H01201.Text, VbStrConv.Narrow)
@@ -95,7 +95,7 @@ Partial Public Class 基021F1画
                 ctltmp = H01201
             End If
         Else
-            H01201.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01201.Text))
+            H01201.Text = String.Format("{0:#,###,###,##0}", CDec(H01201.Text))
         End If
         '科目
         H01701.Text = StrConv(H01701.Text, VbStrConv.Narrow)
@@ -106,7 +106,7 @@ Partial Public Class 基021F1画
                 ctltmp = H01701
             End If
         Else
-            H01701.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01701.Text))
+            H01701.Text = String.Format("{0:#,###,###,##0}", CDec(H01701.Text))
         End If
         '科目
         H01801.Text = StrConv(H01801.Text, VbStrConv.Narrow)
@@ -117,7 +117,7 @@ Partial Public Class 基021F1画
                 ctltmp = H01801
             End If
         Else
-            H01801.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01801.Text))
+            H01801.Text = String.Format("{0:#,###,###,##0}", CDec(H01801.Text))
         End If
         '科目
         H01901.Text = StrConv(H01901.Text, VbStrConv.Narrow)
@@ -128,7 +128,7 @@ Partial Public Class 基021F1画
                 ctltmp = H01901
             End If
         Else
-            H01901.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01901.Text))
+            H01901.Text = String.Format("{0:#,###,###,##0}", CDec(H01901.Text))
         End If
         '科目
         H02301.Text = StrConv(H02301.Text, VbStrConv.Narrow)
@@ -139,7 +139,7 @@ Partial Public Class 基021F1画
                 ctltmp = H02301
             End If
         Else
-            H02301.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H02301.Text))
+            H02301.Text = String.Format("{0:#,###,###,##0}", CDec(H02301.Text))
         End If
         '科目
         H02401.Text = StrConv(H02401.Text, VbStrConv.Narrow)
@@ -150,7 +150,7 @@ Partial Public Class 基021F1画
                 ctltmp = H02401
             End If
         Else
-            H02401.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H02401.Text))
+            H02401.Text = String.Format("{0:#,###,###,##0}", CDec(H02401.Text))
         End If
         '科目
         H02501.Text = StrConv(H02501.Text, VbStrConv.Narrow)
@@ -161,7 +161,7 @@ Partial Public Class 基021F1画
                 ctltmp = H02501
             End If
         Else
-            H02501.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H02501.Text))
+            H02501.Text = String.Format("{0:#,###,###,##0}", CDec(H02501.Text))
         End If
         '科目
         H09301.Text = StrConv(H09301.Text, VbStrConv.Narrow)
@@ -172,7 +172,7 @@ Partial Public Class 基021F1画
                 ctltmp = H09301
             End If
         Else
-            H09301.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H09301.Text))
+            H09301.Text = String.Format("{0:#,###,###,##0}", CDec(H09301.Text))
         End If
         '科目
         H09401.Text = StrConv(H09401.Text, VbStrConv.Narrow)
@@ -183,7 +183,7 @@ Partial Public Class 基021F1画
                 ctltmp = H09401
             End If
         Else
-            H09401.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H09401.Text))
+            H09401.Text = String.Format("{0:#,###,###,##0}", CDec(H09401.Text))
         End If
         '科目
         H09501.Text = StrConv(H09501.Text, VbStrConv.Narrow)
@@ -194,7 +194,7 @@ Partial Public Class 基021F1画
                 ctltmp = H09501
             End If
         Else
-            H09501.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H09501.Text))
+            H09501.Text = String.Format("{0:#,###,###,##0}", CDec(H09501.Text))
         End If
         '科目
         H05301.Text = StrConv(H05301.Text, VbStrConv.Narrow)
@@ -205,7 +205,7 @@ Partial Public Class 基021F1画
                 ctltmp = H05301
             End If
         Else
-            H05301.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05301.Text))
+            H05301.Text = String.Format("{0:#,###,###,##0}", CDec(H05301.Text))
         End If
         '科目
         H05401.Text = StrConv(H05401.Text, VbStrConv.Narrow)
@@ -216,7 +216,7 @@ Partial Public Class 基021F1画
                 ctltmp = H05401
             End If
         Else
-            H05401.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05401.Text))
+            H05401.Text = String.Format("{0:#,###,###,##0}", CDec(H05401.Text))
         End If
         '科目
         H05501.Text = StrConv(H05501.Text, VbStrConv.Narrow)
@@ -227,7 +227,7 @@ Partial Public Class 基021F1画
                 ctltmp = H05501
             End If
         Else
-            H05501.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05501.Text))
+            H05501.Text = String.Format("{0:#,###,###,##0}", CDec(H05501.Text))
         End If
         '科目
         H04101.Text = StrConv(H04101.Text, VbStrConv.Narrow)
@@ -241,7 +241,7 @@ Partial Public Class 基021F1画
             ' H04101 is the one field in each column that is kept without separators. "{0:0}"
             ' still rounds off any fraction, so 1234.7 becomes "1235", and 12345 stays "12345"
             ' instead of "12,345".
-            H04101.Text = String.Format("{0:0}", Decimal.Parse(H04101.Text))
+            H04101.Text = String.Format("{0:0}", CDec(H04101.Text))
         End If
         '科目
         H06301.Text = StrConv(H06301.Text, VbStrConv.Narrow)
@@ -252,7 +252,7 @@ Partial Public Class 基021F1画
                 ctltmp = H06301
             End If
         Else
-            H06301.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H06301.Text))
+            H06301.Text = String.Format("{0:#,###,###,##0}", CDec(H06301.Text))
         End If
         '科目
         H06401.Text = StrConv(H06401.Text, VbStrConv.Narrow)
@@ -263,7 +263,7 @@ Partial Public Class 基021F1画
                 ctltmp = H06401
             End If
         Else
-            H06401.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H06401.Text))
+            H06401.Text = String.Format("{0:#,###,###,##0}", CDec(H06401.Text))
         End If
         '科目
         H06501.Text = StrConv(H06501.Text, VbStrConv.Narrow)
@@ -274,7 +274,7 @@ Partial Public Class 基021F1画
                 ctltmp = H06501
             End If
         Else
-            H06501.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H06501.Text))
+            H06501.Text = String.Format("{0:#,###,###,##0}", CDec(H06501.Text))
         End If
         '科目
         H05701.Text = StrConv(H05701.Text, VbStrConv.Narrow)
@@ -285,7 +285,7 @@ Partial Public Class 基021F1画
                 ctltmp = H05701
             End If
         Else
-            H05701.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05701.Text))
+            H05701.Text = String.Format("{0:#,###,###,##0}", CDec(H05701.Text))
         End If
         '科目
         H05801.Text = StrConv(H05801.Text, VbStrConv.Narrow)
@@ -296,7 +296,7 @@ Partial Public Class 基021F1画
                 ctltmp = H05801
             End If
         Else
-            H05801.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05801.Text))
+            H05801.Text = String.Format("{0:#,###,###,##0}", CDec(H05801.Text))
         End If
         '科目
         H05901.Text = StrConv(H05901.Text, VbStrConv.Narrow)
@@ -307,7 +307,7 @@ Partial Public Class 基021F1画
                 ctltmp = H05901
             End If
         Else
-            H05901.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05901.Text))
+            H05901.Text = String.Format("{0:#,###,###,##0}", CDec(H05901.Text))
         End If
         '科目
         H11301.Text = StrConv(H11301.Text, VbStrConv.Narrow)
@@ -318,7 +318,7 @@ Partial Public Class 基021F1画
                 ctltmp = H11301
             End If
         Else
-            H11301.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H11301.Text))
+            H11301.Text = String.Format("{0:#,###,###,##0}", CDec(H11301.Text))
         End If
         '科目
         H11401.Text = StrConv(H11401.Text, VbStrConv.Narrow)
@@ -329,7 +329,7 @@ Partial Public Class 基021F1画
                 ctltmp = H11401
             End If
         Else
-            H11401.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H11401.Text))
+            H11401.Text = String.Format("{0:#,###,###,##0}", CDec(H11401.Text))
         End If
         '科目
         H11501.Text = StrConv(H11501.Text, VbStrConv.Narrow)
@@ -340,7 +340,7 @@ Partial Public Class 基021F1画
                 ctltmp = H11501
             End If
         Else
-            H11501.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H11501.Text))
+            H11501.Text = String.Format("{0:#,###,###,##0}", CDec(H11501.Text))
         End If
         '科目
         H01302.Text = StrConv(H01302.Text, VbStrConv.Narrow)
@@ -353,7 +353,7 @@ Partial Public Class 基021F1画
                 ctltmp = H01302
             End If
         Else
-            H01302.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01302.Text))
+            H01302.Text = String.Format("{0:#,###,###,##0}", CDec(H01302.Text))
         End If
         '科目
         H01402.Text = StrConv(H01402.Text, VbStrConv.Narrow)
@@ -364,7 +364,7 @@ Partial Public Class 基021F1画
                 ctltmp = H01402
             End If
         Else
-            H01402.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01402.Text))
+            H01402.Text = String.Format("{0:#,###,###,##0}", CDec(H01402.Text))
         End If
         '科目
         H01502.Text = StrConv(H01502.Text, VbStrConv.Narrow)
@@ -375,7 +375,7 @@ Partial Public Class 基021F1画
                 ctltmp = H01502
             End If
         Else
-            H01502.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01502.Text))
+            H01502.Text = String.Format("{0:#,###,###,##0}", CDec(H01502.Text))
         End If
         '科目
         H01102.Text = StrConv(H01102.Text, VbStrConv.Narrow)
@@ -386,7 +386,7 @@ Partial Public Class 基021F1画
                 ctltmp = H01102
             End If
         Else
-            H01102.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01102.Text))
+            H01102.Text = String.Format("{0:#,###,###,##0}", CDec(H01102.Text))
         End If
         '科目
         H01202.Text = StrConv(H01202.Text, VbStrConv.Narrow)
@@ -397,7 +397,7 @@ Partial Public Class 基021F1画
                 ctltmp = H01202
             End If
         Else
-            H01202.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01202.Text))
+            H01202.Text = String.Format("{0:#,###,###,##0}", CDec(H01202.Text))
         End If
         '科目
         H01702.Text = StrConv(H01702.Text, VbStrConv.Narrow)
@@ -408,7 +408,7 @@ Partial Public Class 基021F1画
                 ctltmp = H01702
             End If
         Else
-            H01702.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01702.Text))
+            H01702.Text = String.Format("{0:#,###,###,##0}", CDec(H01702.Text))
         End If
         '科目
         H01802.Text = StrConv(H01802.Text, VbStrConv.Narrow)
@@ -419,7 +419,7 @@ Partial Public Class 基021F1画
                 ctltmp = H01802
             End If
         Else
-            H01802.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01802.Text))
+            H01802.Text = String.Format("{0:#,###,###,##0}", CDec(H01802.Text))
         End If
         '科目
         H01902.Text = StrConv(H01902.Text, VbStrConv.Narrow)
@@ -430,7 +430,7 @@ Partial Public Class 基021F1画
                 ctltmp = H01902
             End If
         Else
-            H01902.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01902.Text))
+            H01902.Text = String.Format("{0:#,###,###,##0}", CDec(H01902.Text))
         End If
         '科目
         H02302.Text = StrConv(H02302.Text, VbStrConv.Narrow)
@@ -441,7 +441,7 @@ Partial Public Class 基021F1画
                 ctltmp = H02302
             End If
         Else
-            H02302.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H02302.Text))
+            H02302.Text = String.Format("{0:#,###,###,##0}", CDec(H02302.Text))
         End If
         '科目
         H02402.Text = StrConv(H02402.Text, VbStrConv.Narrow)
@@ -452,7 +452,7 @@ Partial Public Class 基021F1画
                 ctltmp = H02402
             End If
         Else
-            H02402.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H02402.Text))
+            H02402.Text = String.Format("{0:#,###,###,##0}", CDec(H02402.Text))
         End If
         '科目
         H02502.Text = StrConv(H02502.Text, VbStrConv.Narrow)
@@ -463,7 +463,7 @@ Partial Public Class 基021F1画
                 ctltmp = H02502
             End If
         Else
-            H02502.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H02502.Text))
+            H02502.Text = String.Format("{0:#,###,###,##0}", CDec(H02502.Text))
         End If
         '科目
         H09302.Text = StrConv(H09302.Text, VbStrConv.Narrow)
@@ -474,7 +474,7 @@ Partial Public Class 基021F1画
                 ctltmp = H09302
             End If
         Else
-            H09302.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H09302.Text))
+            H09302.Text = String.Format("{0:#,###,###,##0}", CDec(H09302.Text))
         End If
         '科目
         H09402.Text = StrConv(H09402.Text, VbStrConv.Narrow)
@@ -485,7 +485,7 @@ Partial Public Class 基021F1画
                 ctltmp = H09402
             End If
         Else
-            H09402.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H09402.Text))
+            H09402.Text = String.Format("{0:#,###,###,##0}", CDec(H09402.Text))
         End If
         '科目
         H09502.Text = StrConv(H09502.Text, VbStrConv.Narrow)
@@ -496,7 +496,7 @@ Partial Public Class 基021F1画
                 ctltmp = H09502
             End If
         Else
-            H09502.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H09502.Text))
+            H09502.Text = String.Format("{0:#,###,###,##0}", CDec(H09502.Text))
         End If
         '科目
         H05302.Text = StrConv(H05302.Text, VbStrConv.Narrow)
@@ -507,7 +507,7 @@ Partial Public Class 基021F1画
                 ctltmp = H05302
             End If
         Else
-            H05302.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05302.Text))
+            H05302.Text = String.Format("{0:#,###,###,##0}", CDec(H05302.Text))
         End If
         '科目
         H05402.Text = StrConv(H05402.Text, VbStrConv.Narrow)
@@ -518,7 +518,7 @@ Partial Public Class 基021F1画
                 ctltmp = H05402
             End If
         Else
-            H05402.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05402.Text))
+            H05402.Text = String.Format("{0:#,###,###,##0}", CDec(H05402.Text))
         End If
         '科目
         H05502.Text = StrConv(H05502.Text, VbStrConv.Narrow)
@@ -529,7 +529,7 @@ Partial Public Class 基021F1画
                 ctltmp = H05502
             End If
         Else
-            H05502.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05502.Text))
+            H05502.Text = String.Format("{0:#,###,###,##0}", CDec(H05502.Text))
         End If
         '科目
         H04102.Text = StrConv(H04102.Text, VbStrConv.Narrow)
@@ -542,7 +542,7 @@ Partial Public Class 基021F1画
         Else
             ' Same plain format as H04101, with no separators and fractions rounded. For example,
             ' 980.4 shows as "980".
-            H04102.Text = String.Format("{0:0}", Decimal.Parse(H04102.Text))
+            H04102.Text = String.Format("{0:0}", CDec(H04102.Text))
         End If
         '科目
         H06302.Text = StrConv(H06302.Text, VbStrConv.Narrow)
@@ -553,7 +553,7 @@ Partial Public Class 基021F1画
                 ctltmp = H06302
             End If
         Else
-            H06302.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H06302.Text))
+            H06302.Text = String.Format("{0:#,###,###,##0}", CDec(H06302.Text))
         End If
         '科目
         H06402.Text = StrConv(H06402.Text, VbStrConv.Narrow)
@@ -564,7 +564,7 @@ Partial Public Class 基021F1画
                 ctltmp = H06402
             End If
         Else
-            H06402.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H06402.Text))
+            H06402.Text = String.Format("{0:#,###,###,##0}", CDec(H06402.Text))
         End If
         '科目
         H06502.Text = StrConv(H06502.Text, VbStrConv.Narrow)
@@ -575,7 +575,7 @@ Partial Public Class 基021F1画
                 ctltmp = H06502
             End If
         Else
-            H06502.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H06502.Text))
+            H06502.Text = String.Format("{0:#,###,###,##0}", CDec(H06502.Text))
         End If
         '科目
         H05702.Text = StrConv(H05702.Text, VbStrConv.Narrow)
@@ -586,7 +586,7 @@ Partial Public Class 基021F1画
                 ctltmp = H05702
             End If
         Else
-            H05702.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05702.Text))
+            H05702.Text = String.Format("{0:#,###,###,##0}", CDec(H05702.Text))
         End If
         '科目
         H05802.Text = StrConv(H05802.Text, VbStrConv.Narrow)
@@ -597,7 +597,7 @@ Partial Public Class 基021F1画
                 ctltmp = H05802
             End If
         Else
-            H05802.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05802.Text))
+            H05802.Text = String.Format("{0:#,###,###,##0}", CDec(H05802.Text))
         End If
         '科目
         H05902.Text = StrConv(H05902.Text, VbStrConv.Narrow)
@@ -608,7 +608,7 @@ Partial Public Class 基021F1画
                 ctltmp = H05902
             End If
         Else
-            H05902.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05902.Text))
+            H05902.Text = String.Format("{0:#,###,###,##0}", CDec(H05902.Text))
         End If
         '科目
         H11302.Text = StrConv(H11302.Text, VbStrConv.Narrow)
@@ -619,7 +619,7 @@ Partial Public Class 基021F1画
                 ctltmp = H11302
             End If
         Else
-            H11302.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H11302.Text))
+            H11302.Text = String.Format("{0:#,###,###,##0}", CDec(H11302.Text))
         End If
         '科目
         H11402.Text = StrConv(H11402.Text, VbStrConv.Narrow)
@@ -630,7 +630,7 @@ Partial Public Class 基021F1画
                 ctltmp = H11402
             End If
         Else
-            H11402.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H11402.Text))
+            H11402.Text = String.Format("{0:#,###,###,##0}", CDec(H11402.Text))
         End If
         '科目
         H11502.Text = StrConv(H11502.Text, VbStrConv.Narrow)
@@ -641,7 +641,7 @@ Partial Public Class 基021F1画
                 ctltmp = H11502
             End If
         Else
-            H11502.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H11502.Text))
+            H11502.Text = String.Format("{0:#,###,###,##0}", CDec(H11502.Text))
         End If
         '科目
         H01303.Text = StrConv(H01303.Text, VbStrConv.Narrow)
@@ -655,7 +655,7 @@ Partial Public Class 基021F1画
                 ctltmp = H01303
             End If
         Else
-            H01303.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01303.Text))
+            H01303.Text = String.Format("{0:#,###,###,##0}", CDec(H01303.Text))
         End If
         '科目
         H01403.Text = StrConv(H01403.Text, VbStrConv.Narrow)
@@ -666,7 +666,7 @@ Partial Public Class 基021F1画
                 ctltmp = H01403
             End If
         Else
-            H01403.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01403.Text))
+            H01403.Text = String.Format("{0:#,###,###,##0}", CDec(H01403.Text))
         End If
         '科目
         H01503.Text = StrConv(H01503.Text, VbStrConv.Narrow)
@@ -677,7 +677,7 @@ Partial Public Class 基021F1画
                 ctltmp = H01503
             End If
         Else
-            H01503.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01503.Text))
+            H01503.Text = String.Format("{0:#,###,###,##0}", CDec(H01503.Text))
         End If
         '科目
         H01103.Text = StrConv(H01103.Text, VbStrConv.Narrow)
@@ -688,7 +688,7 @@ Partial Public Class 基021F1画
                 ctltmp = H01103
             End If
         Else
-            H01103.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01103.Text))
+            H01103.Text = String.Format("{0:#,###,###,##0}", CDec(H01103.Text))
         End If
         '科目
         H01203.Text = StrConv(H01203.Text, VbStrConv.Narrow)
@@ -699,7 +699,7 @@ Partial Public Class 基021F1画
                 ctltmp = H01203
             End If
         Else
-            H01203.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01203.Text))
+            H01203.Text = String.Format("{0:#,###,###,##0}", CDec(H01203.Text))
         End If
         '科目
         H01703.Text = StrConv(H01703.Text, VbStrConv.Narrow)
@@ -710,7 +710,7 @@ Partial Public Class 基021F1画
                 ctltmp = H01703
             End If
         Else
-            H01703.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01703.Text))
+            H01703.Text = String.Format("{0:#,###,###,##0}", CDec(H01703.Text))
         End If
         '科目
         H01803.Text = StrConv(H01803.Text, VbStrConv.Narrow)
@@ -721,7 +721,7 @@ Partial Public Class 基021F1画
                 ctltmp = H01803
             End If
         Else
-            H01803.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01803.Text))
+            H01803.Text = String.Format("{0:#,###,###,##0}", CDec(H01803.Text))
         End If
         '科目
         H01903.Text = StrConv(H01903.Text, VbStrConv.Narrow)
@@ -732,7 +732,7 @@ Partial Public Class 基021F1画
                 ctltmp = H01903
             End If
         Else
-            H01903.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01903.Text))
+            H01903.Text = String.Format("{0:#,###,###,##0}", CDec(H01903.Text))
         End If
         '科目
         H02303.Text = StrConv(H02303.Text, VbStrConv.Narrow)
@@ -743,7 +743,7 @@ Partial Public Class 基021F1画
                 ctltmp = H02303
             End If
         Else
-            H02303.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H02303.Text))
+            H02303.Text = String.Format("{0:#,###,###,##0}", CDec(H02303.Text))
         End If
         '科目
         H02403.Text = StrConv(H02403.Text, VbStrConv.Narrow)
@@ -754,7 +754,7 @@ Partial Public Class 基021F1画
                 ctltmp = H02403
             End If
         Else
-            H02403.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H02403.Text))
+            H02403.Text = String.Format("{0:#,###,###,##0}", CDec(H02403.Text))
         End If
         '科目
         H02503.Text = StrConv(H02503.Text, VbStrConv.Narrow)
@@ -765,7 +765,7 @@ Partial Public Class 基021F1画
                 ctltmp = H02503
             End If
         Else
-            H02503.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H02503.Text))
+            H02503.Text = String.Format("{0:#,###,###,##0}", CDec(H02503.Text))
         End If
         '科目
         H09303.Text = StrConv(H09303.Text, VbStrConv.Narrow)
@@ -776,7 +776,7 @@ Partial Public Class 基021F1画
                 ctltmp = H09303
             End If
         Else
-            H09303.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H09303.Text))
+            H09303.Text = String.Format("{0:#,###,###,##0}", CDec(H09303.Text))
         End If
         '科目
         H09403.Text = StrConv(H09403.Text, VbStrConv.Narrow)
@@ -787,7 +787,7 @@ Partial Public Class 基021F1画
                 ctltmp = H09403
             End If
         Else
-            H09403.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H09403.Text))
+            H09403.Text = String.Format("{0:#,###,###,##0}", CDec(H09403.Text))
         End If
         '科目
         H09503.Text = StrConv(H09503.Text, VbStrConv.Narrow)
@@ -798,7 +798,7 @@ Partial Public Class 基021F1画
                 ctltmp = H09503
             End If
         Else
-            H09503.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H09503.Text))
+            H09503.Text = String.Format("{0:#,###,###,##0}", CDec(H09503.Text))
         End If
         '科目
         H05303.Text = StrConv(H05303.Text, VbStrConv.Narrow)
@@ -809,7 +809,7 @@ Partial Public Class 基021F1画
                 ctltmp = H05303
             End If
         Else
-            H05303.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05303.Text))
+            H05303.Text = String.Format("{0:#,###,###,##0}", CDec(H05303.Text))
         End If
         '科目
         H05403.Text = StrConv(H05403.Text, VbStrConv.Narrow)
@@ -820,7 +820,7 @@ Partial Public Class 基021F1画
                 ctltmp = H05403
             End If
         Else
-            H05403.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05403.Text))
+            H05403.Text = String.Format("{0:#,###,###,##0}", CDec(H05403.Text))
         End If
         '科目
         H05503.Text = StrConv(H05503.Text, VbStrConv.Narrow)
@@ -831,7 +831,7 @@ Partial Public Class 基021F1画
                 ctltmp = H05503
             End If
         Else
-            H05503.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05503.Text))
+            H05503.Text = String.Format("{0:#,###,###,##0}", CDec(H05503.Text))
         End If
         '科目
         H04103.Text = StrConv(H04103.Text, VbStrConv.Narrow)
@@ -844,7 +844,7 @@ Partial Public Class 基021F1画
         Else
             ' Same plain format as H04101, with no separators and fractions rounded. For example,
             ' 10000 shows as "10000".
-            H04103.Text = String.Format("{0:0}", Decimal.Parse(H04103.Text))
+            H04103.Text = String.Format("{0:0}", CDec(H04103.Text))
         End If
         '科目
         H06303.Text = StrConv(H06303.Text, VbStrConv.Narrow)
@@ -855,7 +855,7 @@ Partial Public Class 基021F1画
                 ctltmp = H06303
             End If
         Else
-            H06303.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H06303.Text))
+            H06303.Text = String.Format("{0:#,###,###,##0}", CDec(H06303.Text))
         End If
         '科目
         H06403.Text = StrConv(H06403.Text, VbStrConv.Narrow)
@@ -866,7 +866,7 @@ Partial Public Class 基021F1画
                 ctltmp = H06403
             End If
         Else
-            H06403.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H06403.Text))
+            H06403.Text = String.Format("{0:#,###,###,##0}", CDec(H06403.Text))
         End If
         '科目
         H06503.Text = StrConv(H06503.Text, VbStrConv.Narrow)
@@ -877,7 +877,7 @@ Partial Public Class 基021F1画
                 ctltmp = H06503
             End If
         Else
-            H06503.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H06503.Text))
+            H06503.Text = String.Format("{0:#,###,###,##0}", CDec(H06503.Text))
         End If
         '科目
         H05703.Text = StrConv(H05703.Text, VbStrConv.Narrow)
@@ -888,7 +888,7 @@ Partial Public Class 基021F1画
                 ctltmp = H05703
             End If
         Else
-            H05703.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05703.Text))
+            H05703.Text = String.Format("{0:#,###,###,##0}", CDec(H05703.Text))
         End If
         '科目
         H05803.Text = StrConv(H05803.Text, VbStrConv.Narrow)
@@ -899,7 +899,7 @@ Partial Public Class 基021F1画
                 ctltmp = H05803
             End If
         Else
-            H05803.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05803.Text))
+            H05803.Text = String.Format("{0:#,###,###,##0}", CDec(H05803.Text))
         End If
         '科目
         H05903.Text = StrConv(H05903.Text, VbStrConv.Narrow)
@@ -910,7 +910,7 @@ Partial Public Class 基021F1画
                 ctltmp = H05903
             End If
         Else
-            H05903.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05903.Text))
+            H05903.Text = String.Format("{0:#,###,###,##0}", CDec(H05903.Text))
         End If
         '科目
         H11303.Text = StrConv(H11303.Text, VbStrConv.Narrow)
@@ -921,7 +921,7 @@ Partial Public Class 基021F1画
                 ctltmp = H11303
             End If
         Else
-            H11303.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H11303.Text))
+            H11303.Text = String.Format("{0:#,###,###,##0}", CDec(H11303.Text))
         End If
         '科目
         H11403.Text = StrConv(H11403.Text, VbStrConv.Narrow)
@@ -932,7 +932,7 @@ Partial Public Class 基021F1画
                 ctltmp = H11403
             End If
         Else
-            H11403.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H11403.Text))
+            H11403.Text = String.Format("{0:#,###,###,##0}", CDec(H11403.Text))
         End If
         '科目
         H11503.Text = StrConv(H11503.Text, VbStrConv.Narrow)
@@ -943,7 +943,7 @@ Partial Public Class 基021F1画
                 ctltmp = H11503
             End If
         Else
-            H11503.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H11503.Text))
+            H11503.Text = String.Format("{0:#,###,###,##0}", CDec(H11503.Text))
         End If
         '科目
         H01304.Text = StrConv(H01304.Text, VbStrConv.Narrow)
@@ -956,7 +956,7 @@ Partial Public Class 基021F1画
                 ctltmp = H01304
             End If
         Else
-            H01304.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01304.Text))
+            H01304.Text = String.Format("{0:#,###,###,##0}", CDec(H01304.Text))
         End If
         '科目
         H01404.Text = StrConv(H01404.Text, VbStrConv.Narrow)
@@ -967,7 +967,7 @@ Partial Public Class 基021F1画
                 ctltmp = H01404
             End If
         Else
-            H01404.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01404.Text))
+            H01404.Text = String.Format("{0:#,###,###,##0}", CDec(H01404.Text))
         End If
         '科目
         H01504.Text = StrConv(H01504.Text, VbStrConv.Narrow)
@@ -978,7 +978,7 @@ Partial Public Class 基021F1画
                 ctltmp = H01504
             End If
         Else
-            H01504.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01504.Text))
+            H01504.Text = String.Format("{0:#,###,###,##0}", CDec(H01504.Text))
         End If
         '科目
         H01104.Text = StrConv(H01104.Text, VbStrConv.Narrow)
@@ -989,7 +989,7 @@ Partial Public Class 基021F1画
                 ctltmp = H01104
             End If
         Else
-            H01104.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01104.Text))
+            H01104.Text = String.Format("{0:#,###,###,##0}", CDec(H01104.Text))
         End If
         '科目
         H01204.Text = StrConv(H01204.Text, VbStrConv.Narrow)
@@ -1000,7 +1000,7 @@ Partial Public Class 基021F1画
                 ctltmp = H01204
             End If
         Else
-            H01204.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01204.Text))
+            H01204.Text = String.Format("{0:#,###,###,##0}", CDec(H01204.Text))
         End If
         '科目
         H01704.Text = StrConv(H01704.Text, VbStrConv.Narrow)
@@ -1011,7 +1011,7 @@ Partial Public Class 基021F1画
                 ctltmp = H01704
             End If
         Else
-            H01704.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01704.Text))
+            H01704.Text = String.Format("{0:#,###,###,##0}", CDec(H01704.Text))
         End If
         '科目
         H01804.Text = StrConv(H01804.Text, VbStrConv.Narrow)
@@ -1022,7 +1022,7 @@ Partial Public Class 基021F1画
                 ctltmp = H01804
             End If
         Else
-            H01804.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01804.Text))
+            H01804.Text = String.Format("{0:#,###,###,##0}", CDec(H01804.Text))
         End If
         '科目
         H01904.Text = StrConv(H01904.Text, VbStrConv.Narrow)
@@ -1033,7 +1033,7 @@ Partial Public Class 基021F1画
                 ctltmp = H01904
             End If
         Else
-            H01904.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01904.Text))
+            H01904.Text = String.Format("{0:#,###,###,##0}", CDec(H01904.Text))
         End If
         '科目
         H02304.Text = StrConv(H02304.Text, VbStrConv.Narrow)
@@ -1044,7 +1044,7 @@ Partial Public Class 基021F1画
                 ctltmp = H02304
             End If
         Else
-            H02304.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H02304.Text))
+            H02304.Text = String.Format("{0:#,###,###,##0}", CDec(H02304.Text))
         End If
         '科目
         H02404.Text = StrConv(H02404.Text, VbStrConv.Narrow)
@@ -1055,7 +1055,7 @@ Partial Public Class 基021F1画
                 ctltmp = H02404
             End If
         Else
-            H02404.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H02404.Text))
+            H02404.Text = String.Format("{0:#,###,###,##0}", CDec(H02404.Text))
         End If
         '科目
         H02504.Text = StrConv(H02504.Text, VbStrConv.Narrow)
@@ -1066,7 +1066,7 @@ Partial Public Class 基021F1画
                 ctltmp = H02504
             End If
         Else
-            H02504.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H02504.Text))
+            H02504.Text = String.Format("{0:#,###,###,##0}", CDec(H02504.Text))
         End If
         '科目
         H09304.Text = StrConv(H09304.Text, VbStrConv.Narrow)
@@ -1077,7 +1077,7 @@ Partial Public Class 基021F1画
                 ctltmp = H09304
             End If
         Else
-            H09304.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H09304.Text))
+            H09304.Text = String.Format("{0:#,###,###,##0}", CDec(H09304.Text))
         End If
         '科目
         H09404.Text = StrConv(H09404.Text, VbStrConv.Narrow)
@@ -1088,7 +1088,7 @@ Partial Public Class 基021F1画
                 ctltmp = H09404
             End If
         Else
-            H09404.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H09404.Text))
+            H09404.Text = String.Format("{0:#,###,###,##0}", CDec(H09404.Text))
         End If
         '科目
         H09504.Text = StrConv(H09504.Text, VbStrConv.Narrow)
@@ -1099,7 +1099,7 @@ Partial Public Class 基021F1画
                 ctltmp = H09504
             End If
         Else
-            H09504.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H09504.Text))
+            H09504.Text = String.Format("{0:#,###,###,##0}", CDec(H09504.Text))
         End If
         '科目
         H05304.Text = StrConv(H05304.Text, VbStrConv.Narrow)
@@ -1110,7 +1110,7 @@ Partial Public Class 基021F1画
                 ctltmp = H05304
             End If
         Else
-            H05304.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05304.Text))
+            H05304.Text = String.Format("{0:#,###,###,##0}", CDec(H05304.Text))
         End If
         '科目
         H05404.Text = StrConv(H05404.Text, VbStrConv.Narrow)
@@ -1121,7 +1121,7 @@ Partial Public Class 基021F1画
                 ctltmp = H05404
             End If
         Else
-            H05404.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05404.Text))
+            H05404.Text = String.Format("{0:#,###,###,##0}", CDec(H05404.Text))
         End If
         '科目
         H05504.Text = StrConv(H05504.Text, VbStrConv.Narrow)
@@ -1132,7 +1132,7 @@ Partial Public Class 基021F1画
                 ctltmp = H05504
             End If
         Else
-            H05504.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05504.Text))
+            H05504.Text = String.Format("{0:#,###,###,##0}", CDec(H05504.Text))
         End If
         '科目
         H04104.Text = StrConv(H04104.Text, VbStrConv.Narrow)
@@ -1145,7 +1145,7 @@ Partial Public Class 基021F1画
         Else
             ' Same plain format as H04101, with no separators and fractions rounded. This is the
             ' last unseparated field in the check order.
-            H04104.Text = String.Format("{0:0}", Decimal.Parse(H04104.Text))
+            H04104.Text = String.Format("{0:0}", CDec(H04104.Text))
         End If
         '科目
         H06304.Text = StrConv(H06304.Text, VbStrConv.Narrow)
@@ -1156,7 +1156,7 @@ Partial Public Class 基021F1画
                 ctltmp = H06304
             End If
         Else
-            H06304.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H06304.Text))
+            H06304.Text = String.Format("{0:#,###,###,##0}", CDec(H06304.Text))
         End If
         '科目
         H06404.Text = StrConv(H06404.Text, VbStrConv.Narrow)
@@ -1167,7 +1167,7 @@ Partial Public Class 基021F1画
                 ctltmp = H06404
             End If
         Else
-            H06404.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H06404.Text))
+            H06404.Text = String.Format("{0:#,###,###,##0}", CDec(H06404.Text))
         End If
         '科目
         H06504.Text = StrConv(H06504.Text, VbStrConv.Narrow)
@@ -1178,7 +1178,7 @@ Partial Public Class 基021F1画
                 ctltmp = H06504
             End If
         Else
-            H06504.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H06504.Text))
+            H06504.Text = String.Format("{0:#,###,###,##0}", CDec(H06504.Text))
         End If
         '科目
         H05704.Text = StrConv(H05704.Text, VbStrConv.Narrow)
@@ -1189,7 +1189,7 @@ Partial Public Class 基021F1画
                 ctltmp = H05704
             End If
         Else
-            H05704.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05704.Text))
+            H05704.Text = String.Format("{0:#,###,###,##0}", CDec(H05704.Text))
         End If
         '科目
         H05804.Text = StrConv(H05804.Text, VbStrConv.Narrow)
@@ -1200,7 +1200,7 @@ Partial Public Class 基021F1画
                 ctltmp = H05804
             End If
         Else
-            H05804.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05804.Text))
+            H05804.Text = String.Format("{0:#,###,###,##0}", CDec(H05804.Text))
         End If
         '科目
         H05904.Text = StrConv(H05904.Text, VbStrConv.Narrow)
@@ -1211,7 +1211,7 @@ Partial Public Class 基021F1画
                 ctltmp = H05904
             End If
         Else
-            H05904.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05904.Text))
+            H05904.Text = String.Format("{0:#,###,###,##0}", CDec(H05904.Text))
         End If
         '科目
         H11304.Text = StrConv(H11304.Text, VbStrConv.Narrow)
@@ -1222,7 +1222,7 @@ Partial Public Class 基021F1画
                 ctltmp = H11304
             End If
         Else
-            H11304.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H11304.Text))
+            H11304.Text = String.Format("{0:#,###,###,##0}", CDec(H11304.Text))
         End If
         '科目
         H11404.Text = StrConv(H11404.Text, VbStrConv.Narrow)
@@ -1233,7 +1233,7 @@ Partial Public Class 基021F1画
                 ctltmp = H11404
             End If
         Else
-            H11404.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H11404.Text))
+            H11404.Text = String.Format("{0:#,###,###,##0}", CDec(H11404.Text))
         End If
         '科目
         H11504.Text = StrConv(H11504.Text, VbStrConv.Narrow)
@@ -1246,7 +1246,7 @@ Partial Public Class 基021F1画
         Else
             ' This is the last field checked. If only this field fails, it is the one that
             ' receives focus.
-            H11504.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H11504.Text))
+            H11504.Text = String.Format("{0:#,###,###,##0}", CDec(H11504.Text))
         End If
 
 
