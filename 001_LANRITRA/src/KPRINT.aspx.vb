@@ -150,6 +150,9 @@ Public Class KPRINT
                 ' task thread while this thread waits.
                 task.Wait()
                 Session("Result") = result
+                ' The result is handled below on this request, so it is cleared here and the
+                ' timer postback does not show it again.
+                Session.Item("Result") = ""
                 ' Results look like "title,code,text". For example, "エラー印刷,0,url" redirects to
                 ' url, and "エラー印刷,1,印刷データが有りません。" shows an alert. Only the third comma piece is
                 ' shown, so text after a further comma is dropped.
