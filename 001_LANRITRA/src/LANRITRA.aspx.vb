@@ -122,14 +122,14 @@ Partial Public Class FPDCLASSck
             If ﾌｧｲﾙ書込 = True Then
                 objFileStream.Close()
             End If
-            ' A call that wrote no rows removes the file. Rows already written before an exception
-            ' stay in the file and are counted.
-            If OUTCNT = 0 And File.Exists(pPATH) = True Then
+            ' A call that wrote no rows removes the file if it is empty. Rows already written
+            ' before an exception stay in the file and are counted.
+            If OUTCNT = 0 And File.Exists(pPATH) = True AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)        '作成ファイルを削除
             Else
                 CHKCNT += OUTCNT
             End If
-            RSCnt.Dispose()
+            If RSCnt IsNot Nothing Then RSCnt.Dispose()
         End Try
 
         ' Reached only when no exception was raised.
@@ -223,14 +223,14 @@ Partial Public Class FPDCLASSck
             If ﾌｧｲﾙ書込 = True Then
                 objFileStream.Close()
             End If
-            ' Deletes the file when this call wrote nothing. Otherwise the count is added to
-            ' CHKCNT.
-            If OUTCNT = 0 And File.Exists(pPATH) = True Then
+            ' Deletes the file when this call wrote nothing and the file is empty. Otherwise the
+            ' count is added to CHKCNT.
+            If OUTCNT = 0 And File.Exists(pPATH) = True AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)        '作成ファイルを削除
             Else
                 CHKCNT += OUTCNT
             End If
-            RSCnt.Dispose()
+            If RSCnt IsNot Nothing Then RSCnt.Dispose()
         End Try
 
         rtn = True
@@ -333,14 +333,14 @@ Partial Public Class FPDCLASSck
             If ﾌｧｲﾙ書込 = True Then
                 objFileStream.Close()
             End If
-            ' Deletes the file when this call wrote nothing. Otherwise the count is added to
-            ' CHKCNT.
-            If OUTCNT = 0 And File.Exists(pPATH) = True Then
+            ' Deletes the file when this call wrote nothing and the file is empty. Otherwise the
+            ' count is added to CHKCNT.
+            If OUTCNT = 0 And File.Exists(pPATH) = True AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)        '作成ファイルを削除
             Else
                 CHKCNT += OUTCNT
             End If
-            RSCnt.Dispose()
+            If RSCnt IsNot Nothing Then RSCnt.Dispose()
         End Try
 
         rtn = True
@@ -441,14 +441,14 @@ Partial Public Class FPDCLASSck
             If ﾌｧｲﾙ書込 = True Then
                 objFileStream.Close()
             End If
-            ' Deletes the file when this call wrote nothing. Otherwise the count is added to
-            ' CHKCNT.
-            If OUTCNT = 0 And File.Exists(pPATH) = True Then
+            ' Deletes the file when this call wrote nothing and the file is empty. Otherwise the
+            ' count is added to CHKCNT.
+            If OUTCNT = 0 And File.Exists(pPATH) = True AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)        '作成ファイルを削除
             Else
                 CHKCNT += OUTCNT
             End If
-            RSCnt.Dispose()
+            If RSCnt IsNot Nothing Then RSCnt.Dispose()
         End Try
 
         rtn = True
@@ -540,14 +540,14 @@ Partial Public Class FPDCLASSck
             If ﾌｧｲﾙ書込 = True Then
                 objFileStream.Close()
             End If
-            ' Deletes the file when this call wrote nothing. Otherwise the count is added to
-            ' CHKCNT.
-            If OUTCNT = 0 And File.Exists(pPATH) = True Then
+            ' Deletes the file when this call wrote nothing and the file is empty. Otherwise the
+            ' count is added to CHKCNT.
+            If OUTCNT = 0 And File.Exists(pPATH) = True AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)        '作成ファイルを削除
             Else
                 CHKCNT += OUTCNT
             End If
-            RSCnt.Dispose()
+            If RSCnt IsNot Nothing Then RSCnt.Dispose()
         End Try
 
         rtn = True
