@@ -101,6 +101,11 @@ Partial Public Class 基023F2印
         Catch ex As Exception
             JMsgBox("Page_Load", ex.Message)
 
+        Finally
+            'DB切り離し
+            dbICHK.Disconnect()
+            dst.Dispose()
+
         End Try
 
     End Sub
@@ -208,11 +213,16 @@ Partial Public Class 基023F2印
         ' The script is written straight into the response output instead of being registered with
         ' the page.
         Dim msg As String = "<script language=javascript>"
-        msg &= "alert('" & pMsg1 & "\n" & pMsg2 & "');"
+        msg &= "alert('" & JsEsc(pMsg1) & "\n" & JsEsc(pMsg2) & "');"
         msg &= "</script>"
 
         Response.Write(msg)
 
     End Sub
+
+    Private Function JsEsc(ByVal s As String) As String
+        If s Is Nothing Then Return ""
+        Return s.Replace("\", "\\").Replace("'", "\'").Replace("""", "\""").Replace(vbCr, "\r").Replace(vbLf, "\n").Replace("<", "\x3c").Replace(">", "\x3e")
+    End Function
 
 End Class
