@@ -176,6 +176,8 @@ Partial Public Class 基01画
 
             Data_Set = True
         Catch ex As Exception
+            If dr IsNot Nothing Then dr.Dispose()
+            db1.Disconnect()
             JMsgBox("Data_Set", ex.Message)       ' メッセージボックス表示
         End Try
 
@@ -544,7 +546,6 @@ Partial Public Class 基01画
             ' The Boolean result is not checked. A zero-row update throws instead, which skips the
             ' rest and reaches the rollback below.
             Call Data_Update(db)
-            戻るボタン.OnClientClick = ""
 
             Dim kk As New ClsKousin(db)
 
@@ -558,6 +559,7 @@ Partial Public Class 基01画
             Data_Set(db)
 
             db.CommitTransaction()
+            戻るボタン.OnClientClick = ""
             ' 完了メッセージ
             JMsgBox("データ登録", "入力したデータを登録しました。")
             戻るボタン.Focus()
