@@ -78,7 +78,6 @@ Partial Class 基01印
             ' statements after it do not run once the PDF is written.
             Response.End()
 
-            CCS.Disconnect()
             ds1.Dispose()
             ReportDS1 = Nothing
 
@@ -86,6 +85,8 @@ Partial Class 基01印
             'Response.End を呼んだ時に発生する例外をキャッチ
         Catch ex As Exception
             JMsgBox("Page_Load", ex.Message)
+        Finally
+            CCS.Disconnect()
         End Try
 
     End Sub
@@ -174,7 +175,7 @@ Partial Class 基01印
 
     Private Sub JMsgBox(ByVal pMsg1 As String, ByVal pMsg2 As String)
         Dim wMsg As String = "<script language=javascript>"
-        wMsg = wMsg & "alert('" & pMsg1 & "\n" & pMsg2 & "');"
+        wMsg = wMsg & "alert('" & HttpUtility.JavaScriptStringEncode(pMsg1) & "\n" & HttpUtility.JavaScriptStringEncode(pMsg2) & "');"
         wMsg = wMsg & "<" & "/script>"
         Response.Write(wMsg)
     End Sub
