@@ -367,15 +367,15 @@ Partial Public Class 基021F1続画
             Call Data_Set()
 
             ' Focus goes to the first visible, editable text box, searching only two levels of
-            ' controls. Exit For leaves only the inner loop, so a text box in a later top-level
-            ' control can take focus again. The exact type-name test skips any subclass of
+            ' controls. Exit Sub ends the search at the first such box, since nothing follows
+            ' the loops. The exact type-name test skips any subclass of
             ' TextBox.
             For Each ctlPage In Page.Controls
                 For Each sub_page In ctlPage.Controls
                     If sub_page.GetType().ToString = "System.Web.UI.WebControls.TextBox" Then
                         If sub_page.Visible = True And sub_page.ReadOnly = False Then
                             sub_page.Focus()
-                            Exit For
+                            Exit Sub
                         End If
                     End If
                 Next
@@ -415,6 +415,8 @@ Partial Public Class 基021F1続画
             Ret = True
 
         Catch ex As Exception
+            If OdbcReader IsNot Nothing Then OdbcReader.Dispose()
+            db.Disconnect()
             Call JMsgBox("Data_Set", ex.Message)
 
         End Try
@@ -450,6 +452,7 @@ Partial Public Class 基021F1続画
 
             Ret = True
         Catch ex As Exception
+            If OdbcReader IsNot Nothing Then OdbcReader.Dispose()
             cm.LogWrite(String.Format(cm.ErrorLogMessageFormat,
                        HttpContext.Current.Request.UserHostAddress,
                        Request.Browser.Browser & Request.Browser.Version,
