@@ -29,6 +29,10 @@ Partial Public Class 基021F1画
         Try
             ' This resets marks left from an earlier postback, so a field shows "ERR" only for
             ' rules that fail on this run.
+            K041MK.Text = ""
+            K041AMK.Text = ""
+            K041BMK.Text = ""
+            K041CMK.Text = ""
             K022MK.Text = ""
             K022AMK.Text = ""
             K022BMK.Text = ""
