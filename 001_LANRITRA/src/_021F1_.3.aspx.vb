@@ -429,6 +429,8 @@ Partial Public Class 基021F1画
             rtn = True
 
         Catch ex As Exception
+            If dbReader IsNot Nothing Then dbReader.Dispose()
+            db_edit.Disconnect()
             Call JMsgBox("Data_Set", ex.Message)
         End Try
         ' False means an exception was caught. An empty result still counts as success.
