@@ -113,13 +113,14 @@ Partial Public Class 基021F1印
             ' finish is not reported as an error.
             Response.End()
 
-            dbCls.Disconnect()
             oDs.Dispose()
             oRs = Nothing
         Catch tae As Threading.ThreadAbortException
         Catch ex As Exception
             ' Errors are shown to the user as a browser alert written into the page, not rethrown.
             JMsgBox("Page_Load", ex.Message)
+        Finally
+            dbCls.Disconnect()
         End Try
 
     End Sub
@@ -386,7 +387,7 @@ Partial Public Class 基021F1印
         Dim mbuf As String = "<script language=javascript>"
         ' The two messages appear on separate lines because "\n" is a JavaScript escape inside the
         ' alert string.
-        mbuf += "alert('" & pMsg1 & "\n" & pMsg2 & "');"
+        mbuf += "alert('" & HttpUtility.JavaScriptStringEncode(pMsg1) & "\n" & HttpUtility.JavaScriptStringEncode(pMsg2) & "');"
         mbuf += "</script>"
         Response.Write(mbuf)
     End Sub
