@@ -103,8 +103,6 @@ Public Class 基021F1続印
             ' reaches JMsgBox.
             Response.End()
 
-            db.Disconnect()
-
             ds.Dispose()
             rs2 = Nothing
 
@@ -112,6 +110,8 @@ Public Class 基021F1続印
 
         Catch ex As Exception
             JMsgBox("Page_Load", ex.Message)
+        Finally
+            db.Disconnect()
         End Try
 
     End Sub
@@ -387,7 +387,7 @@ Public Class 基021F1続印
         Dim jscript As String = "<script language=javascript>"
         ' The \n is written into the script text, so the alert shows the two messages on separate
         ' lines.
-        jscript = jscript & "alert('" & pMsg1 & "\n" & pMsg2 & "');"
+        jscript = jscript & "alert('" & HttpUtility.JavaScriptStringEncode(pMsg1) & "\n" & HttpUtility.JavaScriptStringEncode(pMsg2) & "');"
         jscript = jscript & "</script>"
         Response.Write(jscript)
 
