@@ -168,6 +168,8 @@ Public Class 基021F2画
             Return True
 
         Catch ex As Exception
+            If dr IsNot Nothing Then dr.Dispose()
+            db.Disconnect()
             '例外が発生した時の処理
             Call JMsgBox("Data_Set", ex.Message)
 
@@ -456,7 +458,7 @@ Public Class 基021F2画
         Else
             ' H001 is shown without separators, and the format rounds to a whole number, so 12.5
             ' becomes "13". The amount fields round the same way, so 1234.5 becomes "1,235".
-            H001.Text = String.Format("{0:0}", (Decimal.Parse(H001.Text)))
+            H001.Text = String.Format("{0:0}", (CDec(H001.Text)))
         End If
 
         ' Text fields are not numeric; they are only cut to the box's MaxLength.
@@ -470,7 +472,7 @@ Public Class 基021F2画
                 focusTextBox = H05601
             End If
         Else
-            H05601.Text = String.Format("{0:###,###,###,##0}", (Decimal.Parse(H05601.Text)))
+            H05601.Text = String.Format("{0:###,###,###,##0}", (CDec(H05601.Text)))
         End If
         H05701.Text = StrConv(H05701.Text, VbStrConv.Narrow)
         If IsNumeric(H05701.Text) = False Then
@@ -480,7 +482,7 @@ Public Class 基021F2画
                 focusTextBox = H05701
             End If
         Else
-            H05701.Text = String.Format("{0:###,###,###,##0}", (Decimal.Parse(H05701.Text)))
+            H05701.Text = String.Format("{0:###,###,###,##0}", (CDec(H05701.Text)))
         End If
         H05801.Text = StrConv(H05801.Text, VbStrConv.Narrow)
         If IsNumeric(H05801.Text) = False Then
@@ -490,7 +492,7 @@ Public Class 基021F2画
                 focusTextBox = H05801
             End If
         Else
-            H05801.Text = String.Format("{0:###,###,###,##0}", (Decimal.Parse(H05801.Text)))
+            H05801.Text = String.Format("{0:###,###,###,##0}", (CDec(H05801.Text)))
         End If
         H05901.Text = StrConv(H05901.Text, VbStrConv.Narrow)
         If IsNumeric(H05901.Text) = False Then
@@ -500,7 +502,7 @@ Public Class 基021F2画
                 focusTextBox = H05901
             End If
         Else
-            H05901.Text = String.Format("{0:###,###,###,##0}", (Decimal.Parse(H05901.Text)))
+            H05901.Text = String.Format("{0:###,###,###,##0}", (CDec(H05901.Text)))
         End If
         H06001.Text = StrConv(H06001.Text, VbStrConv.Narrow)
         If IsNumeric(H06001.Text) = False Then
@@ -510,7 +512,7 @@ Public Class 基021F2画
                 focusTextBox = H06001
             End If
         Else
-            H06001.Text = String.Format("{0:###,###,###,##0}", (Decimal.Parse(H06001.Text)))
+            H06001.Text = String.Format("{0:###,###,###,##0}", (CDec(H06001.Text)))
         End If
 
         H01002.Text = cm.StrCut(H01002.Text, H01002.MaxLength)
@@ -523,7 +525,7 @@ Public Class 基021F2画
                 focusTextBox = H05602
             End If
         Else
-            H05602.Text = String.Format("{0:###,###,###,##0}", (Decimal.Parse(H05602.Text)))
+            H05602.Text = String.Format("{0:###,###,###,##0}", (CDec(H05602.Text)))
         End If
         H05702.Text = StrConv(H05702.Text, VbStrConv.Narrow)
         If IsNumeric(H05702.Text) = False Then
@@ -533,7 +535,7 @@ Public Class 基021F2画
                 focusTextBox = H05702
             End If
         Else
-            H05702.Text = String.Format("{0:###,###,###,##0}", (Decimal.Parse(H05702.Text)))
+            H05702.Text = String.Format("{0:###,###,###,##0}", (CDec(H05702.Text)))
         End If
         H05802.Text = StrConv(H05802.Text, VbStrConv.Narrow)
         If IsNumeric(H05802.Text) = False Then
@@ -543,7 +545,7 @@ Public Class 基021F2画
                 focusTextBox = H05802
             End If
         Else
-            H05802.Text = String.Format("{0:###,###,###,##0}", (Decimal.Parse(H05802.Text)))
+            H05802.Text = String.Format("{0:###,###,###,##0}", (CDec(H05802.Text)))
         End If
         H05902.Text = StrConv(H05902.Text, VbStrConv.Narrow)
         If IsNumeric(H05902.Text) = False Then
@@ -553,7 +555,7 @@ Public Class 基021F2画
                 focusTextBox = H05902
             End If
         Else
-            H05902.Text = String.Format("{0:###,###,###,##0}", (Decimal.Parse(H05902.Text)))
+            H05902.Text = String.Format("{0:###,###,###,##0}", (CDec(H05902.Text)))
         End If
         H06002.Text = StrConv(H06002.Text, VbStrConv.Narrow)
         If IsNumeric(H06002.Text) = False Then
@@ -563,7 +565,7 @@ Public Class 基021F2画
                 focusTextBox = H06002
             End If
         Else
-            H06002.Text = String.Format("{0:###,###,###,##0}", (Decimal.Parse(H06002.Text)))
+            H06002.Text = String.Format("{0:###,###,###,##0}", (CDec(H06002.Text)))
         End If
 
         H01003.Text = cm.StrCut(H01003.Text, H01003.MaxLength)
@@ -576,7 +578,7 @@ Public Class 基021F2画
                 focusTextBox = H05603
             End If
         Else
-            H05603.Text = String.Format("{0:###,###,###,##0}", (Decimal.Parse(H05603.Text)))
+            H05603.Text = String.Format("{0:###,###,###,##0}", (CDec(H05603.Text)))
         End If
         H05703.Text = StrConv(H05703.Text, VbStrConv.Narrow)
         If IsNumeric(H05703.Text) = False Then
@@ -586,7 +588,7 @@ Public Class 基021F2画
                 focusTextBox = H05703
             End If
         Else
-            H05703.Text = String.Format("{0:###,###,###,##0}", (Decimal.Parse(H05703.Text)))
+            H05703.Text = String.Format("{0:###,###,###,##0}", (CDec(H05703.Text)))
         End If
         H05803.Text = StrConv(H05803.Text, VbStrConv.Narrow)
         If IsNumeric(H05803.Text) = False Then
@@ -596,7 +598,7 @@ Public Class 基021F2画
                 focusTextBox = H05803
             End If
         Else
-            H05803.Text = String.Format("{0:###,###,###,##0}", (Decimal.Parse(H05803.Text)))
+            H05803.Text = String.Format("{0:###,###,###,##0}", (CDec(H05803.Text)))
         End If
         H05903.Text = StrConv(H05903.Text, VbStrConv.Narrow)
         If IsNumeric(H05903.Text) = False Then
@@ -606,7 +608,7 @@ Public Class 基021F2画
                 focusTextBox = H05903
             End If
         Else
-            H05903.Text = String.Format("{0:###,###,###,##0}", (Decimal.Parse(H05903.Text)))
+            H05903.Text = String.Format("{0:###,###,###,##0}", (CDec(H05903.Text)))
         End If
         H06003.Text = StrConv(H06003.Text, VbStrConv.Narrow)
         If IsNumeric(H06003.Text) = False Then
@@ -616,7 +618,7 @@ Public Class 基021F2画
                 focusTextBox = H06003
             End If
         Else
-            H06003.Text = String.Format("{0:###,###,###,##0}", (Decimal.Parse(H06003.Text)))
+            H06003.Text = String.Format("{0:###,###,###,##0}", (CDec(H06003.Text)))
         End If
         H01004.Text = cm.StrCut(H01004.Text, H01004.MaxLength)
 
@@ -628,7 +630,7 @@ Public Class 基021F2画
                 focusTextBox = H05604
             End If
         Else
-            H05604.Text = String.Format("{0:###,###,###,##0}", (Decimal.Parse(H05604.Text)))
+            H05604.Text = String.Format("{0:###,###,###,##0}", (CDec(H05604.Text)))
         End If
         H05704.Text = StrConv(H05704.Text, VbStrConv.Narrow)
         If IsNumeric(H05704.Text) = False Then
@@ -638,7 +640,7 @@ Public Class 基021F2画
                 focusTextBox = H05704
             End If
         Else
-            H05704.Text = String.Format("{0:###,###,###,##0}", (Decimal.Parse(H05704.Text)))
+            H05704.Text = String.Format("{0:###,###,###,##0}", (CDec(H05704.Text)))
         End If
         H05804.Text = StrConv(H05804.Text, VbStrConv.Narrow)
         If IsNumeric(H05804.Text) = False Then
@@ -648,7 +650,7 @@ Public Class 基021F2画
                 focusTextBox = H05804
             End If
         Else
-            H05804.Text = String.Format("{0:###,###,###,##0}", (Decimal.Parse(H05804.Text)))
+            H05804.Text = String.Format("{0:###,###,###,##0}", (CDec(H05804.Text)))
         End If
         H05904.Text = StrConv(H05904.Text, VbStrConv.Narrow)
         If IsNumeric(H05904.Text) = False Then
@@ -658,7 +660,7 @@ Public Class 基021F2画
                 focusTextBox = H05904
             End If
         Else
-            H05904.Text = String.Format("{0:###,###,###,##0}", (Decimal.Parse(H05904.Text)))
+            H05904.Text = String.Format("{0:###,###,###,##0}", (CDec(H05904.Text)))
         End If
         H06004.Text = StrConv(H06004.Text, VbStrConv.Narrow)
         If IsNumeric(H06004.Text) = False Then
@@ -668,7 +670,7 @@ Public Class 基021F2画
                 focusTextBox = H06004
             End If
         Else
-            H06004.Text = String.Format("{0:###,###,###,##0}", (Decimal.Parse(H06004.Text)))
+            H06004.Text = String.Format("{0:###,###,###,##0}", (CDec(H06004.Text)))
         End If
 
         If FF = True Then
@@ -775,8 +777,6 @@ Public Class 基021F2画
 
             Call Data_Update(db)
 
-            戻るボタン.OnClientClick = ""
-
             Dim kousin As New ClsKousin(db)
             kousin.gﾈﾝﾄﾞ = gﾈﾝﾄﾞ
             kousin.gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ = gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ
@@ -789,6 +789,8 @@ Public Class 基021F2画
             ' Commit happens only after the update, the follow-up processing and the reload all
             ' succeed. Any exception before this point rolls everything back.
             db.CommitTransaction()
+
+            戻るボタン.OnClientClick = ""
 
             Call JMsgBox("データ登録", "入力したデータを登録しました。")
             戻るボタン.Focus()
