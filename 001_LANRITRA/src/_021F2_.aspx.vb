@@ -101,12 +101,13 @@ Public Class 基021F2印
             ' is written after the PDF.
             Response.End()
 
-            odbcDB.Disconnect()                                 ' Databaseから切断
             ds.Dispose()                                       ' データセット破棄
             rd = Nothing                                       ' レポートデータセット破棄
         Catch exp As System.Threading.ThreadAbortException
         Catch exp As Exception
             JMsgBox("Page_Load", exp.Message)
+        Finally
+            odbcDB.Disconnect()                                 ' Databaseから切断
         End Try
     End Sub
 
