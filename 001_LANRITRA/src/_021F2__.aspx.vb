@@ -95,7 +95,6 @@ Public Class 基021F2続印
             Response.End()
 
             '2020/02/04 PDFで表示する様に変更 E N D
-            odbc.Disconnect() '切断
             ds_r.Dispose()
             rds = Nothing
 
@@ -103,6 +102,8 @@ Public Class 基021F2続印
 
         Catch ex As Exception
             JMsgBox("Page_Load", ex.Message)
+        Finally
+            odbc.Disconnect() '切断
         End Try
     End Sub
 
@@ -210,7 +211,7 @@ Public Class 基021F2続印
 
     Private Sub JMsgBox(ByVal pMsg1 As String, ByVal pMsg2 As String)
         Dim s As String = "<script language=javascript>"
-        s = s & "alert('" & pMsg1 & "\n" & pMsg2 & "');"
+        s = s & "alert('" & HttpUtility.JavaScriptStringEncode(pMsg1) & "\n" & HttpUtility.JavaScriptStringEncode(pMsg2) & "');"
         s = s & "</script>"
         Response.Write(s)
     End Sub
