@@ -87,7 +87,6 @@ Public Class 基021F3印
             'レスポンスを終了
             Response.End()
 
-            Db.Disconnect()
             drDataSet.Dispose()
             rdsReport = Nothing
 
@@ -97,6 +96,8 @@ Public Class 基021F3印
             ' Errors are shown as a browser alert. On success, Response.End raises
             ' ThreadAbortException, which the empty Catch above swallows so that no alert appears.
             JMsgBox("Page_Load", ex.Message)
+        Finally
+            Db.Disconnect()
         End Try
 
     End Sub
