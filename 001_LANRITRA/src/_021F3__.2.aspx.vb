@@ -275,6 +275,8 @@ Public Class 基021F3続画
             Rd.Dispose()
             Data_Set = True
         Catch ex As Exception
+            If Rd IsNot Nothing Then Rd.Dispose()
+            dbItem.Disconnect()
             Call JMsgBox("Data_Set", ex.Message)
         End Try
 
@@ -677,7 +679,7 @@ Public Class 基021F3続画
             ' The format rounds to a whole number, and that rounded text is what the UPDATE
             ' builders parse and save. For example, "1234.5" becomes "1,235" and "-1200" becomes
             ' "-1,200".
-            H07101.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H07101.Text))
+            H07101.Text = String.Format("{0:###,###,###,##0}", CDec(H07101.Text))
         End If
         H07801.Text = StrConv(H07801.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H07801.Text) = False Then
@@ -687,7 +689,7 @@ Public Class 基021F3続画
                 ErrCtrl = H07801
             End If
         Else
-            H07801.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H07801.Text))
+            H07801.Text = String.Format("{0:###,###,###,##0}", CDec(H07801.Text))
         End If
         H07901.Text = StrConv(H07901.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H07901.Text) = False Then
@@ -697,7 +699,7 @@ Public Class 基021F3続画
                 ErrCtrl = H07901
             End If
         Else
-            H07901.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H07901.Text))
+            H07901.Text = String.Format("{0:###,###,###,##0}", CDec(H07901.Text))
         End If
         H08001.Text = StrConv(H08001.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H08001.Text) = False Then
@@ -707,7 +709,7 @@ Public Class 基021F3続画
                 ErrCtrl = H08001
             End If
         Else
-            H08001.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08001.Text))
+            H08001.Text = String.Format("{0:###,###,###,##0}", CDec(H08001.Text))
         End If
         H08101.Text = StrConv(H08101.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H08101.Text) = False Then
@@ -717,7 +719,7 @@ Public Class 基021F3続画
                 ErrCtrl = H08101
             End If
         Else
-            H08101.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08101.Text))
+            H08101.Text = String.Format("{0:###,###,###,##0}", CDec(H08101.Text))
         End If
         H08801.Text = StrConv(H08801.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H08801.Text) = False Then
@@ -727,7 +729,7 @@ Public Class 基021F3続画
                 ErrCtrl = H08801
             End If
         Else
-            H08801.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08801.Text))
+            H08801.Text = String.Format("{0:###,###,###,##0}", CDec(H08801.Text))
         End If
         H08901.Text = StrConv(H08901.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H08901.Text) = False Then
@@ -737,7 +739,7 @@ Public Class 基021F3続画
                 ErrCtrl = H08901
             End If
         Else
-            H08901.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08901.Text))
+            H08901.Text = String.Format("{0:###,###,###,##0}", CDec(H08901.Text))
         End If
         H09001.Text = StrConv(H09001.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H09001.Text) = False Then
@@ -747,7 +749,7 @@ Public Class 基021F3続画
                 ErrCtrl = H09001
             End If
         Else
-            H09001.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H09001.Text))
+            H09001.Text = String.Format("{0:###,###,###,##0}", CDec(H09001.Text))
         End If
         H09101.Text = StrConv(H09101.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H09101.Text) = False Then
@@ -757,7 +759,7 @@ Public Class 基021F3続画
                 ErrCtrl = H09101
             End If
         Else
-            H09101.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H09101.Text))
+            H09101.Text = String.Format("{0:###,###,###,##0}", CDec(H09101.Text))
         End If
         H09801.Text = StrConv(H09801.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H09801.Text) = False Then
@@ -767,7 +769,7 @@ Public Class 基021F3続画
                 ErrCtrl = H09801
             End If
         Else
-            H09801.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H09801.Text))
+            H09801.Text = String.Format("{0:###,###,###,##0}", CDec(H09801.Text))
         End If
         H09901.Text = StrConv(H09901.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H09901.Text) = False Then
@@ -777,7 +779,7 @@ Public Class 基021F3続画
                 ErrCtrl = H09901
             End If
         Else
-            H09901.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H09901.Text))
+            H09901.Text = String.Format("{0:###,###,###,##0}", CDec(H09901.Text))
         End If
         H10001.Text = StrConv(H10001.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H10001.Text) = False Then
@@ -787,7 +789,7 @@ Public Class 基021F3続画
                 ErrCtrl = H10001
             End If
         Else
-            H10001.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H10001.Text))
+            H10001.Text = String.Format("{0:###,###,###,##0}", CDec(H10001.Text))
         End If
         H10101.Text = StrConv(H10101.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H10101.Text) = False Then
@@ -797,7 +799,7 @@ Public Class 基021F3続画
                 ErrCtrl = H10101
             End If
         Else
-            H10101.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H10101.Text))
+            H10101.Text = String.Format("{0:###,###,###,##0}", CDec(H10101.Text))
         End If
         H10801.Text = StrConv(H10801.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H10801.Text) = False Then
@@ -807,7 +809,7 @@ Public Class 基021F3続画
                 ErrCtrl = H10801
             End If
         Else
-            H10801.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H10801.Text))
+            H10801.Text = String.Format("{0:###,###,###,##0}", CDec(H10801.Text))
         End If
         H10901.Text = StrConv(H10901.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H10901.Text) = False Then
@@ -817,7 +819,7 @@ Public Class 基021F3続画
                 ErrCtrl = H10901
             End If
         Else
-            H10901.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H10901.Text))
+            H10901.Text = String.Format("{0:###,###,###,##0}", CDec(H10901.Text))
         End If
         H11001.Text = StrConv(H11001.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H11001.Text) = False Then
@@ -827,7 +829,7 @@ Public Class 基021F3続画
                 ErrCtrl = H11001
             End If
         Else
-            H11001.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H11001.Text))
+            H11001.Text = String.Format("{0:###,###,###,##0}", CDec(H11001.Text))
         End If
         H07102.Text = StrConv(H07102.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H07102.Text) = False Then
@@ -837,7 +839,7 @@ Public Class 基021F3続画
                 ErrCtrl = H07102
             End If
         Else
-            H07102.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H07102.Text))
+            H07102.Text = String.Format("{0:###,###,###,##0}", CDec(H07102.Text))
         End If
         H07802.Text = StrConv(H07802.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H07802.Text) = False Then
@@ -847,7 +849,7 @@ Public Class 基021F3続画
                 ErrCtrl = H07802
             End If
         Else
-            H07802.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H07802.Text))
+            H07802.Text = String.Format("{0:###,###,###,##0}", CDec(H07802.Text))
         End If
         H07902.Text = StrConv(H07902.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H07902.Text) = False Then
@@ -857,7 +859,7 @@ Public Class 基021F3続画
                 ErrCtrl = H07902
             End If
         Else
-            H07902.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H07902.Text))
+            H07902.Text = String.Format("{0:###,###,###,##0}", CDec(H07902.Text))
         End If
         H08002.Text = StrConv(H08002.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H08002.Text) = False Then
@@ -867,7 +869,7 @@ Public Class 基021F3続画
                 ErrCtrl = H08002
             End If
         Else
-            H08002.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08002.Text))
+            H08002.Text = String.Format("{0:###,###,###,##0}", CDec(H08002.Text))
         End If
         H08102.Text = StrConv(H08102.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H08102.Text) = False Then
@@ -877,7 +879,7 @@ Public Class 基021F3続画
                 ErrCtrl = H08102
             End If
         Else
-            H08102.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08102.Text))
+            H08102.Text = String.Format("{0:###,###,###,##0}", CDec(H08102.Text))
         End If
         H08802.Text = StrConv(H08802.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H08802.Text) = False Then
@@ -887,7 +889,7 @@ Public Class 基021F3続画
                 ErrCtrl = H08802
             End If
         Else
-            H08802.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08802.Text))
+            H08802.Text = String.Format("{0:###,###,###,##0}", CDec(H08802.Text))
         End If
         H08902.Text = StrConv(H08902.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H08902.Text) = False Then
@@ -897,7 +899,7 @@ Public Class 基021F3続画
                 ErrCtrl = H08902
             End If
         Else
-            H08902.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08902.Text))
+            H08902.Text = String.Format("{0:###,###,###,##0}", CDec(H08902.Text))
         End If
         H09002.Text = StrConv(H09002.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H09002.Text) = False Then
@@ -907,7 +909,7 @@ Public Class 基021F3続画
                 ErrCtrl = H09002
             End If
         Else
-            H09002.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H09002.Text))
+            H09002.Text = String.Format("{0:###,###,###,##0}", CDec(H09002.Text))
         End If
         H09102.Text = StrConv(H09102.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H09102.Text) = False Then
@@ -917,7 +919,7 @@ Public Class 基021F3続画
                 ErrCtrl = H09102
             End If
         Else
-            H09102.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H09102.Text))
+            H09102.Text = String.Format("{0:###,###,###,##0}", CDec(H09102.Text))
         End If
         H09802.Text = StrConv(H09802.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H09802.Text) = False Then
@@ -927,7 +929,7 @@ Public Class 基021F3続画
                 ErrCtrl = H09802
             End If
         Else
-            H09802.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H09802.Text))
+            H09802.Text = String.Format("{0:###,###,###,##0}", CDec(H09802.Text))
         End If
         H09902.Text = StrConv(H09902.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H09902.Text) = False Then
@@ -937,7 +939,7 @@ Public Class 基021F3続画
                 ErrCtrl = H09902
             End If
         Else
-            H09902.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H09902.Text))
+            H09902.Text = String.Format("{0:###,###,###,##0}", CDec(H09902.Text))
         End If
         H10002.Text = StrConv(H10002.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H10002.Text) = False Then
@@ -947,7 +949,7 @@ Public Class 基021F3続画
                 ErrCtrl = H10002
             End If
         Else
-            H10002.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H10002.Text))
+            H10002.Text = String.Format("{0:###,###,###,##0}", CDec(H10002.Text))
         End If
         H10102.Text = StrConv(H10102.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H10102.Text) = False Then
@@ -957,7 +959,7 @@ Public Class 基021F3続画
                 ErrCtrl = H10102
             End If
         Else
-            H10102.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H10102.Text))
+            H10102.Text = String.Format("{0:###,###,###,##0}", CDec(H10102.Text))
         End If
         H10802.Text = StrConv(H10802.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H10802.Text) = False Then
@@ -967,7 +969,7 @@ Public Class 基021F3続画
                 ErrCtrl = H10802
             End If
         Else
-            H10802.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H10802.Text))
+            H10802.Text = String.Format("{0:###,###,###,##0}", CDec(H10802.Text))
         End If
         H10902.Text = StrConv(H10902.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H10902.Text) = False Then
@@ -977,7 +979,7 @@ Public Class 基021F3続画
                 ErrCtrl = H10902
             End If
         Else
-            H10902.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H10902.Text))
+            H10902.Text = String.Format("{0:###,###,###,##0}", CDec(H10902.Text))
         End If
         H11002.Text = StrConv(H11002.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H11002.Text) = False Then
@@ -987,7 +989,7 @@ Public Class 基021F3続画
                 ErrCtrl = H11002
             End If
         Else
-            H11002.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H11002.Text))
+            H11002.Text = String.Format("{0:###,###,###,##0}", CDec(H11002.Text))
         End If
         H07103.Text = StrConv(H07103.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H07103.Text) = False Then
@@ -997,7 +999,7 @@ Public Class 基021F3続画
                 ErrCtrl = H07103
             End If
         Else
-            H07103.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H07103.Text))
+            H07103.Text = String.Format("{0:###,###,###,##0}", CDec(H07103.Text))
         End If
         H07803.Text = StrConv(H07803.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H07803.Text) = False Then
@@ -1007,7 +1009,7 @@ Public Class 基021F3続画
                 ErrCtrl = H07803
             End If
         Else
-            H07803.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H07803.Text))
+            H07803.Text = String.Format("{0:###,###,###,##0}", CDec(H07803.Text))
         End If
         H07903.Text = StrConv(H07903.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H07903.Text) = False Then
@@ -1017,7 +1019,7 @@ Public Class 基021F3続画
                 ErrCtrl = H07903
             End If
         Else
-            H07903.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H07903.Text))
+            H07903.Text = String.Format("{0:###,###,###,##0}", CDec(H07903.Text))
         End If
         H08003.Text = StrConv(H08003.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H08003.Text) = False Then
@@ -1027,7 +1029,7 @@ Public Class 基021F3続画
                 ErrCtrl = H08003
             End If
         Else
-            H08003.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08003.Text))
+            H08003.Text = String.Format("{0:###,###,###,##0}", CDec(H08003.Text))
         End If
         H08103.Text = StrConv(H08103.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H08103.Text) = False Then
@@ -1037,7 +1039,7 @@ Public Class 基021F3続画
                 ErrCtrl = H08103
             End If
         Else
-            H08103.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08103.Text))
+            H08103.Text = String.Format("{0:###,###,###,##0}", CDec(H08103.Text))
         End If
         H08803.Text = StrConv(H08803.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H08803.Text) = False Then
@@ -1047,7 +1049,7 @@ Public Class 基021F3続画
                 ErrCtrl = H08803
             End If
         Else
-            H08803.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08803.Text))
+            H08803.Text = String.Format("{0:###,###,###,##0}", CDec(H08803.Text))
         End If
         H08903.Text = StrConv(H08903.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H08903.Text) = False Then
@@ -1057,7 +1059,7 @@ Public Class 基021F3続画
                 ErrCtrl = H08903
             End If
         Else
-            H08903.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08903.Text))
+            H08903.Text = String.Format("{0:###,###,###,##0}", CDec(H08903.Text))
         End If
         H09003.Text = StrConv(H09003.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H09003.Text) = False Then
@@ -1067,7 +1069,7 @@ Public Class 基021F3続画
                 ErrCtrl = H09003
             End If
         Else
-            H09003.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H09003.Text))
+            H09003.Text = String.Format("{0:###,###,###,##0}", CDec(H09003.Text))
         End If
         H09103.Text = StrConv(H09103.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H09103.Text) = False Then
@@ -1077,7 +1079,7 @@ Public Class 基021F3続画
                 ErrCtrl = H09103
             End If
         Else
-            H09103.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H09103.Text))
+            H09103.Text = String.Format("{0:###,###,###,##0}", CDec(H09103.Text))
         End If
         H09803.Text = StrConv(H09803.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H09803.Text) = False Then
@@ -1087,7 +1089,7 @@ Public Class 基021F3続画
                 ErrCtrl = H09803
             End If
         Else
-            H09803.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H09803.Text))
+            H09803.Text = String.Format("{0:###,###,###,##0}", CDec(H09803.Text))
         End If
         H09903.Text = StrConv(H09903.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H09903.Text) = False Then
@@ -1097,7 +1099,7 @@ Public Class 基021F3続画
                 ErrCtrl = H09903
             End If
         Else
-            H09903.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H09903.Text))
+            H09903.Text = String.Format("{0:###,###,###,##0}", CDec(H09903.Text))
         End If
         H10003.Text = StrConv(H10003.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H10003.Text) = False Then
@@ -1107,7 +1109,7 @@ Public Class 基021F3続画
                 ErrCtrl = H10003
             End If
         Else
-            H10003.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H10003.Text))
+            H10003.Text = String.Format("{0:###,###,###,##0}", CDec(H10003.Text))
         End If
         H10103.Text = StrConv(H10103.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H10103.Text) = False Then
@@ -1117,7 +1119,7 @@ Public Class 基021F3続画
                 ErrCtrl = H10103
             End If
         Else
-            H10103.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H10103.Text))
+            H10103.Text = String.Format("{0:###,###,###,##0}", CDec(H10103.Text))
         End If
         H10803.Text = StrConv(H10803.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H10803.Text) = False Then
@@ -1127,7 +1129,7 @@ Public Class 基021F3続画
                 ErrCtrl = H10803
             End If
         Else
-            H10803.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H10803.Text))
+            H10803.Text = String.Format("{0:###,###,###,##0}", CDec(H10803.Text))
         End If
         H10903.Text = StrConv(H10903.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H10903.Text) = False Then
@@ -1137,7 +1139,7 @@ Public Class 基021F3続画
                 ErrCtrl = H10903
             End If
         Else
-            H10903.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H10903.Text))
+            H10903.Text = String.Format("{0:###,###,###,##0}", CDec(H10903.Text))
         End If
         H11003.Text = StrConv(H11003.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H11003.Text) = False Then
@@ -1147,7 +1149,7 @@ Public Class 基021F3続画
                 ErrCtrl = H11003
             End If
         Else
-            H11003.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H11003.Text))
+            H11003.Text = String.Format("{0:###,###,###,##0}", CDec(H11003.Text))
         End If
         H07104.Text = StrConv(H07104.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H07104.Text) = False Then
@@ -1157,7 +1159,7 @@ Public Class 基021F3続画
                 ErrCtrl = H07104
             End If
         Else
-            H07104.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H07104.Text))
+            H07104.Text = String.Format("{0:###,###,###,##0}", CDec(H07104.Text))
         End If
         H07804.Text = StrConv(H07804.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H07804.Text) = False Then
@@ -1167,7 +1169,7 @@ Public Class 基021F3続画
                 ErrCtrl = H07804
             End If
         Else
-            H07804.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H07804.Text))
+            H07804.Text = String.Format("{0:###,###,###,##0}", CDec(H07804.Text))
         End If
         H07904.Text = StrConv(H07904.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H07904.Text) = False Then
@@ -1177,7 +1179,7 @@ Public Class 基021F3続画
                 ErrCtrl = H07904
             End If
         Else
-            H07904.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H07904.Text))
+            H07904.Text = String.Format("{0:###,###,###,##0}", CDec(H07904.Text))
         End If
         H08004.Text = StrConv(H08004.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H08004.Text) = False Then
@@ -1187,7 +1189,7 @@ Public Class 基021F3続画
                 ErrCtrl = H08004
             End If
         Else
-            H08004.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08004.Text))
+            H08004.Text = String.Format("{0:###,###,###,##0}", CDec(H08004.Text))
         End If
         H08104.Text = StrConv(H08104.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H08104.Text) = False Then
@@ -1197,7 +1199,7 @@ Public Class 基021F3続画
                 ErrCtrl = H08104
             End If
         Else
-            H08104.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08104.Text))
+            H08104.Text = String.Format("{0:###,###,###,##0}", CDec(H08104.Text))
         End If
         H08804.Text = StrConv(H08804.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H08804.Text) = False Then
@@ -1207,7 +1209,7 @@ Public Class 基021F3続画
                 ErrCtrl = H08804
             End If
         Else
-            H08804.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08804.Text))
+            H08804.Text = String.Format("{0:###,###,###,##0}", CDec(H08804.Text))
         End If
         H08904.Text = StrConv(H08904.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H08904.Text) = False Then
@@ -1217,7 +1219,7 @@ Public Class 基021F3続画
                 ErrCtrl = H08904
             End If
         Else
-            H08904.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08904.Text))
+            H08904.Text = String.Format("{0:###,###,###,##0}", CDec(H08904.Text))
         End If
         H09004.Text = StrConv(H09004.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H09004.Text) = False Then
@@ -1227,7 +1229,7 @@ Public Class 基021F3続画
                 ErrCtrl = H09004
             End If
         Else
-            H09004.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H09004.Text))
+            H09004.Text = String.Format("{0:###,###,###,##0}", CDec(H09004.Text))
         End If
         H09104.Text = StrConv(H09104.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H09104.Text) = False Then
@@ -1237,7 +1239,7 @@ Public Class 基021F3続画
                 ErrCtrl = H09104
             End If
         Else
-            H09104.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H09104.Text))
+            H09104.Text = String.Format("{0:###,###,###,##0}", CDec(H09104.Text))
         End If
         H09804.Text = StrConv(H09804.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H09804.Text) = False Then
@@ -1247,7 +1249,7 @@ Public Class 基021F3続画
                 ErrCtrl = H09804
             End If
         Else
-            H09804.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H09804.Text))
+            H09804.Text = String.Format("{0:###,###,###,##0}", CDec(H09804.Text))
         End If
         H09904.Text = StrConv(H09904.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H09904.Text) = False Then
@@ -1257,7 +1259,7 @@ Public Class 基021F3続画
                 ErrCtrl = H09904
             End If
         Else
-            H09904.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H09904.Text))
+            H09904.Text = String.Format("{0:###,###,###,##0}", CDec(H09904.Text))
         End If
         H10004.Text = StrConv(H10004.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H10004.Text) = False Then
@@ -1267,7 +1269,7 @@ Public Class 基021F3続画
                 ErrCtrl = H10004
             End If
         Else
-            H10004.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H10004.Text))
+            H10004.Text = String.Format("{0:###,###,###,##0}", CDec(H10004.Text))
         End If
         H10104.Text = StrConv(H10104.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H10104.Text) = False Then
@@ -1277,7 +1279,7 @@ Public Class 基021F3続画
                 ErrCtrl = H10104
             End If
         Else
-            H10104.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H10104.Text))
+            H10104.Text = String.Format("{0:###,###,###,##0}", CDec(H10104.Text))
         End If
         H10804.Text = StrConv(H10804.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H10804.Text) = False Then
@@ -1287,7 +1289,7 @@ Public Class 基021F3続画
                 ErrCtrl = H10804
             End If
         Else
-            H10804.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H10804.Text))
+            H10804.Text = String.Format("{0:###,###,###,##0}", CDec(H10804.Text))
         End If
         H10904.Text = StrConv(H10904.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H10904.Text) = False Then
@@ -1297,7 +1299,7 @@ Public Class 基021F3続画
                 ErrCtrl = H10904
             End If
         Else
-            H10904.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H10904.Text))
+            H10904.Text = String.Format("{0:###,###,###,##0}", CDec(H10904.Text))
         End If
         H11004.Text = StrConv(H11004.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H11004.Text) = False Then
@@ -1307,7 +1309,7 @@ Public Class 基021F3続画
                 ErrCtrl = H11004
             End If
         Else
-            H11004.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H11004.Text))
+            H11004.Text = String.Format("{0:###,###,###,##0}", CDec(H11004.Text))
         End If
         ' ErrCtrl is always set together with blnFlag, so Focus is never called on Nothing.
         If blnFlag = True Then
@@ -1464,7 +1466,6 @@ Public Class 基021F3続画
                 ' that is the transaction committed. A failure at any of these steps rolls all of
                 ' them back.
                 Call Data_Update(ctl)                       'データ更新処理
-                戻るボタン.OnClientClick = ""               '--2019/02/25
                 ' ClsKousin is given ctl, so its writes go through this connection and its open
                 ' transaction.
                 Dim ksobj As ClsKousin = New ClsKousin(ctl) '各ＤＢの更新処理
@@ -1476,6 +1477,7 @@ Public Class 基021F3続画
                 ' also refreshes gupdchk(1) and (2) from the rows just written.
                 Call Data_Set(ctl)                          '再表示
                 ctl.CommitTransaction()                     'トランザクション終了
+                戻るボタン.OnClientClick = ""               '--2019/02/25
 
                 Call JMsgBox("データ登録", "入力したデータを登録しました。")
                 戻るボタン.Focus()
