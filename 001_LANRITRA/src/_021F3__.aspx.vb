@@ -85,7 +85,6 @@ Public Class 基021F3続印
             ' Response.End throws ThreadAbortException, which the first Catch absorbs.
             Response.End()
 
-            dbif.Disconnect()
             dset.Dispose()
             rtds = Nothing
 
@@ -94,6 +93,8 @@ Public Class 基021F3続印
         Catch ex As Exception
             ' Any other failure is shown to the browser as an alert.
             Call JMsgBox("Page_Load", ex.Message)
+        Finally
+            dbif.Disconnect()
         End Try
 
     End Sub
@@ -259,7 +260,7 @@ Public Class 基021F3続印
         pStrJavaScript = "<script language=javascript>"
 
         ' "\n" is passed through as text, so the JavaScript alert shows it as a line break.
-        pStrJavaScript += "alert('" + pMsg1 + "\n" + pMsg2 + "');"
+        pStrJavaScript += "alert('" + HttpUtility.JavaScriptStringEncode(pMsg1) + "\n" + HttpUtility.JavaScriptStringEncode(pMsg2) + "');"
 
         pStrJavaScript += "</script>"
         Response.Write(pStrJavaScript)
