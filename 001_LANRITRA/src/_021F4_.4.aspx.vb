@@ -486,6 +486,8 @@ Partial Public Class 基021F4画
             blnRet = True
 
         Catch ex As Exception
+            If dr IsNot Nothing Then dr.Dispose()
+            db.Disconnect()
             JMsgBox("Data_Set", ex.Message)
         End Try
 
