@@ -126,10 +126,6 @@ Public Class 基021F4印
             ' stay ahead of the general Catch.
             Response.End()
 
-
-            'データベース切断
-            Db.Disconnect()
-
             'データセットの後処理
             ds.Dispose()
             rds = Nothing
@@ -140,6 +136,9 @@ Public Class 基021F4印
             ' Errors reach the user only as a script alert written into the response.
             JMsgBox("Page_Load", ex.Message)
             Exit Sub
+        Finally
+            'データベース切断
+            Db.Disconnect()
         End Try
 
     End Sub
