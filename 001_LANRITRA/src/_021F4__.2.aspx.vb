@@ -102,7 +102,6 @@ Public Class 基021F4続印
             Dim bytes As Byte() = ReportViewer1.LocalReport.Render(
                             "PDF", Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
 
-            db1.Disconnect()
             ds1.Dispose()
             dsourse = Nothing
 
@@ -116,6 +115,8 @@ Public Class 基021F4続印
             'Excelのhtml、csv処理でresponse.end()時に発生エラーのため何もしない
         Catch ex As Exception
             JMsgBox("Page_Load", ex.Message)
+        Finally
+            db1.Disconnect()
 
         End Try
 
@@ -424,12 +425,12 @@ Public Class 基021F4続印
 
     ''' <summary>
     ''' Shows an alert by writing a script block into the response. The two texts go into a
-    ''' single-quoted JavaScript string exactly as they are, separated by a line break.
+    ''' single-quoted JavaScript string, each encoded for JavaScript, separated by a line break.
     ''' </summary>
     Private Sub JMsgBox(ByVal pMsg1 As String, ByVal pMsg2 As String)
         Dim s As String
         s = "<script language=javascript>"
-        s = s + "alert('" + pMsg1 + "\n" + pMsg2 + "');"
+        s = s + "alert('" + HttpUtility.JavaScriptStringEncode(pMsg1) + "\n" + HttpUtility.JavaScriptStringEncode(pMsg2) + "');"
         s = s + "</script>"
         Response.Write(s)
 
