@@ -472,6 +472,8 @@ Partial Public Class 基021F4続画
             sel_flg = True
 
         Catch ex As Exception
+            If dr IsNot Nothing Then dr.Dispose()
+            ocn.Disconnect()
             JMsgBox("Data_Set", ex.Message)
         End Try
 
