@@ -276,6 +276,8 @@ Partial Public Class 基021画
 
             returnBoolean = True
         Catch ex As Exception
+            If dr IsNot Nothing Then dr.Dispose()
+            db.Disconnect()
             JMsgBox("Data_Set", ex.Message)
         End Try
 
