@@ -97,13 +97,14 @@ Public Class 基021印
             ' below absorbs it so it does not reach the generic handler and its alert.
             Response.End()
 
-            objCon.Disconnect()
             ds.Dispose()
             rptDataSource1 = Nothing
         Catch ex1 As System.Threading.ThreadAbortException
             '強制遷移でメッセージが表示されるエラー発生の場合
         Catch ex As Exception
             JMsgBox("Page_Load", ex.Message)
+        Finally
+            objCon.Disconnect()
         End Try
     End Sub
 
@@ -272,7 +273,7 @@ Public Class 基021印
         Dim sJavaScript As String
 
         sJavaScript = "<script language=javascript>"
-        sJavaScript = sJavaScript & "alert('" & pMsg1 & "\n" & pMsg2 & "');"
+        sJavaScript = sJavaScript & "alert('" & HttpUtility.JavaScriptStringEncode(pMsg1) & "\n" & HttpUtility.JavaScriptStringEncode(pMsg2) & "');"
         sJavaScript = sJavaScript & "</script>"
 
         Response.Write(sJavaScript)
