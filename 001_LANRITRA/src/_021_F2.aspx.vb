@@ -162,6 +162,8 @@ Partial Public Class 基021F2続画
             Rs.Dispose()  'データセット変数の後始末
             blnDataSet = True
         Catch ex As Exception
+            If Rs IsNot Nothing Then Rs.Dispose()
+            DB_KOKUHO.Disconnect()
             Call JMsgBox("Data_Set", ex.Message)
         End Try
 
@@ -427,7 +429,7 @@ Partial Public Class 基021F2続画
                 errObj = H05601
             End If
         Else
-            H05601.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H05601.Text))
+            H05601.Text = String.Format("{0:###,###,###,##0}", CDec(H05601.Text))
         End If
 
         H05701.Text = StrConv(H05701.Text, VbStrConv.Narrow)
@@ -438,7 +440,7 @@ Partial Public Class 基021F2続画
                 errObj = H05701
             End If
         Else
-            H05701.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H05701.Text))
+            H05701.Text = String.Format("{0:###,###,###,##0}", CDec(H05701.Text))
         End If
 
         H05801.Text = StrConv(H05801.Text, VbStrConv.Narrow)
@@ -449,7 +451,7 @@ Partial Public Class 基021F2続画
                 errObj = H05801
             End If
         Else
-            H05801.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H05801.Text))
+            H05801.Text = String.Format("{0:###,###,###,##0}", CDec(H05801.Text))
         End If
 
         H05901.Text = StrConv(H05901.Text, VbStrConv.Narrow)
@@ -460,7 +462,7 @@ Partial Public Class 基021F2続画
                 errObj = H05901
             End If
         Else
-            H05901.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H05901.Text))
+            H05901.Text = String.Format("{0:###,###,###,##0}", CDec(H05901.Text))
         End If
 
         H06001.Text = StrConv(H06001.Text, VbStrConv.Narrow)
@@ -471,7 +473,7 @@ Partial Public Class 基021F2続画
                 errObj = H06001
             End If
         Else
-            H06001.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H06001.Text))
+            H06001.Text = String.Format("{0:###,###,###,##0}", CDec(H06001.Text))
         End If
 
         H01002.Text = cm.StrCut(H01002.Text, H01002.MaxLength)
@@ -484,7 +486,7 @@ Partial Public Class 基021F2続画
                 errObj = H05602
             End If
         Else
-            H05602.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H05602.Text))
+            H05602.Text = String.Format("{0:###,###,###,##0}", CDec(H05602.Text))
         End If
 
         H05702.Text = StrConv(H05702.Text, VbStrConv.Narrow)
@@ -495,7 +497,7 @@ Partial Public Class 基021F2続画
                 errObj = H05702
             End If
         Else
-            H05702.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H05702.Text))
+            H05702.Text = String.Format("{0:###,###,###,##0}", CDec(H05702.Text))
         End If
 
         H05802.Text = StrConv(H05802.Text, VbStrConv.Narrow)
@@ -506,7 +508,7 @@ Partial Public Class 基021F2続画
                 errObj = H05802
             End If
         Else
-            H05802.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H05802.Text))
+            H05802.Text = String.Format("{0:###,###,###,##0}", CDec(H05802.Text))
         End If
 
         H05902.Text = StrConv(H05902.Text, VbStrConv.Narrow)
@@ -517,7 +519,7 @@ Partial Public Class 基021F2続画
                 errObj = H05902
             End If
         Else
-            H05902.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H05902.Text))
+            H05902.Text = String.Format("{0:###,###,###,##0}", CDec(H05902.Text))
         End If
 
         H06002.Text = StrConv(H06002.Text, VbStrConv.Narrow)
@@ -528,7 +530,7 @@ Partial Public Class 基021F2続画
                 errObj = H06002
             End If
         Else
-            H06002.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H06002.Text))
+            H06002.Text = String.Format("{0:###,###,###,##0}", CDec(H06002.Text))
         End If
 
         H01003.Text = cm.StrCut(H01003.Text, H01003.MaxLength)
@@ -541,7 +543,7 @@ Partial Public Class 基021F2続画
                 errObj = H05603
             End If
         Else
-            H05603.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H05603.Text))
+            H05603.Text = String.Format("{0:###,###,###,##0}", CDec(H05603.Text))
         End If
 
         H05703.Text = StrConv(H05703.Text, VbStrConv.Narrow)
@@ -552,7 +554,7 @@ Partial Public Class 基021F2続画
                 errObj = H05703
             End If
         Else
-            H05703.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H05703.Text))
+            H05703.Text = String.Format("{0:###,###,###,##0}", CDec(H05703.Text))
         End If
 
         H05803.Text = StrConv(H05803.Text, VbStrConv.Narrow)
@@ -563,7 +565,7 @@ Partial Public Class 基021F2続画
                 errObj = H05803
             End If
         Else
-            H05803.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H05803.Text))
+            H05803.Text = String.Format("{0:###,###,###,##0}", CDec(H05803.Text))
         End If
 
         H05903.Text = StrConv(H05903.Text, VbStrConv.Narrow)
@@ -574,7 +576,7 @@ Partial Public Class 基021F2続画
                 errObj = H05903
             End If
         Else
-            H05903.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H05903.Text))
+            H05903.Text = String.Format("{0:###,###,###,##0}", CDec(H05903.Text))
         End If
 
         H06003.Text = StrConv(H06003.Text, VbStrConv.Narrow)
@@ -585,7 +587,7 @@ Partial Public Class 基021F2続画
                 errObj = H06003
             End If
         Else
-            H06003.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H06003.Text))
+            H06003.Text = String.Format("{0:###,###,###,##0}", CDec(H06003.Text))
         End If
 
         H01004.Text = cm.StrCut(H01004.Text, H01004.MaxLength)
@@ -598,7 +600,7 @@ Partial Public Class 基021F2続画
                 errObj = H05604
             End If
         Else
-            H05604.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H05604.Text))
+            H05604.Text = String.Format("{0:###,###,###,##0}", CDec(H05604.Text))
         End If
 
         H05704.Text = StrConv(H05704.Text, VbStrConv.Narrow)
@@ -609,7 +611,7 @@ Partial Public Class 基021F2続画
                 errObj = H05704
             End If
         Else
-            H05704.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H05704.Text))
+            H05704.Text = String.Format("{0:###,###,###,##0}", CDec(H05704.Text))
         End If
 
         H05804.Text = StrConv(H05804.Text, VbStrConv.Narrow)
@@ -620,7 +622,7 @@ Partial Public Class 基021F2続画
                 errObj = H05804
             End If
         Else
-            H05804.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H05804.Text))
+            H05804.Text = String.Format("{0:###,###,###,##0}", CDec(H05804.Text))
         End If
 
         H05904.Text = StrConv(H05904.Text, VbStrConv.Narrow)
@@ -631,7 +633,7 @@ Partial Public Class 基021F2続画
                 errObj = H05904
             End If
         Else
-            H05904.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H05904.Text))
+            H05904.Text = String.Format("{0:###,###,###,##0}", CDec(H05904.Text))
         End If
 
         H06004.Text = StrConv(H06004.Text, VbStrConv.Narrow)
@@ -642,7 +644,7 @@ Partial Public Class 基021F2続画
                 errObj = H06004
             End If
         Else
-            H06004.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H06004.Text))
+            H06004.Text = String.Format("{0:###,###,###,##0}", CDec(H06004.Text))
         End If
 
         ' errObj is always set whenever errFlag is True, because both are assigned together at the
@@ -731,8 +733,6 @@ Partial Public Class 基021F2続画
             'データベース更新
             Data_Update(DB_KOKUHO)
 
-            戻るボタン.OnClientClick = ""
-
             Dim kou As New ClsKousin(DB_KOKUHO)
             kou.gﾈﾝﾄﾞ = gﾈﾝﾄﾞ
             kou.gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ = gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ
@@ -745,6 +745,7 @@ Partial Public Class 基021F2続画
             Data_Set(DB_KOKUHO) '画面表示
 
             DB_KOKUHO.CommitTransaction()
+            戻るボタン.OnClientClick = ""
             'メッセージ表示
             Call JMsgBox("データ登録", "入力したデータを登録しました。")
 
