@@ -161,8 +161,6 @@ Partial Public Class 基022画
             'データ更新処理
             Call Data_Update(odbc)
 
-            戻るボタン.OnClientClick = ""
-
             ' ClsKousin is handed the connection after BeginTransaction and after Data_Update, so
             ' its history record is written after the saved figures.
             Dim Kk As New ClsKousin(odbc)
@@ -178,6 +176,8 @@ Partial Public Class 基022画
 
             'ｺﾐｯﾄ（SQLServer接続クローズ）
             odbc.CommitTransaction()
+
+            戻るボタン.OnClientClick = ""
 
             Call JMsgBox("データ登録", "入力したデータを登録しました。")
 
