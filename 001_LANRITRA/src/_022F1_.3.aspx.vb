@@ -411,6 +411,8 @@ Partial Public Class 基022F1画
         Catch ex As Exception
             ' Errors are shown to the user, not rethrown. Callers must check the return value to
             ' know whether data was loaded.
+            If dr IsNot Nothing Then dr.Dispose()
+            db.Disconnect()
             JMsgBox(FNC_NAME, ex.Message)
         End Try
     End Function
