@@ -33,6 +33,11 @@ Partial Public Class 基022F1画
         Try
             'データチェック
 
+            K041MK.Text = ""
+            K041AMK.Text = ""
+            K041BMK.Text = ""
+            K041CMK.Text = ""
+
             '項目位置情報（補助　名称　位置情報）
             K022MK.Text = ""            '		種類
             K022AMK.Text = ""           '		上段　大分類
