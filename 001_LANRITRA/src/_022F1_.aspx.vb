@@ -106,8 +106,6 @@ Public Class 基022F1印
             ' it, so no alert script is appended after the PDF bytes.
             Response.End()
 
-            'DBのクローズ
-            cn.Disconnect()
             ds.Dispose()
             dataS = Nothing
         Catch ex As System.Threading.ThreadAbortException
@@ -115,6 +113,9 @@ Public Class 基022F1印
         Catch ex As Exception
             '通常の例外
             JMsgBox("Page_Load", ex.Message)
+        Finally
+            'DBのクローズ
+            cn.Disconnect()
         End Try
 
     End Sub
@@ -512,7 +513,7 @@ Public Class 基022F1印
         sScript = "<script language=javascript>"
         ' The \n sits inside the JavaScript string, so the alert shows pMsg1 and pMsg2 on separate
         ' lines.
-        sScript = sScript & "alert('" & pMsg1 & "\n" & pMsg2 & "');"
+        sScript = sScript & "alert('" & HttpUtility.JavaScriptStringEncode(pMsg1) & "\n" & HttpUtility.JavaScriptStringEncode(pMsg2) & "');"
         sScript = sScript & "</script>"
         Response.Write(sScript)
 
