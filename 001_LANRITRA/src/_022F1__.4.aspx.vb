@@ -388,6 +388,8 @@ Partial Public Class 基022F1続画
 
             fnc_ret = True
         Catch ex As Exception
+            If myReader IsNot Nothing Then myReader.Dispose()
+            odbcDB.Disconnect()
             JMsgBox("Data_Set", ex.Message)
         End Try
 
@@ -422,6 +424,7 @@ Partial Public Class 基022F1続画
 
             fnc_ret = True
         Catch ex As Exception
+            If myReader IsNot Nothing Then myReader.Dispose()
             ' The log line records client address, browser, user id, page and method name before
             ' the exception is passed on.
             Dim IpAddress As String = System.Web.HttpContext.Current.Request.UserHostAddress
