@@ -32,6 +32,11 @@ Partial Public Class 基022F1続画
             ' These markers are blanked before the lookups so that marks left from an earlier
             ' postback do not carry over. After this, a marker reads "ERR" only if a lookup in
             ' this run set it.
+            K041MK.Text = ""
+            K041AMK.Text = ""
+            K041BMK.Text = ""
+            K041CMK.Text = ""
+
             K022MK.Text = ""
             K022AMK.Text = ""
             K022BMK.Text = ""
