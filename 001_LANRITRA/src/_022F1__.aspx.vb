@@ -105,8 +105,6 @@ Public Class 基022F1続印
             ' body and control leaves the Try here.
             Response.End()
 
-            '   ＤＢの切断
-            cnDB.Disconnect()
             ds.Dispose()
             rptDS = Nothing
 
@@ -115,6 +113,8 @@ Public Class 基022F1続印
         Catch ex As Exception
             ' The error text is shown as a browser alert written into the page output.
             JMsgBox("Page_Load", ex.Message)
+        Finally
+            cnDB.Disconnect()
         End Try
 
     End Sub
@@ -374,7 +374,7 @@ Public Class 基022F1続印
     Private Sub JMsgBox(ByVal pMsg1 As String, ByVal pMsg2 As String)
         Dim pMsg As String
         pMsg = "<script language=javascript>"
-        pMsg = pMsg & "alert('" & pMsg1 & "\n" & pMsg2 & "');"
+        pMsg = pMsg & "alert('" & HttpUtility.JavaScriptStringEncode(pMsg1) & "\n" & HttpUtility.JavaScriptStringEncode(pMsg2) & "');"
         pMsg = pMsg & "<" & "/script>"
         Response.Write(pMsg)
     End Sub
