@@ -165,6 +165,8 @@ Public Class 基022F2画
             rtn = True
 
         Catch ex1 As Exception
+            If Rs IsNot Nothing Then Rs.Dispose()
+            db_ichiran.Disconnect()
             JMsgBox("Data_Set", ex1.Message)
         End Try
         Return rtn
@@ -419,7 +421,7 @@ Public Class 基022F2画
             End If
         Else
             ' Fractions are rounded to whole numbers, and H001 is shown without separators.
-            H001.Text = String.Format("{0:0}", Decimal.Parse(H001.Text))
+            H001.Text = String.Format("{0:0}", CDec(H001.Text))
         End If
         ' The free-text columns are only cut to the box's MaxLength and are not checked for
         ' content.
@@ -436,7 +438,7 @@ Public Class 基022F2画
         Else
             ' Example: "1234567.6" becomes "1,234,568". The final digit pattern "0" makes zero
             ' show as "0" rather than an empty string.
-            H05601.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H05601.Text))
+            H05601.Text = String.Format("{0:###,###,###,##0}", CDec(H05601.Text))
         End If
         H05701.Text = StrConv(H05701.Text, vbNarrow)
 
@@ -447,7 +449,7 @@ Public Class 基022F2画
                 s = H05701
             End If
         Else
-            H05701.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H05701.Text))
+            H05701.Text = String.Format("{0:###,###,###,##0}", CDec(H05701.Text))
         End If
         H05801.Text = StrConv(H05801.Text, vbNarrow)
 
@@ -458,7 +460,7 @@ Public Class 基022F2画
                 s = H05801
             End If
         Else
-            H05801.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H05801.Text))
+            H05801.Text = String.Format("{0:###,###,###,##0}", CDec(H05801.Text))
         End If
         H05901.Text = StrConv(H05901.Text, vbNarrow)
 
@@ -469,7 +471,7 @@ Public Class 基022F2画
                 s = H05901
             End If
         Else
-            H05901.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H05901.Text))
+            H05901.Text = String.Format("{0:###,###,###,##0}", CDec(H05901.Text))
         End If
         H06001.Text = StrConv(H06001.Text, vbNarrow)
 
@@ -480,7 +482,7 @@ Public Class 基022F2画
                 s = H06001
             End If
         Else
-            H06001.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H06001.Text))
+            H06001.Text = String.Format("{0:###,###,###,##0}", CDec(H06001.Text))
         End If
         H01002.Text = cm.StrCut(H01002.Text, H01002.MaxLength)
 
@@ -493,7 +495,7 @@ Public Class 基022F2画
                 s = H05602
             End If
         Else
-            H05602.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H05602.Text))
+            H05602.Text = String.Format("{0:###,###,###,##0}", CDec(H05602.Text))
         End If
         H05702.Text = StrConv(H05702.Text, vbNarrow)
 
@@ -504,7 +506,7 @@ Public Class 基022F2画
                 s = H05702
             End If
         Else
-            H05702.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H05702.Text))
+            H05702.Text = String.Format("{0:###,###,###,##0}", CDec(H05702.Text))
         End If
         H05802.Text = StrConv(H05802.Text, vbNarrow)
 
@@ -515,7 +517,7 @@ Public Class 基022F2画
                 s = H05802
             End If
         Else
-            H05802.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H05802.Text))
+            H05802.Text = String.Format("{0:###,###,###,##0}", CDec(H05802.Text))
         End If
         H05902.Text = StrConv(H05902.Text, vbNarrow)
 
@@ -526,7 +528,7 @@ Public Class 基022F2画
                 s = H05902
             End If
         Else
-            H05902.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H05902.Text))
+            H05902.Text = String.Format("{0:###,###,###,##0}", CDec(H05902.Text))
         End If
         H06002.Text = StrConv(H06002.Text, vbNarrow)
 
@@ -537,7 +539,7 @@ Public Class 基022F2画
                 s = H06002
             End If
         Else
-            H06002.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H06002.Text))
+            H06002.Text = String.Format("{0:###,###,###,##0}", CDec(H06002.Text))
         End If
         H01003.Text = cm.StrCut(H01003.Text, H01003.MaxLength)
 
@@ -550,7 +552,7 @@ Public Class 基022F2画
                 s = H05603
             End If
         Else
-            H05603.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H05603.Text))
+            H05603.Text = String.Format("{0:###,###,###,##0}", CDec(H05603.Text))
         End If
         H05703.Text = StrConv(H05703.Text, vbNarrow)
 
@@ -561,7 +563,7 @@ Public Class 基022F2画
                 s = H05703
             End If
         Else
-            H05703.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H05703.Text))
+            H05703.Text = String.Format("{0:###,###,###,##0}", CDec(H05703.Text))
         End If
         H05803.Text = StrConv(H05803.Text, vbNarrow)
 
@@ -572,7 +574,7 @@ Public Class 基022F2画
                 s = H05803
             End If
         Else
-            H05803.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H05803.Text))
+            H05803.Text = String.Format("{0:###,###,###,##0}", CDec(H05803.Text))
         End If
         H05903.Text = StrConv(H05903.Text, vbNarrow)
 
@@ -583,7 +585,7 @@ Public Class 基022F2画
                 s = H05903
             End If
         Else
-            H05903.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H05903.Text))
+            H05903.Text = String.Format("{0:###,###,###,##0}", CDec(H05903.Text))
         End If
         H06003.Text = StrConv(H06003.Text, vbNarrow)
 
@@ -594,7 +596,7 @@ Public Class 基022F2画
                 s = H06003
             End If
         Else
-            H06003.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H06003.Text))
+            H06003.Text = String.Format("{0:###,###,###,##0}", CDec(H06003.Text))
         End If
         H01004.Text = cm.StrCut(H01004.Text, H01004.MaxLength)
 
@@ -607,7 +609,7 @@ Public Class 基022F2画
                 s = H05604
             End If
         Else
-            H05604.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H05604.Text))
+            H05604.Text = String.Format("{0:###,###,###,##0}", CDec(H05604.Text))
         End If
         H05704.Text = StrConv(H05704.Text, vbNarrow)
 
@@ -618,7 +620,7 @@ Public Class 基022F2画
                 s = H05704
             End If
         Else
-            H05704.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H05704.Text))
+            H05704.Text = String.Format("{0:###,###,###,##0}", CDec(H05704.Text))
         End If
         H05804.Text = StrConv(H05804.Text, vbNarrow)
 
@@ -629,7 +631,7 @@ Public Class 基022F2画
                 s = H05804
             End If
         Else
-            H05804.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H05804.Text))
+            H05804.Text = String.Format("{0:###,###,###,##0}", CDec(H05804.Text))
         End If
         H05904.Text = StrConv(H05904.Text, vbNarrow)
 
@@ -640,7 +642,7 @@ Public Class 基022F2画
                 s = H05904
             End If
         Else
-            H05904.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H05904.Text))
+            H05904.Text = String.Format("{0:###,###,###,##0}", CDec(H05904.Text))
         End If
         H06004.Text = StrConv(H06004.Text, vbNarrow)
 
@@ -651,7 +653,7 @@ Public Class 基022F2画
                 s = H06004
             End If
         Else
-            H06004.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H06004.Text))
+            H06004.Text = String.Format("{0:###,###,###,##0}", CDec(H06004.Text))
         End If
         ' The message names no field; the focus shows the first field that failed.
         If fError = True Then
@@ -744,8 +746,6 @@ Public Class 基022F2画
             '計算集計テーブルの排他ﾁｪｯｸ兼更新処理
             Data_Update(db_upd)
 
-            戻るボタン.OnClientClick = ""
-
             Dim cKousin As New ClsKousin(db_upd)
 
             cKousin.gﾈﾝﾄﾞ = gﾈﾝﾄﾞ
@@ -761,6 +761,8 @@ Public Class 基022F2画
             Data_Set(db_upd)
 
             db_upd.CommitTransaction()
+
+            戻るボタン.OnClientClick = ""
 
             JMsgBox("データ登録", "入力したデータを登録しました。")
 
