@@ -86,10 +86,6 @@ Public Class 基022F2印
             ' is not shown as an error.
             Response.End()
 
-            'データベースとの接続終了
-            '-----------------------------------------------------------------------------------
-            '接続終了
-            odbc.Disconnect()
             'データセットを消去
             ds.Dispose()
             'データソースを解除する
@@ -100,6 +96,11 @@ Public Class 基022F2印
         Catch ex As Exception
             ' Any other failure is shown as a browser alert instead of the PDF.
             JMsgBox("Page_Load", ex.Message)
+        Finally
+            'データベースとの接続終了
+            '-----------------------------------------------------------------------------------
+            '接続終了
+            odbc.Disconnect()
         End Try
 
     End Sub
@@ -206,7 +207,7 @@ Public Class 基022F2印
     Private Sub JMsgBox(ByVal pMsg1 As String, ByVal pMsg2 As String)
         Dim strmsg As String = "<script language=javascript>"
         ' The \n puts the method name and the message on separate lines of the alert.
-        strmsg = strmsg & "alert('" & pMsg1 & "\n" & pMsg2 & "');"
+        strmsg = strmsg & "alert('" & HttpUtility.JavaScriptStringEncode(pMsg1) & "\n" & HttpUtility.JavaScriptStringEncode(pMsg2) & "');"
         strmsg = strmsg & "</script>"
         Response.Write(strmsg)
     End Sub
