@@ -185,6 +185,8 @@ Public Class 基022F2続画
 
         Catch ex As Exception
             'データセット非サクセス
+            If OdbcDR IsNot Nothing Then OdbcDR.Dispose()
+            db.Disconnect()
             JMsgBox("Data_Set", ex.Message)
         End Try
 
@@ -498,7 +500,7 @@ Public Class 基022F2続画
         Else
             ' Redisplay with thousands separators, for example 1234567 becomes "1,234,567".
             ' Decimal.Parse accepts the separators again when the row is saved.
-            H05601.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H05601.Text))
+            H05601.Text = String.Format("{0:###,###,###,##0}", CDec(H05601.Text))
         End If
         H05701.Text = StrConv(H05701.Text, VbStrConv.Narrow)      '半角変換
         If IsNumeric(H05701.Text) = False Then                                   '数値ﾁｪｯｸ
@@ -508,7 +510,7 @@ Public Class 基022F2続画
                 firstErrTextBox = H05701                  'エラーとなった最初のテキストボックスオブジェクトを保持
             End If
         Else
-            H05701.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H05701.Text))
+            H05701.Text = String.Format("{0:###,###,###,##0}", CDec(H05701.Text))
         End If
         H05801.Text = StrConv(H05801.Text, VbStrConv.Narrow)      '半角変換
         If IsNumeric(H05801.Text) = False Then                                   '数値ﾁｪｯｸ
@@ -518,7 +520,7 @@ Public Class 基022F2続画
                 firstErrTextBox = H05801                  'エラーとなった最初のテキストボックスオブジェクトを保持
             End If
         Else
-            H05801.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H05801.Text))
+            H05801.Text = String.Format("{0:###,###,###,##0}", CDec(H05801.Text))
         End If
         H05901.Text = StrConv(H05901.Text, VbStrConv.Narrow)      '半角変換
         If IsNumeric(H05901.Text) = False Then                                   '数値ﾁｪｯｸ
@@ -528,7 +530,7 @@ Public Class 基022F2続画
                 firstErrTextBox = H05901                  'エラーとなった最初のテキストボックスオブジェクトを保持
             End If
         Else
-            H05901.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H05901.Text))
+            H05901.Text = String.Format("{0:###,###,###,##0}", CDec(H05901.Text))
         End If
         H06001.Text = StrConv(H06001.Text, VbStrConv.Narrow)      '半角変換
         If IsNumeric(H06001.Text) = False Then                                   '数値ﾁｪｯｸ
@@ -538,7 +540,7 @@ Public Class 基022F2続画
                 firstErrTextBox = H06001                  'エラーとなった最初のテキストボックスオブジェクトを保持
             End If
         Else
-            H06001.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H06001.Text))
+            H06001.Text = String.Format("{0:###,###,###,##0}", CDec(H06001.Text))
         End If
         H01002.Text = cm.StrCut(H01002.Text, H01002.MaxLength)
 
@@ -550,7 +552,7 @@ Public Class 基022F2続画
                 firstErrTextBox = H05602                  'エラーとなった最初のテキストボックスオブジェクトを保持
             End If
         Else
-            H05602.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H05602.Text))
+            H05602.Text = String.Format("{0:###,###,###,##0}", CDec(H05602.Text))
         End If
         H05702.Text = StrConv(H05702.Text, VbStrConv.Narrow)      '半角変換
         If IsNumeric(H05702.Text) = False Then                                   '数値ﾁｪｯｸ
@@ -560,7 +562,7 @@ Public Class 基022F2続画
                 firstErrTextBox = H05702                  'エラーとなった最初のテキストボックスオブジェクトを保持
             End If
         Else
-            H05702.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H05702.Text))
+            H05702.Text = String.Format("{0:###,###,###,##0}", CDec(H05702.Text))
         End If
         H05802.Text = StrConv(H05802.Text, VbStrConv.Narrow)      '半角変換
         If IsNumeric(H05802.Text) = False Then                                   '数値ﾁｪｯｸ
@@ -570,7 +572,7 @@ Public Class 基022F2続画
                 firstErrTextBox = H05802                  'エラーとなった最初のテキストボックスオブジェクトを保持
             End If
         Else
-            H05802.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H05802.Text))
+            H05802.Text = String.Format("{0:###,###,###,##0}", CDec(H05802.Text))
         End If
         H05902.Text = StrConv(H05902.Text, VbStrConv.Narrow)      '半角変換
         If IsNumeric(H05902.Text) = False Then                                   '数値ﾁｪｯｸ
@@ -580,7 +582,7 @@ Public Class 基022F2続画
                 firstErrTextBox = H05902                  'エラーとなった最初のテキストボックスオブジェクトを保持
             End If
         Else
-            H05902.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H05902.Text))
+            H05902.Text = String.Format("{0:###,###,###,##0}", CDec(H05902.Text))
         End If
         H06002.Text = StrConv(H06002.Text, VbStrConv.Narrow)      '半角変換
         If IsNumeric(H06002.Text) = False Then                                   '数値ﾁｪｯｸ
@@ -590,7 +592,7 @@ Public Class 基022F2続画
                 firstErrTextBox = H06002                  'エラーとなった最初のテキストボックスオブジェクトを保持
             End If
         Else
-            H06002.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H06002.Text))
+            H06002.Text = String.Format("{0:###,###,###,##0}", CDec(H06002.Text))
         End If
         H01003.Text = cm.StrCut(H01003.Text, H01003.MaxLength)
 
@@ -602,7 +604,7 @@ Public Class 基022F2続画
                 firstErrTextBox = H05603                  'エラーとなった最初のテキストボックスオブジェクトを保持
             End If
         Else
-            H05603.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H05603.Text))
+            H05603.Text = String.Format("{0:###,###,###,##0}", CDec(H05603.Text))
         End If
         H05703.Text = StrConv(H05703.Text, VbStrConv.Narrow)      '半角変換
         If IsNumeric(H05703.Text) = False Then                                   '数値ﾁｪｯｸ
@@ -612,7 +614,7 @@ Public Class 基022F2続画
                 firstErrTextBox = H05703                  'エラーとなった最初のテキストボックスオブジェクトを保持
             End If
         Else
-            H05703.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H05703.Text))
+            H05703.Text = String.Format("{0:###,###,###,##0}", CDec(H05703.Text))
         End If
         H05803.Text = StrConv(H05803.Text, VbStrConv.Narrow)      '半角変換
         If IsNumeric(H05803.Text) = False Then                                   '数値ﾁｪｯｸ
@@ -622,7 +624,7 @@ Public Class 基022F2続画
                 firstErrTextBox = H05803                  'エラーとなった最初のテキストボックスオブジェクトを保持
             End If
         Else
-            H05803.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H05803.Text))
+            H05803.Text = String.Format("{0:###,###,###,##0}", CDec(H05803.Text))
         End If
         H05903.Text = StrConv(H05903.Text, VbStrConv.Narrow)      '半角変換
         If IsNumeric(H05903.Text) = False Then                                   '数値ﾁｪｯｸ
@@ -632,7 +634,7 @@ Public Class 基022F2続画
                 firstErrTextBox = H05903                  'エラーとなった最初のテキストボックスオブジェクトを保持
             End If
         Else
-            H05903.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H05903.Text))
+            H05903.Text = String.Format("{0:###,###,###,##0}", CDec(H05903.Text))
         End If
         H06003.Text = StrConv(H06003.Text, VbStrConv.Narrow)      '半角変換
         If IsNumeric(H06003.Text) = False Then                                   '数値ﾁｪｯｸ
@@ -642,7 +644,7 @@ Public Class 基022F2続画
                 firstErrTextBox = H06003                  'エラーとなった最初のテキストボックスオブジェクトを保持
             End If
         Else
-            H06003.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H06003.Text))
+            H06003.Text = String.Format("{0:###,###,###,##0}", CDec(H06003.Text))
         End If
         H01004.Text = cm.StrCut(H01004.Text, H01004.MaxLength)
 
@@ -654,7 +656,7 @@ Public Class 基022F2続画
                 firstErrTextBox = H05604                  'エラーとなった最初のテキストボックスオブジェクトを保持
             End If
         Else
-            H05604.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H05604.Text))
+            H05604.Text = String.Format("{0:###,###,###,##0}", CDec(H05604.Text))
         End If
         H05704.Text = StrConv(H05704.Text, VbStrConv.Narrow)      '半角変換
         If IsNumeric(H05704.Text) = False Then                                   '数値ﾁｪｯｸ
@@ -664,7 +666,7 @@ Public Class 基022F2続画
                 firstErrTextBox = H05704                  'エラーとなった最初のテキストボックスオブジェクトを保持
             End If
         Else
-            H05704.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H05704.Text))
+            H05704.Text = String.Format("{0:###,###,###,##0}", CDec(H05704.Text))
         End If
         H05804.Text = StrConv(H05804.Text, VbStrConv.Narrow)      '半角変換
         If IsNumeric(H05804.Text) = False Then                                   '数値ﾁｪｯｸ
@@ -674,7 +676,7 @@ Public Class 基022F2続画
                 firstErrTextBox = H05804                  'エラーとなった最初のテキストボックスオブジェクトを保持
             End If
         Else
-            H05804.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H05804.Text))
+            H05804.Text = String.Format("{0:###,###,###,##0}", CDec(H05804.Text))
         End If
         H05904.Text = StrConv(H05904.Text, VbStrConv.Narrow)      '半角変換
         If IsNumeric(H05904.Text) = False Then                                   '数値ﾁｪｯｸ
@@ -684,7 +686,7 @@ Public Class 基022F2続画
                 firstErrTextBox = H05904                  'エラーとなった最初のテキストボックスオブジェクトを保持
             End If
         Else
-            H05904.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H05904.Text))
+            H05904.Text = String.Format("{0:###,###,###,##0}", CDec(H05904.Text))
         End If
         H06004.Text = StrConv(H06004.Text, VbStrConv.Narrow)      '半角変換
         If IsNumeric(H06004.Text) = False Then                                   '数値ﾁｪｯｸ
@@ -694,7 +696,7 @@ Public Class 基022F2続画
                 firstErrTextBox = H06004                  'エラーとなった最初のテキストボックスオブジェクトを保持
             End If
         Else
-            H06004.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H06004.Text))
+            H06004.Text = String.Format("{0:###,###,###,##0}", CDec(H06004.Text))
         End If
 
         ' Any invalid field stops the save before a connection is opened, so nothing is written.
@@ -804,7 +806,6 @@ Public Class 基022F2続画
             'データアップデートルーチン
             Data_Update(db)
 
-            戻るボタン.OnClientClick = ""
             'データ  計算処理後所定の数値を入力する
             Dim Kou As ClsKousin
 
@@ -825,6 +826,7 @@ Public Class 基022F2続画
             ' Any exception before this point leads to the rollback below.
             db.CommitTransaction()
 
+            戻るボタン.OnClientClick = ""
             JMsgBox("データ登録", "入力したデータを登録しました。")
             戻るボタン.Focus()
 
