@@ -93,13 +93,14 @@ Public Class 基022F2続印
 
 
             'データ開放
-            odbc.Disconnect()
             ds.Dispose()
             rds = Nothing
 
         Catch ex As System.Threading.ThreadAbortException
         Catch ex As Exception
             JMsgBox("Page_Load", ex.Message)
+        Finally
+            odbc.Disconnect()
         End Try
 
 
@@ -231,7 +232,7 @@ Public Class 基022F2続印
 
         wscript = "<script language=javascript>"
 
-        wscript = wscript & "alert('" & pMsg1 & "\n" & pMsg2 & "');"
+        wscript = wscript & "alert('" & HttpUtility.JavaScriptStringEncode(pMsg1) & "\n" & HttpUtility.JavaScriptStringEncode(pMsg2) & "');"
 
         wscript = wscript & "<" & "/script>"
 
