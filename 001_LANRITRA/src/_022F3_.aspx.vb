@@ -99,14 +99,14 @@ Public Class 基022F3印
             Response.BinaryWrite(bytes)
             Response.End()
 
-            OdbcDb.Disconnect()
-
             ds.Dispose()
             DataSource = Nothing
 
         Catch ex As Threading.ThreadAbortException
         Catch ex As Exception
             JMsgBox("Page_Load", ex.Message)
+        Finally
+            OdbcDb.Disconnect()
         End Try
 
     End Sub
