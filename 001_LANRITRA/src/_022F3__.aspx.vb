@@ -83,7 +83,6 @@ Public Class 基022F3続印
             ReportViewer1.LocalReport.DataSources.Add(rds)
             Dim bytes() As Byte = ReportViewer1.LocalReport.Render("PDF", Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
 
-            iDb.Disconnect()
             ds.Dispose()
             rds = Nothing
 
@@ -100,6 +99,8 @@ Public Class 基022F3続印
             ' Errors are shown as a browser alert instead of the PDF.
             JMsgBox("Page_Load", ex.Message)
 
+        Finally
+            iDb.Disconnect()
         End Try
 
     End Sub
@@ -239,7 +240,7 @@ Public Class 基022F3続印
     Private Sub JMsgBox(ByVal pMsg1 As String, ByVal pMsg2 As String)
         Dim sScript As String
         sScript = "<script language=javascript>"
-        sScript &= "alert('" & pMsg1 & "\n" & pMsg2 & "');"
+        sScript &= "alert('" & HttpUtility.JavaScriptStringEncode(pMsg1) & "\n" & HttpUtility.JavaScriptStringEncode(pMsg2) & "');"
         sScript &= "<" & "/script>"
         Response.Write(sScript)
     End Sub
