@@ -469,14 +469,16 @@ Partial Public Class 基022F4画
                 'データ設定
                 Gamen_Set(dr)
             End If
-            ' The connection is closed here only on the normal path. After an exception the catch
-            ' shows the message without reaching this line.
+            ' The connection is closed here on the normal path. After an exception the catch
+            ' closes the reader and the connection before showing the message.
             db.Disconnect()
 
             dr.Dispose()
 
             Data_Set = True
         Catch ex As Exception
+            If dr IsNot Nothing Then dr.Dispose()
+            db.Disconnect()
             JMsgBox("Data_Set", ex.Message)
         End Try
 
