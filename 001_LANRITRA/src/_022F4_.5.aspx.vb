@@ -326,7 +326,6 @@ Partial Public Class 基022F4画
 
             'データ更新
             Data_Update(odbcDB)
-            戻るボタン.OnClientClick = ""
             '更新処理
             Dim obj As New ClsKousin(odbcDB) With {
                     .gﾈﾝﾄﾞ = gﾈﾝﾄﾞ,
@@ -340,6 +339,7 @@ Partial Public Class 基022F4画
             Data_Set(odbcDB)
             'トランザクション終了
             odbcDB.CommitTransaction()
+            戻るボタン.OnClientClick = ""
 
             ' Reached only after CommitTransaction succeeds.
             JMsgBox("データ登録", "入力したデータを登録しました。")
