@@ -83,7 +83,6 @@ Public Class 基022F4印
             Response.ContentType = "Application/pdf"
             Response.BinaryWrite(byteReportContents)
 
-            ifUtl.Disconnect()
             ds.Dispose()
             rds = Nothing
 
@@ -95,6 +94,8 @@ Public Class 基022F4印
         Catch ex As Exception
             ' Any other failure is reported as a script alert in place of the PDF.
             JMsgBox("Page_Load", ex.Message)
+        Finally
+            ifUtl.Disconnect()
         End Try
 
     End Sub
@@ -342,7 +343,7 @@ Public Class 基022F4印
         Dim ss As String = "<script language=javascript>"
         ' The VB literal "\n" reaches the browser as backslash-n, which JavaScript reads as a line
         ' break between the two messages.
-        ss = ss & "alert('" & pMsg1 & "\n" & pMsg2 & "');"
+        ss = ss & "alert('" & HttpUtility.JavaScriptStringEncode(pMsg1) & "\n" & HttpUtility.JavaScriptStringEncode(pMsg2) & "');"
         ss = ss & "</script>"
         Response.Write(ss)
 
