@@ -91,7 +91,6 @@ Public Class 基022F4続印
             ' gets.
             Response.End()
 
-            [MyBase].Disconnect()
             Ds.Dispose()
             Rd_DataSource = Nothing
 
@@ -105,6 +104,8 @@ Public Class 基022F4続印
             ' Other errors are shown as a browser alert, and the normal page output follows it.
             JMsgBox("Page_Load", ex.Message)
 
+        Finally
+            [MyBase].Disconnect()
         End Try
 
     End Sub
@@ -372,7 +373,7 @@ Public Class 基022F4続印
         Dim msgtxt As String
 
         msgtxt = "<script language=javascript>"
-        msgtxt += "alert('" & pMsg1 & "\n" & pMsg2 & "');"
+        msgtxt += "alert('" & HttpUtility.JavaScriptStringEncode(pMsg1) & "\n" & HttpUtility.JavaScriptStringEncode(pMsg2) & "');"
         msgtxt += "</script>"
         Response.Write(msgtxt)
 
