@@ -548,6 +548,8 @@ Partial Public Class 基022F4続画
             Data_Set = True
 
         Catch ex As Exception
+            If dbdr IsNot Nothing Then dbdr.Dispose()
+            db.Disconnect()
             JMsgBox("Data_Set", ex.Message)
         End Try
 
