@@ -321,6 +321,9 @@ Partial Public Class 基022画
             ret = True
 
         Catch ex As Exception
+            ' メモリの解放・DB切断
+            If (Not dr Is Nothing) Then dr.Dispose()
+            db.Disconnect()
             JMsgBox("Data_Set", ex.Message)
 
             Return ret
