@@ -105,9 +105,8 @@ Public Class 基022印
             Response.End()
 
             '------------------------------------------------------------
-            '変数破棄 & 切断
+            '変数破棄
 
-            obj.Disconnect()
             Ds.Dispose()
             RDS = Nothing
         Catch evThred As System.Threading.ThreadAbortException
@@ -117,6 +116,8 @@ Public Class 基022印
         Catch ex As Exception
             JMsgBox("Page_Load", ex.Message)
         Finally
+            '切断
+            obj.Disconnect()
         End Try
     End Sub
 
@@ -306,7 +307,7 @@ Public Class 基022印
         MsgStr = "<script language=javascript>"
         ' In the VB string \n is a backslash and an n, which JavaScript turns into a line break in
         ' the alert.
-        MsgStr = MsgStr & "alert('" & pMsg1 & "\n" & pMsg2 & "');"
+        MsgStr = MsgStr & "alert('" & HttpUtility.JavaScriptStringEncode(pMsg1) & "\n" & HttpUtility.JavaScriptStringEncode(pMsg2) & "');"
         MsgStr = MsgStr & "</script>"
         Response.Write(MsgStr)
 
