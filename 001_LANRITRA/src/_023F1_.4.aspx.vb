@@ -283,6 +283,8 @@ Partial Public Class 基023F1画
 
             ret = True
         Catch ex As Exception
+            If odr IsNot Nothing Then odr.Dispose()
+            db.Disconnect()
             JMsgBox("Data_Set", ex.Message)
         End Try
 
