@@ -19,6 +19,10 @@ Partial Public Class 基023F1画
 
         Try
             'エラーメッセージ初期化
+            K041MK.Text = ""
+            K041AMK.Text = ""
+            K041BMK.Text = ""
+            K041CMK.Text = ""
             K022MK.Text = ""
             K022AMK.Text = ""
             K022BMK.Text = ""
