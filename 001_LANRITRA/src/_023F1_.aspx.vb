@@ -100,7 +100,6 @@ Public Class 基023F1印
             ' Response.End ends the request by raising ThreadAbortException. The first Catch below
             ' absorbs it so it is not shown as an error.
             Response.End()
-            odbc.Disconnect()
 
             dataset.Dispose()
             reportdatasource = Nothing
@@ -111,6 +110,8 @@ Public Class 基023F1印
             ' Any other failure reaches the browser as an alert written directly into the
             ' response.
             JMsgBox("Page_Load", ex.Message)
+        Finally
+            odbc.Disconnect()
         End Try
     End Sub
     '
