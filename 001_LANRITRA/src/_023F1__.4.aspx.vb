@@ -296,6 +296,8 @@ Partial Public Class 基023F1続画
         Catch ex As Exception
             ' The error is shown and False returned, and the page goes on rendering with whatever
             ' was filled in.
+            If dbReader IsNot Nothing Then dbReader.Dispose()
+            db.Disconnect()
             JMsgBox("Data_Set", ex.Message)
             'exit sub はしない(2012/06/01)
         End Try
