@@ -49,9 +49,9 @@ Partial Public Class FPDCLASSck
                     Exit For
                 End If
 
-                ' 7 pads to "07" to match column 2. And does not short-circuit, so Exist runs for
-                ' every column.
-                If CONTL(2, r) = Val(gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ).ToString("00") And Exist(2, Decimal.Parse(CONTL(3, r)), "様式24HF2", "保険者番号", "年度 = '" & gﾈﾝﾄﾞ.Replace("'", "''") & "' AND 都道府県番号 = " & Val(gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ).ToString("00")) And
+                ' 7 pads to "07" to match column 2. AndAlso short-circuits, so Exist and
+                ' Decimal.Parse run only for columns of this prefecture.
+                If CONTL(2, r) = Val(gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ).ToString("00") AndAlso Exist(2, Decimal.Parse(CONTL(3, r)), "様式24HF2", "保険者番号", "年度 = '" & gﾈﾝﾄﾞ.Replace("'", "''") & "' AND 都道府県番号 = " & Val(gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ).ToString("00")) And
                     CONTL(106, r) = 1 And CONTL(37, r) = 1 Then
                     cmd = ""
                     cmd += "Insert Into 様式24HF2"
