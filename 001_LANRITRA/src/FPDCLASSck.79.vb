@@ -310,7 +310,7 @@ Partial Public Class FPDCLASSck
                     strSQL = strSQL & "UPDATE 様式21HF2"
                     strSQL = strSQL & "   SET "
 
-                    If 入力WK(24, i) = 1 Then strSQL = strSQL & wkStr & "H001 = " & 入力WK(1, i) : wkStr = ","
+                    If 入力WK(24, i) = 1 Then strSQL = strSQL & wkStr & "H001 = " & 数値項目値(入力WK(1, i)) : wkStr = ","
 
                     '  WHERE句
                     strSQL = strSQL & " WHERE "
@@ -409,11 +409,11 @@ Partial Public Class FPDCLASSck
                     strSQL = strSQL & "UPDATE 様式21HF2"
                     strSQL = strSQL & "   SET "
 
-                    If 入力WK(24, i) = 6 Then strSQL = strSQL & wkStr & "H056I = " & 入力WK(2, i) : wkStr = ","
-                    If 入力WK(24, i) = 6 Then strSQL = strSQL & wkStr & "H057I = " & 入力WK(3, i) : wkStr = ","
-                    If 入力WK(24, i) = 6 Then strSQL = strSQL & wkStr & "H058I = " & 入力WK(4, i) : wkStr = ","
-                    If 入力WK(24, i) = 6 Then strSQL = strSQL & wkStr & "H059I = " & 入力WK(5, i) : wkStr = ","
-                    If 入力WK(24, i) = 6 Then strSQL = strSQL & wkStr & "H060I = " & 入力WK(6, i) : wkStr = ","
+                    If 入力WK(24, i) = 6 Then strSQL = strSQL & wkStr & "H056I = " & 数値項目値(入力WK(2, i)) : wkStr = ","
+                    If 入力WK(24, i) = 6 Then strSQL = strSQL & wkStr & "H057I = " & 数値項目値(入力WK(3, i)) : wkStr = ","
+                    If 入力WK(24, i) = 6 Then strSQL = strSQL & wkStr & "H058I = " & 数値項目値(入力WK(4, i)) : wkStr = ","
+                    If 入力WK(24, i) = 6 Then strSQL = strSQL & wkStr & "H059I = " & 数値項目値(入力WK(5, i)) : wkStr = ","
+                    If 入力WK(24, i) = 6 Then strSQL = strSQL & wkStr & "H060I = " & 数値項目値(入力WK(6, i)) : wkStr = ","
 
                     strSQL = strSQL & wkStr & "省令8条 = '" &
                         ワーク参照2("CONTL", "算定省令", "NENDO=" & strNENDO1 & " AND TCD=" & strTCD & " AND HCD=" & strHCD, 0) & "'"
