@@ -171,7 +171,7 @@ Partial Public Class FPDCLASSck
                     wstrSQL += "UPDATE 様式21HF32N"
                     wstrSQL += "   SET "
                     If (CType(入力WK(24, i), Double)) = 17 Then
-                        wstrSQL += wHENKOU & "入力フラグ = " & 入力WK(1, i)
+                        wstrSQL += wHENKOU & "入力フラグ = " & 数値項目値(入力WK(1, i))
                         wHENKOU = ","
                     End If
 

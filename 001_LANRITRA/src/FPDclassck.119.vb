@@ -105,7 +105,7 @@ Partial Public Class FPDCLASSck
                     workStr = workStr & "   SET "
                     '変化データ
                     If 入力WK(24, L99) = 1 Then
-                        workStr = workStr & HENGE & "H001 = " & 入力WK(1, L99)  '全体
+                        workStr = workStr & HENGE & "H001 = " & 数値項目値(入力WK(1, L99))  '全体
                         HENGE = ","
                     End If
                     '条件データ
