@@ -108,9 +108,9 @@ Partial Public Class FPDCLASSck
                 sw.Close()
             End If
             ' This runs only after the writer is closed, so the file can be deleted. OUTCNT counts
-            ' only this call's rows, so a file that gets no rows here is removed even if earlier
-            ' calls appended lines to it.
-            If (Me.OUTCNT = 0) And (File.Exists(pPATH) = True) Then
+            ' only this call's rows, so a file that gets no rows here is removed only while it is
+            ' empty, keeping lines that earlier calls appended to it.
+            If (Me.OUTCNT = 0) And (File.Exists(pPATH) = True) AndAlso New FileInfo(pPATH).Length = 0 Then
                 '対象件数が０の場合、テキストファイル削除
                 File.Delete(pPATH)
             Else
@@ -210,8 +210,8 @@ Partial Public Class FPDCLASSck
                 sw.Close()
             End If
             ' This check follows the writer's Close. A file with no rows from this call is
-            ' deleted, including any lines appended to it earlier.
-            If (Me.OUTCNT = 0) And (File.Exists(pPATH) = True) Then
+            ' deleted only while it is empty, so lines appended to it earlier are kept.
+            If (Me.OUTCNT = 0) And (File.Exists(pPATH) = True) AndAlso New FileInfo(pPATH).Length = 0 Then
                 '対象件数が０の場合、テキストファイル削除
                 File.Delete(pPATH)
             Else
@@ -325,7 +325,7 @@ Partial Public Class FPDCLASSck
             If swOpen Then
                 sw.Close()
             End If
-            If (Me.OUTCNT = 0) And (File.Exists(pPATH) = True) Then
+            If (Me.OUTCNT = 0) And (File.Exists(pPATH) = True) AndAlso New FileInfo(pPATH).Length = 0 Then
                 '対象件数が０の場合、テキストファイル削除
                 File.Delete(pPATH)
             Else
@@ -423,7 +423,7 @@ Partial Public Class FPDCLASSck
             If swOpen Then
                 sw.Close()
             End If
-            If (Me.OUTCNT = 0) And (File.Exists(pPATH) = True) Then
+            If (Me.OUTCNT = 0) And (File.Exists(pPATH) = True) AndAlso New FileInfo(pPATH).Length = 0 Then
                 '対象件数が０の場合、テキストファイル削除
                 File.Delete(pPATH)
             Else
@@ -521,7 +521,7 @@ Partial Public Class FPDCLASSck
             If swOpen Then
                 sw.Close()
             End If
-            If (Me.OUTCNT = 0) And (File.Exists(pPATH) = True) Then
+            If (Me.OUTCNT = 0) And (File.Exists(pPATH) = True) AndAlso New FileInfo(pPATH).Length = 0 Then
                 '対象件数が０の場合、テキストファイル削除
                 File.Delete(pPATH)
             Else

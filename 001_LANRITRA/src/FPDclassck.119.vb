@@ -63,7 +63,7 @@ Partial Public Class FPDCLASSck
             If FLg = True Then
                 sw.Close()
             End If
-            If OUTCNT = 0 And IO.File.Exists(pPATH) = True Then
+            If OUTCNT = 0 And IO.File.Exists(pPATH) = True AndAlso New IO.FileInfo(pPATH).Length = 0 Then
                 IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
