@@ -327,7 +327,7 @@ Partial Public Class FPDCLASSck
             End If
             '=== 20170419 200行目以降の場合にファイルが閉じられなく上書き保存不許可になる対応 E N D ===
 
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 AndAlso System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 '削除処理
                 System.IO.File.Delete(pPATH)
             Else
@@ -420,7 +420,7 @@ Partial Public Class FPDCLASSck
             End If
             '=== 20170419 200行目以降の場合にファイルが閉じられなく上書き保存不許可になる対応 E N D ===
 
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 AndAlso System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 '削除処理
                 System.IO.File.Delete(pPATH)
             Else
@@ -528,7 +528,7 @@ Partial Public Class FPDCLASSck
             End If
             '=== 20170419 200行目以降の場合にファイルが閉じられなく上書き保存不許可になる対応 E N D ===
 
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 AndAlso System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 '削除処理
                 System.IO.File.Delete(pPATH)
             Else
