@@ -126,17 +126,17 @@ Public Class HK実行中
             Exit Sub
         End If
 
-        ' Each status line is "code,message,third". Code "0" redirects to the third field, "9"
-        ' goes to the menu with the message, and "M,step,total" updates the progress label; for
-        ' example, "M,3,10" shows 処理状況：3 / 10. Any other code matches no case, and the tick simply
-        ' ends.
+        ' Each status line is "code,message,third". Codes "0", "1" and "7" redirect to the third
+        ' field, "9" goes to the menu with the message, and "M,step,total" updates the progress
+        ' label; for example, "M,3,10" shows 処理状況：3 / 10. Any other code matches no case, and the
+        ' tick simply ends.
         Dim pMsg() As String = sret.Split(",")
         If pMsg.Length < 3 Then
             Err_Rtn("実行処理,未就学児均等割実行処理エラー", pMsg(1))
         End If
 
         Select Case pMsg(0)
-            Case "0"
+            Case "0", "1", "7"
                 ' The code and message are stored back in the session record before redirecting,
                 ' because Redirect with True ends the response and nothing after it runs.
                 If Not Session("未FMENU1R") Is Nothing Then
@@ -224,9 +224,9 @@ Public Class HK実行中
 #Region "処理の初期処理"
 
         ' The session record carries the folder, the file list and CONTL. Without it the task
-        ' reports "9" and points back to 未FMENU1.aspx.
+        ' writes "9" to the result file, and the page reports the error on its next tick.
         If Session("未FMENU1R") Is Nothing Then
-            cm2.TaskWrite("9,セッション異常", "未FMENU1.aspx")
+            cm2.TaskWrite("9,セッション異常", pPara(6))
             Return False
         End If
 
@@ -259,13 +259,13 @@ Public Class HK実行中
 
 #End Region
 
-        FD.Open(pDbSvr)
-        DbOpen = True
-
-        FD.DBC.BeginTransaction()
-        Trans = True
-
         Try
+            FD.Open(pDbSvr)
+            DbOpen = True
+
+            FD.DBC.BeginTransaction()
+            Trans = True
+
 #Region "年度毎処理"
 
             FD.CONTL = Nothing
