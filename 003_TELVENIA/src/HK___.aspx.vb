@@ -101,10 +101,10 @@ Public Class HK実行中
         If workMessage = "" Then
             Exit Sub
         End If
-        ' Messages have the form "code,text,third field". "0,text,page" redirects to that page,
-        ' "M,step,total" updates the progress label, and "9,text,page" returns to the menu with an
-        ' error. The text must hold no comma, or the page moves out of tmp(2). Only codes 0, M and
-        ' 9 are acted on.
+        ' Messages have the form "code,text,third field". "0,text,page" (and "1" or "7") redirects
+        ' to that page, "M,step,total" updates the progress label, and "9,text,page" returns to the
+        ' menu with an error. The text must hold no comma, or the page moves out of tmp(2). Only
+        ' codes 0, 1, 7, M and 9 are acted on.
         Dim tmp = workMessage.Split(",")
         ' A message with fewer than three fields is handled as an error, with the second field as
         ' the detail.
@@ -113,7 +113,7 @@ Public Class HK実行中
         End If
 
         Select Case tmp(0)
-            Case "0"
+            Case "0", "1", "7"
                 Dim FMENU1R As cls共有.tag_FMENU1R = New cls共有.tag_FMENU1R
                 '実行結果をセッションに書き込む
                 If Session("産FMENU1R") IsNot Nothing Then
@@ -232,14 +232,14 @@ Public Class HK実行中
         Dim JOBKBN As String = "5"
         Dim 区分 As String = "3"
         読込処理 = False
-        ' The connection and transaction are opened before Try. Finally closes the connection on
-        ' every path.
-        FD.Open(ODBC_DSN)
-        トラン中 = True
-        '-------------------
-        FD.DBC.BeginTransaction()
-        トラン開始 = True
+        ' The connection and transaction are opened inside Try, so a failure there is reported.
+        ' Finally closes the connection on every path.
         Try
+            FD.Open(ODBC_DSN)
+            トラン中 = True
+            '-------------------
+            FD.DBC.BeginTransaction()
+            トラン開始 = True
 
             FD.CONTL = Nothing
             If CNT > -1 Then              '対象データ存在
