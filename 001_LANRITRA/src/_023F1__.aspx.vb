@@ -101,7 +101,6 @@ Public Class 基023F1続印
             ' handler below catches.
             Response.End()
 
-            Call con.Disconnect()
             ds.Dispose()
             RptDS = Nothing
 
@@ -110,6 +109,8 @@ Public Class 基023F1続印
 
         Catch ex As Exception
             Call JMsgBox("Page_Load", ex.Message)
+        Finally
+            Call con.Disconnect()
         End Try
 
     End Sub

@@ -72,8 +72,6 @@ Public Class 基023F3印
             ' Catch once the PDF has been written.
             Response.End()
 
-            db_appl.Disconnect()
-
             dset.Dispose()
             repDtSource = Nothing
 
@@ -83,6 +81,8 @@ Public Class 基023F3印
         Catch ex As Exception
             JMsgBox("Page_Load", ex.Message)
             Exit Sub
+        Finally
+            db_appl.Disconnect()
         End Try
     End Sub
 

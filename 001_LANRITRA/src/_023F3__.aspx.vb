@@ -110,7 +110,6 @@ Public Class 基023F3続印
             Response.End()
 
             'Termination
-            DbIf.Disconnect()
             DtSet.Dispose()
             ReportDs = Nothing
 
@@ -119,6 +118,8 @@ Public Class 基023F3続印
 
         Catch ex As Exception
             Call JMsgBox("Page_Load", ex.Message)
+        Finally
+            DbIf.Disconnect()
         End Try
 
     End Sub

@@ -98,8 +98,6 @@ Public Class 基023F4続印
             ' straight to the catch below.
             Response.End()
 
-            'データベース接続の切断
-            odbc1.Disconnect()
             ods1.Dispose()
             rptds1 = Nothing
 
@@ -109,6 +107,9 @@ Public Class 基023F4続印
             JMsgBox("Page_Load", ex.Message)
             ' On failure the response carries only the alert script, not a PDF.
             Exit Sub
+        Finally
+            'データベース接続の切断
+            odbc1.Disconnect()
         End Try
 
         Exit Sub

@@ -85,8 +85,6 @@ Partial Public Class 基023印
 
 
             '****** 終了処理 ************************************************************
-            '接続しているＤＢをクローズ
-            dbobj.Disconnect()
             '使用したテーブルを解放する
             ds1.Dispose()
             'ローカル変数を解放する
@@ -96,6 +94,9 @@ Partial Public Class 基023印
             'Err無視
         Catch ex As System.Exception
             JMsgBox("Page_Load", ex.Message)
+        Finally
+            '接続しているＤＢをクローズ
+            dbobj.Disconnect()
         End Try
 
     End Sub

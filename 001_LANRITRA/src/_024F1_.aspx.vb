@@ -91,7 +91,6 @@ Public Class 基024F1印
             ' markup from being appended to the PDF bytes.
             Response.End()
 
-            dbif.Disconnect()
             ds1.Dispose()
             rds = Nothing
 
@@ -101,6 +100,8 @@ Public Class 基024F1印
             ' This runs only for failures other than the request ending normally. It writes an
             ' alert script into the response, and the page then renders as usual.
             JMsgBox("Page_Load", exp.Message)
+        Finally
+            dbif.Disconnect()
         End Try
 
     End Sub

@@ -112,8 +112,6 @@ Public Class 基024F1続印
             ' below absorbs.
             Response.End()
 
-            odb.Disconnect()
-
             ds.Dispose()
 
             rds = Nothing
@@ -125,6 +123,8 @@ Public Class 基024F1続印
             ' Any other failure reaches the browser as a script alert instead of a PDF.
             JMsgBox("Page_Load", ex.Message)
             Exit Sub
+        Finally
+            odb.Disconnect()
         End Try
 
     End Sub

@@ -105,14 +105,15 @@ Partial Public Class 基024F2印
             Response.BinaryWrite(bytes2)
             Response.End()
 
-            'クローズ処理
-            LodbData.Disconnect()
             Ds.Dispose()
             rds = Nothing
         Catch ex As System.Threading.ThreadAbortException
             'スレッドの例外は何もしない
         Catch ex As Exception
             JMsgBox("Page_Load", ex.Message)
+        Finally
+            'クローズ処理
+            LodbData.Disconnect()
         End Try
     End Sub
 

@@ -78,13 +78,14 @@ Public Class 基024F2続印
             Response.BinaryWrite(bytes)
             Response.End() ' IMPORTANT: prevent ASPX rendering after Report
 
-            ' データベース切断
-            dbif1.Disconnect()
             ds1.Dispose()
             rds = Nothing
         Catch ex2 As System.Threading.ThreadAbortException
         Catch ex As Exception
             JMsgBox("Page_Load", ex.Message)
+        Finally
+            ' データベース切断
+            dbif1.Disconnect()
         End Try
 
     End Sub

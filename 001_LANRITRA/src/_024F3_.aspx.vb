@@ -109,13 +109,14 @@ Public Class 基024F3印
             ' Ending the response here stops the page from adding its form markup after the PDF.
             Response.End()
 
-            dbAccess.Disconnect()
             ds.Dispose()
             rds = Nothing
 
         Catch ex As System.Threading.ThreadAbortException              ' 2015/12/12
         Catch ex As Exception
             Call JMsgBox("Page_Load", ex.Message)
+        Finally
+            dbAccess.Disconnect()
         End Try
     End Sub
     '

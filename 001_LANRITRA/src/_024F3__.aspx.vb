@@ -114,7 +114,6 @@ Partial Public Class 基024F3続印
             ' the PDF.
             Response.End()
 
-            db1.Disconnect()
             dataSet.Dispose()
             myReportDataSource = Nothing
 
@@ -123,6 +122,8 @@ Partial Public Class 基024F3続印
         Catch ex As Exception
             JMsgBox("Page_Load", ex.Message)
 
+        Finally
+            db1.Disconnect()
         End Try
 
     End Sub

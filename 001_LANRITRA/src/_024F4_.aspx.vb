@@ -102,13 +102,14 @@ Public Class 基024F4印
             ' reached.
             Response.End()
 
-            DB.Disconnect()
             DS.Dispose()
             DtS1 = Nothing
         Catch ex As System.Threading.ThreadAbortException
         Catch ex As Exception
             ' Any other failure is shown as a browser alert instead of the PDF.
             JMsgBox("Page_Load", ex.Message)
+        Finally
+            DB.Disconnect()
         End Try
 
     End Sub

@@ -84,7 +84,6 @@ Public Class 基024F4続印
             ' below takes it so that it never reaches the message box.
             Response.End()
 
-            odbc.Disconnect()
             ds.Dispose()
             rptds = Nothing
         Catch ex As System.Threading.ThreadAbortException
@@ -92,6 +91,8 @@ Public Class 基024F4続印
             ' Shows the method name and error text as a browser alert instead of the PDF.
             JMsgBox("Page_Load", ex.Message)
             Exit Sub
+        Finally
+            odbc.Disconnect()
         End Try
     End Sub
 

@@ -94,13 +94,13 @@ Public Class 基024印
             ' it so it does not reach the alert.
             Response.End()
 
-            dbif.Disconnect()
-
             ds.Dispose()
             rds = Nothing
         Catch ex As System.Threading.ThreadAbortException
         Catch ex As Exception
             JMsgBox("Page_Load", ex.Message)
+        Finally
+            dbif.Disconnect()
         End Try
 
     End Sub

@@ -89,7 +89,6 @@ Public Class 基025F1印
             Response.End()
 
             '後処理
-            odbc.Disconnect()
             ds.Dispose()
             myReportDataSource = Nothing
 
@@ -98,6 +97,8 @@ Public Class 基025F1印
         Catch ex As Exception
             ' Errors appear as an alert written into the response instead of a PDF.
             JMsgBox("Page_Load", ex.Message)
+        Finally
+            odbc.Disconnect()
         End Try
 
     End Sub

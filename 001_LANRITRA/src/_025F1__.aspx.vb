@@ -80,7 +80,6 @@ Public Class 基025F1続印
             ' Response.End raises ThreadAbortException, which the empty Catch below swallows, so
             ' no alert is written after the PDF bytes.
             Response.End()
-            dt.Disconnect()
 
             rs.Dispose()
             rpds = Nothing
@@ -88,6 +87,8 @@ Public Class 基025F1続印
 
         Catch ex As Exception
             JMsgBox("Page_Load", ex.Message)
+        Finally
+            dt.Disconnect()
         End Try
     End Sub
     Private Function Sql_Select_Set() As String

@@ -95,7 +95,6 @@ Partial Public Class 基025F2印
             ' PDF is not reported as an error.
             Response.End()
 
-            con.Disconnect()
             ds.Dispose()
             rds = Nothing
 
@@ -103,6 +102,8 @@ Partial Public Class 基025F2印
 
         Catch ex As Exception
             JMsgBox("Page_Load", ex.Message)
+        Finally
+            con.Disconnect()
         End Try
     End Sub
 

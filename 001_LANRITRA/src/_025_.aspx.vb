@@ -63,8 +63,6 @@ Public Class 基025印
 
             dtTbl = dbif.ExecuteSql3(Sql, -1)
 
-            dbif.Disconnect()
-
             '---------------------------
             'NEW
             ReportViewer1.Reset()
@@ -106,6 +104,8 @@ Public Class 基025印
             '何もしない
         Catch ex As Exception
             Call JMsgBox("Page_Load", ex.Message)
+        Finally
+            dbif.Disconnect()
         End Try
 
 

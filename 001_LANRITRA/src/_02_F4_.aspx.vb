@@ -103,8 +103,6 @@ Partial Public Class 基023F4印
             ' below absorbs it, so it is not shown as an error.
             Response.End()
 
-            '== DB切断 ==
-            Conn.Disconnect()
             ds.Dispose()
             rds = Nothing
 
@@ -113,6 +111,9 @@ Partial Public Class 基023F4印
             ' For other failures no PDF is sent. The method name and the message appear in a
             ' browser alert instead.
             JMsgBox("Page_Load", ex.Message)
+        Finally
+            '== DB切断 ==
+            Conn.Disconnect()
         End Try
 
     End Sub

@@ -97,13 +97,14 @@ Public Class 基03印
             ' Response.End ends the request by raising ThreadAbortException, which the empty Catch
             ' absorbs so it is not shown as an error.
             Response.End()
-            cdb.Disconnect()
             cDs.Dispose()
             dtSource = Nothing
 
         Catch ex As System.Threading.ThreadAbortException
         Catch ex As Exception
             JMsgBox("Page_Load", ex.Message)
+        Finally
+            cdb.Disconnect()
         End Try
     End Sub
 

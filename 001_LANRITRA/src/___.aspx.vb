@@ -108,7 +108,6 @@ Public Class 基安印
             ' it so no error alert is written after the PDF bytes.
             Response.End()
 
-            aDbIf.Disconnect()
             dtSet1.Dispose()
 
             RDS = Nothing
@@ -118,6 +117,8 @@ Public Class 基安印
         Catch ex As Exception
             ' The alert script is written into the page response in place of the PDF.
             JMsgBox("Page_Load", ex.Message)
+        Finally
+            aDbIf.Disconnect()
         End Try
 
     End Sub
