@@ -294,7 +294,7 @@ Public Class 基023F1続印
         Dim strScript As String
 
         strScript = "<script language=javascript>"
-        strScript = strScript & "alert('" & pMsg1 & "\n" & pMsg2 & "');"
+        strScript = strScript & "alert('" & HttpUtility.JavaScriptStringEncode(pMsg1) & "\n" & HttpUtility.JavaScriptStringEncode(pMsg2) & "');"
         strScript = strScript & "<" & "/script>"
 
         Response.Write(strScript)

@@ -247,7 +247,7 @@ Partial Class 基023F2続印
         'メッセージボックス表示
 
         Dim l_msg As String = "<script language=javascript>"
-        l_msg += "alert('" & pMsg1 & "\n" & pMsg2 & "');"
+        l_msg += "alert('" & HttpUtility.JavaScriptStringEncode(pMsg1) & "\n" & HttpUtility.JavaScriptStringEncode(pMsg2) & "');"
         l_msg += "</script>"
 
         Response.Write(l_msg)

@@ -258,7 +258,7 @@ Public Class 基023F3続印
 
         Dim pMsg As String = "<script language=javascript>"
         ' \n splits the alert into the method name and the message.
-        pMsg &= "alert('" & pMsg1 & "\n" & pMsg2 & "');"
+        pMsg &= "alert('" & HttpUtility.JavaScriptStringEncode(pMsg1) & "\n" & HttpUtility.JavaScriptStringEncode(pMsg2) & "');"
         pMsg &= "</" & "script>"
 
         'クライアントにわたすスクリプトを書き込む

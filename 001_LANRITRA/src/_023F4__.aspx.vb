@@ -338,7 +338,7 @@ Public Class 基023F4続印
     Private Sub JMsgBox(ByVal pMsg1 As String, ByVal pMsg2 As String)
 
         Dim wMsg As String = "<script language=javascript>"
-        wMsg &= "alert('" & pMsg1 & "\n" & pMsg2 & "');"
+        wMsg &= "alert('" & HttpUtility.JavaScriptStringEncode(pMsg1) & "\n" & HttpUtility.JavaScriptStringEncode(pMsg2) & "');"
         wMsg &= "</script>"
         Response.Write(wMsg)
 

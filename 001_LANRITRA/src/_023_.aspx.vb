@@ -243,13 +243,13 @@ Partial Public Class 基023印
     End Function
 
     ''' <summary>
-    ''' The text goes into a single-quoted JavaScript literal unescaped, so callers must pass text
-    ''' without quotes or line breaks. It is written straight into the response, ahead of the page.
+    ''' The text goes into a single-quoted JavaScript literal, each part encoded for JavaScript. It
+    ''' is written straight into the response, ahead of the page.
     ''' </summary>
     Private Sub JMsgBox(ByVal pMsg1 As String, ByVal pMsg2 As String)
 
         Dim vbs As String = "<script language=javascript>"
-        vbs = vbs & "alert('" & pMsg1 & "\n" & pMsg2 & "');"
+        vbs = vbs & "alert('" & HttpUtility.JavaScriptStringEncode(pMsg1) & "\n" & HttpUtility.JavaScriptStringEncode(pMsg2) & "');"
         vbs = vbs & "</script>"
 
         Response.Write(vbs)

@@ -442,7 +442,7 @@ Public Class 基024F1印
         Dim scr As String
 
         scr = "<script language=javascript>"
-        scr = scr & "alert('" & pMsg1 + "\n" + pMsg2 & "');"
+        scr = scr & "alert('" & HttpUtility.JavaScriptStringEncode(pMsg1) + "\n" + HttpUtility.JavaScriptStringEncode(pMsg2) & "');"
         scr = scr & "</script>"
         Response.Write(scr)
     End Sub

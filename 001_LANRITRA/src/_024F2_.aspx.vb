@@ -226,7 +226,7 @@ Partial Public Class 基024F2印
         '＜参考＞VBからAuto POST BACKでJavaScript実行。
         mbox = "<script language=javascript>"
         ' "\n" is read by JavaScript, which puts pMsg2 on a second line of the alert.
-        mbox = mbox & "alert('" & pMsg1 & "\n" & pMsg2 & "');"
+        mbox = mbox & "alert('" & HttpUtility.JavaScriptStringEncode(pMsg1) & "\n" & HttpUtility.JavaScriptStringEncode(pMsg2) & "');"
         mbox = mbox & "<" & "/script>"
         Response.Write(mbox)
 

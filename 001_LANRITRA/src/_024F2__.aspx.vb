@@ -218,7 +218,7 @@ Public Class 基024F2続印
         '
         Dim vbs As String
         vbs = "<script language=javascript>"
-        vbs &= "alert('" & pMsg1 & "\n" & pMsg2 & "');"
+        vbs &= "alert('" & HttpUtility.JavaScriptStringEncode(pMsg1) & "\n" & HttpUtility.JavaScriptStringEncode(pMsg2) & "');"
         vbs &= "</script>"
         '
         Response.Write(vbs)

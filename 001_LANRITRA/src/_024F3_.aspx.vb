@@ -284,7 +284,7 @@ Public Class 基024F3印
     ''' </summary>
     Private Sub JMsgBox(ByVal pMsg1 As String, ByVal pMsg2 As String)
         Dim sbase As String = "<script language=javascript>"
-        Dim etext As String = "alert('" & pMsg1 & "\n" & pMsg2 & "');"
+        Dim etext As String = "alert('" & HttpUtility.JavaScriptStringEncode(pMsg1) & "\n" & HttpUtility.JavaScriptStringEncode(pMsg2) & "');"
         Dim ebase As String = "</script>"
         Dim msg As String
         msg = sbase & etext & ebase

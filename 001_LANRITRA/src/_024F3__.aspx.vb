@@ -319,7 +319,7 @@ Partial Public Class 基024F3続印
     Private Sub JMsgBox(pMsg1 As String, pMsg2 As String)
         Dim buf As String
         buf = "<script language=javascript>"
-        buf = buf & "alert('" & pMsg1 & "\n" & pMsg2 & "');"
+        buf = buf & "alert('" & HttpUtility.JavaScriptStringEncode(pMsg1) & "\n" & HttpUtility.JavaScriptStringEncode(pMsg2) & "');"
         buf = buf & "</script>"
         Response.Write(buf)
 

@@ -381,7 +381,7 @@ Public Class 基024F4印
         ' pMsg1 and pMsg2 appear on two lines of a single alert.
         Dim buf As String = "<script language=javascript>"
 
-        buf += "alert('" & pMsg1 & "\n" & pMsg2 & "');"
+        buf += "alert('" & HttpUtility.JavaScriptStringEncode(pMsg1) & "\n" & HttpUtility.JavaScriptStringEncode(pMsg2) & "');"
         buf += "</script>"
         Response.Write(buf)
     End Sub

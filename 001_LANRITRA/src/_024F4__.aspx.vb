@@ -391,7 +391,7 @@ Public Class 基024F4続印
     ''' </summary>
     Private Sub JMsgBox(ByVal pMsg1 As String, ByVal pMsg2 As String)
         Dim jscript As String = "<script language=javascript>"
-        jscript &= "alert('" & pMsg1 & "\n" & pMsg2 & "');"
+        jscript &= "alert('" & HttpUtility.JavaScriptStringEncode(pMsg1) & "\n" & HttpUtility.JavaScriptStringEncode(pMsg2) & "');"
         jscript &= "</script>"
         Response.Write(jscript)
     End Sub

@@ -353,7 +353,7 @@ Public Class 基024印
         ' \n inside the JavaScript string puts the step name and the message on separate lines of
         ' the alert.
         Dim stb As String = "<script language=javascript>"
-        stb = stb & "alert('" & pMsg1 & "\n" & pMsg2 & "');"
+        stb = stb & "alert('" & HttpUtility.JavaScriptStringEncode(pMsg1) & "\n" & HttpUtility.JavaScriptStringEncode(pMsg2) & "');"
         stb = stb & "<" & "/script>"
         Response.Write(stb)
 

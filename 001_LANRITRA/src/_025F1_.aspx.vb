@@ -237,14 +237,13 @@ Public Class 基025F1印
     End Function
 
     ''' <summary>
-    ''' Writes the alert straight into the response. Neither message is escaped, so a quote or line
-    ''' break in them ends the script string.
+    ''' Writes the alert straight into the response. Both messages are encoded for JavaScript.
     ''' </summary>
     Private Sub JMsgBox(ByVal pMsg1 As String, ByVal pMsg2 As String)
 
         Dim sMsg As String
         sMsg = "<script language=javascript>"
-        sMsg += "alert('" + pMsg1 + "\n" + (pMsg2) + "');"
+        sMsg += "alert('" + HttpUtility.JavaScriptStringEncode(pMsg1) + "\n" + HttpUtility.JavaScriptStringEncode(pMsg2) + "');"
         sMsg += "</script>"
         Response.Write(sMsg)
 

@@ -222,7 +222,7 @@ Public Class 基025F1続印
         Dim msg As String
         msg = "<script language=javascript>"
         ' \n puts the method name and the message on separate lines of the alert.
-        msg = msg & "alert('" & pMsg1 & "\n" & pMsg2 & "');"
+        msg = msg & "alert('" & HttpUtility.JavaScriptStringEncode(pMsg1) & "\n" & HttpUtility.JavaScriptStringEncode(pMsg2) & "');"
         msg = msg & "</script>"
         Response.Write(msg)
     End Sub

@@ -357,7 +357,7 @@ Partial Public Class 基025F2印
     ''' </summary>
     Private Sub JMsgBox(ByVal pMsg1 As String, ByVal pMsg2 As String)
         Dim sMsg As String = "<script language=javascript>"
-        sMsg += ("alert('" & pMsg1 & "\n" & pMsg2 & "');")
+        sMsg += ("alert('" & HttpUtility.JavaScriptStringEncode(pMsg1) & "\n" & HttpUtility.JavaScriptStringEncode(pMsg2) & "');")
         sMsg += ("</script>")
 
         Response.Write(sMsg)

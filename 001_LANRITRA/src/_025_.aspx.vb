@@ -289,7 +289,7 @@ Public Class 基025印
         msg = "<script language=javascript>"
         ' The VB literal \n becomes a JavaScript newline, putting the procedure name and the
         ' message on separate lines.
-        msg = msg & "alert('" & pMsg1 & "\n" & pMsg2 & "');"
+        msg = msg & "alert('" & HttpUtility.JavaScriptStringEncode(pMsg1) & "\n" & HttpUtility.JavaScriptStringEncode(pMsg2) & "');"
         msg = msg & "<" & "/script>"
         Response.Write(msg)
 
