@@ -258,7 +258,7 @@ Public Class 基022F3印
     '***************************************
     Private Sub JMsgBox(ByVal pMsg1 As String, ByVal pMsg2 As String)
         Dim s As String = "<script language=javascript>"
-        s += "alert('" & pMsg1 & "\n" & pMsg2 & "');"
+        s += "alert('" & HttpUtility.JavaScriptStringEncode(pMsg1) & "\n" & HttpUtility.JavaScriptStringEncode(pMsg2) & "');"
         s += "<" & "/script>"
         Response.Write(s)
     End Sub

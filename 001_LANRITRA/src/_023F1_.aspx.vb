@@ -312,7 +312,7 @@ Public Class 基023F1印
 
         Dim myScript As String
         myScript = "<script language=javascript>"
-        myScript = myScript & "alert('" & pMsg1 & "\n" & pMsg2 & "');"
+        myScript = myScript & "alert('" & HttpUtility.JavaScriptStringEncode(pMsg1) & "\n" & HttpUtility.JavaScriptStringEncode(pMsg2) & "');"
         myScript = myScript & "</script>"
         Response.Write(myScript)
 
