@@ -39,6 +39,10 @@ Partial Public Class 基023F1続画
         Try
             ' Each marker cleared here starts the run blank, so for these fields "ERR" shows only
             ' for a failure found in this run.
+            K041MK.Text = ""
+            K041AMK.Text = ""
+            K041BMK.Text = ""
+            K041CMK.Text = ""
             K022MK.Text = ""
             K022AMK.Text = ""
             K022BMK.Text = ""

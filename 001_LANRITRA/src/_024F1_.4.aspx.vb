@@ -30,6 +30,10 @@ Partial Public Class 基024F1画
         Try
             '再チェックの為エラーコードクリア
 
+            K041MK.Text = ""
+            K041AMK.Text = ""
+            K041BMK.Text = ""
+            K041CMK.Text = ""
             K022MK.Text = ""
             K022AMK.Text = ""
             K022BMK.Text = ""

@@ -33,6 +33,10 @@ Partial Public Class 基021F1続画
             ' Blanks the listed marks so that a mark from an earlier run does not survive when its
             ' field now passes. The blocks below only ever set a mark to "ERR" and never clear
             ' one.
+            K041MK.Text = ""
+            K041AMK.Text = ""
+            K041BMK.Text = ""
+            K041CMK.Text = ""
             K022MK.Text = ""
             K022AMK.Text = ""
             K022BMK.Text = ""
