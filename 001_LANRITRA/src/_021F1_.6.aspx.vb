@@ -261,7 +261,6 @@ Partial Public Class 基021F1画
                 LC.Connect("kokuho", "kokuho", "<password>", -1)
                 LC.BeginTransaction()
                 Data_Update(LC)
-                戻るボタン.OnClientClick = ""
 
                 '// クラスライブラリ ClsKousin を使用（様式21号集計情報テーブルへの書き込み）
                 Dim cls As New ClsKousin(LC)
@@ -275,6 +274,7 @@ Partial Public Class 基021F1画
                 ' together.
                 Data_Set(LC)
                 LC.CommitTransaction()
+                戻るボタン.OnClientClick = ""
                 JMsgBox("データ登録", "入力したデータを登録しました。")
                 戻るボタン.Focus()
 

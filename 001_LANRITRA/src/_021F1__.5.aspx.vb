@@ -270,7 +270,6 @@ Partial Public Class 基021F1続画
             cn.Connect("kokuho", "kokuho", "kokuho", -1)
             cn.BeginTransaction()
             Data_Update(cn)
-            戻るボタン.OnClientClick = ""
             Dim ck As New ClsKousin(cn) With {
                 .gﾈﾝﾄﾞ = gﾈﾝﾄﾞ,
                 .gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ = gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ,
@@ -283,6 +282,7 @@ Partial Public Class 基021F1続画
             ' The commit comes last, so a failure in Data_Update, 基021F1続更 or Data_Set rolls all
             ' of them back together.
             cn.CommitTransaction()
+            戻るボタン.OnClientClick = ""
             JMsgBox("データ登録", "入力したデータを登録しました。")
             戻るボタン.Focus()
         Catch ex As Exception

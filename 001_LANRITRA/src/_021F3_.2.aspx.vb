@@ -1622,8 +1622,6 @@ Public Class 基021F3画
             Call db.BeginTransaction()
             Call Data_Update(db)
 
-            戻るボタン.OnClientClick = ""
-
             ' Recalculation runs on the same connection, so its changes are committed or rolled
             ' back together with the two UPDATEs.
             Dim kousin = New ClsKousin(db) With {.gﾈﾝﾄﾞ = gﾈﾝﾄﾞ, .gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ = gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ, .gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ = gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ}
@@ -1636,6 +1634,7 @@ Public Class 基021F3画
             ' Commit happens only after the update, recalculation and reload have all succeeded.
             ' Any earlier exception ends in the rollback below.
             Call db.CommitTransaction()
+            戻るボタン.OnClientClick = ""
             Call JMsgBox("データ登録", "入力したデータを登録しました。")
             戻るボタン.Focus()
 

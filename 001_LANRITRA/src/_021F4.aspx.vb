@@ -279,7 +279,6 @@ Gamen_Check_Err:
             '非同期処理チェック
             Data_Update(db1)
 
-            戻るボタン.OnClientClick = ""
             Dim inskouSQL As ClsKousin = New ClsKousin(db1) With {
                     .gﾈﾝﾄﾞ = gﾈﾝﾄﾞ,
                     .gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ = gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ,
@@ -288,6 +287,7 @@ Gamen_Check_Err:
             inskouSQL.基021F4更(0)
             Data_Set(db1)
             db1.CommitTransaction()
+            戻るボタン.OnClientClick = ""
 
             JMsgBox("データ登録", "入力したデータを登録しました。")
             戻るボタン.Focus()

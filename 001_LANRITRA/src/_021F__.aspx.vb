@@ -476,7 +476,6 @@ Partial Public Class 基021F4続画
             ' block.
             Data_Update(odb)
 
-            戻るボタン.OnClientClick = ""
             ' The recalculation and the reload at 453 run inside the same transaction as the
             ' update. A failure in either one rolls back the entered figures too.
             Dim ClsKousin As New ClsKousin(odb) With {
@@ -490,6 +489,7 @@ Partial Public Class 基021F4続画
 
             ' *** コミット ***
             odb.CommitTransaction()
+            戻るボタン.OnClientClick = ""
 
             JMsgBox("データ登録", "入力したデータを登録しました。")
 

@@ -157,11 +157,6 @@ Partial Public Class 基021画
 
                 Call Data_Update(db)                                                     'データ更新処理
 
-                ' An empty OnClientClick marks that a save was made on this page. The Button keeps
-                ' the property in view state, so later postbacks still see it, and 戻るボタン_Click
-                ' tests it to choose the normal path or the cancel log.
-                Me.戻るボタン.OnClientClick = ""
-
                 ' The recalculation is given the same open connection, so its work is committed or
                 ' rolled back together with the saved figures.
                 Dim kousin As New ClsKousin(db)
@@ -176,6 +171,10 @@ Partial Public Class 基021画
                 ' returned without throwing. Any exception from them, including a parse error in
                 ' the SQL build, goes to the rollback below.
                 db.CommitTransaction()                                                   'コミット①
+                ' An empty OnClientClick marks that a save was made on this page. The Button keeps
+                ' the property in view state, so later postbacks still see it, and 戻るボタン_Click
+                ' tests it to choose the normal path or the cancel log.
+                Me.戻るボタン.OnClientClick = ""
 
                 Call JMsgBox("データ登録", "入力したデータを登録しました。")
 

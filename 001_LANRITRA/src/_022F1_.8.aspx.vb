@@ -255,9 +255,6 @@ Partial Public Class 基022F1画
                 'データベース更新
                 Data_Update(cn)
 
-                '戻るボタン使用不能
-                戻るボタン.OnClientClick = ""
-
                 '基準更新
                 Dim ks = New ClsKousin(cn) With {
                     .gﾈﾝﾄﾞ = gﾈﾝﾄﾞ,
@@ -273,6 +270,8 @@ Partial Public Class 基022F1画
                 ' The commit comes last, after the update, the recalculation and the reload have
                 ' all succeeded. An exception in any of them leaves nothing saved.
                 cn.CommitTransaction()
+                '戻るボタン使用不能
+                戻るボタン.OnClientClick = ""
 
                 JMsgBox("データ登録", "入力したデータを登録しました。")
                 戻るボタン.Focus()

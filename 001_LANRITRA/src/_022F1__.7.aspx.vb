@@ -269,8 +269,6 @@ Partial Public Class 基022F1続画
 
                 Call Data_Update(cdb)
 
-                戻るボタン.OnClientClick = ""
-
                 Clskoushin = New ClsKousin(cdb)
                 Clskoushin.gﾈﾝﾄﾞ = gﾈﾝﾄﾞ
                 Clskoushin.gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ = gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ
@@ -284,6 +282,7 @@ Partial Public Class 基022F1続画
                 Call Data_Set(cdb)
 
                 cdb.CommitTransaction()
+                戻るボタン.OnClientClick = ""
                 Call JMsgBox("データ登録", "入力したデータを登録しました。")
                 戻るボタン.Focus()
             Catch ex As Exception

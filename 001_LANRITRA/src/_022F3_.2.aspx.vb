@@ -1270,8 +1270,6 @@ Public Class 基022F3画
 
             Call Data_Update(db)
 
-            戻るボタン.OnClientClick = ""
-
             Dim KousinCl As New ClsKousin(db)
             With KousinCl
                 .gﾈﾝﾄﾞ = gﾈﾝﾄﾞ
@@ -1286,6 +1284,7 @@ Public Class 基022F3画
             Call Data_Set(db)
 
             db.CommitTransaction()
+            戻るボタン.OnClientClick = ""
 
             JMsgBox("データ登録", "入力したデータを登録しました。")
 

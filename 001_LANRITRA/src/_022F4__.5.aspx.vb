@@ -263,7 +263,6 @@ Partial Class 基022F4続画
             '*------------------------------------------------*
             '*　処理確認ＯＫの場合は、データベースを更新する。*
             '*------------------------------------------------*
-            Me.戻るボタン.OnClientClick = ""
 
             Dim kousin As New ClsKousin(OdbcDb)
             kousin.gﾈﾝﾄﾞ = gﾈﾝﾄﾞ
@@ -274,6 +273,7 @@ Partial Class 基022F4続画
             Data_Set(OdbcDb)
 
             OdbcDb.CommitTransaction()
+            Me.戻るボタン.OnClientClick = ""
             JMsgBox("データ登録", "入力したデータを登録しました。")
             Me.戻るボタン.Focus()
         Catch ex As Exception

@@ -277,7 +277,6 @@ Partial Public Class 基023F1画
 
             'データの更新
             Data_Update(dbIf)
-            戻るボタン.OnClientClick = ""
 
             'データの更新後、DB共有ファイルから再表示
             Dim Kou As New ClsKousin(dbIf)
@@ -293,6 +292,7 @@ Partial Public Class 基023F1画
             ' what this transaction wrote.
             Data_Set(dbIf)
             dbIf.CommitTransaction()
+            戻るボタン.OnClientClick = ""
 
             '完了メッセージの表示
             JMsgBox("データ登録", "入力したデータを登録しました。")

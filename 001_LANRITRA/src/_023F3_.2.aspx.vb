@@ -1022,8 +1022,6 @@ Public Class 基023F3画
             ' The result is not needed, because Data_Update throws instead of returning False.
             ret = Data_Update(db)
 
-            戻るボタン.OnClientClick = ""
-
             '更新
             Dim kousin As New ClsKousin(db)
             kousin.gﾈﾝﾄﾞ = gﾈﾝﾄﾞ
@@ -1038,6 +1036,7 @@ Public Class 基023F3画
 
             'コミットする
             db.CommitTransaction()
+            戻るボタン.OnClientClick = ""
 
 
             JMsgBox("データ登録", "入力したデータを登録しました。")

@@ -1090,8 +1090,6 @@ Public Class 基023F3続画
             '２－３附表３続き更新処理
             Call Data_Update(db)
 
-            戻るボタン.OnClientClick = ""
-
             Dim gk As New ClsKousin(db)
             gk.gﾈﾝﾄﾞ = gﾈﾝﾄﾞ
             gk.gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ = gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ
@@ -1105,6 +1103,7 @@ Public Class 基023F3続画
             Call Data_Set(db)
 
             db.CommitTransaction()
+            戻るボタン.OnClientClick = ""
 
             Call JMsgBox("データ登録", "入力したデータを登録しました。")
             戻るボタン.Focus()

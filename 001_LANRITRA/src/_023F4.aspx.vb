@@ -231,8 +231,6 @@ Partial Public Class 基023F4画
             ' データの更新
             Call Data_Update(cdbIf)
 
-            戻るボタン.OnClientClick = ""
-
             ' ClsKousin is given the same cdbIf, and its key fields are set before 基023F4更 runs.
             ' It works on the open connection, ahead of the commit or rollback.
             Dim cls As New ClsKousin(cdbIf)
@@ -249,6 +247,7 @@ Partial Public Class 基023F4画
 
             ' コミット
             cdbIf.CommitTransaction()
+            戻るボタン.OnClientClick = ""
 
             ' msgbox
             JMsgBox("データ登録", "入力したデータを登録しました。")

@@ -201,8 +201,6 @@ Partial Public Class 基023F4続画
 
             Data_Update(dbobj)
 
-            戻るボタン.OnClientClick = ""       '確認メッセージのクリア(ブラウザバック防止)
-
             ' The keys are copied onto ClsKousin before the call, so it works on the same year,
             ' prefecture and insurer as the update.
             Dim jk1 As New ClsKousin(dbobj)
@@ -214,6 +212,7 @@ Partial Public Class 基023F4続画
             Data_Set(dbobj)     'データセット
 
             dbobj.CommitTransaction()
+            戻るボタン.OnClientClick = ""       '確認メッセージのクリア(ブラウザバック防止)
 
             JMsgBox("データ登録", "入力したデータを登録しました。")
             戻るボタン.Focus()

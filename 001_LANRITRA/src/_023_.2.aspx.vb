@@ -1325,7 +1325,6 @@ Public Class 基023画
             db.BeginTransaction()
             Call Data_Update(db)
             '
-            戻るボタン.OnClientClick = ""
             Dim cm2 As New ClsKousin(db)
             cm2.gﾈﾝﾄﾞ = gﾈﾝﾄﾞ
             cm2.gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ = gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ
@@ -1337,6 +1336,7 @@ Public Class 基023画
             ' gupdchk(1) to the stamp just written.
             Call Data_Set(db)
             db.CommitTransaction()
+            戻るボタン.OnClientClick = ""
             '
             JMsgBox("データ登録", "入力したデータを登録しました。")
             戻るボタン.Focus()

@@ -327,8 +327,6 @@ Partial Public Class 基024F1画
 
                 Data_Update(objDB)
 
-                戻るボタン.OnClientClick = ""
-
                 ' ClsKousin must receive this same objDB, or its work would fall outside the
                 ' transaction.
                 Dim obj As New ClsKousin(objDB)                                         'クラスに対してログインしているDbIfを渡してインスタンス生成
@@ -345,6 +343,7 @@ Partial Public Class 基024F1画
 
                 ' Only here do the updates become visible to other users and their UPDCHK checks.
                 objDB.CommitTransaction()
+                戻るボタン.OnClientClick = ""
 
                 JMsgBox("データ登録", "入力したデータを登録しました。")
 

@@ -323,7 +323,6 @@ Partial Public Class 基024F1続画
             'データ登録処理
             Call Data_Update(q)
 
-            戻るボタン.OnClientClick = ""
             ' ClsKousin is handed the same connection q while the transaction is open.
             Dim k As New ClsKousin(q)
             k.gﾈﾝﾄﾞ = Me.gﾈﾝﾄﾞ
@@ -336,6 +335,7 @@ Partial Public Class 基024F1続画
             ' Commit comes only after Data_Set, and the success message is queued only after the
             ' commit.
             q.CommitTransaction()
+            戻るボタン.OnClientClick = ""
             Call JMsgBox("データ登録", "入力したデータを登録しました。")
             戻るボタン.Focus()
 

@@ -896,11 +896,6 @@ Partial Public Class 基024F2画
                 '更新処理
                 Call Data_Update(db)
 
-                ' Clearing the confirm script marks the page as saved. The back button handler
-                ' treats an empty OnClientClick as "saved" and then runs ClsKan and the normal log
-                ' entry. OnClientClick is kept in view state, so this survives later postbacks.
-                Me.戻るボタン.OnClientClick = ""
-
                 Dim clKousin As New ClsKousin(db)
                 clKousin.gﾈﾝﾄﾞ = Me.gﾈﾝﾄﾞ
                 clKousin.gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ = Me.gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ
@@ -914,6 +909,10 @@ Partial Public Class 基024F2画
                 Call Data_Set(db)
 
                 db.CommitTransaction()
+                ' Clearing the confirm script marks the page as saved. The back button handler
+                ' treats an empty OnClientClick as "saved" and then runs ClsKan and the normal log
+                ' entry. OnClientClick is kept in view state, so this survives later postbacks.
+                Me.戻るボタン.OnClientClick = ""
 
                 Call JMsgBox("データ登録", "入力したデータを登録しました。")
                 '戻るボタンへフォーカス

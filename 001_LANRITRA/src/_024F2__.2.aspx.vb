@@ -938,7 +938,6 @@ Public Class 基024F2続画
             db.BeginTransaction()
 
             Data_Update(db)
-            戻るボタン.OnClientClick = ""
 
             ClsKousin = New ClsKousin(db)
             ClsKousin.gﾈﾝﾄﾞ = gﾈﾝﾄﾞ
@@ -953,6 +952,7 @@ Public Class 基024F2続画
             ' Commit only after the update, the follow-up calculation and the reload have all
             ' succeeded. Any failure before this point rolls everything back.
             db.CommitTransaction()
+            戻るボタン.OnClientClick = ""
             JMsgBox("データ登録", "入力したデータを登録しました。")
 
             戻るボタン.Focus()

@@ -164,7 +164,6 @@ Partial Public Class 基024F3画
             Data_Update(db1)
 
             '今回
-            戻るボタン.OnClientClick = ""
             Dim ClsKousinWk As New ClsKousin(db1)
             ClsKousinWk.gﾈﾝﾄﾞ = gﾈﾝﾄﾞ
             ClsKousinWk.gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ = gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ
@@ -174,6 +173,7 @@ Partial Public Class 基024F3画
 
             Data_Set(db1)
             db1.CommitTransaction()
+            戻るボタン.OnClientClick = ""
 
 
             JMsgBox("データ登録", "入力したデータを登録しました。")

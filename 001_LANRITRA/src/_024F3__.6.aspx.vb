@@ -162,8 +162,6 @@ Partial Public Class 基024F3続画
 
                 Me.Data_Update(oCn)
 
-                戻るボタン.OnClientClick = ""
-
                 ' The recalculation object takes its key from the page fields, not from the
                 ' labels.
                 Dim w_clsKokushinIB As New ClsKousin(oCn)
@@ -181,6 +179,7 @@ Partial Public Class 基024F3続画
                 ' Commit comes only after the re-read, so an error in the recalculation or the
                 ' re-read also undoes the saved figures.
                 oCn.CommitTransaction()
+                戻るボタン.OnClientClick = ""
                 Me.JMsgBox("データ登録", "入力したデータを登録しました。")
                 戻るボタン.Focus()
 

@@ -308,7 +308,6 @@ Partial Public Class 基024F4画
             ' and transaction. Any exception rolls all of them back together.
             db_.BeginTransaction()
             Data_Update(db_)
-            戻るボタン.OnClientClick = ""
 
             ' ClsKousin gets the same db_, so its changes are part of the same transaction. The
             ' three key values must be copied in before 基024F4更 is called.
@@ -320,6 +319,7 @@ Partial Public Class 基024F4画
 
             Data_Set(db_)
             db_.CommitTransaction()
+            戻るボタン.OnClientClick = ""
             JMsgBox("データ登録", "入力したデータを登録しました。")
             戻るボタン.Focus()
         Catch ex As Exception

@@ -297,7 +297,6 @@ Partial Class 基024F4続画
             cn.Connect("kokuho", "kokuho", "YOUR_DB_PASSWORD", -1)
             cn.BeginTransaction()
             Call Data_Update(cn)
-            戻るボタン.OnClientClick = ""
 
             Dim biKousin As New ClsKousin(cn)
             biKousin.gﾈﾝﾄﾞ = gﾈﾝﾄﾞ
@@ -306,6 +305,7 @@ Partial Class 基024F4続画
             biKousin.基024F4続更(0)
             Call Data_Set(cn)
             cn.CommitTransaction()
+            戻るボタン.OnClientClick = ""
             JMsgBox("データ登録", "入力したデータを登録しました。")
             戻るボタン.Focus()
 

@@ -187,8 +187,6 @@ Partial Public Class 基024画
 
             'データ更新
             Data_Update(odbc)
-            '戻るボタンクリック時クッリア
-            戻るボタン.OnClientClick = ""
             '処理後更新処理実行
             Dim ClsKousin As New ClsKousin(odbc) With {
                 .gﾈﾝﾄﾞ = gﾈﾝﾄﾞ,
@@ -204,6 +202,8 @@ Partial Public Class 基024画
             ' The success alert is registered only after commit; a commit failure goes to the
             ' catch block instead.
             odbc.CommitTransaction()
+            '戻るボタンクリック時クッリア
+            戻るボタン.OnClientClick = ""
             JMsgBox("データ登録", "入力したデータを登録しました。")
             '戻るボタンActive化
             戻るボタン.Focus()

@@ -553,7 +553,6 @@ Public Class 基025F1画
             'データ更新
             Data_Update(db_appl)
 
-            戻るボタン.OnClientClick = ""
             Dim ClsObj As New ClsKousin(db_appl)
             With ClsObj
                 .gﾈﾝﾄﾞ = gﾈﾝﾄﾞ
@@ -566,6 +565,7 @@ Public Class 基025F1画
 
             'コミット
             db_appl.CommitTransaction()
+            戻るボタン.OnClientClick = ""
 
             JMsgBox("データ登録", "入力したデータを登録しました。")
             戻るボタン.Focus()

@@ -580,8 +580,6 @@ Public Class 基025F1続画
 
                 Call Data_Update(db)
 
-                戻るボタン.OnClientClick = "" '更新時に抹消
-
                 '更新処理関数呼び出し 
                 Dim csKse As New ClsKousin(db)
                 csKse.gﾈﾝﾄﾞ = gﾈﾝﾄﾞ
@@ -594,6 +592,7 @@ Public Class 基025F1続画
                 ' reset from UPDCHK before commit.
                 Data_Set(db)
                 db.CommitTransaction()
+                戻るボタン.OnClientClick = "" '更新時に抹消
                 Call JMsgBox("データ登録", "入力したデータを登録しました。")
                 戻るボタン.Focus() 'フォーカス設定
             Catch ex As Exception

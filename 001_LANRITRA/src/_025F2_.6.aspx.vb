@@ -259,8 +259,6 @@ Partial Public Class 基025F2画
             ' steps also rolls back the saved figures.
             Call Data_Update(cn)
 
-            戻るボタン.OnClientClick = ""
-
             '更新処理
             Dim cls As New ClsKousin(cn)
             ' The recalculation works on the fiscal year, prefecture and insurer given here, so
@@ -277,6 +275,7 @@ Partial Public Class 基025F2画
             ' Commit only after the reload, so the success message appears only when save,
             ' recalculation and reload have all succeeded.
             cn.CommitTransaction()
+            戻るボタン.OnClientClick = ""
             JMsgBox("データ登録", "入力したデータを登録しました。")
             戻るボタン.Focus()
         Catch ex As Exception

@@ -401,9 +401,6 @@ Partial Public Class 基025画
             ' transaction. If any of them throws, everything is rolled back together.
             Data_Update(Cls)
 
-            '戻るボタンの「OnClientClick」が空の場合(入力完了)、処理済（用処理移動）
-            戻るボタン.OnClientClick = ""
-
             '画面共通処理クラス
             Dim CyouCls As New ClsKousin(Cls)
 
@@ -420,6 +417,8 @@ Partial Public Class 基025画
 
             'トランザクション終了()
             Cls.CommitTransaction()
+            '戻るボタンの「OnClientClick」が空の場合(入力完了)、処理済（用処理移動）
+            戻るボタン.OnClientClick = ""
 
             '完了メッセージ
             JMsgBox("データ登録", "入力したデータを登録しました。")

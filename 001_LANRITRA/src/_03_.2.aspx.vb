@@ -519,7 +519,6 @@ Public Class 基03画
             ' The overload rethrows on failure, so the catch below also undoes 基03更 and leaves the
             ' stored UPDCHK unchanged.
             Data_Update(dbSql)
-            戻るボタン.OnClientClick = ""
 
             Dim EM As New ClsKousin(dbSql)
             EM.gﾈﾝﾄﾞ = gﾈﾝﾄﾞ
@@ -533,6 +532,7 @@ Public Class 基03画
             Data_Set(dbSql)
 
             dbSql.CommitTransaction()
+            戻るボタン.OnClientClick = ""
             JMsgBox("データ登録", "入力したデータを登録しました。")
             戻るボタン.Focus()
         Catch ex As Exception

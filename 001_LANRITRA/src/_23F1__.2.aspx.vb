@@ -195,9 +195,6 @@ Partial Public Class 基023F1続画
 
             Data_Update(dbICHK)
 
-            戻るボタン.OnClientClick = ""
-            ' The cleared OnClientClick above marks that a save has happened; 戻るボタン_Click uses it
-            ' to choose between the follow-up processing and the cancel log.
             Dim cls As New ClsKousin(dbICHK)
             cls.gﾈﾝﾄﾞ = gﾈﾝﾄﾞ
             cls.gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ = gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ
@@ -209,6 +206,9 @@ Partial Public Class 基023F1続画
             Data_Set(dbICHK)
             ''★★★　コミット　★★★
             dbICHK.CommitTransaction()
+            戻るボタン.OnClientClick = ""
+            ' The cleared OnClientClick above marks that a save has happened; 戻るボタン_Click uses it
+            ' to choose between the follow-up processing and the cancel log.
 
             JMsgBox("データ登録", "入力したデータを登録しました。")
             戻るボタン.Focus()

@@ -1264,8 +1264,6 @@ Public Class 基022F3続画
 
             Call Data_Update(db)
 
-            戻るボタン.OnClientClick = ""
-
             Dim KousinCl As New ClsKousin(db)
             With KousinCl
                 .gﾈﾝﾄﾞ = gﾈﾝﾄﾞ
@@ -1280,6 +1278,7 @@ Public Class 基022F3続画
             Call Data_Set(db)
 
             db.CommitTransaction()
+            戻るボタン.OnClientClick = ""
 
             JMsgBox("データ登録", "入力したデータを登録しました。")
 

@@ -697,8 +697,6 @@ Public Class 基023F2画
             odbc.BeginTransaction()
 
             Call Data_Update(odbc)
-            '戻るボタン押下時の確認不要
-            戻るボタン.OnClientClick = ""
 
             Dim kousin As New ClsKousin(odbc) With _
                 {.gﾈﾝﾄﾞ = Me.gﾈﾝﾄﾞ,
@@ -710,6 +708,8 @@ Public Class 基023F2画
             Data_Set(odbc)
 
             odbc.CommitTransaction()
+            '戻るボタン押下時の確認不要
+            戻るボタン.OnClientClick = ""
             JMsgBox("データ登録", "入力したデータを登録しました。")
 
             戻るボタン.Focus()
