@@ -293,6 +293,8 @@ Public Class 基021F3画
             Rs.Dispose()
             Data_Set = True
         Catch ex As Exception
+            If Rs IsNot Nothing Then Rs.Dispose()
+            cn.Disconnect()
             Call JMsgBox("Data_Set", ex.Message)
         End Try
 

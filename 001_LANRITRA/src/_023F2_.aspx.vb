@@ -173,6 +173,8 @@ Public Class 基023F2続画
             dr.Dispose()
             Data_Set = True
         Catch oExcept As Exception
+            If dr IsNot Nothing Then dr.Dispose()
+            odbc.Disconnect()
             JMsgBox("Data_Set", oExcept.Message)
         End Try
     End Function

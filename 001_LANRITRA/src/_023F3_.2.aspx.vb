@@ -244,6 +244,8 @@ Public Class 基023F3画
             ret = True
 
         Catch ex As Exception
+            If Rd IsNot Nothing Then Rd.Dispose()
+            db.Disconnect()
             JMsgBox("Data_Set", ex.Message)
         End Try
 

@@ -246,6 +246,8 @@ Public Class 基023F3続画
             ErrFlg = True
 
         Catch ex As Exception
+            If dbReader IsNot Nothing Then dbReader.Dispose()
+            db.Disconnect()
             Call JMsgBox("Data_Set", ex.Message)
         End Try
         Return ErrFlg																'処理結果(True or False)にかかわらず復帰

@@ -311,10 +311,11 @@ Partial Public Class 基023F4画
                 Gamen_Set(dbReader)
             End If
             db.Disconnect()
-            ' The reader is disposed only on the success path, after Disconnect.
             dbReader.Dispose()
             Data_Set = True
         Catch ex As Exception
+            If dbReader IsNot Nothing Then dbReader.Dispose()
+            db.Disconnect()
             JMsgBox("Data_Set", ex.Message)
         End Try
     End Function

@@ -216,6 +216,8 @@ Public Class 基023画
 
             ret = True
         Catch expt As Exception
+            If Rd IsNot Nothing Then Rd.Dispose()
+            db.Disconnect()
             JMsgBox("Data_Set", expt.Message)
         End Try
         Return ret

@@ -512,6 +512,8 @@ Partial Public Class 基024F1画
 
         Catch ex As Exception
             ' Errors are shown in a message box and the function falls through to return False.
+            If dbreader IsNot Nothing Then dbreader.Dispose()
+            db1.Disconnect()
             JMsgBox("Data_Set", ex.Message)
 
         End Try

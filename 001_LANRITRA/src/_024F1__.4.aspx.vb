@@ -459,6 +459,8 @@ Partial Public Class 基024F1続画
 
         Catch ex As Exception
 
+            If dr IsNot Nothing Then dr.Dispose()
+            db.Disconnect()
             JMsgBox("Data_Set", ex.Message)
 
         End Try

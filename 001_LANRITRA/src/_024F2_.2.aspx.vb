@@ -186,6 +186,8 @@ Partial Public Class 基024F2画
             bRet = True
 
         Catch ex As Exception
+            If ReadRecord IsNot Nothing Then ReadRecord.Dispose()
+            db.Disconnect()
             JMsgBox("Data_Set", ex.Message)
 
         End Try

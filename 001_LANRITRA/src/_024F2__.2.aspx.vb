@@ -252,6 +252,8 @@ Public Class 基024F2続画
         Catch ex As Exception
             ' On failure the error is only shown as an alert, and the page still renders with
             ' whatever was set.
+            If Rd IsNot Nothing Then Rd.Dispose()
+            db.Disconnect()
             JMsgBox(ThisMethod, ex.Message)
         End Try
         Exit Function

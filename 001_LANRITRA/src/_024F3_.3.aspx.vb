@@ -269,6 +269,8 @@ Partial Public Class 基024F3画
             dbReader.Dispose()
             Return True
         Catch ex As Exception
+            If dbReader IsNot Nothing Then dbReader.Dispose()
+            db.Disconnect()
             Call JMsgBox("Data_Set", ex.Message)
             Return False
         End Try

@@ -269,6 +269,8 @@ Partial Public Class 基024F3続画
             rtn = True
 
         Catch ex As Exception
+            If dbReader IsNot Nothing Then dbReader.Dispose()
+            db.Disconnect()
             JMsgBox("Data_Set", ex.Message)
         End Try
 

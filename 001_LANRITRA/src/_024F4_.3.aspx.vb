@@ -536,6 +536,8 @@ Partial Class 基024F4画
 
             '2017/8/10 標準版 ADD ----------------------------------------------------------------------------------
         Catch ex As Exception
+            If dbReader IsNot Nothing Then dbReader.Dispose()
+            DB.Disconnect()
             JMsgBox("Data_Set", ex.Message)
             '--------------------------------------------------------------------------------------------------------------
         Finally

@@ -522,6 +522,8 @@ Partial Public Class 基024F4続画
         Catch ex As Exception
             ' The error goes to JMsgBox instead of being rethrown, so page load continues and
             ' False is returned.
+            If ReadData IsNot Nothing Then ReadData.Dispose()
+            db.Disconnect()
             JMsgBox("Data_Set", ex.Message)
         End Try
 

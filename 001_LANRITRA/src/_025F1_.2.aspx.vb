@@ -223,6 +223,8 @@ Public Class 基025F1画
             Rd.Dispose()
             rtn = True
         Catch ex As Exception
+            If Rd IsNot Nothing Then Rd.Dispose()
+            db_appl.Disconnect()
             JMsgBox("Data_Set", ex.Message)
         End Try
         Return rtn

@@ -242,6 +242,8 @@ Public Class 基025F1続画
             Data_Set = True
 
         Catch ex As Exception
+            If odr IsNot Nothing Then odr.Dispose()
+            db.Disconnect()
             Call JMsgBox("Data_Set", ex.Message)
         End Try
     End Function

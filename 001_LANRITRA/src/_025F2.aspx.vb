@@ -506,6 +506,8 @@ Partial Public Class 基025F2画
 
         Catch ex As Exception
             '例外が発生した時の処理
+            If dr IsNot Nothing Then dr.Dispose()
+            Db.Disconnect()
             JMsgBox("Data_Set", ex.Message)
         End Try
 

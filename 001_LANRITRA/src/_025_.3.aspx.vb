@@ -366,6 +366,8 @@ Partial Public Class 基025画
         Catch ex As Exception
             ' The error is shown in a message box and the page goes on rendering with whatever
             ' fields were already filled.
+            If odr IsNot Nothing Then odr.Dispose()
+            db.Disconnect()
             JMsgBox("Data_Set", ex.Message)
         End Try
 

@@ -163,6 +163,8 @@ Public Class 基03画
 
             Data_Set = True
         Catch ex As Exception
+            If myReader IsNot Nothing Then myReader.Dispose()
+            db.Disconnect()
             JMsgBox("Data_Set", ex.Message)
         End Try
     End Function

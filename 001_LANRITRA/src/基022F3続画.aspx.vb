@@ -275,6 +275,8 @@ Public Class 基022F3続画
             Rs.Dispose()
             bolRtn = True
         Catch ex As Exception
+            If Rs IsNot Nothing Then Rs.Dispose()
+            dbAccess.Disconnect()
             JMsgBox("Data_Set", ex.Message)
         End Try
 

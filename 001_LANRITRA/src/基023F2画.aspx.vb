@@ -170,6 +170,8 @@ Public Class 基023F2画
             dr.Dispose()
             Data_Set = True
         Catch oExcept As Exception
+            If dr IsNot Nothing Then dr.Dispose()
+            odbc.Disconnect()
             JMsgBox("Data_Set", oExcept.Message)
         End Try
     End Function

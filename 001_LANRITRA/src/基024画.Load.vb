@@ -213,6 +213,8 @@ Partial Public Class 基024画
 
             ret = True
         Catch expt As Exception
+            If Rd IsNot Nothing Then Rd.Dispose()
+            db.Disconnect()
             JMsgBox("Data_Set", expt.Message)
         End Try
         Return ret
