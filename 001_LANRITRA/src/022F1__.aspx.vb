@@ -54,7 +54,7 @@ Partial Public Class 基022F1続画
             ' number. The commas repeat every three digits however long the number is: 12345678901
             ' becomes "12,345,678,901", and -5000 becomes "-5,000". Parsing and formatting both
             ' use the current culture's separators.
-            H01301.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01301.Text))
+            H01301.Text = String.Format("{0:#,###,###,##0}", CDec(H01301.Text))
         End If
 
         ' The narrowed text is always replaced by one of the two branches below. Its only use is
@@ -73,7 +73,7 @@ Partial Public Class 基022F1続画
         Else
             ' Same rewrite as the first box: the value is rounded to a whole number and grouped by
             ' thousands, so 2500000 becomes "2,500,000".
-            H01401.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01401.Text))
+            H01401.Text = String.Format("{0:#,###,###,##0}", CDec(H01401.Text))
         End If
 
         H01501.Text = StrConv(H01501.Text, vbNarrow)
@@ -84,7 +84,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H01501
             End If
         Else
-            H01501.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01501.Text))
+            H01501.Text = String.Format("{0:#,###,###,##0}", CDec(H01501.Text))
         End If
 
         H01101.Text = StrConv(H01101.Text, vbNarrow)
@@ -95,7 +95,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H01101
             End If
         Else
-            H01101.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01101.Text))
+            H01101.Text = String.Format("{0:#,###,###,##0}", CDec(H01101.Text))
         End If
 
         H01201.Text = StrConv(H01201.Text, vbNarrow)
@@ -106,7 +106,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H01201
             End If
         Else
-            H01201.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01201.Text))
+            H01201.Text = String.Format("{0:#,###,###,##0}", CDec(H01201.Text))
         End If
 
         H01701.Text = StrConv(H01701.Text, vbNarrow)
@@ -117,7 +117,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H01701
             End If
         Else
-            H01701.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01701.Text))
+            H01701.Text = String.Format("{0:#,###,###,##0}", CDec(H01701.Text))
         End If
 
         H01801.Text = StrConv(H01801.Text, vbNarrow)
@@ -128,7 +128,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H01801
             End If
         Else
-            H01801.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01801.Text))
+            H01801.Text = String.Format("{0:#,###,###,##0}", CDec(H01801.Text))
         End If
 
         H01901.Text = StrConv(H01901.Text, vbNarrow)
@@ -139,7 +139,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H01901
             End If
         Else
-            H01901.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01901.Text))
+            H01901.Text = String.Format("{0:#,###,###,##0}", CDec(H01901.Text))
         End If
 
         H02301.Text = StrConv(H02301.Text, vbNarrow)
@@ -150,7 +150,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H02301
             End If
         Else
-            H02301.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H02301.Text))
+            H02301.Text = String.Format("{0:#,###,###,##0}", CDec(H02301.Text))
         End If
 
         H02401.Text = StrConv(H02401.Text, vbNarrow)
@@ -161,7 +161,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H02401
             End If
         Else
-            H02401.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H02401.Text))
+            H02401.Text = String.Format("{0:#,###,###,##0}", CDec(H02401.Text))
         End If
 
         H02501.Text = StrConv(H02501.Text, vbNarrow)
@@ -172,7 +172,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H02501
             End If
         Else
-            H02501.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H02501.Text))
+            H02501.Text = String.Format("{0:#,###,###,##0}", CDec(H02501.Text))
         End If
 
         H09301.Text = StrConv(H09301.Text, vbNarrow)
@@ -183,7 +183,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H09301
             End If
         Else
-            H09301.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H09301.Text))
+            H09301.Text = String.Format("{0:#,###,###,##0}", CDec(H09301.Text))
         End If
 
         H09401.Text = StrConv(H09401.Text, vbNarrow)
@@ -194,7 +194,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H09401
             End If
         Else
-            H09401.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H09401.Text))
+            H09401.Text = String.Format("{0:#,###,###,##0}", CDec(H09401.Text))
         End If
 
         H09501.Text = StrConv(H09501.Text, vbNarrow)
@@ -205,7 +205,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H09501
             End If
         Else
-            H09501.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H09501.Text))
+            H09501.Text = String.Format("{0:#,###,###,##0}", CDec(H09501.Text))
         End If
 
         H05301.Text = StrConv(H05301.Text, vbNarrow)
@@ -216,7 +216,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H05301
             End If
         Else
-            H05301.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05301.Text))
+            H05301.Text = String.Format("{0:#,###,###,##0}", CDec(H05301.Text))
         End If
 
         H05401.Text = StrConv(H05401.Text, vbNarrow)
@@ -227,7 +227,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H05401
             End If
         Else
-            H05401.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05401.Text))
+            H05401.Text = String.Format("{0:#,###,###,##0}", CDec(H05401.Text))
         End If
 
         H05501.Text = StrConv(H05501.Text, vbNarrow)
@@ -238,7 +238,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H05501
             End If
         Else
-            H05501.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05501.Text))
+            H05501.Text = String.Format("{0:#,###,###,##0}", CDec(H05501.Text))
         End If
 
         H04101.Text = StrConv(H04101.Text, vbNarrow)
@@ -253,7 +253,7 @@ Partial Public Class 基022F1続画
             ' whole number and written with no separators, so an entry of "1,234" becomes "1234".
             ' The matching boxes H04102, H04103 and H04104 in the other three categories are
             ' handled the same way.
-            H04101.Text = String.Format("{0:0}", Decimal.Parse(H04101.Text))
+            H04101.Text = String.Format("{0:0}", CDec(H04101.Text))
         End If
 
         H06301.Text = StrConv(H06301.Text, vbNarrow)
@@ -264,7 +264,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H06301
             End If
         Else
-            H06301.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H06301.Text))
+            H06301.Text = String.Format("{0:#,###,###,##0}", CDec(H06301.Text))
         End If
 
         H06401.Text = StrConv(H06401.Text, vbNarrow)
@@ -275,7 +275,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H06401
             End If
         Else
-            H06401.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H06401.Text))
+            H06401.Text = String.Format("{0:#,###,###,##0}", CDec(H06401.Text))
         End If
 
         H06501.Text = StrConv(H06501.Text, vbNarrow)
@@ -286,7 +286,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H06501
             End If
         Else
-            H06501.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H06501.Text))
+            H06501.Text = String.Format("{0:#,###,###,##0}", CDec(H06501.Text))
         End If
 
         H05701.Text = StrConv(H05701.Text, vbNarrow)
@@ -297,7 +297,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H05701
             End If
         Else
-            H05701.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05701.Text))
+            H05701.Text = String.Format("{0:#,###,###,##0}", CDec(H05701.Text))
         End If
 
         H05801.Text = StrConv(H05801.Text, vbNarrow)
@@ -308,7 +308,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H05801
             End If
         Else
-            H05801.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05801.Text))
+            H05801.Text = String.Format("{0:#,###,###,##0}", CDec(H05801.Text))
         End If
 
         H05901.Text = StrConv(H05901.Text, vbNarrow)
@@ -319,7 +319,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H05901
             End If
         Else
-            H05901.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05901.Text))
+            H05901.Text = String.Format("{0:#,###,###,##0}", CDec(H05901.Text))
         End If
 
         H11301.Text = StrConv(H11301.Text, vbNarrow)
@@ -330,7 +330,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H11301
             End If
         Else
-            H11301.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H11301.Text))
+            H11301.Text = String.Format("{0:#,###,###,##0}", CDec(H11301.Text))
         End If
 
         H11401.Text = StrConv(H11401.Text, vbNarrow)
@@ -341,7 +341,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H11401
             End If
         Else
-            H11401.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H11401.Text))
+            H11401.Text = String.Format("{0:#,###,###,##0}", CDec(H11401.Text))
         End If
 
         H11501.Text = StrConv(H11501.Text, vbNarrow)
@@ -352,7 +352,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H11501
             End If
         Else
-            H11501.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H11501.Text))
+            H11501.Text = String.Format("{0:#,###,###,##0}", CDec(H11501.Text))
         End If
 
         '② 収容所生活
@@ -367,7 +367,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H01302
             End If
         Else
-            H01302.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01302.Text))
+            H01302.Text = String.Format("{0:#,###,###,##0}", CDec(H01302.Text))
         End If
 
         H01402.Text = StrConv(H01402.Text, vbNarrow)
@@ -378,7 +378,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H01402
             End If
         Else
-            H01402.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01402.Text))
+            H01402.Text = String.Format("{0:#,###,###,##0}", CDec(H01402.Text))
         End If
 
         H01502.Text = StrConv(H01502.Text, vbNarrow)
@@ -389,7 +389,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H01502
             End If
         Else
-            H01502.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01502.Text))
+            H01502.Text = String.Format("{0:#,###,###,##0}", CDec(H01502.Text))
         End If
 
         H01102.Text = StrConv(H01102.Text, vbNarrow)
@@ -400,7 +400,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H01102
             End If
         Else
-            H01102.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01102.Text))
+            H01102.Text = String.Format("{0:#,###,###,##0}", CDec(H01102.Text))
         End If
 
         H01202.Text = StrConv(H01202.Text, vbNarrow)
@@ -411,7 +411,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H01202
             End If
         Else
-            H01202.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01202.Text))
+            H01202.Text = String.Format("{0:#,###,###,##0}", CDec(H01202.Text))
         End If
 
         H01702.Text = StrConv(H01702.Text, vbNarrow)
@@ -422,7 +422,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H01702
             End If
         Else
-            H01702.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01702.Text))
+            H01702.Text = String.Format("{0:#,###,###,##0}", CDec(H01702.Text))
         End If
 
         H01802.Text = StrConv(H01802.Text, vbNarrow)
@@ -433,7 +433,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H01802
             End If
         Else
-            H01802.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01802.Text))
+            H01802.Text = String.Format("{0:#,###,###,##0}", CDec(H01802.Text))
         End If
 
         H01902.Text = StrConv(H01902.Text, vbNarrow)
@@ -444,7 +444,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H01902
             End If
         Else
-            H01902.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01902.Text))
+            H01902.Text = String.Format("{0:#,###,###,##0}", CDec(H01902.Text))
         End If
 
         H02302.Text = StrConv(H02302.Text, vbNarrow)
@@ -455,7 +455,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H02302
             End If
         Else
-            H02302.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H02302.Text))
+            H02302.Text = String.Format("{0:#,###,###,##0}", CDec(H02302.Text))
         End If
 
         H02402.Text = StrConv(H02402.Text, vbNarrow)
@@ -466,7 +466,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H02402
             End If
         Else
-            H02402.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H02402.Text))
+            H02402.Text = String.Format("{0:#,###,###,##0}", CDec(H02402.Text))
         End If
 
         H02502.Text = StrConv(H02502.Text, vbNarrow)
@@ -477,7 +477,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H02502
             End If
         Else
-            H02502.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H02502.Text))
+            H02502.Text = String.Format("{0:#,###,###,##0}", CDec(H02502.Text))
         End If
 
         H09302.Text = StrConv(H09302.Text, vbNarrow)
@@ -488,7 +488,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H09302
             End If
         Else
-            H09302.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H09302.Text))
+            H09302.Text = String.Format("{0:#,###,###,##0}", CDec(H09302.Text))
         End If
 
         H09402.Text = StrConv(H09402.Text, vbNarrow)
@@ -499,7 +499,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H09402
             End If
         Else
-            H09402.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H09402.Text))
+            H09402.Text = String.Format("{0:#,###,###,##0}", CDec(H09402.Text))
         End If
 
         H09502.Text = StrConv(H09502.Text, vbNarrow)
@@ -510,7 +510,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H09502
             End If
         Else
-            H09502.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H09502.Text))
+            H09502.Text = String.Format("{0:#,###,###,##0}", CDec(H09502.Text))
         End If
 
         H05302.Text = StrConv(H05302.Text, vbNarrow)
@@ -521,7 +521,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H05302
             End If
         Else
-            H05302.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05302.Text))
+            H05302.Text = String.Format("{0:#,###,###,##0}", CDec(H05302.Text))
         End If
 
         H05402.Text = StrConv(H05402.Text, vbNarrow)
@@ -532,7 +532,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H05402
             End If
         Else
-            H05402.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05402.Text))
+            H05402.Text = String.Format("{0:#,###,###,##0}", CDec(H05402.Text))
         End If
 
         H05502.Text = StrConv(H05502.Text, vbNarrow)
@@ -543,7 +543,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H05502
             End If
         Else
-            H05502.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05502.Text))
+            H05502.Text = String.Format("{0:#,###,###,##0}", CDec(H05502.Text))
         End If
 
         H04102.Text = StrConv(H04102.Text, vbNarrow)
@@ -556,7 +556,7 @@ Partial Public Class 基022F1続画
         Else
             ' This box uses the same ungrouped, whole-number format as H04101: for example, 1234.4
             ' is written as "1234".
-            H04102.Text = String.Format("{0:0}", Decimal.Parse(H04102.Text))
+            H04102.Text = String.Format("{0:0}", CDec(H04102.Text))
         End If
 
         H06302.Text = StrConv(H06302.Text, vbNarrow)
@@ -567,7 +567,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H06302
             End If
         Else
-            H06302.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H06302.Text))
+            H06302.Text = String.Format("{0:#,###,###,##0}", CDec(H06302.Text))
         End If
 
         H06402.Text = StrConv(H06402.Text, vbNarrow)
@@ -578,7 +578,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H06402
             End If
         Else
-            H06402.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H06402.Text))
+            H06402.Text = String.Format("{0:#,###,###,##0}", CDec(H06402.Text))
         End If
 
         H06502.Text = StrConv(H06502.Text, vbNarrow)
@@ -589,7 +589,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H06502
             End If
         Else
-            H06502.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H06502.Text))
+            H06502.Text = String.Format("{0:#,###,###,##0}", CDec(H06502.Text))
         End If
 
         H05702.Text = StrConv(H05702.Text, vbNarrow)
@@ -600,7 +600,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H05702
             End If
         Else
-            H05702.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05702.Text))
+            H05702.Text = String.Format("{0:#,###,###,##0}", CDec(H05702.Text))
         End If
 
         H05802.Text = StrConv(H05802.Text, vbNarrow)
@@ -611,7 +611,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H05802
             End If
         Else
-            H05802.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05802.Text))
+            H05802.Text = String.Format("{0:#,###,###,##0}", CDec(H05802.Text))
         End If
 
         H05902.Text = StrConv(H05902.Text, vbNarrow)
@@ -622,7 +622,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H05902
             End If
         Else
-            H05902.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05902.Text))
+            H05902.Text = String.Format("{0:#,###,###,##0}", CDec(H05902.Text))
         End If
 
         H11302.Text = StrConv(H11302.Text, vbNarrow)
@@ -633,7 +633,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H11302
             End If
         Else
-            H11302.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H11302.Text))
+            H11302.Text = String.Format("{0:#,###,###,##0}", CDec(H11302.Text))
         End If
 
         H11402.Text = StrConv(H11402.Text, vbNarrow)
@@ -644,7 +644,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H11402
             End If
         Else
-            H11402.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H11402.Text))
+            H11402.Text = String.Format("{0:#,###,###,##0}", CDec(H11402.Text))
         End If
 
         H11502.Text = StrConv(H11502.Text, vbNarrow)
@@ -655,7 +655,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H11502
             End If
         Else
-            H11502.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H11502.Text))
+            H11502.Text = String.Format("{0:#,###,###,##0}", CDec(H11502.Text))
         End If
 
         '③
@@ -669,7 +669,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H01303
             End If
         Else
-            H01303.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01303.Text))
+            H01303.Text = String.Format("{0:#,###,###,##0}", CDec(H01303.Text))
         End If
 
         H01403.Text = StrConv(H01403.Text, vbNarrow)
@@ -680,7 +680,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H01403
             End If
         Else
-            H01403.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01403.Text))
+            H01403.Text = String.Format("{0:#,###,###,##0}", CDec(H01403.Text))
         End If
 
         H01503.Text = StrConv(H01503.Text, vbNarrow)
@@ -691,7 +691,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H01503
             End If
         Else
-            H01503.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01503.Text))
+            H01503.Text = String.Format("{0:#,###,###,##0}", CDec(H01503.Text))
         End If
 
         H01103.Text = StrConv(H01103.Text, vbNarrow)
@@ -702,7 +702,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H01103
             End If
         Else
-            H01103.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01103.Text))
+            H01103.Text = String.Format("{0:#,###,###,##0}", CDec(H01103.Text))
         End If
 
         H01203.Text = StrConv(H01203.Text, vbNarrow)
@@ -713,7 +713,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H01203
             End If
         Else
-            H01203.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01203.Text))
+            H01203.Text = String.Format("{0:#,###,###,##0}", CDec(H01203.Text))
         End If
 
         H01703.Text = StrConv(H01703.Text, vbNarrow)
@@ -724,7 +724,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H01703
             End If
         Else
-            H01703.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01703.Text))
+            H01703.Text = String.Format("{0:#,###,###,##0}", CDec(H01703.Text))
         End If
 
         H01803.Text = StrConv(H01803.Text, vbNarrow)
@@ -735,7 +735,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H01803
             End If
         Else
-            H01803.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01803.Text))
+            H01803.Text = String.Format("{0:#,###,###,##0}", CDec(H01803.Text))
         End If
 
         H01903.Text = StrConv(H01903.Text, vbNarrow)
@@ -746,7 +746,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H01903
             End If
         Else
-            H01903.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01903.Text))
+            H01903.Text = String.Format("{0:#,###,###,##0}", CDec(H01903.Text))
         End If
 
         H02303.Text = StrConv(H02303.Text, vbNarrow)
@@ -757,7 +757,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H02303
             End If
         Else
-            H02303.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H02303.Text))
+            H02303.Text = String.Format("{0:#,###,###,##0}", CDec(H02303.Text))
         End If
 
         H02403.Text = StrConv(H02403.Text, vbNarrow)
@@ -768,7 +768,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H02403
             End If
         Else
-            H02403.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H02403.Text))
+            H02403.Text = String.Format("{0:#,###,###,##0}", CDec(H02403.Text))
         End If
 
         H02503.Text = StrConv(H02503.Text, vbNarrow)
@@ -779,7 +779,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H02503
             End If
         Else
-            H02503.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H02503.Text))
+            H02503.Text = String.Format("{0:#,###,###,##0}", CDec(H02503.Text))
         End If
 
         H09303.Text = StrConv(H09303.Text, vbNarrow)
@@ -790,7 +790,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H09303
             End If
         Else
-            H09303.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H09303.Text))
+            H09303.Text = String.Format("{0:#,###,###,##0}", CDec(H09303.Text))
         End If
 
         H09403.Text = StrConv(H09403.Text, vbNarrow)
@@ -801,7 +801,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H09403
             End If
         Else
-            H09403.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H09403.Text))
+            H09403.Text = String.Format("{0:#,###,###,##0}", CDec(H09403.Text))
         End If
 
         H09503.Text = StrConv(H09503.Text, vbNarrow)
@@ -812,7 +812,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H09503
             End If
         Else
-            H09503.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H09503.Text))
+            H09503.Text = String.Format("{0:#,###,###,##0}", CDec(H09503.Text))
         End If
 
         H05303.Text = StrConv(H05303.Text, vbNarrow)
@@ -823,7 +823,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H05303
             End If
         Else
-            H05303.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05303.Text))
+            H05303.Text = String.Format("{0:#,###,###,##0}", CDec(H05303.Text))
         End If
 
         H05403.Text = StrConv(H05403.Text, vbNarrow)
@@ -834,7 +834,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H05403
             End If
         Else
-            H05403.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05403.Text))
+            H05403.Text = String.Format("{0:#,###,###,##0}", CDec(H05403.Text))
         End If
 
         H05503.Text = StrConv(H05503.Text, vbNarrow)
@@ -845,7 +845,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H05503
             End If
         Else
-            H05503.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05503.Text))
+            H05503.Text = String.Format("{0:#,###,###,##0}", CDec(H05503.Text))
         End If
 
         H04103.Text = StrConv(H04103.Text, vbNarrow)
@@ -858,7 +858,7 @@ Partial Public Class 基022F1続画
         Else
             ' This box uses the same ungrouped, whole-number format as H04101, with no thousands
             ' separators.
-            H04103.Text = String.Format("{0:0}", Decimal.Parse(H04103.Text))
+            H04103.Text = String.Format("{0:0}", CDec(H04103.Text))
         End If
 
         H06303.Text = StrConv(H06303.Text, vbNarrow)
@@ -869,7 +869,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H06303
             End If
         Else
-            H06303.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H06303.Text))
+            H06303.Text = String.Format("{0:#,###,###,##0}", CDec(H06303.Text))
         End If
 
         H06403.Text = StrConv(H06403.Text, vbNarrow)
@@ -880,7 +880,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H06403
             End If
         Else
-            H06403.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H06403.Text))
+            H06403.Text = String.Format("{0:#,###,###,##0}", CDec(H06403.Text))
         End If
 
         H06503.Text = StrConv(H06503.Text, vbNarrow)
@@ -891,7 +891,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H06503
             End If
         Else
-            H06503.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H06503.Text))
+            H06503.Text = String.Format("{0:#,###,###,##0}", CDec(H06503.Text))
         End If
 
         H05703.Text = StrConv(H05703.Text, vbNarrow)
@@ -902,7 +902,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H05703
             End If
         Else
-            H05703.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05703.Text))
+            H05703.Text = String.Format("{0:#,###,###,##0}", CDec(H05703.Text))
         End If
 
         H05803.Text = StrConv(H05803.Text, vbNarrow)
@@ -913,7 +913,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H05803
             End If
         Else
-            H05803.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05803.Text))
+            H05803.Text = String.Format("{0:#,###,###,##0}", CDec(H05803.Text))
         End If
 
         H05903.Text = StrConv(H05903.Text, vbNarrow)
@@ -924,7 +924,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H05903
             End If
         Else
-            H05903.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05903.Text))
+            H05903.Text = String.Format("{0:#,###,###,##0}", CDec(H05903.Text))
         End If
 
         H11303.Text = StrConv(H11303.Text, vbNarrow)
@@ -935,7 +935,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H11303
             End If
         Else
-            H11303.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H11303.Text))
+            H11303.Text = String.Format("{0:#,###,###,##0}", CDec(H11303.Text))
         End If
 
         H11403.Text = StrConv(H11403.Text, vbNarrow)
@@ -946,7 +946,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H11403
             End If
         Else
-            H11403.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H11403.Text))
+            H11403.Text = String.Format("{0:#,###,###,##0}", CDec(H11403.Text))
         End If
 
         H11503.Text = StrConv(H11503.Text, vbNarrow)
@@ -957,7 +957,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H11503
             End If
         Else
-            H11503.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H11503.Text))
+            H11503.Text = String.Format("{0:#,###,###,##0}", CDec(H11503.Text))
         End If
 
         '④
@@ -971,7 +971,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H01304
             End If
         Else
-            H01304.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01304.Text))
+            H01304.Text = String.Format("{0:#,###,###,##0}", CDec(H01304.Text))
         End If
 
         H01404.Text = StrConv(H01404.Text, vbNarrow)
@@ -982,7 +982,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H01404
             End If
         Else
-            H01404.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01404.Text))
+            H01404.Text = String.Format("{0:#,###,###,##0}", CDec(H01404.Text))
         End If
 
         H01504.Text = StrConv(H01504.Text, vbNarrow)
@@ -993,7 +993,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H01504
             End If
         Else
-            H01504.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01504.Text))
+            H01504.Text = String.Format("{0:#,###,###,##0}", CDec(H01504.Text))
         End If
 
         H01104.Text = StrConv(H01104.Text, vbNarrow)
@@ -1004,7 +1004,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H01104
             End If
         Else
-            H01104.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01104.Text))
+            H01104.Text = String.Format("{0:#,###,###,##0}", CDec(H01104.Text))
         End If
 
         H01204.Text = StrConv(H01204.Text, vbNarrow)
@@ -1015,7 +1015,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H01204
             End If
         Else
-            H01204.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01204.Text))
+            H01204.Text = String.Format("{0:#,###,###,##0}", CDec(H01204.Text))
         End If
 
         H01704.Text = StrConv(H01704.Text, vbNarrow)
@@ -1026,7 +1026,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H01704
             End If
         Else
-            H01704.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01704.Text))
+            H01704.Text = String.Format("{0:#,###,###,##0}", CDec(H01704.Text))
         End If
 
         H01804.Text = StrConv(H01804.Text, vbNarrow)
@@ -1037,7 +1037,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H01804
             End If
         Else
-            H01804.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01804.Text))
+            H01804.Text = String.Format("{0:#,###,###,##0}", CDec(H01804.Text))
         End If
 
         H01904.Text = StrConv(H01904.Text, vbNarrow)
@@ -1048,7 +1048,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H01904
             End If
         Else
-            H01904.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01904.Text))
+            H01904.Text = String.Format("{0:#,###,###,##0}", CDec(H01904.Text))
         End If
 
         H02304.Text = StrConv(H02304.Text, vbNarrow)
@@ -1059,7 +1059,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H02304
             End If
         Else
-            H02304.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H02304.Text))
+            H02304.Text = String.Format("{0:#,###,###,##0}", CDec(H02304.Text))
         End If
 
         H02404.Text = StrConv(H02404.Text, vbNarrow)
@@ -1070,7 +1070,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H02404
             End If
         Else
-            H02404.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H02404.Text))
+            H02404.Text = String.Format("{0:#,###,###,##0}", CDec(H02404.Text))
         End If
 
         H02504.Text = StrConv(H02504.Text, vbNarrow)
@@ -1081,7 +1081,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H02504
             End If
         Else
-            H02504.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H02504.Text))
+            H02504.Text = String.Format("{0:#,###,###,##0}", CDec(H02504.Text))
         End If
 
         H09304.Text = StrConv(H09304.Text, vbNarrow)
@@ -1092,7 +1092,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H09304
             End If
         Else
-            H09304.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H09304.Text))
+            H09304.Text = String.Format("{0:#,###,###,##0}", CDec(H09304.Text))
         End If
 
         H09404.Text = StrConv(H09404.Text, vbNarrow)
@@ -1103,7 +1103,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H09404
             End If
         Else
-            H09404.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H09404.Text))
+            H09404.Text = String.Format("{0:#,###,###,##0}", CDec(H09404.Text))
         End If
 
         H09504.Text = StrConv(H09504.Text, vbNarrow)
@@ -1114,7 +1114,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H09504
             End If
         Else
-            H09504.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H09504.Text))
+            H09504.Text = String.Format("{0:#,###,###,##0}", CDec(H09504.Text))
         End If
 
         H05304.Text = StrConv(H05304.Text, vbNarrow)
@@ -1125,7 +1125,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H05304
             End If
         Else
-            H05304.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05304.Text))
+            H05304.Text = String.Format("{0:#,###,###,##0}", CDec(H05304.Text))
         End If
 
         H05404.Text = StrConv(H05404.Text, vbNarrow)
@@ -1136,7 +1136,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H05404
             End If
         Else
-            H05404.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05404.Text))
+            H05404.Text = String.Format("{0:#,###,###,##0}", CDec(H05404.Text))
         End If
 
         H05504.Text = StrConv(H05504.Text, vbNarrow)
@@ -1147,7 +1147,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H05504
             End If
         Else
-            H05504.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05504.Text))
+            H05504.Text = String.Format("{0:#,###,###,##0}", CDec(H05504.Text))
         End If
 
         H04104.Text = StrConv(H04104.Text, vbNarrow)
@@ -1160,7 +1160,7 @@ Partial Public Class 基022F1続画
         Else
             ' This box uses the same ungrouped, whole-number format as H04101, with no thousands
             ' separators.
-            H04104.Text = String.Format("{0:0}", Decimal.Parse(H04104.Text))
+            H04104.Text = String.Format("{0:0}", CDec(H04104.Text))
         End If
 
         H06304.Text = StrConv(H06304.Text, vbNarrow)
@@ -1171,7 +1171,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H06304
             End If
         Else
-            H06304.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H06304.Text))
+            H06304.Text = String.Format("{0:#,###,###,##0}", CDec(H06304.Text))
         End If
 
         H06404.Text = StrConv(H06404.Text, vbNarrow)
@@ -1182,7 +1182,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H06404
             End If
         Else
-            H06404.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H06404.Text))
+            H06404.Text = String.Format("{0:#,###,###,##0}", CDec(H06404.Text))
         End If
 
         H06504.Text = StrConv(H06504.Text, vbNarrow)
@@ -1193,7 +1193,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H06504
             End If
         Else
-            H06504.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H06504.Text))
+            H06504.Text = String.Format("{0:#,###,###,##0}", CDec(H06504.Text))
         End If
 
         H05704.Text = StrConv(H05704.Text, vbNarrow)
@@ -1204,7 +1204,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H05704
             End If
         Else
-            H05704.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05704.Text))
+            H05704.Text = String.Format("{0:#,###,###,##0}", CDec(H05704.Text))
         End If
 
         H05804.Text = StrConv(H05804.Text, vbNarrow)
@@ -1215,7 +1215,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H05804
             End If
         Else
-            H05804.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05804.Text))
+            H05804.Text = String.Format("{0:#,###,###,##0}", CDec(H05804.Text))
         End If
 
         H05904.Text = StrConv(H05904.Text, vbNarrow)
@@ -1226,7 +1226,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H05904
             End If
         Else
-            H05904.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05904.Text))
+            H05904.Text = String.Format("{0:#,###,###,##0}", CDec(H05904.Text))
         End If
 
         H11304.Text = StrConv(H11304.Text, vbNarrow)
@@ -1237,7 +1237,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H11304
             End If
         Else
-            H11304.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H11304.Text))
+            H11304.Text = String.Format("{0:#,###,###,##0}", CDec(H11304.Text))
         End If
 
         H11404.Text = StrConv(H11404.Text, vbNarrow)
@@ -1248,7 +1248,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H11404
             End If
         Else
-            H11404.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H11404.Text))
+            H11404.Text = String.Format("{0:#,###,###,##0}", CDec(H11404.Text))
         End If
 
         H11504.Text = StrConv(H11504.Text, vbNarrow)
@@ -1259,7 +1259,7 @@ Partial Public Class 基022F1続画
                 firstErrorFoucusTexbox = H11504
             End If
         Else
-            H11504.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H11504.Text))
+            H11504.Text = String.Format("{0:#,###,###,##0}", CDec(H11504.Text))
         End If
 
         ' This is reached after all 108 boxes have been processed, whether or not any failed. By

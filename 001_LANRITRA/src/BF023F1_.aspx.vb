@@ -48,7 +48,7 @@ Partial Public Class 基023F1画
             ' the group separator comes from the current culture. For example, 1234567 gives
             ' "1,234,567", -1234 gives "-1,234", and 0 gives "0" because of the final 0
             ' placeholder.
-            H01101.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01101.Text))
+            H01101.Text = String.Format("{0:#,###,###,##0}", CDec(H01101.Text))
         End If
 
         H01201.Text = StrConv(H01201.Text, VbStrConv.Narrow)
@@ -59,7 +59,7 @@ Partial Public Class 基023F1画
                 TextF = H01201
             End If
         Else
-            H01201.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01201.Text))
+            H01201.Text = String.Format("{0:#,###,###,##0}", CDec(H01201.Text))
         End If
 
         H01301.Text = StrConv(H01301.Text, VbStrConv.Narrow)
@@ -70,7 +70,7 @@ Partial Public Class 基023F1画
                 TextF = H01301
             End If
         Else
-            H01301.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01301.Text))
+            H01301.Text = String.Format("{0:#,###,###,##0}", CDec(H01301.Text))
         End If
 
         H01401.Text = StrConv(H01401.Text, VbStrConv.Narrow)
@@ -81,7 +81,7 @@ Partial Public Class 基023F1画
                 TextF = H01401
             End If
         Else
-            H01401.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01401.Text))
+            H01401.Text = String.Format("{0:#,###,###,##0}", CDec(H01401.Text))
         End If
 
         H01501.Text = StrConv(H01501.Text, VbStrConv.Narrow)
@@ -92,7 +92,7 @@ Partial Public Class 基023F1画
                 TextF = H01501
             End If
         Else
-            H01501.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01501.Text))
+            H01501.Text = String.Format("{0:#,###,###,##0}", CDec(H01501.Text))
         End If
 
         H01701.Text = StrConv(H01701.Text, VbStrConv.Narrow)
@@ -103,7 +103,7 @@ Partial Public Class 基023F1画
                 TextF = H01701
             End If
         Else
-            H01701.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01701.Text))
+            H01701.Text = String.Format("{0:#,###,###,##0}", CDec(H01701.Text))
         End If
 
         H01801.Text = StrConv(H01801.Text, VbStrConv.Narrow)
@@ -114,7 +114,7 @@ Partial Public Class 基023F1画
                 TextF = H01801
             End If
         Else
-            H01801.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01801.Text))
+            H01801.Text = String.Format("{0:#,###,###,##0}", CDec(H01801.Text))
         End If
 
         H01901.Text = StrConv(H01901.Text, VbStrConv.Narrow)
@@ -125,7 +125,7 @@ Partial Public Class 基023F1画
                 TextF = H01901
             End If
         Else
-            H01901.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01901.Text))
+            H01901.Text = String.Format("{0:#,###,###,##0}", CDec(H01901.Text))
         End If
 
         ' The H041 fields follow the same reset rule as the others but are formatted differently
@@ -141,7 +141,7 @@ Partial Public Class 基023F1画
             ' "{0:0}" keeps the value as a plain whole number with no group separators. For
             ' example, 12345 stays "12345" and 12.3 becomes "12". Only the H041 field in each
             ' group uses this format.
-            H04101.Text = String.Format("{0:0}", Decimal.Parse(H04101.Text))
+            H04101.Text = String.Format("{0:0}", CDec(H04101.Text))
         End If
 
         H05301.Text = StrConv(H05301.Text, VbStrConv.Narrow)
@@ -152,7 +152,7 @@ Partial Public Class 基023F1画
                 TextF = H05301
             End If
         Else
-            H05301.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05301.Text))
+            H05301.Text = String.Format("{0:#,###,###,##0}", CDec(H05301.Text))
         End If
 
         H05401.Text = StrConv(H05401.Text, VbStrConv.Narrow)
@@ -163,7 +163,7 @@ Partial Public Class 基023F1画
                 TextF = H05401
             End If
         Else
-            H05401.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05401.Text))
+            H05401.Text = String.Format("{0:#,###,###,##0}", CDec(H05401.Text))
         End If
 
         H05501.Text = StrConv(H05501.Text, VbStrConv.Narrow)
@@ -174,7 +174,7 @@ Partial Public Class 基023F1画
                 TextF = H05501
             End If
         Else
-            H05501.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05501.Text))
+            H05501.Text = String.Format("{0:#,###,###,##0}", CDec(H05501.Text))
         End If
 
         H05701.Text = StrConv(H05701.Text, VbStrConv.Narrow)
@@ -185,7 +185,7 @@ Partial Public Class 基023F1画
                 TextF = H05701
             End If
         Else
-            H05701.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05701.Text))
+            H05701.Text = String.Format("{0:#,###,###,##0}", CDec(H05701.Text))
         End If
 
         H05801.Text = StrConv(H05801.Text, VbStrConv.Narrow)
@@ -196,7 +196,7 @@ Partial Public Class 基023F1画
                 TextF = H05801
             End If
         Else
-            H05801.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05801.Text))
+            H05801.Text = String.Format("{0:#,###,###,##0}", CDec(H05801.Text))
         End If
 
         H05901.Text = StrConv(H05901.Text, VbStrConv.Narrow)
@@ -207,7 +207,7 @@ Partial Public Class 基023F1画
                 TextF = H05901
             End If
         Else
-            H05901.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05901.Text))
+            H05901.Text = String.Format("{0:#,###,###,##0}", CDec(H05901.Text))
         End If
 
 
@@ -222,7 +222,7 @@ Partial Public Class 基023F1画
                 TextF = H01102
             End If
         Else
-            H01102.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01102.Text))
+            H01102.Text = String.Format("{0:#,###,###,##0}", CDec(H01102.Text))
         End If
 
         H01202.Text = StrConv(H01202.Text, VbStrConv.Narrow)
@@ -233,7 +233,7 @@ Partial Public Class 基023F1画
                 TextF = H01202
             End If
         Else
-            H01202.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01202.Text))
+            H01202.Text = String.Format("{0:#,###,###,##0}", CDec(H01202.Text))
         End If
 
         H01302.Text = StrConv(H01302.Text, VbStrConv.Narrow)
@@ -244,7 +244,7 @@ Partial Public Class 基023F1画
                 TextF = H01302
             End If
         Else
-            H01302.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01302.Text))
+            H01302.Text = String.Format("{0:#,###,###,##0}", CDec(H01302.Text))
         End If
 
         H01402.Text = StrConv(H01402.Text, VbStrConv.Narrow)
@@ -255,7 +255,7 @@ Partial Public Class 基023F1画
                 TextF = H01402
             End If
         Else
-            H01402.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01402.Text))
+            H01402.Text = String.Format("{0:#,###,###,##0}", CDec(H01402.Text))
         End If
 
         H01502.Text = StrConv(H01502.Text, VbStrConv.Narrow)
@@ -266,7 +266,7 @@ Partial Public Class 基023F1画
                 TextF = H01502
             End If
         Else
-            H01502.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01502.Text))
+            H01502.Text = String.Format("{0:#,###,###,##0}", CDec(H01502.Text))
         End If
 
         H01702.Text = StrConv(H01702.Text, VbStrConv.Narrow)
@@ -277,7 +277,7 @@ Partial Public Class 基023F1画
                 TextF = H01702
             End If
         Else
-            H01702.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01702.Text))
+            H01702.Text = String.Format("{0:#,###,###,##0}", CDec(H01702.Text))
         End If
 
         H01802.Text = StrConv(H01802.Text, VbStrConv.Narrow)
@@ -288,7 +288,7 @@ Partial Public Class 基023F1画
                 TextF = H01802
             End If
         Else
-            H01802.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01802.Text))
+            H01802.Text = String.Format("{0:#,###,###,##0}", CDec(H01802.Text))
         End If
 
         H01902.Text = StrConv(H01902.Text, VbStrConv.Narrow)
@@ -299,7 +299,7 @@ Partial Public Class 基023F1画
                 TextF = H01902
             End If
         Else
-            H01902.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01902.Text))
+            H01902.Text = String.Format("{0:#,###,###,##0}", CDec(H01902.Text))
         End If
 
         H04102.Text = StrConv(H04102.Text, VbStrConv.Narrow)
@@ -310,7 +310,7 @@ Partial Public Class 基023F1画
                 TextF = H04102
             End If
         Else
-            H04102.Text = String.Format("{0:0}", Decimal.Parse(H04102.Text))
+            H04102.Text = String.Format("{0:0}", CDec(H04102.Text))
         End If
 
         H05302.Text = StrConv(H05302.Text, VbStrConv.Narrow)
@@ -321,7 +321,7 @@ Partial Public Class 基023F1画
                 TextF = H05302
             End If
         Else
-            H05302.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05302.Text))
+            H05302.Text = String.Format("{0:#,###,###,##0}", CDec(H05302.Text))
         End If
 
         H05402.Text = StrConv(H05402.Text, VbStrConv.Narrow)
@@ -332,7 +332,7 @@ Partial Public Class 基023F1画
                 TextF = H05402
             End If
         Else
-            H05402.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05402.Text))
+            H05402.Text = String.Format("{0:#,###,###,##0}", CDec(H05402.Text))
         End If
 
         H05502.Text = StrConv(H05502.Text, VbStrConv.Narrow)
@@ -343,7 +343,7 @@ Partial Public Class 基023F1画
                 TextF = H05502
             End If
         Else
-            H05502.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05502.Text))
+            H05502.Text = String.Format("{0:#,###,###,##0}", CDec(H05502.Text))
         End If
 
         H05702.Text = StrConv(H05702.Text, VbStrConv.Narrow)
@@ -354,7 +354,7 @@ Partial Public Class 基023F1画
                 TextF = H05702
             End If
         Else
-            H05702.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05702.Text))
+            H05702.Text = String.Format("{0:#,###,###,##0}", CDec(H05702.Text))
         End If
 
         H05802.Text = StrConv(H05802.Text, VbStrConv.Narrow)
@@ -365,7 +365,7 @@ Partial Public Class 基023F1画
                 TextF = H05802
             End If
         Else
-            H05802.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05802.Text))
+            H05802.Text = String.Format("{0:#,###,###,##0}", CDec(H05802.Text))
         End If
 
         H05902.Text = StrConv(H05902.Text, VbStrConv.Narrow)
@@ -376,7 +376,7 @@ Partial Public Class 基023F1画
                 TextF = H05902
             End If
         Else
-            H05902.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05902.Text))
+            H05902.Text = String.Format("{0:#,###,###,##0}", CDec(H05902.Text))
         End If
 
 
@@ -390,7 +390,7 @@ Partial Public Class 基023F1画
                 TextF = H01103
             End If
         Else
-            H01103.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01103.Text))
+            H01103.Text = String.Format("{0:#,###,###,##0}", CDec(H01103.Text))
         End If
 
         H01203.Text = StrConv(H01203.Text, VbStrConv.Narrow)
@@ -401,7 +401,7 @@ Partial Public Class 基023F1画
                 TextF = H01203
             End If
         Else
-            H01203.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01203.Text))
+            H01203.Text = String.Format("{0:#,###,###,##0}", CDec(H01203.Text))
         End If
 
         H01303.Text = StrConv(H01303.Text, VbStrConv.Narrow)
@@ -412,7 +412,7 @@ Partial Public Class 基023F1画
                 TextF = H01303
             End If
         Else
-            H01303.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01303.Text))
+            H01303.Text = String.Format("{0:#,###,###,##0}", CDec(H01303.Text))
         End If
 
         H01403.Text = StrConv(H01403.Text, VbStrConv.Narrow)
@@ -423,7 +423,7 @@ Partial Public Class 基023F1画
                 TextF = H01403
             End If
         Else
-            H01403.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01403.Text))
+            H01403.Text = String.Format("{0:#,###,###,##0}", CDec(H01403.Text))
         End If
 
         H01503.Text = StrConv(H01503.Text, VbStrConv.Narrow)
@@ -434,7 +434,7 @@ Partial Public Class 基023F1画
                 TextF = H01503
             End If
         Else
-            H01503.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01503.Text))
+            H01503.Text = String.Format("{0:#,###,###,##0}", CDec(H01503.Text))
         End If
 
         H01703.Text = StrConv(H01703.Text, VbStrConv.Narrow)
@@ -445,7 +445,7 @@ Partial Public Class 基023F1画
                 TextF = H01703
             End If
         Else
-            H01703.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01703.Text))
+            H01703.Text = String.Format("{0:#,###,###,##0}", CDec(H01703.Text))
         End If
 
         H01803.Text = StrConv(H01803.Text, VbStrConv.Narrow)
@@ -456,7 +456,7 @@ Partial Public Class 基023F1画
                 TextF = H01803
             End If
         Else
-            H01803.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01803.Text))
+            H01803.Text = String.Format("{0:#,###,###,##0}", CDec(H01803.Text))
         End If
 
         H01903.Text = StrConv(H01903.Text, VbStrConv.Narrow)
@@ -467,7 +467,7 @@ Partial Public Class 基023F1画
                 TextF = H01903
             End If
         Else
-            H01903.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01903.Text))
+            H01903.Text = String.Format("{0:#,###,###,##0}", CDec(H01903.Text))
         End If
 
         H04103.Text = StrConv(H04103.Text, VbStrConv.Narrow)
@@ -478,7 +478,7 @@ Partial Public Class 基023F1画
                 TextF = H04103
             End If
         Else
-            H04103.Text = String.Format("{0:0}", Decimal.Parse(H04103.Text))
+            H04103.Text = String.Format("{0:0}", CDec(H04103.Text))
         End If
 
         H05303.Text = StrConv(H05303.Text, VbStrConv.Narrow)
@@ -489,7 +489,7 @@ Partial Public Class 基023F1画
                 TextF = H05303
             End If
         Else
-            H05303.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05303.Text))
+            H05303.Text = String.Format("{0:#,###,###,##0}", CDec(H05303.Text))
         End If
 
         H05403.Text = StrConv(H05403.Text, VbStrConv.Narrow)
@@ -500,7 +500,7 @@ Partial Public Class 基023F1画
                 TextF = H05403
             End If
         Else
-            H05403.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05403.Text))
+            H05403.Text = String.Format("{0:#,###,###,##0}", CDec(H05403.Text))
         End If
 
         H05503.Text = StrConv(H05503.Text, VbStrConv.Narrow)
@@ -511,7 +511,7 @@ Partial Public Class 基023F1画
                 TextF = H05503
             End If
         Else
-            H05503.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05503.Text))
+            H05503.Text = String.Format("{0:#,###,###,##0}", CDec(H05503.Text))
         End If
 
         H05703.Text = StrConv(H05703.Text, VbStrConv.Narrow)
@@ -522,7 +522,7 @@ Partial Public Class 基023F1画
                 TextF = H05703
             End If
         Else
-            H05703.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05703.Text))
+            H05703.Text = String.Format("{0:#,###,###,##0}", CDec(H05703.Text))
         End If
 
         H05803.Text = StrConv(H05803.Text, VbStrConv.Narrow)
@@ -533,7 +533,7 @@ Partial Public Class 基023F1画
                 TextF = H05803
             End If
         Else
-            H05803.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05803.Text))
+            H05803.Text = String.Format("{0:#,###,###,##0}", CDec(H05803.Text))
         End If
 
         H05903.Text = StrConv(H05903.Text, VbStrConv.Narrow)
@@ -544,7 +544,7 @@ Partial Public Class 基023F1画
                 TextF = H05903
             End If
         Else
-            H05903.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05903.Text))
+            H05903.Text = String.Format("{0:#,###,###,##0}", CDec(H05903.Text))
         End If
 
 
@@ -557,7 +557,7 @@ Partial Public Class 基023F1画
                 TextF = H01104
             End If
         Else
-            H01104.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01104.Text))
+            H01104.Text = String.Format("{0:#,###,###,##0}", CDec(H01104.Text))
         End If
 
         H01204.Text = StrConv(H01204.Text, VbStrConv.Narrow)
@@ -568,7 +568,7 @@ Partial Public Class 基023F1画
                 TextF = H01204
             End If
         Else
-            H01204.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01204.Text))
+            H01204.Text = String.Format("{0:#,###,###,##0}", CDec(H01204.Text))
         End If
 
         H01304.Text = StrConv(H01304.Text, VbStrConv.Narrow)
@@ -579,7 +579,7 @@ Partial Public Class 基023F1画
                 TextF = H01304
             End If
         Else
-            H01304.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01304.Text))
+            H01304.Text = String.Format("{0:#,###,###,##0}", CDec(H01304.Text))
         End If
 
         H01404.Text = StrConv(H01404.Text, VbStrConv.Narrow)
@@ -590,7 +590,7 @@ Partial Public Class 基023F1画
                 TextF = H01404
             End If
         Else
-            H01404.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01404.Text))
+            H01404.Text = String.Format("{0:#,###,###,##0}", CDec(H01404.Text))
         End If
 
         H01504.Text = StrConv(H01504.Text, VbStrConv.Narrow)
@@ -601,7 +601,7 @@ Partial Public Class 基023F1画
                 TextF = H01504
             End If
         Else
-            H01504.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01504.Text))
+            H01504.Text = String.Format("{0:#,###,###,##0}", CDec(H01504.Text))
         End If
 
         H01704.Text = StrConv(H01704.Text, VbStrConv.Narrow)
@@ -612,7 +612,7 @@ Partial Public Class 基023F1画
                 TextF = H01704
             End If
         Else
-            H01704.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01704.Text))
+            H01704.Text = String.Format("{0:#,###,###,##0}", CDec(H01704.Text))
         End If
 
         H01804.Text = StrConv(H01804.Text, VbStrConv.Narrow)
@@ -623,7 +623,7 @@ Partial Public Class 基023F1画
                 TextF = H01804
             End If
         Else
-            H01804.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01804.Text))
+            H01804.Text = String.Format("{0:#,###,###,##0}", CDec(H01804.Text))
         End If
 
         H01904.Text = StrConv(H01904.Text, VbStrConv.Narrow)
@@ -634,7 +634,7 @@ Partial Public Class 基023F1画
                 TextF = H01904
             End If
         Else
-            H01904.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01904.Text))
+            H01904.Text = String.Format("{0:#,###,###,##0}", CDec(H01904.Text))
         End If
 
         H04104.Text = StrConv(H04104.Text, VbStrConv.Narrow)
@@ -645,7 +645,7 @@ Partial Public Class 基023F1画
                 TextF = H04104
             End If
         Else
-            H04104.Text = String.Format("{0:0}", Decimal.Parse(H04104.Text))
+            H04104.Text = String.Format("{0:0}", CDec(H04104.Text))
         End If
 
         H05304.Text = StrConv(H05304.Text, VbStrConv.Narrow)
@@ -656,7 +656,7 @@ Partial Public Class 基023F1画
                 TextF = H05304
             End If
         Else
-            H05304.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05304.Text))
+            H05304.Text = String.Format("{0:#,###,###,##0}", CDec(H05304.Text))
         End If
 
         H05404.Text = StrConv(H05404.Text, VbStrConv.Narrow)
@@ -667,7 +667,7 @@ Partial Public Class 基023F1画
                 TextF = H05404
             End If
         Else
-            H05404.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05404.Text))
+            H05404.Text = String.Format("{0:#,###,###,##0}", CDec(H05404.Text))
         End If
 
         H05504.Text = StrConv(H05504.Text, VbStrConv.Narrow)
@@ -678,7 +678,7 @@ Partial Public Class 基023F1画
                 TextF = H05504
             End If
         Else
-            H05504.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05504.Text))
+            H05504.Text = String.Format("{0:#,###,###,##0}", CDec(H05504.Text))
         End If
 
         H05704.Text = StrConv(H05704.Text, VbStrConv.Narrow)
@@ -689,7 +689,7 @@ Partial Public Class 基023F1画
                 TextF = H05704
             End If
         Else
-            H05704.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05704.Text))
+            H05704.Text = String.Format("{0:#,###,###,##0}", CDec(H05704.Text))
         End If
 
         H05804.Text = StrConv(H05804.Text, VbStrConv.Narrow)
@@ -700,7 +700,7 @@ Partial Public Class 基023F1画
                 TextF = H05804
             End If
         Else
-            H05804.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05804.Text))
+            H05804.Text = String.Format("{0:#,###,###,##0}", CDec(H05804.Text))
         End If
 
         H05904.Text = StrConv(H05904.Text, VbStrConv.Narrow)
@@ -711,7 +711,7 @@ Partial Public Class 基023F1画
                 TextF = H05904
             End If
         Else
-            H05904.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05904.Text))
+            H05904.Text = String.Format("{0:#,###,###,##0}", CDec(H05904.Text))
         End If
 
 

@@ -49,7 +49,7 @@ Partial Public Class 基021F1続画
             ' gives "12,345,678,901", because digits beyond the placeholders are still printed.
             ' IsNumeric and Decimal.Parse both accept group separators, so text already formatted
             ' as "1,234,567" by an earlier call passes again and comes out unchanged.
-            H01301.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01301.Text))
+            H01301.Text = String.Format("{0:#,###,###,##0}", CDec(H01301.Text))
         End If
         H01401.Text = StrConv(H01401.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H01401.Text) = False Then
@@ -59,7 +59,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H01401
             End If
         Else
-            H01401.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01401.Text))
+            H01401.Text = String.Format("{0:#,###,###,##0}", CDec(H01401.Text))
         End If
         H01501.Text = StrConv(H01501.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H01501.Text) = False Then
@@ -69,7 +69,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H01501
             End If
         Else
-            H01501.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01501.Text))
+            H01501.Text = String.Format("{0:#,###,###,##0}", CDec(H01501.Text))
         End If
         H01101.Text = StrConv(H01101.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H01101.Text) = False Then
@@ -79,7 +79,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H01101
             End If
         Else
-            H01101.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01101.Text))
+            H01101.Text = String.Format("{0:#,###,###,##0}", CDec(H01101.Text))
         End If
         H01201.Text = StrConv(H01201.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H01201.Text) = False Then
@@ -89,7 +89,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H01201
             End If
         Else
-            H01201.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01201.Text))
+            H01201.Text = String.Format("{0:#,###,###,##0}", CDec(H01201.Text))
         End If
         H01701.Text = StrConv(H01701.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H01701.Text) = False Then
@@ -99,7 +99,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H01701
             End If
         Else
-            H01701.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01701.Text))
+            H01701.Text = String.Format("{0:#,###,###,##0}", CDec(H01701.Text))
         End If
         H01801.Text = StrConv(H01801.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H01801.Text) = False Then
@@ -109,7 +109,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H01801
             End If
         Else
-            H01801.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01801.Text))
+            H01801.Text = String.Format("{0:#,###,###,##0}", CDec(H01801.Text))
         End If
         H01901.Text = StrConv(H01901.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H01901.Text) = False Then
@@ -119,7 +119,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H01901
             End If
         Else
-            H01901.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01901.Text))
+            H01901.Text = String.Format("{0:#,###,###,##0}", CDec(H01901.Text))
         End If
         H02301.Text = StrConv(H02301.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H02301.Text) = False Then
@@ -129,7 +129,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H02301
             End If
         Else
-            H02301.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H02301.Text))
+            H02301.Text = String.Format("{0:#,###,###,##0}", CDec(H02301.Text))
         End If
         H02401.Text = StrConv(H02401.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H02401.Text) = False Then
@@ -139,7 +139,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H02401
             End If
         Else
-            H02401.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H02401.Text))
+            H02401.Text = String.Format("{0:#,###,###,##0}", CDec(H02401.Text))
         End If
         H02501.Text = StrConv(H02501.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H02501.Text) = False Then
@@ -149,7 +149,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H02501
             End If
         Else
-            H02501.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H02501.Text))
+            H02501.Text = String.Format("{0:#,###,###,##0}", CDec(H02501.Text))
         End If
         H09301.Text = StrConv(H09301.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H09301.Text) = False Then
@@ -159,7 +159,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H09301
             End If
         Else
-            H09301.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H09301.Text))
+            H09301.Text = String.Format("{0:#,###,###,##0}", CDec(H09301.Text))
         End If
         H09401.Text = StrConv(H09401.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H09401.Text) = False Then
@@ -169,7 +169,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H09401
             End If
         Else
-            H09401.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H09401.Text))
+            H09401.Text = String.Format("{0:#,###,###,##0}", CDec(H09401.Text))
         End If
         H09501.Text = StrConv(H09501.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H09501.Text) = False Then
@@ -179,7 +179,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H09501
             End If
         Else
-            H09501.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H09501.Text))
+            H09501.Text = String.Format("{0:#,###,###,##0}", CDec(H09501.Text))
         End If
         H05301.Text = StrConv(H05301.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H05301.Text) = False Then
@@ -189,7 +189,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H05301
             End If
         Else
-            H05301.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05301.Text))
+            H05301.Text = String.Format("{0:#,###,###,##0}", CDec(H05301.Text))
         End If
         H05401.Text = StrConv(H05401.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H05401.Text) = False Then
@@ -199,7 +199,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H05401
             End If
         Else
-            H05401.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05401.Text))
+            H05401.Text = String.Format("{0:#,###,###,##0}", CDec(H05401.Text))
         End If
         H05501.Text = StrConv(H05501.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H05501.Text) = False Then
@@ -209,7 +209,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H05501
             End If
         Else
-            H05501.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05501.Text))
+            H05501.Text = String.Format("{0:#,###,###,##0}", CDec(H05501.Text))
         End If
         H04101.Text = StrConv(H04101.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H04101.Text) = False Then
@@ -223,7 +223,7 @@ Partial Public Class 基021F1続画
             ' is rounded to a whole number. Examples: 1234 gives "1234", "1,234" typed or left
             ' from an earlier call also gives "1234", and 12.6 gives "13". The same format is used
             ' for H04102, H04103 and H04104.
-            H04101.Text = String.Format("{0:0}", Decimal.Parse(H04101.Text))
+            H04101.Text = String.Format("{0:0}", CDec(H04101.Text))
         End If
         H06301.Text = StrConv(H06301.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H06301.Text) = False Then
@@ -233,7 +233,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H06301
             End If
         Else
-            H06301.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H06301.Text))
+            H06301.Text = String.Format("{0:#,###,###,##0}", CDec(H06301.Text))
         End If
         H06401.Text = StrConv(H06401.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H06401.Text) = False Then
@@ -243,7 +243,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H06401
             End If
         Else
-            H06401.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H06401.Text))
+            H06401.Text = String.Format("{0:#,###,###,##0}", CDec(H06401.Text))
         End If
         H06501.Text = StrConv(H06501.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H06501.Text) = False Then
@@ -253,7 +253,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H06501
             End If
         Else
-            H06501.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H06501.Text))
+            H06501.Text = String.Format("{0:#,###,###,##0}", CDec(H06501.Text))
         End If
         H05701.Text = StrConv(H05701.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H05701.Text) = False Then
@@ -263,7 +263,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H05701
             End If
         Else
-            H05701.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05701.Text))
+            H05701.Text = String.Format("{0:#,###,###,##0}", CDec(H05701.Text))
         End If
         H05801.Text = StrConv(H05801.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H05801.Text) = False Then
@@ -273,7 +273,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H05801
             End If
         Else
-            H05801.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05801.Text))
+            H05801.Text = String.Format("{0:#,###,###,##0}", CDec(H05801.Text))
         End If
         H05901.Text = StrConv(H05901.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H05901.Text) = False Then
@@ -283,7 +283,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H05901
             End If
         Else
-            H05901.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05901.Text))
+            H05901.Text = String.Format("{0:#,###,###,##0}", CDec(H05901.Text))
         End If
         H11301.Text = StrConv(H11301.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H11301.Text) = False Then
@@ -293,7 +293,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H11301
             End If
         Else
-            H11301.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H11301.Text))
+            H11301.Text = String.Format("{0:#,###,###,##0}", CDec(H11301.Text))
         End If
         H11401.Text = StrConv(H11401.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H11401.Text) = False Then
@@ -303,7 +303,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H11401
             End If
         Else
-            H11401.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H11401.Text))
+            H11401.Text = String.Format("{0:#,###,###,##0}", CDec(H11401.Text))
         End If
         H11501.Text = StrConv(H11501.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H11501.Text) = False Then
@@ -313,7 +313,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H11501
             End If
         Else
-            H11501.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H11501.Text))
+            H11501.Text = String.Format("{0:#,###,###,##0}", CDec(H11501.Text))
         End If
         ' The same field sequence repeats here with suffix 02, then 03 and 04 further down. All
         ' four sets share one ErrFlg, so a failure in the 01 set keeps focus ahead of any failure
@@ -326,7 +326,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H01302
             End If
         Else
-            H01302.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01302.Text))
+            H01302.Text = String.Format("{0:#,###,###,##0}", CDec(H01302.Text))
         End If
         H01402.Text = StrConv(H01402.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H01402.Text) = False Then
@@ -336,7 +336,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H01402
             End If
         Else
-            H01402.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01402.Text))
+            H01402.Text = String.Format("{0:#,###,###,##0}", CDec(H01402.Text))
         End If
         H01502.Text = StrConv(H01502.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H01502.Text) = False Then
@@ -346,7 +346,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H01502
             End If
         Else
-            H01502.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01502.Text))
+            H01502.Text = String.Format("{0:#,###,###,##0}", CDec(H01502.Text))
         End If
         H01102.Text = StrConv(H01102.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H01102.Text) = False Then
@@ -356,7 +356,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H01102
             End If
         Else
-            H01102.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01102.Text))
+            H01102.Text = String.Format("{0:#,###,###,##0}", CDec(H01102.Text))
         End If
         H01202.Text = StrConv(H01202.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H01202.Text) = False Then
@@ -366,7 +366,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H01202
             End If
         Else
-            H01202.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01202.Text))
+            H01202.Text = String.Format("{0:#,###,###,##0}", CDec(H01202.Text))
         End If
         H01702.Text = StrConv(H01702.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H01702.Text) = False Then
@@ -376,7 +376,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H01702
             End If
         Else
-            H01702.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01702.Text))
+            H01702.Text = String.Format("{0:#,###,###,##0}", CDec(H01702.Text))
         End If
         H01802.Text = StrConv(H01802.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H01802.Text) = False Then
@@ -386,7 +386,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H01802
             End If
         Else
-            H01802.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01802.Text))
+            H01802.Text = String.Format("{0:#,###,###,##0}", CDec(H01802.Text))
         End If
         H01902.Text = StrConv(H01902.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H01902.Text) = False Then
@@ -396,7 +396,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H01902
             End If
         Else
-            H01902.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01902.Text))
+            H01902.Text = String.Format("{0:#,###,###,##0}", CDec(H01902.Text))
         End If
         H02302.Text = StrConv(H02302.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H02302.Text) = False Then
@@ -406,7 +406,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H02302
             End If
         Else
-            H02302.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H02302.Text))
+            H02302.Text = String.Format("{0:#,###,###,##0}", CDec(H02302.Text))
         End If
         H02402.Text = StrConv(H02402.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H02402.Text) = False Then
@@ -416,7 +416,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H02402
             End If
         Else
-            H02402.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H02402.Text))
+            H02402.Text = String.Format("{0:#,###,###,##0}", CDec(H02402.Text))
         End If
         H02502.Text = StrConv(H02502.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H02502.Text) = False Then
@@ -426,7 +426,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H02502
             End If
         Else
-            H02502.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H02502.Text))
+            H02502.Text = String.Format("{0:#,###,###,##0}", CDec(H02502.Text))
         End If
         H09302.Text = StrConv(H09302.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H09302.Text) = False Then
@@ -436,7 +436,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H09302
             End If
         Else
-            H09302.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H09302.Text))
+            H09302.Text = String.Format("{0:#,###,###,##0}", CDec(H09302.Text))
         End If
         H09402.Text = StrConv(H09402.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H09402.Text) = False Then
@@ -446,7 +446,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H09402
             End If
         Else
-            H09402.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H09402.Text))
+            H09402.Text = String.Format("{0:#,###,###,##0}", CDec(H09402.Text))
         End If
         H09502.Text = StrConv(H09502.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H09502.Text) = False Then
@@ -456,7 +456,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H09502
             End If
         Else
-            H09502.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H09502.Text))
+            H09502.Text = String.Format("{0:#,###,###,##0}", CDec(H09502.Text))
         End If
         H05302.Text = StrConv(H05302.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H05302.Text) = False Then
@@ -466,7 +466,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H05302
             End If
         Else
-            H05302.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05302.Text))
+            H05302.Text = String.Format("{0:#,###,###,##0}", CDec(H05302.Text))
         End If
         H05402.Text = StrConv(H05402.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H05402.Text) = False Then
@@ -476,7 +476,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H05402
             End If
         Else
-            H05402.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05402.Text))
+            H05402.Text = String.Format("{0:#,###,###,##0}", CDec(H05402.Text))
         End If
         H05502.Text = StrConv(H05502.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H05502.Text) = False Then
@@ -486,7 +486,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H05502
             End If
         Else
-            H05502.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05502.Text))
+            H05502.Text = String.Format("{0:#,###,###,##0}", CDec(H05502.Text))
         End If
         H04102.Text = StrConv(H04102.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H04102.Text) = False Then
@@ -498,7 +498,7 @@ Partial Public Class 基021F1続画
         Else
             ' Same ungrouped "{0:0}" format as H04101. Every other field in this set gets
             ' thousands separators.
-            H04102.Text = String.Format("{0:0}", Decimal.Parse(H04102.Text))
+            H04102.Text = String.Format("{0:0}", CDec(H04102.Text))
         End If
         H06302.Text = StrConv(H06302.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H06302.Text) = False Then
@@ -508,7 +508,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H06302
             End If
         Else
-            H06302.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H06302.Text))
+            H06302.Text = String.Format("{0:#,###,###,##0}", CDec(H06302.Text))
         End If
         H06402.Text = StrConv(H06402.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H06402.Text) = False Then
@@ -518,7 +518,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H06402
             End If
         Else
-            H06402.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H06402.Text))
+            H06402.Text = String.Format("{0:#,###,###,##0}", CDec(H06402.Text))
         End If
         H06502.Text = StrConv(H06502.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H06502.Text) = False Then
@@ -528,7 +528,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H06502
             End If
         Else
-            H06502.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H06502.Text))
+            H06502.Text = String.Format("{0:#,###,###,##0}", CDec(H06502.Text))
         End If
         H05702.Text = StrConv(H05702.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H05702.Text) = False Then
@@ -538,7 +538,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H05702
             End If
         Else
-            H05702.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05702.Text))
+            H05702.Text = String.Format("{0:#,###,###,##0}", CDec(H05702.Text))
         End If
         H05802.Text = StrConv(H05802.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H05802.Text) = False Then
@@ -548,7 +548,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H05802
             End If
         Else
-            H05802.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05802.Text))
+            H05802.Text = String.Format("{0:#,###,###,##0}", CDec(H05802.Text))
         End If
         H05902.Text = StrConv(H05902.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H05902.Text) = False Then
@@ -558,7 +558,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H05902
             End If
         Else
-            H05902.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05902.Text))
+            H05902.Text = String.Format("{0:#,###,###,##0}", CDec(H05902.Text))
         End If
         H11302.Text = StrConv(H11302.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H11302.Text) = False Then
@@ -568,7 +568,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H11302
             End If
         Else
-            H11302.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H11302.Text))
+            H11302.Text = String.Format("{0:#,###,###,##0}", CDec(H11302.Text))
         End If
         H11402.Text = StrConv(H11402.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H11402.Text) = False Then
@@ -578,7 +578,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H11402
             End If
         Else
-            H11402.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H11402.Text))
+            H11402.Text = String.Format("{0:#,###,###,##0}", CDec(H11402.Text))
         End If
         H11502.Text = StrConv(H11502.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H11502.Text) = False Then
@@ -588,7 +588,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H11502
             End If
         Else
-            H11502.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H11502.Text))
+            H11502.Text = String.Format("{0:#,###,###,##0}", CDec(H11502.Text))
         End If
         ' The 03 set, with the same field sequence and formats as the 01 set.
         H01303.Text = StrConv(H01303.Text, VbStrConv.Narrow, 0)
@@ -599,7 +599,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H01303
             End If
         Else
-            H01303.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01303.Text))
+            H01303.Text = String.Format("{0:#,###,###,##0}", CDec(H01303.Text))
         End If
         H01403.Text = StrConv(H01403.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H01403.Text) = False Then
@@ -609,7 +609,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H01403
             End If
         Else
-            H01403.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01403.Text))
+            H01403.Text = String.Format("{0:#,###,###,##0}", CDec(H01403.Text))
         End If
         H01503.Text = StrConv(H01503.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H01503.Text) = False Then
@@ -619,7 +619,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H01503
             End If
         Else
-            H01503.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01503.Text))
+            H01503.Text = String.Format("{0:#,###,###,##0}", CDec(H01503.Text))
         End If
         H01103.Text = StrConv(H01103.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H01103.Text) = False Then
@@ -629,7 +629,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H01103
             End If
         Else
-            H01103.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01103.Text))
+            H01103.Text = String.Format("{0:#,###,###,##0}", CDec(H01103.Text))
         End If
         H01203.Text = StrConv(H01203.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H01203.Text) = False Then
@@ -639,7 +639,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H01203
             End If
         Else
-            H01203.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01203.Text))
+            H01203.Text = String.Format("{0:#,###,###,##0}", CDec(H01203.Text))
         End If
         H01703.Text = StrConv(H01703.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H01703.Text) = False Then
@@ -649,7 +649,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H01703
             End If
         Else
-            H01703.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01703.Text))
+            H01703.Text = String.Format("{0:#,###,###,##0}", CDec(H01703.Text))
         End If
         H01803.Text = StrConv(H01803.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H01803.Text) = False Then
@@ -659,7 +659,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H01803
             End If
         Else
-            H01803.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01803.Text))
+            H01803.Text = String.Format("{0:#,###,###,##0}", CDec(H01803.Text))
         End If
         H01903.Text = StrConv(H01903.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H01903.Text) = False Then
@@ -669,7 +669,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H01903
             End If
         Else
-            H01903.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01903.Text))
+            H01903.Text = String.Format("{0:#,###,###,##0}", CDec(H01903.Text))
         End If
         H02303.Text = StrConv(H02303.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H02303.Text) = False Then
@@ -679,7 +679,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H02303
             End If
         Else
-            H02303.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H02303.Text))
+            H02303.Text = String.Format("{0:#,###,###,##0}", CDec(H02303.Text))
         End If
         H02403.Text = StrConv(H02403.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H02403.Text) = False Then
@@ -689,7 +689,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H02403
             End If
         Else
-            H02403.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H02403.Text))
+            H02403.Text = String.Format("{0:#,###,###,##0}", CDec(H02403.Text))
         End If
         H02503.Text = StrConv(H02503.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H02503.Text) = False Then
@@ -699,7 +699,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H02503
             End If
         Else
-            H02503.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H02503.Text))
+            H02503.Text = String.Format("{0:#,###,###,##0}", CDec(H02503.Text))
         End If
         H09303.Text = StrConv(H09303.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H09303.Text) = False Then
@@ -709,7 +709,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H09303
             End If
         Else
-            H09303.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H09303.Text))
+            H09303.Text = String.Format("{0:#,###,###,##0}", CDec(H09303.Text))
         End If
         H09403.Text = StrConv(H09403.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H09403.Text) = False Then
@@ -719,7 +719,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H09403
             End If
         Else
-            H09403.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H09403.Text))
+            H09403.Text = String.Format("{0:#,###,###,##0}", CDec(H09403.Text))
         End If
         H09503.Text = StrConv(H09503.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H09503.Text) = False Then
@@ -729,7 +729,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H09503
             End If
         Else
-            H09503.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H09503.Text))
+            H09503.Text = String.Format("{0:#,###,###,##0}", CDec(H09503.Text))
         End If
         H05303.Text = StrConv(H05303.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H05303.Text) = False Then
@@ -739,7 +739,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H05303
             End If
         Else
-            H05303.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05303.Text))
+            H05303.Text = String.Format("{0:#,###,###,##0}", CDec(H05303.Text))
         End If
         H05403.Text = StrConv(H05403.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H05403.Text) = False Then
@@ -749,7 +749,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H05403
             End If
         Else
-            H05403.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05403.Text))
+            H05403.Text = String.Format("{0:#,###,###,##0}", CDec(H05403.Text))
         End If
         H05503.Text = StrConv(H05503.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H05503.Text) = False Then
@@ -759,7 +759,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H05503
             End If
         Else
-            H05503.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05503.Text))
+            H05503.Text = String.Format("{0:#,###,###,##0}", CDec(H05503.Text))
         End If
         H04103.Text = StrConv(H04103.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H04103.Text) = False Then
@@ -771,7 +771,7 @@ Partial Public Class 基021F1続画
         Else
             ' Same ungrouped "{0:0}" format as H04101. Every other field in this set gets
             ' thousands separators.
-            H04103.Text = String.Format("{0:0}", Decimal.Parse(H04103.Text))
+            H04103.Text = String.Format("{0:0}", CDec(H04103.Text))
         End If
         H06303.Text = StrConv(H06303.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H06303.Text) = False Then
@@ -781,7 +781,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H06303
             End If
         Else
-            H06303.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H06303.Text))
+            H06303.Text = String.Format("{0:#,###,###,##0}", CDec(H06303.Text))
         End If
         H06403.Text = StrConv(H06403.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H06403.Text) = False Then
@@ -791,7 +791,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H06403
             End If
         Else
-            H06403.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H06403.Text))
+            H06403.Text = String.Format("{0:#,###,###,##0}", CDec(H06403.Text))
         End If
         H06503.Text = StrConv(H06503.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H06503.Text) = False Then
@@ -801,7 +801,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H06503
             End If
         Else
-            H06503.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H06503.Text))
+            H06503.Text = String.Format("{0:#,###,###,##0}", CDec(H06503.Text))
         End If
         H05703.Text = StrConv(H05703.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H05703.Text) = False Then
@@ -811,7 +811,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H05703
             End If
         Else
-            H05703.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05703.Text))
+            H05703.Text = String.Format("{0:#,###,###,##0}", CDec(H05703.Text))
         End If
         H05803.Text = StrConv(H05803.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H05803.Text) = False Then
@@ -821,7 +821,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H05803
             End If
         Else
-            H05803.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05803.Text))
+            H05803.Text = String.Format("{0:#,###,###,##0}", CDec(H05803.Text))
         End If
         H05903.Text = StrConv(H05903.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H05903.Text) = False Then
@@ -831,7 +831,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H05903
             End If
         Else
-            H05903.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05903.Text))
+            H05903.Text = String.Format("{0:#,###,###,##0}", CDec(H05903.Text))
         End If
         H11303.Text = StrConv(H11303.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H11303.Text) = False Then
@@ -841,7 +841,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H11303
             End If
         Else
-            H11303.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H11303.Text))
+            H11303.Text = String.Format("{0:#,###,###,##0}", CDec(H11303.Text))
         End If
         H11403.Text = StrConv(H11403.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H11403.Text) = False Then
@@ -851,7 +851,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H11403
             End If
         Else
-            H11403.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H11403.Text))
+            H11403.Text = String.Format("{0:#,###,###,##0}", CDec(H11403.Text))
         End If
         H11503.Text = StrConv(H11503.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H11503.Text) = False Then
@@ -861,7 +861,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H11503
             End If
         Else
-            H11503.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H11503.Text))
+            H11503.Text = String.Format("{0:#,###,###,##0}", CDec(H11503.Text))
         End If
         ' The 04 set is checked last. A failure here gets focus only if every field in the earlier
         ' sets passed.
@@ -873,7 +873,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H01304
             End If
         Else
-            H01304.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01304.Text))
+            H01304.Text = String.Format("{0:#,###,###,##0}", CDec(H01304.Text))
         End If
         H01404.Text = StrConv(H01404.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H01404.Text) = False Then
@@ -883,7 +883,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H01404
             End If
         Else
-            H01404.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01404.Text))
+            H01404.Text = String.Format("{0:#,###,###,##0}", CDec(H01404.Text))
         End If
         H01504.Text = StrConv(H01504.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H01504.Text) = False Then
@@ -893,7 +893,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H01504
             End If
         Else
-            H01504.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01504.Text))
+            H01504.Text = String.Format("{0:#,###,###,##0}", CDec(H01504.Text))
         End If
         H01104.Text = StrConv(H01104.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H01104.Text) = False Then
@@ -903,7 +903,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H01104
             End If
         Else
-            H01104.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01104.Text))
+            H01104.Text = String.Format("{0:#,###,###,##0}", CDec(H01104.Text))
         End If
         H01204.Text = StrConv(H01204.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H01204.Text) = False Then
@@ -913,7 +913,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H01204
             End If
         Else
-            H01204.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01204.Text))
+            H01204.Text = String.Format("{0:#,###,###,##0}", CDec(H01204.Text))
         End If
         H01704.Text = StrConv(H01704.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H01704.Text) = False Then
@@ -923,7 +923,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H01704
             End If
         Else
-            H01704.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01704.Text))
+            H01704.Text = String.Format("{0:#,###,###,##0}", CDec(H01704.Text))
         End If
         H01804.Text = StrConv(H01804.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H01804.Text) = False Then
@@ -933,7 +933,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H01804
             End If
         Else
-            H01804.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01804.Text))
+            H01804.Text = String.Format("{0:#,###,###,##0}", CDec(H01804.Text))
         End If
         H01904.Text = StrConv(H01904.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H01904.Text) = False Then
@@ -943,7 +943,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H01904
             End If
         Else
-            H01904.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01904.Text))
+            H01904.Text = String.Format("{0:#,###,###,##0}", CDec(H01904.Text))
         End If
         H02304.Text = StrConv(H02304.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H02304.Text) = False Then
@@ -953,7 +953,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H02304
             End If
         Else
-            H02304.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H02304.Text))
+            H02304.Text = String.Format("{0:#,###,###,##0}", CDec(H02304.Text))
         End If
         H02404.Text = StrConv(H02404.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H02404.Text) = False Then
@@ -963,7 +963,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H02404
             End If
         Else
-            H02404.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H02404.Text))
+            H02404.Text = String.Format("{0:#,###,###,##0}", CDec(H02404.Text))
         End If
         H02504.Text = StrConv(H02504.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H02504.Text) = False Then
@@ -973,7 +973,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H02504
             End If
         Else
-            H02504.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H02504.Text))
+            H02504.Text = String.Format("{0:#,###,###,##0}", CDec(H02504.Text))
         End If
         H09304.Text = StrConv(H09304.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H09304.Text) = False Then
@@ -983,7 +983,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H09304
             End If
         Else
-            H09304.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H09304.Text))
+            H09304.Text = String.Format("{0:#,###,###,##0}", CDec(H09304.Text))
         End If
         H09404.Text = StrConv(H09404.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H09404.Text) = False Then
@@ -993,7 +993,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H09404
             End If
         Else
-            H09404.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H09404.Text))
+            H09404.Text = String.Format("{0:#,###,###,##0}", CDec(H09404.Text))
         End If
         H09504.Text = StrConv(H09504.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H09504.Text) = False Then
@@ -1003,7 +1003,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H09504
             End If
         Else
-            H09504.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H09504.Text))
+            H09504.Text = String.Format("{0:#,###,###,##0}", CDec(H09504.Text))
         End If
         H05304.Text = StrConv(H05304.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H05304.Text) = False Then
@@ -1013,7 +1013,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H05304
             End If
         Else
-            H05304.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05304.Text))
+            H05304.Text = String.Format("{0:#,###,###,##0}", CDec(H05304.Text))
         End If
         H05404.Text = StrConv(H05404.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H05404.Text) = False Then
@@ -1023,7 +1023,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H05404
             End If
         Else
-            H05404.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05404.Text))
+            H05404.Text = String.Format("{0:#,###,###,##0}", CDec(H05404.Text))
         End If
         H05504.Text = StrConv(H05504.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H05504.Text) = False Then
@@ -1033,7 +1033,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H05504
             End If
         Else
-            H05504.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05504.Text))
+            H05504.Text = String.Format("{0:#,###,###,##0}", CDec(H05504.Text))
         End If
         H04104.Text = StrConv(H04104.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H04104.Text) = False Then
@@ -1045,7 +1045,7 @@ Partial Public Class 基021F1続画
         Else
             ' Same ungrouped "{0:0}" format as H04101. Every other field in this set gets
             ' thousands separators.
-            H04104.Text = String.Format("{0:0}", Decimal.Parse(H04104.Text))
+            H04104.Text = String.Format("{0:0}", CDec(H04104.Text))
         End If
         H06304.Text = StrConv(H06304.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H06304.Text) = False Then
@@ -1055,7 +1055,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H06304
             End If
         Else
-            H06304.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H06304.Text))
+            H06304.Text = String.Format("{0:#,###,###,##0}", CDec(H06304.Text))
         End If
         H06404.Text = StrConv(H06404.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H06404.Text) = False Then
@@ -1065,7 +1065,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H06404
             End If
         Else
-            H06404.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H06404.Text))
+            H06404.Text = String.Format("{0:#,###,###,##0}", CDec(H06404.Text))
         End If
         H06504.Text = StrConv(H06504.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H06504.Text) = False Then
@@ -1075,7 +1075,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H06504
             End If
         Else
-            H06504.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H06504.Text))
+            H06504.Text = String.Format("{0:#,###,###,##0}", CDec(H06504.Text))
         End If
         H05704.Text = StrConv(H05704.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H05704.Text) = False Then
@@ -1085,7 +1085,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H05704
             End If
         Else
-            H05704.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05704.Text))
+            H05704.Text = String.Format("{0:#,###,###,##0}", CDec(H05704.Text))
         End If
         H05804.Text = StrConv(H05804.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H05804.Text) = False Then
@@ -1095,7 +1095,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H05804
             End If
         Else
-            H05804.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05804.Text))
+            H05804.Text = String.Format("{0:#,###,###,##0}", CDec(H05804.Text))
         End If
         H05904.Text = StrConv(H05904.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H05904.Text) = False Then
@@ -1105,7 +1105,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H05904
             End If
         Else
-            H05904.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05904.Text))
+            H05904.Text = String.Format("{0:#,###,###,##0}", CDec(H05904.Text))
         End If
         H11304.Text = StrConv(H11304.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H11304.Text) = False Then
@@ -1115,7 +1115,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H11304
             End If
         Else
-            H11304.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H11304.Text))
+            H11304.Text = String.Format("{0:#,###,###,##0}", CDec(H11304.Text))
         End If
         H11404.Text = StrConv(H11404.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H11404.Text) = False Then
@@ -1125,7 +1125,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H11404
             End If
         Else
-            H11404.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H11404.Text))
+            H11404.Text = String.Format("{0:#,###,###,##0}", CDec(H11404.Text))
         End If
         H11504.Text = StrConv(H11504.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H11504.Text) = False Then
@@ -1135,7 +1135,7 @@ Partial Public Class 基021F1続画
                 foc_tb = H11504
             End If
         Else
-            H11504.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H11504.Text))
+            H11504.Text = String.Format("{0:#,###,###,##0}", CDec(H11504.Text))
         End If
 
         ' foc_tb is never Nothing on this branch, because every place that sets ErrFlg to True

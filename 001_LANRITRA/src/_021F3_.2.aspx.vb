@@ -739,7 +739,7 @@ Public Class 基021F3画
             ' The format has no decimal places, so the value is rounded here: "12.5" becomes "13",
             ' and that rounded text is what the UPDATE builders later parse and store. Likewise
             ' "1234567" becomes "1,234,567".
-            H07101.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H07101.Text))
+            H07101.Text = String.Format("{0:###,###,###,##0}", CDec(H07101.Text))
         End If
 
         H07801.Text = StrConv(H07801.Text, VbStrConv.Narrow, 0)
@@ -750,7 +750,7 @@ Public Class 基021F3画
                 tControl = H07801
             End If
         Else
-            H07801.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H07801.Text))
+            H07801.Text = String.Format("{0:###,###,###,##0}", CDec(H07801.Text))
         End If
 
         H07901.Text = StrConv(H07901.Text, VbStrConv.Narrow, 0)
@@ -761,7 +761,7 @@ Public Class 基021F3画
                 tControl = H07901
             End If
         Else
-            H07901.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H07901.Text))
+            H07901.Text = String.Format("{0:###,###,###,##0}", CDec(H07901.Text))
         End If
 
         H08001.Text = StrConv(H08001.Text, VbStrConv.Narrow, 0)
@@ -772,7 +772,7 @@ Public Class 基021F3画
                 tControl = H08001
             End If
         Else
-            H08001.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08001.Text))
+            H08001.Text = String.Format("{0:###,###,###,##0}", CDec(H08001.Text))
         End If
 
         H08101.Text = StrConv(H08101.Text, VbStrConv.Narrow, 0)
@@ -783,7 +783,7 @@ Public Class 基021F3画
                 tControl = H08101
             End If
         Else
-            H08101.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08101.Text))
+            H08101.Text = String.Format("{0:###,###,###,##0}", CDec(H08101.Text))
         End If
 
         H08801.Text = StrConv(H08801.Text, VbStrConv.Narrow, 0)
@@ -794,7 +794,7 @@ Public Class 基021F3画
                 tControl = H08801
             End If
         Else
-            H08801.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08801.Text))
+            H08801.Text = String.Format("{0:###,###,###,##0}", CDec(H08801.Text))
         End If
 
         H08901.Text = StrConv(H08901.Text, VbStrConv.Narrow, 0)
@@ -805,7 +805,7 @@ Public Class 基021F3画
                 tControl = H08901
             End If
         Else
-            H08901.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08901.Text))
+            H08901.Text = String.Format("{0:###,###,###,##0}", CDec(H08901.Text))
         End If
 
         H09001.Text = StrConv(H09001.Text, VbStrConv.Narrow, 0)
@@ -816,7 +816,7 @@ Public Class 基021F3画
                 tControl = H09001
             End If
         Else
-            H09001.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H09001.Text))
+            H09001.Text = String.Format("{0:###,###,###,##0}", CDec(H09001.Text))
         End If
 
         H09101.Text = StrConv(H09101.Text, VbStrConv.Narrow, 0)
@@ -827,7 +827,7 @@ Public Class 基021F3画
                 tControl = H09101
             End If
         Else
-            H09101.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H09101.Text))
+            H09101.Text = String.Format("{0:###,###,###,##0}", CDec(H09101.Text))
         End If
 
         H09801.Text = StrConv(H09801.Text, VbStrConv.Narrow, 0)
@@ -838,7 +838,7 @@ Public Class 基021F3画
                 tControl = H09801
             End If
         Else
-            H09801.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H09801.Text))
+            H09801.Text = String.Format("{0:###,###,###,##0}", CDec(H09801.Text))
         End If
 
         H09901.Text = StrConv(H09901.Text, VbStrConv.Narrow, 0)
@@ -849,7 +849,7 @@ Public Class 基021F3画
                 tControl = H09901
             End If
         Else
-            H09901.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H09901.Text))
+            H09901.Text = String.Format("{0:###,###,###,##0}", CDec(H09901.Text))
         End If
 
         H10001.Text = StrConv(H10001.Text, VbStrConv.Narrow, 0)
@@ -860,7 +860,7 @@ Public Class 基021F3画
                 tControl = H10001
             End If
         Else
-            H10001.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H10001.Text))
+            H10001.Text = String.Format("{0:###,###,###,##0}", CDec(H10001.Text))
         End If
 
         H10101.Text = StrConv(H10101.Text, VbStrConv.Narrow, 0)
@@ -871,7 +871,7 @@ Public Class 基021F3画
                 tControl = H10101
             End If
         Else
-            H10101.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H10101.Text))
+            H10101.Text = String.Format("{0:###,###,###,##0}", CDec(H10101.Text))
         End If
 
         H10801.Text = StrConv(H10801.Text, VbStrConv.Narrow, 0)
@@ -882,7 +882,7 @@ Public Class 基021F3画
                 tControl = H10801
             End If
         Else
-            H10801.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H10801.Text))
+            H10801.Text = String.Format("{0:###,###,###,##0}", CDec(H10801.Text))
         End If
 
         H10901.Text = StrConv(H10901.Text, VbStrConv.Narrow, 0)
@@ -893,7 +893,7 @@ Public Class 基021F3画
                 tControl = H10901
             End If
         Else
-            H10901.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H10901.Text))
+            H10901.Text = String.Format("{0:###,###,###,##0}", CDec(H10901.Text))
         End If
 
         H11001.Text = StrConv(H11001.Text, VbStrConv.Narrow, 0)
@@ -904,7 +904,7 @@ Public Class 基021F3画
                 tControl = H11001
             End If
         Else
-            H11001.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H11001.Text))
+            H11001.Text = String.Format("{0:###,###,###,##0}", CDec(H11001.Text))
         End If
 
 
@@ -916,7 +916,7 @@ Public Class 基021F3画
                 tControl = H07102
             End If
         Else
-            H07102.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H07102.Text))
+            H07102.Text = String.Format("{0:###,###,###,##0}", CDec(H07102.Text))
         End If
 
         H07802.Text = StrConv(H07802.Text, VbStrConv.Narrow, 0)
@@ -927,7 +927,7 @@ Public Class 基021F3画
                 tControl = H07802
             End If
         Else
-            H07802.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H07802.Text))
+            H07802.Text = String.Format("{0:###,###,###,##0}", CDec(H07802.Text))
         End If
 
         H07902.Text = StrConv(H07902.Text, VbStrConv.Narrow, 0)
@@ -938,7 +938,7 @@ Public Class 基021F3画
                 tControl = H07902
             End If
         Else
-            H07902.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H07902.Text))
+            H07902.Text = String.Format("{0:###,###,###,##0}", CDec(H07902.Text))
         End If
 
         H08002.Text = StrConv(H08002.Text, VbStrConv.Narrow, 0)
@@ -949,7 +949,7 @@ Public Class 基021F3画
                 tControl = H08002
             End If
         Else
-            H08002.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08002.Text))
+            H08002.Text = String.Format("{0:###,###,###,##0}", CDec(H08002.Text))
         End If
 
         H08102.Text = StrConv(H08102.Text, VbStrConv.Narrow, 0)
@@ -960,7 +960,7 @@ Public Class 基021F3画
                 tControl = H08102
             End If
         Else
-            H08102.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08102.Text))
+            H08102.Text = String.Format("{0:###,###,###,##0}", CDec(H08102.Text))
         End If
 
         H08802.Text = StrConv(H08802.Text, VbStrConv.Narrow, 0)
@@ -971,7 +971,7 @@ Public Class 基021F3画
                 tControl = H08802
             End If
         Else
-            H08802.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08802.Text))
+            H08802.Text = String.Format("{0:###,###,###,##0}", CDec(H08802.Text))
         End If
 
         H08902.Text = StrConv(H08902.Text, VbStrConv.Narrow, 0)
@@ -982,7 +982,7 @@ Public Class 基021F3画
                 tControl = H08902
             End If
         Else
-            H08902.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08902.Text))
+            H08902.Text = String.Format("{0:###,###,###,##0}", CDec(H08902.Text))
         End If
 
         H09002.Text = StrConv(H09002.Text, VbStrConv.Narrow, 0)
@@ -993,7 +993,7 @@ Public Class 基021F3画
                 tControl = H09002
             End If
         Else
-            H09002.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H09002.Text))
+            H09002.Text = String.Format("{0:###,###,###,##0}", CDec(H09002.Text))
         End If
 
         H09102.Text = StrConv(H09102.Text, VbStrConv.Narrow, 0)
@@ -1004,7 +1004,7 @@ Public Class 基021F3画
                 tControl = H09102
             End If
         Else
-            H09102.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H09102.Text))
+            H09102.Text = String.Format("{0:###,###,###,##0}", CDec(H09102.Text))
         End If
 
         H09802.Text = StrConv(H09802.Text, VbStrConv.Narrow, 0)
@@ -1015,7 +1015,7 @@ Public Class 基021F3画
                 tControl = H09802
             End If
         Else
-            H09802.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H09802.Text))
+            H09802.Text = String.Format("{0:###,###,###,##0}", CDec(H09802.Text))
         End If
 
         H09902.Text = StrConv(H09902.Text, VbStrConv.Narrow, 0)
@@ -1026,7 +1026,7 @@ Public Class 基021F3画
                 tControl = H09902
             End If
         Else
-            H09902.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H09902.Text))
+            H09902.Text = String.Format("{0:###,###,###,##0}", CDec(H09902.Text))
         End If
 
         H10002.Text = StrConv(H10002.Text, VbStrConv.Narrow, 0)
@@ -1037,7 +1037,7 @@ Public Class 基021F3画
                 tControl = H10002
             End If
         Else
-            H10002.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H10002.Text))
+            H10002.Text = String.Format("{0:###,###,###,##0}", CDec(H10002.Text))
         End If
 
         H10102.Text = StrConv(H10102.Text, VbStrConv.Narrow, 0)
@@ -1048,7 +1048,7 @@ Public Class 基021F3画
                 tControl = H10102
             End If
         Else
-            H10102.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H10102.Text))
+            H10102.Text = String.Format("{0:###,###,###,##0}", CDec(H10102.Text))
         End If
 
         H10802.Text = StrConv(H10802.Text, VbStrConv.Narrow, 0)
@@ -1059,7 +1059,7 @@ Public Class 基021F3画
                 tControl = H10802
             End If
         Else
-            H10802.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H10802.Text))
+            H10802.Text = String.Format("{0:###,###,###,##0}", CDec(H10802.Text))
         End If
 
         H10902.Text = StrConv(H10902.Text, VbStrConv.Narrow, 0)
@@ -1070,7 +1070,7 @@ Public Class 基021F3画
                 tControl = H10902
             End If
         Else
-            H10902.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H10902.Text))
+            H10902.Text = String.Format("{0:###,###,###,##0}", CDec(H10902.Text))
         End If
 
         H11002.Text = StrConv(H11002.Text, VbStrConv.Narrow, 0)
@@ -1081,7 +1081,7 @@ Public Class 基021F3画
                 tControl = H11002
             End If
         Else
-            H11002.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H11002.Text))
+            H11002.Text = String.Format("{0:###,###,###,##0}", CDec(H11002.Text))
         End If
 
 
@@ -1093,7 +1093,7 @@ Public Class 基021F3画
                 tControl = H07103
             End If
         Else
-            H07103.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H07103.Text))
+            H07103.Text = String.Format("{0:###,###,###,##0}", CDec(H07103.Text))
         End If
 
         H07803.Text = StrConv(H07803.Text, VbStrConv.Narrow, 0)
@@ -1104,7 +1104,7 @@ Public Class 基021F3画
                 tControl = H07803
             End If
         Else
-            H07803.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H07803.Text))
+            H07803.Text = String.Format("{0:###,###,###,##0}", CDec(H07803.Text))
         End If
 
         H07903.Text = StrConv(H07903.Text, VbStrConv.Narrow, 0)
@@ -1115,7 +1115,7 @@ Public Class 基021F3画
                 tControl = H07903
             End If
         Else
-            H07903.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H07903.Text))
+            H07903.Text = String.Format("{0:###,###,###,##0}", CDec(H07903.Text))
         End If
 
         H08003.Text = StrConv(H08003.Text, VbStrConv.Narrow, 0)
@@ -1126,7 +1126,7 @@ Public Class 基021F3画
                 tControl = H08003
             End If
         Else
-            H08003.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08003.Text))
+            H08003.Text = String.Format("{0:###,###,###,##0}", CDec(H08003.Text))
         End If
 
         H08103.Text = StrConv(H08103.Text, VbStrConv.Narrow, 0)
@@ -1137,7 +1137,7 @@ Public Class 基021F3画
                 tControl = H08103
             End If
         Else
-            H08103.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08103.Text))
+            H08103.Text = String.Format("{0:###,###,###,##0}", CDec(H08103.Text))
         End If
 
         H08803.Text = StrConv(H08803.Text, VbStrConv.Narrow, 0)
@@ -1148,7 +1148,7 @@ Public Class 基021F3画
                 tControl = H08803
             End If
         Else
-            H08803.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08803.Text))
+            H08803.Text = String.Format("{0:###,###,###,##0}", CDec(H08803.Text))
         End If
 
         H08903.Text = StrConv(H08903.Text, VbStrConv.Narrow, 0)
@@ -1159,7 +1159,7 @@ Public Class 基021F3画
                 tControl = H08903
             End If
         Else
-            H08903.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08903.Text))
+            H08903.Text = String.Format("{0:###,###,###,##0}", CDec(H08903.Text))
         End If
 
         H09003.Text = StrConv(H09003.Text, VbStrConv.Narrow, 0)
@@ -1170,7 +1170,7 @@ Public Class 基021F3画
                 tControl = H09003
             End If
         Else
-            H09003.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H09003.Text))
+            H09003.Text = String.Format("{0:###,###,###,##0}", CDec(H09003.Text))
         End If
 
         H09103.Text = StrConv(H09103.Text, VbStrConv.Narrow, 0)
@@ -1181,7 +1181,7 @@ Public Class 基021F3画
                 tControl = H09103
             End If
         Else
-            H09103.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H09103.Text))
+            H09103.Text = String.Format("{0:###,###,###,##0}", CDec(H09103.Text))
         End If
 
         H09803.Text = StrConv(H09803.Text, VbStrConv.Narrow, 0)
@@ -1192,7 +1192,7 @@ Public Class 基021F3画
                 tControl = H09803
             End If
         Else
-            H09803.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H09803.Text))
+            H09803.Text = String.Format("{0:###,###,###,##0}", CDec(H09803.Text))
         End If
 
         H09903.Text = StrConv(H09903.Text, VbStrConv.Narrow, 0)
@@ -1203,7 +1203,7 @@ Public Class 基021F3画
                 tControl = H09903
             End If
         Else
-            H09903.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H09903.Text))
+            H09903.Text = String.Format("{0:###,###,###,##0}", CDec(H09903.Text))
         End If
 
         H10003.Text = StrConv(H10003.Text, VbStrConv.Narrow, 0)
@@ -1214,7 +1214,7 @@ Public Class 基021F3画
                 tControl = H10003
             End If
         Else
-            H10003.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H10003.Text))
+            H10003.Text = String.Format("{0:###,###,###,##0}", CDec(H10003.Text))
         End If
 
         H10103.Text = StrConv(H10103.Text, VbStrConv.Narrow, 0)
@@ -1225,7 +1225,7 @@ Public Class 基021F3画
                 tControl = H10103
             End If
         Else
-            H10103.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H10103.Text))
+            H10103.Text = String.Format("{0:###,###,###,##0}", CDec(H10103.Text))
         End If
 
         H10803.Text = StrConv(H10803.Text, VbStrConv.Narrow, 0)
@@ -1236,7 +1236,7 @@ Public Class 基021F3画
                 tControl = H10803
             End If
         Else
-            H10803.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H10803.Text))
+            H10803.Text = String.Format("{0:###,###,###,##0}", CDec(H10803.Text))
         End If
 
         H10903.Text = StrConv(H10903.Text, VbStrConv.Narrow, 0)
@@ -1247,7 +1247,7 @@ Public Class 基021F3画
                 tControl = H10903
             End If
         Else
-            H10903.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H10903.Text))
+            H10903.Text = String.Format("{0:###,###,###,##0}", CDec(H10903.Text))
         End If
 
         H11003.Text = StrConv(H11003.Text, VbStrConv.Narrow, 0)
@@ -1258,7 +1258,7 @@ Public Class 基021F3画
                 tControl = H11003
             End If
         Else
-            H11003.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H11003.Text))
+            H11003.Text = String.Format("{0:###,###,###,##0}", CDec(H11003.Text))
         End If
 
 
@@ -1270,7 +1270,7 @@ Public Class 基021F3画
                 tControl = H07104
             End If
         Else
-            H07104.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H07104.Text))
+            H07104.Text = String.Format("{0:###,###,###,##0}", CDec(H07104.Text))
         End If
 
         H07804.Text = StrConv(H07804.Text, VbStrConv.Narrow, 0)
@@ -1281,7 +1281,7 @@ Public Class 基021F3画
                 tControl = H07804
             End If
         Else
-            H07804.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H07804.Text))
+            H07804.Text = String.Format("{0:###,###,###,##0}", CDec(H07804.Text))
         End If
 
         H07904.Text = StrConv(H07904.Text, VbStrConv.Narrow, 0)
@@ -1292,7 +1292,7 @@ Public Class 基021F3画
                 tControl = H07904
             End If
         Else
-            H07904.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H07904.Text))
+            H07904.Text = String.Format("{0:###,###,###,##0}", CDec(H07904.Text))
         End If
 
         H08004.Text = StrConv(H08004.Text, VbStrConv.Narrow, 0)
@@ -1303,7 +1303,7 @@ Public Class 基021F3画
                 tControl = H08004
             End If
         Else
-            H08004.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08004.Text))
+            H08004.Text = String.Format("{0:###,###,###,##0}", CDec(H08004.Text))
         End If
 
         H08104.Text = StrConv(H08104.Text, VbStrConv.Narrow, 0)
@@ -1314,7 +1314,7 @@ Public Class 基021F3画
                 tControl = H08104
             End If
         Else
-            H08104.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08104.Text))
+            H08104.Text = String.Format("{0:###,###,###,##0}", CDec(H08104.Text))
         End If
 
         H08804.Text = StrConv(H08804.Text, VbStrConv.Narrow, 0)
@@ -1325,7 +1325,7 @@ Public Class 基021F3画
                 tControl = H08804
             End If
         Else
-            H08804.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08804.Text))
+            H08804.Text = String.Format("{0:###,###,###,##0}", CDec(H08804.Text))
         End If
 
         H08904.Text = StrConv(H08904.Text, VbStrConv.Narrow, 0)
@@ -1336,7 +1336,7 @@ Public Class 基021F3画
                 tControl = H08904
             End If
         Else
-            H08904.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08904.Text))
+            H08904.Text = String.Format("{0:###,###,###,##0}", CDec(H08904.Text))
         End If
 
         H09004.Text = StrConv(H09004.Text, VbStrConv.Narrow, 0)
@@ -1347,7 +1347,7 @@ Public Class 基021F3画
                 tControl = H09004
             End If
         Else
-            H09004.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H09004.Text))
+            H09004.Text = String.Format("{0:###,###,###,##0}", CDec(H09004.Text))
         End If
 
         H09104.Text = StrConv(H09104.Text, VbStrConv.Narrow, 0)
@@ -1358,7 +1358,7 @@ Public Class 基021F3画
                 tControl = H09104
             End If
         Else
-            H09104.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H09104.Text))
+            H09104.Text = String.Format("{0:###,###,###,##0}", CDec(H09104.Text))
         End If
 
         H09804.Text = StrConv(H09804.Text, VbStrConv.Narrow, 0)
@@ -1369,7 +1369,7 @@ Public Class 基021F3画
                 tControl = H09804
             End If
         Else
-            H09804.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H09804.Text))
+            H09804.Text = String.Format("{0:###,###,###,##0}", CDec(H09804.Text))
         End If
 
         H09904.Text = StrConv(H09904.Text, VbStrConv.Narrow, 0)
@@ -1380,7 +1380,7 @@ Public Class 基021F3画
                 tControl = H09904
             End If
         Else
-            H09904.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H09904.Text))
+            H09904.Text = String.Format("{0:###,###,###,##0}", CDec(H09904.Text))
         End If
 
         H10004.Text = StrConv(H10004.Text, VbStrConv.Narrow, 0)
@@ -1391,7 +1391,7 @@ Public Class 基021F3画
                 tControl = H10004
             End If
         Else
-            H10004.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H10004.Text))
+            H10004.Text = String.Format("{0:###,###,###,##0}", CDec(H10004.Text))
         End If
 
         H10104.Text = StrConv(H10104.Text, VbStrConv.Narrow, 0)
@@ -1402,7 +1402,7 @@ Public Class 基021F3画
                 tControl = H10104
             End If
         Else
-            H10104.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H10104.Text))
+            H10104.Text = String.Format("{0:###,###,###,##0}", CDec(H10104.Text))
         End If
 
         H10804.Text = StrConv(H10804.Text, VbStrConv.Narrow, 0)
@@ -1413,7 +1413,7 @@ Public Class 基021F3画
                 tControl = H10804
             End If
         Else
-            H10804.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H10804.Text))
+            H10804.Text = String.Format("{0:###,###,###,##0}", CDec(H10804.Text))
         End If
 
         H10904.Text = StrConv(H10904.Text, VbStrConv.Narrow, 0)
@@ -1424,7 +1424,7 @@ Public Class 基021F3画
                 tControl = H10904
             End If
         Else
-            H10904.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H10904.Text))
+            H10904.Text = String.Format("{0:###,###,###,##0}", CDec(H10904.Text))
         End If
 
         H11004.Text = StrConv(H11004.Text, VbStrConv.Narrow, 0)
@@ -1435,7 +1435,7 @@ Public Class 基021F3画
                 tControl = H11004
             End If
         Else
-            H11004.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H11004.Text))
+            H11004.Text = String.Format("{0:###,###,###,##0}", CDec(H11004.Text))
         End If
 
         ' One alert covers all failures. Focus goes to the first failing box only, and the caller

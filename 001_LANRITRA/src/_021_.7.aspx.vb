@@ -45,7 +45,7 @@ Partial Public Class 基021画
             ' "0" rather than an empty string. The formatted text is written back, so the next
             ' check parses it again, and Decimal.Parse accepts the group separators under its
             ' default number style.
-            H013.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H013.Text))
+            H013.Text = String.Format("{0:#,###,###,##0}", CDec(H013.Text))
         End If
 
         H014.Text = StrConv(H014.Text, VbStrConv.Narrow, 0)
@@ -56,7 +56,7 @@ Partial Public Class 基021画
                 FocusCtl = H014
             End If
         Else
-            H014.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H014.Text))
+            H014.Text = String.Format("{0:#,###,###,##0}", CDec(H014.Text))
         End If
 
         H015.Text = StrConv(H015.Text, VbStrConv.Narrow, 0)
@@ -67,7 +67,7 @@ Partial Public Class 基021画
                 FocusCtl = H015
             End If
         Else
-            H015.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H015.Text))
+            H015.Text = String.Format("{0:#,###,###,##0}", CDec(H015.Text))
         End If
 
         ' These blocks are not in the numeric order of the names. H013 to H015 are checked before
@@ -80,7 +80,7 @@ Partial Public Class 基021画
                 FocusCtl = H011
             End If
         Else
-            H011.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H011.Text))
+            H011.Text = String.Format("{0:#,###,###,##0}", CDec(H011.Text))
         End If
 
         H012.Text = StrConv(H012.Text, VbStrConv.Narrow, 0)
@@ -91,7 +91,7 @@ Partial Public Class 基021画
                 FocusCtl = H012
             End If
         Else
-            H012.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H012.Text))
+            H012.Text = String.Format("{0:#,###,###,##0}", CDec(H012.Text))
         End If
 
         H013A.Text = StrConv(H013A.Text, VbStrConv.Narrow, 0)
@@ -102,7 +102,7 @@ Partial Public Class 基021画
                 FocusCtl = H013A
             End If
         Else
-            H013A.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H013A.Text))
+            H013A.Text = String.Format("{0:#,###,###,##0}", CDec(H013A.Text))
         End If
 
         H014A.Text = StrConv(H014A.Text, VbStrConv.Narrow, 0)
@@ -113,7 +113,7 @@ Partial Public Class 基021画
                 FocusCtl = H014A
             End If
         Else
-            H014A.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H014A.Text))
+            H014A.Text = String.Format("{0:#,###,###,##0}", CDec(H014A.Text))
         End If
 
         H015A.Text = StrConv(H015A.Text, VbStrConv.Narrow, 0)
@@ -124,7 +124,7 @@ Partial Public Class 基021画
                 FocusCtl = H015A
             End If
         Else
-            H015A.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H015A.Text))
+            H015A.Text = String.Format("{0:#,###,###,##0}", CDec(H015A.Text))
         End If
 
         H017.Text = StrConv(H017.Text, VbStrConv.Narrow, 0)
@@ -135,7 +135,7 @@ Partial Public Class 基021画
                 FocusCtl = H017
             End If
         Else
-            H017.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H017.Text))
+            H017.Text = String.Format("{0:#,###,###,##0}", CDec(H017.Text))
         End If
 
         H018.Text = StrConv(H018.Text, VbStrConv.Narrow, 0)
@@ -146,7 +146,7 @@ Partial Public Class 基021画
                 FocusCtl = H018
             End If
         Else
-            H018.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H018.Text))
+            H018.Text = String.Format("{0:#,###,###,##0}", CDec(H018.Text))
         End If
 
         H019.Text = StrConv(H019.Text, VbStrConv.Narrow, 0)
@@ -157,7 +157,7 @@ Partial Public Class 基021画
                 FocusCtl = H019
             End If
         Else
-            H019.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H019.Text))
+            H019.Text = String.Format("{0:#,###,###,##0}", CDec(H019.Text))
         End If
 
         H013B.Text = StrConv(H013B.Text, VbStrConv.Narrow, 0)
@@ -168,7 +168,7 @@ Partial Public Class 基021画
                 FocusCtl = H013B
             End If
         Else
-            H013B.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H013B.Text))
+            H013B.Text = String.Format("{0:#,###,###,##0}", CDec(H013B.Text))
         End If
 
         H014B.Text = StrConv(H014B.Text, VbStrConv.Narrow, 0)
@@ -179,7 +179,7 @@ Partial Public Class 基021画
                 FocusCtl = H014B
             End If
         Else
-            H014B.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H014B.Text))
+            H014B.Text = String.Format("{0:#,###,###,##0}", CDec(H014B.Text))
         End If
 
         H015B.Text = StrConv(H015B.Text, VbStrConv.Narrow, 0)
@@ -190,7 +190,7 @@ Partial Public Class 基021画
                 FocusCtl = H015B
             End If
         Else
-            H015B.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H015B.Text))
+            H015B.Text = String.Format("{0:#,###,###,##0}", CDec(H015B.Text))
         End If
 
         ' H041 is the only field with a range rule and the only one shown without group
@@ -217,7 +217,7 @@ Partial Public Class 基021画
             End If
             ' This field gets no group separators. The format still drops any fraction, rounding
             ' half away from zero, so 2.5 becomes "3".
-            H041.Text = String.Format("{0:0}", Decimal.Parse(H041.Text))
+            H041.Text = String.Format("{0:0}", CDec(H041.Text))
         End If
 
         H023.Text = StrConv(H023.Text, VbStrConv.Narrow, 0)
@@ -228,7 +228,7 @@ Partial Public Class 基021画
                 FocusCtl = H023
             End If
         Else
-            H023.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H023.Text))
+            H023.Text = String.Format("{0:#,###,###,##0}", CDec(H023.Text))
         End If
 
         H024.Text = StrConv(H024.Text, VbStrConv.Narrow, 0)
@@ -239,7 +239,7 @@ Partial Public Class 基021画
                 FocusCtl = H024
             End If
         Else
-            H024.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H024.Text))
+            H024.Text = String.Format("{0:#,###,###,##0}", CDec(H024.Text))
         End If
         H025.Text = StrConv(H025.Text, VbStrConv.Narrow, 0)
         If Not IsNumeric(H025.Text) Then
@@ -249,7 +249,7 @@ Partial Public Class 基021画
                 FocusCtl = H025
             End If
         Else
-            H025.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H025.Text))
+            H025.Text = String.Format("{0:#,###,###,##0}", CDec(H025.Text))
         End If
 
 
@@ -261,7 +261,7 @@ Partial Public Class 基021画
                 FocusCtl = H023A
             End If
         Else
-            H023A.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H023A.Text))
+            H023A.Text = String.Format("{0:#,###,###,##0}", CDec(H023A.Text))
         End If
         H024A.Text = StrConv(H024A.Text, VbStrConv.Narrow, 0)
         If Not IsNumeric(H024A.Text) Then
@@ -271,7 +271,7 @@ Partial Public Class 基021画
                 FocusCtl = H024A
             End If
         Else
-            H024A.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H024A.Text))
+            H024A.Text = String.Format("{0:#,###,###,##0}", CDec(H024A.Text))
         End If
         H025A.Text = StrConv(H025A.Text, VbStrConv.Narrow, 0)
         If Not IsNumeric(H025A.Text) Then
@@ -281,7 +281,7 @@ Partial Public Class 基021画
                 FocusCtl = H025A
             End If
         Else
-            H025A.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H025A.Text))
+            H025A.Text = String.Format("{0:#,###,###,##0}", CDec(H025A.Text))
         End If
 
 
@@ -293,7 +293,7 @@ Partial Public Class 基021画
                 FocusCtl = H027
             End If
         Else
-            H027.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H027.Text))
+            H027.Text = String.Format("{0:#,###,###,##0}", CDec(H027.Text))
         End If
 
         H028.Text = StrConv(H028.Text, VbStrConv.Narrow, 0)
@@ -304,7 +304,7 @@ Partial Public Class 基021画
                 FocusCtl = H028
             End If
         Else
-            H028.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H028.Text))
+            H028.Text = String.Format("{0:#,###,###,##0}", CDec(H028.Text))
         End If
         H029.Text = StrConv(H029.Text, VbStrConv.Narrow, 0)
         If Not IsNumeric(H029.Text) Then
@@ -314,7 +314,7 @@ Partial Public Class 基021画
                 FocusCtl = H029
             End If
         Else
-            H029.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H029.Text))
+            H029.Text = String.Format("{0:#,###,###,##0}", CDec(H029.Text))
         End If
 
         H023B.Text = StrConv(H023B.Text, VbStrConv.Narrow, 0)
@@ -325,7 +325,7 @@ Partial Public Class 基021画
                 FocusCtl = H023B
             End If
         Else
-            H023B.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H023B.Text))
+            H023B.Text = String.Format("{0:#,###,###,##0}", CDec(H023B.Text))
         End If
         H024B.Text = StrConv(H024B.Text, VbStrConv.Narrow, 0)
         If Not IsNumeric(H024B.Text) Then
@@ -335,7 +335,7 @@ Partial Public Class 基021画
                 FocusCtl = H024B
             End If
         Else
-            H024B.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H024B.Text))
+            H024B.Text = String.Format("{0:#,###,###,##0}", CDec(H024B.Text))
         End If
         H025B.Text = StrConv(H025B.Text, VbStrConv.Narrow, 0)
         If Not IsNumeric(H025B.Text) Then
@@ -345,7 +345,7 @@ Partial Public Class 基021画
                 FocusCtl = H025B
             End If
         Else
-            H025B.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H025B.Text))
+            H025B.Text = String.Format("{0:#,###,###,##0}", CDec(H025B.Text))
         End If
 
         H056.Text = StrConv(H056.Text, VbStrConv.Narrow, 0)
@@ -358,7 +358,7 @@ Partial Public Class 基021画
         Else
             ' The extra leading # adds no digits or padding, so from here on the fields are
             ' formatted the same way as the ones above.
-            H056.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H056.Text))
+            H056.Text = String.Format("{0:###,###,###,##0}", CDec(H056.Text))
         End If
         H057.Text = StrConv(H057.Text, VbStrConv.Narrow, 0)
         If Not IsNumeric(H057.Text) Then
@@ -368,7 +368,7 @@ Partial Public Class 基021画
                 FocusCtl = H057
             End If
         Else
-            H057.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H057.Text))
+            H057.Text = String.Format("{0:###,###,###,##0}", CDec(H057.Text))
         End If
         H058.Text = StrConv(H058.Text, VbStrConv.Narrow, 0)
         If Not IsNumeric(H058.Text) Then
@@ -378,7 +378,7 @@ Partial Public Class 基021画
                 FocusCtl = H058
             End If
         Else
-            H058.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H058.Text))
+            H058.Text = String.Format("{0:###,###,###,##0}", CDec(H058.Text))
         End If
         H059.Text = StrConv(H059.Text, VbStrConv.Narrow, 0)
         If Not IsNumeric(H059.Text) Then
@@ -388,7 +388,7 @@ Partial Public Class 基021画
                 FocusCtl = H059
             End If
         Else
-            H059.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H059.Text))
+            H059.Text = String.Format("{0:###,###,###,##0}", CDec(H059.Text))
         End If
         H060.Text = StrConv(H060.Text, VbStrConv.Narrow, 0)
         If Not IsNumeric(H060.Text) Then
@@ -398,7 +398,7 @@ Partial Public Class 基021画
                 FocusCtl = H060
             End If
         Else
-            H060.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H060.Text))
+            H060.Text = String.Format("{0:###,###,###,##0}", CDec(H060.Text))
         End If
 
         H071.Text = StrConv(H071.Text, VbStrConv.Narrow, 0)
@@ -409,7 +409,7 @@ Partial Public Class 基021画
                 FocusCtl = H071
             End If
         Else
-            H071.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H071.Text))
+            H071.Text = String.Format("{0:###,###,###,##0}", CDec(H071.Text))
         End If
 
         H078.Text = StrConv(H078.Text, VbStrConv.Narrow, 0)
@@ -420,7 +420,7 @@ Partial Public Class 基021画
                 FocusCtl = H078
             End If
         Else
-            H078.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H078.Text))
+            H078.Text = String.Format("{0:###,###,###,##0}", CDec(H078.Text))
         End If
         H079.Text = StrConv(H079.Text, VbStrConv.Narrow, 0)
         If Not IsNumeric(H079.Text) Then
@@ -430,7 +430,7 @@ Partial Public Class 基021画
                 FocusCtl = H079
             End If
         Else
-            H079.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H079.Text))
+            H079.Text = String.Format("{0:###,###,###,##0}", CDec(H079.Text))
         End If
         H080.Text = StrConv(H080.Text, VbStrConv.Narrow, 0)
         If Not IsNumeric(H080.Text) Then
@@ -440,7 +440,7 @@ Partial Public Class 基021画
                 FocusCtl = H080
             End If
         Else
-            H080.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H080.Text))
+            H080.Text = String.Format("{0:###,###,###,##0}", CDec(H080.Text))
         End If
         H081.Text = StrConv(H081.Text, VbStrConv.Narrow, 0)
         If Not IsNumeric(H081.Text) Then
@@ -450,7 +450,7 @@ Partial Public Class 基021画
                 FocusCtl = H081
             End If
         Else
-            H081.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H081.Text))
+            H081.Text = String.Format("{0:###,###,###,##0}", CDec(H081.Text))
         End If
 
         H088.Text = StrConv(H088.Text, VbStrConv.Narrow, 0)
@@ -461,7 +461,7 @@ Partial Public Class 基021画
                 FocusCtl = H088
             End If
         Else
-            H088.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H088.Text))
+            H088.Text = String.Format("{0:###,###,###,##0}", CDec(H088.Text))
         End If
         H089.Text = StrConv(H089.Text, VbStrConv.Narrow, 0)
         If Not IsNumeric(H089.Text) Then
@@ -471,7 +471,7 @@ Partial Public Class 基021画
                 FocusCtl = H089
             End If
         Else
-            H089.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H089.Text))
+            H089.Text = String.Format("{0:###,###,###,##0}", CDec(H089.Text))
         End If
         H090.Text = StrConv(H090.Text, VbStrConv.Narrow, 0)
         If Not IsNumeric(H090.Text) Then
@@ -481,7 +481,7 @@ Partial Public Class 基021画
                 FocusCtl = H090
             End If
         Else
-            H090.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H090.Text))
+            H090.Text = String.Format("{0:###,###,###,##0}", CDec(H090.Text))
         End If
 
         H081A.Text = StrConv(H081A.Text, VbStrConv.Narrow, 0)
@@ -492,7 +492,7 @@ Partial Public Class 基021画
                 FocusCtl = H081A
             End If
         Else
-            H081A.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H081A.Text))
+            H081A.Text = String.Format("{0:###,###,###,##0}", CDec(H081A.Text))
         End If
         H088A.Text = StrConv(H088A.Text, VbStrConv.Narrow, 0)
         If Not IsNumeric(H088A.Text) Then
@@ -502,7 +502,7 @@ Partial Public Class 基021画
                 FocusCtl = H088A
             End If
         Else
-            H088A.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H088A.Text))
+            H088A.Text = String.Format("{0:###,###,###,##0}", CDec(H088A.Text))
         End If
         H089A.Text = StrConv(H089A.Text, VbStrConv.Narrow, 0)
         If Not IsNumeric(H089A.Text) Then
@@ -512,7 +512,7 @@ Partial Public Class 基021画
                 FocusCtl = H089A
             End If
         Else
-            H089A.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H089A.Text))
+            H089A.Text = String.Format("{0:###,###,###,##0}", CDec(H089A.Text))
         End If
         H090A.Text = StrConv(H090A.Text, VbStrConv.Narrow, 0)
         If Not IsNumeric(H090A.Text) Then
@@ -522,7 +522,7 @@ Partial Public Class 基021画
                 FocusCtl = H090A
             End If
         Else
-            H090A.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H090A.Text))
+            H090A.Text = String.Format("{0:###,###,###,##0}", CDec(H090A.Text))
         End If
 
         H081B.Text = StrConv(H081B.Text, VbStrConv.Narrow, 0)
@@ -533,7 +533,7 @@ Partial Public Class 基021画
                 FocusCtl = H081B
             End If
         Else
-            H081B.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H081B.Text))
+            H081B.Text = String.Format("{0:###,###,###,##0}", CDec(H081B.Text))
         End If
         H088B.Text = StrConv(H088B.Text, VbStrConv.Narrow, 0)
         If Not IsNumeric(H088B.Text) Then
@@ -543,7 +543,7 @@ Partial Public Class 基021画
                 FocusCtl = H088B
             End If
         Else
-            H088B.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H088B.Text))
+            H088B.Text = String.Format("{0:###,###,###,##0}", CDec(H088B.Text))
         End If
         H089B.Text = StrConv(H089B.Text, VbStrConv.Narrow, 0)
         If Not IsNumeric(H089B.Text) Then
@@ -553,7 +553,7 @@ Partial Public Class 基021画
                 FocusCtl = H089B
             End If
         Else
-            H089B.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H089B.Text))
+            H089B.Text = String.Format("{0:###,###,###,##0}", CDec(H089B.Text))
         End If
         H090B.Text = StrConv(H090B.Text, VbStrConv.Narrow, 0)
         If Not IsNumeric(H090B.Text) Then
@@ -563,7 +563,7 @@ Partial Public Class 基021画
                 FocusCtl = H090B
             End If
         Else
-            H090B.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H090B.Text))
+            H090B.Text = String.Format("{0:###,###,###,##0}", CDec(H090B.Text))
         End If
         H091.Text = StrConv(H091.Text, VbStrConv.Narrow, 0)
         If Not IsNumeric(H091.Text) Then
@@ -573,7 +573,7 @@ Partial Public Class 基021画
                 FocusCtl = H091
             End If
         Else
-            H091.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H091.Text))
+            H091.Text = String.Format("{0:###,###,###,##0}", CDec(H091.Text))
         End If
         H092.Text = StrConv(H092.Text, VbStrConv.Narrow, 0)
         If Not IsNumeric(H092.Text) Then
@@ -583,7 +583,7 @@ Partial Public Class 基021画
                 FocusCtl = H092
             End If
         Else
-            H092.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H092.Text))
+            H092.Text = String.Format("{0:###,###,###,##0}", CDec(H092.Text))
         End If
         H092A.Text = StrConv(H092A.Text, VbStrConv.Narrow, 0)
         If Not IsNumeric(H092A.Text) Then
@@ -593,7 +593,7 @@ Partial Public Class 基021画
                 FocusCtl = H092A
             End If
         Else
-            H092A.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H092A.Text))
+            H092A.Text = String.Format("{0:###,###,###,##0}", CDec(H092A.Text))
         End If
         H092B.Text = StrConv(H092B.Text, VbStrConv.Narrow, 0)
         If Not IsNumeric(H092B.Text) Then
@@ -603,7 +603,7 @@ Partial Public Class 基021画
                 FocusCtl = H092B
             End If
         Else
-            H092B.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H092B.Text))
+            H092B.Text = String.Format("{0:###,###,###,##0}", CDec(H092B.Text))
         End If
 
         H094.Text = StrConv(H094.Text, VbStrConv.Narrow, 0)
@@ -614,7 +614,7 @@ Partial Public Class 基021画
                 FocusCtl = H094
             End If
         Else
-            H094.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H094.Text))
+            H094.Text = String.Format("{0:###,###,###,##0}", CDec(H094.Text))
         End If
         H095.Text = StrConv(H095.Text, VbStrConv.Narrow, 0)
         If Not IsNumeric(H095.Text) Then
@@ -624,7 +624,7 @@ Partial Public Class 基021画
                 FocusCtl = H095
             End If
         Else
-            H095.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H095.Text))
+            H095.Text = String.Format("{0:###,###,###,##0}", CDec(H095.Text))
         End If
         H095A.Text = StrConv(H095A.Text, VbStrConv.Narrow, 0)
         If Not IsNumeric(H095A.Text) Then
@@ -634,7 +634,7 @@ Partial Public Class 基021画
                 FocusCtl = H095A
             End If
         Else
-            H095A.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H095A.Text))
+            H095A.Text = String.Format("{0:###,###,###,##0}", CDec(H095A.Text))
         End If
         H095B.Text = StrConv(H095B.Text, VbStrConv.Narrow, 0)
         If Not IsNumeric(H095B.Text) Then
@@ -644,7 +644,7 @@ Partial Public Class 基021画
                 FocusCtl = H095B
             End If
         Else
-            H095B.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H095B.Text))
+            H095B.Text = String.Format("{0:###,###,###,##0}", CDec(H095B.Text))
         End If
 
         H097.Text = StrConv(H097.Text, VbStrConv.Narrow, 0)
@@ -655,7 +655,7 @@ Partial Public Class 基021画
                 FocusCtl = H097
             End If
         Else
-            H097.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H097.Text))
+            H097.Text = String.Format("{0:###,###,###,##0}", CDec(H097.Text))
         End If
         H098.Text = StrConv(H098.Text, VbStrConv.Narrow, 0)
         If Not IsNumeric(H098.Text) Then
@@ -665,7 +665,7 @@ Partial Public Class 基021画
                 FocusCtl = H098
             End If
         Else
-            H098.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H098.Text))
+            H098.Text = String.Format("{0:###,###,###,##0}", CDec(H098.Text))
         End If
         H098A.Text = StrConv(H098A.Text, VbStrConv.Narrow, 0)
         If Not IsNumeric(H098A.Text) Then
@@ -675,7 +675,7 @@ Partial Public Class 基021画
                 FocusCtl = H098A
             End If
         Else
-            H098A.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H098A.Text))
+            H098A.Text = String.Format("{0:###,###,###,##0}", CDec(H098A.Text))
         End If
         H098B.Text = StrConv(H098B.Text, VbStrConv.Narrow, 0)
         If Not IsNumeric(H098B.Text) Then
@@ -685,7 +685,7 @@ Partial Public Class 基021画
                 FocusCtl = H098B
             End If
         Else
-            H098B.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H098B.Text))
+            H098B.Text = String.Format("{0:###,###,###,##0}", CDec(H098B.Text))
         End If
         H111.Text = StrConv(H111.Text, VbStrConv.Narrow, 0)
         If Not IsNumeric(H111.Text) Then
@@ -695,7 +695,7 @@ Partial Public Class 基021画
                 FocusCtl = H111
             End If
         Else
-            H111.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H111.Text))
+            H111.Text = String.Format("{0:###,###,###,##0}", CDec(H111.Text))
         End If
         H112.Text = StrConv(H112.Text, VbStrConv.Narrow, 0)
         If Not IsNumeric(H112.Text) Then
@@ -705,7 +705,7 @@ Partial Public Class 基021画
                 FocusCtl = H112
             End If
         Else
-            H112.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H112.Text))
+            H112.Text = String.Format("{0:###,###,###,##0}", CDec(H112.Text))
         End If
         H112A.Text = StrConv(H112A.Text, VbStrConv.Narrow, 0)
         If Not IsNumeric(H112A.Text) Then
@@ -715,7 +715,7 @@ Partial Public Class 基021画
                 FocusCtl = H112A
             End If
         Else
-            H112A.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H112A.Text))
+            H112A.Text = String.Format("{0:###,###,###,##0}", CDec(H112A.Text))
         End If
         H112B.Text = StrConv(H112B.Text, VbStrConv.Narrow, 0)
         If Not IsNumeric(H112B.Text) Then
@@ -725,7 +725,7 @@ Partial Public Class 基021画
                 FocusCtl = H112B
             End If
         Else
-            H112B.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H112B.Text))
+            H112B.Text = String.Format("{0:###,###,###,##0}", CDec(H112B.Text))
         End If
 
         H114.Text = StrConv(H114.Text, VbStrConv.Narrow, 0)
@@ -736,7 +736,7 @@ Partial Public Class 基021画
                 FocusCtl = H114
             End If
         Else
-            H114.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H114.Text))
+            H114.Text = String.Format("{0:###,###,###,##0}", CDec(H114.Text))
         End If
         H115.Text = StrConv(H115.Text, VbStrConv.Narrow, 0)
         If Not IsNumeric(H115.Text) Then
@@ -746,7 +746,7 @@ Partial Public Class 基021画
                 FocusCtl = H115
             End If
         Else
-            H115.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H115.Text))
+            H115.Text = String.Format("{0:###,###,###,##0}", CDec(H115.Text))
         End If
         H115A.Text = StrConv(H115A.Text, VbStrConv.Narrow, 0)
         If Not IsNumeric(H115A.Text) Then
@@ -756,7 +756,7 @@ Partial Public Class 基021画
                 FocusCtl = H115A
             End If
         Else
-            H115A.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H115A.Text))
+            H115A.Text = String.Format("{0:###,###,###,##0}", CDec(H115A.Text))
         End If
         H115B.Text = StrConv(H115B.Text, VbStrConv.Narrow, 0)
         If Not IsNumeric(H115B.Text) Then
@@ -766,7 +766,7 @@ Partial Public Class 基021画
                 FocusCtl = H115B
             End If
         Else
-            H115B.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H115B.Text))
+            H115B.Text = String.Format("{0:###,###,###,##0}", CDec(H115B.Text))
         End If
 
         H117.Text = StrConv(H117.Text, VbStrConv.Narrow, 0)
@@ -777,7 +777,7 @@ Partial Public Class 基021画
                 FocusCtl = H117
             End If
         Else
-            H117.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H117.Text))
+            H117.Text = String.Format("{0:###,###,###,##0}", CDec(H117.Text))
         End If
         H118.Text = StrConv(H118.Text, VbStrConv.Narrow, 0)
         If Not IsNumeric(H118.Text) Then
@@ -787,7 +787,7 @@ Partial Public Class 基021画
                 FocusCtl = H118
             End If
         Else
-            H118.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H118.Text))
+            H118.Text = String.Format("{0:###,###,###,##0}", CDec(H118.Text))
         End If
         H118A.Text = StrConv(H118A.Text, VbStrConv.Narrow, 0)
         If Not IsNumeric(H118A.Text) Then
@@ -797,7 +797,7 @@ Partial Public Class 基021画
                 FocusCtl = H118A
             End If
         Else
-            H118A.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H118A.Text))
+            H118A.Text = String.Format("{0:###,###,###,##0}", CDec(H118A.Text))
         End If
         H118B.Text = StrConv(H118B.Text, VbStrConv.Narrow, 0)
         If Not IsNumeric(H118B.Text) Then
@@ -807,7 +807,7 @@ Partial Public Class 基021画
                 FocusCtl = H118B
             End If
         Else
-            H118B.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H118B.Text))
+            H118B.Text = String.Format("{0:###,###,###,##0}", CDec(H118B.Text))
         End If
 
         ' The message is shown once for the whole screen, however many fields failed.

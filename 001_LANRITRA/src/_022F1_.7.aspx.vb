@@ -52,7 +52,7 @@ Partial Public Class 基022F1画
             ' and grouped in threes. For example, 1234567.6 becomes "1,234,568", 0 stays "0"
             ' because of the "0" at the end, and -1234 becomes "-1,234". String.Format is given no
             ' provider, so the separator comes from the current culture.
-            H01301.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01301.Text))
+            H01301.Text = String.Format("{0:#,###,###,##0}", CDec(H01301.Text))
         End If
         '売上高 01-40-1-02 機関内合計（01-40-1-①）
         H01401.Text = StrConv(H01401.Text, VbStrConv.Narrow)
@@ -63,7 +63,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H01401
             End If
         Else
-            H01401.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01401.Text))
+            H01401.Text = String.Format("{0:#,###,###,##0}", CDec(H01401.Text))
         End If
         '売上高 01-50-1-02 機関内合計（01-50-1-①）
         H01501.Text = StrConv(H01501.Text, VbStrConv.Narrow)
@@ -74,7 +74,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H01501
             End If
         Else
-            H01501.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01501.Text))
+            H01501.Text = String.Format("{0:#,###,###,##0}", CDec(H01501.Text))
         End If
         '売上高 01-10-1-02 機関内合計（01-10-1-①）
         H01101.Text = StrConv(H01101.Text, VbStrConv.Narrow)
@@ -88,7 +88,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H01101
             End If
         Else
-            H01101.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01101.Text))
+            H01101.Text = String.Format("{0:#,###,###,##0}", CDec(H01101.Text))
         End If
         '売上高 01-20-1-02 機関内合計（01-20-1-①）
         H01201.Text = StrConv(H01201.Text, VbStrConv.Narrow)
@@ -99,7 +99,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H01201
             End If
         Else
-            H01201.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01201.Text))
+            H01201.Text = String.Format("{0:#,###,###,##0}", CDec(H01201.Text))
         End If
         '売上高 01-70-1-02 機関内合計（01-70-1-①）
         H01701.Text = StrConv(H01701.Text, VbStrConv.Narrow)
@@ -110,7 +110,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H01701
             End If
         Else
-            H01701.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01701.Text))
+            H01701.Text = String.Format("{0:#,###,###,##0}", CDec(H01701.Text))
         End If
         '売上高 01-80-1-02 機関内合計（01-80-1-①）
         H01801.Text = StrConv(H01801.Text, VbStrConv.Narrow)
@@ -121,7 +121,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H01801
             End If
         Else
-            H01801.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01801.Text))
+            H01801.Text = String.Format("{0:#,###,###,##0}", CDec(H01801.Text))
         End If
         '売上高 01-90-1-02 機関内合計（01-90-1-①）
         H01901.Text = StrConv(H01901.Text, VbStrConv.Narrow)
@@ -132,7 +132,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H01901
             End If
         Else
-            H01901.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01901.Text))
+            H01901.Text = String.Format("{0:#,###,###,##0}", CDec(H01901.Text))
         End If
         '売上高 02-30-1-02 機関内合計（02-30-1-①）
         H02301.Text = StrConv(H02301.Text, VbStrConv.Narrow)
@@ -143,7 +143,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H02301
             End If
         Else
-            H02301.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H02301.Text))
+            H02301.Text = String.Format("{0:#,###,###,##0}", CDec(H02301.Text))
         End If
         '売上高 02-40-1-02 機関内合計（02-40-1-①）
         H02401.Text = StrConv(H02401.Text, VbStrConv.Narrow)
@@ -154,7 +154,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H02401
             End If
         Else
-            H02401.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H02401.Text))
+            H02401.Text = String.Format("{0:#,###,###,##0}", CDec(H02401.Text))
         End If
         '売上高 02-50-1-02 機関内合計（02-50-1-①）
         H02501.Text = StrConv(H02501.Text, VbStrConv.Narrow)
@@ -165,7 +165,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H02501
             End If
         Else
-            H02501.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H02501.Text))
+            H02501.Text = String.Format("{0:#,###,###,##0}", CDec(H02501.Text))
         End If
         '売上高 09-30-1-02 機関内合計（09-30-1-①）
         H09301.Text = StrConv(H09301.Text, VbStrConv.Narrow)
@@ -176,7 +176,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H09301
             End If
         Else
-            H09301.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H09301.Text))
+            H09301.Text = String.Format("{0:#,###,###,##0}", CDec(H09301.Text))
         End If
         '売上高 09-40-1-02 機関内合計（09-40-1-①）
         H09401.Text = StrConv(H09401.Text, VbStrConv.Narrow)
@@ -187,7 +187,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H09401
             End If
         Else
-            H09401.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H09401.Text))
+            H09401.Text = String.Format("{0:#,###,###,##0}", CDec(H09401.Text))
         End If
         '売上高 09-50-1-02 機関内合計（09-50-1-①）
         H09501.Text = StrConv(H09501.Text, VbStrConv.Narrow)
@@ -198,7 +198,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H09501
             End If
         Else
-            H09501.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H09501.Text))
+            H09501.Text = String.Format("{0:#,###,###,##0}", CDec(H09501.Text))
         End If
         '売上高 05-30-1-02 機関内合計（05-30-1-①）
         H05301.Text = StrConv(H05301.Text, VbStrConv.Narrow)
@@ -212,7 +212,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H05301
             End If
         Else
-            H05301.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05301.Text))
+            H05301.Text = String.Format("{0:#,###,###,##0}", CDec(H05301.Text))
         End If
         '売上高 05-40-1-02 機関内合計（05-40-1-①）
         H05401.Text = StrConv(H05401.Text, VbStrConv.Narrow)
@@ -223,7 +223,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H05401
             End If
         Else
-            H05401.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05401.Text))
+            H05401.Text = String.Format("{0:#,###,###,##0}", CDec(H05401.Text))
         End If
         '売上高 05-50-1-02 機関内合計（05-50-1-①）
         H05501.Text = StrConv(H05501.Text, VbStrConv.Narrow)
@@ -234,7 +234,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H05501
             End If
         Else
-            H05501.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05501.Text))
+            H05501.Text = String.Format("{0:#,###,###,##0}", CDec(H05501.Text))
         End If
         '売上高 04-10-1-02 機関内合計（04-10-1-①）
         H04101.Text = StrConv(H04101.Text, VbStrConv.Narrow)
@@ -249,7 +249,7 @@ Partial Public Class 基022F1画
             ' The 04-10 item is the one kind formatted with "0" instead of the grouped pattern. It
             ' is rounded to a whole number with no thousands separators, so 1234.6 becomes "1235"
             ' and 12345 stays "12345". Its error handling is the same as for every other field.
-            H04101.Text = String.Format("{0:0}", Decimal.Parse(H04101.Text))
+            H04101.Text = String.Format("{0:0}", CDec(H04101.Text))
         End If
         '売上高 06-30-1-02 機関内合計（06-30-1-①）
         H06301.Text = StrConv(H06301.Text, VbStrConv.Narrow)
@@ -260,7 +260,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H06301
             End If
         Else
-            H06301.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H06301.Text))
+            H06301.Text = String.Format("{0:#,###,###,##0}", CDec(H06301.Text))
         End If
         '売上高 06-40-1-02 機関内合計（06-40-1-①）
         H06401.Text = StrConv(H06401.Text, VbStrConv.Narrow)
@@ -271,7 +271,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H06401
             End If
         Else
-            H06401.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H06401.Text))
+            H06401.Text = String.Format("{0:#,###,###,##0}", CDec(H06401.Text))
         End If
         '売上高 06-50-1-02 機関内合計（06-50-1-①）
         H06501.Text = StrConv(H06501.Text, VbStrConv.Narrow)
@@ -282,7 +282,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H06501
             End If
         Else
-            H06501.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H06501.Text))
+            H06501.Text = String.Format("{0:#,###,###,##0}", CDec(H06501.Text))
         End If
         '売上高 05-70-1-02 機関内合計（05-70-1-①）
         H05701.Text = StrConv(H05701.Text, VbStrConv.Narrow)
@@ -293,7 +293,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H05701
             End If
         Else
-            H05701.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05701.Text))
+            H05701.Text = String.Format("{0:#,###,###,##0}", CDec(H05701.Text))
         End If
         '売上高 05-80-1-02 機関内合計（05-80-1-①）
         H05801.Text = StrConv(H05801.Text, VbStrConv.Narrow)
@@ -304,7 +304,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H05801
             End If
         Else
-            H05801.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05801.Text))
+            H05801.Text = String.Format("{0:#,###,###,##0}", CDec(H05801.Text))
         End If
         '売上高 05-90-1-02 機関内合計（05-90-1-①）
         H05901.Text = StrConv(H05901.Text, VbStrConv.Narrow)
@@ -315,7 +315,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H05901
             End If
         Else
-            H05901.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05901.Text))
+            H05901.Text = String.Format("{0:#,###,###,##0}", CDec(H05901.Text))
         End If
         '売上高 11-30-1-02 機関内合計（11-30-1-①）
         H11301.Text = StrConv(H11301.Text, VbStrConv.Narrow)
@@ -326,7 +326,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H11301
             End If
         Else
-            H11301.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H11301.Text))
+            H11301.Text = String.Format("{0:#,###,###,##0}", CDec(H11301.Text))
         End If
         '売上高 11-40-1-02 機関内合計（11-40-1-①）
         H11401.Text = StrConv(H11401.Text, VbStrConv.Narrow)
@@ -337,7 +337,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H11401
             End If
         Else
-            H11401.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H11401.Text))
+            H11401.Text = String.Format("{0:#,###,###,##0}", CDec(H11401.Text))
         End If
         '売上高 11-50-1-02 機関内合計（11-50-1-①）
         H11501.Text = StrConv(H11501.Text, VbStrConv.Narrow)
@@ -348,7 +348,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H11501
             End If
         Else
-            H11501.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H11501.Text))
+            H11501.Text = String.Format("{0:#,###,###,##0}", CDec(H11501.Text))
         End If
         '売上高 01-30-1-03 機関内合計（01-30-1-②）
         H01302.Text = StrConv(H01302.Text, VbStrConv.Narrow)
@@ -361,7 +361,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H01302
             End If
         Else
-            H01302.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01302.Text))
+            H01302.Text = String.Format("{0:#,###,###,##0}", CDec(H01302.Text))
         End If
         '売上高 01-40-1-03 機関内合計（01-40-1-②）
         H01402.Text = StrConv(H01402.Text, VbStrConv.Narrow)
@@ -372,7 +372,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H01402
             End If
         Else
-            H01402.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01402.Text))
+            H01402.Text = String.Format("{0:#,###,###,##0}", CDec(H01402.Text))
         End If
         '売上高 01-50-1-03 機関内合計（01-50-1-②）
         H01502.Text = StrConv(H01502.Text, VbStrConv.Narrow)
@@ -383,7 +383,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H01502
             End If
         Else
-            H01502.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01502.Text))
+            H01502.Text = String.Format("{0:#,###,###,##0}", CDec(H01502.Text))
         End If
         '売上高 01-10-1-03 機関内合計（01-10-1-②）
         H01102.Text = StrConv(H01102.Text, VbStrConv.Narrow)
@@ -394,7 +394,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H01102
             End If
         Else
-            H01102.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01102.Text))
+            H01102.Text = String.Format("{0:#,###,###,##0}", CDec(H01102.Text))
         End If
         '売上高 01-20-1-03 機関内合計（01-20-1-②）
         H01202.Text = StrConv(H01202.Text, VbStrConv.Narrow)
@@ -405,7 +405,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H01202
             End If
         Else
-            H01202.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01202.Text))
+            H01202.Text = String.Format("{0:#,###,###,##0}", CDec(H01202.Text))
         End If
         '売上高 01-70-1-03 機関内合計（01-70-1-②）
         H01702.Text = StrConv(H01702.Text, VbStrConv.Narrow)
@@ -416,7 +416,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H01702
             End If
         Else
-            H01702.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01702.Text))
+            H01702.Text = String.Format("{0:#,###,###,##0}", CDec(H01702.Text))
         End If
         '売上高 01-80-1-03 機関内合計（01-80-1-②）
         H01802.Text = StrConv(H01802.Text, VbStrConv.Narrow)
@@ -427,7 +427,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H01802
             End If
         Else
-            H01802.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01802.Text))
+            H01802.Text = String.Format("{0:#,###,###,##0}", CDec(H01802.Text))
         End If
         '売上高 01-90-1-03 機関内合計（01-90-1-②）
         H01902.Text = StrConv(H01902.Text, VbStrConv.Narrow)
@@ -438,7 +438,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H01902
             End If
         Else
-            H01902.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01902.Text))
+            H01902.Text = String.Format("{0:#,###,###,##0}", CDec(H01902.Text))
         End If
         '売上高 02-30-1-03 機関内合計（02-30-1-②）
         H02302.Text = StrConv(H02302.Text, VbStrConv.Narrow)
@@ -449,7 +449,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H02302
             End If
         Else
-            H02302.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H02302.Text))
+            H02302.Text = String.Format("{0:#,###,###,##0}", CDec(H02302.Text))
         End If
         '売上高 02-40-1-03 機関内合計（02-40-1-②）
         H02402.Text = StrConv(H02402.Text, VbStrConv.Narrow)
@@ -460,7 +460,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H02402
             End If
         Else
-            H02402.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H02402.Text))
+            H02402.Text = String.Format("{0:#,###,###,##0}", CDec(H02402.Text))
         End If
         '売上高 02-50-1-03 機関内合計（02-50-1-②）
         H02502.Text = StrConv(H02502.Text, VbStrConv.Narrow)
@@ -471,7 +471,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H02502
             End If
         Else
-            H02502.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H02502.Text))
+            H02502.Text = String.Format("{0:#,###,###,##0}", CDec(H02502.Text))
         End If
         '売上高 09-30-1-03 機関内合計（09-30-1-②）
         H09302.Text = StrConv(H09302.Text, VbStrConv.Narrow)
@@ -482,7 +482,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H09302
             End If
         Else
-            H09302.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H09302.Text))
+            H09302.Text = String.Format("{0:#,###,###,##0}", CDec(H09302.Text))
         End If
         '売上高 09-40-1-03 機関内合計（09-40-1-②）
         H09402.Text = StrConv(H09402.Text, VbStrConv.Narrow)
@@ -493,7 +493,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H09402
             End If
         Else
-            H09402.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H09402.Text))
+            H09402.Text = String.Format("{0:#,###,###,##0}", CDec(H09402.Text))
         End If
         '売上高 09-50-1-03 機関内合計（09-50-1-②）
         H09502.Text = StrConv(H09502.Text, VbStrConv.Narrow)
@@ -504,7 +504,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H09502
             End If
         Else
-            H09502.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H09502.Text))
+            H09502.Text = String.Format("{0:#,###,###,##0}", CDec(H09502.Text))
         End If
         '売上高 05-30-1-03 機関内合計（05-30-1-②）
         H05302.Text = StrConv(H05302.Text, VbStrConv.Narrow)
@@ -515,7 +515,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H05302
             End If
         Else
-            H05302.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05302.Text))
+            H05302.Text = String.Format("{0:#,###,###,##0}", CDec(H05302.Text))
         End If
         '売上高 05-40-1-03 機関内合計（05-40-1-②）
         H05402.Text = StrConv(H05402.Text, VbStrConv.Narrow)
@@ -526,7 +526,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H05402
             End If
         Else
-            H05402.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05402.Text))
+            H05402.Text = String.Format("{0:#,###,###,##0}", CDec(H05402.Text))
         End If
         '売上高 05-50-1-03 機関内合計（05-50-1-②）
         H05502.Text = StrConv(H05502.Text, VbStrConv.Narrow)
@@ -537,7 +537,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H05502
             End If
         Else
-            H05502.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05502.Text))
+            H05502.Text = String.Format("{0:#,###,###,##0}", CDec(H05502.Text))
         End If
         '売上高 04-10-1-03 機関内合計（04-10-1-②）
         H04102.Text = StrConv(H04102.Text, VbStrConv.Narrow)
@@ -550,7 +550,7 @@ Partial Public Class 基022F1画
         Else
             ' Second-set 04-10 uses the whole-number "0" pattern with no separators, the same as
             ' the first set. 2500.4 becomes "2500".
-            H04102.Text = String.Format("{0:0}", Decimal.Parse(H04102.Text))
+            H04102.Text = String.Format("{0:0}", CDec(H04102.Text))
         End If
         '売上高 06-30-1-03 機関内合計（06-30-1-②）
         H06302.Text = StrConv(H06302.Text, VbStrConv.Narrow)
@@ -561,7 +561,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H06302
             End If
         Else
-            H06302.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H06302.Text))
+            H06302.Text = String.Format("{0:#,###,###,##0}", CDec(H06302.Text))
         End If
         '売上高 06-40-1-03 機関内合計（06-40-1-②）
         H06402.Text = StrConv(H06402.Text, VbStrConv.Narrow)
@@ -572,7 +572,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H06402
             End If
         Else
-            H06402.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H06402.Text))
+            H06402.Text = String.Format("{0:#,###,###,##0}", CDec(H06402.Text))
         End If
         '売上高 06-50-1-03 機関内合計（06-50-1-②）
         H06502.Text = StrConv(H06502.Text, VbStrConv.Narrow)
@@ -583,7 +583,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H06502
             End If
         Else
-            H06502.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H06502.Text))
+            H06502.Text = String.Format("{0:#,###,###,##0}", CDec(H06502.Text))
         End If
         '売上高 05-70-1-03 機関内合計（05-70-1-②）
         H05702.Text = StrConv(H05702.Text, VbStrConv.Narrow)
@@ -594,7 +594,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H05702
             End If
         Else
-            H05702.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05702.Text))
+            H05702.Text = String.Format("{0:#,###,###,##0}", CDec(H05702.Text))
         End If
         '売上高 05-80-1-03 機関内合計（05-80-1-②）
         H05802.Text = StrConv(H05802.Text, VbStrConv.Narrow)
@@ -605,7 +605,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H05802
             End If
         Else
-            H05802.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05802.Text))
+            H05802.Text = String.Format("{0:#,###,###,##0}", CDec(H05802.Text))
         End If
         '売上高 05-90-1-03 機関内合計（05-90-1-②）
         H05902.Text = StrConv(H05902.Text, VbStrConv.Narrow)
@@ -616,7 +616,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H05902
             End If
         Else
-            H05902.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05902.Text))
+            H05902.Text = String.Format("{0:#,###,###,##0}", CDec(H05902.Text))
         End If
         '売上高 11-30-1-03 機関内合計（11-30-1-②）
         H11302.Text = StrConv(H11302.Text, VbStrConv.Narrow)
@@ -627,7 +627,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H11302
             End If
         Else
-            H11302.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H11302.Text))
+            H11302.Text = String.Format("{0:#,###,###,##0}", CDec(H11302.Text))
         End If
         '売上高 11-40-1-03 機関内合計（11-40-1-②）
         H11402.Text = StrConv(H11402.Text, VbStrConv.Narrow)
@@ -638,7 +638,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H11402
             End If
         Else
-            H11402.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H11402.Text))
+            H11402.Text = String.Format("{0:#,###,###,##0}", CDec(H11402.Text))
         End If
         '売上高 11-50-1-03 機関内合計（11-50-1-②）
         H11502.Text = StrConv(H11502.Text, VbStrConv.Narrow)
@@ -649,7 +649,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H11502
             End If
         Else
-            H11502.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H11502.Text))
+            H11502.Text = String.Format("{0:#,###,###,##0}", CDec(H11502.Text))
         End If
         '売上高 01-30-1-04 機関内合計（01-30-1-③）
         H01303.Text = StrConv(H01303.Text, VbStrConv.Narrow)
@@ -662,7 +662,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H01303
             End If
         Else
-            H01303.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01303.Text))
+            H01303.Text = String.Format("{0:#,###,###,##0}", CDec(H01303.Text))
         End If
         '売上高 01-40-1-04 機関内合計（01-40-1-③）
         H01403.Text = StrConv(H01403.Text, VbStrConv.Narrow)
@@ -673,7 +673,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H01403
             End If
         Else
-            H01403.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01403.Text))
+            H01403.Text = String.Format("{0:#,###,###,##0}", CDec(H01403.Text))
         End If
         '売上高 01-50-1-04 機関内合計（01-50-1-③）
         H01503.Text = StrConv(H01503.Text, VbStrConv.Narrow)
@@ -684,7 +684,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H01503
             End If
         Else
-            H01503.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01503.Text))
+            H01503.Text = String.Format("{0:#,###,###,##0}", CDec(H01503.Text))
         End If
         '売上高 01-10-1-04 機関内合計（01-10-1-③）
         H01103.Text = StrConv(H01103.Text, VbStrConv.Narrow)
@@ -695,7 +695,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H01103
             End If
         Else
-            H01103.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01103.Text))
+            H01103.Text = String.Format("{0:#,###,###,##0}", CDec(H01103.Text))
         End If
         '売上高 01-20-1-04 機関内合計（01-20-1-③）
         H01203.Text = StrConv(H01203.Text, VbStrConv.Narrow)
@@ -706,7 +706,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H01203
             End If
         Else
-            H01203.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01203.Text))
+            H01203.Text = String.Format("{0:#,###,###,##0}", CDec(H01203.Text))
         End If
         '売上高 01-70-1-04 機関内合計（01-70-1-③）
         H01703.Text = StrConv(H01703.Text, VbStrConv.Narrow)
@@ -717,7 +717,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H01703
             End If
         Else
-            H01703.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01703.Text))
+            H01703.Text = String.Format("{0:#,###,###,##0}", CDec(H01703.Text))
         End If
         '売上高 01-80-1-04 機関内合計（01-80-1-③）
         H01803.Text = StrConv(H01803.Text, VbStrConv.Narrow)
@@ -728,7 +728,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H01803
             End If
         Else
-            H01803.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01803.Text))
+            H01803.Text = String.Format("{0:#,###,###,##0}", CDec(H01803.Text))
         End If
         '売上高 01-90-1-04 機関内合計（01-90-1-③）
         H01903.Text = StrConv(H01903.Text, VbStrConv.Narrow)
@@ -739,7 +739,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H01903
             End If
         Else
-            H01903.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01903.Text))
+            H01903.Text = String.Format("{0:#,###,###,##0}", CDec(H01903.Text))
         End If
         '売上高 02-30-1-04 機関内合計（02-30-1-③）
         H02303.Text = StrConv(H02303.Text, VbStrConv.Narrow)
@@ -750,7 +750,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H02303
             End If
         Else
-            H02303.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H02303.Text))
+            H02303.Text = String.Format("{0:#,###,###,##0}", CDec(H02303.Text))
         End If
         '売上高 02-40-1-04 機関内合計（02-40-1-③）
         H02403.Text = StrConv(H02403.Text, VbStrConv.Narrow)
@@ -761,7 +761,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H02403
             End If
         Else
-            H02403.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H02403.Text))
+            H02403.Text = String.Format("{0:#,###,###,##0}", CDec(H02403.Text))
         End If
         '売上高 02-50-1-04 機関内合計（02-50-1-③）
         H02503.Text = StrConv(H02503.Text, VbStrConv.Narrow)
@@ -772,7 +772,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H02503
             End If
         Else
-            H02503.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H02503.Text))
+            H02503.Text = String.Format("{0:#,###,###,##0}", CDec(H02503.Text))
         End If
         '売上高 09-30-1-04 機関内合計（09-30-1-③）
         H09303.Text = StrConv(H09303.Text, VbStrConv.Narrow)
@@ -783,7 +783,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H09303
             End If
         Else
-            H09303.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H09303.Text))
+            H09303.Text = String.Format("{0:#,###,###,##0}", CDec(H09303.Text))
         End If
         '売上高 09-40-1-04 機関内合計（09-40-1-③）
         H09403.Text = StrConv(H09403.Text, VbStrConv.Narrow)
@@ -794,7 +794,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H09403
             End If
         Else
-            H09403.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H09403.Text))
+            H09403.Text = String.Format("{0:#,###,###,##0}", CDec(H09403.Text))
         End If
         '売上高 09-50-1-04 機関内合計（09-50-1-③）
         H09503.Text = StrConv(H09503.Text, VbStrConv.Narrow)
@@ -805,7 +805,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H09503
             End If
         Else
-            H09503.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H09503.Text))
+            H09503.Text = String.Format("{0:#,###,###,##0}", CDec(H09503.Text))
         End If
         '売上高 05-30-1-04 機関内合計（05-30-1-③）
         H05303.Text = StrConv(H05303.Text, VbStrConv.Narrow)
@@ -816,7 +816,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H05303
             End If
         Else
-            H05303.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05303.Text))
+            H05303.Text = String.Format("{0:#,###,###,##0}", CDec(H05303.Text))
         End If
         '売上高 05-40-1-04 機関内合計（05-40-1-③）
         H05403.Text = StrConv(H05403.Text, VbStrConv.Narrow)
@@ -827,7 +827,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H05403
             End If
         Else
-            H05403.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05403.Text))
+            H05403.Text = String.Format("{0:#,###,###,##0}", CDec(H05403.Text))
         End If
         '売上高 05-50-1-04 機関内合計（05-50-1-③）
         H05503.Text = StrConv(H05503.Text, VbStrConv.Narrow)
@@ -838,7 +838,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H05503
             End If
         Else
-            H05503.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05503.Text))
+            H05503.Text = String.Format("{0:#,###,###,##0}", CDec(H05503.Text))
         End If
         '売上高 04-10-1-04 機関内合計（04-10-1-③）
         H04103.Text = StrConv(H04103.Text, VbStrConv.Narrow)
@@ -850,7 +850,7 @@ Partial Public Class 基022F1画
             End If
         Else
             ' Third-set 04-10 also uses the whole-number "0" pattern with no separators.
-            H04103.Text = String.Format("{0:0}", Decimal.Parse(H04103.Text))
+            H04103.Text = String.Format("{0:0}", CDec(H04103.Text))
         End If
         '売上高 06-30-1-04 機関内合計（06-30-1-③）
         H06303.Text = StrConv(H06303.Text, VbStrConv.Narrow)
@@ -861,7 +861,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H06303
             End If
         Else
-            H06303.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H06303.Text))
+            H06303.Text = String.Format("{0:#,###,###,##0}", CDec(H06303.Text))
         End If
         '売上高 06-40-1-04 機関内合計（06-40-1-③）
         H06403.Text = StrConv(H06403.Text, VbStrConv.Narrow)
@@ -872,7 +872,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H06403
             End If
         Else
-            H06403.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H06403.Text))
+            H06403.Text = String.Format("{0:#,###,###,##0}", CDec(H06403.Text))
         End If
         '売上高 06-50-1-04 機関内合計（06-50-1-③）
         H06503.Text = StrConv(H06503.Text, VbStrConv.Narrow)
@@ -883,7 +883,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H06503
             End If
         Else
-            H06503.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H06503.Text))
+            H06503.Text = String.Format("{0:#,###,###,##0}", CDec(H06503.Text))
         End If
         '売上高 05-70-1-04 機関内合計（05-70-1-③）
         H05703.Text = StrConv(H05703.Text, VbStrConv.Narrow)
@@ -894,7 +894,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H05703
             End If
         Else
-            H05703.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05703.Text))
+            H05703.Text = String.Format("{0:#,###,###,##0}", CDec(H05703.Text))
         End If
         '売上高 05-80-1-04 機関内合計（05-80-1-③）
         H05803.Text = StrConv(H05803.Text, VbStrConv.Narrow)
@@ -905,7 +905,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H05803
             End If
         Else
-            H05803.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05803.Text))
+            H05803.Text = String.Format("{0:#,###,###,##0}", CDec(H05803.Text))
         End If
         '売上高 05-90-1-04 機関内合計（05-90-1-③）
         H05903.Text = StrConv(H05903.Text, VbStrConv.Narrow)
@@ -916,7 +916,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H05903
             End If
         Else
-            H05903.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05903.Text))
+            H05903.Text = String.Format("{0:#,###,###,##0}", CDec(H05903.Text))
         End If
         '売上高 11-30-1-04 機関内合計（11-30-1-③）
         H11303.Text = StrConv(H11303.Text, VbStrConv.Narrow)
@@ -927,7 +927,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H11303
             End If
         Else
-            H11303.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H11303.Text))
+            H11303.Text = String.Format("{0:#,###,###,##0}", CDec(H11303.Text))
         End If
         '売上高 11-40-1-04 機関内合計（11-40-1-③）
         H11403.Text = StrConv(H11403.Text, VbStrConv.Narrow)
@@ -938,7 +938,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H11403
             End If
         Else
-            H11403.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H11403.Text))
+            H11403.Text = String.Format("{0:#,###,###,##0}", CDec(H11403.Text))
         End If
         '売上高 11-50-1-04 機関内合計（11-50-1-③）
         H11503.Text = StrConv(H11503.Text, VbStrConv.Narrow)
@@ -949,7 +949,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H11503
             End If
         Else
-            H11503.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H11503.Text))
+            H11503.Text = String.Format("{0:#,###,###,##0}", CDec(H11503.Text))
         End If
         '売上高 01-30-1-05 機関内合計（01-30-1-④）
         H01304.Text = StrConv(H01304.Text, VbStrConv.Narrow)
@@ -962,7 +962,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H01304
             End If
         Else
-            H01304.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01304.Text))
+            H01304.Text = String.Format("{0:#,###,###,##0}", CDec(H01304.Text))
         End If
         '売上高 01-40-1-05 機関内合計（01-40-1-④）
         H01404.Text = StrConv(H01404.Text, VbStrConv.Narrow)
@@ -973,7 +973,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H01404
             End If
         Else
-            H01404.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01404.Text))
+            H01404.Text = String.Format("{0:#,###,###,##0}", CDec(H01404.Text))
         End If
         '売上高 01-50-1-05 機関内合計（01-50-1-④）
         H01504.Text = StrConv(H01504.Text, VbStrConv.Narrow)
@@ -984,7 +984,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H01504
             End If
         Else
-            H01504.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01504.Text))
+            H01504.Text = String.Format("{0:#,###,###,##0}", CDec(H01504.Text))
         End If
         '売上高 01-10-1-05 機関内合計（01-10-1-④）
         H01104.Text = StrConv(H01104.Text, VbStrConv.Narrow)
@@ -995,7 +995,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H01104
             End If
         Else
-            H01104.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01104.Text))
+            H01104.Text = String.Format("{0:#,###,###,##0}", CDec(H01104.Text))
         End If
         '売上高 01-20-1-05 機関内合計（01-20-1-④）
         H01204.Text = StrConv(H01204.Text, VbStrConv.Narrow)
@@ -1006,7 +1006,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H01204
             End If
         Else
-            H01204.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01204.Text))
+            H01204.Text = String.Format("{0:#,###,###,##0}", CDec(H01204.Text))
         End If
         '売上高 01-70-1-05 機関内合計（01-70-1-④）
         H01704.Text = StrConv(H01704.Text, VbStrConv.Narrow)
@@ -1017,7 +1017,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H01704
             End If
         Else
-            H01704.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01704.Text))
+            H01704.Text = String.Format("{0:#,###,###,##0}", CDec(H01704.Text))
         End If
         '売上高 01-80-1-05 機関内合計（01-80-1-④）
         H01804.Text = StrConv(H01804.Text, VbStrConv.Narrow)
@@ -1028,7 +1028,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H01804
             End If
         Else
-            H01804.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01804.Text))
+            H01804.Text = String.Format("{0:#,###,###,##0}", CDec(H01804.Text))
         End If
         '売上高 01-90-1-05 機関内合計（01-90-1-④）
         H01904.Text = StrConv(H01904.Text, VbStrConv.Narrow)
@@ -1039,7 +1039,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H01904
             End If
         Else
-            H01904.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01904.Text))
+            H01904.Text = String.Format("{0:#,###,###,##0}", CDec(H01904.Text))
         End If
         '売上高 02-30-1-05 機関内合計（02-30-1-④）
         H02304.Text = StrConv(H02304.Text, VbStrConv.Narrow)
@@ -1050,7 +1050,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H02304
             End If
         Else
-            H02304.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H02304.Text))
+            H02304.Text = String.Format("{0:#,###,###,##0}", CDec(H02304.Text))
         End If
         '売上高 02-40-1-05 機関内合計（02-40-1-④）
         H02404.Text = StrConv(H02404.Text, VbStrConv.Narrow)
@@ -1061,7 +1061,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H02404
             End If
         Else
-            H02404.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H02404.Text))
+            H02404.Text = String.Format("{0:#,###,###,##0}", CDec(H02404.Text))
         End If
         '売上高 02-50-1-05 機関内合計（02-50-1-④）
         H02504.Text = StrConv(H02504.Text, VbStrConv.Narrow)
@@ -1072,7 +1072,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H02504
             End If
         Else
-            H02504.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H02504.Text))
+            H02504.Text = String.Format("{0:#,###,###,##0}", CDec(H02504.Text))
         End If
         '売上高 09-30-1-05 機関内合計（09-30-1-④）
         H09304.Text = StrConv(H09304.Text, VbStrConv.Narrow)
@@ -1083,7 +1083,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H09304
             End If
         Else
-            H09304.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H09304.Text))
+            H09304.Text = String.Format("{0:#,###,###,##0}", CDec(H09304.Text))
         End If
         '売上高 09-40-1-05 機関内合計（09-40-1-④）
         H09404.Text = StrConv(H09404.Text, VbStrConv.Narrow)
@@ -1094,7 +1094,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H09404
             End If
         Else
-            H09404.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H09404.Text))
+            H09404.Text = String.Format("{0:#,###,###,##0}", CDec(H09404.Text))
         End If
         '売上高 09-50-1-05 機関内合計（09-50-1-④）
         H09504.Text = StrConv(H09504.Text, VbStrConv.Narrow)
@@ -1105,7 +1105,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H09504
             End If
         Else
-            H09504.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H09504.Text))
+            H09504.Text = String.Format("{0:#,###,###,##0}", CDec(H09504.Text))
         End If
         '売上高 05-30-1-05 機関内合計（05-30-1-④）
         H05304.Text = StrConv(H05304.Text, VbStrConv.Narrow)
@@ -1116,7 +1116,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H05304
             End If
         Else
-            H05304.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05304.Text))
+            H05304.Text = String.Format("{0:#,###,###,##0}", CDec(H05304.Text))
         End If
         '売上高 05-40-1-05 機関内合計（05-40-1-④）
         H05404.Text = StrConv(H05404.Text, VbStrConv.Narrow)
@@ -1127,7 +1127,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H05404
             End If
         Else
-            H05404.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05404.Text))
+            H05404.Text = String.Format("{0:#,###,###,##0}", CDec(H05404.Text))
         End If
         '売上高 05-50-1-05 機関内合計（05-50-1-④）
         H05504.Text = StrConv(H05504.Text, VbStrConv.Narrow)
@@ -1138,7 +1138,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H05504
             End If
         Else
-            H05504.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05504.Text))
+            H05504.Text = String.Format("{0:#,###,###,##0}", CDec(H05504.Text))
         End If
         '売上高 04-10-1-05 機関内合計（04-10-1-④）
         H04104.Text = StrConv(H04104.Text, VbStrConv.Narrow)
@@ -1150,7 +1150,7 @@ Partial Public Class 基022F1画
             End If
         Else
             ' Fourth-set 04-10 also uses the whole-number "0" pattern with no separators.
-            H04104.Text = String.Format("{0:0}", Decimal.Parse(H04104.Text))
+            H04104.Text = String.Format("{0:0}", CDec(H04104.Text))
         End If
         '売上高 06-30-1-05 機関内合計（06-30-1-④）
         H06304.Text = StrConv(H06304.Text, VbStrConv.Narrow)
@@ -1161,7 +1161,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H06304
             End If
         Else
-            H06304.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H06304.Text))
+            H06304.Text = String.Format("{0:#,###,###,##0}", CDec(H06304.Text))
         End If
         '売上高 06-40-1-05 機関内合計（06-40-1-④）
         H06404.Text = StrConv(H06404.Text, VbStrConv.Narrow)
@@ -1172,7 +1172,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H06404
             End If
         Else
-            H06404.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H06404.Text))
+            H06404.Text = String.Format("{0:#,###,###,##0}", CDec(H06404.Text))
         End If
         '売上高 06-50-1-05 機関内合計（06-50-1-④）
         H06504.Text = StrConv(H06504.Text, VbStrConv.Narrow)
@@ -1183,7 +1183,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H06504
             End If
         Else
-            H06504.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H06504.Text))
+            H06504.Text = String.Format("{0:#,###,###,##0}", CDec(H06504.Text))
         End If
         '売上高 05-70-1-05 機関内合計（05-70-1-④）
         H05704.Text = StrConv(H05704.Text, VbStrConv.Narrow)
@@ -1194,7 +1194,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H05704
             End If
         Else
-            H05704.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05704.Text))
+            H05704.Text = String.Format("{0:#,###,###,##0}", CDec(H05704.Text))
         End If
         '売上高 05-80-1-05 機関内合計（05-80-1-④）
         H05804.Text = StrConv(H05804.Text, VbStrConv.Narrow)
@@ -1205,7 +1205,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H05804
             End If
         Else
-            H05804.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05804.Text))
+            H05804.Text = String.Format("{0:#,###,###,##0}", CDec(H05804.Text))
         End If
         '売上高 05-90-1-05 機関内合計（05-90-1-④）
         H05904.Text = StrConv(H05904.Text, VbStrConv.Narrow)
@@ -1216,7 +1216,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H05904
             End If
         Else
-            H05904.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05904.Text))
+            H05904.Text = String.Format("{0:#,###,###,##0}", CDec(H05904.Text))
         End If
         '売上高 11-30-1-05 機関内合計（11-30-1-④）
         H11304.Text = StrConv(H11304.Text, VbStrConv.Narrow)
@@ -1227,7 +1227,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H11304
             End If
         Else
-            H11304.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H11304.Text))
+            H11304.Text = String.Format("{0:#,###,###,##0}", CDec(H11304.Text))
         End If
         '売上高 11-40-1-05 機関内合計（11-40-1-④）
         H11404.Text = StrConv(H11404.Text, VbStrConv.Narrow)
@@ -1238,7 +1238,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H11404
             End If
         Else
-            H11404.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H11404.Text))
+            H11404.Text = String.Format("{0:#,###,###,##0}", CDec(H11404.Text))
         End If
         '売上高 11-50-1-05 機関内合計（11-50-1-④）
         H11504.Text = StrConv(H11504.Text, VbStrConv.Narrow)
@@ -1251,7 +1251,7 @@ Partial Public Class 基022F1画
                 err_ctrl = H11504
             End If
         Else
-            H11504.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H11504.Text))
+            H11504.Text = String.Format("{0:#,###,###,##0}", CDec(H11504.Text))
         End If
         ' This runs after all 108 fields are processed. By the time the warning appears, every
         ' field already holds its final text: reformatted if valid, "0" if not.

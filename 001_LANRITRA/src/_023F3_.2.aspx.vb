@@ -554,7 +554,7 @@ Public Class 基023F3画
         Else
             ' The value is reformatted with thousands separators and rounded to a whole number.
             ' For example "1234.6" becomes "1,235".
-            H07101.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H07101.Text))        '3桁ごとカンマ
+            H07101.Text = String.Format("{0:###,###,###,##0}", CDec(H07101.Text))        '3桁ごとカンマ
         End If
 
         H07801.Text = StrConv(H07801.Text, VbStrConv.Narrow, 0)    'ナロー（半角）に変換
@@ -565,7 +565,7 @@ Public Class 基023F3画
                 set_focus = H07801
             End If
         Else
-            H07801.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H07801.Text))        '3桁ごとカンマ
+            H07801.Text = String.Format("{0:###,###,###,##0}", CDec(H07801.Text))        '3桁ごとカンマ
         End If
 
         H07901.Text = StrConv(H07901.Text, VbStrConv.Narrow, 0)    'ナロー（半角）に変換
@@ -576,7 +576,7 @@ Public Class 基023F3画
                 set_focus = H07901
             End If
         Else
-            H07901.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H07901.Text))        '3桁ごとカンマ
+            H07901.Text = String.Format("{0:###,###,###,##0}", CDec(H07901.Text))        '3桁ごとカンマ
         End If
 
         H08001.Text = StrConv(H08001.Text, VbStrConv.Narrow, 0)    'ナロー（半角）に変換
@@ -587,7 +587,7 @@ Public Class 基023F3画
                 set_focus = H08001
             End If
         Else
-            H08001.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08001.Text))        '3桁ごとカンマ
+            H08001.Text = String.Format("{0:###,###,###,##0}", CDec(H08001.Text))        '3桁ごとカンマ
         End If
 
         H08101.Text = StrConv(H08101.Text, VbStrConv.Narrow, 0)    'ナロー（半角）に変換
@@ -598,7 +598,7 @@ Public Class 基023F3画
                 set_focus = H08101
             End If
         Else
-            H08101.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08101.Text))        '3桁ごとカンマ
+            H08101.Text = String.Format("{0:###,###,###,##0}", CDec(H08101.Text))        '3桁ごとカンマ
         End If
 
         H08801.Text = StrConv(H08801.Text, VbStrConv.Narrow, 0)    'ナロー（半角）に変換
@@ -609,7 +609,7 @@ Public Class 基023F3画
                 set_focus = H08801
             End If
         Else
-            H08801.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08801.Text))        '3桁ごとカンマ
+            H08801.Text = String.Format("{0:###,###,###,##0}", CDec(H08801.Text))        '3桁ごとカンマ
         End If
 
         H08901.Text = StrConv(H08901.Text, VbStrConv.Narrow, 0)    'ナロー（半角）に変換
@@ -620,7 +620,7 @@ Public Class 基023F3画
                 set_focus = H08901
             End If
         Else
-            H08901.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08901.Text))        '3桁ごとカンマ
+            H08901.Text = String.Format("{0:###,###,###,##0}", CDec(H08901.Text))        '3桁ごとカンマ
         End If
 
         H09001.Text = StrConv(H09001.Text, VbStrConv.Narrow, 0)    'ナロー（半角）に変換
@@ -631,7 +631,7 @@ Public Class 基023F3画
                 set_focus = H09001
             End If
         Else
-            H09001.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H09001.Text))        '3桁ごとカンマ
+            H09001.Text = String.Format("{0:###,###,###,##0}", CDec(H09001.Text))        '3桁ごとカンマ
         End If
 
         H07102.Text = StrConv(H07102.Text, VbStrConv.Narrow, 0)    'ナロー（半角）に変換
@@ -642,7 +642,7 @@ Public Class 基023F3画
                 set_focus = H07102
             End If
         Else
-            H07102.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H07102.Text))        '3桁ごとカンマ
+            H07102.Text = String.Format("{0:###,###,###,##0}", CDec(H07102.Text))        '3桁ごとカンマ
         End If
 
         H07802.Text = StrConv(H07802.Text, VbStrConv.Narrow, 0)    'ナロー（半角）に変換
@@ -653,7 +653,7 @@ Public Class 基023F3画
                 set_focus = H07802
             End If
         Else
-            H07802.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H07802.Text))        '3桁ごとカンマ
+            H07802.Text = String.Format("{0:###,###,###,##0}", CDec(H07802.Text))        '3桁ごとカンマ
         End If
 
         H07902.Text = StrConv(H07902.Text, VbStrConv.Narrow, 0)    'ナロー（半角）に変換
@@ -664,7 +664,7 @@ Public Class 基023F3画
                 set_focus = H07902
             End If
         Else
-            H07902.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H07902.Text))        '3桁ごとカンマ
+            H07902.Text = String.Format("{0:###,###,###,##0}", CDec(H07902.Text))        '3桁ごとカンマ
         End If
 
         H08002.Text = StrConv(H08002.Text, VbStrConv.Narrow, 0)    'ナロー（半角）に変換
@@ -675,7 +675,7 @@ Public Class 基023F3画
                 set_focus = H08002
             End If
         Else
-            H08002.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08002.Text))        '3桁ごとカンマ
+            H08002.Text = String.Format("{0:###,###,###,##0}", CDec(H08002.Text))        '3桁ごとカンマ
         End If
 
         H08102.Text = StrConv(H08102.Text, VbStrConv.Narrow, 0)    'ナロー（半角）に変換
@@ -686,7 +686,7 @@ Public Class 基023F3画
                 set_focus = H08102
             End If
         Else
-            H08102.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08102.Text))        '3桁ごとカンマ
+            H08102.Text = String.Format("{0:###,###,###,##0}", CDec(H08102.Text))        '3桁ごとカンマ
         End If
 
         H08802.Text = StrConv(H08802.Text, VbStrConv.Narrow, 0)    'ナロー（半角）に変換
@@ -697,7 +697,7 @@ Public Class 基023F3画
                 set_focus = H08802
             End If
         Else
-            H08802.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08802.Text))        '3桁ごとカンマ
+            H08802.Text = String.Format("{0:###,###,###,##0}", CDec(H08802.Text))        '3桁ごとカンマ
         End If
 
         H08902.Text = StrConv(H08902.Text, VbStrConv.Narrow, 0)    'ナロー（半角）に変換
@@ -708,7 +708,7 @@ Public Class 基023F3画
                 set_focus = H08902
             End If
         Else
-            H08902.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08902.Text))        '3桁ごとカンマ
+            H08902.Text = String.Format("{0:###,###,###,##0}", CDec(H08902.Text))        '3桁ごとカンマ
         End If
 
         H09002.Text = StrConv(H09002.Text, VbStrConv.Narrow, 0)    'ナロー（半角）に変換
@@ -719,7 +719,7 @@ Public Class 基023F3画
                 set_focus = H09002
             End If
         Else
-            H09002.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H09002.Text))        '3桁ごとカンマ
+            H09002.Text = String.Format("{0:###,###,###,##0}", CDec(H09002.Text))        '3桁ごとカンマ
         End If
 
         H07103.Text = StrConv(H07103.Text, VbStrConv.Narrow, 0)    'ナロー（半角）に変換
@@ -730,7 +730,7 @@ Public Class 基023F3画
                 set_focus = H07103
             End If
         Else
-            H07103.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H07103.Text))        '3桁ごとカンマ
+            H07103.Text = String.Format("{0:###,###,###,##0}", CDec(H07103.Text))        '3桁ごとカンマ
         End If
 
         H07803.Text = StrConv(H07803.Text, VbStrConv.Narrow, 0)    'ナロー（半角）に変換
@@ -741,7 +741,7 @@ Public Class 基023F3画
                 set_focus = H07803
             End If
         Else
-            H07803.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H07803.Text))        '3桁ごとカンマ
+            H07803.Text = String.Format("{0:###,###,###,##0}", CDec(H07803.Text))        '3桁ごとカンマ
         End If
 
         H07903.Text = StrConv(H07903.Text, VbStrConv.Narrow, 0)    'ナロー（半角）に変換
@@ -752,7 +752,7 @@ Public Class 基023F3画
                 set_focus = H07903
             End If
         Else
-            H07903.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H07903.Text))        '3桁ごとカンマ
+            H07903.Text = String.Format("{0:###,###,###,##0}", CDec(H07903.Text))        '3桁ごとカンマ
         End If
 
         H08003.Text = StrConv(H08003.Text, VbStrConv.Narrow, 0)    'ナロー（半角）に変換
@@ -763,7 +763,7 @@ Public Class 基023F3画
                 set_focus = H08003
             End If
         Else
-            H08003.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08003.Text))        '3桁ごとカンマ
+            H08003.Text = String.Format("{0:###,###,###,##0}", CDec(H08003.Text))        '3桁ごとカンマ
         End If
 
         H08103.Text = StrConv(H08103.Text, VbStrConv.Narrow, 0)    'ナロー（半角）に変換
@@ -774,7 +774,7 @@ Public Class 基023F3画
                 set_focus = H08103
             End If
         Else
-            H08103.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08103.Text))        '3桁ごとカンマ
+            H08103.Text = String.Format("{0:###,###,###,##0}", CDec(H08103.Text))        '3桁ごとカンマ
         End If
 
         H08803.Text = StrConv(H08803.Text, VbStrConv.Narrow, 0)    'ナロー（半角）に変換
@@ -785,7 +785,7 @@ Public Class 基023F3画
                 set_focus = H08803
             End If
         Else
-            H08803.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08803.Text))        '3桁ごとカンマ
+            H08803.Text = String.Format("{0:###,###,###,##0}", CDec(H08803.Text))        '3桁ごとカンマ
         End If
 
         H08903.Text = StrConv(H08903.Text, VbStrConv.Narrow, 0)    'ナロー（半角）に変換
@@ -796,7 +796,7 @@ Public Class 基023F3画
                 set_focus = H08903
             End If
         Else
-            H08903.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08903.Text))        '3桁ごとカンマ
+            H08903.Text = String.Format("{0:###,###,###,##0}", CDec(H08903.Text))        '3桁ごとカンマ
         End If
 
         H09003.Text = StrConv(H09003.Text, VbStrConv.Narrow, 0)    'ナロー（半角）に変換
@@ -807,7 +807,7 @@ Public Class 基023F3画
                 set_focus = H09003
             End If
         Else
-            H09003.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H09003.Text))        '3桁ごとカンマ
+            H09003.Text = String.Format("{0:###,###,###,##0}", CDec(H09003.Text))        '3桁ごとカンマ
         End If
 
         H07104.Text = StrConv(H07104.Text, VbStrConv.Narrow, 0)    'ナロー（半角）に変換
@@ -818,7 +818,7 @@ Public Class 基023F3画
                 set_focus = H07104
             End If
         Else
-            H07104.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H07104.Text))        '3桁ごとカンマ
+            H07104.Text = String.Format("{0:###,###,###,##0}", CDec(H07104.Text))        '3桁ごとカンマ
         End If
 
         H07804.Text = StrConv(H07804.Text, VbStrConv.Narrow, 0)    'ナロー（半角）に変換
@@ -829,7 +829,7 @@ Public Class 基023F3画
                 set_focus = H07804
             End If
         Else
-            H07804.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H07804.Text))        '3桁ごとカンマ
+            H07804.Text = String.Format("{0:###,###,###,##0}", CDec(H07804.Text))        '3桁ごとカンマ
         End If
 
         H07904.Text = StrConv(H07904.Text, VbStrConv.Narrow, 0)    'ナロー（半角）に変換
@@ -840,7 +840,7 @@ Public Class 基023F3画
                 set_focus = H07904
             End If
         Else
-            H07904.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H07904.Text))        '3桁ごとカンマ
+            H07904.Text = String.Format("{0:###,###,###,##0}", CDec(H07904.Text))        '3桁ごとカンマ
         End If
 
         H08004.Text = StrConv(H08004.Text, VbStrConv.Narrow, 0)    'ナロー（半角）に変換
@@ -851,7 +851,7 @@ Public Class 基023F3画
                 set_focus = H08004
             End If
         Else
-            H08004.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08004.Text))        '3桁ごとカンマ
+            H08004.Text = String.Format("{0:###,###,###,##0}", CDec(H08004.Text))        '3桁ごとカンマ
         End If
 
         H08104.Text = StrConv(H08104.Text, VbStrConv.Narrow, 0)    'ナロー（半角）に変換
@@ -862,7 +862,7 @@ Public Class 基023F3画
                 set_focus = H08104
             End If
         Else
-            H08104.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08104.Text))        '3桁ごとカンマ
+            H08104.Text = String.Format("{0:###,###,###,##0}", CDec(H08104.Text))        '3桁ごとカンマ
         End If
 
         H08804.Text = StrConv(H08804.Text, VbStrConv.Narrow, 0)    'ナロー（半角）に変換
@@ -873,7 +873,7 @@ Public Class 基023F3画
                 set_focus = H08804
             End If
         Else
-            H08804.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08804.Text))        '3桁ごとカンマ
+            H08804.Text = String.Format("{0:###,###,###,##0}", CDec(H08804.Text))        '3桁ごとカンマ
         End If
 
         H08904.Text = StrConv(H08904.Text, VbStrConv.Narrow, 0)    'ナロー（半角）に変換
@@ -884,7 +884,7 @@ Public Class 基023F3画
                 set_focus = H08904
             End If
         Else
-            H08904.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08904.Text))        '3桁ごとカンマ
+            H08904.Text = String.Format("{0:###,###,###,##0}", CDec(H08904.Text))        '3桁ごとカンマ
         End If
 
         H09004.Text = StrConv(H09004.Text, VbStrConv.Narrow, 0)    'ナロー（半角）に変換
@@ -895,7 +895,7 @@ Public Class 基023F3画
                 set_focus = H09004
             End If
         Else
-            H09004.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H09004.Text))        '3桁ごとカンマ
+            H09004.Text = String.Format("{0:###,###,###,##0}", CDec(H09004.Text))        '3桁ごとカンマ
         End If
 
 

@@ -631,7 +631,7 @@ Public Class 基023F3続画
         Else
             ' The format has no decimal places, so a fraction is rounded: "1234.6" becomes
             ' "1,235", and the rounded value is what is saved.
-            H07101.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H07101.Text))
+            H07101.Text = String.Format("{0:###,###,###,##0}", CDec(H07101.Text))
         End If
         'H201
         H07801.Text = StrConv(H07801.Text, VbStrConv.Narrow, 0)
@@ -642,7 +642,7 @@ Public Class 基023F3続画
                 ctl = H07801
             End If
         Else
-            H07801.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H07801.Text))
+            H07801.Text = String.Format("{0:###,###,###,##0}", CDec(H07801.Text))
         End If
         'H301
         H07901.Text = StrConv(H07901.Text, VbStrConv.Narrow, 0)
@@ -653,7 +653,7 @@ Public Class 基023F3続画
                 ctl = H07901
             End If
         Else
-            H07901.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H07901.Text))
+            H07901.Text = String.Format("{0:###,###,###,##0}", CDec(H07901.Text))
         End If
         'H401
         H08001.Text = StrConv(H08001.Text, VbStrConv.Narrow, 0)
@@ -664,7 +664,7 @@ Public Class 基023F3続画
                 ctl = H08001
             End If
         Else
-            H08001.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08001.Text))
+            H08001.Text = String.Format("{0:###,###,###,##0}", CDec(H08001.Text))
         End If
 
         'H111
@@ -676,7 +676,7 @@ Public Class 基023F3続画
                 ctl = H08101
             End If
         Else
-            H08101.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08101.Text))
+            H08101.Text = String.Format("{0:###,###,###,##0}", CDec(H08101.Text))
         End If
 
         'H211
@@ -688,7 +688,7 @@ Public Class 基023F3続画
                 ctl = H08801
             End If
         Else
-            H08801.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08801.Text))
+            H08801.Text = String.Format("{0:###,###,###,##0}", CDec(H08801.Text))
         End If
         'H311
         H08901.Text = StrConv(H08901.Text, VbStrConv.Narrow, 0)
@@ -699,7 +699,7 @@ Public Class 基023F3続画
                 ctl = H08901
             End If
         Else
-            H08901.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08901.Text))
+            H08901.Text = String.Format("{0:###,###,###,##0}", CDec(H08901.Text))
         End If
         'H411
         H09001.Text = StrConv(H09001.Text, VbStrConv.Narrow, 0)
@@ -710,7 +710,7 @@ Public Class 基023F3続画
                 ctl = H09001
             End If
         Else
-            H09001.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H09001.Text))
+            H09001.Text = String.Format("{0:###,###,###,##0}", CDec(H09001.Text))
         End If
 
         '----2段目('--国保年間調定額(一般)保険料税総額(保険)
@@ -723,7 +723,7 @@ Public Class 基023F3続画
                 ctl = H07102
             End If
         Else
-            H07102.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H07102.Text))
+            H07102.Text = String.Format("{0:###,###,###,##0}", CDec(H07102.Text))
         End If
         'H202
         H07802.Text = StrConv(H07802.Text, VbStrConv.Narrow, 0)
@@ -734,7 +734,7 @@ Public Class 基023F3続画
                 ctl = H07802
             End If
         Else
-            H07802.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H07802.Text))
+            H07802.Text = String.Format("{0:###,###,###,##0}", CDec(H07802.Text))
         End If
         'H302
         H07902.Text = StrConv(H07902.Text, VbStrConv.Narrow, 0)
@@ -745,7 +745,7 @@ Public Class 基023F3続画
                 ctl = H07902
             End If
         Else
-            H07902.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H07902.Text))
+            H07902.Text = String.Format("{0:###,###,###,##0}", CDec(H07902.Text))
         End If
         'H402
         H08002.Text = StrConv(H08002.Text, VbStrConv.Narrow, 0)
@@ -756,7 +756,7 @@ Public Class 基023F3続画
                 ctl = H08002
             End If
         Else
-            H08002.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08002.Text))
+            H08002.Text = String.Format("{0:###,###,###,##0}", CDec(H08002.Text))
         End If
 
         'H112
@@ -768,7 +768,7 @@ Public Class 基023F3続画
                 ctl = H08102
             End If
         Else
-            H08102.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08102.Text))
+            H08102.Text = String.Format("{0:###,###,###,##0}", CDec(H08102.Text))
         End If
         'H212
         H08802.Text = StrConv(H08802.Text, VbStrConv.Narrow, 0)
@@ -779,7 +779,7 @@ Public Class 基023F3続画
                 ctl = H08802
             End If
         Else
-            H08802.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08802.Text))
+            H08802.Text = String.Format("{0:###,###,###,##0}", CDec(H08802.Text))
         End If
         'H312
         H08902.Text = StrConv(H08902.Text, VbStrConv.Narrow, 0)
@@ -790,7 +790,7 @@ Public Class 基023F3続画
                 ctl = H08902
             End If
         Else
-            H08902.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08902.Text))
+            H08902.Text = String.Format("{0:###,###,###,##0}", CDec(H08902.Text))
         End If
         'H412
         H09002.Text = StrConv(H09002.Text, VbStrConv.Narrow, 0)
@@ -801,7 +801,7 @@ Public Class 基023F3続画
                 ctl = H09002
             End If
         Else
-            H09002.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H09002.Text))
+            H09002.Text = String.Format("{0:###,###,###,##0}", CDec(H09002.Text))
         End If
 
         '----3段目
@@ -814,7 +814,7 @@ Public Class 基023F3続画
                 ctl = H07103
             End If
         Else
-            H07103.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H07103.Text))
+            H07103.Text = String.Format("{0:###,###,###,##0}", CDec(H07103.Text))
         End If
         'H203
         H07803.Text = StrConv(H07803.Text, VbStrConv.Narrow, 0)
@@ -825,7 +825,7 @@ Public Class 基023F3続画
                 ctl = H07803
             End If
         Else
-            H07803.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H07803.Text))
+            H07803.Text = String.Format("{0:###,###,###,##0}", CDec(H07803.Text))
         End If
         'H303
         H07903.Text = StrConv(H07903.Text, VbStrConv.Narrow, 0)
@@ -836,7 +836,7 @@ Public Class 基023F3続画
                 ctl = H07903
             End If
         Else
-            H07903.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H07903.Text))
+            H07903.Text = String.Format("{0:###,###,###,##0}", CDec(H07903.Text))
         End If
         'H403
         H08003.Text = StrConv(H08003.Text, VbStrConv.Narrow, 0)
@@ -847,7 +847,7 @@ Public Class 基023F3続画
                 ctl = H08003
             End If
         Else
-            H08003.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08003.Text))
+            H08003.Text = String.Format("{0:###,###,###,##0}", CDec(H08003.Text))
         End If
 
         'H113
@@ -859,7 +859,7 @@ Public Class 基023F3続画
                 ctl = H08103
             End If
         Else
-            H08103.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08103.Text))
+            H08103.Text = String.Format("{0:###,###,###,##0}", CDec(H08103.Text))
         End If
         'H213
         H08803.Text = StrConv(H08803.Text, VbStrConv.Narrow, 0)
@@ -870,7 +870,7 @@ Public Class 基023F3続画
                 ctl = H08803
             End If
         Else
-            H08803.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08803.Text))
+            H08803.Text = String.Format("{0:###,###,###,##0}", CDec(H08803.Text))
         End If
         'H313
         H08903.Text = StrConv(H08903.Text, VbStrConv.Narrow, 0)
@@ -881,7 +881,7 @@ Public Class 基023F3続画
                 ctl = H08903
             End If
         Else
-            H08903.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08903.Text))
+            H08903.Text = String.Format("{0:###,###,###,##0}", CDec(H08903.Text))
         End If
         'H413
         H09003.Text = StrConv(H09003.Text, VbStrConv.Narrow, 0)
@@ -892,7 +892,7 @@ Public Class 基023F3続画
                 ctl = H09003
             End If
         Else
-            H09003.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H09003.Text))
+            H09003.Text = String.Format("{0:###,###,###,##0}", CDec(H09003.Text))
         End If
         '----4段目
         'H104
@@ -904,7 +904,7 @@ Public Class 基023F3続画
                 ctl = H07104
             End If
         Else
-            H07104.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H07104.Text))
+            H07104.Text = String.Format("{0:###,###,###,##0}", CDec(H07104.Text))
         End If
         'H204
         H07804.Text = StrConv(H07804.Text, VbStrConv.Narrow, 0)
@@ -915,7 +915,7 @@ Public Class 基023F3続画
                 ctl = H07804
             End If
         Else
-            H07804.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H07804.Text))
+            H07804.Text = String.Format("{0:###,###,###,##0}", CDec(H07804.Text))
         End If
         'H304
         H07904.Text = StrConv(H07904.Text, VbStrConv.Narrow, 0)
@@ -926,7 +926,7 @@ Public Class 基023F3続画
                 ctl = H07904
             End If
         Else
-            H07904.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H07904.Text))
+            H07904.Text = String.Format("{0:###,###,###,##0}", CDec(H07904.Text))
         End If
         'H404
         H08004.Text = StrConv(H08004.Text, VbStrConv.Narrow, 0)
@@ -937,7 +937,7 @@ Public Class 基023F3続画
                 ctl = H08004
             End If
         Else
-            H08004.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08004.Text))
+            H08004.Text = String.Format("{0:###,###,###,##0}", CDec(H08004.Text))
         End If
 
         'H114
@@ -949,7 +949,7 @@ Public Class 基023F3続画
                 ctl = H08104
             End If
         Else
-            H08104.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08104.Text))
+            H08104.Text = String.Format("{0:###,###,###,##0}", CDec(H08104.Text))
         End If
         'H214
         H08804.Text = StrConv(H08804.Text, VbStrConv.Narrow, 0)
@@ -960,7 +960,7 @@ Public Class 基023F3続画
                 ctl = H08804
             End If
         Else
-            H08804.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08804.Text))
+            H08804.Text = String.Format("{0:###,###,###,##0}", CDec(H08804.Text))
         End If
         'H314
         H08904.Text = StrConv(H08904.Text, VbStrConv.Narrow, 0)
@@ -971,7 +971,7 @@ Public Class 基023F3続画
                 ctl = H08904
             End If
         Else
-            H08904.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08904.Text))
+            H08904.Text = String.Format("{0:###,###,###,##0}", CDec(H08904.Text))
         End If
         'H414
         H09004.Text = StrConv(H09004.Text, VbStrConv.Narrow, 0)
@@ -982,7 +982,7 @@ Public Class 基023F3続画
                 ctl = H09004
             End If
         Else
-            H09004.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H09004.Text))
+            H09004.Text = String.Format("{0:###,###,###,##0}", CDec(H09004.Text))
         End If
 
         ' ctl is set whenever flg is, so Focus is never called on Nothing.

@@ -753,7 +753,7 @@ Public Class 基023画
         Else
             ' Formatting rounds to whole units, half away from zero: "12345.5" becomes "12,346"
             ' and "-1234" becomes "-1,234".
-            H011.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H011.Text))
+            H011.Text = String.Format("{0:#,###,###,##0}", CDec(H011.Text))
         End If
 
         H012.Text = StrConv(H012.Text, VbStrConv.Narrow)
@@ -765,7 +765,7 @@ Public Class 基023画
 
             End If
         Else
-            H012.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H012.Text))
+            H012.Text = String.Format("{0:#,###,###,##0}", CDec(H012.Text))
         End If
         H013.Text = StrConv(H013.Text, VbStrConv.Narrow)
         If IsNumeric(H013.Text) = False Then
@@ -776,7 +776,7 @@ Public Class 基023画
 
             End If
         Else
-            H013.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H013.Text))
+            H013.Text = String.Format("{0:#,###,###,##0}", CDec(H013.Text))
         End If
         H014.Text = StrConv(H014.Text, VbStrConv.Narrow)
         If IsNumeric(H014.Text) = False Then
@@ -787,7 +787,7 @@ Public Class 基023画
 
             End If
         Else
-            H014.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H014.Text))
+            H014.Text = String.Format("{0:#,###,###,##0}", CDec(H014.Text))
         End If
 
         H015.Text = StrConv(H015.Text, VbStrConv.Narrow)
@@ -798,7 +798,7 @@ Public Class 基023画
                 focus_ctl = H015
             End If
         Else
-            H015.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H015.Text))
+            H015.Text = String.Format("{0:#,###,###,##0}", CDec(H015.Text))
         End If
 
         H017.Text = StrConv(H017.Text, VbStrConv.Narrow)
@@ -810,7 +810,7 @@ Public Class 基023画
 
             End If
         Else
-            H017.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H017.Text))
+            H017.Text = String.Format("{0:#,###,###,##0}", CDec(H017.Text))
         End If
         H018.Text = StrConv(H018.Text, VbStrConv.Narrow)
         If IsNumeric(H018.Text) = False Then
@@ -821,7 +821,7 @@ Public Class 基023画
 
             End If
         Else
-            H018.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H018.Text))
+            H018.Text = String.Format("{0:#,###,###,##0}", CDec(H018.Text))
         End If
         H019.Text = StrConv(H019.Text, VbStrConv.Narrow)
         If IsNumeric(H019.Text) = False Then
@@ -832,7 +832,7 @@ Public Class 基023画
 
             End If
         Else
-            H019.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H019.Text))
+            H019.Text = String.Format("{0:#,###,###,##0}", CDec(H019.Text))
         End If
         H041.Text = StrConv(H041.Text, VbStrConv.Narrow)
         If IsNumeric(H041.Text) = False Then
@@ -851,7 +851,7 @@ Public Class 基023画
                     focus_ctl = H041
                 End If
             End If
-            H041.Text = String.Format("{0:0}", Decimal.Parse(H041.Text))
+            H041.Text = String.Format("{0:0}", CDec(H041.Text))
         End If
         H023.Text = StrConv(H023.Text, VbStrConv.Narrow)
         If IsNumeric(H023.Text) = False Then
@@ -862,7 +862,7 @@ Public Class 基023画
 
             End If
         Else
-            H023.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H023.Text))
+            H023.Text = String.Format("{0:#,###,###,##0}", CDec(H023.Text))
         End If
         H024.Text = StrConv(H024.Text, VbStrConv.Narrow)
         If IsNumeric(H024.Text) = False Then
@@ -873,7 +873,7 @@ Public Class 基023画
 
             End If
         Else
-            H024.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H024.Text))
+            H024.Text = String.Format("{0:#,###,###,##0}", CDec(H024.Text))
         End If
         H025.Text = StrConv(H025.Text, VbStrConv.Narrow)
         If IsNumeric(H025.Text) = False Then
@@ -884,7 +884,7 @@ Public Class 基023画
 
             End If
         Else
-            H025.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H025.Text))
+            H025.Text = String.Format("{0:#,###,###,##0}", CDec(H025.Text))
         End If
 
         H027.Text = StrConv(H027.Text, VbStrConv.Narrow)
@@ -896,7 +896,7 @@ Public Class 基023画
             End If
             H027.Text = 0
         Else
-            H027.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H027.Text))
+            H027.Text = String.Format("{0:#,###,###,##0}", CDec(H027.Text))
         End If
 
         H028.Text = StrConv(H028.Text, VbStrConv.Narrow)
@@ -908,7 +908,7 @@ Public Class 基023画
             End If
             H028.Text = 0
         Else
-            H028.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H028.Text))
+            H028.Text = String.Format("{0:#,###,###,##0}", CDec(H028.Text))
         End If
 
         H029.Text = StrConv(H029.Text, VbStrConv.Narrow)
@@ -920,7 +920,7 @@ Public Class 基023画
             End If
             H029.Text = 0
         Else
-            H029.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H029.Text))
+            H029.Text = String.Format("{0:#,###,###,##0}", CDec(H029.Text))
         End If
 
         H056.Text = StrConv(H056.Text, VbStrConv.Narrow)
@@ -934,7 +934,7 @@ Public Class 基023画
         Else
             ' The longer pattern differs only in grouping places that are never reached. Both
             ' group every three digits, so 12345678901 shows as "12,345,678,901" either way.
-            H056.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H056.Text))
+            H056.Text = String.Format("{0:###,###,###,##0}", CDec(H056.Text))
         End If
         H057.Text = StrConv(H057.Text, VbStrConv.Narrow)
         If IsNumeric(H057.Text) = False Then
@@ -945,7 +945,7 @@ Public Class 基023画
             End If
             H057.Text = 0
         Else
-            H057.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H057.Text))
+            H057.Text = String.Format("{0:###,###,###,##0}", CDec(H057.Text))
         End If
         H058.Text = StrConv(H058.Text, VbStrConv.Narrow)
         If IsNumeric(H058.Text) = False Then
@@ -956,7 +956,7 @@ Public Class 基023画
             End If
             H058.Text = 0
         Else
-            H058.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H058.Text))
+            H058.Text = String.Format("{0:###,###,###,##0}", CDec(H058.Text))
         End If
         H059.Text = StrConv(H059.Text, VbStrConv.Narrow)
         If IsNumeric(H059.Text) = False Then
@@ -967,7 +967,7 @@ Public Class 基023画
             End If
             H059.Text = 0
         Else
-            H059.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H059.Text))
+            H059.Text = String.Format("{0:###,###,###,##0}", CDec(H059.Text))
         End If
         H060.Text = StrConv(H060.Text, VbStrConv.Narrow)
         If IsNumeric(H060.Text) = False Then
@@ -978,7 +978,7 @@ Public Class 基023画
             End If
             H060.Text = 0
         Else
-            H060.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H060.Text))
+            H060.Text = String.Format("{0:###,###,###,##0}", CDec(H060.Text))
         End If
         H071.Text = StrConv(H071.Text, VbStrConv.Narrow)
         If IsNumeric(H071.Text) = False Then
@@ -989,7 +989,7 @@ Public Class 基023画
             End If
             H071.Text = 0
         Else
-            H071.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H071.Text))
+            H071.Text = String.Format("{0:###,###,###,##0}", CDec(H071.Text))
         End If
         H078.Text = StrConv(H078.Text, VbStrConv.Narrow)
         If IsNumeric(H078.Text) = False Then
@@ -1000,7 +1000,7 @@ Public Class 基023画
             End If
             H078.Text = 0
         Else
-            H078.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H078.Text))
+            H078.Text = String.Format("{0:###,###,###,##0}", CDec(H078.Text))
         End If
         H079.Text = StrConv(H079.Text, VbStrConv.Narrow)
         If IsNumeric(H079.Text) = False Then
@@ -1011,7 +1011,7 @@ Public Class 基023画
             End If
             H079.Text = 0
         Else
-            H079.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H079.Text))
+            H079.Text = String.Format("{0:###,###,###,##0}", CDec(H079.Text))
         End If
         H080.Text = StrConv(H080.Text, VbStrConv.Narrow)
         If IsNumeric(H080.Text) = False Then
@@ -1022,7 +1022,7 @@ Public Class 基023画
             End If
             H080.Text = 0
         Else
-            H080.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H080.Text))
+            H080.Text = String.Format("{0:###,###,###,##0}", CDec(H080.Text))
         End If
         H081.Text = StrConv(H081.Text, VbStrConv.Narrow)
         If IsNumeric(H081.Text) = False Then
@@ -1033,7 +1033,7 @@ Public Class 基023画
             End If
             H081.Text = 0
         Else
-            H081.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H081.Text))
+            H081.Text = String.Format("{0:###,###,###,##0}", CDec(H081.Text))
         End If
         H088.Text = StrConv(H088.Text, VbStrConv.Narrow)
         If IsNumeric(H088.Text) = False Then
@@ -1044,7 +1044,7 @@ Public Class 基023画
             End If
             H088.Text = 0
         Else
-            H088.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H088.Text))
+            H088.Text = String.Format("{0:###,###,###,##0}", CDec(H088.Text))
         End If
         H089.Text = StrConv(H089.Text, VbStrConv.Narrow)
         If IsNumeric(H089.Text) = False Then
@@ -1055,7 +1055,7 @@ Public Class 基023画
             End If
             H089.Text = 0
         Else
-            H089.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H089.Text))
+            H089.Text = String.Format("{0:###,###,###,##0}", CDec(H089.Text))
         End If
         H090.Text = StrConv(H090.Text, VbStrConv.Narrow)
         If IsNumeric(H090.Text) = False Then
@@ -1066,7 +1066,7 @@ Public Class 基023画
             End If
             H090.Text = 0
         Else
-            H090.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H090.Text))
+            H090.Text = String.Format("{0:###,###,###,##0}", CDec(H090.Text))
         End If
 
         H091.Text = StrConv(H091.Text, VbStrConv.Narrow)
@@ -1078,7 +1078,7 @@ Public Class 基023画
             End If
             H091.Text = 0
         Else
-            H091.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H091.Text))
+            H091.Text = String.Format("{0:###,###,###,##0}", CDec(H091.Text))
         End If
         H092.Text = StrConv(H092.Text, VbStrConv.Narrow)
         If IsNumeric(H092.Text) = False Then
@@ -1089,7 +1089,7 @@ Public Class 基023画
             End If
             H092.Text = 0
         Else
-            H092.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H092.Text))
+            H092.Text = String.Format("{0:###,###,###,##0}", CDec(H092.Text))
         End If
         H094.Text = StrConv(H094.Text, VbStrConv.Narrow)
         If IsNumeric(H094.Text) = False Then
@@ -1100,7 +1100,7 @@ Public Class 基023画
             End If
             H094.Text = 0
         Else
-            H094.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H094.Text))
+            H094.Text = String.Format("{0:###,###,###,##0}", CDec(H094.Text))
         End If
         H095.Text = StrConv(H095.Text, VbStrConv.Narrow)
         If IsNumeric(H095.Text) = False Then
@@ -1111,7 +1111,7 @@ Public Class 基023画
             End If
             H095.Text = 0
         Else
-            H095.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H095.Text))
+            H095.Text = String.Format("{0:###,###,###,##0}", CDec(H095.Text))
         End If
         H097.Text = StrConv(H097.Text, VbStrConv.Narrow)
         If IsNumeric(H097.Text) = False Then
@@ -1122,7 +1122,7 @@ Public Class 基023画
             End If
             H097.Text = 0
         Else
-            H097.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H097.Text))
+            H097.Text = String.Format("{0:###,###,###,##0}", CDec(H097.Text))
         End If
         H098.Text = StrConv(H098.Text, VbStrConv.Narrow)
         If IsNumeric(H098.Text) = False Then
@@ -1133,7 +1133,7 @@ Public Class 基023画
             End If
             H098.Text = 0
         Else
-            H098.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H098.Text))
+            H098.Text = String.Format("{0:###,###,###,##0}", CDec(H098.Text))
         End If
         H111.Text = StrConv(H111.Text, VbStrConv.Narrow)
         If IsNumeric(H111.Text) = False Then
@@ -1144,7 +1144,7 @@ Public Class 基023画
             End If
             H111.Text = 0
         Else
-            H111.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H111.Text))
+            H111.Text = String.Format("{0:###,###,###,##0}", CDec(H111.Text))
         End If
         H112.Text = StrConv(H112.Text, VbStrConv.Narrow)
         If IsNumeric(H112.Text) = False Then
@@ -1155,7 +1155,7 @@ Public Class 基023画
             End If
             H112.Text = 0
         Else
-            H112.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H112.Text))
+            H112.Text = String.Format("{0:###,###,###,##0}", CDec(H112.Text))
         End If
         H114.Text = StrConv(H114.Text, VbStrConv.Narrow)
         If IsNumeric(H114.Text) = False Then
@@ -1166,7 +1166,7 @@ Public Class 基023画
             End If
             H114.Text = 0
         Else
-            H114.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H114.Text))
+            H114.Text = String.Format("{0:###,###,###,##0}", CDec(H114.Text))
         End If
         H115.Text = StrConv(H115.Text, VbStrConv.Narrow)
         If IsNumeric(H115.Text) = False Then
@@ -1177,7 +1177,7 @@ Public Class 基023画
             End If
             H115.Text = 0
         Else
-            H115.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H115.Text))
+            H115.Text = String.Format("{0:###,###,###,##0}", CDec(H115.Text))
         End If
         H117.Text = StrConv(H117.Text, VbStrConv.Narrow)
         If IsNumeric(H117.Text) = False Then
@@ -1188,7 +1188,7 @@ Public Class 基023画
             End If
             H117.Text = 0
         Else
-            H117.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H117.Text))
+            H117.Text = String.Format("{0:###,###,###,##0}", CDec(H117.Text))
         End If
         H118.Text = StrConv(H118.Text, VbStrConv.Narrow)
         If IsNumeric(H118.Text) = False Then
@@ -1199,7 +1199,7 @@ Public Class 基023画
             End If
             H118.Text = 0
         Else
-            H118.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H118.Text))
+            H118.Text = String.Format("{0:###,###,###,##0}", CDec(H118.Text))
         End If
 
         ' focus_ctl is set whenever focus_flag is, so Focus is never called on Nothing here.

@@ -54,7 +54,7 @@ Partial Public Class 基024F1画
             ' 1234.6 becomes 1,235 because the fraction is rounded, not cut off. Decimal.Parse
             ' accepts group separators, so a box that already shows 1,234 reads back as 1234 once
             ' it passes IsNumeric, and the same text comes out again.
-            H01301.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01301.Text))
+            H01301.Text = String.Format("{0:#,###,###,##0}", CDec(H01301.Text))
         End If
         '01401 金額
         H01401.Text = StrConv(H01401.Text, VbStrConv.Narrow)
@@ -65,7 +65,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H01401
             End If
         Else
-            H01401.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01401.Text))
+            H01401.Text = String.Format("{0:#,###,###,##0}", CDec(H01401.Text))
         End If
         '01501 金額
         H01501.Text = StrConv(H01501.Text, VbStrConv.Narrow)
@@ -76,7 +76,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H01501
             End If
         Else
-            H01501.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01501.Text))
+            H01501.Text = String.Format("{0:#,###,###,##0}", CDec(H01501.Text))
         End If
         '01701 金額
         H01701.Text = StrConv(H01701.Text, VbStrConv.Narrow)
@@ -87,7 +87,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H01701
             End If
         Else
-            H01701.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01701.Text))
+            H01701.Text = String.Format("{0:#,###,###,##0}", CDec(H01701.Text))
         End If
         '01801 金額
         H01801.Text = StrConv(H01801.Text, VbStrConv.Narrow)
@@ -98,7 +98,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H01801
             End If
         Else
-            H01801.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01801.Text))
+            H01801.Text = String.Format("{0:#,###,###,##0}", CDec(H01801.Text))
         End If
         '01901 金額
         H01901.Text = StrConv(H01901.Text, VbStrConv.Narrow)
@@ -109,7 +109,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H01901
             End If
         Else
-            H01901.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01901.Text))
+            H01901.Text = String.Format("{0:#,###,###,##0}", CDec(H01901.Text))
         End If
         '01101 金額
         H01101.Text = StrConv(H01101.Text, VbStrConv.Narrow)
@@ -123,7 +123,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H01101
             End If
         Else
-            H01101.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01101.Text))
+            H01101.Text = String.Format("{0:#,###,###,##0}", CDec(H01101.Text))
         End If
         '01201 金額
         H01201.Text = StrConv(H01201.Text, VbStrConv.Narrow)
@@ -134,7 +134,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H01201
             End If
         Else
-            H01201.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01201.Text))
+            H01201.Text = String.Format("{0:#,###,###,##0}", CDec(H01201.Text))
         End If
         '02301 金額
         H02301.Text = StrConv(H02301.Text, VbStrConv.Narrow)
@@ -145,7 +145,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H02301
             End If
         Else
-            H02301.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H02301.Text))
+            H02301.Text = String.Format("{0:#,###,###,##0}", CDec(H02301.Text))
         End If
         '02401 金額
         H02401.Text = StrConv(H02401.Text, VbStrConv.Narrow)
@@ -156,7 +156,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H02401
             End If
         Else
-            H02401.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H02401.Text))
+            H02401.Text = String.Format("{0:#,###,###,##0}", CDec(H02401.Text))
         End If
         '02501 金額
         H02501.Text = StrConv(H02501.Text, VbStrConv.Narrow)
@@ -167,7 +167,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H02501
             End If
         Else
-            H02501.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H02501.Text))
+            H02501.Text = String.Format("{0:#,###,###,##0}", CDec(H02501.Text))
         End If
         '03701 金額
         H03701.Text = StrConv(H03701.Text, VbStrConv.Narrow)
@@ -178,7 +178,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H03701
             End If
         Else
-            H03701.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H03701.Text))
+            H03701.Text = String.Format("{0:#,###,###,##0}", CDec(H03701.Text))
         End If
         '03801 金額
         H03801.Text = StrConv(H03801.Text, VbStrConv.Narrow)
@@ -189,7 +189,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H03801
             End If
         Else
-            H03801.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H03801.Text))
+            H03801.Text = String.Format("{0:#,###,###,##0}", CDec(H03801.Text))
         End If
         '03901 金額
         H03901.Text = StrConv(H03901.Text, VbStrConv.Narrow)
@@ -200,7 +200,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H03901
             End If
         Else
-            H03901.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H03901.Text))
+            H03901.Text = String.Format("{0:#,###,###,##0}", CDec(H03901.Text))
         End If
         '09301 金額
         H09301.Text = StrConv(H09301.Text, VbStrConv.Narrow)
@@ -211,7 +211,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H09301
             End If
         Else
-            H09301.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H09301.Text))
+            H09301.Text = String.Format("{0:#,###,###,##0}", CDec(H09301.Text))
         End If
         '09401 金額
         H09401.Text = StrConv(H09401.Text, VbStrConv.Narrow)
@@ -222,7 +222,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H09401
             End If
         Else
-            H09401.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H09401.Text))
+            H09401.Text = String.Format("{0:#,###,###,##0}", CDec(H09401.Text))
         End If
         '09501 金額
         H09501.Text = StrConv(H09501.Text, VbStrConv.Narrow)
@@ -233,7 +233,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H09501
             End If
         Else
-            H09501.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H09501.Text))
+            H09501.Text = String.Format("{0:#,###,###,##0}", CDec(H09501.Text))
         End If
         '05301 金額
         H05301.Text = StrConv(H05301.Text, VbStrConv.Narrow)
@@ -244,7 +244,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H05301
             End If
         Else
-            H05301.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05301.Text))
+            H05301.Text = String.Format("{0:#,###,###,##0}", CDec(H05301.Text))
         End If
         '05401 金額
         H05401.Text = StrConv(H05401.Text, VbStrConv.Narrow)
@@ -255,7 +255,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H05401
             End If
         Else
-            H05401.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05401.Text))
+            H05401.Text = String.Format("{0:#,###,###,##0}", CDec(H05401.Text))
         End If
         '05501 金額
         H05501.Text = StrConv(H05501.Text, VbStrConv.Narrow)
@@ -266,7 +266,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H05501
             End If
         Else
-            H05501.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05501.Text))
+            H05501.Text = String.Format("{0:#,###,###,##0}", CDec(H05501.Text))
         End If
         '05701 金額
         H05701.Text = StrConv(H05701.Text, VbStrConv.Narrow)
@@ -277,7 +277,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H05701
             End If
         Else
-            H05701.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05701.Text))
+            H05701.Text = String.Format("{0:#,###,###,##0}", CDec(H05701.Text))
         End If
         '05801 金額
         H05801.Text = StrConv(H05801.Text, VbStrConv.Narrow)
@@ -288,7 +288,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H05801
             End If
         Else
-            H05801.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05801.Text))
+            H05801.Text = String.Format("{0:#,###,###,##0}", CDec(H05801.Text))
         End If
         '05901 金額
         H05901.Text = StrConv(H05901.Text, VbStrConv.Narrow)
@@ -299,7 +299,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H05901
             End If
         Else
-            H05901.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05901.Text))
+            H05901.Text = String.Format("{0:#,###,###,##0}", CDec(H05901.Text))
         End If
 
         '04101 金額
@@ -316,7 +316,7 @@ Partial Public Class 基024F1画
             ' This field differs from the others: the 0 mask writes no group separators and no
             ' decimals. So 1234567 stays 1234567 and 12.6 becomes 13. The check and the reset to 0
             ' are the same as for the amount fields.
-            H04101.Text = String.Format("{0:0}", Decimal.Parse(H04101.Text))
+            H04101.Text = String.Format("{0:0}", CDec(H04101.Text))
         End If
         '06301 金額
         H06301.Text = StrConv(H06301.Text, VbStrConv.Narrow)
@@ -327,7 +327,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H06301
             End If
         Else
-            H06301.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H06301.Text))
+            H06301.Text = String.Format("{0:#,###,###,##0}", CDec(H06301.Text))
         End If
 
         '06401 金額
@@ -339,7 +339,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H06401
             End If
         Else
-            H06401.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H06401.Text))
+            H06401.Text = String.Format("{0:#,###,###,##0}", CDec(H06401.Text))
         End If
         '06501 金額
         H06501.Text = StrConv(H06501.Text, VbStrConv.Narrow)
@@ -350,7 +350,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H06501
             End If
         Else
-            H06501.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H06501.Text))
+            H06501.Text = String.Format("{0:#,###,###,##0}", CDec(H06501.Text))
         End If
         '07701 金額
         H07701.Text = StrConv(H07701.Text, VbStrConv.Narrow)
@@ -361,7 +361,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H07701
             End If
         Else
-            H07701.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H07701.Text))
+            H07701.Text = String.Format("{0:#,###,###,##0}", CDec(H07701.Text))
         End If
         '07801 金額
         H07801.Text = StrConv(H07801.Text, VbStrConv.Narrow)
@@ -372,7 +372,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H07801
             End If
         Else
-            H07801.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H07801.Text))
+            H07801.Text = String.Format("{0:#,###,###,##0}", CDec(H07801.Text))
         End If
         '07901 金額
         H07901.Text = StrConv(H07901.Text, VbStrConv.Narrow)
@@ -383,7 +383,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H07901
             End If
         Else
-            H07901.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H07901.Text))
+            H07901.Text = String.Format("{0:#,###,###,##0}", CDec(H07901.Text))
         End If
         '11301 金額
         H11301.Text = StrConv(H11301.Text, VbStrConv.Narrow)
@@ -394,7 +394,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H11301
             End If
         Else
-            H11301.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H11301.Text))
+            H11301.Text = String.Format("{0:#,###,###,##0}", CDec(H11301.Text))
         End If
 
         '11401 金額
@@ -406,7 +406,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H11401
             End If
         Else
-            H11401.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H11401.Text))
+            H11401.Text = String.Format("{0:#,###,###,##0}", CDec(H11401.Text))
         End If
 
         '11501 金額
@@ -418,7 +418,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H11501
             End If
         Else
-            H11501.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H11501.Text))
+            H11501.Text = String.Format("{0:#,###,###,##0}", CDec(H11501.Text))
         End If
         '01302 金額
         H01302.Text = StrConv(H01302.Text, VbStrConv.Narrow)
@@ -432,7 +432,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H01302
             End If
         Else
-            H01302.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01302.Text))
+            H01302.Text = String.Format("{0:#,###,###,##0}", CDec(H01302.Text))
         End If
         '01402 金額
         H01402.Text = StrConv(H01402.Text, VbStrConv.Narrow)
@@ -443,7 +443,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H01402
             End If
         Else
-            H01402.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01402.Text))
+            H01402.Text = String.Format("{0:#,###,###,##0}", CDec(H01402.Text))
         End If
         '01502 金額
         H01502.Text = StrConv(H01502.Text, VbStrConv.Narrow)
@@ -454,7 +454,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H01502
             End If
         Else
-            H01502.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01502.Text))
+            H01502.Text = String.Format("{0:#,###,###,##0}", CDec(H01502.Text))
         End If
         '01702 金額
         H01702.Text = StrConv(H01702.Text, VbStrConv.Narrow)
@@ -465,7 +465,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H01702
             End If
         Else
-            H01702.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01702.Text))
+            H01702.Text = String.Format("{0:#,###,###,##0}", CDec(H01702.Text))
         End If
         '01802 金額
         H01802.Text = StrConv(H01802.Text, VbStrConv.Narrow)
@@ -476,7 +476,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H01802
             End If
         Else
-            H01802.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01802.Text))
+            H01802.Text = String.Format("{0:#,###,###,##0}", CDec(H01802.Text))
         End If
         '01902 金額
         H01902.Text = StrConv(H01902.Text, VbStrConv.Narrow)
@@ -487,7 +487,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H01902
             End If
         Else
-            H01902.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01902.Text))
+            H01902.Text = String.Format("{0:#,###,###,##0}", CDec(H01902.Text))
         End If
         '01102 金額
         H01102.Text = StrConv(H01102.Text, VbStrConv.Narrow)
@@ -498,7 +498,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H01102
             End If
         Else
-            H01102.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01102.Text))
+            H01102.Text = String.Format("{0:#,###,###,##0}", CDec(H01102.Text))
         End If
         '01202 金額
         H01202.Text = StrConv(H01202.Text, VbStrConv.Narrow)
@@ -509,7 +509,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H01202
             End If
         Else
-            H01202.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01202.Text))
+            H01202.Text = String.Format("{0:#,###,###,##0}", CDec(H01202.Text))
         End If
         '02302 金額
         H02302.Text = StrConv(H02302.Text, VbStrConv.Narrow)
@@ -520,7 +520,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H02302
             End If
         Else
-            H02302.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H02302.Text))
+            H02302.Text = String.Format("{0:#,###,###,##0}", CDec(H02302.Text))
         End If
         '02402 金額
         H02402.Text = StrConv(H02402.Text, VbStrConv.Narrow)
@@ -531,7 +531,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H02402
             End If
         Else
-            H02402.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H02402.Text))
+            H02402.Text = String.Format("{0:#,###,###,##0}", CDec(H02402.Text))
         End If
         '02502 金額
         H02502.Text = StrConv(H02502.Text, VbStrConv.Narrow)
@@ -542,7 +542,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H02502
             End If
         Else
-            H02502.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H02502.Text))
+            H02502.Text = String.Format("{0:#,###,###,##0}", CDec(H02502.Text))
         End If
         '03702 金額
         H03702.Text = StrConv(H03702.Text, VbStrConv.Narrow)
@@ -553,7 +553,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H03702
             End If
         Else
-            H03702.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H03702.Text))
+            H03702.Text = String.Format("{0:#,###,###,##0}", CDec(H03702.Text))
         End If
         '03802 金額
         H03802.Text = StrConv(H03802.Text, VbStrConv.Narrow)
@@ -564,7 +564,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H03802
             End If
         Else
-            H03802.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H03802.Text))
+            H03802.Text = String.Format("{0:#,###,###,##0}", CDec(H03802.Text))
         End If
         '03902 金額
         H03902.Text = StrConv(H03902.Text, VbStrConv.Narrow)
@@ -575,7 +575,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H03902
             End If
         Else
-            H03902.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H03902.Text))
+            H03902.Text = String.Format("{0:#,###,###,##0}", CDec(H03902.Text))
         End If
         '09302 金額
         H09302.Text = StrConv(H09302.Text, VbStrConv.Narrow)
@@ -586,7 +586,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H09302
             End If
         Else
-            H09302.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H09302.Text))
+            H09302.Text = String.Format("{0:#,###,###,##0}", CDec(H09302.Text))
         End If
         '09402 金額
         H09402.Text = StrConv(H09402.Text, VbStrConv.Narrow)
@@ -597,7 +597,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H09402
             End If
         Else
-            H09402.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H09402.Text))
+            H09402.Text = String.Format("{0:#,###,###,##0}", CDec(H09402.Text))
         End If
         '09502 金額
         H09502.Text = StrConv(H09502.Text, VbStrConv.Narrow)
@@ -608,7 +608,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H09502
             End If
         Else
-            H09502.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H09502.Text))
+            H09502.Text = String.Format("{0:#,###,###,##0}", CDec(H09502.Text))
         End If
         '05302 金額
         H05302.Text = StrConv(H05302.Text, VbStrConv.Narrow)
@@ -619,7 +619,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H05302
             End If
         Else
-            H05302.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05302.Text))
+            H05302.Text = String.Format("{0:#,###,###,##0}", CDec(H05302.Text))
         End If
         '05402 金額
         H05402.Text = StrConv(H05402.Text, VbStrConv.Narrow)
@@ -630,7 +630,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H05402
             End If
         Else
-            H05402.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05402.Text))
+            H05402.Text = String.Format("{0:#,###,###,##0}", CDec(H05402.Text))
         End If
         '05502 金額
         H05502.Text = StrConv(H05502.Text, VbStrConv.Narrow)
@@ -641,7 +641,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H05502
             End If
         Else
-            H05502.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05502.Text))
+            H05502.Text = String.Format("{0:#,###,###,##0}", CDec(H05502.Text))
         End If
         '05702 金額
         H05702.Text = StrConv(H05702.Text, VbStrConv.Narrow)
@@ -652,7 +652,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H05702
             End If
         Else
-            H05702.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05702.Text))
+            H05702.Text = String.Format("{0:#,###,###,##0}", CDec(H05702.Text))
         End If
         '05802 金額
         H05802.Text = StrConv(H05802.Text, VbStrConv.Narrow)
@@ -663,7 +663,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H05802
             End If
         Else
-            H05802.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05802.Text))
+            H05802.Text = String.Format("{0:#,###,###,##0}", CDec(H05802.Text))
         End If
         '05902 金額
         H05902.Text = StrConv(H05902.Text, VbStrConv.Narrow)
@@ -674,7 +674,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H05902
             End If
         Else
-            H05902.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05902.Text))
+            H05902.Text = String.Format("{0:#,###,###,##0}", CDec(H05902.Text))
         End If
 
         '04102 金額
@@ -688,7 +688,7 @@ Partial Public Class 基024F1画
         Else
             ' Same plain format as 04101: no separators and no decimals, so 5000 stays 5000 and
             ' 2.4 becomes 2.
-            H04102.Text = String.Format("{0:0}", Decimal.Parse(H04102.Text))
+            H04102.Text = String.Format("{0:0}", CDec(H04102.Text))
         End If
         '06302 金額
         H06302.Text = StrConv(H06302.Text, VbStrConv.Narrow)
@@ -699,7 +699,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H06302
             End If
         Else
-            H06302.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H06302.Text))
+            H06302.Text = String.Format("{0:#,###,###,##0}", CDec(H06302.Text))
         End If
 
         '06402 金額
@@ -711,7 +711,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H06402
             End If
         Else
-            H06402.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H06402.Text))
+            H06402.Text = String.Format("{0:#,###,###,##0}", CDec(H06402.Text))
         End If
         '06502 金額
         H06502.Text = StrConv(H06502.Text, VbStrConv.Narrow)
@@ -722,7 +722,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H06502
             End If
         Else
-            H06502.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H06502.Text))
+            H06502.Text = String.Format("{0:#,###,###,##0}", CDec(H06502.Text))
         End If
         '07702 金額
         H07702.Text = StrConv(H07702.Text, VbStrConv.Narrow)
@@ -733,7 +733,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H07702
             End If
         Else
-            H07702.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H07702.Text))
+            H07702.Text = String.Format("{0:#,###,###,##0}", CDec(H07702.Text))
         End If
         '07802 金額
         H07802.Text = StrConv(H07802.Text, VbStrConv.Narrow)
@@ -744,7 +744,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H07802
             End If
         Else
-            H07802.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H07802.Text))
+            H07802.Text = String.Format("{0:#,###,###,##0}", CDec(H07802.Text))
         End If
         '07902 金額
         H07902.Text = StrConv(H07902.Text, VbStrConv.Narrow)
@@ -755,7 +755,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H07902
             End If
         Else
-            H07902.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H07902.Text))
+            H07902.Text = String.Format("{0:#,###,###,##0}", CDec(H07902.Text))
         End If
         '11302 金額
         H11302.Text = StrConv(H11302.Text, VbStrConv.Narrow)
@@ -766,7 +766,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H11302
             End If
         Else
-            H11302.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H11302.Text))
+            H11302.Text = String.Format("{0:#,###,###,##0}", CDec(H11302.Text))
         End If
         '11402 金額
         H11402.Text = StrConv(H11402.Text, VbStrConv.Narrow)
@@ -777,7 +777,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H11402
             End If
         Else
-            H11402.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H11402.Text))
+            H11402.Text = String.Format("{0:#,###,###,##0}", CDec(H11402.Text))
         End If
         '11502 金額
         H11502.Text = StrConv(H11502.Text, VbStrConv.Narrow)
@@ -788,7 +788,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H11502
             End If
         Else
-            H11502.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H11502.Text))
+            H11502.Text = String.Format("{0:#,###,###,##0}", CDec(H11502.Text))
         End If
         '01303 金額
         H01303.Text = StrConv(H01303.Text, VbStrConv.Narrow)
@@ -801,7 +801,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H01303
             End If
         Else
-            H01303.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01303.Text))
+            H01303.Text = String.Format("{0:#,###,###,##0}", CDec(H01303.Text))
         End If
         '01403 金額
         H01403.Text = StrConv(H01403.Text, VbStrConv.Narrow)
@@ -812,7 +812,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H01403
             End If
         Else
-            H01403.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01403.Text))
+            H01403.Text = String.Format("{0:#,###,###,##0}", CDec(H01403.Text))
         End If
         '01503 金額
         H01503.Text = StrConv(H01503.Text, VbStrConv.Narrow)
@@ -823,7 +823,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H01503
             End If
         Else
-            H01503.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01503.Text))
+            H01503.Text = String.Format("{0:#,###,###,##0}", CDec(H01503.Text))
         End If
         '01703 金額
         H01703.Text = StrConv(H01703.Text, VbStrConv.Narrow)
@@ -834,7 +834,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H01703
             End If
         Else
-            H01703.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01703.Text))
+            H01703.Text = String.Format("{0:#,###,###,##0}", CDec(H01703.Text))
         End If
         '01803 金額
         H01803.Text = StrConv(H01803.Text, VbStrConv.Narrow)
@@ -845,7 +845,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H01803
             End If
         Else
-            H01803.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01803.Text))
+            H01803.Text = String.Format("{0:#,###,###,##0}", CDec(H01803.Text))
         End If
         '01903 金額
         H01903.Text = StrConv(H01903.Text, VbStrConv.Narrow)
@@ -856,7 +856,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H01903
             End If
         Else
-            H01903.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01903.Text))
+            H01903.Text = String.Format("{0:#,###,###,##0}", CDec(H01903.Text))
         End If
         '01103 金額
         H01103.Text = StrConv(H01103.Text, VbStrConv.Narrow)
@@ -867,7 +867,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H01103
             End If
         Else
-            H01103.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01103.Text))
+            H01103.Text = String.Format("{0:#,###,###,##0}", CDec(H01103.Text))
         End If
         '01203 金額
         H01203.Text = StrConv(H01203.Text, VbStrConv.Narrow)
@@ -878,7 +878,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H01203
             End If
         Else
-            H01203.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01203.Text))
+            H01203.Text = String.Format("{0:#,###,###,##0}", CDec(H01203.Text))
         End If
         '02303 金額
         H02303.Text = StrConv(H02303.Text, VbStrConv.Narrow)
@@ -889,7 +889,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H02303
             End If
         Else
-            H02303.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H02303.Text))
+            H02303.Text = String.Format("{0:#,###,###,##0}", CDec(H02303.Text))
         End If
         '02403 金額
         H02403.Text = StrConv(H02403.Text, VbStrConv.Narrow)
@@ -900,7 +900,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H02403
             End If
         Else
-            H02403.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H02403.Text))
+            H02403.Text = String.Format("{0:#,###,###,##0}", CDec(H02403.Text))
         End If
         '02503 金額
         H02503.Text = StrConv(H02503.Text, VbStrConv.Narrow)
@@ -911,7 +911,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H02503
             End If
         Else
-            H02503.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H02503.Text))
+            H02503.Text = String.Format("{0:#,###,###,##0}", CDec(H02503.Text))
         End If
         '03703 金額
         H03703.Text = StrConv(H03703.Text, VbStrConv.Narrow)
@@ -922,7 +922,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H03703
             End If
         Else
-            H03703.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H03703.Text))
+            H03703.Text = String.Format("{0:#,###,###,##0}", CDec(H03703.Text))
         End If
         '03803 金額
         H03803.Text = StrConv(H03803.Text, VbStrConv.Narrow)
@@ -933,7 +933,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H03803
             End If
         Else
-            H03803.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H03803.Text))
+            H03803.Text = String.Format("{0:#,###,###,##0}", CDec(H03803.Text))
         End If
         '03903 金額
         H03903.Text = StrConv(H03903.Text, VbStrConv.Narrow)
@@ -944,7 +944,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H03903
             End If
         Else
-            H03903.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H03903.Text))
+            H03903.Text = String.Format("{0:#,###,###,##0}", CDec(H03903.Text))
         End If
         '09303 金額
         H09303.Text = StrConv(H09303.Text, VbStrConv.Narrow)
@@ -955,7 +955,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H09303
             End If
         Else
-            H09303.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H09303.Text))
+            H09303.Text = String.Format("{0:#,###,###,##0}", CDec(H09303.Text))
         End If
         '09403 金額
         H09403.Text = StrConv(H09403.Text, VbStrConv.Narrow)
@@ -966,7 +966,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H09403
             End If
         Else
-            H09403.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H09403.Text))
+            H09403.Text = String.Format("{0:#,###,###,##0}", CDec(H09403.Text))
         End If
         '09503 金額
         H09503.Text = StrConv(H09503.Text, VbStrConv.Narrow)
@@ -977,7 +977,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H09503
             End If
         Else
-            H09503.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H09503.Text))
+            H09503.Text = String.Format("{0:#,###,###,##0}", CDec(H09503.Text))
         End If
         '05303 金額
         H05303.Text = StrConv(H05303.Text, VbStrConv.Narrow)
@@ -988,7 +988,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H05303
             End If
         Else
-            H05303.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05303.Text))
+            H05303.Text = String.Format("{0:#,###,###,##0}", CDec(H05303.Text))
         End If
         '05403 金額
         H05403.Text = StrConv(H05403.Text, VbStrConv.Narrow)
@@ -999,7 +999,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H05403
             End If
         Else
-            H05403.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05403.Text))
+            H05403.Text = String.Format("{0:#,###,###,##0}", CDec(H05403.Text))
         End If
         '05503 金額
         H05503.Text = StrConv(H05503.Text, VbStrConv.Narrow)
@@ -1010,7 +1010,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H05503
             End If
         Else
-            H05503.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05503.Text))
+            H05503.Text = String.Format("{0:#,###,###,##0}", CDec(H05503.Text))
         End If
         '05703 金額
         H05703.Text = StrConv(H05703.Text, VbStrConv.Narrow)
@@ -1021,7 +1021,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H05703
             End If
         Else
-            H05703.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05703.Text))
+            H05703.Text = String.Format("{0:#,###,###,##0}", CDec(H05703.Text))
         End If
         '05803 金額
         H05803.Text = StrConv(H05803.Text, VbStrConv.Narrow)
@@ -1032,7 +1032,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H05803
             End If
         Else
-            H05803.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05803.Text))
+            H05803.Text = String.Format("{0:#,###,###,##0}", CDec(H05803.Text))
         End If
         '05903 金額
         H05903.Text = StrConv(H05903.Text, VbStrConv.Narrow)
@@ -1043,7 +1043,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H05903
             End If
         Else
-            H05903.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05903.Text))
+            H05903.Text = String.Format("{0:#,###,###,##0}", CDec(H05903.Text))
         End If
         '04103 金額
         H04103.Text = StrConv(H04103.Text, VbStrConv.Narrow)
@@ -1056,7 +1056,7 @@ Partial Public Class 基024F1画
         Else
             ' Same plain format as 04101: no separators and no decimals, so 5000 stays 5000 and
             ' 2.4 becomes 2.
-            H04103.Text = String.Format("{0:0}", Decimal.Parse(H04103.Text))
+            H04103.Text = String.Format("{0:0}", CDec(H04103.Text))
         End If
         '06303 金額
         H06303.Text = StrConv(H06303.Text, VbStrConv.Narrow)
@@ -1067,7 +1067,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H06303
             End If
         Else
-            H06303.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H06303.Text))
+            H06303.Text = String.Format("{0:#,###,###,##0}", CDec(H06303.Text))
         End If
         '06403 金額
         H06403.Text = StrConv(H06403.Text, VbStrConv.Narrow)
@@ -1078,7 +1078,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H06403
             End If
         Else
-            H06403.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H06403.Text))
+            H06403.Text = String.Format("{0:#,###,###,##0}", CDec(H06403.Text))
         End If
         '06503 金額
         H06503.Text = StrConv(H06503.Text, VbStrConv.Narrow)
@@ -1089,7 +1089,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H06503
             End If
         Else
-            H06503.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H06503.Text))
+            H06503.Text = String.Format("{0:#,###,###,##0}", CDec(H06503.Text))
         End If
         '07703 金額
         H07703.Text = StrConv(H07703.Text, VbStrConv.Narrow)
@@ -1100,7 +1100,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H07703
             End If
         Else
-            H07703.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H07703.Text))
+            H07703.Text = String.Format("{0:#,###,###,##0}", CDec(H07703.Text))
         End If
         '07803 金額
         H07803.Text = StrConv(H07803.Text, VbStrConv.Narrow)
@@ -1111,7 +1111,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H07803
             End If
         Else
-            H07803.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H07803.Text))
+            H07803.Text = String.Format("{0:#,###,###,##0}", CDec(H07803.Text))
         End If
         '07903 金額
         H07903.Text = StrConv(H07903.Text, VbStrConv.Narrow)
@@ -1122,7 +1122,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H07903
             End If
         Else
-            H07903.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H07903.Text))
+            H07903.Text = String.Format("{0:#,###,###,##0}", CDec(H07903.Text))
         End If
         '11303 金額
         H11303.Text = StrConv(H11303.Text, VbStrConv.Narrow)
@@ -1133,7 +1133,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H11303
             End If
         Else
-            H11303.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H11303.Text))
+            H11303.Text = String.Format("{0:#,###,###,##0}", CDec(H11303.Text))
         End If
         '11403 金額
         H11403.Text = StrConv(H11403.Text, VbStrConv.Narrow)
@@ -1144,7 +1144,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H11403
             End If
         Else
-            H11403.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H11403.Text))
+            H11403.Text = String.Format("{0:#,###,###,##0}", CDec(H11403.Text))
         End If
         '11503 金額
         H11503.Text = StrConv(H11503.Text, VbStrConv.Narrow)
@@ -1155,7 +1155,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H11503
             End If
         Else
-            H11503.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H11503.Text))
+            H11503.Text = String.Format("{0:#,###,###,##0}", CDec(H11503.Text))
         End If
         '01304 金額
         H01304.Text = StrConv(H01304.Text, VbStrConv.Narrow)
@@ -1168,7 +1168,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H01304
             End If
         Else
-            H01304.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01304.Text))
+            H01304.Text = String.Format("{0:#,###,###,##0}", CDec(H01304.Text))
         End If
         '01404 金額
         H01404.Text = StrConv(H01404.Text, VbStrConv.Narrow)
@@ -1179,7 +1179,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H01404
             End If
         Else
-            H01404.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01404.Text))
+            H01404.Text = String.Format("{0:#,###,###,##0}", CDec(H01404.Text))
         End If
         '01504 金額
         H01504.Text = StrConv(H01504.Text, VbStrConv.Narrow)
@@ -1190,7 +1190,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H01504
             End If
         Else
-            H01504.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01504.Text))
+            H01504.Text = String.Format("{0:#,###,###,##0}", CDec(H01504.Text))
         End If
         '01704 金額
         H01704.Text = StrConv(H01704.Text, VbStrConv.Narrow)
@@ -1201,7 +1201,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H01704
             End If
         Else
-            H01704.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01704.Text))
+            H01704.Text = String.Format("{0:#,###,###,##0}", CDec(H01704.Text))
         End If
         '01804 金額
         H01804.Text = StrConv(H01804.Text, VbStrConv.Narrow)
@@ -1212,7 +1212,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H01804
             End If
         Else
-            H01804.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01804.Text))
+            H01804.Text = String.Format("{0:#,###,###,##0}", CDec(H01804.Text))
         End If
         '01904 金額
         H01904.Text = StrConv(H01904.Text, VbStrConv.Narrow)
@@ -1223,7 +1223,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H01904
             End If
         Else
-            H01904.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01904.Text))
+            H01904.Text = String.Format("{0:#,###,###,##0}", CDec(H01904.Text))
         End If
         '01104 金額
         H01104.Text = StrConv(H01104.Text, VbStrConv.Narrow)
@@ -1234,7 +1234,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H01104
             End If
         Else
-            H01104.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01104.Text))
+            H01104.Text = String.Format("{0:#,###,###,##0}", CDec(H01104.Text))
         End If
         '01204 金額
         H01204.Text = StrConv(H01204.Text, VbStrConv.Narrow)
@@ -1245,7 +1245,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H01204
             End If
         Else
-            H01204.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01204.Text))
+            H01204.Text = String.Format("{0:#,###,###,##0}", CDec(H01204.Text))
         End If
         '02304 金額
         H02304.Text = StrConv(H02304.Text, VbStrConv.Narrow)
@@ -1256,7 +1256,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H02304
             End If
         Else
-            H02304.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H02304.Text))
+            H02304.Text = String.Format("{0:#,###,###,##0}", CDec(H02304.Text))
         End If
         '02404 金額
         H02404.Text = StrConv(H02404.Text, VbStrConv.Narrow)
@@ -1267,7 +1267,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H02404
             End If
         Else
-            H02404.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H02404.Text))
+            H02404.Text = String.Format("{0:#,###,###,##0}", CDec(H02404.Text))
         End If
         '02504 金額
         H02504.Text = StrConv(H02504.Text, VbStrConv.Narrow)
@@ -1278,7 +1278,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H02504
             End If
         Else
-            H02504.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H02504.Text))
+            H02504.Text = String.Format("{0:#,###,###,##0}", CDec(H02504.Text))
         End If
         '03704 金額
         H03704.Text = StrConv(H03704.Text, VbStrConv.Narrow)
@@ -1289,7 +1289,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H03704
             End If
         Else
-            H03704.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H03704.Text))
+            H03704.Text = String.Format("{0:#,###,###,##0}", CDec(H03704.Text))
         End If
         '03804 金額
         H03804.Text = StrConv(H03804.Text, VbStrConv.Narrow)
@@ -1300,7 +1300,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H03804
             End If
         Else
-            H03804.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H03804.Text))
+            H03804.Text = String.Format("{0:#,###,###,##0}", CDec(H03804.Text))
         End If
         '03904 金額
         H03904.Text = StrConv(H03904.Text, VbStrConv.Narrow)
@@ -1311,7 +1311,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H03904
             End If
         Else
-            H03904.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H03904.Text))
+            H03904.Text = String.Format("{0:#,###,###,##0}", CDec(H03904.Text))
         End If
         '09304 金額
         H09304.Text = StrConv(H09304.Text, VbStrConv.Narrow)
@@ -1322,7 +1322,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H09304
             End If
         Else
-            H09304.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H09304.Text))
+            H09304.Text = String.Format("{0:#,###,###,##0}", CDec(H09304.Text))
         End If
         '09404 金額
         H09404.Text = StrConv(H09404.Text, VbStrConv.Narrow)
@@ -1333,7 +1333,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H09404
             End If
         Else
-            H09404.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H09404.Text))
+            H09404.Text = String.Format("{0:#,###,###,##0}", CDec(H09404.Text))
         End If
         '09504 金額
         H09504.Text = StrConv(H09504.Text, VbStrConv.Narrow)
@@ -1344,7 +1344,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H09504
             End If
         Else
-            H09504.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H09504.Text))
+            H09504.Text = String.Format("{0:#,###,###,##0}", CDec(H09504.Text))
         End If
         '05304 金額
         H05304.Text = StrConv(H05304.Text, VbStrConv.Narrow)
@@ -1355,7 +1355,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H05304
             End If
         Else
-            H05304.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05304.Text))
+            H05304.Text = String.Format("{0:#,###,###,##0}", CDec(H05304.Text))
         End If
         '05404 金額
         H05404.Text = StrConv(H05404.Text, VbStrConv.Narrow)
@@ -1366,7 +1366,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H05404
             End If
         Else
-            H05404.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05404.Text))
+            H05404.Text = String.Format("{0:#,###,###,##0}", CDec(H05404.Text))
         End If
         '05504 金額
         H05504.Text = StrConv(H05504.Text, VbStrConv.Narrow)
@@ -1377,7 +1377,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H05504
             End If
         Else
-            H05504.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05504.Text))
+            H05504.Text = String.Format("{0:#,###,###,##0}", CDec(H05504.Text))
         End If
         '05704 金額
         H05704.Text = StrConv(H05704.Text, VbStrConv.Narrow)
@@ -1388,7 +1388,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H05704
             End If
         Else
-            H05704.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05704.Text))
+            H05704.Text = String.Format("{0:#,###,###,##0}", CDec(H05704.Text))
         End If
         '05804 金額
         H05804.Text = StrConv(H05804.Text, VbStrConv.Narrow)
@@ -1399,7 +1399,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H05804
             End If
         Else
-            H05804.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05804.Text))
+            H05804.Text = String.Format("{0:#,###,###,##0}", CDec(H05804.Text))
         End If
         '05904 金額
         H05904.Text = StrConv(H05904.Text, VbStrConv.Narrow)
@@ -1410,7 +1410,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H05904
             End If
         Else
-            H05904.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05904.Text))
+            H05904.Text = String.Format("{0:#,###,###,##0}", CDec(H05904.Text))
         End If
 
         '04104 金額
@@ -1424,7 +1424,7 @@ Partial Public Class 基024F1画
         Else
             ' Same plain format as 04101: no separators and no decimals, so 5000 stays 5000 and
             ' 2.4 becomes 2.
-            H04104.Text = String.Format("{0:0}", Decimal.Parse(H04104.Text))
+            H04104.Text = String.Format("{0:0}", CDec(H04104.Text))
         End If
         '06304 金額
         H06304.Text = StrConv(H06304.Text, VbStrConv.Narrow)
@@ -1435,7 +1435,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H06304
             End If
         Else
-            H06304.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H06304.Text))
+            H06304.Text = String.Format("{0:#,###,###,##0}", CDec(H06304.Text))
         End If
         '06404 金額
         H06404.Text = StrConv(H06404.Text, VbStrConv.Narrow)
@@ -1446,7 +1446,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H06404
             End If
         Else
-            H06404.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H06404.Text))
+            H06404.Text = String.Format("{0:#,###,###,##0}", CDec(H06404.Text))
         End If
         '06504 金額
         H06504.Text = StrConv(H06504.Text, VbStrConv.Narrow)
@@ -1457,7 +1457,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H06504
             End If
         Else
-            H06504.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H06504.Text))
+            H06504.Text = String.Format("{0:#,###,###,##0}", CDec(H06504.Text))
         End If
         '07704 金額
         H07704.Text = StrConv(H07704.Text, VbStrConv.Narrow)
@@ -1468,7 +1468,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H07704
             End If
         Else
-            H07704.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H07704.Text))
+            H07704.Text = String.Format("{0:#,###,###,##0}", CDec(H07704.Text))
         End If
         '07804 金額
         H07804.Text = StrConv(H07804.Text, VbStrConv.Narrow)
@@ -1479,7 +1479,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H07804
             End If
         Else
-            H07804.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H07804.Text))
+            H07804.Text = String.Format("{0:#,###,###,##0}", CDec(H07804.Text))
         End If
         '07904 金額
         H07904.Text = StrConv(H07904.Text, VbStrConv.Narrow)
@@ -1490,7 +1490,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H07904
             End If
         Else
-            H07904.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H07904.Text))
+            H07904.Text = String.Format("{0:#,###,###,##0}", CDec(H07904.Text))
         End If
         '11304 金額
         H11304.Text = StrConv(H11304.Text, VbStrConv.Narrow)
@@ -1501,7 +1501,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H11304
             End If
         Else
-            H11304.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H11304.Text))
+            H11304.Text = String.Format("{0:#,###,###,##0}", CDec(H11304.Text))
         End If
         '11404 金額
         H11404.Text = StrConv(H11404.Text, VbStrConv.Narrow)
@@ -1512,7 +1512,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H11404
             End If
         Else
-            H11404.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H11404.Text))
+            H11404.Text = String.Format("{0:#,###,###,##0}", CDec(H11404.Text))
         End If
         '11504 金額
         H11504.Text = StrConv(H11504.Text, VbStrConv.Narrow)
@@ -1523,7 +1523,7 @@ Partial Public Class 基024F1画
                 objErrCtrl = H11504
             End If
         Else
-            H11504.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H11504.Text))
+            H11504.Text = String.Format("{0:#,###,###,##0}", CDec(H11504.Text))
         End If
 
         ' The message and focus appear at most once per call, however many fields failed.

@@ -40,7 +40,7 @@ Partial Public Class 基024F1続画
             ' result has to stay acceptable to IsNumeric and Decimal.Parse, because the same text
             ' is checked again on the next postback. Both accept the grouping commas as long as
             ' the culture is the same on both requests.
-            H01301.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01301.Text))
+            H01301.Text = String.Format("{0:#,###,###,##0}", CDec(H01301.Text))
         End If
 
         '01401 事業活動支出合計 ************************
@@ -52,7 +52,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H01401
             End If
         Else
-            H01401.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01401.Text))
+            H01401.Text = String.Format("{0:#,###,###,##0}", CDec(H01401.Text))
         End If
 
         '01501 うち役員報酬 ************************
@@ -64,7 +64,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H01501
             End If
         Else
-            H01501.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01501.Text))
+            H01501.Text = String.Format("{0:#,###,###,##0}", CDec(H01501.Text))
         End If
 
         '01701 うち非常勤職員給与 ************************
@@ -76,7 +76,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H01701
             End If
         Else
-            H01701.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01701.Text))
+            H01701.Text = String.Format("{0:#,###,###,##0}", CDec(H01701.Text))
         End If
 
         '01801 うち短時間勤務職員給与 ************************
@@ -88,7 +88,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H01801
             End If
         Else
-            H01801.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01801.Text))
+            H01801.Text = String.Format("{0:#,###,###,##0}", CDec(H01801.Text))
         End If
 
         '01901 うち期間業務職員給与 ************************
@@ -100,7 +100,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H01901
             End If
         Else
-            H01901.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01901.Text))
+            H01901.Text = String.Format("{0:#,###,###,##0}", CDec(H01901.Text))
         End If
 
         '01101 人件費計（再計算） ************************
@@ -114,7 +114,7 @@ Partial Public Class 基024F1続画
         Else
             ' Checked like a typed amount. No recalculation happens in this method, so whatever
             ' number is in the box is kept and formatted.
-            H01101.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01101.Text))
+            H01101.Text = String.Format("{0:#,###,###,##0}", CDec(H01101.Text))
         End If
 
         '01201 減価償却額 ************************
@@ -126,7 +126,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H01201
             End If
         Else
-            H01201.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01201.Text))
+            H01201.Text = String.Format("{0:#,###,###,##0}", CDec(H01201.Text))
         End If
 
         '02301 支払地代家賃 ************************
@@ -138,7 +138,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H02301
             End If
         Else
-            H02301.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H02301.Text))
+            H02301.Text = String.Format("{0:#,###,###,##0}", CDec(H02301.Text))
         End If
 
         '02401 福利厚生費 ************************
@@ -150,7 +150,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H02401
             End If
         Else
-            H02401.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H02401.Text))
+            H02401.Text = String.Format("{0:#,###,###,##0}", CDec(H02401.Text))
         End If
 
         '02501 通信運搬費 ************************
@@ -162,7 +162,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H02501
             End If
         Else
-            H02501.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H02501.Text))
+            H02501.Text = String.Format("{0:#,###,###,##0}", CDec(H02501.Text))
         End If
 
 
@@ -175,7 +175,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H03701
             End If
         Else
-            H03701.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H03701.Text))
+            H03701.Text = String.Format("{0:#,###,###,##0}", CDec(H03701.Text))
         End If
 
         '03801 雑費 ************************
@@ -187,7 +187,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H03801
             End If
         Else
-            H03801.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H03801.Text))
+            H03801.Text = String.Format("{0:#,###,###,##0}", CDec(H03801.Text))
         End If
 
         '03901 特別支出 ************************
@@ -199,7 +199,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H03901
             End If
         Else
-            H03901.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H03901.Text))
+            H03901.Text = String.Format("{0:#,###,###,##0}", CDec(H03901.Text))
         End If
 
         '09301 事業費 ************************
@@ -211,7 +211,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H09301
             End If
         Else
-            H09301.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H09301.Text))
+            H09301.Text = String.Format("{0:#,###,###,##0}", CDec(H09301.Text))
         End If
 
         '09401 管理費 ************************
@@ -223,7 +223,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H09401
             End If
         Else
-            H09401.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H09401.Text))
+            H09401.Text = String.Format("{0:#,###,###,##0}", CDec(H09401.Text))
         End If
 
         '09501 事業費・管理費計（再計算） ************************
@@ -235,7 +235,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H09501
             End If
         Else
-            H09501.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H09501.Text))
+            H09501.Text = String.Format("{0:#,###,###,##0}", CDec(H09501.Text))
         End If
 
         '05301 就労支援事業収入合計（再計算） ************************
@@ -247,7 +247,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H05301
             End If
         Else
-            H05301.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05301.Text))
+            H05301.Text = String.Format("{0:#,###,###,##0}", CDec(H05301.Text))
         End If
 
         '05401 就労支援事業支出合計 ************************
@@ -259,7 +259,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H05401
             End If
         Else
-            H05401.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05401.Text))
+            H05401.Text = String.Format("{0:#,###,###,##0}", CDec(H05401.Text))
         End If
 
         '05501 就労支援事業収支差額（再計算） ************************
@@ -273,7 +273,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H05501
             End If
         Else
-            H05501.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05501.Text))
+            H05501.Text = String.Format("{0:#,###,###,##0}", CDec(H05501.Text))
         End If
 
         '05701 平均工賃月額　＝　Ｃ÷Ｂ ************************
@@ -287,7 +287,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H05701
             End If
         Else
-            H05701.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05701.Text))
+            H05701.Text = String.Format("{0:#,###,###,##0}", CDec(H05701.Text))
         End If
 
         '05801 加算額 ************************
@@ -299,7 +299,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H05801
             End If
         Else
-            H05801.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05801.Text))
+            H05801.Text = String.Format("{0:#,###,###,##0}", CDec(H05801.Text))
         End If
 
         '05901 工賃変更加算額 ************************
@@ -311,7 +311,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H05901
             End If
         Else
-            H05901.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05901.Text))
+            H05901.Text = String.Format("{0:#,###,###,##0}", CDec(H05901.Text))
         End If
 
         '04101 開始月 ************************
@@ -327,7 +327,7 @@ Partial Public Class 基024F1続画
             ' separators, and the value is rounded to a whole number, so "０４" becomes "4" and
             ' "3.6" becomes "4". Only numeric form is tested here, so values such as 0 or 13 pass
             ' this check. A non-numeric month is reset to 0 like the amounts.
-            H04101.Text = String.Format("{0:0}", Decimal.Parse(H04101.Text))
+            H04101.Text = String.Format("{0:0}", CDec(H04101.Text))
         End If
 
         '06301 期間計 合計（再計算） ************************
@@ -339,7 +339,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H06301
             End If
         Else
-            H06301.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H06301.Text))
+            H06301.Text = String.Format("{0:#,###,###,##0}", CDec(H06301.Text))
         End If
 
         '06401 期間計 加算額から工賃変更加算額を除いた額 ************************
@@ -351,7 +351,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H06401
             End If
         Else
-            H06401.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H06401.Text))
+            H06401.Text = String.Format("{0:#,###,###,##0}", CDec(H06401.Text))
         End If
 
         '06501 期間計 工賃変更加算額 ************************
@@ -363,7 +363,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H06501
             End If
         Else
-            H06501.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H06501.Text))
+            H06501.Text = String.Format("{0:#,###,###,##0}", CDec(H06501.Text))
         End If
 
         '07701 借入金利息補助理念分（再計算） ************************
@@ -375,7 +375,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H07701
             End If
         Else
-            H07701.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H07701.Text))
+            H07701.Text = String.Format("{0:#,###,###,##0}", CDec(H07701.Text))
         End If
 
         '07801 経常経費補助金額（再計算） ************************
@@ -387,7 +387,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H07801
             End If
         Else
-            H07801.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H07801.Text))
+            H07801.Text = String.Format("{0:#,###,###,##0}", CDec(H07801.Text))
         End If
 
         '07901 補助金額計（再計算） ************************
@@ -399,7 +399,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H07901
             End If
         Else
-            H07901.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H07901.Text))
+            H07901.Text = String.Format("{0:#,###,###,##0}", CDec(H07901.Text))
         End If
 
         '11301 合計(H01301+H05301)（再計算） ************************
@@ -413,7 +413,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H11301
             End If
         Else
-            H11301.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H11301.Text))
+            H11301.Text = String.Format("{0:#,###,###,##0}", CDec(H11301.Text))
         End If
 
         '11401 合計(H01401+H05401) ************************
@@ -425,7 +425,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H11401
             End If
         Else
-            H11401.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H11401.Text))
+            H11401.Text = String.Format("{0:#,###,###,##0}", CDec(H11401.Text))
         End If
 
         '11501 合計(H01501+H05501) ************************
@@ -437,7 +437,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H11501
             End If
         Else
-            H11501.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H11501.Text))
+            H11501.Text = String.Format("{0:#,###,###,##0}", CDec(H11501.Text))
         End If
 
         '01302 人件費支出 ************************
@@ -451,7 +451,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H01302
             End If
         Else
-            H01302.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01302.Text))
+            H01302.Text = String.Format("{0:#,###,###,##0}", CDec(H01302.Text))
         End If
 
         '01402 うち本部（事務局）繰入額 ************************
@@ -463,7 +463,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H01402
             End If
         Else
-            H01402.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01402.Text))
+            H01402.Text = String.Format("{0:#,###,###,##0}", CDec(H01402.Text))
         End If
 
         '01502 うち本部（事務局）繰入額 ************************
@@ -475,7 +475,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H01502
             End If
         Else
-            H01502.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01502.Text))
+            H01502.Text = String.Format("{0:#,###,###,##0}", CDec(H01502.Text))
         End If
 
         '01702 うち本部（事務局）繰入額 ************************
@@ -487,7 +487,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H01702
             End If
         Else
-            H01702.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01702.Text))
+            H01702.Text = String.Format("{0:#,###,###,##0}", CDec(H01702.Text))
         End If
 
         '01802 うち本部（事務局）繰入額 ************************
@@ -499,7 +499,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H01802
             End If
         Else
-            H01802.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01802.Text))
+            H01802.Text = String.Format("{0:#,###,###,##0}", CDec(H01802.Text))
         End If
 
         '01902 うち本部（事務局）繰入額 ************************
@@ -511,7 +511,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H01902
             End If
         Else
-            H01902.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01902.Text))
+            H01902.Text = String.Format("{0:#,###,###,##0}", CDec(H01902.Text))
         End If
 
         '01102 人件費支出小計 ************************
@@ -523,7 +523,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H01102
             End If
         Else
-            H01102.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01102.Text))
+            H01102.Text = String.Format("{0:#,###,###,##0}", CDec(H01102.Text))
         End If
 
         '01202 減価償却額 ************************
@@ -535,7 +535,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H01202
             End If
         Else
-            H01202.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01202.Text))
+            H01202.Text = String.Format("{0:#,###,###,##0}", CDec(H01202.Text))
         End If
 
         '02302 支払地代家賃 ************************
@@ -547,7 +547,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H02302
             End If
         Else
-            H02302.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H02302.Text))
+            H02302.Text = String.Format("{0:#,###,###,##0}", CDec(H02302.Text))
         End If
 
         '02402 福利厚生費 ************************
@@ -559,7 +559,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H02402
             End If
         Else
-            H02402.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H02402.Text))
+            H02402.Text = String.Format("{0:#,###,###,##0}", CDec(H02402.Text))
         End If
 
         '02502 通信運搬費 ************************
@@ -571,7 +571,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H02502
             End If
         Else
-            H02502.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H02502.Text))
+            H02502.Text = String.Format("{0:#,###,###,##0}", CDec(H02502.Text))
         End If
 
 
@@ -584,7 +584,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H03702
             End If
         Else
-            H03702.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H03702.Text))
+            H03702.Text = String.Format("{0:#,###,###,##0}", CDec(H03702.Text))
         End If
 
         '03802 雑費 ************************
@@ -596,7 +596,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H03802
             End If
         Else
-            H03802.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H03802.Text))
+            H03802.Text = String.Format("{0:#,###,###,##0}", CDec(H03802.Text))
         End If
 
         '03902 特別支出 ************************
@@ -608,7 +608,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H03902
             End If
         Else
-            H03902.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H03902.Text))
+            H03902.Text = String.Format("{0:#,###,###,##0}", CDec(H03902.Text))
         End If
 
         '09302 事業費 ************************
@@ -620,7 +620,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H09302
             End If
         Else
-            H09302.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H09302.Text))
+            H09302.Text = String.Format("{0:#,###,###,##0}", CDec(H09302.Text))
         End If
 
         '09402 管理費 ************************
@@ -632,7 +632,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H09402
             End If
         Else
-            H09402.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H09402.Text))
+            H09402.Text = String.Format("{0:#,###,###,##0}", CDec(H09402.Text))
         End If
 
         '09502 事業費・管理費計 ************************
@@ -644,7 +644,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H09502
             End If
         Else
-            H09502.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H09502.Text))
+            H09502.Text = String.Format("{0:#,###,###,##0}", CDec(H09502.Text))
         End If
 
         '05302 就労支援事業収入合計 ************************
@@ -656,7 +656,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H05302
             End If
         Else
-            H05302.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05302.Text))
+            H05302.Text = String.Format("{0:#,###,###,##0}", CDec(H05302.Text))
         End If
 
         '05402 就労支援事業支出合計 ************************
@@ -668,7 +668,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H05402
             End If
         Else
-            H05402.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05402.Text))
+            H05402.Text = String.Format("{0:#,###,###,##0}", CDec(H05402.Text))
         End If
 
         '05502 就労支援事業収支差額 ************************
@@ -680,7 +680,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H05502
             End If
         Else
-            H05502.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05502.Text))
+            H05502.Text = String.Format("{0:#,###,###,##0}", CDec(H05502.Text))
         End If
 
         '05702 平均工賃月額　＝　Ｃ÷Ｂ ************************
@@ -692,7 +692,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H05702
             End If
         Else
-            H05702.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05702.Text))
+            H05702.Text = String.Format("{0:#,###,###,##0}", CDec(H05702.Text))
         End If
 
         '05802 加算額 ************************
@@ -704,7 +704,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H05802
             End If
         Else
-            H05802.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05802.Text))
+            H05802.Text = String.Format("{0:#,###,###,##0}", CDec(H05802.Text))
         End If
 
         '05902 工賃変更加算額 ************************
@@ -716,7 +716,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H05902
             End If
         Else
-            H05902.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05902.Text))
+            H05902.Text = String.Format("{0:#,###,###,##0}", CDec(H05902.Text))
         End If
 
         '04102 開始月 ************************
@@ -729,7 +729,7 @@ Partial Public Class 基024F1続画
             End If
         Else
             ' Same whole-number format as H04101, for this column's start month; "０５" becomes "5".
-            H04102.Text = String.Format("{0:0}", Decimal.Parse(H04102.Text))
+            H04102.Text = String.Format("{0:0}", CDec(H04102.Text))
         End If
 
         '06302 期間計 合計 ************************
@@ -741,7 +741,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H06302
             End If
         Else
-            H06302.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H06302.Text))
+            H06302.Text = String.Format("{0:#,###,###,##0}", CDec(H06302.Text))
         End If
 
         '06402 期間計 加算額から工賃変更加算額を除いた額 ************************
@@ -753,7 +753,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H06402
             End If
         Else
-            H06402.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H06402.Text))
+            H06402.Text = String.Format("{0:#,###,###,##0}", CDec(H06402.Text))
         End If
 
         '06502 期間計 工賃変更加算額 ************************
@@ -765,7 +765,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H06502
             End If
         Else
-            H06502.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H06502.Text))
+            H06502.Text = String.Format("{0:#,###,###,##0}", CDec(H06502.Text))
         End If
 
         '07702 借入金利息補助理念分 ************************
@@ -777,7 +777,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H07702
             End If
         Else
-            H07702.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H07702.Text))
+            H07702.Text = String.Format("{0:#,###,###,##0}", CDec(H07702.Text))
         End If
 
         '07802 経常経費補助金額 ************************
@@ -789,7 +789,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H07802
             End If
         Else
-            H07802.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H07802.Text))
+            H07802.Text = String.Format("{0:#,###,###,##0}", CDec(H07802.Text))
         End If
 
         '07902 補助金額計 ************************
@@ -801,7 +801,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H07902
             End If
         Else
-            H07902.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H07902.Text))
+            H07902.Text = String.Format("{0:#,###,###,##0}", CDec(H07902.Text))
         End If
 
         '11302 合計(H01302+H05302) ************************
@@ -813,7 +813,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H11302
             End If
         Else
-            H11302.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H11302.Text))
+            H11302.Text = String.Format("{0:#,###,###,##0}", CDec(H11302.Text))
         End If
 
 
@@ -826,7 +826,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H11402
             End If
         Else
-            H11402.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H11402.Text))
+            H11402.Text = String.Format("{0:#,###,###,##0}", CDec(H11402.Text))
         End If
 
         '11502 合計(H01502+H05502) ************************
@@ -838,7 +838,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H11502
             End If
         Else
-            H11502.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H11502.Text))
+            H11502.Text = String.Format("{0:#,###,###,##0}", CDec(H11502.Text))
         End If
 
         '01303 人件費支出 ************************
@@ -853,7 +853,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H01303
             End If
         Else
-            H01303.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01303.Text))
+            H01303.Text = String.Format("{0:#,###,###,##0}", CDec(H01303.Text))
         End If
 
         '01403 うち本部（事務局）繰入額 ************************
@@ -865,7 +865,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H01403
             End If
         Else
-            H01403.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01403.Text))
+            H01403.Text = String.Format("{0:#,###,###,##0}", CDec(H01403.Text))
         End If
 
         '01503 うち本部（事務局）繰入額 ************************
@@ -877,7 +877,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H01503
             End If
         Else
-            H01503.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01503.Text))
+            H01503.Text = String.Format("{0:#,###,###,##0}", CDec(H01503.Text))
         End If
 
         '01703 うち本部（事務局）繰入額 ************************
@@ -889,7 +889,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H01703
             End If
         Else
-            H01703.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01703.Text))
+            H01703.Text = String.Format("{0:#,###,###,##0}", CDec(H01703.Text))
         End If
 
         '01803 うち本部（事務局）繰入額 ************************
@@ -901,7 +901,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H01803
             End If
         Else
-            H01803.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01803.Text))
+            H01803.Text = String.Format("{0:#,###,###,##0}", CDec(H01803.Text))
         End If
 
         '01903 うち本部（事務局）繰入額 ************************
@@ -913,7 +913,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H01903
             End If
         Else
-            H01903.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01903.Text))
+            H01903.Text = String.Format("{0:#,###,###,##0}", CDec(H01903.Text))
         End If
 
         '01103 人件費支出小計 ************************
@@ -925,7 +925,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H01103
             End If
         Else
-            H01103.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01103.Text))
+            H01103.Text = String.Format("{0:#,###,###,##0}", CDec(H01103.Text))
         End If
 
         '01203 減価償却額 ************************
@@ -937,7 +937,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H01203
             End If
         Else
-            H01203.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01203.Text))
+            H01203.Text = String.Format("{0:#,###,###,##0}", CDec(H01203.Text))
         End If
 
         '02303 支払地代家賃 ************************
@@ -949,7 +949,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H02303
             End If
         Else
-            H02303.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H02303.Text))
+            H02303.Text = String.Format("{0:#,###,###,##0}", CDec(H02303.Text))
         End If
 
         '02403 福利厚生費 ************************
@@ -961,7 +961,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H02403
             End If
         Else
-            H02403.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H02403.Text))
+            H02403.Text = String.Format("{0:#,###,###,##0}", CDec(H02403.Text))
         End If
 
         '02503 通信運搬費 ************************
@@ -973,7 +973,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H02503
             End If
         Else
-            H02503.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H02503.Text))
+            H02503.Text = String.Format("{0:#,###,###,##0}", CDec(H02503.Text))
         End If
 
         '03703 交際費 ************************
@@ -985,7 +985,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H03703
             End If
         Else
-            H03703.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H03703.Text))
+            H03703.Text = String.Format("{0:#,###,###,##0}", CDec(H03703.Text))
         End If
 
         '03803 雑費 ************************
@@ -997,7 +997,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H03803
             End If
         Else
-            H03803.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H03803.Text))
+            H03803.Text = String.Format("{0:#,###,###,##0}", CDec(H03803.Text))
         End If
 
         '03903 特別支出 ************************
@@ -1009,7 +1009,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H03903
             End If
         Else
-            H03903.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H03903.Text))
+            H03903.Text = String.Format("{0:#,###,###,##0}", CDec(H03903.Text))
         End If
 
         '09303 事業費 ************************
@@ -1021,7 +1021,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H09303
             End If
         Else
-            H09303.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H09303.Text))
+            H09303.Text = String.Format("{0:#,###,###,##0}", CDec(H09303.Text))
         End If
 
         '09403 管理費 ************************
@@ -1033,7 +1033,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H09403
             End If
         Else
-            H09403.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H09403.Text))
+            H09403.Text = String.Format("{0:#,###,###,##0}", CDec(H09403.Text))
         End If
 
         '09503 事業費・管理費計 ************************
@@ -1045,7 +1045,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H09503
             End If
         Else
-            H09503.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H09503.Text))
+            H09503.Text = String.Format("{0:#,###,###,##0}", CDec(H09503.Text))
         End If
 
         '05303 就労支援事業収入合計 ************************
@@ -1057,7 +1057,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H05303
             End If
         Else
-            H05303.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05303.Text))
+            H05303.Text = String.Format("{0:#,###,###,##0}", CDec(H05303.Text))
         End If
 
         '05403 就労支援事業支出合計 ************************
@@ -1069,7 +1069,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H05403
             End If
         Else
-            H05403.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05403.Text))
+            H05403.Text = String.Format("{0:#,###,###,##0}", CDec(H05403.Text))
         End If
 
         '05503 就労支援事業収支差額 ************************
@@ -1081,7 +1081,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H05503
             End If
         Else
-            H05503.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05503.Text))
+            H05503.Text = String.Format("{0:#,###,###,##0}", CDec(H05503.Text))
         End If
 
         '05703 平均工賃月額　＝　Ｃ÷Ｂ ************************
@@ -1093,7 +1093,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H05703
             End If
         Else
-            H05703.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05703.Text))
+            H05703.Text = String.Format("{0:#,###,###,##0}", CDec(H05703.Text))
         End If
 
         '05803 加算額 ************************
@@ -1105,7 +1105,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H05803
             End If
         Else
-            H05803.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05803.Text))
+            H05803.Text = String.Format("{0:#,###,###,##0}", CDec(H05803.Text))
         End If
 
         '05903 工賃変更加算額 ************************
@@ -1117,7 +1117,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H05903
             End If
         Else
-            H05903.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05903.Text))
+            H05903.Text = String.Format("{0:#,###,###,##0}", CDec(H05903.Text))
         End If
 
         '04103 開始月 ************************
@@ -1130,7 +1130,7 @@ Partial Public Class 基024F1続画
             End If
         Else
             ' Same whole-number format as H04101, for this column's start month.
-            H04103.Text = String.Format("{0:0}", Decimal.Parse(H04103.Text))
+            H04103.Text = String.Format("{0:0}", CDec(H04103.Text))
         End If
 
         '06303 期間計 合計 ************************
@@ -1142,7 +1142,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H06303
             End If
         Else
-            H06303.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H06303.Text))
+            H06303.Text = String.Format("{0:#,###,###,##0}", CDec(H06303.Text))
         End If
 
         '06403 期間計 加算額から工賃変更加算額を除いた額 ************************
@@ -1154,7 +1154,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H06403
             End If
         Else
-            H06403.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H06403.Text))
+            H06403.Text = String.Format("{0:#,###,###,##0}", CDec(H06403.Text))
         End If
 
         '06503 期間計 工賃変更加算額 ************************
@@ -1166,7 +1166,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H06503
             End If
         Else
-            H06503.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H06503.Text))
+            H06503.Text = String.Format("{0:#,###,###,##0}", CDec(H06503.Text))
         End If
 
         '07703 借入金利息補助理念分 ************************
@@ -1178,7 +1178,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H07703
             End If
         Else
-            H07703.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H07703.Text))
+            H07703.Text = String.Format("{0:#,###,###,##0}", CDec(H07703.Text))
         End If
 
         '07803 経常経費補助金額 ************************
@@ -1190,7 +1190,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H07803
             End If
         Else
-            H07803.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H07803.Text))
+            H07803.Text = String.Format("{0:#,###,###,##0}", CDec(H07803.Text))
         End If
 
         '07903 補助金額計 ************************
@@ -1202,7 +1202,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H07903
             End If
         Else
-            H07903.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H07903.Text))
+            H07903.Text = String.Format("{0:#,###,###,##0}", CDec(H07903.Text))
         End If
 
         '11303 合計(H01303+H05303) ************************
@@ -1214,7 +1214,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H11303
             End If
         Else
-            H11303.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H11303.Text))
+            H11303.Text = String.Format("{0:#,###,###,##0}", CDec(H11303.Text))
         End If
 
         '11403 合計(H01403+H05403) ************************
@@ -1226,7 +1226,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H11403
             End If
         Else
-            H11403.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H11403.Text))
+            H11403.Text = String.Format("{0:#,###,###,##0}", CDec(H11403.Text))
         End If
 
         '11503 合計(H01503+H05503) ************************
@@ -1238,7 +1238,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H11503
             End If
         Else
-            H11503.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H11503.Text))
+            H11503.Text = String.Format("{0:#,###,###,##0}", CDec(H11503.Text))
         End If
 
         '01304 人件費支出 ************************
@@ -1252,7 +1252,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H01304
             End If
         Else
-            H01304.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01304.Text))
+            H01304.Text = String.Format("{0:#,###,###,##0}", CDec(H01304.Text))
         End If
 
 
@@ -1265,7 +1265,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H01404
             End If
         Else
-            H01404.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01404.Text))
+            H01404.Text = String.Format("{0:#,###,###,##0}", CDec(H01404.Text))
         End If
 
         '01504 うち本部（事務局）繰入額 ************************
@@ -1277,7 +1277,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H01504
             End If
         Else
-            H01504.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01504.Text))
+            H01504.Text = String.Format("{0:#,###,###,##0}", CDec(H01504.Text))
         End If
 
         '01704 うち本部（事務局）繰入額 ************************
@@ -1289,7 +1289,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H01704
             End If
         Else
-            H01704.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01704.Text))
+            H01704.Text = String.Format("{0:#,###,###,##0}", CDec(H01704.Text))
         End If
 
         '01804 うち本部（事務局）繰入額 ************************
@@ -1301,7 +1301,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H01804
             End If
         Else
-            H01804.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01804.Text))
+            H01804.Text = String.Format("{0:#,###,###,##0}", CDec(H01804.Text))
         End If
 
         '01904 うち本部（事務局）繰入額 ************************
@@ -1313,7 +1313,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H01904
             End If
         Else
-            H01904.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01904.Text))
+            H01904.Text = String.Format("{0:#,###,###,##0}", CDec(H01904.Text))
         End If
 
         '01104 人件費支出小計 ************************
@@ -1325,7 +1325,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H01104
             End If
         Else
-            H01104.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01104.Text))
+            H01104.Text = String.Format("{0:#,###,###,##0}", CDec(H01104.Text))
         End If
 
         '01204 減価償却額 ************************
@@ -1337,7 +1337,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H01204
             End If
         Else
-            H01204.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01204.Text))
+            H01204.Text = String.Format("{0:#,###,###,##0}", CDec(H01204.Text))
         End If
 
         '02304 支払地代家賃 ************************
@@ -1349,7 +1349,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H02304
             End If
         Else
-            H02304.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H02304.Text))
+            H02304.Text = String.Format("{0:#,###,###,##0}", CDec(H02304.Text))
         End If
 
         '02404 福利厚生費 ************************
@@ -1361,7 +1361,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H02404
             End If
         Else
-            H02404.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H02404.Text))
+            H02404.Text = String.Format("{0:#,###,###,##0}", CDec(H02404.Text))
         End If
 
         '02504 通信運搬費 ************************
@@ -1373,7 +1373,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H02504
             End If
         Else
-            H02504.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H02504.Text))
+            H02504.Text = String.Format("{0:#,###,###,##0}", CDec(H02504.Text))
         End If
 
         '03704 交際費 ************************
@@ -1385,7 +1385,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H03704
             End If
         Else
-            H03704.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H03704.Text))
+            H03704.Text = String.Format("{0:#,###,###,##0}", CDec(H03704.Text))
         End If
 
         '03804 雑費 ************************
@@ -1397,7 +1397,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H03804
             End If
         Else
-            H03804.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H03804.Text))
+            H03804.Text = String.Format("{0:#,###,###,##0}", CDec(H03804.Text))
         End If
 
         '03904 特別支出 ************************
@@ -1409,7 +1409,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H03904
             End If
         Else
-            H03904.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H03904.Text))
+            H03904.Text = String.Format("{0:#,###,###,##0}", CDec(H03904.Text))
         End If
 
         '09304 事業費 ************************
@@ -1421,7 +1421,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H09304
             End If
         Else
-            H09304.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H09304.Text))
+            H09304.Text = String.Format("{0:#,###,###,##0}", CDec(H09304.Text))
         End If
 
         '09404 管理費 ************************
@@ -1433,7 +1433,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H09404
             End If
         Else
-            H09404.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H09404.Text))
+            H09404.Text = String.Format("{0:#,###,###,##0}", CDec(H09404.Text))
         End If
 
         '09504 事業費・管理費計 ************************
@@ -1445,7 +1445,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H09504
             End If
         Else
-            H09504.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H09504.Text))
+            H09504.Text = String.Format("{0:#,###,###,##0}", CDec(H09504.Text))
         End If
 
         '05304 就労支援事業収入合計 ************************
@@ -1457,7 +1457,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H05304
             End If
         Else
-            H05304.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05304.Text))
+            H05304.Text = String.Format("{0:#,###,###,##0}", CDec(H05304.Text))
         End If
 
         '05404 就労支援事業支出合計 ************************
@@ -1469,7 +1469,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H05404
             End If
         Else
-            H05404.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05404.Text))
+            H05404.Text = String.Format("{0:#,###,###,##0}", CDec(H05404.Text))
         End If
 
         '05504 就労支援事業収支差額 ************************
@@ -1481,7 +1481,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H05504
             End If
         Else
-            H05504.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05504.Text))
+            H05504.Text = String.Format("{0:#,###,###,##0}", CDec(H05504.Text))
         End If
 
         '05704 平均工賃月額　＝　Ｃ÷Ｂ ************************
@@ -1493,7 +1493,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H05704
             End If
         Else
-            H05704.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05704.Text))
+            H05704.Text = String.Format("{0:#,###,###,##0}", CDec(H05704.Text))
         End If
 
         '05804 加算額 ************************
@@ -1505,7 +1505,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H05804
             End If
         Else
-            H05804.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05804.Text))
+            H05804.Text = String.Format("{0:#,###,###,##0}", CDec(H05804.Text))
         End If
 
         '05904 工賃変更加算額 ************************
@@ -1517,7 +1517,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H05904
             End If
         Else
-            H05904.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05904.Text))
+            H05904.Text = String.Format("{0:#,###,###,##0}", CDec(H05904.Text))
         End If
 
         '04104 開始月 ************************
@@ -1530,7 +1530,7 @@ Partial Public Class 基024F1続画
             End If
         Else
             ' Same whole-number format as H04101, for this column's start month.
-            H04104.Text = String.Format("{0:0}", Decimal.Parse(H04104.Text))
+            H04104.Text = String.Format("{0:0}", CDec(H04104.Text))
         End If
 
         '06304 期間計 合計 ************************
@@ -1542,7 +1542,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H06304
             End If
         Else
-            H06304.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H06304.Text))
+            H06304.Text = String.Format("{0:#,###,###,##0}", CDec(H06304.Text))
         End If
 
         '06404 期間計 加算額から工賃変更加算額を除いた額 ************************
@@ -1554,7 +1554,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H06404
             End If
         Else
-            H06404.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H06404.Text))
+            H06404.Text = String.Format("{0:#,###,###,##0}", CDec(H06404.Text))
         End If
 
         '06504 期間計 工賃変更加算額 ************************
@@ -1566,7 +1566,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H06504
             End If
         Else
-            H06504.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H06504.Text))
+            H06504.Text = String.Format("{0:#,###,###,##0}", CDec(H06504.Text))
         End If
 
         '07704 借入金利息補助理念分 ************************
@@ -1578,7 +1578,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H07704
             End If
         Else
-            H07704.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H07704.Text))
+            H07704.Text = String.Format("{0:#,###,###,##0}", CDec(H07704.Text))
         End If
 
         '07804 経常経費補助金額 ************************
@@ -1590,7 +1590,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H07804
             End If
         Else
-            H07804.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H07804.Text))
+            H07804.Text = String.Format("{0:#,###,###,##0}", CDec(H07804.Text))
         End If
 
         '07904 補助金額計 ************************
@@ -1602,7 +1602,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H07904
             End If
         Else
-            H07904.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H07904.Text))
+            H07904.Text = String.Format("{0:#,###,###,##0}", CDec(H07904.Text))
         End If
 
         '11304 合計(H01304+H05304) ************************
@@ -1614,7 +1614,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H11304
             End If
         Else
-            H11304.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H11304.Text))
+            H11304.Text = String.Format("{0:#,###,###,##0}", CDec(H11304.Text))
         End If
 
         '11404 合計(H01404+H05404) ************************
@@ -1626,7 +1626,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H11404
             End If
         Else
-            H11404.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H11404.Text))
+            H11404.Text = String.Format("{0:#,###,###,##0}", CDec(H11404.Text))
         End If
 
         '11504 合計(H01504+H05504) ************************
@@ -1638,7 +1638,7 @@ Partial Public Class 基024F1続画
                 objSrcObj = H11504
             End If
         Else
-            H11504.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H11504.Text))
+            H11504.Text = String.Format("{0:#,###,###,##0}", CDec(H11504.Text))
         End If
 
 

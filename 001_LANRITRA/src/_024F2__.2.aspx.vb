@@ -593,7 +593,7 @@ Public Class 基024F2続画
         Else
             ' Reformats the accepted value with separators, for example 1234567 becomes
             ' "1,234,567". The UPDATE parses this text back.
-            H05601.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H05601.Text))
+            H05601.Text = String.Format("{0:###,###,###,##0}", CDec(H05601.Text))
         End If
         H06601.Text = StrConv(H06601.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H06601.Text) = False Then
@@ -603,7 +603,7 @@ Public Class 基024F2続画
                 errFocus = H06601
             End If
         Else
-            H06601.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H06601.Text))
+            H06601.Text = String.Format("{0:###,###,###,##0}", CDec(H06601.Text))
         End If
         H05701.Text = StrConv(H05701.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H05701.Text) = False Then
@@ -613,7 +613,7 @@ Public Class 基024F2続画
                 errFocus = H05701
             End If
         Else
-            H05701.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H05701.Text))
+            H05701.Text = String.Format("{0:###,###,###,##0}", CDec(H05701.Text))
         End If
         H05801.Text = StrConv(H05801.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H05801.Text) = False Then
@@ -623,7 +623,7 @@ Public Class 基024F2続画
                 errFocus = H05801
             End If
         Else
-            H05801.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H05801.Text))
+            H05801.Text = String.Format("{0:###,###,###,##0}", CDec(H05801.Text))
         End If
         H05901.Text = StrConv(H05901.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H05901.Text) = False Then
@@ -633,7 +633,7 @@ Public Class 基024F2続画
                 errFocus = H05901
             End If
         Else
-            H05901.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H05901.Text))
+            H05901.Text = String.Format("{0:###,###,###,##0}", CDec(H05901.Text))
         End If
         H06001.Text = StrConv(H06001.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H06001.Text) = False Then
@@ -643,7 +643,7 @@ Public Class 基024F2続画
                 errFocus = H06001
             End If
         Else
-            H06001.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H06001.Text))
+            H06001.Text = String.Format("{0:###,###,###,##0}", CDec(H06001.Text))
         End If
         H01002.Text = cm.StrCut(H01002.Text, H01002.MaxLength)
         H05602.Text = StrConv(H05602.Text, VbStrConv.Narrow, 0)
@@ -654,7 +654,7 @@ Public Class 基024F2続画
                 errFocus = H05602
             End If
         Else
-            H05602.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H05602.Text))
+            H05602.Text = String.Format("{0:###,###,###,##0}", CDec(H05602.Text))
         End If
         H06602.Text = StrConv(H06602.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H06602.Text) = False Then
@@ -664,7 +664,7 @@ Public Class 基024F2続画
                 errFocus = H06602
             End If
         Else
-            H06602.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H06602.Text))
+            H06602.Text = String.Format("{0:###,###,###,##0}", CDec(H06602.Text))
         End If
         H05702.Text = StrConv(H05702.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H05702.Text) = False Then
@@ -674,7 +674,7 @@ Public Class 基024F2続画
                 errFocus = H05702
             End If
         Else
-            H05702.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H05702.Text))
+            H05702.Text = String.Format("{0:###,###,###,##0}", CDec(H05702.Text))
         End If
         H05802.Text = StrConv(H05802.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H05802.Text) = False Then
@@ -684,7 +684,7 @@ Public Class 基024F2続画
                 errFocus = H05802
             End If
         Else
-            H05802.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H05802.Text))
+            H05802.Text = String.Format("{0:###,###,###,##0}", CDec(H05802.Text))
         End If
         H05902.Text = StrConv(H05902.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H05902.Text) = False Then
@@ -694,7 +694,7 @@ Public Class 基024F2続画
                 errFocus = H05902
             End If
         Else
-            H05902.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H05902.Text))
+            H05902.Text = String.Format("{0:###,###,###,##0}", CDec(H05902.Text))
         End If
         H06002.Text = StrConv(H06002.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H06002.Text) = False Then
@@ -704,7 +704,7 @@ Public Class 基024F2続画
                 errFocus = H06002
             End If
         Else
-            H06002.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H06002.Text))
+            H06002.Text = String.Format("{0:###,###,###,##0}", CDec(H06002.Text))
         End If
         H01003.Text = cm.StrCut(H01003.Text, H01003.MaxLength)
         H05603.Text = StrConv(H05603.Text, VbStrConv.Narrow, 0)
@@ -715,7 +715,7 @@ Public Class 基024F2続画
                 errFocus = H05603
             End If
         Else
-            H05603.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H05603.Text))
+            H05603.Text = String.Format("{0:###,###,###,##0}", CDec(H05603.Text))
         End If
         H06603.Text = StrConv(H06603.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H06603.Text) = False Then
@@ -725,7 +725,7 @@ Public Class 基024F2続画
                 errFocus = H06603
             End If
         Else
-            H06603.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H06603.Text))
+            H06603.Text = String.Format("{0:###,###,###,##0}", CDec(H06603.Text))
         End If
         H05703.Text = StrConv(H05703.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H05703.Text) = False Then
@@ -735,7 +735,7 @@ Public Class 基024F2続画
                 errFocus = H05703
             End If
         Else
-            H05703.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H05703.Text))
+            H05703.Text = String.Format("{0:###,###,###,##0}", CDec(H05703.Text))
         End If
         H05803.Text = StrConv(H05803.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H05803.Text) = False Then
@@ -745,7 +745,7 @@ Public Class 基024F2続画
                 errFocus = H05803
             End If
         Else
-            H05803.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H05803.Text))
+            H05803.Text = String.Format("{0:###,###,###,##0}", CDec(H05803.Text))
         End If
         H05903.Text = StrConv(H05903.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H05903.Text) = False Then
@@ -755,7 +755,7 @@ Public Class 基024F2続画
                 errFocus = H05903
             End If
         Else
-            H05903.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H05903.Text))
+            H05903.Text = String.Format("{0:###,###,###,##0}", CDec(H05903.Text))
         End If
         H06003.Text = StrConv(H06003.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H06003.Text) = False Then
@@ -765,7 +765,7 @@ Public Class 基024F2続画
                 errFocus = H06003
             End If
         Else
-            H06003.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H06003.Text))
+            H06003.Text = String.Format("{0:###,###,###,##0}", CDec(H06003.Text))
         End If
         H01004.Text = cm.StrCut(H01004.Text, H01004.MaxLength)
         H05604.Text = StrConv(H05604.Text, VbStrConv.Narrow, 0)
@@ -776,7 +776,7 @@ Public Class 基024F2続画
                 errFocus = H05604
             End If
         Else
-            H05604.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H05604.Text))
+            H05604.Text = String.Format("{0:###,###,###,##0}", CDec(H05604.Text))
         End If
         H06604.Text = StrConv(H06604.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H06604.Text) = False Then
@@ -786,7 +786,7 @@ Public Class 基024F2続画
                 errFocus = H06604
             End If
         Else
-            H06604.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H06604.Text))
+            H06604.Text = String.Format("{0:###,###,###,##0}", CDec(H06604.Text))
         End If
         H05704.Text = StrConv(H05704.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H05704.Text) = False Then
@@ -796,7 +796,7 @@ Public Class 基024F2続画
                 errFocus = H05704
             End If
         Else
-            H05704.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H05704.Text))
+            H05704.Text = String.Format("{0:###,###,###,##0}", CDec(H05704.Text))
         End If
         H05804.Text = StrConv(H05804.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H05804.Text) = False Then
@@ -806,7 +806,7 @@ Public Class 基024F2続画
                 errFocus = H05804
             End If
         Else
-            H05804.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H05804.Text))
+            H05804.Text = String.Format("{0:###,###,###,##0}", CDec(H05804.Text))
         End If
         H05904.Text = StrConv(H05904.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H05904.Text) = False Then
@@ -816,7 +816,7 @@ Public Class 基024F2続画
                 errFocus = H05904
             End If
         Else
-            H05904.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H05904.Text))
+            H05904.Text = String.Format("{0:###,###,###,##0}", CDec(H05904.Text))
         End If
         H06004.Text = StrConv(H06004.Text, VbStrConv.Narrow, 0)
         If IsNumeric(H06004.Text) = False Then
@@ -826,7 +826,7 @@ Public Class 基024F2続画
                 errFocus = H06004
             End If
         Else
-            H06004.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H06004.Text))
+            H06004.Text = String.Format("{0:###,###,###,##0}", CDec(H06004.Text))
         End If
 
         ' errFocus is always set when chk is True, because the first failure sets both.

@@ -50,7 +50,7 @@ Partial Public Class 基024F3画
             ' makes a zero value show as "0" instead of an empty string. IsNumeric and
             ' Decimal.Parse both accept group separators, so text already formatted by an earlier
             ' call passes again and comes out the same.
-            H07101.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H07101.Text))
+            H07101.Text = String.Format("{0:###,###,###,##0}", CDec(H07101.Text))
         End If
 
         ' This block repeats the steps above for the next field. Blocks share nothing except
@@ -64,7 +64,7 @@ Partial Public Class 基024F3画
                 bCancel = True
             End If
         Else
-            H07801.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H07801.Text))
+            H07801.Text = String.Format("{0:###,###,###,##0}", CDec(H07801.Text))
         End If
 
         H07901.Text = StrConv(H07901.Text, VbStrConv.Narrow)
@@ -75,7 +75,7 @@ Partial Public Class 基024F3画
                 bCancel = True
             End If
         Else
-            H07901.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H07901.Text))
+            H07901.Text = String.Format("{0:###,###,###,##0}", CDec(H07901.Text))
         End If
 
         H08001.Text = StrConv(H08001.Text, VbStrConv.Narrow)
@@ -86,7 +86,7 @@ Partial Public Class 基024F3画
                 bCancel = True
             End If
         Else
-            H08001.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08001.Text))
+            H08001.Text = String.Format("{0:###,###,###,##0}", CDec(H08001.Text))
         End If
 
         H11101.Text = StrConv(H11101.Text, VbStrConv.Narrow)
@@ -97,7 +97,7 @@ Partial Public Class 基024F3画
                 bCancel = True
             End If
         Else
-            H11101.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H11101.Text))
+            H11101.Text = String.Format("{0:###,###,###,##0}", CDec(H11101.Text))
         End If
 
         H11801.Text = StrConv(H11801.Text, VbStrConv.Narrow)
@@ -108,7 +108,7 @@ Partial Public Class 基024F3画
                 bCancel = True
             End If
         Else
-            H11801.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H11801.Text))
+            H11801.Text = String.Format("{0:###,###,###,##0}", CDec(H11801.Text))
         End If
 
         H11901.Text = StrConv(H11901.Text, VbStrConv.Narrow)
@@ -119,7 +119,7 @@ Partial Public Class 基024F3画
                 bCancel = True
             End If
         Else
-            H11901.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H11901.Text))
+            H11901.Text = String.Format("{0:###,###,###,##0}", CDec(H11901.Text))
         End If
 
         H12001.Text = StrConv(H12001.Text, VbStrConv.Narrow)
@@ -130,7 +130,7 @@ Partial Public Class 基024F3画
                 bCancel = True
             End If
         Else
-            H12001.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H12001.Text))
+            H12001.Text = String.Format("{0:###,###,###,##0}", CDec(H12001.Text))
         End If
 
         ' The written order is not numeric here: 120 is followed by 081. Focus priority follows
@@ -143,7 +143,7 @@ Partial Public Class 基024F3画
                 bCancel = True
             End If
         Else
-            H08101.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08101.Text))
+            H08101.Text = String.Format("{0:###,###,###,##0}", CDec(H08101.Text))
         End If
 
         H08801.Text = StrConv(H08801.Text, VbStrConv.Narrow)
@@ -154,7 +154,7 @@ Partial Public Class 基024F3画
                 bCancel = True
             End If
         Else
-            H08801.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08801.Text))
+            H08801.Text = String.Format("{0:###,###,###,##0}", CDec(H08801.Text))
         End If
 
         H08901.Text = StrConv(H08901.Text, VbStrConv.Narrow)
@@ -165,7 +165,7 @@ Partial Public Class 基024F3画
                 bCancel = True
             End If
         Else
-            H08901.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08901.Text))
+            H08901.Text = String.Format("{0:###,###,###,##0}", CDec(H08901.Text))
         End If
 
         H09001.Text = StrConv(H09001.Text, VbStrConv.Narrow)
@@ -176,7 +176,7 @@ Partial Public Class 基024F3画
                 bCancel = True
             End If
         Else
-            H09001.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H09001.Text))
+            H09001.Text = String.Format("{0:###,###,###,##0}", CDec(H09001.Text))
         End If
 
         H09101.Text = StrConv(H09101.Text, VbStrConv.Narrow)
@@ -187,7 +187,7 @@ Partial Public Class 基024F3画
                 bCancel = True
             End If
         Else
-            H09101.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H09101.Text))
+            H09101.Text = String.Format("{0:###,###,###,##0}", CDec(H09101.Text))
         End If
 
         H09801.Text = StrConv(H09801.Text, VbStrConv.Narrow)
@@ -198,7 +198,7 @@ Partial Public Class 基024F3画
                 bCancel = True
             End If
         Else
-            H09801.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H09801.Text))
+            H09801.Text = String.Format("{0:###,###,###,##0}", CDec(H09801.Text))
         End If
 
         H09901.Text = StrConv(H09901.Text, VbStrConv.Narrow)
@@ -209,7 +209,7 @@ Partial Public Class 基024F3画
                 bCancel = True
             End If
         Else
-            H09901.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H09901.Text))
+            H09901.Text = String.Format("{0:###,###,###,##0}", CDec(H09901.Text))
         End If
 
         H10001.Text = StrConv(H10001.Text, VbStrConv.Narrow)
@@ -220,7 +220,7 @@ Partial Public Class 基024F3画
                 bCancel = True
             End If
         Else
-            H10001.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H10001.Text))
+            H10001.Text = String.Format("{0:###,###,###,##0}", CDec(H10001.Text))
         End If
 
         H10101.Text = StrConv(H10101.Text, VbStrConv.Narrow)
@@ -231,7 +231,7 @@ Partial Public Class 基024F3画
                 bCancel = True
             End If
         Else
-            H10101.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H10101.Text))
+            H10101.Text = String.Format("{0:###,###,###,##0}", CDec(H10101.Text))
         End If
 
         H10801.Text = StrConv(H10801.Text, VbStrConv.Narrow)
@@ -242,7 +242,7 @@ Partial Public Class 基024F3画
                 bCancel = True
             End If
         Else
-            H10801.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H10801.Text))
+            H10801.Text = String.Format("{0:###,###,###,##0}", CDec(H10801.Text))
         End If
 
         H10901.Text = StrConv(H10901.Text, VbStrConv.Narrow)
@@ -253,7 +253,7 @@ Partial Public Class 基024F3画
                 bCancel = True
             End If
         Else
-            H10901.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H10901.Text))
+            H10901.Text = String.Format("{0:###,###,###,##0}", CDec(H10901.Text))
         End If
 
         H11001.Text = StrConv(H11001.Text, VbStrConv.Narrow)
@@ -264,7 +264,7 @@ Partial Public Class 基024F3画
                 bCancel = True
             End If
         Else
-            H11001.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H11001.Text))
+            H11001.Text = String.Format("{0:###,###,###,##0}", CDec(H11001.Text))
         End If
 
         ' Fields with suffix 02 follow in the same code sequence as the 01 set. An error in any 01
@@ -277,7 +277,7 @@ Partial Public Class 基024F3画
                 bCancel = True
             End If
         Else
-            H07102.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H07102.Text))
+            H07102.Text = String.Format("{0:###,###,###,##0}", CDec(H07102.Text))
         End If
 
         H07802.Text = StrConv(H07802.Text, VbStrConv.Narrow)
@@ -288,7 +288,7 @@ Partial Public Class 基024F3画
                 bCancel = True
             End If
         Else
-            H07802.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H07802.Text))
+            H07802.Text = String.Format("{0:###,###,###,##0}", CDec(H07802.Text))
         End If
 
         H07902.Text = StrConv(H07902.Text, VbStrConv.Narrow)
@@ -299,7 +299,7 @@ Partial Public Class 基024F3画
                 bCancel = True
             End If
         Else
-            H07902.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H07902.Text))
+            H07902.Text = String.Format("{0:###,###,###,##0}", CDec(H07902.Text))
         End If
 
         H08002.Text = StrConv(H08002.Text, VbStrConv.Narrow)
@@ -310,7 +310,7 @@ Partial Public Class 基024F3画
                 bCancel = True
             End If
         Else
-            H08002.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08002.Text))
+            H08002.Text = String.Format("{0:###,###,###,##0}", CDec(H08002.Text))
         End If
 
         H11102.Text = StrConv(H11102.Text, VbStrConv.Narrow)
@@ -321,7 +321,7 @@ Partial Public Class 基024F3画
                 bCancel = True
             End If
         Else
-            H11102.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H11102.Text))
+            H11102.Text = String.Format("{0:###,###,###,##0}", CDec(H11102.Text))
         End If
 
         H11802.Text = StrConv(H11802.Text, VbStrConv.Narrow)
@@ -332,7 +332,7 @@ Partial Public Class 基024F3画
                 bCancel = True
             End If
         Else
-            H11802.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H11802.Text))
+            H11802.Text = String.Format("{0:###,###,###,##0}", CDec(H11802.Text))
         End If
 
         H11902.Text = StrConv(H11902.Text, VbStrConv.Narrow)
@@ -343,7 +343,7 @@ Partial Public Class 基024F3画
                 bCancel = True
             End If
         Else
-            H11902.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H11902.Text))
+            H11902.Text = String.Format("{0:###,###,###,##0}", CDec(H11902.Text))
         End If
 
         H12002.Text = StrConv(H12002.Text, VbStrConv.Narrow)
@@ -354,7 +354,7 @@ Partial Public Class 基024F3画
                 bCancel = True
             End If
         Else
-            H12002.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H12002.Text))
+            H12002.Text = String.Format("{0:###,###,###,##0}", CDec(H12002.Text))
         End If
 
         H08102.Text = StrConv(H08102.Text, VbStrConv.Narrow)
@@ -365,7 +365,7 @@ Partial Public Class 基024F3画
                 bCancel = True
             End If
         Else
-            H08102.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08102.Text))
+            H08102.Text = String.Format("{0:###,###,###,##0}", CDec(H08102.Text))
         End If
 
         H08802.Text = StrConv(H08802.Text, VbStrConv.Narrow)
@@ -376,7 +376,7 @@ Partial Public Class 基024F3画
                 bCancel = True
             End If
         Else
-            H08802.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08802.Text))
+            H08802.Text = String.Format("{0:###,###,###,##0}", CDec(H08802.Text))
         End If
 
         H08902.Text = StrConv(H08902.Text, VbStrConv.Narrow)
@@ -387,7 +387,7 @@ Partial Public Class 基024F3画
                 bCancel = True
             End If
         Else
-            H08902.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08902.Text))
+            H08902.Text = String.Format("{0:###,###,###,##0}", CDec(H08902.Text))
         End If
 
         H09002.Text = StrConv(H09002.Text, VbStrConv.Narrow)
@@ -398,7 +398,7 @@ Partial Public Class 基024F3画
                 bCancel = True
             End If
         Else
-            H09002.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H09002.Text))
+            H09002.Text = String.Format("{0:###,###,###,##0}", CDec(H09002.Text))
         End If
 
         H09102.Text = StrConv(H09102.Text, VbStrConv.Narrow)
@@ -409,7 +409,7 @@ Partial Public Class 基024F3画
                 bCancel = True
             End If
         Else
-            H09102.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H09102.Text))
+            H09102.Text = String.Format("{0:###,###,###,##0}", CDec(H09102.Text))
         End If
 
         H09802.Text = StrConv(H09802.Text, VbStrConv.Narrow)
@@ -420,7 +420,7 @@ Partial Public Class 基024F3画
                 bCancel = True
             End If
         Else
-            H09802.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H09802.Text))
+            H09802.Text = String.Format("{0:###,###,###,##0}", CDec(H09802.Text))
         End If
 
         H09902.Text = StrConv(H09902.Text, VbStrConv.Narrow)
@@ -431,7 +431,7 @@ Partial Public Class 基024F3画
                 bCancel = True
             End If
         Else
-            H09902.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H09902.Text))
+            H09902.Text = String.Format("{0:###,###,###,##0}", CDec(H09902.Text))
         End If
 
         H10002.Text = StrConv(H10002.Text, VbStrConv.Narrow)
@@ -442,7 +442,7 @@ Partial Public Class 基024F3画
                 bCancel = True
             End If
         Else
-            H10002.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H10002.Text))
+            H10002.Text = String.Format("{0:###,###,###,##0}", CDec(H10002.Text))
         End If
 
         H10102.Text = StrConv(H10102.Text, VbStrConv.Narrow)
@@ -453,7 +453,7 @@ Partial Public Class 基024F3画
                 bCancel = True
             End If
         Else
-            H10102.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H10102.Text))
+            H10102.Text = String.Format("{0:###,###,###,##0}", CDec(H10102.Text))
         End If
 
         H10802.Text = StrConv(H10802.Text, VbStrConv.Narrow)
@@ -464,7 +464,7 @@ Partial Public Class 基024F3画
                 bCancel = True
             End If
         Else
-            H10802.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H10802.Text))
+            H10802.Text = String.Format("{0:###,###,###,##0}", CDec(H10802.Text))
         End If
 
         H10902.Text = StrConv(H10902.Text, VbStrConv.Narrow)
@@ -475,7 +475,7 @@ Partial Public Class 基024F3画
                 bCancel = True
             End If
         Else
-            H10902.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H10902.Text))
+            H10902.Text = String.Format("{0:###,###,###,##0}", CDec(H10902.Text))
         End If
 
         H11002.Text = StrConv(H11002.Text, VbStrConv.Narrow)
@@ -486,7 +486,7 @@ Partial Public Class 基024F3画
                 bCancel = True
             End If
         Else
-            H11002.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H11002.Text))
+            H11002.Text = String.Format("{0:###,###,###,##0}", CDec(H11002.Text))
         End If
 
         ' The 03 set repeats the same code sequence. Its errors get focus only when no 01 or 02
@@ -499,7 +499,7 @@ Partial Public Class 基024F3画
                 bCancel = True
             End If
         Else
-            H07103.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H07103.Text))
+            H07103.Text = String.Format("{0:###,###,###,##0}", CDec(H07103.Text))
         End If
 
         H07803.Text = StrConv(H07803.Text, VbStrConv.Narrow)
@@ -510,7 +510,7 @@ Partial Public Class 基024F3画
                 bCancel = True
             End If
         Else
-            H07803.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H07803.Text))
+            H07803.Text = String.Format("{0:###,###,###,##0}", CDec(H07803.Text))
         End If
 
         H07903.Text = StrConv(H07903.Text, VbStrConv.Narrow)
@@ -521,7 +521,7 @@ Partial Public Class 基024F3画
                 bCancel = True
             End If
         Else
-            H07903.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H07903.Text))
+            H07903.Text = String.Format("{0:###,###,###,##0}", CDec(H07903.Text))
         End If
 
         H08003.Text = StrConv(H08003.Text, VbStrConv.Narrow)
@@ -532,7 +532,7 @@ Partial Public Class 基024F3画
                 bCancel = True
             End If
         Else
-            H08003.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08003.Text))
+            H08003.Text = String.Format("{0:###,###,###,##0}", CDec(H08003.Text))
         End If
 
         H11103.Text = StrConv(H11103.Text, VbStrConv.Narrow)
@@ -543,7 +543,7 @@ Partial Public Class 基024F3画
                 bCancel = True
             End If
         Else
-            H11103.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H11103.Text))
+            H11103.Text = String.Format("{0:###,###,###,##0}", CDec(H11103.Text))
         End If
 
         H11803.Text = StrConv(H11803.Text, VbStrConv.Narrow)
@@ -554,7 +554,7 @@ Partial Public Class 基024F3画
                 bCancel = True
             End If
         Else
-            H11803.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H11803.Text))
+            H11803.Text = String.Format("{0:###,###,###,##0}", CDec(H11803.Text))
         End If
 
         H11903.Text = StrConv(H11903.Text, VbStrConv.Narrow)
@@ -565,7 +565,7 @@ Partial Public Class 基024F3画
                 bCancel = True
             End If
         Else
-            H11903.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H11903.Text))
+            H11903.Text = String.Format("{0:###,###,###,##0}", CDec(H11903.Text))
         End If
 
         H12003.Text = StrConv(H12003.Text, VbStrConv.Narrow)
@@ -576,7 +576,7 @@ Partial Public Class 基024F3画
                 bCancel = True
             End If
         Else
-            H12003.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H12003.Text))
+            H12003.Text = String.Format("{0:###,###,###,##0}", CDec(H12003.Text))
         End If
 
         H08103.Text = StrConv(H08103.Text, VbStrConv.Narrow)
@@ -587,7 +587,7 @@ Partial Public Class 基024F3画
                 bCancel = True
             End If
         Else
-            H08103.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08103.Text))
+            H08103.Text = String.Format("{0:###,###,###,##0}", CDec(H08103.Text))
         End If
 
         H08803.Text = StrConv(H08803.Text, VbStrConv.Narrow)
@@ -598,7 +598,7 @@ Partial Public Class 基024F3画
                 bCancel = True
             End If
         Else
-            H08803.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08803.Text))
+            H08803.Text = String.Format("{0:###,###,###,##0}", CDec(H08803.Text))
         End If
 
         H08903.Text = StrConv(H08903.Text, VbStrConv.Narrow)
@@ -609,7 +609,7 @@ Partial Public Class 基024F3画
                 bCancel = True
             End If
         Else
-            H08903.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08903.Text))
+            H08903.Text = String.Format("{0:###,###,###,##0}", CDec(H08903.Text))
         End If
 
         H09003.Text = StrConv(H09003.Text, VbStrConv.Narrow)
@@ -620,7 +620,7 @@ Partial Public Class 基024F3画
                 bCancel = True
             End If
         Else
-            H09003.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H09003.Text))
+            H09003.Text = String.Format("{0:###,###,###,##0}", CDec(H09003.Text))
         End If
 
         H09103.Text = StrConv(H09103.Text, VbStrConv.Narrow)
@@ -631,7 +631,7 @@ Partial Public Class 基024F3画
                 bCancel = True
             End If
         Else
-            H09103.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H09103.Text))
+            H09103.Text = String.Format("{0:###,###,###,##0}", CDec(H09103.Text))
         End If
 
         H09803.Text = StrConv(H09803.Text, VbStrConv.Narrow)
@@ -642,7 +642,7 @@ Partial Public Class 基024F3画
                 bCancel = True
             End If
         Else
-            H09803.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H09803.Text))
+            H09803.Text = String.Format("{0:###,###,###,##0}", CDec(H09803.Text))
         End If
 
         H09903.Text = StrConv(H09903.Text, VbStrConv.Narrow)
@@ -653,7 +653,7 @@ Partial Public Class 基024F3画
                 bCancel = True
             End If
         Else
-            H09903.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H09903.Text))
+            H09903.Text = String.Format("{0:###,###,###,##0}", CDec(H09903.Text))
         End If
 
         H10003.Text = StrConv(H10003.Text, VbStrConv.Narrow)
@@ -664,7 +664,7 @@ Partial Public Class 基024F3画
                 bCancel = True
             End If
         Else
-            H10003.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H10003.Text))
+            H10003.Text = String.Format("{0:###,###,###,##0}", CDec(H10003.Text))
         End If
 
         H10103.Text = StrConv(H10103.Text, VbStrConv.Narrow)
@@ -675,7 +675,7 @@ Partial Public Class 基024F3画
                 bCancel = True
             End If
         Else
-            H10103.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H10103.Text))
+            H10103.Text = String.Format("{0:###,###,###,##0}", CDec(H10103.Text))
         End If
 
         H10803.Text = StrConv(H10803.Text, VbStrConv.Narrow)
@@ -686,7 +686,7 @@ Partial Public Class 基024F3画
                 bCancel = True
             End If
         Else
-            H10803.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H10803.Text))
+            H10803.Text = String.Format("{0:###,###,###,##0}", CDec(H10803.Text))
         End If
 
         H10903.Text = StrConv(H10903.Text, VbStrConv.Narrow)
@@ -697,7 +697,7 @@ Partial Public Class 基024F3画
                 bCancel = True
             End If
         Else
-            H10903.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H10903.Text))
+            H10903.Text = String.Format("{0:###,###,###,##0}", CDec(H10903.Text))
         End If
 
         H11003.Text = StrConv(H11003.Text, VbStrConv.Narrow)
@@ -708,7 +708,7 @@ Partial Public Class 基024F3画
                 bCancel = True
             End If
         Else
-            H11003.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H11003.Text))
+            H11003.Text = String.Format("{0:###,###,###,##0}", CDec(H11003.Text))
         End If
 
         ' The 04 set is processed last, so one of its fields gets focus only when every earlier
@@ -721,7 +721,7 @@ Partial Public Class 基024F3画
                 bCancel = True
             End If
         Else
-            H07104.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H07104.Text))
+            H07104.Text = String.Format("{0:###,###,###,##0}", CDec(H07104.Text))
         End If
 
         H07804.Text = StrConv(H07804.Text, VbStrConv.Narrow)
@@ -732,7 +732,7 @@ Partial Public Class 基024F3画
                 bCancel = True
             End If
         Else
-            H07804.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H07804.Text))
+            H07804.Text = String.Format("{0:###,###,###,##0}", CDec(H07804.Text))
         End If
 
         H07904.Text = StrConv(H07904.Text, VbStrConv.Narrow)
@@ -743,7 +743,7 @@ Partial Public Class 基024F3画
                 bCancel = True
             End If
         Else
-            H07904.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H07904.Text))
+            H07904.Text = String.Format("{0:###,###,###,##0}", CDec(H07904.Text))
         End If
 
         H08004.Text = StrConv(H08004.Text, VbStrConv.Narrow)
@@ -754,7 +754,7 @@ Partial Public Class 基024F3画
                 bCancel = True
             End If
         Else
-            H08004.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08004.Text))
+            H08004.Text = String.Format("{0:###,###,###,##0}", CDec(H08004.Text))
         End If
 
         H11104.Text = StrConv(H11104.Text, VbStrConv.Narrow)
@@ -765,7 +765,7 @@ Partial Public Class 基024F3画
                 bCancel = True
             End If
         Else
-            H11104.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H11104.Text))
+            H11104.Text = String.Format("{0:###,###,###,##0}", CDec(H11104.Text))
         End If
 
         H11804.Text = StrConv(H11804.Text, VbStrConv.Narrow)
@@ -776,7 +776,7 @@ Partial Public Class 基024F3画
                 bCancel = True
             End If
         Else
-            H11804.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H11804.Text))
+            H11804.Text = String.Format("{0:###,###,###,##0}", CDec(H11804.Text))
         End If
 
         H11904.Text = StrConv(H11904.Text, VbStrConv.Narrow)
@@ -787,7 +787,7 @@ Partial Public Class 基024F3画
                 bCancel = True
             End If
         Else
-            H11904.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H11904.Text))
+            H11904.Text = String.Format("{0:###,###,###,##0}", CDec(H11904.Text))
         End If
 
         H12004.Text = StrConv(H12004.Text, VbStrConv.Narrow)
@@ -798,7 +798,7 @@ Partial Public Class 基024F3画
                 bCancel = True
             End If
         Else
-            H12004.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H12004.Text))
+            H12004.Text = String.Format("{0:###,###,###,##0}", CDec(H12004.Text))
         End If
 
         H08104.Text = StrConv(H08104.Text, VbStrConv.Narrow)
@@ -809,7 +809,7 @@ Partial Public Class 基024F3画
                 bCancel = True
             End If
         Else
-            H08104.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08104.Text))
+            H08104.Text = String.Format("{0:###,###,###,##0}", CDec(H08104.Text))
         End If
 
         H08804.Text = StrConv(H08804.Text, VbStrConv.Narrow)
@@ -820,7 +820,7 @@ Partial Public Class 基024F3画
                 bCancel = True
             End If
         Else
-            H08804.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08804.Text))
+            H08804.Text = String.Format("{0:###,###,###,##0}", CDec(H08804.Text))
         End If
 
         H08904.Text = StrConv(H08904.Text, VbStrConv.Narrow)
@@ -831,7 +831,7 @@ Partial Public Class 基024F3画
                 bCancel = True
             End If
         Else
-            H08904.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08904.Text))
+            H08904.Text = String.Format("{0:###,###,###,##0}", CDec(H08904.Text))
         End If
 
         H09004.Text = StrConv(H09004.Text, VbStrConv.Narrow)
@@ -842,7 +842,7 @@ Partial Public Class 基024F3画
                 bCancel = True
             End If
         Else
-            H09004.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H09004.Text))
+            H09004.Text = String.Format("{0:###,###,###,##0}", CDec(H09004.Text))
         End If
 
         H09104.Text = StrConv(H09104.Text, VbStrConv.Narrow)
@@ -853,7 +853,7 @@ Partial Public Class 基024F3画
                 bCancel = True
             End If
         Else
-            H09104.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H09104.Text))
+            H09104.Text = String.Format("{0:###,###,###,##0}", CDec(H09104.Text))
         End If
 
         H09804.Text = StrConv(H09804.Text, VbStrConv.Narrow)
@@ -864,7 +864,7 @@ Partial Public Class 基024F3画
                 bCancel = True
             End If
         Else
-            H09804.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H09804.Text))
+            H09804.Text = String.Format("{0:###,###,###,##0}", CDec(H09804.Text))
         End If
 
         H09904.Text = StrConv(H09904.Text, VbStrConv.Narrow)
@@ -875,7 +875,7 @@ Partial Public Class 基024F3画
                 bCancel = True
             End If
         Else
-            H09904.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H09904.Text))
+            H09904.Text = String.Format("{0:###,###,###,##0}", CDec(H09904.Text))
         End If
 
         H10004.Text = StrConv(H10004.Text, VbStrConv.Narrow)
@@ -886,7 +886,7 @@ Partial Public Class 基024F3画
                 bCancel = True
             End If
         Else
-            H10004.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H10004.Text))
+            H10004.Text = String.Format("{0:###,###,###,##0}", CDec(H10004.Text))
         End If
 
         H10104.Text = StrConv(H10104.Text, VbStrConv.Narrow)
@@ -897,7 +897,7 @@ Partial Public Class 基024F3画
                 bCancel = True
             End If
         Else
-            H10104.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H10104.Text))
+            H10104.Text = String.Format("{0:###,###,###,##0}", CDec(H10104.Text))
         End If
 
         H10804.Text = StrConv(H10804.Text, VbStrConv.Narrow)
@@ -908,7 +908,7 @@ Partial Public Class 基024F3画
                 bCancel = True
             End If
         Else
-            H10804.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H10804.Text))
+            H10804.Text = String.Format("{0:###,###,###,##0}", CDec(H10804.Text))
         End If
 
         H10904.Text = StrConv(H10904.Text, VbStrConv.Narrow)
@@ -919,7 +919,7 @@ Partial Public Class 基024F3画
                 bCancel = True
             End If
         Else
-            H10904.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H10904.Text))
+            H10904.Text = String.Format("{0:###,###,###,##0}", CDec(H10904.Text))
         End If
 
         H11004.Text = StrConv(H11004.Text, VbStrConv.Narrow)
@@ -930,7 +930,7 @@ Partial Public Class 基024F3画
                 bCancel = True
             End If
         Else
-            H11004.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H11004.Text))
+            H11004.Text = String.Format("{0:###,###,###,##0}", CDec(H11004.Text))
         End If
         ' Reached only after every field has been processed, so all fields are already narrowed
         ' and either formatted or set to 0, whichever value is returned.

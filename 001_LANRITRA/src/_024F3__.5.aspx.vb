@@ -42,7 +42,7 @@ Partial Public Class 基024F3続画
             ' rather than empty. Values longer than the twelve placeholders still show all their
             ' digits. The separated text passes IsNumeric and Decimal.Parse again, so running the
             ' check twice leaves a valid value unchanged.
-            H07101.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H07101.Text))
+            H07101.Text = String.Format("{0:###,###,###,##0}", CDec(H07101.Text))
         End If
         H07801.Text = StrConv(H07801.Text, VbStrConv.Narrow)
         If Not IsNumeric(H07801.Text) Then
@@ -52,7 +52,7 @@ Partial Public Class 基024F3続画
                 _errorctl = H07801
             End If
         Else
-            H07801.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H07801.Text))
+            H07801.Text = String.Format("{0:###,###,###,##0}", CDec(H07801.Text))
         End If
         H07901.Text = StrConv(H07901.Text, VbStrConv.Narrow)
         If Not IsNumeric(H07901.Text) Then
@@ -62,7 +62,7 @@ Partial Public Class 基024F3続画
                 _errorctl = H07901
             End If
         Else
-            H07901.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H07901.Text))
+            H07901.Text = String.Format("{0:###,###,###,##0}", CDec(H07901.Text))
         End If
         H08001.Text = StrConv(H08001.Text, VbStrConv.Narrow)
         If Not IsNumeric(H08001.Text) Then
@@ -72,7 +72,7 @@ Partial Public Class 基024F3続画
                 _errorctl = H08001
             End If
         Else
-            H08001.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08001.Text))
+            H08001.Text = String.Format("{0:###,###,###,##0}", CDec(H08001.Text))
         End If
         H11101.Text = StrConv(H11101.Text, VbStrConv.Narrow)
         If Not IsNumeric(H11101.Text) Then
@@ -82,7 +82,7 @@ Partial Public Class 基024F3続画
                 _errorctl = H11101
             End If
         Else
-            H11101.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H11101.Text))
+            H11101.Text = String.Format("{0:###,###,###,##0}", CDec(H11101.Text))
         End If
         H11801.Text = StrConv(H11801.Text, VbStrConv.Narrow)
         If Not IsNumeric(H11801.Text) Then
@@ -92,7 +92,7 @@ Partial Public Class 基024F3続画
                 _errorctl = H11801
             End If
         Else
-            H11801.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H11801.Text))
+            H11801.Text = String.Format("{0:###,###,###,##0}", CDec(H11801.Text))
         End If
         H11901.Text = StrConv(H11901.Text, VbStrConv.Narrow)
         If Not IsNumeric(H11901.Text) Then
@@ -102,7 +102,7 @@ Partial Public Class 基024F3続画
                 _errorctl = H11901
             End If
         Else
-            H11901.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H11901.Text))
+            H11901.Text = String.Format("{0:###,###,###,##0}", CDec(H11901.Text))
         End If
         H12001.Text = StrConv(H12001.Text, VbStrConv.Narrow)
         If Not IsNumeric(H12001.Text) Then
@@ -112,7 +112,7 @@ Partial Public Class 基024F3続画
                 _errorctl = H12001
             End If
         Else
-            H12001.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H12001.Text))
+            H12001.Text = String.Format("{0:###,###,###,##0}", CDec(H12001.Text))
         End If
         H08101.Text = StrConv(H08101.Text, VbStrConv.Narrow)
         If Not IsNumeric(H08101.Text) Then
@@ -122,7 +122,7 @@ Partial Public Class 基024F3続画
                 _errorctl = H08101
             End If
         Else
-            H08101.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08101.Text))
+            H08101.Text = String.Format("{0:###,###,###,##0}", CDec(H08101.Text))
         End If
         H08801.Text = StrConv(H08801.Text, VbStrConv.Narrow)
         If Not IsNumeric(H08801.Text) Then
@@ -132,7 +132,7 @@ Partial Public Class 基024F3続画
                 _errorctl = H08801
             End If
         Else
-            H08801.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08801.Text))
+            H08801.Text = String.Format("{0:###,###,###,##0}", CDec(H08801.Text))
         End If
         H08901.Text = StrConv(H08901.Text, VbStrConv.Narrow)
         If Not IsNumeric(H08901.Text) Then
@@ -142,7 +142,7 @@ Partial Public Class 基024F3続画
                 _errorctl = H08901
             End If
         Else
-            H08901.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08901.Text))
+            H08901.Text = String.Format("{0:###,###,###,##0}", CDec(H08901.Text))
         End If
         H09001.Text = StrConv(H09001.Text, VbStrConv.Narrow)
         If Not IsNumeric(H09001.Text) Then
@@ -152,7 +152,7 @@ Partial Public Class 基024F3続画
                 _errorctl = H09001
             End If
         Else
-            H09001.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H09001.Text))
+            H09001.Text = String.Format("{0:###,###,###,##0}", CDec(H09001.Text))
         End If
         H09101.Text = StrConv(H09101.Text, VbStrConv.Narrow)
         If Not IsNumeric(H09101.Text) Then
@@ -162,7 +162,7 @@ Partial Public Class 基024F3続画
                 _errorctl = H09101
             End If
         Else
-            H09101.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H09101.Text))
+            H09101.Text = String.Format("{0:###,###,###,##0}", CDec(H09101.Text))
         End If
         H09801.Text = StrConv(H09801.Text, VbStrConv.Narrow)
         If Not IsNumeric(H09801.Text) Then
@@ -172,7 +172,7 @@ Partial Public Class 基024F3続画
                 _errorctl = H09801
             End If
         Else
-            H09801.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H09801.Text))
+            H09801.Text = String.Format("{0:###,###,###,##0}", CDec(H09801.Text))
         End If
         H09901.Text = StrConv(H09901.Text, VbStrConv.Narrow)
         If Not IsNumeric(H09901.Text) Then
@@ -182,7 +182,7 @@ Partial Public Class 基024F3続画
                 _errorctl = H09901
             End If
         Else
-            H09901.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H09901.Text))
+            H09901.Text = String.Format("{0:###,###,###,##0}", CDec(H09901.Text))
         End If
         H10001.Text = StrConv(H10001.Text, VbStrConv.Narrow)
         If Not IsNumeric(H10001.Text) Then
@@ -192,7 +192,7 @@ Partial Public Class 基024F3続画
                 _errorctl = H10001
             End If
         Else
-            H10001.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H10001.Text))
+            H10001.Text = String.Format("{0:###,###,###,##0}", CDec(H10001.Text))
         End If
         H10101.Text = StrConv(H10101.Text, VbStrConv.Narrow)
         If Not IsNumeric(H10101.Text) Then
@@ -202,7 +202,7 @@ Partial Public Class 基024F3続画
                 _errorctl = H10101
             End If
         Else
-            H10101.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H10101.Text))
+            H10101.Text = String.Format("{0:###,###,###,##0}", CDec(H10101.Text))
         End If
         H10801.Text = StrConv(H10801.Text, VbStrConv.Narrow)
         If Not IsNumeric(H10801.Text) Then
@@ -212,7 +212,7 @@ Partial Public Class 基024F3続画
                 _errorctl = H10801
             End If
         Else
-            H10801.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H10801.Text))
+            H10801.Text = String.Format("{0:###,###,###,##0}", CDec(H10801.Text))
         End If
         H10901.Text = StrConv(H10901.Text, VbStrConv.Narrow)
         If Not IsNumeric(H10901.Text) Then
@@ -222,7 +222,7 @@ Partial Public Class 基024F3続画
                 _errorctl = H10901
             End If
         Else
-            H10901.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H10901.Text))
+            H10901.Text = String.Format("{0:###,###,###,##0}", CDec(H10901.Text))
         End If
         H11001.Text = StrConv(H11001.Text, VbStrConv.Narrow)
         If Not IsNumeric(H11001.Text) Then
@@ -232,7 +232,7 @@ Partial Public Class 基024F3続画
                 _errorctl = H11001
             End If
         Else
-            H11001.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H11001.Text))
+            H11001.Text = String.Format("{0:###,###,###,##0}", CDec(H11001.Text))
         End If
 
         '2月
@@ -245,7 +245,7 @@ Partial Public Class 基024F3続画
                 _errorctl = H07102
             End If
         Else
-            H07102.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H07102.Text))
+            H07102.Text = String.Format("{0:###,###,###,##0}", CDec(H07102.Text))
         End If
         H07802.Text = StrConv(H07802.Text, VbStrConv.Narrow)
         If Not IsNumeric(H07802.Text) Then
@@ -255,7 +255,7 @@ Partial Public Class 基024F3続画
                 _errorctl = H07802
             End If
         Else
-            H07802.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H07802.Text))
+            H07802.Text = String.Format("{0:###,###,###,##0}", CDec(H07802.Text))
         End If
         H07902.Text = StrConv(H07902.Text, VbStrConv.Narrow)
         If Not IsNumeric(H07902.Text) Then
@@ -265,7 +265,7 @@ Partial Public Class 基024F3続画
                 _errorctl = H07902
             End If
         Else
-            H07902.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H07902.Text))
+            H07902.Text = String.Format("{0:###,###,###,##0}", CDec(H07902.Text))
         End If
         H08002.Text = StrConv(H08002.Text, VbStrConv.Narrow)
         If Not IsNumeric(H08002.Text) Then
@@ -275,7 +275,7 @@ Partial Public Class 基024F3続画
                 _errorctl = H08002
             End If
         Else
-            H08002.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08002.Text))
+            H08002.Text = String.Format("{0:###,###,###,##0}", CDec(H08002.Text))
         End If
         H11102.Text = StrConv(H11102.Text, VbStrConv.Narrow)
         If Not IsNumeric(H11102.Text) Then
@@ -285,7 +285,7 @@ Partial Public Class 基024F3続画
                 _errorctl = H11102
             End If
         Else
-            H11102.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H11102.Text))
+            H11102.Text = String.Format("{0:###,###,###,##0}", CDec(H11102.Text))
         End If
         H11802.Text = StrConv(H11802.Text, VbStrConv.Narrow)
         If Not IsNumeric(H11802.Text) Then
@@ -295,7 +295,7 @@ Partial Public Class 基024F3続画
                 _errorctl = H11802
             End If
         Else
-            H11802.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H11802.Text))
+            H11802.Text = String.Format("{0:###,###,###,##0}", CDec(H11802.Text))
         End If
         H11902.Text = StrConv(H11902.Text, VbStrConv.Narrow)
         If Not IsNumeric(H11902.Text) Then
@@ -305,7 +305,7 @@ Partial Public Class 基024F3続画
                 _errorctl = H11902
             End If
         Else
-            H11902.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H11902.Text))
+            H11902.Text = String.Format("{0:###,###,###,##0}", CDec(H11902.Text))
         End If
         H12002.Text = StrConv(H12002.Text, VbStrConv.Narrow)
         If Not IsNumeric(H12002.Text) Then
@@ -315,7 +315,7 @@ Partial Public Class 基024F3続画
                 _errorctl = H12002
             End If
         Else
-            H12002.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H12002.Text))
+            H12002.Text = String.Format("{0:###,###,###,##0}", CDec(H12002.Text))
         End If
         H08102.Text = StrConv(H08102.Text, VbStrConv.Narrow)
         If Not IsNumeric(H08102.Text) Then
@@ -325,7 +325,7 @@ Partial Public Class 基024F3続画
                 _errorctl = H08102
             End If
         Else
-            H08102.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08102.Text))
+            H08102.Text = String.Format("{0:###,###,###,##0}", CDec(H08102.Text))
         End If
         H08802.Text = StrConv(H08802.Text, VbStrConv.Narrow)
         If Not IsNumeric(H08802.Text) Then
@@ -335,7 +335,7 @@ Partial Public Class 基024F3続画
                 _errorctl = H08802
             End If
         Else
-            H08802.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08802.Text))
+            H08802.Text = String.Format("{0:###,###,###,##0}", CDec(H08802.Text))
         End If
         H08902.Text = StrConv(H08902.Text, VbStrConv.Narrow)
         If Not IsNumeric(H08902.Text) Then
@@ -345,7 +345,7 @@ Partial Public Class 基024F3続画
                 _errorctl = H08902
             End If
         Else
-            H08902.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08902.Text))
+            H08902.Text = String.Format("{0:###,###,###,##0}", CDec(H08902.Text))
         End If
         H09002.Text = StrConv(H09002.Text, VbStrConv.Narrow)
         If Not IsNumeric(H09002.Text) Then
@@ -355,7 +355,7 @@ Partial Public Class 基024F3続画
                 _errorctl = H09002
             End If
         Else
-            H09002.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H09002.Text))
+            H09002.Text = String.Format("{0:###,###,###,##0}", CDec(H09002.Text))
         End If
         H09102.Text = StrConv(H09102.Text, VbStrConv.Narrow)
         If Not IsNumeric(H09102.Text) Then
@@ -365,7 +365,7 @@ Partial Public Class 基024F3続画
                 _errorctl = H09102
             End If
         Else
-            H09102.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H09102.Text))
+            H09102.Text = String.Format("{0:###,###,###,##0}", CDec(H09102.Text))
         End If
         H09802.Text = StrConv(H09802.Text, VbStrConv.Narrow)
         If Not IsNumeric(H09802.Text) Then
@@ -375,7 +375,7 @@ Partial Public Class 基024F3続画
                 _errorctl = H09802
             End If
         Else
-            H09802.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H09802.Text))
+            H09802.Text = String.Format("{0:###,###,###,##0}", CDec(H09802.Text))
         End If
         H09902.Text = StrConv(H09902.Text, VbStrConv.Narrow)
         If Not IsNumeric(H09902.Text) Then
@@ -385,7 +385,7 @@ Partial Public Class 基024F3続画
                 _errorctl = H09902
             End If
         Else
-            H09902.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H09902.Text))
+            H09902.Text = String.Format("{0:###,###,###,##0}", CDec(H09902.Text))
         End If
         H10002.Text = StrConv(H10002.Text, VbStrConv.Narrow)
         If Not IsNumeric(H10002.Text) Then
@@ -395,7 +395,7 @@ Partial Public Class 基024F3続画
                 _errorctl = H10002
             End If
         Else
-            H10002.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H10002.Text))
+            H10002.Text = String.Format("{0:###,###,###,##0}", CDec(H10002.Text))
         End If
         H10102.Text = StrConv(H10102.Text, VbStrConv.Narrow)
         If Not IsNumeric(H10102.Text) Then
@@ -405,7 +405,7 @@ Partial Public Class 基024F3続画
                 _errorctl = H10102
             End If
         Else
-            H10102.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H10102.Text))
+            H10102.Text = String.Format("{0:###,###,###,##0}", CDec(H10102.Text))
         End If
         H10802.Text = StrConv(H10802.Text, VbStrConv.Narrow)
         If Not IsNumeric(H10802.Text) Then
@@ -415,7 +415,7 @@ Partial Public Class 基024F3続画
                 _errorctl = H10802
             End If
         Else
-            H10802.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H10802.Text))
+            H10802.Text = String.Format("{0:###,###,###,##0}", CDec(H10802.Text))
         End If
         H10902.Text = StrConv(H10902.Text, VbStrConv.Narrow)
         If Not IsNumeric(H10902.Text) Then
@@ -425,7 +425,7 @@ Partial Public Class 基024F3続画
                 _errorctl = H10902
             End If
         Else
-            H10902.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H10902.Text))
+            H10902.Text = String.Format("{0:###,###,###,##0}", CDec(H10902.Text))
         End If
         H11002.Text = StrConv(H11002.Text, VbStrConv.Narrow)
         If Not IsNumeric(H11002.Text) Then
@@ -435,7 +435,7 @@ Partial Public Class 基024F3続画
                 _errorctl = H11002
             End If
         Else
-            H11002.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H11002.Text))
+            H11002.Text = String.Format("{0:###,###,###,##0}", CDec(H11002.Text))
         End If
 
         '3月
@@ -447,7 +447,7 @@ Partial Public Class 基024F3続画
                 _errorctl = H07103
             End If
         Else
-            H07103.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H07103.Text))
+            H07103.Text = String.Format("{0:###,###,###,##0}", CDec(H07103.Text))
         End If
         H07803.Text = StrConv(H07803.Text, VbStrConv.Narrow)
         If Not IsNumeric(H07803.Text) Then
@@ -457,7 +457,7 @@ Partial Public Class 基024F3続画
                 _errorctl = H07803
             End If
         Else
-            H07803.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H07803.Text))
+            H07803.Text = String.Format("{0:###,###,###,##0}", CDec(H07803.Text))
         End If
         H07903.Text = StrConv(H07903.Text, VbStrConv.Narrow)
         If Not IsNumeric(H07903.Text) Then
@@ -467,7 +467,7 @@ Partial Public Class 基024F3続画
                 _errorctl = H07903
             End If
         Else
-            H07903.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H07903.Text))
+            H07903.Text = String.Format("{0:###,###,###,##0}", CDec(H07903.Text))
         End If
         H08003.Text = StrConv(H08003.Text, VbStrConv.Narrow)
         If Not IsNumeric(H08003.Text) Then
@@ -477,7 +477,7 @@ Partial Public Class 基024F3続画
                 _errorctl = H08003
             End If
         Else
-            H08003.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08003.Text))
+            H08003.Text = String.Format("{0:###,###,###,##0}", CDec(H08003.Text))
         End If
         H11103.Text = StrConv(H11103.Text, VbStrConv.Narrow)
         If Not IsNumeric(H11103.Text) Then
@@ -487,7 +487,7 @@ Partial Public Class 基024F3続画
                 _errorctl = H11103
             End If
         Else
-            H11103.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H11103.Text))
+            H11103.Text = String.Format("{0:###,###,###,##0}", CDec(H11103.Text))
         End If
         H11803.Text = StrConv(H11803.Text, VbStrConv.Narrow)
         If Not IsNumeric(H11803.Text) Then
@@ -497,7 +497,7 @@ Partial Public Class 基024F3続画
                 _errorctl = H11803
             End If
         Else
-            H11803.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H11803.Text))
+            H11803.Text = String.Format("{0:###,###,###,##0}", CDec(H11803.Text))
         End If
         H11903.Text = StrConv(H11903.Text, VbStrConv.Narrow)
         If Not IsNumeric(H11903.Text) Then
@@ -507,7 +507,7 @@ Partial Public Class 基024F3続画
                 _errorctl = H11903
             End If
         Else
-            H11903.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H11903.Text))
+            H11903.Text = String.Format("{0:###,###,###,##0}", CDec(H11903.Text))
         End If
         H12003.Text = StrConv(H12003.Text, VbStrConv.Narrow)
         If Not IsNumeric(H12003.Text) Then
@@ -517,7 +517,7 @@ Partial Public Class 基024F3続画
                 _errorctl = H12003
             End If
         Else
-            H12003.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H12003.Text))
+            H12003.Text = String.Format("{0:###,###,###,##0}", CDec(H12003.Text))
         End If
         H08103.Text = StrConv(H08103.Text, VbStrConv.Narrow)
         If Not IsNumeric(H08103.Text) Then
@@ -527,7 +527,7 @@ Partial Public Class 基024F3続画
                 _errorctl = H08103
             End If
         Else
-            H08103.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08103.Text))
+            H08103.Text = String.Format("{0:###,###,###,##0}", CDec(H08103.Text))
         End If
         H08803.Text = StrConv(H08803.Text, VbStrConv.Narrow)
         If Not IsNumeric(H08803.Text) Then
@@ -537,7 +537,7 @@ Partial Public Class 基024F3続画
                 _errorctl = H08803
             End If
         Else
-            H08803.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08803.Text))
+            H08803.Text = String.Format("{0:###,###,###,##0}", CDec(H08803.Text))
         End If
         H08903.Text = StrConv(H08903.Text, VbStrConv.Narrow)
         If Not IsNumeric(H08903.Text) Then
@@ -547,7 +547,7 @@ Partial Public Class 基024F3続画
                 _errorctl = H08903
             End If
         Else
-            H08903.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08903.Text))
+            H08903.Text = String.Format("{0:###,###,###,##0}", CDec(H08903.Text))
         End If
         H09003.Text = StrConv(H09003.Text, VbStrConv.Narrow)
         If Not IsNumeric(H09003.Text) Then
@@ -557,7 +557,7 @@ Partial Public Class 基024F3続画
                 _errorctl = H09003
             End If
         Else
-            H09003.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H09003.Text))
+            H09003.Text = String.Format("{0:###,###,###,##0}", CDec(H09003.Text))
         End If
         H09103.Text = StrConv(H09103.Text, VbStrConv.Narrow)
         If Not IsNumeric(H09103.Text) Then
@@ -567,7 +567,7 @@ Partial Public Class 基024F3続画
                 _errorctl = H09103
             End If
         Else
-            H09103.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H09103.Text))
+            H09103.Text = String.Format("{0:###,###,###,##0}", CDec(H09103.Text))
         End If
         H09803.Text = StrConv(H09803.Text, VbStrConv.Narrow)
         If Not IsNumeric(H09803.Text) Then
@@ -577,7 +577,7 @@ Partial Public Class 基024F3続画
                 _errorctl = H09803
             End If
         Else
-            H09803.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H09803.Text))
+            H09803.Text = String.Format("{0:###,###,###,##0}", CDec(H09803.Text))
         End If
         H09903.Text = StrConv(H09903.Text, VbStrConv.Narrow)
         If Not IsNumeric(H09903.Text) Then
@@ -587,7 +587,7 @@ Partial Public Class 基024F3続画
                 _errorctl = H09903
             End If
         Else
-            H09903.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H09903.Text))
+            H09903.Text = String.Format("{0:###,###,###,##0}", CDec(H09903.Text))
         End If
         H10003.Text = StrConv(H10003.Text, VbStrConv.Narrow)
         If Not IsNumeric(H10003.Text) Then
@@ -597,7 +597,7 @@ Partial Public Class 基024F3続画
                 _errorctl = H10003
             End If
         Else
-            H10003.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H10003.Text))
+            H10003.Text = String.Format("{0:###,###,###,##0}", CDec(H10003.Text))
         End If
         H10103.Text = StrConv(H10103.Text, VbStrConv.Narrow)
         If Not IsNumeric(H10103.Text) Then
@@ -607,7 +607,7 @@ Partial Public Class 基024F3続画
                 _errorctl = H10103
             End If
         Else
-            H10103.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H10103.Text))
+            H10103.Text = String.Format("{0:###,###,###,##0}", CDec(H10103.Text))
         End If
         H10803.Text = StrConv(H10803.Text, VbStrConv.Narrow)
         If Not IsNumeric(H10803.Text) Then
@@ -617,7 +617,7 @@ Partial Public Class 基024F3続画
                 _errorctl = H10803
             End If
         Else
-            H10803.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H10803.Text))
+            H10803.Text = String.Format("{0:###,###,###,##0}", CDec(H10803.Text))
         End If
         H10903.Text = StrConv(H10903.Text, VbStrConv.Narrow)
         If Not IsNumeric(H10903.Text) Then
@@ -627,7 +627,7 @@ Partial Public Class 基024F3続画
                 _errorctl = H10903
             End If
         Else
-            H10903.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H10903.Text))
+            H10903.Text = String.Format("{0:###,###,###,##0}", CDec(H10903.Text))
         End If
         H11003.Text = StrConv(H11003.Text, VbStrConv.Narrow)
         If Not IsNumeric(H11003.Text) Then
@@ -637,7 +637,7 @@ Partial Public Class 基024F3続画
                 _errorctl = H11003
             End If
         Else
-            H11003.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H11003.Text))
+            H11003.Text = String.Format("{0:###,###,###,##0}", CDec(H11003.Text))
         End If
 
         '4月
@@ -649,7 +649,7 @@ Partial Public Class 基024F3続画
                 _errorctl = H07104
             End If
         Else
-            H07104.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H07104.Text))
+            H07104.Text = String.Format("{0:###,###,###,##0}", CDec(H07104.Text))
         End If
         H07804.Text = StrConv(H07804.Text, VbStrConv.Narrow)
         If Not IsNumeric(H07804.Text) Then
@@ -659,7 +659,7 @@ Partial Public Class 基024F3続画
                 _errorctl = H07804
             End If
         Else
-            H07804.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H07804.Text))
+            H07804.Text = String.Format("{0:###,###,###,##0}", CDec(H07804.Text))
         End If
         H07904.Text = StrConv(H07904.Text, VbStrConv.Narrow)
         If Not IsNumeric(H07904.Text) Then
@@ -669,7 +669,7 @@ Partial Public Class 基024F3続画
                 _errorctl = H07904
             End If
         Else
-            H07904.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H07904.Text))
+            H07904.Text = String.Format("{0:###,###,###,##0}", CDec(H07904.Text))
         End If
         H08004.Text = StrConv(H08004.Text, VbStrConv.Narrow)
         If Not IsNumeric(H08004.Text) Then
@@ -679,7 +679,7 @@ Partial Public Class 基024F3続画
                 _errorctl = H08004
             End If
         Else
-            H08004.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08004.Text))
+            H08004.Text = String.Format("{0:###,###,###,##0}", CDec(H08004.Text))
         End If
         H11104.Text = StrConv(H11104.Text, VbStrConv.Narrow)
         If Not IsNumeric(H11104.Text) Then
@@ -689,7 +689,7 @@ Partial Public Class 基024F3続画
                 _errorctl = H11104
             End If
         Else
-            H11104.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H11104.Text))
+            H11104.Text = String.Format("{0:###,###,###,##0}", CDec(H11104.Text))
         End If
         H11804.Text = StrConv(H11804.Text, VbStrConv.Narrow)
         If Not IsNumeric(H11804.Text) Then
@@ -699,7 +699,7 @@ Partial Public Class 基024F3続画
                 _errorctl = H11804
             End If
         Else
-            H11804.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H11804.Text))
+            H11804.Text = String.Format("{0:###,###,###,##0}", CDec(H11804.Text))
         End If
         H11904.Text = StrConv(H11904.Text, VbStrConv.Narrow)
         If Not IsNumeric(H11904.Text) Then
@@ -709,7 +709,7 @@ Partial Public Class 基024F3続画
                 _errorctl = H11904
             End If
         Else
-            H11904.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H11904.Text))
+            H11904.Text = String.Format("{0:###,###,###,##0}", CDec(H11904.Text))
         End If
         H12004.Text = StrConv(H12004.Text, VbStrConv.Narrow)
         If Not IsNumeric(H12004.Text) Then
@@ -719,7 +719,7 @@ Partial Public Class 基024F3続画
                 _errorctl = H12004
             End If
         Else
-            H12004.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H12004.Text))
+            H12004.Text = String.Format("{0:###,###,###,##0}", CDec(H12004.Text))
         End If
         H08104.Text = StrConv(H08104.Text, VbStrConv.Narrow)
         If Not IsNumeric(H08104.Text) Then
@@ -729,7 +729,7 @@ Partial Public Class 基024F3続画
                 _errorctl = H08104
             End If
         Else
-            H08104.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08104.Text))
+            H08104.Text = String.Format("{0:###,###,###,##0}", CDec(H08104.Text))
         End If
         H08804.Text = StrConv(H08804.Text, VbStrConv.Narrow)
         If Not IsNumeric(H08804.Text) Then
@@ -739,7 +739,7 @@ Partial Public Class 基024F3続画
                 _errorctl = H08804
             End If
         Else
-            H08804.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08804.Text))
+            H08804.Text = String.Format("{0:###,###,###,##0}", CDec(H08804.Text))
         End If
         H08904.Text = StrConv(H08904.Text, VbStrConv.Narrow)
         If Not IsNumeric(H08904.Text) Then
@@ -749,7 +749,7 @@ Partial Public Class 基024F3続画
                 _errorctl = H08904
             End If
         Else
-            H08904.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H08904.Text))
+            H08904.Text = String.Format("{0:###,###,###,##0}", CDec(H08904.Text))
         End If
         H09004.Text = StrConv(H09004.Text, VbStrConv.Narrow)
         If Not IsNumeric(H09004.Text) Then
@@ -759,7 +759,7 @@ Partial Public Class 基024F3続画
                 _errorctl = H09004
             End If
         Else
-            H09004.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H09004.Text))
+            H09004.Text = String.Format("{0:###,###,###,##0}", CDec(H09004.Text))
         End If
         H09104.Text = StrConv(H09104.Text, VbStrConv.Narrow)
         If Not IsNumeric(H09104.Text) Then
@@ -769,7 +769,7 @@ Partial Public Class 基024F3続画
                 _errorctl = H09104
             End If
         Else
-            H09104.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H09104.Text))
+            H09104.Text = String.Format("{0:###,###,###,##0}", CDec(H09104.Text))
         End If
         H09804.Text = StrConv(H09804.Text, VbStrConv.Narrow)
         If Not IsNumeric(H09804.Text) Then
@@ -779,7 +779,7 @@ Partial Public Class 基024F3続画
                 _errorctl = H09804
             End If
         Else
-            H09804.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H09804.Text))
+            H09804.Text = String.Format("{0:###,###,###,##0}", CDec(H09804.Text))
         End If
         H09904.Text = StrConv(H09904.Text, VbStrConv.Narrow)
         If Not IsNumeric(H09904.Text) Then
@@ -789,7 +789,7 @@ Partial Public Class 基024F3続画
                 _errorctl = H09904
             End If
         Else
-            H09904.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H09904.Text))
+            H09904.Text = String.Format("{0:###,###,###,##0}", CDec(H09904.Text))
         End If
         H10004.Text = StrConv(H10004.Text, VbStrConv.Narrow)
         If Not IsNumeric(H10004.Text) Then
@@ -799,7 +799,7 @@ Partial Public Class 基024F3続画
                 _errorctl = H10004
             End If
         Else
-            H10004.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H10004.Text))
+            H10004.Text = String.Format("{0:###,###,###,##0}", CDec(H10004.Text))
         End If
         H10104.Text = StrConv(H10104.Text, VbStrConv.Narrow)
         If Not IsNumeric(H10104.Text) Then
@@ -809,7 +809,7 @@ Partial Public Class 基024F3続画
                 _errorctl = H10104
             End If
         Else
-            H10104.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H10104.Text))
+            H10104.Text = String.Format("{0:###,###,###,##0}", CDec(H10104.Text))
         End If
         H10804.Text = StrConv(H10804.Text, VbStrConv.Narrow)
         If Not IsNumeric(H10804.Text) Then
@@ -819,7 +819,7 @@ Partial Public Class 基024F3続画
                 _errorctl = H10804
             End If
         Else
-            H10804.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H10804.Text))
+            H10804.Text = String.Format("{0:###,###,###,##0}", CDec(H10804.Text))
         End If
         H10904.Text = StrConv(H10904.Text, VbStrConv.Narrow)
         If Not IsNumeric(H10904.Text) Then
@@ -829,7 +829,7 @@ Partial Public Class 基024F3続画
                 _errorctl = H10904
             End If
         Else
-            H10904.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H10904.Text))
+            H10904.Text = String.Format("{0:###,###,###,##0}", CDec(H10904.Text))
         End If
         H11004.Text = StrConv(H11004.Text, VbStrConv.Narrow)
         If Not IsNumeric(H11004.Text) Then
@@ -839,7 +839,7 @@ Partial Public Class 基024F3続画
                 _errorctl = H11004
             End If
         Else
-            H11004.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H11004.Text))
+            H11004.Text = String.Format("{0:###,###,###,##0}", CDec(H11004.Text))
         End If
 
 

@@ -46,7 +46,7 @@ Partial Public Class 基024画
             ' rounded to a whole number, so "1234.6" is shown as "1,235". "-500" stays "-500". The
             ' output still passes IsNumeric and Decimal.Parse, so running the check again on an
             ' already formatted box gives the same text.
-            H013.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H013.Text))
+            H013.Text = String.Format("{0:#,###,###,##0}", CDec(H013.Text))
         End If
 
         '短期大学等の所得の金額の特別控除額の計算（163）
@@ -58,7 +58,7 @@ Partial Public Class 基024画
                 objErrObj = H014
             End If
         Else
-            H014.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H014.Text))
+            H014.Text = String.Format("{0:#,###,###,##0}", CDec(H014.Text))
         End If
 
         '法人税額を課される場合の税額控除額の計算（164）
@@ -70,7 +70,7 @@ Partial Public Class 基024画
                 objErrObj = H015
             End If
         Else
-            H015.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H015.Text))
+            H015.Text = String.Format("{0:#,###,###,##0}", CDec(H015.Text))
         End If
 
         '差引所得に対する法人税額（165)
@@ -82,7 +82,7 @@ Partial Public Class 基024画
                 objErrObj = H017
             End If
         Else
-            H017.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H017.Text))
+            H017.Text = String.Format("{0:#,###,###,##0}", CDec(H017.Text))
         End If
 
         '控除税額(166)
@@ -94,7 +94,7 @@ Partial Public Class 基024画
                 objErrObj = H018
             End If
         Else
-            H018.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H018.Text))
+            H018.Text = String.Format("{0:#,###,###,##0}", CDec(H018.Text))
         End If
 
         '中間申告分の法人税額(167)
@@ -106,7 +106,7 @@ Partial Public Class 基024画
                 objErrObj = H019
             End If
         Else
-            H019.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H019.Text))
+            H019.Text = String.Format("{0:#,###,###,##0}", CDec(H019.Text))
         End If
 
         '課税(雇用促進税制における雇用者給与等支給増加額)（168）
@@ -121,7 +121,7 @@ Partial Public Class 基024画
                 objErrObj = H011
             End If
         Else
-            H011.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H011.Text))
+            H011.Text = String.Format("{0:#,###,###,##0}", CDec(H011.Text))
         End If
 
         '課税留保金額(170)
@@ -133,7 +133,7 @@ Partial Public Class 基024画
                 objErrObj = H012
             End If
         Else
-            H012.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H012.Text))
+            H012.Text = String.Format("{0:#,###,###,##0}", CDec(H012.Text))
         End If
 
         '彩票（176）(177)(178)
@@ -148,7 +148,7 @@ Partial Public Class 基024画
                 objErrObj = H013A
             End If
         Else
-            H013A.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H013A.Text))
+            H013A.Text = String.Format("{0:#,###,###,##0}", CDec(H013A.Text))
         End If
         H014A.Text = StrConv(H014A.Text, vbNarrow)
         If IsNumeric(H014A.Text) = False Then
@@ -158,7 +158,7 @@ Partial Public Class 基024画
                 objErrObj = H014A
             End If
         Else
-            H014A.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H014A.Text))
+            H014A.Text = String.Format("{0:#,###,###,##0}", CDec(H014A.Text))
         End If
         H015A.Text = StrConv(H015A.Text, vbNarrow)
         If IsNumeric(H015A.Text) = False Then
@@ -168,7 +168,7 @@ Partial Public Class 基024画
                 objErrObj = H015A
             End If
         Else
-            H015A.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H015A.Text))
+            H015A.Text = String.Format("{0:#,###,###,##0}", CDec(H015A.Text))
         End If
 
         '使途秘匿金の支出額(179)
@@ -180,7 +180,7 @@ Partial Public Class 基024画
                 objErrObj = H037
             End If
         Else
-            H037.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H037.Text))
+            H037.Text = String.Format("{0:#,###,###,##0}", CDec(H037.Text))
         End If
         '同上に対する税額((定率税率)
         H038.Text = StrConv(H038.Text, vbNarrow)
@@ -191,7 +191,7 @@ Partial Public Class 基024画
                 objErrObj = H038
             End If
         Else
-            H038.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H038.Text))
+            H038.Text = String.Format("{0:#,###,###,##0}", CDec(H038.Text))
         End If
         '同上に対する税額((加算税率).1-1
         H039.Text = StrConv(H039.Text, vbNarrow)
@@ -202,7 +202,7 @@ Partial Public Class 基024画
                 objErrObj = H039
             End If
         Else
-            H039.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H039.Text))
+            H039.Text = String.Format("{0:#,###,###,##0}", CDec(H039.Text))
         End If
         '彩票（180）(181)(182)
         H013B.Text = StrConv(H013B.Text, vbNarrow)
@@ -213,7 +213,7 @@ Partial Public Class 基024画
                 objErrObj = H013B
             End If
         Else
-            H013B.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H013B.Text))
+            H013B.Text = String.Format("{0:#,###,###,##0}", CDec(H013B.Text))
         End If
         H014B.Text = StrConv(H014B.Text, vbNarrow)
         If IsNumeric(H014B.Text) = False Then
@@ -223,7 +223,7 @@ Partial Public Class 基024画
                 objErrObj = H014B
             End If
         Else
-            H014B.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H014B.Text))
+            H014B.Text = String.Format("{0:#,###,###,##0}", CDec(H014B.Text))
         End If
         H015B.Text = StrConv(H015B.Text, vbNarrow)
         If IsNumeric(H015B.Text) = False Then
@@ -233,7 +233,7 @@ Partial Public Class 基024画
                 objErrObj = H015B
             End If
         Else
-            H015B.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H015B.Text))
+            H015B.Text = String.Format("{0:#,###,###,##0}", CDec(H015B.Text))
         End If
 
 
@@ -246,7 +246,7 @@ Partial Public Class 基024画
                 objErrObj = H023
             End If
         Else
-            H023.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H023.Text))
+            H023.Text = String.Format("{0:#,###,###,##0}", CDec(H023.Text))
         End If
 
         '納付税額又は還付所得金額(184)
@@ -258,7 +258,7 @@ Partial Public Class 基024画
                 objErrObj = H024
             End If
         Else
-            H024.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H024.Text))
+            H024.Text = String.Format("{0:#,###,###,##0}", CDec(H024.Text))
         End If
 
         '(外国子会社合算税額を含む)(185)
@@ -270,7 +270,7 @@ Partial Public Class 基024画
                 objErrObj = H025
             End If
         Else
-            H025.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H025.Text))
+            H025.Text = String.Format("{0:#,###,###,##0}", CDec(H025.Text))
         End If
 
         '欠損金又は災害損失金等を控除する前の所得金額或は清算所得金額(186)
@@ -282,7 +282,7 @@ Partial Public Class 基024画
                 objErrObj = H027
             End If
         Else
-            H027.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H027.Text))
+            H027.Text = String.Format("{0:#,###,###,##0}", CDec(H027.Text))
         End If
 
         '欠損金又は災害損失金等の当期控除額(187)
@@ -294,7 +294,7 @@ Partial Public Class 基024画
                 objErrObj = H028
             End If
         Else
-            H028.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H028.Text))
+            H028.Text = String.Format("{0:#,###,###,##0}", CDec(H028.Text))
         End If
 
         '所得金額又は欠損金額(188)
@@ -306,7 +306,7 @@ Partial Public Class 基024画
                 objErrObj = H029
             End If
         Else
-            H029.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H029.Text))
+            H029.Text = String.Format("{0:#,###,###,##0}", CDec(H029.Text))
         End If
 
         '仮装経理に基づく過大申告の場合の更正に伴う控除税額(189)
@@ -321,7 +321,7 @@ Partial Public Class 基024画
             ' Unlike the other boxes, H041 is formatted with "{0:0}". The value is rounded to a
             ' whole number but gets no group separators, so 1234567 is shown as "1234567", not
             ' "1,234,567", and a fraction such as "12.6" becomes "13".
-            H041.Text = String.Format("{0:0}", Decimal.Parse(H041.Text))
+            H041.Text = String.Format("{0:0}", CDec(H041.Text))
         End If
 
         '分配時調整外国税相当額又は収益事業に属する前5年内事業年度の… (189-1)(189-2)(189-3)
@@ -335,7 +335,7 @@ Partial Public Class 基024画
         Else
             ' The three boxes under the (189-1) to (189-3) header use the same thousands-separator
             ' format as the boxes before H041.
-            H023A.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H023A.Text))
+            H023A.Text = String.Format("{0:#,###,###,##0}", CDec(H023A.Text))
         End If
         H024A.Text = StrConv(H024A.Text, vbNarrow)
         If IsNumeric(H024A.Text) = False Then
@@ -345,7 +345,7 @@ Partial Public Class 基024画
                 objErrObj = H024A
             End If
         Else
-            H024A.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H024A.Text))
+            H024A.Text = String.Format("{0:#,###,###,##0}", CDec(H024A.Text))
         End If
         H025A.Text = StrConv(H025A.Text, vbNarrow)
         If IsNumeric(H025A.Text) = False Then
@@ -355,7 +355,7 @@ Partial Public Class 基024画
                 objErrObj = H025A
             End If
         Else
-            H025A.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H025A.Text))
+            H025A.Text = String.Format("{0:#,###,###,##0}", CDec(H025A.Text))
         End If
 
         '欠損金額(190)
@@ -367,7 +367,7 @@ Partial Public Class 基024画
                 objErrObj = H047
             End If
         Else
-            H047.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H047.Text))
+            H047.Text = String.Format("{0:#,###,###,##0}", CDec(H047.Text))
         End If
 
         '当期控除不足額(191)
@@ -379,7 +379,7 @@ Partial Public Class 基024画
                 objErrObj = H048
             End If
         Else
-            H048.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H048.Text))
+            H048.Text = String.Format("{0:#,###,###,##0}", CDec(H048.Text))
         End If
 
         '災害損失(192)
@@ -391,7 +391,7 @@ Partial Public Class 基024画
                 objErrObj = H049
             End If
         Else
-            H049.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H049.Text))
+            H049.Text = String.Format("{0:#,###,###,##0}", CDec(H049.Text))
         End If
 
         '欠損金額(193)
@@ -403,7 +403,7 @@ Partial Public Class 基024画
                 objErrObj = H023B
             End If
         Else
-            H023B.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H023B.Text))
+            H023B.Text = String.Format("{0:#,###,###,##0}", CDec(H023B.Text))
         End If
 
         '当期控除不足額(194)
@@ -415,7 +415,7 @@ Partial Public Class 基024画
                 objErrObj = H024B
             End If
         Else
-            H024B.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H024B.Text))
+            H024B.Text = String.Format("{0:#,###,###,##0}", CDec(H024B.Text))
         End If
 
         '災害損失(195)
@@ -427,7 +427,7 @@ Partial Public Class 基024画
                 objErrObj = H025B
             End If
         Else
-            H025B.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H025B.Text))
+            H025B.Text = String.Format("{0:#,###,###,##0}", CDec(H025B.Text))
         End If
 
 
@@ -443,7 +443,7 @@ Partial Public Class 基024画
             ' From here on the pattern has one more leading #, "###,###,###,##0". Extra #
             ' placeholders only allow more digits and add no padding, so the text is the same as
             ' with "#,###,###,##0". For example, 1234567 becomes "1,234,567" under either pattern.
-            H056.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H056.Text))
+            H056.Text = String.Format("{0:###,###,###,##0}", CDec(H056.Text))
         End If
 
         '所得税額等の計算明細（別表六（一））の額(196-1)(196-2)(196-3)
@@ -455,7 +455,7 @@ Partial Public Class 基024画
                 objErrObj = H056A
             End If
         Else
-            H056A.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H056A.Text))
+            H056A.Text = String.Format("{0:###,###,###,##0}", CDec(H056A.Text))
         End If
         H057.Text = StrConv(H057.Text, vbNarrow)
         If IsNumeric(H057.Text) = False Then
@@ -465,7 +465,7 @@ Partial Public Class 基024画
                 objErrObj = H057
             End If
         Else
-            H057.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H057.Text))
+            H057.Text = String.Format("{0:###,###,###,##0}", CDec(H057.Text))
         End If
         H058.Text = StrConv(H058.Text, vbNarrow)
         If IsNumeric(H058.Text) = False Then
@@ -475,7 +475,7 @@ Partial Public Class 基024画
                 objErrObj = H058
             End If
         Else
-            H058.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H058.Text))
+            H058.Text = String.Format("{0:###,###,###,##0}", CDec(H058.Text))
         End If
         H059.Text = StrConv(H059.Text, vbNarrow)
         If IsNumeric(H059.Text) = False Then
@@ -485,7 +485,7 @@ Partial Public Class 基024画
                 objErrObj = H059
             End If
         Else
-            H059.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H059.Text))
+            H059.Text = String.Format("{0:###,###,###,##0}", CDec(H059.Text))
         End If
         H060.Text = StrConv(H060.Text, vbNarrow)
         If IsNumeric(H060.Text) = False Then
@@ -495,7 +495,7 @@ Partial Public Class 基024画
                 objErrObj = H060
             End If
         Else
-            H060.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H060.Text))
+            H060.Text = String.Format("{0:###,###,###,##0}", CDec(H060.Text))
         End If
 
         '所得税額の控除額(197)
@@ -507,7 +507,7 @@ Partial Public Class 基024画
                 objErrObj = H071
             End If
         Else
-            H071.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H071.Text))
+            H071.Text = String.Format("{0:###,###,###,##0}", CDec(H071.Text))
         End If
 
         '所得税額等の計算明細（別表六（一）付表）の額(198)(199)(200)
@@ -519,7 +519,7 @@ Partial Public Class 基024画
                 objErrObj = H078
             End If
         Else
-            H078.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H078.Text))
+            H078.Text = String.Format("{0:###,###,###,##0}", CDec(H078.Text))
         End If
         H079.Text = StrConv(H079.Text, vbNarrow)
         If IsNumeric(H079.Text) = False Then
@@ -529,7 +529,7 @@ Partial Public Class 基024画
                 objErrObj = H079
             End If
         Else
-            H079.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H079.Text))
+            H079.Text = String.Format("{0:###,###,###,##0}", CDec(H079.Text))
         End If
         H080.Text = StrConv(H080.Text, vbNarrow)
         If IsNumeric(H080.Text) = False Then
@@ -540,7 +540,7 @@ Partial Public Class 基024画
             End If
         Else
 
-            H080.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H080.Text))
+            H080.Text = String.Format("{0:###,###,###,##0}", CDec(H080.Text))
         End If
 
 
@@ -553,7 +553,7 @@ Partial Public Class 基024画
                 objErrObj = H071A
             End If
         Else
-            H071A.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H071A.Text))
+            H071A.Text = String.Format("{0:###,###,###,##0}", CDec(H071A.Text))
         End If
         H078A.Text = StrConv(H078A.Text, vbNarrow)
         If IsNumeric(H078A.Text) = False Then
@@ -563,7 +563,7 @@ Partial Public Class 基024画
                 objErrObj = H078A
             End If
         Else
-            H078A.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H078A.Text))
+            H078A.Text = String.Format("{0:###,###,###,##0}", CDec(H078A.Text))
         End If
         H079A.Text = StrConv(H079A.Text, vbNarrow)
         If IsNumeric(H079A.Text) = False Then
@@ -573,7 +573,7 @@ Partial Public Class 基024画
                 objErrObj = H079A
             End If
         Else
-            H079A.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H079A.Text))
+            H079A.Text = String.Format("{0:###,###,###,##0}", CDec(H079A.Text))
         End If
         H080A.Text = StrConv(H080A.Text, vbNarrow)
         If IsNumeric(H080A.Text) = False Then
@@ -584,7 +584,7 @@ Partial Public Class 基024画
             End If
         Else
 
-            H080A.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H080A.Text))
+            H080A.Text = String.Format("{0:###,###,###,##0}", CDec(H080A.Text))
         End If
 
 
@@ -597,7 +597,7 @@ Partial Public Class 基024画
                 objErrObj = H081
             End If
         Else
-            H081.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H081.Text))
+            H081.Text = String.Format("{0:###,###,###,##0}", CDec(H081.Text))
         End If
 
         '所得税額等の計算明細（別表六（四））の額(205)(206)(207)
@@ -609,7 +609,7 @@ Partial Public Class 基024画
                 objErrObj = H088
             End If
         Else
-            H088.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H088.Text))
+            H088.Text = String.Format("{0:###,###,###,##0}", CDec(H088.Text))
         End If
         H089.Text = StrConv(H089.Text, vbNarrow)
         If IsNumeric(H089.Text) = False Then
@@ -619,7 +619,7 @@ Partial Public Class 基024画
                 objErrObj = H089
             End If
         Else
-            H089.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H089.Text))
+            H089.Text = String.Format("{0:###,###,###,##0}", CDec(H089.Text))
         End If
         H090.Text = StrConv(H090.Text, vbNarrow)
         If IsNumeric(H090.Text) = False Then
@@ -629,7 +629,7 @@ Partial Public Class 基024画
                 objErrObj = H090
             End If
         Else
-            H090.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H090.Text))
+            H090.Text = String.Format("{0:###,###,###,##0}", CDec(H090.Text))
         End If
 
         '当期控除未済額(208)(209)(210)
@@ -641,7 +641,7 @@ Partial Public Class 基024画
                 objErrObj = H081A
             End If
         Else
-            H081A.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H081A.Text))
+            H081A.Text = String.Format("{0:###,###,###,##0}", CDec(H081A.Text))
         End If
         H088A.Text = StrConv(H088A.Text, vbNarrow)
         If IsNumeric(H088A.Text) = False Then
@@ -651,7 +651,7 @@ Partial Public Class 基024画
                 objErrObj = H088A
             End If
         Else
-            H088A.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H088A.Text))
+            H088A.Text = String.Format("{0:###,###,###,##0}", CDec(H088A.Text))
         End If
         H089A.Text = StrConv(H089A.Text, vbNarrow)
         If IsNumeric(H089A.Text) = False Then
@@ -661,7 +661,7 @@ Partial Public Class 基024画
                 objErrObj = H089A
             End If
         Else
-            H089A.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H089A.Text))
+            H089A.Text = String.Format("{0:###,###,###,##0}", CDec(H089A.Text))
         End If
         H090A.Text = StrConv(H090A.Text, vbNarrow)
         If IsNumeric(H090A.Text) = False Then
@@ -672,7 +672,7 @@ Partial Public Class 基024画
             End If
         Else
 
-            H090A.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H090A.Text))
+            H090A.Text = String.Format("{0:###,###,###,##0}", CDec(H090A.Text))
         End If
 
         '当期控除未済今年度分(204)(211)(212)(213)
@@ -684,7 +684,7 @@ Partial Public Class 基024画
                 objErrObj = H081B
             End If
         Else
-            H081B.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H081B.Text))
+            H081B.Text = String.Format("{0:###,###,###,##0}", CDec(H081B.Text))
         End If
         H088B.Text = StrConv(H088B.Text, vbNarrow)
         If IsNumeric(H088B.Text) = False Then
@@ -694,7 +694,7 @@ Partial Public Class 基024画
                 objErrObj = H088B
             End If
         Else
-            H088B.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H088B.Text))
+            H088B.Text = String.Format("{0:###,###,###,##0}", CDec(H088B.Text))
         End If
         H089B.Text = StrConv(H089B.Text, vbNarrow)
         If IsNumeric(H089B.Text) = False Then
@@ -705,7 +705,7 @@ Partial Public Class 基024画
             End If
         Else
 
-            H089B.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H089B.Text))
+            H089B.Text = String.Format("{0:###,###,###,##0}", CDec(H089B.Text))
         End If
         H090B.Text = StrConv(H090B.Text, vbNarrow)
         If IsNumeric(H090B.Text) = False Then
@@ -716,7 +716,7 @@ Partial Public Class 基024画
             End If
         Else
 
-            H090B.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H090B.Text))
+            H090B.Text = String.Format("{0:###,###,###,##0}", CDec(H090B.Text))
         End If
 
 
@@ -729,7 +729,7 @@ Partial Public Class 基024画
                 objErrObj = H095
             End If
         Else
-            H095.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H095.Text))
+            H095.Text = String.Format("{0:###,###,###,##0}", CDec(H095.Text))
         End If
 
         '（旧）試験研究費とがある場合の法人税額の特別控除額(215)
@@ -741,7 +741,7 @@ Partial Public Class 基024画
                 objErrObj = H092
             End If
         Else
-            H092.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H092.Text))
+            H092.Text = String.Format("{0:###,###,###,##0}", CDec(H092.Text))
         End If
 
         '（旧）特定用途減価償却資産を取得等した場合の特別償却又は法定…(216)
@@ -753,7 +753,7 @@ Partial Public Class 基024画
                 objErrObj = H098
             End If
         Else
-            H098.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H098.Text))
+            H098.Text = String.Format("{0:###,###,###,##0}", CDec(H098.Text))
         End If
 
         '税額控除額計(217)(218)(219)
@@ -765,7 +765,7 @@ Partial Public Class 基024画
                 objErrObj = H091
             End If
         Else
-            H091.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H091.Text))
+            H091.Text = String.Format("{0:###,###,###,##0}", CDec(H091.Text))
         End If
         H091A.Text = StrConv(H091A.Text, vbNarrow)
         If IsNumeric(H091A.Text) = False Then
@@ -775,7 +775,7 @@ Partial Public Class 基024画
                 objErrObj = H091A
             End If
         Else
-            H091A.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H091A.Text))
+            H091A.Text = String.Format("{0:###,###,###,##0}", CDec(H091A.Text))
         End If
         H092A.Text = StrConv(H092A.Text, vbNarrow)
         If IsNumeric(H092A.Text) = False Then
@@ -785,7 +785,7 @@ Partial Public Class 基024画
                 objErrObj = H092A
             End If
         Else
-            H092A.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H092A.Text))
+            H092A.Text = String.Format("{0:###,###,###,##0}", CDec(H092A.Text))
         End If
 
         '当期控除額(220)(221)(222)
@@ -797,7 +797,7 @@ Partial Public Class 基024画
                 objErrObj = H094
             End If
         Else
-            H094.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H094.Text))
+            H094.Text = String.Format("{0:###,###,###,##0}", CDec(H094.Text))
         End If
         H094A.Text = StrConv(H094A.Text, vbNarrow)
         If IsNumeric(H094A.Text) = False Then
@@ -807,7 +807,7 @@ Partial Public Class 基024画
                 objErrObj = H094A
             End If
         Else
-            H094A.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H094A.Text))
+            H094A.Text = String.Format("{0:###,###,###,##0}", CDec(H094A.Text))
         End If
         H097.Text = StrConv(H097.Text, vbNarrow)
         If IsNumeric(H097.Text) = False Then
@@ -817,7 +817,7 @@ Partial Public Class 基024画
                 objErrObj = H097
             End If
         Else
-            H097.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H097.Text))
+            H097.Text = String.Format("{0:###,###,###,##0}", CDec(H097.Text))
         End If
 
         '前期以前の控除不足額(223)(224)(225)
@@ -829,7 +829,7 @@ Partial Public Class 基024画
                 objErrObj = H097A
             End If
         Else
-            H097A.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H097A.Text))
+            H097A.Text = String.Format("{0:###,###,###,##0}", CDec(H097A.Text))
         End If
         H095A.Text = StrConv(H095A.Text, vbNarrow)
         If IsNumeric(H095A.Text) = False Then
@@ -839,7 +839,7 @@ Partial Public Class 基024画
                 objErrObj = H095A
             End If
         Else
-            H095A.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H095A.Text))
+            H095A.Text = String.Format("{0:###,###,###,##0}", CDec(H095A.Text))
         End If
         H098A.Text = StrConv(H098A.Text, vbNarrow)
         If IsNumeric(H098A.Text) = False Then
@@ -849,7 +849,7 @@ Partial Public Class 基024画
                 objErrObj = H098A
             End If
         Else
-            H098A.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H098A.Text))
+            H098A.Text = String.Format("{0:###,###,###,##0}", CDec(H098A.Text))
         End If
 
         '当期控除不足額(当期分)(226)(227)(228)
@@ -861,7 +861,7 @@ Partial Public Class 基024画
                 objErrObj = H092B
             End If
         Else
-            H092B.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H092B.Text))
+            H092B.Text = String.Format("{0:###,###,###,##0}", CDec(H092B.Text))
         End If
         H095B.Text = StrConv(H095B.Text, vbNarrow)
         If IsNumeric(H095B.Text) = False Then
@@ -871,7 +871,7 @@ Partial Public Class 基024画
                 objErrObj = H095B
             End If
         Else
-            H095B.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H095B.Text))
+            H095B.Text = String.Format("{0:###,###,###,##0}", CDec(H095B.Text))
         End If
         H098B.Text = StrConv(H098B.Text, vbNarrow)
         If IsNumeric(H098B.Text) = False Then
@@ -881,7 +881,7 @@ Partial Public Class 基024画
                 objErrObj = H098B
             End If
         Else
-            H098B.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H098B.Text))
+            H098B.Text = String.Format("{0:###,###,###,##0}", CDec(H098B.Text))
         End If
 
         '控除留保税額(229)
@@ -893,7 +893,7 @@ Partial Public Class 基024画
                 objErrObj = H112
             End If
         Else
-            H112.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H112.Text))
+            H112.Text = String.Format("{0:###,###,###,##0}", CDec(H112.Text))
         End If
 
         '仮装経理に基づく過大申告の場合の更正に伴って増加する意外の控除税額(230)
@@ -905,7 +905,7 @@ Partial Public Class 基024画
                 objErrObj = H115
             End If
         Else
-            H115.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H115.Text))
+            H115.Text = String.Format("{0:###,###,###,##0}", CDec(H115.Text))
         End If
 
         '仮装経理に基づく過大申告の場合の更正に伴って増加する意外の控除税額(231)
@@ -917,7 +917,7 @@ Partial Public Class 基024画
                 objErrObj = H118
             End If
         Else
-            H118.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H118.Text))
+            H118.Text = String.Format("{0:###,###,###,##0}", CDec(H118.Text))
         End If
 
         '   外国税額の元，利子，配当等又は貸付金利子に係る控除対象所得税(232)(233)(234)
@@ -929,7 +929,7 @@ Partial Public Class 基024画
                 objErrObj = H111
             End If
         Else
-            H111.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H111.Text))
+            H111.Text = String.Format("{0:###,###,###,##0}", CDec(H111.Text))
         End If
         H111A.Text = StrConv(H111A.Text, vbNarrow)
         If IsNumeric(H111A.Text) = False Then
@@ -939,7 +939,7 @@ Partial Public Class 基024画
                 objErrObj = H111A
             End If
         Else
-            H111A.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H111A.Text))
+            H111A.Text = String.Format("{0:###,###,###,##0}", CDec(H111A.Text))
         End If
         H114.Text = StrConv(H114.Text, vbNarrow)
         If IsNumeric(H114.Text) = False Then
@@ -949,7 +949,7 @@ Partial Public Class 基024画
                 objErrObj = H114
             End If
         Else
-            H114.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H114.Text))
+            H114.Text = String.Format("{0:###,###,###,##0}", CDec(H114.Text))
         End If
 
         '   外国法人税の規定による控除対象外国法人税額(235)(236)(237)
@@ -961,7 +961,7 @@ Partial Public Class 基024画
                 objErrObj = H114A
             End If
         Else
-            H114A.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H114A.Text))
+            H114A.Text = String.Format("{0:###,###,###,##0}", CDec(H114A.Text))
         End If
         H117.Text = StrConv(H117.Text, vbNarrow)
         If IsNumeric(H117.Text) = False Then
@@ -971,7 +971,7 @@ Partial Public Class 基024画
                 objErrObj = H117
             End If
         Else
-            H117.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H117.Text))
+            H117.Text = String.Format("{0:###,###,###,##0}", CDec(H117.Text))
         End If
         H117A.Text = StrConv(H117A.Text, vbNarrow)
         If IsNumeric(H117A.Text) = False Then
@@ -981,7 +981,7 @@ Partial Public Class 基024画
                 objErrObj = H117A
             End If
         Else
-            H117A.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H117A.Text))
+            H117A.Text = String.Format("{0:###,###,###,##0}", CDec(H117A.Text))
         End If
 
         '   外国税額の元，確定申告書，修正申告書又は更正請求書の提出により納付すべきこととなった控除対象所得税額(238)(239)(240)(241)
@@ -993,7 +993,7 @@ Partial Public Class 基024画
                 objErrObj = H112A
             End If
         Else
-            H112A.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H112A.Text))
+            H112A.Text = String.Format("{0:###,###,###,##0}", CDec(H112A.Text))
         End If
         H115A.Text = StrConv(H115A.Text, vbNarrow)
         If IsNumeric(H115A.Text) = False Then
@@ -1003,7 +1003,7 @@ Partial Public Class 基024画
                 objErrObj = H115A
             End If
         Else
-            H115A.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H115A.Text))
+            H115A.Text = String.Format("{0:###,###,###,##0}", CDec(H115A.Text))
         End If
         H118A.Text = StrConv(H118A.Text, vbNarrow)
         If IsNumeric(H118A.Text) = False Then
@@ -1014,7 +1014,7 @@ Partial Public Class 基024画
             End If
         Else
 
-            H118A.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H118A.Text))
+            H118A.Text = String.Format("{0:###,###,###,##0}", CDec(H118A.Text))
         End If
 
         '  翌期繰越控除対象外国法人税の額の計算に関する明細書の額(242)(243)(244)
@@ -1026,7 +1026,7 @@ Partial Public Class 基024画
                 objErrObj = H112B
             End If
         Else
-            H112B.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H112B.Text))
+            H112B.Text = String.Format("{0:###,###,###,##0}", CDec(H112B.Text))
         End If
         H115B.Text = StrConv(H115B.Text, vbNarrow)
         If IsNumeric(H115B.Text) = False Then
@@ -1037,7 +1037,7 @@ Partial Public Class 基024画
             End If
         Else
 
-            H115B.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H115B.Text))
+            H115B.Text = String.Format("{0:###,###,###,##0}", CDec(H115B.Text))
         End If
         H118B.Text = StrConv(H118B.Text, vbNarrow)
         If IsNumeric(H118B.Text) = False Then
@@ -1051,7 +1051,7 @@ Partial Public Class 基024画
 
             ' H118B is the last box checked. An error here receives focus only when every earlier
             ' box passed.
-            H118B.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H118B.Text))
+            H118B.Text = String.Format("{0:###,###,###,##0}", CDec(H118B.Text))
         End If
         ' This point is reached only after every box has been narrowed and either reformatted or
         ' reset to "0". The page therefore shows the normalised values whether or not the check

@@ -28,7 +28,7 @@ Partial Public Class 基025画
             ' order the fields appear on the screen.
             If bln = False Then bln = True : txt = H016
         Else
-            H016.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H016.Text))
+            H016.Text = String.Format("{0:###,###,###,##0}", CDec(H016.Text))
         End If
 
         '項目チェック
@@ -38,7 +38,7 @@ Partial Public Class 基025画
             H026.Text = 0
             If bln = False Then bln = True : txt = H026
         Else
-            H026.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H026.Text))
+            H026.Text = String.Format("{0:###,###,###,##0}", CDec(H026.Text))
         End If
         '項目チェック
         '（２）反映額(総額)
@@ -47,7 +47,7 @@ Partial Public Class 基025画
             H176.Text = 0
             If bln = False Then bln = True : txt = H176
         Else
-            H176.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H176.Text))
+            H176.Text = String.Format("{0:###,###,###,##0}", CDec(H176.Text))
         End If
         '項目チェック
         '（１）サーバー等利用料
@@ -56,7 +56,7 @@ Partial Public Class 基025画
             H116.Text = 0
             If bln = False Then bln = True : txt = H116
         Else
-            H116.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H116.Text))
+            H116.Text = String.Format("{0:###,###,###,##0}", CDec(H116.Text))
         End If
         '項目チェック
         '（２）委託料
@@ -65,7 +65,7 @@ Partial Public Class 基025画
             H126.Text = 0
             If bln = False Then bln = True : txt = H126
         Else
-            H126.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H126.Text))
+            H126.Text = String.Format("{0:###,###,###,##0}", CDec(H126.Text))
         End If
         '項目チェック
         '（３）賃借料
@@ -74,7 +74,7 @@ Partial Public Class 基025画
             H186.Text = 0
             If bln = False Then bln = True : txt = H186
         Else
-            H186.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H186.Text))
+            H186.Text = String.Format("{0:###,###,###,##0}", CDec(H186.Text))
         End If
         '項目チェック
         '（３）計
@@ -83,7 +83,7 @@ Partial Public Class 基025画
             H086.Text = 0
             If bln = False Then bln = True : txt = H086
         Else
-            H086.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H086.Text))
+            H086.Text = String.Format("{0:###,###,###,##0}", CDec(H086.Text))
         End If
         '項目チェック
         '（１）サーバー等利用料
@@ -92,7 +92,7 @@ Partial Public Class 基025画
             H096.Text = 0
             If bln = False Then bln = True : txt = H096
         Else
-            H096.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H096.Text))
+            H096.Text = String.Format("{0:###,###,###,##0}", CDec(H096.Text))
         End If
         '項目チェック
         '（２）委託料
@@ -101,7 +101,7 @@ Partial Public Class 基025画
             H196.Text = 0
             If bln = False Then bln = True : txt = H196
         Else
-            H196.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H196.Text))
+            H196.Text = String.Format("{0:###,###,###,##0}", CDec(H196.Text))
         End If
         '項目チェック
         '（３）賃借料
@@ -110,7 +110,7 @@ Partial Public Class 基025画
             H136.Text = 0
             If bln = False Then bln = True : txt = H136
         Else
-            H136.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H136.Text))
+            H136.Text = String.Format("{0:###,###,###,##0}", CDec(H136.Text))
         End If
         '項目チェック
         '（３）計
@@ -119,7 +119,7 @@ Partial Public Class 基025画
             H146.Text = 0
             If bln = False Then bln = True : txt = H146
         Else
-            H146.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H146.Text))
+            H146.Text = String.Format("{0:###,###,###,##0}", CDec(H146.Text))
         End If
         '項目チェック
         '（１）サーバー等利用料
@@ -128,7 +128,7 @@ Partial Public Class 基025画
             H206.Text = 0
             If bln = False Then bln = True : txt = H206
         Else
-            H206.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H206.Text))
+            H206.Text = String.Format("{0:###,###,###,##0}", CDec(H206.Text))
         End If
 
         '項目チェック
@@ -138,7 +138,7 @@ Partial Public Class 基025画
             H046.Text = 0
             If bln = False Then bln = True : txt = H046
         Else
-            H046.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H046.Text))
+            H046.Text = String.Format("{0:###,###,###,##0}", CDec(H046.Text))
         End If
         ' The blocks from here to H286 have no heading comment but follow the same rule.
         H056.Text = StrConv(H056.Text, VbStrConv.Narrow)
@@ -146,77 +146,77 @@ Partial Public Class 基025画
             H056.Text = 0
             If bln = False Then bln = True : txt = H056
         Else
-            H056.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H056.Text))
+            H056.Text = String.Format("{0:###,###,###,##0}", CDec(H056.Text))
         End If
         H216.Text = StrConv(H216.Text, VbStrConv.Narrow)
         If Not IsNumeric(H216.Text) Then
             H216.Text = 0
             If bln = False Then bln = True : txt = H216
         Else
-            H216.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H216.Text))
+            H216.Text = String.Format("{0:###,###,###,##0}", CDec(H216.Text))
         End If
         H156.Text = StrConv(H156.Text, VbStrConv.Narrow)
         If Not IsNumeric(H156.Text) Then
             H156.Text = 0
             If bln = False Then bln = True : txt = H156
         Else
-            H156.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H156.Text))
+            H156.Text = String.Format("{0:###,###,###,##0}", CDec(H156.Text))
         End If
         H166.Text = StrConv(H166.Text, VbStrConv.Narrow)
         If Not IsNumeric(H166.Text) Then
             H166.Text = 0
             If bln = False Then bln = True : txt = H166
         Else
-            H166.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H166.Text))
+            H166.Text = String.Format("{0:###,###,###,##0}", CDec(H166.Text))
         End If
         H226.Text = StrConv(H226.Text, VbStrConv.Narrow)
         If Not IsNumeric(H226.Text) Then
             H226.Text = 0
             If bln = False Then bln = True : txt = H226
         Else
-            H226.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H226.Text))
+            H226.Text = String.Format("{0:###,###,###,##0}", CDec(H226.Text))
         End If
         H236.Text = StrConv(H236.Text, VbStrConv.Narrow)
         If Not IsNumeric(H236.Text) Then
             H236.Text = 0
             If bln = False Then bln = True : txt = H236
         Else
-            H236.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H236.Text))
+            H236.Text = String.Format("{0:###,###,###,##0}", CDec(H236.Text))
         End If
         H246.Text = StrConv(H246.Text, VbStrConv.Narrow)
         If Not IsNumeric(H246.Text) Then
             H246.Text = 0
             If bln = False Then bln = True : txt = H246
         Else
-            H246.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H246.Text))
+            H246.Text = String.Format("{0:###,###,###,##0}", CDec(H246.Text))
         End If
         H256.Text = StrConv(H256.Text, VbStrConv.Narrow)
         If Not IsNumeric(H256.Text) Then
             H256.Text = 0
             If bln = False Then bln = True : txt = H256
         Else
-            H256.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H256.Text))
+            H256.Text = String.Format("{0:###,###,###,##0}", CDec(H256.Text))
         End If
         H266.Text = StrConv(H266.Text, VbStrConv.Narrow)
         If Not IsNumeric(H266.Text) Then
             H266.Text = 0
             If bln = False Then bln = True : txt = H266
         Else
-            H266.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H266.Text))
+            H266.Text = String.Format("{0:###,###,###,##0}", CDec(H266.Text))
         End If
         H276.Text = StrConv(H276.Text, VbStrConv.Narrow)
         If Not IsNumeric(H276.Text) Then
             H276.Text = 0
             If bln = False Then bln = True : txt = H276
         Else
-            H276.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H276.Text))
+            H276.Text = String.Format("{0:###,###,###,##0}", CDec(H276.Text))
         End If
         H286.Text = StrConv(H286.Text, VbStrConv.Narrow)
         If Not IsNumeric(H286.Text) Then
             H286.Text = 0
             If bln = False Then bln = True : txt = H286
         Else
-            H286.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H286.Text))
+            H286.Text = String.Format("{0:###,###,###,##0}", CDec(H286.Text))
         End If
 
 

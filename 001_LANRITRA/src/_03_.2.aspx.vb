@@ -449,7 +449,7 @@ Public Class 基03画
                 txtFocus = H036
             End If
         Else
-            H036.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H036.Text))
+            H036.Text = String.Format("{0:###,###,###,##0}", CDec(H036.Text))
         End If
 
         If blnError = True Then

@@ -48,7 +48,7 @@ Partial Public Class 基022画
             ' becomes "1,234,567", -5000 becomes "-5,000" and 12.6 is rounded to "13".
             ' Decimal.Parse reads the group separators of the current culture, so running the
             ' check again on an already formatted field gives the same text.
-            H013.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H013.Text))
+            H013.Text = String.Format("{0:#,###,###,##0}", CDec(H013.Text))
         End If
 
         ' Every block from here down to H118B repeats the same steps for one box: narrow, test,
@@ -62,7 +62,7 @@ Partial Public Class 基022画
                 FirstObj = H014
             End If
         Else
-            H014.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H014.Text))
+            H014.Text = String.Format("{0:#,###,###,##0}", CDec(H014.Text))
         End If
 
         H015.Text = StrConv(H015.Text, VbStrConv.Narrow) '半角に統一
@@ -73,7 +73,7 @@ Partial Public Class 基022画
                 FirstObj = H015
             End If
         Else
-            H015.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H015.Text))
+            H015.Text = String.Format("{0:#,###,###,##0}", CDec(H015.Text))
         End If
 
         H011.Text = StrConv(H011.Text, VbStrConv.Narrow) '半角に統一
@@ -84,7 +84,7 @@ Partial Public Class 基022画
                 FirstObj = H011
             End If
         Else
-            H011.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H011.Text))
+            H011.Text = String.Format("{0:#,###,###,##0}", CDec(H011.Text))
         End If
 
         H012.Text = StrConv(H012.Text, VbStrConv.Narrow) '半角に統一
@@ -95,7 +95,7 @@ Partial Public Class 基022画
                 FirstObj = H012
             End If
         Else
-            H012.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H012.Text))
+            H012.Text = String.Format("{0:#,###,###,##0}", CDec(H012.Text))
         End If
 
         H013A.Text = StrConv(H013A.Text, VbStrConv.Narrow) '半角に統一
@@ -106,7 +106,7 @@ Partial Public Class 基022画
                 FirstObj = H013A
             End If
         Else
-            H013A.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H013A.Text))
+            H013A.Text = String.Format("{0:#,###,###,##0}", CDec(H013A.Text))
         End If
 
         H014A.Text = StrConv(H014A.Text, VbStrConv.Narrow) '半角に統一
@@ -117,7 +117,7 @@ Partial Public Class 基022画
                 FirstObj = H014A
             End If
         Else
-            H014A.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H014A.Text))
+            H014A.Text = String.Format("{0:#,###,###,##0}", CDec(H014A.Text))
         End If
 
         H015A.Text = StrConv(H015A.Text, VbStrConv.Narrow) '半角に統一
@@ -128,7 +128,7 @@ Partial Public Class 基022画
                 FirstObj = H015A
             End If
         Else
-            H015A.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H015A.Text))
+            H015A.Text = String.Format("{0:#,###,###,##0}", CDec(H015A.Text))
         End If
 
         H017.Text = StrConv(H017.Text, VbStrConv.Narrow) '半角に統一
@@ -139,7 +139,7 @@ Partial Public Class 基022画
                 FirstObj = H017
             End If
         Else
-            H017.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H017.Text))
+            H017.Text = String.Format("{0:#,###,###,##0}", CDec(H017.Text))
         End If
 
         H018.Text = StrConv(H018.Text, VbStrConv.Narrow) '半角に統一
@@ -150,7 +150,7 @@ Partial Public Class 基022画
                 FirstObj = H018
             End If
         Else
-            H018.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H018.Text))
+            H018.Text = String.Format("{0:#,###,###,##0}", CDec(H018.Text))
         End If
 
         H019.Text = StrConv(H019.Text, VbStrConv.Narrow) '半角に統一
@@ -161,7 +161,7 @@ Partial Public Class 基022画
                 FirstObj = H019
             End If
         Else
-            H019.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H019.Text))
+            H019.Text = String.Format("{0:#,###,###,##0}", CDec(H019.Text))
         End If
 
         H013B.Text = StrConv(H013B.Text, VbStrConv.Narrow) '半角に統一
@@ -172,7 +172,7 @@ Partial Public Class 基022画
                 FirstObj = H013B
             End If
         Else
-            H013B.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H013B.Text))
+            H013B.Text = String.Format("{0:#,###,###,##0}", CDec(H013B.Text))
         End If
 
         H014B.Text = StrConv(H014B.Text, VbStrConv.Narrow) '半角に統一
@@ -183,7 +183,7 @@ Partial Public Class 基022画
                 FirstObj = H014B
             End If
         Else
-            H014B.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H014B.Text))
+            H014B.Text = String.Format("{0:#,###,###,##0}", CDec(H014B.Text))
         End If
 
         H015B.Text = StrConv(H015B.Text, VbStrConv.Narrow) '半角に統一
@@ -194,7 +194,7 @@ Partial Public Class 基022画
                 FirstObj = H015B
             End If
         Else
-            H015B.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H015B.Text))
+            H015B.Text = String.Format("{0:#,###,###,##0}", CDec(H015B.Text))
         End If
 
         ' H041 is the one code field here. It must be numeric and also lie between 1 and 3, not
@@ -221,7 +221,7 @@ Partial Public Class 基022画
             End If
             ' The code is written without thousands separators, and any fraction is rounded away.
             ' For example, 2.7 becomes "3".
-            H041.Text = String.Format("{0:0}", Decimal.Parse(H041.Text))
+            H041.Text = String.Format("{0:0}", CDec(H041.Text))
         End If
 
         H023.Text = StrConv(H023.Text, VbStrConv.Narrow) '半角に統一
@@ -232,7 +232,7 @@ Partial Public Class 基022画
                 FirstObj = H023
             End If
         Else
-            H023.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H023.Text))
+            H023.Text = String.Format("{0:#,###,###,##0}", CDec(H023.Text))
         End If
 
         H024.Text = StrConv(H024.Text, VbStrConv.Narrow) '半角に統一
@@ -243,7 +243,7 @@ Partial Public Class 基022画
                 FirstObj = H024
             End If
         Else
-            H024.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H024.Text))
+            H024.Text = String.Format("{0:#,###,###,##0}", CDec(H024.Text))
         End If
 
         H025.Text = StrConv(H025.Text, VbStrConv.Narrow) '半角に統一
@@ -254,7 +254,7 @@ Partial Public Class 基022画
                 FirstObj = H025
             End If
         Else
-            H025.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H025.Text))
+            H025.Text = String.Format("{0:#,###,###,##0}", CDec(H025.Text))
         End If
 
         H023A.Text = StrConv(H023A.Text, VbStrConv.Narrow) '半角に統一
@@ -265,7 +265,7 @@ Partial Public Class 基022画
                 FirstObj = H023A
             End If
         Else
-            H023A.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H023A.Text))
+            H023A.Text = String.Format("{0:#,###,###,##0}", CDec(H023A.Text))
         End If
 
         H024A.Text = StrConv(H024A.Text, VbStrConv.Narrow) '半角に統一
@@ -276,7 +276,7 @@ Partial Public Class 基022画
                 FirstObj = H024A
             End If
         Else
-            H024A.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H024A.Text))
+            H024A.Text = String.Format("{0:#,###,###,##0}", CDec(H024A.Text))
         End If
 
         H025A.Text = StrConv(H025A.Text, VbStrConv.Narrow) '半角に統一
@@ -287,7 +287,7 @@ Partial Public Class 基022画
                 FirstObj = H025A
             End If
         Else
-            H025A.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H025A.Text))
+            H025A.Text = String.Format("{0:#,###,###,##0}", CDec(H025A.Text))
         End If
 
         H027.Text = StrConv(H027.Text, VbStrConv.Narrow) '半角に統一
@@ -298,7 +298,7 @@ Partial Public Class 基022画
                 FirstObj = H027
             End If
         Else
-            H027.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H027.Text))
+            H027.Text = String.Format("{0:#,###,###,##0}", CDec(H027.Text))
         End If
 
         H028.Text = StrConv(H028.Text, VbStrConv.Narrow) '半角に統一
@@ -309,7 +309,7 @@ Partial Public Class 基022画
                 FirstObj = H028
             End If
         Else
-            H028.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H028.Text))
+            H028.Text = String.Format("{0:#,###,###,##0}", CDec(H028.Text))
         End If
 
         H029.Text = StrConv(H029.Text, VbStrConv.Narrow) '半角に統一
@@ -320,7 +320,7 @@ Partial Public Class 基022画
                 FirstObj = H029
             End If
         Else
-            H029.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H029.Text))
+            H029.Text = String.Format("{0:#,###,###,##0}", CDec(H029.Text))
         End If
 
         H023B.Text = StrConv(H023B.Text, VbStrConv.Narrow) '半角に統一
@@ -331,7 +331,7 @@ Partial Public Class 基022画
                 FirstObj = H023B
             End If
         Else
-            H023B.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H023B.Text))
+            H023B.Text = String.Format("{0:#,###,###,##0}", CDec(H023B.Text))
         End If
 
         H024B.Text = StrConv(H024B.Text, VbStrConv.Narrow) '半角に統一
@@ -342,7 +342,7 @@ Partial Public Class 基022画
                 FirstObj = H024B
             End If
         Else
-            H024B.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H024B.Text))
+            H024B.Text = String.Format("{0:#,###,###,##0}", CDec(H024B.Text))
         End If
 
         H025B.Text = StrConv(H025B.Text, VbStrConv.Narrow) '半角に統一
@@ -353,7 +353,7 @@ Partial Public Class 基022画
                 FirstObj = H025B
             End If
         Else
-            H025B.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H025B.Text))
+            H025B.Text = String.Format("{0:#,###,###,##0}", CDec(H025B.Text))
         End If
 
         ' From H056 on, the pattern has two more leading # placeholders. Extra leading # neither
@@ -367,7 +367,7 @@ Partial Public Class 基022画
                 FirstObj = H056
             End If
         Else
-            H056.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H056.Text))
+            H056.Text = String.Format("{0:###,###,###,##0}", CDec(H056.Text))
         End If
 
         H057.Text = StrConv(H057.Text, VbStrConv.Narrow) '半角に統一
@@ -378,7 +378,7 @@ Partial Public Class 基022画
                 FirstObj = H057
             End If
         Else
-            H057.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H057.Text))
+            H057.Text = String.Format("{0:###,###,###,##0}", CDec(H057.Text))
         End If
 
         H058.Text = StrConv(H058.Text, VbStrConv.Narrow) '半角に統一
@@ -389,7 +389,7 @@ Partial Public Class 基022画
                 FirstObj = H058
             End If
         Else
-            H058.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H058.Text))
+            H058.Text = String.Format("{0:###,###,###,##0}", CDec(H058.Text))
         End If
 
         H059.Text = StrConv(H059.Text, VbStrConv.Narrow) '半角に統一
@@ -400,7 +400,7 @@ Partial Public Class 基022画
                 FirstObj = H059
             End If
         Else
-            H059.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H059.Text))
+            H059.Text = String.Format("{0:###,###,###,##0}", CDec(H059.Text))
         End If
 
         H060.Text = StrConv(H060.Text, VbStrConv.Narrow) '半角に統一
@@ -411,7 +411,7 @@ Partial Public Class 基022画
                 FirstObj = H060
             End If
         Else
-            H060.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H060.Text))
+            H060.Text = String.Format("{0:###,###,###,##0}", CDec(H060.Text))
         End If
 
         H071.Text = StrConv(H071.Text, VbStrConv.Narrow) '半角に統一
@@ -422,7 +422,7 @@ Partial Public Class 基022画
                 FirstObj = H071
             End If
         Else
-            H071.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H071.Text))
+            H071.Text = String.Format("{0:###,###,###,##0}", CDec(H071.Text))
         End If
 
         H078.Text = StrConv(H078.Text, VbStrConv.Narrow) '半角に統一
@@ -433,7 +433,7 @@ Partial Public Class 基022画
                 FirstObj = H078
             End If
         Else
-            H078.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H078.Text))
+            H078.Text = String.Format("{0:###,###,###,##0}", CDec(H078.Text))
         End If
 
         H079.Text = StrConv(H079.Text, VbStrConv.Narrow) '半角に統一
@@ -444,7 +444,7 @@ Partial Public Class 基022画
                 FirstObj = H079
             End If
         Else
-            H079.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H079.Text))
+            H079.Text = String.Format("{0:###,###,###,##0}", CDec(H079.Text))
         End If
 
         H080.Text = StrConv(H080.Text, VbStrConv.Narrow) '半角に統一
@@ -455,7 +455,7 @@ Partial Public Class 基022画
                 FirstObj = H080
             End If
         Else
-            H080.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H080.Text))
+            H080.Text = String.Format("{0:###,###,###,##0}", CDec(H080.Text))
         End If
 
         H081.Text = StrConv(H081.Text, VbStrConv.Narrow) '半角に統一
@@ -466,7 +466,7 @@ Partial Public Class 基022画
                 FirstObj = H081
             End If
         Else
-            H081.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H081.Text))
+            H081.Text = String.Format("{0:###,###,###,##0}", CDec(H081.Text))
         End If
 
         H088.Text = StrConv(H088.Text, VbStrConv.Narrow) '半角に統一
@@ -477,7 +477,7 @@ Partial Public Class 基022画
                 FirstObj = H088
             End If
         Else
-            H088.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H088.Text))
+            H088.Text = String.Format("{0:###,###,###,##0}", CDec(H088.Text))
         End If
 
         H089.Text = StrConv(H089.Text, VbStrConv.Narrow) '半角に統一
@@ -488,7 +488,7 @@ Partial Public Class 基022画
                 FirstObj = H089
             End If
         Else
-            H089.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H089.Text))
+            H089.Text = String.Format("{0:###,###,###,##0}", CDec(H089.Text))
         End If
 
         H090.Text = StrConv(H090.Text, VbStrConv.Narrow) '半角に統一
@@ -499,7 +499,7 @@ Partial Public Class 基022画
                 FirstObj = H090
             End If
         Else
-            H090.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H090.Text))
+            H090.Text = String.Format("{0:###,###,###,##0}", CDec(H090.Text))
         End If
 
         H081A.Text = StrConv(H081A.Text, VbStrConv.Narrow) '半角に統一
@@ -510,7 +510,7 @@ Partial Public Class 基022画
                 FirstObj = H081A
             End If
         Else
-            H081A.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H081A.Text))
+            H081A.Text = String.Format("{0:###,###,###,##0}", CDec(H081A.Text))
         End If
 
         H088A.Text = StrConv(H088A.Text, VbStrConv.Narrow) '半角に統一
@@ -521,7 +521,7 @@ Partial Public Class 基022画
                 FirstObj = H088A
             End If
         Else
-            H088A.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H088A.Text))
+            H088A.Text = String.Format("{0:###,###,###,##0}", CDec(H088A.Text))
         End If
 
         H089A.Text = StrConv(H089A.Text, VbStrConv.Narrow) '半角に統一
@@ -532,7 +532,7 @@ Partial Public Class 基022画
                 FirstObj = H089A
             End If
         Else
-            H089A.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H089A.Text))
+            H089A.Text = String.Format("{0:###,###,###,##0}", CDec(H089A.Text))
         End If
 
         H090A.Text = StrConv(H090A.Text, VbStrConv.Narrow) '半角に統一
@@ -543,7 +543,7 @@ Partial Public Class 基022画
                 FirstObj = H090A
             End If
         Else
-            H090A.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H090A.Text))
+            H090A.Text = String.Format("{0:###,###,###,##0}", CDec(H090A.Text))
         End If
 
         H081B.Text = StrConv(H081B.Text, VbStrConv.Narrow) '半角に統一
@@ -554,7 +554,7 @@ Partial Public Class 基022画
                 FirstObj = H081B
             End If
         Else
-            H081B.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H081B.Text))
+            H081B.Text = String.Format("{0:###,###,###,##0}", CDec(H081B.Text))
         End If
 
         H088B.Text = StrConv(H088B.Text, VbStrConv.Narrow) '半角に統一
@@ -565,7 +565,7 @@ Partial Public Class 基022画
                 FirstObj = H088B
             End If
         Else
-            H088B.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H088B.Text))
+            H088B.Text = String.Format("{0:###,###,###,##0}", CDec(H088B.Text))
         End If
 
         H089B.Text = StrConv(H089B.Text, VbStrConv.Narrow) '半角に統一
@@ -576,7 +576,7 @@ Partial Public Class 基022画
                 FirstObj = H089B
             End If
         Else
-            H089B.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H089B.Text))
+            H089B.Text = String.Format("{0:###,###,###,##0}", CDec(H089B.Text))
         End If
 
         H090B.Text = StrConv(H090B.Text, VbStrConv.Narrow) '半角に統一
@@ -587,7 +587,7 @@ Partial Public Class 基022画
                 FirstObj = H090B
             End If
         Else
-            H090B.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H090B.Text))
+            H090B.Text = String.Format("{0:###,###,###,##0}", CDec(H090B.Text))
         End If
 
         H091.Text = StrConv(H091.Text, VbStrConv.Narrow) '半角に統一
@@ -598,7 +598,7 @@ Partial Public Class 基022画
                 FirstObj = H091
             End If
         Else
-            H091.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H091.Text))
+            H091.Text = String.Format("{0:###,###,###,##0}", CDec(H091.Text))
         End If
 
         H092.Text = StrConv(H092.Text, VbStrConv.Narrow) '半角に統一
@@ -609,7 +609,7 @@ Partial Public Class 基022画
                 FirstObj = H092
             End If
         Else
-            H092.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H092.Text))
+            H092.Text = String.Format("{0:###,###,###,##0}", CDec(H092.Text))
         End If
 
         H092A.Text = StrConv(H092A.Text, VbStrConv.Narrow) '半角に統一
@@ -620,7 +620,7 @@ Partial Public Class 基022画
                 FirstObj = H092A
             End If
         Else
-            H092A.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H092A.Text))
+            H092A.Text = String.Format("{0:###,###,###,##0}", CDec(H092A.Text))
         End If
 
         H092B.Text = StrConv(H092B.Text, VbStrConv.Narrow) '半角に統一
@@ -631,7 +631,7 @@ Partial Public Class 基022画
                 FirstObj = H092B
             End If
         Else
-            H092B.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H092B.Text))
+            H092B.Text = String.Format("{0:###,###,###,##0}", CDec(H092B.Text))
         End If
 
         H094.Text = StrConv(H094.Text, VbStrConv.Narrow) '半角に統一
@@ -642,7 +642,7 @@ Partial Public Class 基022画
                 FirstObj = H094
             End If
         Else
-            H094.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H094.Text))
+            H094.Text = String.Format("{0:###,###,###,##0}", CDec(H094.Text))
         End If
 
         H095.Text = StrConv(H095.Text, VbStrConv.Narrow) '半角に統一
@@ -653,7 +653,7 @@ Partial Public Class 基022画
                 FirstObj = H095
             End If
         Else
-            H095.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H095.Text))
+            H095.Text = String.Format("{0:###,###,###,##0}", CDec(H095.Text))
         End If
 
         H095A.Text = StrConv(H095A.Text, VbStrConv.Narrow) '半角に統一
@@ -664,7 +664,7 @@ Partial Public Class 基022画
                 FirstObj = H095A
             End If
         Else
-            H095A.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H095A.Text))
+            H095A.Text = String.Format("{0:###,###,###,##0}", CDec(H095A.Text))
         End If
 
         H095B.Text = StrConv(H095B.Text, VbStrConv.Narrow) '半角に統一
@@ -675,7 +675,7 @@ Partial Public Class 基022画
                 FirstObj = H095B
             End If
         Else
-            H095B.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H095B.Text))
+            H095B.Text = String.Format("{0:###,###,###,##0}", CDec(H095B.Text))
         End If
 
         H097.Text = StrConv(H097.Text, VbStrConv.Narrow) '半角に統一
@@ -686,7 +686,7 @@ Partial Public Class 基022画
                 FirstObj = H097
             End If
         Else
-            H097.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H097.Text))
+            H097.Text = String.Format("{0:###,###,###,##0}", CDec(H097.Text))
         End If
 
         H098.Text = StrConv(H098.Text, VbStrConv.Narrow) '半角に統一
@@ -697,7 +697,7 @@ Partial Public Class 基022画
                 FirstObj = H098
             End If
         Else
-            H098.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H098.Text))
+            H098.Text = String.Format("{0:###,###,###,##0}", CDec(H098.Text))
         End If
 
         H098A.Text = StrConv(H098A.Text, VbStrConv.Narrow) '半角に統一
@@ -708,7 +708,7 @@ Partial Public Class 基022画
                 FirstObj = H098A
             End If
         Else
-            H098A.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H098A.Text))
+            H098A.Text = String.Format("{0:###,###,###,##0}", CDec(H098A.Text))
         End If
 
         H098B.Text = StrConv(H098B.Text, VbStrConv.Narrow) '半角に統一
@@ -719,7 +719,7 @@ Partial Public Class 基022画
                 FirstObj = H098B
             End If
         Else
-            H098B.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H098B.Text))
+            H098B.Text = String.Format("{0:###,###,###,##0}", CDec(H098B.Text))
         End If
 
         H111.Text = StrConv(H111.Text, VbStrConv.Narrow) '半角に統一
@@ -730,7 +730,7 @@ Partial Public Class 基022画
                 FirstObj = H111
             End If
         Else
-            H111.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H111.Text))
+            H111.Text = String.Format("{0:###,###,###,##0}", CDec(H111.Text))
         End If
 
         H112.Text = StrConv(H112.Text, VbStrConv.Narrow) '半角に統一
@@ -741,7 +741,7 @@ Partial Public Class 基022画
                 FirstObj = H112
             End If
         Else
-            H112.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H112.Text))
+            H112.Text = String.Format("{0:###,###,###,##0}", CDec(H112.Text))
         End If
 
         H112A.Text = StrConv(H112A.Text, VbStrConv.Narrow) '半角に統一
@@ -752,7 +752,7 @@ Partial Public Class 基022画
                 FirstObj = H112A
             End If
         Else
-            H112A.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H112A.Text))
+            H112A.Text = String.Format("{0:###,###,###,##0}", CDec(H112A.Text))
         End If
 
         H112B.Text = StrConv(H112B.Text, VbStrConv.Narrow) '半角に統一
@@ -763,7 +763,7 @@ Partial Public Class 基022画
                 FirstObj = H112B
             End If
         Else
-            H112B.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H112B.Text))
+            H112B.Text = String.Format("{0:###,###,###,##0}", CDec(H112B.Text))
         End If
 
         H114.Text = StrConv(H114.Text, VbStrConv.Narrow) '半角に統一
@@ -774,7 +774,7 @@ Partial Public Class 基022画
                 FirstObj = H114
             End If
         Else
-            H114.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H114.Text))
+            H114.Text = String.Format("{0:###,###,###,##0}", CDec(H114.Text))
         End If
 
         H115.Text = StrConv(H115.Text, VbStrConv.Narrow) '半角に統一
@@ -785,7 +785,7 @@ Partial Public Class 基022画
                 FirstObj = H115
             End If
         Else
-            H115.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H115.Text))
+            H115.Text = String.Format("{0:###,###,###,##0}", CDec(H115.Text))
         End If
 
         H115A.Text = StrConv(H115A.Text, VbStrConv.Narrow) '半角に統一
@@ -796,7 +796,7 @@ Partial Public Class 基022画
                 FirstObj = H115A
             End If
         Else
-            H115A.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H115A.Text))
+            H115A.Text = String.Format("{0:###,###,###,##0}", CDec(H115A.Text))
         End If
 
         H115B.Text = StrConv(H115B.Text, VbStrConv.Narrow) '半角に統一
@@ -807,7 +807,7 @@ Partial Public Class 基022画
                 FirstObj = H115B
             End If
         Else
-            H115B.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H115B.Text))
+            H115B.Text = String.Format("{0:###,###,###,##0}", CDec(H115B.Text))
         End If
 
         H117.Text = StrConv(H117.Text, VbStrConv.Narrow) '半角に統一
@@ -818,7 +818,7 @@ Partial Public Class 基022画
                 FirstObj = H117
             End If
         Else
-            H117.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H117.Text))
+            H117.Text = String.Format("{0:###,###,###,##0}", CDec(H117.Text))
         End If
 
         H118.Text = StrConv(H118.Text, VbStrConv.Narrow) '半角に統一
@@ -829,7 +829,7 @@ Partial Public Class 基022画
                 FirstObj = H118
             End If
         Else
-            H118.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H118.Text))
+            H118.Text = String.Format("{0:###,###,###,##0}", CDec(H118.Text))
         End If
 
         H118A.Text = StrConv(H118A.Text, VbStrConv.Narrow) '半角に統一
@@ -840,7 +840,7 @@ Partial Public Class 基022画
                 FirstObj = H118A
             End If
         Else
-            H118A.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H118A.Text))
+            H118A.Text = String.Format("{0:###,###,###,##0}", CDec(H118A.Text))
         End If
 
         H118B.Text = StrConv(H118B.Text, VbStrConv.Narrow) '半角に統一
@@ -851,7 +851,7 @@ Partial Public Class 基022画
                 FirstObj = H118B
             End If
         Else
-            H118B.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H118B.Text))
+            H118B.Text = String.Format("{0:###,###,###,##0}", CDec(H118B.Text))
         End If
 
         '─────────────────────────────────────

@@ -45,7 +45,7 @@ Partial Public Class 基023F1続画
             ' 12345678901 becomes "12,345,678,901". IsNumeric and Decimal.Parse both accept group
             ' separators under the current culture, so text already formatted by an earlier pass
             ' is accepted again and comes out unchanged.
-            H01101.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01101.Text))
+            H01101.Text = String.Format("{0:#,###,###,##0}", CDec(H01101.Text))
         End If
 
 
@@ -57,7 +57,7 @@ Partial Public Class 基023F1続画
                 first_error = H01201
             End If
         Else
-            H01201.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01201.Text))
+            H01201.Text = String.Format("{0:#,###,###,##0}", CDec(H01201.Text))
         End If
 
 
@@ -69,7 +69,7 @@ Partial Public Class 基023F1続画
                 first_error = H01301
             End If
         Else
-            H01301.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01301.Text))
+            H01301.Text = String.Format("{0:#,###,###,##0}", CDec(H01301.Text))
         End If
 
 
@@ -81,7 +81,7 @@ Partial Public Class 基023F1続画
                 first_error = H01401
             End If
         Else
-            H01401.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01401.Text))
+            H01401.Text = String.Format("{0:#,###,###,##0}", CDec(H01401.Text))
         End If
 
 
@@ -93,7 +93,7 @@ Partial Public Class 基023F1続画
                 first_error = H01501
             End If
         Else
-            H01501.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01501.Text))
+            H01501.Text = String.Format("{0:#,###,###,##0}", CDec(H01501.Text))
         End If
 
         H01701.Text = StrConv(H01701.Text, VbStrConv.Narrow)
@@ -104,7 +104,7 @@ Partial Public Class 基023F1続画
                 first_error = H01701
             End If
         Else
-            H01701.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01701.Text))
+            H01701.Text = String.Format("{0:#,###,###,##0}", CDec(H01701.Text))
         End If
 
         H01801.Text = StrConv(H01801.Text, VbStrConv.Narrow)
@@ -115,7 +115,7 @@ Partial Public Class 基023F1続画
                 first_error = H01801
             End If
         Else
-            H01801.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01801.Text))
+            H01801.Text = String.Format("{0:#,###,###,##0}", CDec(H01801.Text))
         End If
 
         H01901.Text = StrConv(H01901.Text, VbStrConv.Narrow)
@@ -126,7 +126,7 @@ Partial Public Class 基023F1続画
                 first_error = H01901
             End If
         Else
-            H01901.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01901.Text))
+            H01901.Text = String.Format("{0:#,###,###,##0}", CDec(H01901.Text))
         End If
 
         H04101.Text = StrConv(H04101.Text, VbStrConv.Narrow)
@@ -140,7 +140,7 @@ Partial Public Class 基023F1続画
             ' This row uses "{0:0}", a whole number without separators. 1234 stays "1234" and 12.6
             ' becomes "13". The same format is repeated for this row in every column, so change
             ' all four together if the row's format changes.
-            H04101.Text = String.Format("{0:0}", Decimal.Parse(H04101.Text))
+            H04101.Text = String.Format("{0:0}", CDec(H04101.Text))
         End If
 
         H05301.Text = StrConv(H05301.Text, VbStrConv.Narrow)
@@ -151,7 +151,7 @@ Partial Public Class 基023F1続画
                 first_error = H05301
             End If
         Else
-            H05301.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05301.Text))
+            H05301.Text = String.Format("{0:#,###,###,##0}", CDec(H05301.Text))
         End If
 
         H05401.Text = StrConv(H05401.Text, VbStrConv.Narrow)
@@ -162,7 +162,7 @@ Partial Public Class 基023F1続画
                 first_error = H05401
             End If
         Else
-            H05401.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05401.Text))
+            H05401.Text = String.Format("{0:#,###,###,##0}", CDec(H05401.Text))
         End If
 
         H05501.Text = StrConv(H05501.Text, VbStrConv.Narrow)
@@ -173,7 +173,7 @@ Partial Public Class 基023F1続画
                 first_error = H05501
             End If
         Else
-            H05501.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05501.Text))
+            H05501.Text = String.Format("{0:#,###,###,##0}", CDec(H05501.Text))
         End If
 
         H05701.Text = StrConv(H05701.Text, VbStrConv.Narrow)
@@ -184,7 +184,7 @@ Partial Public Class 基023F1続画
                 first_error = H05701
             End If
         Else
-            H05701.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05701.Text))
+            H05701.Text = String.Format("{0:#,###,###,##0}", CDec(H05701.Text))
         End If
 
         H05801.Text = StrConv(H05801.Text, VbStrConv.Narrow)
@@ -195,7 +195,7 @@ Partial Public Class 基023F1続画
                 first_error = H05801
             End If
         Else
-            H05801.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05801.Text))
+            H05801.Text = String.Format("{0:#,###,###,##0}", CDec(H05801.Text))
         End If
 
         H05901.Text = StrConv(H05901.Text, VbStrConv.Narrow)
@@ -206,7 +206,7 @@ Partial Public Class 基023F1続画
                 first_error = H05901
             End If
         Else
-            H05901.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05901.Text))
+            H05901.Text = String.Format("{0:#,###,###,##0}", CDec(H05901.Text))
         End If
 
         ' Second column. Rows are checked in the same order as in the first column, and the whole
@@ -220,7 +220,7 @@ Partial Public Class 基023F1続画
                 first_error = H01102
             End If
         Else
-            H01102.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01102.Text))
+            H01102.Text = String.Format("{0:#,###,###,##0}", CDec(H01102.Text))
         End If
 
 
@@ -232,7 +232,7 @@ Partial Public Class 基023F1続画
                 first_error = H01202
             End If
         Else
-            H01202.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01202.Text))
+            H01202.Text = String.Format("{0:#,###,###,##0}", CDec(H01202.Text))
         End If
 
 
@@ -244,7 +244,7 @@ Partial Public Class 基023F1続画
                 first_error = H01302
             End If
         Else
-            H01302.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01302.Text))
+            H01302.Text = String.Format("{0:#,###,###,##0}", CDec(H01302.Text))
         End If
 
 
@@ -256,7 +256,7 @@ Partial Public Class 基023F1続画
                 first_error = H01402
             End If
         Else
-            H01402.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01402.Text))
+            H01402.Text = String.Format("{0:#,###,###,##0}", CDec(H01402.Text))
         End If
 
 
@@ -268,7 +268,7 @@ Partial Public Class 基023F1続画
                 first_error = H01502
             End If
         Else
-            H01502.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01502.Text))
+            H01502.Text = String.Format("{0:#,###,###,##0}", CDec(H01502.Text))
         End If
 
         H01702.Text = StrConv(H01702.Text, VbStrConv.Narrow)
@@ -279,7 +279,7 @@ Partial Public Class 基023F1続画
                 first_error = H01702
             End If
         Else
-            H01702.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01702.Text))
+            H01702.Text = String.Format("{0:#,###,###,##0}", CDec(H01702.Text))
         End If
 
         H01802.Text = StrConv(H01802.Text, VbStrConv.Narrow)
@@ -290,7 +290,7 @@ Partial Public Class 基023F1続画
                 first_error = H01802
             End If
         Else
-            H01802.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01802.Text))
+            H01802.Text = String.Format("{0:#,###,###,##0}", CDec(H01802.Text))
         End If
 
         H01902.Text = StrConv(H01902.Text, VbStrConv.Narrow)
@@ -301,7 +301,7 @@ Partial Public Class 基023F1続画
                 first_error = H01902
             End If
         Else
-            H01902.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01902.Text))
+            H01902.Text = String.Format("{0:#,###,###,##0}", CDec(H01902.Text))
         End If
 
         H04102.Text = StrConv(H04102.Text, VbStrConv.Narrow)
@@ -312,7 +312,7 @@ Partial Public Class 基023F1続画
                 first_error = H04102
             End If
         Else
-            H04102.Text = String.Format("{0:0}", Decimal.Parse(H04102.Text))
+            H04102.Text = String.Format("{0:0}", CDec(H04102.Text))
         End If
 
         H05302.Text = StrConv(H05302.Text, VbStrConv.Narrow)
@@ -323,7 +323,7 @@ Partial Public Class 基023F1続画
                 first_error = H05302
             End If
         Else
-            H05302.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05302.Text))
+            H05302.Text = String.Format("{0:#,###,###,##0}", CDec(H05302.Text))
         End If
 
         H05402.Text = StrConv(H05402.Text, VbStrConv.Narrow)
@@ -334,7 +334,7 @@ Partial Public Class 基023F1続画
                 first_error = H05402
             End If
         Else
-            H05402.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05402.Text))
+            H05402.Text = String.Format("{0:#,###,###,##0}", CDec(H05402.Text))
         End If
 
         H05502.Text = StrConv(H05502.Text, VbStrConv.Narrow)
@@ -345,7 +345,7 @@ Partial Public Class 基023F1続画
                 first_error = H05502
             End If
         Else
-            H05502.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05502.Text))
+            H05502.Text = String.Format("{0:#,###,###,##0}", CDec(H05502.Text))
         End If
 
         H05702.Text = StrConv(H05702.Text, VbStrConv.Narrow)
@@ -356,7 +356,7 @@ Partial Public Class 基023F1続画
                 first_error = H05702
             End If
         Else
-            H05702.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05702.Text))
+            H05702.Text = String.Format("{0:#,###,###,##0}", CDec(H05702.Text))
         End If
 
         H05802.Text = StrConv(H05802.Text, VbStrConv.Narrow)
@@ -367,7 +367,7 @@ Partial Public Class 基023F1続画
                 first_error = H05802
             End If
         Else
-            H05802.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05802.Text))
+            H05802.Text = String.Format("{0:#,###,###,##0}", CDec(H05802.Text))
         End If
 
         H05902.Text = StrConv(H05902.Text, VbStrConv.Narrow)
@@ -378,7 +378,7 @@ Partial Public Class 基023F1続画
                 first_error = H05902
             End If
         Else
-            H05902.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05902.Text))
+            H05902.Text = String.Format("{0:#,###,###,##0}", CDec(H05902.Text))
         End If
 
         '記入欄
@@ -392,7 +392,7 @@ Partial Public Class 基023F1続画
                 first_error = H01103
             End If
         Else
-            H01103.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01103.Text))
+            H01103.Text = String.Format("{0:#,###,###,##0}", CDec(H01103.Text))
         End If
         H01203.Text = StrConv(H01203.Text, VbStrConv.Narrow)
         If Not IsNumeric(H01203.Text) Then
@@ -402,7 +402,7 @@ Partial Public Class 基023F1続画
                 first_error = H01203
             End If
         Else
-            H01203.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01203.Text))
+            H01203.Text = String.Format("{0:#,###,###,##0}", CDec(H01203.Text))
         End If
         H01303.Text = StrConv(H01303.Text, VbStrConv.Narrow)
         If Not IsNumeric(H01303.Text) Then
@@ -412,7 +412,7 @@ Partial Public Class 基023F1続画
                 first_error = H01303
             End If
         Else
-            H01303.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01303.Text))
+            H01303.Text = String.Format("{0:#,###,###,##0}", CDec(H01303.Text))
         End If
         H01403.Text = StrConv(H01403.Text, VbStrConv.Narrow)
         If Not IsNumeric(H01403.Text) Then
@@ -422,7 +422,7 @@ Partial Public Class 基023F1続画
                 first_error = H01403
             End If
         Else
-            H01403.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01403.Text))
+            H01403.Text = String.Format("{0:#,###,###,##0}", CDec(H01403.Text))
         End If
         H01503.Text = StrConv(H01503.Text, VbStrConv.Narrow)
         If Not IsNumeric(H01503.Text) Then
@@ -432,7 +432,7 @@ Partial Public Class 基023F1続画
                 first_error = H01503
             End If
         Else
-            H01503.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01503.Text))
+            H01503.Text = String.Format("{0:#,###,###,##0}", CDec(H01503.Text))
         End If
         H01703.Text = StrConv(H01703.Text, VbStrConv.Narrow)
         If Not IsNumeric(H01703.Text) Then
@@ -442,7 +442,7 @@ Partial Public Class 基023F1続画
                 first_error = H01703
             End If
         Else
-            H01703.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01703.Text))
+            H01703.Text = String.Format("{0:#,###,###,##0}", CDec(H01703.Text))
         End If
         H01803.Text = StrConv(H01803.Text, VbStrConv.Narrow)
         If Not IsNumeric(H01803.Text) Then
@@ -452,7 +452,7 @@ Partial Public Class 基023F1続画
                 first_error = H01803
             End If
         Else
-            H01803.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01803.Text))
+            H01803.Text = String.Format("{0:#,###,###,##0}", CDec(H01803.Text))
         End If
         H01903.Text = StrConv(H01903.Text, VbStrConv.Narrow)
         If Not IsNumeric(H01903.Text) Then
@@ -462,7 +462,7 @@ Partial Public Class 基023F1続画
                 first_error = H01903
             End If
         Else
-            H01903.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01903.Text))
+            H01903.Text = String.Format("{0:#,###,###,##0}", CDec(H01903.Text))
         End If
         H04103.Text = StrConv(H04103.Text, VbStrConv.Narrow)
         If Not IsNumeric(H04103.Text) Then
@@ -472,7 +472,7 @@ Partial Public Class 基023F1続画
                 first_error = H04103
             End If
         Else
-            H04103.Text = String.Format("{0:0}", Decimal.Parse(H04103.Text))
+            H04103.Text = String.Format("{0:0}", CDec(H04103.Text))
         End If
 
         H05303.Text = StrConv(H05303.Text, VbStrConv.Narrow)
@@ -483,7 +483,7 @@ Partial Public Class 基023F1続画
                 first_error = H05303
             End If
         Else
-            H05303.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05303.Text))
+            H05303.Text = String.Format("{0:#,###,###,##0}", CDec(H05303.Text))
         End If
 
         H05403.Text = StrConv(H05403.Text, VbStrConv.Narrow)
@@ -494,7 +494,7 @@ Partial Public Class 基023F1続画
                 first_error = H05403
             End If
         Else
-            H05403.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05403.Text))
+            H05403.Text = String.Format("{0:#,###,###,##0}", CDec(H05403.Text))
         End If
 
         H05503.Text = StrConv(H05503.Text, VbStrConv.Narrow)
@@ -505,7 +505,7 @@ Partial Public Class 基023F1続画
                 first_error = H05503
             End If
         Else
-            H05503.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05503.Text))
+            H05503.Text = String.Format("{0:#,###,###,##0}", CDec(H05503.Text))
         End If
 
         H05703.Text = StrConv(H05703.Text, VbStrConv.Narrow)
@@ -516,7 +516,7 @@ Partial Public Class 基023F1続画
                 first_error = H05703
             End If
         Else
-            H05703.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05703.Text))
+            H05703.Text = String.Format("{0:#,###,###,##0}", CDec(H05703.Text))
         End If
 
         H05803.Text = StrConv(H05803.Text, VbStrConv.Narrow)
@@ -527,7 +527,7 @@ Partial Public Class 基023F1続画
                 first_error = H05803
             End If
         Else
-            H05803.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05803.Text))
+            H05803.Text = String.Format("{0:#,###,###,##0}", CDec(H05803.Text))
         End If
 
         H05903.Text = StrConv(H05903.Text, VbStrConv.Narrow)
@@ -538,7 +538,7 @@ Partial Public Class 基023F1続画
                 first_error = H05903
             End If
         Else
-            H05903.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05903.Text))
+            H05903.Text = String.Format("{0:#,###,###,##0}", CDec(H05903.Text))
         End If
 
         '記入欄
@@ -552,7 +552,7 @@ Partial Public Class 基023F1続画
                 first_error = H01104
             End If
         Else
-            H01104.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01104.Text))
+            H01104.Text = String.Format("{0:#,###,###,##0}", CDec(H01104.Text))
         End If
         H01204.Text = StrConv(H01204.Text, VbStrConv.Narrow)
         If Not IsNumeric(H01204.Text) Then
@@ -562,7 +562,7 @@ Partial Public Class 基023F1続画
                 first_error = H01204
             End If
         Else
-            H01204.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01204.Text))
+            H01204.Text = String.Format("{0:#,###,###,##0}", CDec(H01204.Text))
         End If
         H01304.Text = StrConv(H01304.Text, VbStrConv.Narrow)
         If Not IsNumeric(H01304.Text) Then
@@ -572,7 +572,7 @@ Partial Public Class 基023F1続画
                 first_error = H01304
             End If
         Else
-            H01304.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01304.Text))
+            H01304.Text = String.Format("{0:#,###,###,##0}", CDec(H01304.Text))
         End If
         H01404.Text = StrConv(H01404.Text, VbStrConv.Narrow)
         If Not IsNumeric(H01404.Text) Then
@@ -582,7 +582,7 @@ Partial Public Class 基023F1続画
                 first_error = H01404
             End If
         Else
-            H01404.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01404.Text))
+            H01404.Text = String.Format("{0:#,###,###,##0}", CDec(H01404.Text))
         End If
         H01504.Text = StrConv(H01504.Text, VbStrConv.Narrow)
         If Not IsNumeric(H01504.Text) Then
@@ -592,7 +592,7 @@ Partial Public Class 基023F1続画
                 first_error = H01504
             End If
         Else
-            H01504.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01504.Text))
+            H01504.Text = String.Format("{0:#,###,###,##0}", CDec(H01504.Text))
         End If
         H01704.Text = StrConv(H01704.Text, VbStrConv.Narrow)
         If Not IsNumeric(H01704.Text) Then
@@ -602,7 +602,7 @@ Partial Public Class 基023F1続画
                 first_error = H01704
             End If
         Else
-            H01704.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01704.Text))
+            H01704.Text = String.Format("{0:#,###,###,##0}", CDec(H01704.Text))
         End If
         H01804.Text = StrConv(H01804.Text, VbStrConv.Narrow)
         If Not IsNumeric(H01804.Text) Then
@@ -612,7 +612,7 @@ Partial Public Class 基023F1続画
                 first_error = H01804
             End If
         Else
-            H01804.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01804.Text))
+            H01804.Text = String.Format("{0:#,###,###,##0}", CDec(H01804.Text))
         End If
         H01904.Text = StrConv(H01904.Text, VbStrConv.Narrow)
         If Not IsNumeric(H01904.Text) Then
@@ -622,7 +622,7 @@ Partial Public Class 基023F1続画
                 first_error = H01904
             End If
         Else
-            H01904.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H01904.Text))
+            H01904.Text = String.Format("{0:#,###,###,##0}", CDec(H01904.Text))
         End If
         H04104.Text = StrConv(H04104.Text, VbStrConv.Narrow)
         If Not IsNumeric(H04104.Text) Then
@@ -632,7 +632,7 @@ Partial Public Class 基023F1続画
                 first_error = H04104
             End If
         Else
-            H04104.Text = String.Format("{0:0}", Decimal.Parse(H04104.Text))
+            H04104.Text = String.Format("{0:0}", CDec(H04104.Text))
         End If
 
 
@@ -644,7 +644,7 @@ Partial Public Class 基023F1続画
                 first_error = H05304
             End If
         Else
-            H05304.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05304.Text))
+            H05304.Text = String.Format("{0:#,###,###,##0}", CDec(H05304.Text))
         End If
 
         H05404.Text = StrConv(H05404.Text, VbStrConv.Narrow)
@@ -655,7 +655,7 @@ Partial Public Class 基023F1続画
                 first_error = H05404
             End If
         Else
-            H05404.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05404.Text))
+            H05404.Text = String.Format("{0:#,###,###,##0}", CDec(H05404.Text))
         End If
 
         H05504.Text = StrConv(H05504.Text, VbStrConv.Narrow)
@@ -666,7 +666,7 @@ Partial Public Class 基023F1続画
                 first_error = H05504
             End If
         Else
-            H05504.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05504.Text))
+            H05504.Text = String.Format("{0:#,###,###,##0}", CDec(H05504.Text))
         End If
 
         H05704.Text = StrConv(H05704.Text, VbStrConv.Narrow)
@@ -677,7 +677,7 @@ Partial Public Class 基023F1続画
                 first_error = H05704
             End If
         Else
-            H05704.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05704.Text))
+            H05704.Text = String.Format("{0:#,###,###,##0}", CDec(H05704.Text))
         End If
 
         H05804.Text = StrConv(H05804.Text, VbStrConv.Narrow)
@@ -688,7 +688,7 @@ Partial Public Class 基023F1続画
                 first_error = H05804
             End If
         Else
-            H05804.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05804.Text))
+            H05804.Text = String.Format("{0:#,###,###,##0}", CDec(H05804.Text))
         End If
 
         H05904.Text = StrConv(H05904.Text, VbStrConv.Narrow)
@@ -699,7 +699,7 @@ Partial Public Class 基023F1続画
                 first_error = H05904
             End If
         Else
-            H05904.Text = String.Format("{0:#,###,###,##0}", Decimal.Parse(H05904.Text))
+            H05904.Text = String.Format("{0:#,###,###,##0}", CDec(H05904.Text))
         End If
 
 

@@ -422,7 +422,7 @@ Public Class 基023F2画
                 blnGamenCheck = True : objTB = H05601
             End If
         Else
-            H05601.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H05601.Text))
+            H05601.Text = String.Format("{0:###,###,###,##0}", CDec(H05601.Text))
         End If
         H05701.Text = StrConv(H05701.Text, VbStrConv.Narrow)
         If Not (IsNumeric(H05701.Text)) Then
@@ -431,7 +431,7 @@ Public Class 基023F2画
                 blnGamenCheck = True : objTB = H05701
             End If
         Else
-            H05701.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H05701.Text))
+            H05701.Text = String.Format("{0:###,###,###,##0}", CDec(H05701.Text))
         End If
         H05801.Text = StrConv(H05801.Text, VbStrConv.Narrow)
         If Not (IsNumeric(H05801.Text)) Then
@@ -440,7 +440,7 @@ Public Class 基023F2画
                 blnGamenCheck = True : objTB = H05801
             End If
         Else
-            H05801.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H05801.Text))
+            H05801.Text = String.Format("{0:###,###,###,##0}", CDec(H05801.Text))
         End If
         H05901.Text = StrConv(H05901.Text, VbStrConv.Narrow)
         If Not (IsNumeric(H05901.Text)) Then
@@ -449,7 +449,7 @@ Public Class 基023F2画
                 blnGamenCheck = True : objTB = H05901
             End If
         Else
-            H05901.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H05901.Text))
+            H05901.Text = String.Format("{0:###,###,###,##0}", CDec(H05901.Text))
         End If
         H06001.Text = StrConv(H06001.Text, VbStrConv.Narrow)
         If Not (IsNumeric(H06001.Text)) Then
@@ -458,7 +458,7 @@ Public Class 基023F2画
                 blnGamenCheck = True : objTB = H06001
             End If
         Else
-            H06001.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H06001.Text))
+            H06001.Text = String.Format("{0:###,###,###,##0}", CDec(H06001.Text))
         End If
 
         H01002.Text = cm.StrCut(H01002.Text, H01002.MaxLength)
@@ -469,7 +469,7 @@ Public Class 基023F2画
                 blnGamenCheck = True : objTB = H05602
             End If
         Else
-            H05602.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H05602.Text))
+            H05602.Text = String.Format("{0:###,###,###,##0}", CDec(H05602.Text))
         End If
         H05702.Text = StrConv(H05702.Text, VbStrConv.Narrow)
         If Not (IsNumeric(H05702.Text)) Then
@@ -478,7 +478,7 @@ Public Class 基023F2画
                 blnGamenCheck = True : objTB = H05702
             End If
         Else
-            H05702.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H05702.Text))
+            H05702.Text = String.Format("{0:###,###,###,##0}", CDec(H05702.Text))
         End If
         H05802.Text = StrConv(H05802.Text, VbStrConv.Narrow)
         If Not (IsNumeric(H05802.Text)) Then
@@ -487,7 +487,7 @@ Public Class 基023F2画
                 blnGamenCheck = True : objTB = H05802
             End If
         Else
-            H05802.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H05802.Text))
+            H05802.Text = String.Format("{0:###,###,###,##0}", CDec(H05802.Text))
         End If
         H05902.Text = StrConv(H05902.Text, VbStrConv.Narrow)
         If Not (IsNumeric(H05902.Text)) Then
@@ -496,7 +496,7 @@ Public Class 基023F2画
                 blnGamenCheck = True : objTB = H05902
             End If
         Else
-            H05902.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H05902.Text))
+            H05902.Text = String.Format("{0:###,###,###,##0}", CDec(H05902.Text))
         End If
         H06002.Text = StrConv(H06002.Text, VbStrConv.Narrow)
         If Not (IsNumeric(H06002.Text)) Then
@@ -505,7 +505,7 @@ Public Class 基023F2画
                 blnGamenCheck = True : objTB = H06002
             End If
         Else
-            H06002.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H06002.Text))
+            H06002.Text = String.Format("{0:###,###,###,##0}", CDec(H06002.Text))
         End If
 
         H01003.Text = cm.StrCut(H01003.Text, H01003.MaxLength)
@@ -516,7 +516,7 @@ Public Class 基023F2画
                 blnGamenCheck = True : objTB = H05603
             End If
         Else
-            H05603.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H05603.Text))
+            H05603.Text = String.Format("{0:###,###,###,##0}", CDec(H05603.Text))
         End If
         H05703.Text = StrConv(H05703.Text, VbStrConv.Narrow)
         If Not (IsNumeric(H05703.Text)) Then
@@ -525,7 +525,7 @@ Public Class 基023F2画
                 blnGamenCheck = True : objTB = H05703
             End If
         Else
-            H05703.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H05703.Text))
+            H05703.Text = String.Format("{0:###,###,###,##0}", CDec(H05703.Text))
         End If
         H05803.Text = StrConv(H05803.Text, VbStrConv.Narrow)
         If Not (IsNumeric(H05803.Text)) Then
@@ -534,7 +534,7 @@ Public Class 基023F2画
                 blnGamenCheck = True : objTB = H05803
             End If
         Else
-            H05803.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H05803.Text))
+            H05803.Text = String.Format("{0:###,###,###,##0}", CDec(H05803.Text))
         End If
         H05903.Text = StrConv(H05903.Text, VbStrConv.Narrow)
         If Not (IsNumeric(H05903.Text)) Then
@@ -543,7 +543,7 @@ Public Class 基023F2画
                 blnGamenCheck = True : objTB = H05903
             End If
         Else
-            H05903.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H05903.Text))
+            H05903.Text = String.Format("{0:###,###,###,##0}", CDec(H05903.Text))
         End If
         H06003.Text = StrConv(H06003.Text, VbStrConv.Narrow)
         If Not (IsNumeric(H06003.Text)) Then
@@ -552,7 +552,7 @@ Public Class 基023F2画
                 blnGamenCheck = True : objTB = H06003
             End If
         Else
-            H06003.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H06003.Text))
+            H06003.Text = String.Format("{0:###,###,###,##0}", CDec(H06003.Text))
         End If
 
         H01004.Text = cm.StrCut(H01004.Text, H01004.MaxLength)
@@ -563,7 +563,7 @@ Public Class 基023F2画
                 blnGamenCheck = True : objTB = H05604
             End If
         Else
-            H05604.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H05604.Text))
+            H05604.Text = String.Format("{0:###,###,###,##0}", CDec(H05604.Text))
         End If
         H05704.Text = StrConv(H05704.Text, VbStrConv.Narrow)
         If Not (IsNumeric(H05704.Text)) Then
@@ -572,7 +572,7 @@ Public Class 基023F2画
                 blnGamenCheck = True : objTB = H05704
             End If
         Else
-            H05704.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H05704.Text))
+            H05704.Text = String.Format("{0:###,###,###,##0}", CDec(H05704.Text))
         End If
         H05804.Text = StrConv(H05804.Text, VbStrConv.Narrow)
         If Not (IsNumeric(H05804.Text)) Then
@@ -581,7 +581,7 @@ Public Class 基023F2画
                 blnGamenCheck = True : objTB = H05804
             End If
         Else
-            H05804.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H05804.Text))
+            H05804.Text = String.Format("{0:###,###,###,##0}", CDec(H05804.Text))
         End If
         H05904.Text = StrConv(H05904.Text, VbStrConv.Narrow)
         If Not (IsNumeric(H05904.Text)) Then
@@ -590,7 +590,7 @@ Public Class 基023F2画
                 blnGamenCheck = True : objTB = H05904
             End If
         Else
-            H05904.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H05904.Text))
+            H05904.Text = String.Format("{0:###,###,###,##0}", CDec(H05904.Text))
         End If
         H06004.Text = StrConv(H06004.Text, VbStrConv.Narrow)
         If Not (IsNumeric(H06004.Text)) Then
@@ -599,7 +599,7 @@ Public Class 基023F2画
                 blnGamenCheck = True : objTB = H06004
             End If
         Else
-            H06004.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(H06004.Text))
+            H06004.Text = String.Format("{0:###,###,###,##0}", CDec(H06004.Text))
         End If
 
         ' By this point every bad amount already shows 0. Returning False stops the save, so
