@@ -199,15 +199,15 @@ Partial Public Class FPDCLASSck
             Throw New Exception("基FD安計国 " & ex.Message, ex)
         Finally
             If fexist = True Then fio.Close() '2021/03/11 CHANGE
-            ' The writer opens in append mode, so when this call writes no line the whole file is
-            ' deleted, including any lines that earlier calls appended to it.
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            ' The writer opens in append mode, so when this call writes no line the file is
+            ' deleted only while it is empty, keeping any lines that earlier calls appended to it.
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 ' CHKCNT keeps a running total over calls and is not reset here.
                 CHKCNT += OUTCNT
             End If
-            MYDR.Dispose()
+            If MYDR IsNot Nothing Then MYDR.Dispose()
         End Try
     End Function
 #End Region
