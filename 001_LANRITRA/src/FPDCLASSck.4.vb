@@ -189,8 +189,8 @@ Partial Public Class FPDCLASSck
 
                 Dim wkval As Integer = Convert.ToInt32(Refer2("保険者マスタ", "OLDKBN", "OLDHCD=" + CONTL(3, X1)) + 0)
 
-                CONTL(3, X1) = If(wkval = 1, ワーク参照2("保険者マスタ", "HCD", "OLDHCD=" + CONTL(3, X1), Val(CONTL(3, X1))), CONTL(3, X1))
                 CONTL(5, X1) = If(wkval = 1, ワーク参照2("保険者マスタ", "HNM", "OLDHCD=" + CONTL(3, X1), Val(CONTL(3, X1))), CONTL(5, X1))
+                CONTL(3, X1) = If(wkval = 1, ワーク参照2("保険者マスタ", "HCD", "OLDHCD=" + CONTL(3, X1), Val(CONTL(3, X1))), CONTL(3, X1))
 
             Next
             FDCN変換 = True
