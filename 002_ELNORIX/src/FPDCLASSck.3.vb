@@ -317,8 +317,8 @@ Partial Public Class FPDCLASSck
                 ' OLDKBN = 1 marks the code as a retired insurer number. The flag is read once,
                 ' before either column changes, so it decides both replacements.
                 Dim KBN_FLG As Integer = Refer2("保険者マスタ", "OLDKBN", "OLDHCD=" & CONTL(3, I))
-                CONTL(3, I) = If(KBN_FLG = 1, ワーク参照2("保険者マスタ", "HCD", "OLDHCD=" & CONTL(3, I), Val(CONTL(3, I))), CONTL(3, I))
                 CONTL(5, I) = If(KBN_FLG = 1, ワーク参照2("保険者マスタ", "HNM", "OLDHCD=" & CONTL(3, I), Val(CONTL(3, I))), CONTL(5, I))
+                CONTL(3, I) = If(KBN_FLG = 1, ワーク参照2("保険者マスタ", "HCD", "OLDHCD=" & CONTL(3, I), Val(CONTL(3, I))), CONTL(3, I))
             Next
             FDCN変換 = True
         Catch ex As Exception

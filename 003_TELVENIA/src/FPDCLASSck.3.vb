@@ -372,8 +372,8 @@ Partial Public Class FPDCLASSck
         Try
             For R As Integer = 0 To CONTL.GetLength(1) - 1
                 Dim wkhcd As Integer = Refer2("保険者マスタ", "OLDKBN", "OLDHCD=" & CONTL(3, R))
-                CONTL(3, R) = If(wkhcd = 1, ワーク参照2("保険者マスタ", "HCD", "OLDHCD=" & CONTL(3, R), Val(CONTL(3, R))), CONTL(3, R))
                 CONTL(5, R) = If(wkhcd = 1, ワーク参照2("保険者マスタ", "HNM", "OLDHCD=" & CONTL(3, R), Val(CONTL(3, R))), CONTL(5, R))
+                CONTL(3, R) = If(wkhcd = 1, ワーク参照2("保険者マスタ", "HCD", "OLDHCD=" & CONTL(3, R), Val(CONTL(3, R))), CONTL(3, R))
             Next
             FDCN変換 = True
         Catch ex As Exception
