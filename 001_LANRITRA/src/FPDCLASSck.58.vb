@@ -45,8 +45,8 @@ Partial Public Class FPDCLASSck
             Else
                 ' ReDim Preserve can only resize the last dimension, so the row bound must stay
                 ' MaxRow. This adds one column before any record is read. For example, 3 columns
-                ' (0 to 2) become 4 and jj becomes 3, so the first record lands in column 3. An
-                ' empty file still leaves this added column, and its cells stay Nothing.
+                ' (0 to 2) become 4 and jj becomes 3, so the first record lands in column 3. If
+                ' the file is empty, this column is given back after the loop.
                 ReDim Preserve 様式24HF2WK(MaxRow, 様式24HF2WK.GetLength(1))
                 jj = 様式24HF2WK.GetLength(1) - 1
             End If
@@ -260,6 +260,7 @@ Partial Public Class FPDCLASSck
 
             End While
 
+            If iMAX < 0 Then ReDim Preserve 様式24HF2WK(MaxRow, jj - 1)
             parser.Close()
             If iMAX >= 0 Then
                 Return True
