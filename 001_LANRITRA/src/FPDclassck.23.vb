@@ -187,6 +187,7 @@ Partial Public Class FPDCLASSck
             Parser.Close()
             ' True only when at least one line was read.
             If LL < 0 Then
+                ReDim Preserve 様式2HWK(300, j - 1)
             Else
                 基021国WKIN = True
             End If
