@@ -79,6 +79,7 @@ Partial Public Class FPDCLASSck
                 '
             End While
 
+            If pidx < 0 Then ReDim Preserve 様式1HWK(300, pIDX_NUM - 1)
             objParser.Close()
             If pidx >= 0 Then
                 基01国WKIN = True

@@ -189,6 +189,7 @@ Partial Public Class FPDCLASSck
 
             End While
 
+            If wRecCNT < 0 Then ReDim Preserve 様式24HWK(300, wColCNT - 1)
             'CLOSE
             MyReader.Close()
 

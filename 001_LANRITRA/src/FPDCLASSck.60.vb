@@ -367,8 +367,8 @@ Partial Public Class FPDCLASSck
                 文字列 = 文字列 + 1
 
                 ' The first record reuses the slot made above, and each later record grows the
-                ' array by one row first. If the file has no records, that slot keeps every cell
-                ' as Nothing.
+                ' array by one row first. If the file has no records, that slot is given back
+                ' after the loop.
                 If 文字列 > 0 Then
 
                     ReDim Preserve Me.様式3HWK(300, Me.様式3HWK.GetLength(1))
@@ -410,6 +410,7 @@ Partial Public Class FPDCLASSck
 
             End While
 
+            If 文字列 < 0 Then ReDim Preserve Me.様式3HWK(300, arr - 1)
             TextReader.Close()
 
             ' True only when at least one record was read.
