@@ -478,7 +478,7 @@ Partial Public Class 基024F2画
         Dim ErrCtl As TextBox = Nothing
 
         ' StrConv to narrow turns full-width input such as "１２３" into "123", so IsNumeric and
-        ' Decimal.Parse accept it.
+        ' CDec accept it.
         H001.Text = StrConv(H001.Text, vbNarrow)
         If IsNumeric(H001.Text) = False Then
             H001.Text = "0"
@@ -489,7 +489,7 @@ Partial Public Class 基024F2画
             End If
         Else
             ' Whole-number format only. For example, "12.6" is stored as "13".
-            H001.Text = String.Format(("{0:0}"), Decimal.Parse(H001.Text))
+            H001.Text = String.Format(("{0:0}"), CDec(H001.Text))
         End If
 
         ' Text columns are cut to the box's MaxLength. Typed input is not otherwise checked.
@@ -506,7 +506,7 @@ Partial Public Class 基024F2画
         Else
             ' Reformatting rounds to a whole number and adds separators. For example, "1234567.6"
             ' becomes "1,234,568", and "-500" stays "-500".
-            H05601.Text = String.Format(("{0:###,###,###,##0}"), Decimal.Parse(H05601.Text))
+            H05601.Text = String.Format(("{0:###,###,###,##0}"), CDec(H05601.Text))
         End If
 
         H06601.Text = StrConv(H06601.Text, vbNarrow)
@@ -518,7 +518,7 @@ Partial Public Class 基024F2画
                 ErrCtl = H06601
             End If
         Else
-            H06601.Text = String.Format(("{0:###,###,###,##0}"), Decimal.Parse(H06601.Text))
+            H06601.Text = String.Format(("{0:###,###,###,##0}"), CDec(H06601.Text))
         End If
 
         H05701.Text = StrConv(H05701.Text, vbNarrow)
@@ -530,7 +530,7 @@ Partial Public Class 基024F2画
                 ErrCtl = H05701
             End If
         Else
-            H05701.Text = String.Format(("{0:###,###,###,##0}"), Decimal.Parse(H05701.Text))
+            H05701.Text = String.Format(("{0:###,###,###,##0}"), CDec(H05701.Text))
         End If
 
         H05801.Text = StrConv(H05801.Text, vbNarrow)
@@ -542,7 +542,7 @@ Partial Public Class 基024F2画
                 ErrCtl = H05801
             End If
         Else
-            H05801.Text = String.Format(("{0:###,###,###,##0}"), Decimal.Parse(H05801.Text))
+            H05801.Text = String.Format(("{0:###,###,###,##0}"), CDec(H05801.Text))
         End If
 
         H05901.Text = StrConv(H05901.Text, vbNarrow)
@@ -554,7 +554,7 @@ Partial Public Class 基024F2画
                 ErrCtl = H05901
             End If
         Else
-            H05901.Text = String.Format(("{0:###,###,###,##0}"), Decimal.Parse(H05901.Text))
+            H05901.Text = String.Format(("{0:###,###,###,##0}"), CDec(H05901.Text))
         End If
 
         H06001.Text = StrConv(H06001.Text, vbNarrow)
@@ -566,7 +566,7 @@ Partial Public Class 基024F2画
                 ErrCtl = H06001
             End If
         Else
-            H06001.Text = String.Format(("{0:###,###,###,##0}"), Decimal.Parse(H06001.Text))
+            H06001.Text = String.Format(("{0:###,###,###,##0}"), CDec(H06001.Text))
         End If
 
         H01002.Text = cm.StrCut(H01002.Text, H01002.MaxLength)
@@ -580,7 +580,7 @@ Partial Public Class 基024F2画
                 ErrCtl = H05602
             End If
         Else
-            H05602.Text = String.Format(("{0:###,###,###,##0}"), Decimal.Parse(H05602.Text))
+            H05602.Text = String.Format(("{0:###,###,###,##0}"), CDec(H05602.Text))
         End If
 
         H06602.Text = StrConv(H06602.Text, vbNarrow)
@@ -592,7 +592,7 @@ Partial Public Class 基024F2画
                 ErrCtl = H06602
             End If
         Else
-            H06602.Text = String.Format(("{0:###,###,###,##0}"), Decimal.Parse(H06602.Text))
+            H06602.Text = String.Format(("{0:###,###,###,##0}"), CDec(H06602.Text))
         End If
 
         H05702.Text = StrConv(H05702.Text, vbNarrow)
@@ -604,7 +604,7 @@ Partial Public Class 基024F2画
                 ErrCtl = H05702
             End If
         Else
-            H05702.Text = String.Format(("{0:###,###,###,##0}"), Decimal.Parse(H05702.Text))
+            H05702.Text = String.Format(("{0:###,###,###,##0}"), CDec(H05702.Text))
         End If
 
         H05802.Text = StrConv(H05802.Text, vbNarrow)
@@ -616,7 +616,7 @@ Partial Public Class 基024F2画
                 ErrCtl = H05802
             End If
         Else
-            H05802.Text = String.Format(("{0:###,###,###,##0}"), Decimal.Parse(H05802.Text))
+            H05802.Text = String.Format(("{0:###,###,###,##0}"), CDec(H05802.Text))
         End If
 
         H05902.Text = StrConv(H05902.Text, vbNarrow)
@@ -628,7 +628,7 @@ Partial Public Class 基024F2画
                 ErrCtl = H05902
             End If
         Else
-            H05902.Text = String.Format(("{0:###,###,###,##0}"), Decimal.Parse(H05902.Text))
+            H05902.Text = String.Format(("{0:###,###,###,##0}"), CDec(H05902.Text))
         End If
 
         H06002.Text = StrConv(H06002.Text, vbNarrow)
@@ -640,7 +640,7 @@ Partial Public Class 基024F2画
                 ErrCtl = H06002
             End If
         Else
-            H06002.Text = String.Format(("{0:###,###,###,##0}"), Decimal.Parse(H06002.Text))
+            H06002.Text = String.Format(("{0:###,###,###,##0}"), CDec(H06002.Text))
         End If
 
         H01003.Text = cm.StrCut(H01003.Text, H01003.MaxLength)
@@ -654,7 +654,7 @@ Partial Public Class 基024F2画
                 ErrCtl = H05603
             End If
         Else
-            H05603.Text = String.Format(("{0:###,###,###,##0}"), Decimal.Parse(H05603.Text))
+            H05603.Text = String.Format(("{0:###,###,###,##0}"), CDec(H05603.Text))
         End If
 
         H06603.Text = StrConv(H06603.Text, vbNarrow)
@@ -666,7 +666,7 @@ Partial Public Class 基024F2画
                 ErrCtl = H06603
             End If
         Else
-            H06603.Text = String.Format(("{0:###,###,###,##0}"), Decimal.Parse(H06603.Text))
+            H06603.Text = String.Format(("{0:###,###,###,##0}"), CDec(H06603.Text))
         End If
 
         H05703.Text = StrConv(H05703.Text, vbNarrow)
@@ -678,7 +678,7 @@ Partial Public Class 基024F2画
                 ErrCtl = H05703
             End If
         Else
-            H05703.Text = String.Format(("{0:###,###,###,##0}"), Decimal.Parse(H05703.Text))
+            H05703.Text = String.Format(("{0:###,###,###,##0}"), CDec(H05703.Text))
         End If
 
         H05803.Text = StrConv(H05803.Text, vbNarrow)
@@ -690,7 +690,7 @@ Partial Public Class 基024F2画
                 ErrCtl = H05803
             End If
         Else
-            H05803.Text = String.Format(("{0:###,###,###,##0}"), Decimal.Parse(H05803.Text))
+            H05803.Text = String.Format(("{0:###,###,###,##0}"), CDec(H05803.Text))
         End If
 
         H05903.Text = StrConv(H05903.Text, vbNarrow)
@@ -702,7 +702,7 @@ Partial Public Class 基024F2画
                 ErrCtl = H05903
             End If
         Else
-            H05903.Text = String.Format(("{0:###,###,###,##0}"), Decimal.Parse(H05903.Text))
+            H05903.Text = String.Format(("{0:###,###,###,##0}"), CDec(H05903.Text))
         End If
 
         H06003.Text = StrConv(H06003.Text, vbNarrow)
@@ -714,7 +714,7 @@ Partial Public Class 基024F2画
                 ErrCtl = H06003
             End If
         Else
-            H06003.Text = String.Format(("{0:###,###,###,##0}"), Decimal.Parse(H06003.Text))
+            H06003.Text = String.Format(("{0:###,###,###,##0}"), CDec(H06003.Text))
         End If
 
         H01004.Text = cm.StrCut(H01004.Text, H01004.MaxLength)
@@ -728,7 +728,7 @@ Partial Public Class 基024F2画
                 ErrCtl = H05604
             End If
         Else
-            H05604.Text = String.Format(("{0:###,###,###,##0}"), Decimal.Parse(H05604.Text))
+            H05604.Text = String.Format(("{0:###,###,###,##0}"), CDec(H05604.Text))
         End If
 
         H06604.Text = StrConv(H06604.Text, vbNarrow)
@@ -740,7 +740,7 @@ Partial Public Class 基024F2画
                 ErrCtl = H06604
             End If
         Else
-            H06604.Text = String.Format(("{0:###,###,###,##0}"), Decimal.Parse(H06604.Text))
+            H06604.Text = String.Format(("{0:###,###,###,##0}"), CDec(H06604.Text))
         End If
 
         H05704.Text = StrConv(H05704.Text, vbNarrow)
@@ -752,7 +752,7 @@ Partial Public Class 基024F2画
                 ErrCtl = H05704
             End If
         Else
-            H05704.Text = String.Format(("{0:###,###,###,##0}"), Decimal.Parse(H05704.Text))
+            H05704.Text = String.Format(("{0:###,###,###,##0}"), CDec(H05704.Text))
         End If
 
         H05804.Text = StrConv(H05804.Text, vbNarrow)
@@ -764,7 +764,7 @@ Partial Public Class 基024F2画
                 ErrCtl = H05804
             End If
         Else
-            H05804.Text = String.Format(("{0:###,###,###,##0}"), Decimal.Parse(H05804.Text))
+            H05804.Text = String.Format(("{0:###,###,###,##0}"), CDec(H05804.Text))
         End If
 
         H05904.Text = StrConv(H05904.Text, vbNarrow)
@@ -776,7 +776,7 @@ Partial Public Class 基024F2画
                 ErrCtl = H05904
             End If
         Else
-            H05904.Text = String.Format(("{0:###,###,###,##0}"), Decimal.Parse(H05904.Text))
+            H05904.Text = String.Format(("{0:###,###,###,##0}"), CDec(H05904.Text))
         End If
 
         H06004.Text = StrConv(H06004.Text, vbNarrow)
@@ -788,7 +788,7 @@ Partial Public Class 基024F2画
                 ErrCtl = H06004
             End If
         Else
-            H06004.Text = String.Format(("{0:###,###,###,##0}"), Decimal.Parse(H06004.Text))
+            H06004.Text = String.Format(("{0:###,###,###,##0}"), CDec(H06004.Text))
         End If
 
         If ErrFlg = True Then
