@@ -21,12 +21,12 @@ Partial Public Class FPDCLASSck
             For i As Integer = 0 To CONTL.GetLength(1) - 1
                 If CONTL(0, i) = "" Then Exit For
 
-                ' And does not short-circuit, so Exist and Decimal.Parse run on every row before
-                ' the first empty key, even rows of other prefectures. The prefecture test pads to
+                ' AndAlso short-circuits, so Exist and Decimal.Parse run only for rows of this
+                ' prefecture. Exist(2, ...) is True when no row exists yet. The prefecture test pads to
                 ' two digits, e.g. "7" becomes "07" and non-numeric input becomes "00". CONTL(106,
                 ' i) = 1 converts the cell to a number under Option Strict Off, so text that is
                 ' not a number throws.
-                If CONTL(2, i) = Val(gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ).ToString("00") And Exist(2, Decimal.Parse(CONTL(3, i)), "様式24HF1N", "保険者番号", "年度 = '" & Replace(gﾈﾝﾄﾞ, "'", "''") & "' AND 都道府県番号 = " & CONTL(2, i)) = True And CONTL(106, i) = 1 And CONTL(38, i) = 1 Then
+                If CONTL(2, i) = Val(gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ).ToString("00") AndAlso Exist(2, Decimal.Parse(CONTL(3, i)), "様式24HF1N", "保険者番号", "年度 = '" & Replace(gﾈﾝﾄﾞ, "'", "''") & "' AND 都道府県番号 = " & CONTL(2, i)) = True And CONTL(106, i) = 1 And CONTL(38, i) = 1 Then
                     'CONTL(106, i) = 1　：　都道府県が成立している
                     'CONTL(38, i) = 1　：　団体コードがある（独立保険者である）
                     tmpSQL = ""
