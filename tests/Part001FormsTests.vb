@@ -119,6 +119,12 @@ Public Class Part001FormsTests
         a.Post(Nothing, "戻るボタン")
         AtMenu(a)
         Assert.Equal("1,1", SiteFixture.Scalar("kl001", "SELECT concat_ws(',', 画面Ｆ, ﾁｪｯｸＦ) FROM 調状況Ｆ WHERE " & Key & " AND div = 'K'"))
+
+        ' An amount typed with the yen sign passes the screen's number check and is saved as its number.
+        OpenForm(a, "様02_2F2")
+        a.Post(New Dictionary(Of String, String) From {{"H05601", "￥1,000"}}, "登録ボタン")
+        Assert.Contains("入力したデータを登録しました", Alerts(a))
+        Assert.Equal("1,000", a.Value("H05601"))
     End Sub
 
     <Fact>
@@ -173,17 +179,19 @@ Public Class Part001FormsTests
         s.Post(Nothing, "ﾁｪｯｸボタン")
         Assert.False(String.IsNullOrEmpty(Errors("K1F1001")), Alerts(s))
 
-        ' 2-4 附表(その1)続: the mark of a field put right on the same page goes at the next check.
-        s.Get(Menu)
-        OpenForm(s, "様02_4F2N")
-        s.Post(New Dictionary(Of String, String) From {{"H01001", "二番町"}}, "登録ボタン")
-        s.Get(Menu)
-        OpenForm(s, "様02_4F1N")
-        s.Post(Nothing, "ﾁｪｯｸボタン")
-        Assert.Equal("ERR", s.Value("K041MK"))
-        s.Post(New Dictionary(Of String, String) From {{"H04101", "1"}}, "登録ボタン")
-        s.Post(Nothing, "ﾁｪｯｸボタン")
-        Assert.Equal("", s.Value("K041MK"))
+        ' 2-4 附表(その1)続 (checked by ClsCheck) and 2-2 (checked on its page): the mark of a field put right goes at the next check.
+        For Each form In {"様02_4", "様02_2"}
+            s.Get(Menu)
+            OpenForm(s, form & "F2N")
+            s.Post(New Dictionary(Of String, String) From {{"H01001", "二番町"}}, "登録ボタン")
+            s.Get(Menu)
+            OpenForm(s, form & "F1N")
+            s.Post(Nothing, "ﾁｪｯｸボタン")
+            Assert.Equal("ERR", s.Value("K041MK"))
+            s.Post(New Dictionary(Of String, String) From {{"H04101", "1"}}, "登録ボタン")
+            s.Post(Nothing, "ﾁｪｯｸボタン")
+            Assert.Equal(form & ":", form & ":" & s.Value("K041MK"))
+        Next
     End Sub
 
     <Fact>
@@ -224,6 +232,9 @@ Public Class Part001FormsTests
             s.Post(Nothing, "様01")
             Print(s)
             Assert.Contains("印刷データが有りません。", Alerts(s))
+            ' The window stays open and its timer posts back again: the message is not shown twice.
+            s.Post(Nothing)
+            Assert.DoesNotContain("印刷データが有りません。", Alerts(s))
         Finally
             SiteFixture.Execute("kl001", "UPDATE 様式1h SET 年度 = '2024-01-01' WHERE 年度 = '1999-01-01' AND 都道府県番号 = 13 AND 保険者番号 = 1;")
         End Try
