@@ -58,60 +58,60 @@ Partial Public Class FPDCLASSck
                     WHERESTR &= "   SET "
 
                     If 入力WK(24, WI) = gNO1 Then
-                        ' Slot 3 gives "H010_03" and slot 12 gives "H010_12". Only this text
+                        ' Slot 3 gives "H01003" and slot 12 gives "H01012". Only this text
                         ' column is quoted, with single quotes doubled.
-                        WHERESTR &= 区切り文字 & "H010" & "_" & Val(gINDX).ToString("00") & " = '" & Replace(入力WK(1, WI), "'", "''") & "'"
+                        WHERESTR &= 区切り文字 & "H010" & Val(gINDX).ToString("00") & " = '" & Replace(入力WK(1, WI), "'", "''") & "'"
                         区切り文字 = ","
                     End If
 
                     If 入力WK(24, WI) = gNO1 Then
                         ' Fields 2 to 11 go to H091 to H100 in the same order.
-                        WHERESTR &= 区切り文字 & "H091" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(2, WI))
+                        WHERESTR &= 区切り文字 & "H091" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(2, WI))
                         区切り文字 = ","
                     End If
 
                     If 入力WK(24, WI) = gNO1 Then
-                        WHERESTR &= 区切り文字 & "H092" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(3, WI))
+                        WHERESTR &= 区切り文字 & "H092" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(3, WI))
                         区切り文字 = ","
                     End If
 
                     If 入力WK(24, WI) = gNO1 Then
-                        WHERESTR &= 区切り文字 & "H093" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(4, WI))
+                        WHERESTR &= 区切り文字 & "H093" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(4, WI))
                         区切り文字 = ","
                     End If
 
                     If 入力WK(24, WI) = gNO1 Then
-                        WHERESTR &= 区切り文字 & "H094" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(5, WI))
+                        WHERESTR &= 区切り文字 & "H094" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(5, WI))
                         区切り文字 = ","
                     End If
 
                     If 入力WK(24, WI) = gNO1 Then
-                        WHERESTR &= 区切り文字 & "H095" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(6, WI))
+                        WHERESTR &= 区切り文字 & "H095" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(6, WI))
                         区切り文字 = ","
                     End If
 
                     If 入力WK(24, WI) = gNO1 Then
-                        WHERESTR &= 区切り文字 & "H096" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(7, WI))
+                        WHERESTR &= 区切り文字 & "H096" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(7, WI))
                         区切り文字 = ","
                     End If
 
                     If 入力WK(24, WI) = gNO1 Then
-                        WHERESTR &= 区切り文字 & "H097" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(8, WI))
+                        WHERESTR &= 区切り文字 & "H097" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(8, WI))
                         区切り文字 = ","
                     End If
 
                     If 入力WK(24, WI) = gNO1 Then
-                        WHERESTR &= 区切り文字 & "H098" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(9, WI))
+                        WHERESTR &= 区切り文字 & "H098" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(9, WI))
                         区切り文字 = ","
                     End If
 
                     If 入力WK(24, WI) = gNO1 Then
-                        WHERESTR &= 区切り文字 & "H099" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(10, WI))
+                        WHERESTR &= 区切り文字 & "H099" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(10, WI))
                         区切り文字 = ","
                     End If
 
                     If 入力WK(24, WI) = gNO1 Then
-                        WHERESTR &= 区切り文字 & "H100" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(11, WI))
+                        WHERESTR &= 区切り文字 & "H100" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(11, WI))
                         区切り文字 = ","
                     End If
 
@@ -135,82 +135,82 @@ Partial Public Class FPDCLASSck
                     WHERESTR &= "   SET "
 
                     If 入力WK(24, WI) = gNO2 Then
-                        WHERESTR &= 区切り文字 & "H112" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(3, WI))
+                        WHERESTR &= 区切り文字 & "H112" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(3, WI))
                         区切り文字 = ","
                     End If
 
                     If 入力WK(24, WI) = gNO2 Then
-                        WHERESTR &= 区切り文字 & "H115" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(6, WI))
+                        WHERESTR &= 区切り文字 & "H115" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(6, WI))
                         区切り文字 = ","
                     End If
 
                     If 入力WK(24, WI) = gNO2 Then
-                        WHERESTR &= 区切り文字 & "H118" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(9, WI))
+                        WHERESTR &= 区切り文字 & "H118" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(9, WI))
                         区切り文字 = ","
                     End If
 
                     If 入力WK(24, WI) = gNO3 Then
-                        WHERESTR &= 区切り文字 & "H131" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(2, WI))
+                        WHERESTR &= 区切り文字 & "H131" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(2, WI))
                         区切り文字 = ","
                     End If
 
                     If 入力WK(24, WI) = gNO3 Then
-                        WHERESTR &= 区切り文字 & "H132" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(3, WI))
+                        WHERESTR &= 区切り文字 & "H132" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(3, WI))
                         区切り文字 = ","
                     End If
 
                     If 入力WK(24, WI) = gNO3 Then
-                        WHERESTR &= 区切り文字 & "H133" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(4, WI))
+                        WHERESTR &= 区切り文字 & "H133" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(4, WI))
                         区切り文字 = ","
                     End If
 
                     If 入力WK(24, WI) = gNO3 Then
-                        WHERESTR &= 区切り文字 & "H134" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(5, WI))
+                        WHERESTR &= 区切り文字 & "H134" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(5, WI))
                         区切り文字 = ","
                     End If
 
                     If 入力WK(24, WI) = gNO3 Then
-                        WHERESTR &= 区切り文字 & "H135" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(6, WI))
+                        WHERESTR &= 区切り文字 & "H135" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(6, WI))
                         区切り文字 = ","
                     End If
 
                     If 入力WK(24, WI) = gNO3 Then
-                        WHERESTR &= 区切り文字 & "H136" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(7, WI))
+                        WHERESTR &= 区切り文字 & "H136" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(7, WI))
                         区切り文字 = ","
                     End If
 
                     If 入力WK(24, WI) = gNO3 Then
-                        WHERESTR &= 区切り文字 & "H137" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(8, WI))
+                        WHERESTR &= 区切り文字 & "H137" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(8, WI))
                         区切り文字 = ","
                     End If
 
                     If 入力WK(24, WI) = gNO3 Then
-                        WHERESTR &= 区切り文字 & "H138" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(9, WI))
+                        WHERESTR &= 区切り文字 & "H138" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(9, WI))
                         区切り文字 = ","
                     End If
 
                     If 入力WK(24, WI) = gNO3 Then
-                        WHERESTR &= 区切り文字 & "H139" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(10, WI))
+                        WHERESTR &= 区切り文字 & "H139" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(10, WI))
                         区切り文字 = ","
                     End If
 
                     If 入力WK(24, WI) = gNO3 Then
-                        WHERESTR &= 区切り文字 & "H140" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(11, WI))
+                        WHERESTR &= 区切り文字 & "H140" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(11, WI))
                         区切り文字 = ","
                     End If
 
                     If 入力WK(24, WI) = gNO4 Then
-                        WHERESTR &= 区切り文字 & "H152" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(3, WI))
+                        WHERESTR &= 区切り文字 & "H152" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(3, WI))
                         区切り文字 = ","
                     End If
 
                     If 入力WK(24, WI) = gNO4 Then
-                        WHERESTR &= 区切り文字 & "H155" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(6, WI))
+                        WHERESTR &= 区切り文字 & "H155" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(6, WI))
                         区切り文字 = ","
                     End If
 
                     If 入力WK(24, WI) = gNO4 Then
-                        WHERESTR &= 区切り文字 & "H158" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(9, WI))
+                        WHERESTR &= 区切り文字 & "H158" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(9, WI))
                         区切り文字 = ","
                     End If
 
@@ -232,32 +232,32 @@ Partial Public Class FPDCLASSck
 
                     ' gNO5 and gNO6 also take only fields 3, 6 and 9.
                     If 入力WK(24, WI) = gNO5 Then
-                        WHERESTR &= 区切り文字 & "H172" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(3, WI))
+                        WHERESTR &= 区切り文字 & "H172" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(3, WI))
                         区切り文字 = ","
                     End If
 
                     If 入力WK(24, WI) = gNO5 Then
-                        WHERESTR &= 区切り文字 & "H175" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(6, WI))
+                        WHERESTR &= 区切り文字 & "H175" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(6, WI))
                         区切り文字 = ","
                     End If
 
                     If 入力WK(24, WI) = gNO5 Then
-                        WHERESTR &= 区切り文字 & "H178" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(9, WI))
+                        WHERESTR &= 区切り文字 & "H178" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(9, WI))
                         区切り文字 = ","
                     End If
 
                     If 入力WK(24, WI) = gNO6 Then
-                        WHERESTR &= 区切り文字 & "H192" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(3, WI))
+                        WHERESTR &= 区切り文字 & "H192" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(3, WI))
                         区切り文字 = ","
                     End If
 
                     If 入力WK(24, WI) = gNO6 Then
-                        WHERESTR &= 区切り文字 & "H195" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(6, WI))
+                        WHERESTR &= 区切り文字 & "H195" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(6, WI))
                         区切り文字 = ","
                     End If
 
                     If 入力WK(24, WI) = gNO6 Then
-                        WHERESTR &= 区切り文字 & "H198" & "_" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(9, WI))
+                        WHERESTR &= 区切り文字 & "H198" & Val(gINDX).ToString("00") & " = " & 数値項目_130(入力WK(9, WI))
                         区切り文字 = ","
                     End If
 
