@@ -193,6 +193,8 @@ Public Class Part001ExchangeTests
     <Fact>
     Public Sub Import_PrefectureReadsTheInsurersArchive_AWrongNameIsRefused()
         InsurerForm()
+        ' The 2-2 and 2-4 附表 are chosen too: the import makes their rows (様式22HF4, 様式24HF1) at the prefecture.
+        SiteFixture.Execute("kl001", "UPDATE 基様式選択表 SET y022f = 1, y024f = 1 WHERE " & Key & ";")
         Dim bytes As Byte()
         Dim s = CheckedInsurer()
         Export(s, "出力先2")
