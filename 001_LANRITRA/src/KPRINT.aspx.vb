@@ -149,10 +149,8 @@ Public Class KPRINT
                 ' split. The page's shared fields (pr1, gdsn and the rest) are only used from the
                 ' task thread while this thread waits.
                 task.Wait()
-                Session("Result") = result
-                ' The result is handled below on this request, so it is cleared here and the
-                ' timer postback does not show it again.
-                Session.Item("Result") = ""
+                ' The result is handled below on this request and is not stored, so the timer
+                ' postback does not show it again.
                 ' Results look like "title,code,text". For example, "エラー印刷,0,url" redirects to
                 ' url, and "エラー印刷,1,印刷データが有りません。" shows an alert. Only the third comma piece is
                 ' shown, so text after a further comma is dropped.
