@@ -527,6 +527,8 @@ Partial Public Class 基FMENU1
                 入出2.Checked = False
                 入出1.Enabled = True
                 入出2.Enabled = False
+                種別1.Enabled = False
+                種別2.Enabled = False
                 出力先1.Checked = False
                 出力先2.Checked = True
                 出力先1.Enabled = False
