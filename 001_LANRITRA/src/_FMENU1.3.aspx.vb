@@ -305,6 +305,8 @@ Partial Public Class 基FMENU1
 
                 Catch ex As Threading.ThreadAbortException
                 Catch ex2 As Exception
+                    MSG_STR.Value = "データ出力処理に失敗しました。"
+                    MSG_KBN.Value = "1"
                     cmP.CyouLog_Put(userid.Value, 年度_SV.Value, hizuke, HNAME.Text, "保険基盤", "データ出力処理（失敗）", "")
                 Finally
                     If SV_Open Then
@@ -461,6 +463,7 @@ Partial Public Class 基FMENU1
 
             Dim ExitCode As Int64
             ExitCode = pxx.ExitCode
+            pxx.Dispose()
 
             If ExitCode <> 0 Then
                 MSG_STR.Value = "ファイルの圧縮に失敗しました。ERR:" & ErrorMessage_Unlha32(ExitCode)
