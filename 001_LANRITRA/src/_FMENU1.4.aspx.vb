@@ -140,8 +140,7 @@ Partial Public Class 基FMENU1
 
                     Dim folder1 As String = """" & wkPath & "\" & Folder & """"
 
-                    Dim objProcess As System.Diagnostics.Process
-                    objProcess = System.Diagnostics.Process.Start(System.Web.HttpContext.Current.Server.MapPath("./") & "/bin/LHA32.EXE", option1 & " " & option2 & " " & fname & " " & folder1)
+                    Using objProcess As System.Diagnostics.Process = System.Diagnostics.Process.Start(System.Web.HttpContext.Current.Server.MapPath("./") & "/bin/LHA32.EXE", option1 & " " & option2 & " " & fname & " " & folder1)
                     ' Waiting is required because the extracted files are read right after.
                     objProcess.WaitForExit()
 
@@ -157,6 +156,7 @@ Partial Public Class 基FMENU1
                         End If
                         Continue Do
                     End If
+                    End Using
 
                 End If
 
@@ -200,7 +200,7 @@ Partial Public Class 基FMENU1
                             ' an empty file and writes the joined text once.
                             System.IO.File.Delete(System.IO.Path.Combine(wkPath, pfold1, file.Name))
 
-                            sr2 = New System.IO.StreamReader(wkPath & "\" & Folder & "\" & file.Name, encS)
+                            sr2 = New System.IO.StreamReader(file.FullName, encS)
                             buf2 = sr2.ReadToEnd()
                             sr2.Close()
 
@@ -385,7 +385,9 @@ Partial Public Class 基FMENU1
             ' failed.
             Throw New Exception("基SFPD1 " & ex.Message, ex)
         Finally
-            r_rec.Dispose()
+            If r_rec IsNot Nothing Then
+                r_rec.Dispose()
+            End If
         End Try
     End Function
 
@@ -531,6 +533,7 @@ Partial Public Class 基FMENU1
                 選択(14) = 1
             End If
 
+            様式選択 = True
         Catch ex As Exception
             Throw New Exception("様式選択 " & ex.Message, ex)
         End Try
