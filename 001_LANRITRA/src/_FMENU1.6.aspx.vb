@@ -119,6 +119,7 @@ Partial Public Class 基FMENU1
             dr = cn.ExecuteSql2(wstr, -1)
 
             If dr.HasRows = True Then
+                dr.Read()
                 If Not (IsDBNull(dr("CHKIB_YM"))) Then
                     wDate = dr("CHKIB_YM") & "/01/01"
                 Else
@@ -139,8 +140,11 @@ Partial Public Class 基FMENU1
             End If
 
         Catch ex As Exception
+            ret = 1
         Finally
-            dr.Dispose()
+            If Not dr Is Nothing Then
+                dr.Dispose()
+            End If
             cn.Dispose()
             cn.Disconnect()
         End Try
