@@ -285,6 +285,7 @@ Partial Public Class 基FMENU2
 
             Dim strfile As String = DWNAME.Value
             Dim pathF As String = DWPATH.Value
+            Dim encSV As System.Text.Encoding = Response.ContentEncoding
 
             Try
                 DWNAME.Value = "" : DWPATH.Value = ""
@@ -311,7 +312,13 @@ Partial Public Class 基FMENU2
                 'Do Nothing
 
             Catch ex As Exception
-
+                Response.Clear()
+                Response.ClearHeaders()
+                Response.ContentType = "text/html"
+                Response.ContentEncoding = encSV
+                MSG_STR.Value = "ダウンロードファイルの送信に失敗しました。" & vbCrLf & vbCrLf & ex.Message
+                MSG_KBN.Value = "1"
+                Exit Sub
             End Try
         End If
 
