@@ -152,7 +152,7 @@ Partial Public Class 基FMENU2
 
                 Case "024" '様式第24号その４'
                     clsFpdck.基FD024F4国(strFName & "\" & strOFOLD & "\CH4F400.KEN", strYear, strTcd)
-                    実行MES.Text = "様式第２－４号附表"
+                    実行MES.Text = "様式第２－５号附表"
 
                 Case "025" '様式第25号その１'
                     clsFpdck.基FD025F1国(strFName & "\" & strOFOLD & "\CH5F100.KEN", strYear, strTcd)
@@ -268,6 +268,7 @@ Partial Public Class 基FMENU2
                 process.WaitForExit()
 
                 Dim exitCode As Long = process.ExitCode
+                process.Dispose()
                 ' On a nonzero exit code, DWNAME and DWPATH are left unset, so no download starts.
                 If exitCode <> 0 Then
                     ' エラーがあった場合はここに入り、exitCodeには終了コードが入る
