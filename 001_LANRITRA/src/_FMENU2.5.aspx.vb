@@ -237,7 +237,7 @@ Partial Public Class 基FMENU2
                 If FD.基盤安定表WK(1, i) = "" Then Exit For
                 If FD.基盤安定表WK(1, i) = TCD Then
                     For j As Integer = 0 To FD.CONTL.GetLength(1) - 1
-                        If FD.CONTL(0, i) = "" Then
+                        If FD.CONTL(0, j) = "" Then
                             '該当なし
                             基安定国削 = True
                             Exit Function
@@ -245,8 +245,8 @@ Partial Public Class 基FMENU2
                         ' A row matches only on the same date, the same prefecture number and a
                         ' control flag of "1" in column 106. Val compares the numbers, so "07" and
                         ' "7" match.
-                        If FD.CONTL(1, i) = [cDate] And Val(FD.CONTL(2, i)) = Val(TCD) And FD.CONTL(106, i) = "1" Then
-                            Dim wNenndo As String = FD.CONTL(1, i)
+                        If FD.CONTL(1, j) = [cDate] And Val(FD.CONTL(2, j)) = Val(TCD) And FD.CONTL(106, j) = "1" Then
+                            Dim wNenndo As String = FD.CONTL(1, j)
                             ' Turns "20200401" back into "2020/04/01". The parsed Date is then
                             ' stored as text in the current culture's format, and that text is
                             ' what the WHERE clause compares.
@@ -258,7 +258,7 @@ Partial Public Class 基FMENU2
                             strSQL = strSQL + " WHERE 年度 = '" + wDate.Replace("'", "''") + "'"
                             ' The prefecture number goes in unquoted as a plain number, so "07" is
                             ' written as 7.
-                            strSQL = strSQL + "   AND 都道府県番号 = " + CStr(Val(FD.CONTL(2, i)))
+                            strSQL = strSQL + "   AND 都道府県番号 = " + CStr(Val(FD.CONTL(2, j)))
                             Dim 件数 As Integer = FD.DBC.ExecuteSql5(strSQL)
                             基安定国削 = True
                             ' Only the first matching CONTL row leads to a delete. The summary row
