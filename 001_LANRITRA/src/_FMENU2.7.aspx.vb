@@ -254,9 +254,9 @@ Partial Public Class 基FMENU2
                 If FD.CONTL(1, ix) = 全TCD And FD.CONTL(2, ix) = 選択TCD Then
                     FD.CONTL(106, ix) = 選択HCD
                 End If
-                ' The count grows once per CONTL column whenever the selection is "1", whether or
-                ' not that column matched above.
-                If 選択HCD = "1" Then
+                ' The count grows once per CONTL column that matched above when the selection
+                ' is "1".
+                If FD.CONTL(1, ix) = 全TCD And FD.CONTL(2, ix) = 選択TCD And 選択HCD = "1" Then
                     処理件数 += 1
                 End If
             Next
