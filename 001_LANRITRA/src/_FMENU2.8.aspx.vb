@@ -144,6 +144,9 @@ Partial Public Class 基FMENU2
                     pstrSQL = pstrSQL & "   AND TCD   =  " & 数値文字列(FD.CONTL(wFLDIDX(1), wCNT))
                     pstrSQL = pstrSQL & "   AND HCD   =  " & 数値文字列(FD.CONTL(wFLDIDX(2), wCNT))
 
+                    If pReader IsNot Nothing Then
+                        pReader.Dispose()
+                    End If
                     pReader = FD.DBC.ExecuteSql2(pstrSQL)
 
                     ' When no summary row exists for these keys, nothing is written. This routine
@@ -230,6 +233,7 @@ Partial Public Class 基FMENU2
 
                 End If
             Next
+            基AN国更 = True
             Exit Function
         Catch ex As Exception
 
