@@ -451,7 +451,8 @@ err_:
 
     ''' <summary>
     ''' Returns 1 when the lock year recorded for the user's insurer is on or after gﾈﾝﾄﾞ. It
-    ''' returns 0 when there is no row, when the value is null, or when it is not a date.
+    ''' returns 0 when there is no row, when the value is null, or when it is not a date, and 1
+    ''' when the lookup fails.
     ''' </summary>
     Protected Function SysLock_Get() As Integer
 
@@ -480,6 +481,7 @@ err_:
 
             If OraReader.HasRows = True Then
 
+                OraReader.Read()
                 If IsDBNull(OraReader("CHKIB_YM")) = False Then
                     ' CHKIB_YM is treated as a year only: appending "/01/01" turns it into the
                     ' first day of that year before the comparison.
@@ -505,6 +507,7 @@ err_:
 
             GoTo err_
         Catch ex As Exception
+            SysLock_Get = 1
 
         Finally
 
@@ -557,10 +560,13 @@ err_:
                 dtWork = dtWork.AddDays(CInt(KAZU))
             End If
 
-            ' The result is formatted with the current culture's default format, time included, so
-            ' it rarely matches the input format. Any other pYM still passes through this
-            ' reformatting.
-            Wdate = dtWork.ToString
+            ' The result keeps the input's date format (yyyyMMdd or yyyy/MM/dd), without a time
+            ' part. Any other pYM still passes through this reformatting.
+            If Len(Wdate) = 8 Then
+                Wdate = dtWork.ToString("yyyyMMdd")
+            Else
+                Wdate = dtWork.ToString("yyyy/MM/dd")
+            End If
 
             HIdukeWA = Wdate
 
