@@ -488,8 +488,11 @@ Partial Public Class 基様選画
             If dbReader.HasRows Then
                 dbReader.Read()         '１レコード読込
                 Gamen_Set(dbReader)     'DBの内容(dbReader!...)をGUIの内容(TextBox.Text...)に設定する
+                dbReader.Dispose()
 
+                sts = True
             Else
+                dbReader.Dispose()
                 ' With no saved row, the starting row is inserted on the same open connection,
                 ' then the select is built and run again so the screen shows what was stored.
                 If Data_Insert(dbKokuho) Then
