@@ -271,7 +271,7 @@ Partial Public Class 基様選画
     ''' </summary>
     Private Sub 全様式解除ボタン_Click(sender As Object, e As EventArgs) Handles 全様式解除ボタン.Click
         ' 各チェックボックの選択状態をを設定
-        Dim chkBoxIdList() As String = New String() {"SEL01", "SEL02", "SEL03", "SEL04", "SEL05", "SEL06", "SEL07", "SEL08", "SEL09", "SEL10", "SEL23"}
+        Dim chkBoxIdList() As String = New String() {"SEL01", "SEL02", "SEL03", "SEL04", "SEL05", "SEL06", "SEL07", "SEL08", "SEL09", "SEL10", "SEL12", "SEL13", "SEL14", "SEL15", "SEL16", "SEL17", "SEL23"}
 
         Try
             For Each chkBoxId As String In chkBoxIdList
