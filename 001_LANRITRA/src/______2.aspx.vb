@@ -214,6 +214,8 @@ Partial Public Class 基FMENU2
             ' The function name is prefixed to the message so the caller can tell which step
             ' failed. The original exception is kept as the inner exception.
             Throw New Exception("F基安定計2 " & ex.Message, ex)
+        Finally
+            If WW_DR IsNot Nothing Then WW_DR.Dispose()
         End Try
 
         Return False
@@ -258,6 +260,7 @@ Partial Public Class 基FMENU2
                     psSQL &= "   AND HCD<>0"
                     psSQL &= "   AND HCD<>888"
                     psSQL &= "   AND HCD<>999"
+                    If WW_DR IsNot Nothing Then WW_DR.Dispose()
                     WW_DR = FD.DBC.ExecuteSql2(psSQL)
                     If WW_DR.HasRows Then
                         Do Until WW_DR.Read = False
