@@ -232,7 +232,7 @@ Nexts:
             If g選択f(37) = 1 And g有無f(37) = 0 Then
                 'maekinputへ
                 mae.Open()
-                mae.KIB前("様式24HF2N", gﾈﾝﾄﾞ, gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ, gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ, Mn.複保F, 1, EdHcd市)
+                mae.KIB前("様式24HF02N", gﾈﾝﾄﾞ, gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ, gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ, Mn.複保F, 1, EdHcd市)
                 mae.Close()
             End If
             If Me.gLock = 0 Then
