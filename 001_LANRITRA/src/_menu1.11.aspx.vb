@@ -72,6 +72,7 @@ Partial Public Class 基menu1
             Me.様式名称.Value = 様式名称
 
             Me.処理.Value = "出力処理"
+            CSVFILE_NAME_SET = True
 
         Catch ex As Exception
             MSG_STR.Value = ex.Message
@@ -716,7 +717,7 @@ Partial Public Class 基menu1
         Dim w対象年月 As String = ""
 
         SysLock_Get = 0
-        ' The lock is reset before connecting, so a failure returns 0.
+        ' The lock is reset before connecting; a failure sets it (see the Catch).
         pm.gLock = 0
         Try
 
@@ -757,15 +758,18 @@ Partial Public Class 基menu1
                 pm.gLock = 0
             End If
 
-            ' pm reaches the session only on this path. After an exception the session keeps its
-            ' earlier Param.
             Session("Param") = pm
 
             Exit Function
         Catch ex As Exception
-
+            SysLock_Get = 1
+            pm.gLock = 1
+            Session("Param") = pm
+            JMsgBox("SysLock_Get", ex.Message)
         Finally
-            wSqlDr.Dispose()
+            If wSqlDr IsNot Nothing Then
+                wSqlDr.Dispose()
+            End If
             winf.Dispose()
             winf.Disconnect()
         End Try
