@@ -25,8 +25,8 @@ Partial Public Class 基menu1
                         gken = parameters(6)
                         ggap = parameters(7)
                         gDB = CInt(parameters(8))
-                        gopt2 = parameters(10)
-                        gopt3 = parameters(12)
+                        If parameters.Length > 10 Then gopt2 = parameters(10)
+                        If parameters.Length > 12 Then gopt3 = parameters(12)
                     End If
 
                     Response.Cookies("klparam").Value = Nothing
