@@ -562,7 +562,7 @@ Partial Public Class 基menu1
             End If
 
             ' Reached only when no exception occurs. On an error, the Finally block still disposes
-            ' the connection object.
+            ' the reader and the connection object.
             db.Disconnect()
             dw.Dispose()
 
@@ -572,6 +572,7 @@ Partial Public Class 基menu1
             JMsgBox("有無Set", ex.Message)
         Finally
             ' Runs on both the success and the failure path.
+            If dw IsNot Nothing Then dw.Dispose()
             db.Dispose()
         End Try
 
