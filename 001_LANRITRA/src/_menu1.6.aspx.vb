@@ -282,7 +282,7 @@ Partial Public Class 基menu1
         Finally
             If dbOpen = True Then
                 Db.Disconnect()
-                Adp.Dispose()
+                If Adp IsNot Nothing Then Adp.Dispose()
             End If
             Db.Dispose()
         End Try
