@@ -220,7 +220,7 @@ Partial Public Class 基menu1
             End If
             If g選択f(37) = 1 And g有無f(37) = 0 Then
                 mae.Open()
-                mae.KIB前("様式24HF2N", gﾈﾝﾄﾞ, gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ, gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ, Mn.複保F, 1, EdHcd市)
+                mae.KIB前("様式24HF02N", gﾈﾝﾄﾞ, gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ, gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ, Mn.複保F, 1, EdHcd市)
                 mae.Close()
             End If
             If gLock = 0 Then
