@@ -97,6 +97,7 @@ Partial Public Class 基menu2
             CSV.Value = WC_CSV
             様式名称.Value = WC_MEN
             処理.Value = "出力処理"     '印刷対象様式はテキストボックスに表識別(F01等)として配列されている
+            CSVFILE_NAME_SET = True
         Catch ex As Exception
             MSG_STR.Value = ex.Message
             MSG_KBN.Value = "1"
@@ -128,6 +129,9 @@ Partial Public Class 基menu2
                     End With
                 End If
             Catch ex As Exception
+                LogWrite("基menu2", System.Reflection.MethodBase.GetCurrentMethod().Name, ex)
+                MSG_STR.Value = ex.Message
+                MSG_KBN.Value = "1"
             End Try
         End If
         If 処理.Value = "出力処理" Then
@@ -410,7 +414,11 @@ Partial Public Class 基menu2
             Session("Param") = pm
 
         Catch ex As Exception
-
+            LogWrite("基menu2", System.Reflection.MethodBase.GetCurrentMethod().Name, ex)
+            SysLock_Get = 1
+            pm.gLock = 1
+            Session("Param") = pm
+            JMsgBox(String.Format("{0}_{1}", "基menu2", System.Reflection.MethodBase.GetCurrentMethod().Name), ex.Message)
         Finally
             If Kn IsNot Nothing Then
                 Kn.Dispose()
