@@ -28,7 +28,7 @@ Partial Public Class 基menu2
                     gdiv = CInt(gm(5))               ' 保険者区分
                     gken = gm(6)
                     ggap = gm(7)
-                    gopt3 = gm(12)
+                    If gm.Length > 12 Then gopt3 = gm(12)
 
                 End If
                 ' ＣＯＯＫＩＥを初期化する
