@@ -188,7 +188,7 @@ Partial Public Class 基menu2
         Finally
             If flg_connect = True Then
                 cn.Disconnect()
-                dr.Dispose()
+                If dr IsNot Nothing Then dr.Dispose()
             End If
             cn.Dispose()
         End Try
