@@ -60,7 +60,7 @@ Partial Class 基menu3
                         gken = fld(6)
                         ggap = fld(7)
                         KAIID = CInt(fld(8))
-                        gopt3 = fld(12)
+                        If fld.Length > 12 Then gopt3 = fld(12)
                     End If
                     pm.gklpara = klpara
                     pm.guserid = guserid
@@ -152,9 +152,13 @@ Partial Class 基menu3
                 処理3.AutoPostBack = True
 
                 Dim dba As New OdbcDbIf
-                dba.Connect("kokuho", "kokuho", "kokuho", -1)
-                dba.ExecuteSql("UPDATE 運用環境 SET SYSTEM = 2;", -1)
-                dba.Disconnect()
+                Try
+                    dba.Connect("kokuho", "kokuho", "kokuho", -1)
+                    dba.ExecuteSql("UPDATE 運用環境 SET SYSTEM = 2;", -1)
+                Finally
+                    dba.Disconnect()
+                    dba.Dispose()
+                End Try
             End If
 
             If Session("基menu3") Is Nothing Then
@@ -397,7 +401,9 @@ Partial Class 基menu3
         Finally
             If bcn = True Then
                 dba.Disconnect()
-                dr.Dispose()
+                If dr IsNot Nothing Then
+                    dr.Dispose()
+                End If
             End If
             dba.Dispose()
         End Try
@@ -626,8 +632,14 @@ Partial Class 基menu3
             Session("Param") = pm
 
         Catch ex As Exception
+            SysLock_Get = 1
+            pm.gLock = 1
+            Session("Param") = pm
+            JMsgBox("SysLock_Get", ex.Message)
         Finally
-            dr.Dispose()
+            If dr IsNot Nothing Then
+                dr.Dispose()
+            End If
             dba.Dispose()
             dba.Disconnect()
         End Try
