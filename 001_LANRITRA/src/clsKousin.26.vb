@@ -113,7 +113,7 @@ Partial Public Class ClsKousin
             Throw New Exception("基023F2更 " & ex.Message, ex)
         Finally
             ' Disposing here closes the reader even when one of the row updates throws.
-            Reader.Dispose()
+            If Reader IsNot Nothing Then Reader.Dispose()
         End Try
     End Function
     ''' <summary>
@@ -221,7 +221,7 @@ Partial Public Class ClsKousin
         Catch ex As Exception
             Throw New Exception("基023F2続更 " & ex.Message, ex)
         Finally
-            Reader.Dispose()
+            If Reader IsNot Nothing Then Reader.Dispose()
         End Try
     End Function
 End Class
