@@ -392,7 +392,7 @@ Partial Public Class ClsKousin
             Throw New Exception("基021更 " & ex.Message, ex)
 
         Finally
-            frs.Dispose()
+            If frs IsNot Nothing Then frs.Dispose()
         End Try
 
         '終了
