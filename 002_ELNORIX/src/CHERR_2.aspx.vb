@@ -63,12 +63,13 @@ Public Class CHERR印2
             Response.ContentType = "Application/pdf"
             Response.BinaryWrite(PDFData)
             Response.End()
-            odbc.Disconnect()
             ds.Dispose()
             ResDs = Nothing
         Catch ex2 As System.Threading.ThreadAbortException
         Catch ex As Exception
-            MsgBox(ex.Message, , "Page_Load ")
+            Throw
+        Finally
+            odbc.Disconnect()
         End Try
     End Sub
 
