@@ -77,8 +77,10 @@ Public Class ClsCheck
         Catch ex As Exception
             Throw New Exception("GetWareki " & ex.Message, ex)
         Finally
-            myReader.Dispose()
-            myReader = Nothing
+            If myReader Is Nothing = False Then
+                myReader.Dispose()
+                myReader = Nothing
+            End If
         End Try
     End Function
     Public Function GetWarekiYM(pDate As String) As String
@@ -202,6 +204,11 @@ Public Class ClsCheck
             myReader.Dispose()
         Catch ex As Exception
             Throw New Exception("Refer", ex)
+        Finally
+            If myReader Is Nothing = False Then
+                myReader.Dispose()
+                myReader = Nothing
+            End If
         End Try
 
         Return pRet
@@ -592,7 +599,7 @@ Public Class ClsCheck
                             strSQL &= "," & CHERRW(1, i)
                             strSQL &= "," & CHERRW(2, i)
                             strSQL &= "," & CHERRW(3, i)
-                            strSQL &= "," & wLevel
+                            strSQL &= "," & If(wLevel = "", "NULL", wLevel)
                             strSQL &= ",'" & CHERRW(4, i) & "'"
                             strSQL &= ",'" & wERRCD & "'"
                             strSQL &= ",'" & wMEI & "'"
@@ -744,7 +751,9 @@ Public Class ClsCheck
         Catch ex As Exception
             Throw New Exception("SELSET " & ex.Message, ex)
         Finally
-            myReader.Dispose()
+            If myReader Is Nothing = False Then
+                myReader.Dispose()
+            End If
         End Try
         Return pRet
     End Function
@@ -876,9 +885,9 @@ Public Class ClsCheck
                     CHERRW(258, OUTCNT) = If(IsDBNull(myReader("tb1_M031")), "×", "○")
 
                     CHERRW(7, OUTCNT) = "EM07003"
-                    CHERRW(91, OUTCNT) = Val(myReader("tb1_M037")).ToString("#,0")
+                    CHERRW(91, OUTCNT) = If(IsDBNull(myReader("tb1_M037")), "", Val(myReader("tb1_M037")).ToString("#,0"))
                     CHERRW(175, OUTCNT) = Val(0).ToString("#,0")
-                    CHERRW(259, OUTCNT) = If(myReader("tb1_M037") = 0, "○", "×")
+                    CHERRW(259, OUTCNT) = If(IsDBNull(myReader("tb1_M037")) = False AndAlso myReader("tb1_M037") = 0, "○", "×")
 
                     CHERRW(8, OUTCNT) = "EM07004"
                     CHERRW(92, OUTCNT) = If(IsDBNull(myReader("tb1_M031")), "", Date.Parse(myReader("tb1_M031")).ToString("yyyy/MM/dd"))
