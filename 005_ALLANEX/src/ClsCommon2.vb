@@ -60,11 +60,11 @@ Public Class ClsCommon2
                 Seireki = (Integer.Parse(pDate.Substring(0, 4)) - Integer.Parse(Seireki) + 1).ToString
                 retSeireki = Gengou + " " + Seireki.ToString
             End If
-            DB.Disconnect()
-            DR.Dispose()
         Catch ex As Exception
             Throw New Exception("GetWareki " + ex.Message, ex)
         Finally
+            If DR IsNot Nothing Then DR.Dispose()
+            DB.Disconnect()
         End Try
 
         Return retSeireki
@@ -133,11 +133,11 @@ Public Class ClsCommon2
                 Seireki = (Integer.Parse(pDate.Substring(0, 2)) + Integer.Parse(Seireki)).ToString
                 retSeireki = Seireki.ToString + pDate.Substring(2)
             End If
-            DB.Disconnect()
-            DR.Dispose()
         Catch ex As Exception
             Throw New Exception("GetSeireki " + ex.Message, ex)
         Finally
+            If DR IsNot Nothing Then DR.Dispose()
+            DB.Disconnect()
         End Try
 
         Return retSeireki
