@@ -152,6 +152,8 @@ Public Class ClsMaem
         Catch ex As Exception
             Throw New Exception("MIS前", ex)
         Finally
+            If adoRec1 IsNot Nothing Then adoRec1.Dispose()
+            If adoRec IsNot Nothing Then adoRec.Dispose()
         End Try
 
     End Function
