@@ -144,9 +144,9 @@ Public Class ClsPrintm
                 Next
                 If Not IsNothing(reader.AcroForm) Then
                     cpy.CopyAcroForm(reader)
-                    reader.Close()
-                    reader = Nothing
                 End If
+                reader.Close()
+                reader = Nothing
                 'ファイルを削除する
                 File.Delete(pPdf(i))
             Next
