@@ -109,6 +109,8 @@ Partial Public Class ERR様
         Catch ex As Exception
             ' Any failure while connecting, querying or filling the screen is reported in a
             ' message box with the method name. The page still renders.
+            If Rs IsNot Nothing Then Rs.Dispose()
+            db_access.Disconnect()
             Call JMsgBox("Data_Set", ex.Message)
         End Try
 
