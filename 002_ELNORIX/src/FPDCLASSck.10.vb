@@ -381,6 +381,7 @@ Partial Public Class FPDCLASSck
         Dim wCNT As Integer
         Dim I As Integer
         Dim j As Integer = 0
+        Dim objFile As Microsoft.VisualBasic.FileIO.TextFieldParser = Nothing
 
         未001国WKIN = False
 
@@ -397,7 +398,7 @@ Partial Public Class FPDCLASSck
             Dim enc As Encoding = Encoding.GetEncoding(932)
 
             ' The parser keeps a comma inside a double-quoted field as part of that field.
-            Dim objFile As New Microsoft.VisualBasic.FileIO.TextFieldParser(gFILE, enc)
+            objFile = New Microsoft.VisualBasic.FileIO.TextFieldParser(gFILE, enc)
 
             objFile.TextFieldType = FileIO.FieldType.Delimited
             objFile.SetDelimiters(",")
@@ -475,6 +476,9 @@ Partial Public Class FPDCLASSck
             Throw New Exception("未001国WKIN " & ex.Message, ex)
 
         Finally
+            If objFile IsNot Nothing Then
+                objFile.Close()
+            End If
 
         End Try
 
