@@ -12,7 +12,7 @@ Partial Public Class FPDCLASSck
             Dim gCOLmax As Integer = 0
 
             Dim sjisEnc As System.Text.Encoding = System.Text.Encoding.GetEncoding(932)
-            Dim tfp As New TextFieldParser(gFILE, sjisEnc)
+            Using tfp As New TextFieldParser(gFILE, sjisEnc)
 
             tfp.TextFieldType = FieldType.Delimited
             tfp.SetDelimiters(",")
@@ -70,6 +70,7 @@ Partial Public Class FPDCLASSck
 
             End While
             tfp.Close()
+            End Using
 
             '1行あり
             If gROW >= 0 Then
@@ -94,7 +95,7 @@ Partial Public Class FPDCLASSck
             Dim gCOLmax As Integer = 0
 
             Dim sjisEnc As System.Text.Encoding = System.Text.Encoding.GetEncoding(932)
-            Dim tfp As New TextFieldParser(gFILE, sjisEnc)
+            Using tfp As New TextFieldParser(gFILE, sjisEnc)
 
             tfp.TextFieldType = FieldType.Delimited
             tfp.SetDelimiters(",")
@@ -164,6 +165,7 @@ Partial Public Class FPDCLASSck
 
             End While
             tfp.Close()
+            End Using
 
             '1行あり
             If gROW >= 0 Then
@@ -188,7 +190,7 @@ Partial Public Class FPDCLASSck
             Dim gCOLmax As Integer = 0
 
             Dim sjisEnc As System.Text.Encoding = System.Text.Encoding.GetEncoding(932)
-            Dim tfp As New TextFieldParser(gFILE, sjisEnc)
+            Using tfp As New TextFieldParser(gFILE, sjisEnc)
 
             tfp.TextFieldType = FieldType.Delimited
             tfp.SetDelimiters(",")
@@ -250,6 +252,7 @@ Partial Public Class FPDCLASSck
 
             End While
             tfp.Close()
+            End Using
 
             '1行あり
             If gROW >= 0 Then
@@ -455,7 +458,7 @@ Partial Public Class FPDCLASSck
     End Function
 
     Private Function 数値項目(ByVal 値 As String) As String
-        If String.IsNullOrEmpty(値) Then Return 値
+        If String.IsNullOrEmpty(値) Then Return "null"
         Dim 数値 As Decimal
         If Decimal.TryParse(値, System.Globalization.NumberStyles.Number, System.Globalization.CultureInfo.InvariantCulture, 数値) = False Then
             Throw New FormatException(値)
