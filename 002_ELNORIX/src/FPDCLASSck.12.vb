@@ -268,6 +268,8 @@ Partial Public Class FPDCLASSck
             DR.Dispose()
         Catch ex As Exception
             Throw New Exception("F未繰入計2 " & ex.Message, ex)
+        Finally
+            If DR IsNot Nothing Then DR.Dispose()
         End Try
 
         F未繰入計2 = True
