@@ -17,6 +17,7 @@ Partial Public Class FPDCLASSck
     ''' </summary>
     Public Function FD市IN(ByVal gFILE As String) As Boolean
         Dim dmy_Flag As Boolean = False
+        Dim tf As FileIO.TextFieldParser = Nothing
 
         Try
             If Not File.Exists(gFILE) Then
@@ -27,7 +28,7 @@ Partial Public Class FPDCLASSck
 
             Dim sjisEnc As System.Text.Encoding = Encoding.GetEncoding(932)
 
-            Dim tf As New FileIO.TextFieldParser(gFILE, sjisEnc)
+            tf = New FileIO.TextFieldParser(gFILE, sjisEnc)
 
             tf.TextFieldType = FileIO.FieldType.Delimited
             tf.SetDelimiters(",")
@@ -113,6 +114,7 @@ Partial Public Class FPDCLASSck
             ' the inner exception.
             Throw New System.Exception("FD市IN " & ex.Message, ex)
         Finally
+            If tf IsNot Nothing Then tf.Close()
         End Try
 
     End Function
@@ -334,6 +336,7 @@ Partial Public Class FPDCLASSck
         ' Appends only CTL01 rows to CONTLWK, keeping field 0 in row 0 and field 5 in row 6.
         ' Returns False when the file is missing or has no CTL01 row.
         Dim dmy_Flag As Boolean = False
+        Dim tf As FileIO.TextFieldParser = Nothing
 
         Try
             If Not File.Exists(gFILE) Then
@@ -344,7 +347,7 @@ Partial Public Class FPDCLASSck
 
             Dim sjisEnc As System.Text.Encoding = Encoding.GetEncoding(932)
 
-            Dim tf As New FileIO.TextFieldParser(gFILE, sjisEnc)
+            tf = New FileIO.TextFieldParser(gFILE, sjisEnc)
 
             tf.TextFieldType = FileIO.FieldType.Delimited
             tf.SetDelimiters(",")
@@ -401,6 +404,7 @@ Partial Public Class FPDCLASSck
         Catch ex As System.Exception
             Throw New System.Exception("未CNT1入 " & ex.Message, ex)
         Finally
+            If tf IsNot Nothing Then tf.Close()
         End Try
 
     End Function
@@ -448,8 +452,8 @@ Partial Public Class FPDCLASSck
                     ' The old insurer number is used when it is present and nonzero; otherwise HCD
                     ' is used. The 様式2M lookups below always key on HCD.
                     Dim WKENNO As String = If(IsDBNull(OdbcDr("tb1_OLDHCD")) = False, If(Val(OdbcDr("tb1_OLDHCD")) = 0, OdbcDr("tb1_HCD"), OdbcDr("tb1_OLDHCD")), OdbcDr("tb1_HCD"))
-                    Dim WHNM As String = OdbcDr("tb1_TNM")
-                    Dim WHTEL As String = OdbcDr("tb1_HNM")
+                    Dim WHNM As String = If(IsDBNull(OdbcDr("tb1_TNM")), "", OdbcDr("tb1_TNM").ToString())
+                    Dim WHTEL As String = If(IsDBNull(OdbcDr("tb1_HNM")), "", OdbcDr("tb1_HNM").ToString())
                     Dim WKCT1 As String = Refer("様式2M", "省令8条", "年度='" & pﾈﾝﾄﾞ & "' AND 都道府県番号=" & Val(pﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ) & " AND 保険者番号=" & OdbcDr("tb1_HCD"))
                     Dim WKCT2 As String = Refer("様式2M", "M017", "年度='" & pﾈﾝﾄﾞ & "' AND 都道府県番号=" & Val(pﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ) & " AND 保険者番号=" & OdbcDr("tb1_HCD"))
                     Dim WKCT3 As String = Refer("様式2M", "M018", "年度='" & pﾈﾝﾄﾞ & "' AND 都道府県番号=" & Val(pﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ) & " AND 保険者番号=" & OdbcDr("tb1_HCD"))
@@ -487,6 +491,9 @@ Partial Public Class FPDCLASSck
         Finally
             If WCHKSW = True Then
                 DWT.Close()
+            End If
+            If OdbcDr IsNot Nothing Then
+                OdbcDr.Close()
             End If
             ' After a failure part-way through, the lines already written stay in the file and
             ' still count toward CHKCNT. CHKCNT accumulates across calls, while OUTCNT is reset
