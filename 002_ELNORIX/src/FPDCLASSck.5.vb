@@ -22,6 +22,7 @@ Partial Public Class FPDCLASSck
     ''' </summary>
     Public Function 未CNT2入(gFILE As String) As Boolean
         未CNT2入 = False
+        Dim txtFile As Microsoft.VisualBasic.FileIO.TextFieldParser = Nothing
 
         Try
 
@@ -36,7 +37,6 @@ Partial Public Class FPDCLASSck
             wkwideidx = 0
 
             Dim sjis As System.Text.Encoding = System.Text.Encoding.GetEncoding(932)
-            Dim txtFile As Microsoft.VisualBasic.FileIO.TextFieldParser
             txtFile = New Microsoft.VisualBasic.FileIO.TextFieldParser(gFILE, sjis)
             txtFile.TextFieldType = FileIO.FieldType.Delimited
             txtFile.SetDelimiters(",")
@@ -138,6 +138,9 @@ Partial Public Class FPDCLASSck
         Catch ex As System.Exception
             Throw New System.Exception("未CNT2入 " + ex.Message, ex)
         Finally
+            If txtFile IsNot Nothing Then
+                txtFile.Close()
+            End If
         End Try
 
     End Function
@@ -201,9 +204,12 @@ Partial Public Class FPDCLASSck
             If boolDI = True Then
                 fs.Close()
             End If
-            ' OUTCNT counts only this call, so a call that writes no rows deletes the whole file,
-            ' including lines appended by earlier calls. This also runs after an exception.
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If DR IsNot Nothing Then
+                DR.Close()
+            End If
+            ' OUTCNT counts only this call, so a call that writes no rows deletes the file only
+            ' when it holds no lines at all. This also runs after an exception.
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 ' CHKCNT totals the rows written across calls.
