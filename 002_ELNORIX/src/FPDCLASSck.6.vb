@@ -100,7 +100,7 @@ Partial Public Class FPDCLASSck
             Else
                 CHKCNT += OUTCNT
             End If
-            DR.Dispose()
+            If DR IsNot Nothing Then DR.Dispose()
         End Try
         未FD0201 = True
     End Function
@@ -156,12 +156,12 @@ Partial Public Class FPDCLASSck
             Throw New Exception("未FD0202 " & ex.Message, ex)
         Finally
             If SWFLG Then tw.Close()
-            If OUTCNT = 0 And IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And IO.File.Exists(pPATH) AndAlso New IO.FileInfo(pPATH).Length = 0 Then
                 IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
             End If
-            DR.Dispose()
+            If DR IsNot Nothing Then DR.Dispose()
         End Try
         未FD0202 = True
     End Function
@@ -220,12 +220,12 @@ Partial Public Class FPDCLASSck
             Throw New Exception("未FD0203 " & ex.Message, ex)
         Finally
             If SWFLG Then tw.Close()
-            If OUTCNT = 0 And IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And IO.File.Exists(pPATH) AndAlso New IO.FileInfo(pPATH).Length = 0 Then
                 IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
             End If
-            DR.Dispose()
+            If DR IsNot Nothing Then DR.Dispose()
         End Try
         未FD0203 = True
     End Function
@@ -297,12 +297,12 @@ Partial Public Class FPDCLASSck
             Throw New Exception("未FD0701 " & ex.Message, ex)
         Finally
             If SWFLG Then tw.Close()
-            If OUTCNT = 0 And IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And IO.File.Exists(pPATH) AndAlso New IO.FileInfo(pPATH).Length = 0 Then
                 IO.File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
             End If
-            DR.Dispose()
+            If DR IsNot Nothing Then DR.Dispose()
         End Try
         未FD0701 = True
     End Function
