@@ -50,7 +50,7 @@ Partial Public Class FPDCLASSck
                     strdata += """" & "07002" & d年度.ToString("yyyy").Substring(2, 2) & Val(objReader("tb1_都道府県番号")).ToString("00") & 保険者番号 & """"
                     ' A null M021, or one holding a single space, is written as an empty quoted
                     ' field.
-                    strdata += ",""" & If(IsDBNull(objReader("tb1_M021")) Or objReader("tb1_M021") = " ", "", objReader("tb1_M021")) & """"
+                    strdata += ",""" & If(IsDBNull(objReader("tb1_M021")) OrElse objReader("tb1_M021") = " ", "", objReader("tb1_M021")) & """"
                     sw.WriteLine(CNM_CUT(strdata))
                     OUTCNT = OUTCNT + 1
                 Loop
@@ -73,7 +73,7 @@ Partial Public Class FPDCLASSck
             Else
                 CHKCNT += OUTCNT
             End If
-            objReader.Dispose()
+            If objReader IsNot Nothing Then objReader.Dispose()
         End Try
         未FD0702 = True
     End Function
@@ -142,7 +142,7 @@ Partial Public Class FPDCLASSck
             Else
                 CHKCNT += OUTCNT
             End If
-            objReader.Dispose()
+            If objReader IsNot Nothing Then objReader.Dispose()
         End Try
         未FD0703 = True
     End Function
@@ -206,7 +206,7 @@ Partial Public Class FPDCLASSck
             Else
                 CHKCNT += OUTCNT
             End If
-            objReader.Dispose()
+            If objReader IsNot Nothing Then objReader.Dispose()
         End Try
         未FD0101 = True
     End Function
@@ -268,7 +268,7 @@ Partial Public Class FPDCLASSck
             Else
                 CHKCNT += OUTCNT
             End If
-            objReader.Dispose()
+            If objReader IsNot Nothing Then objReader.Dispose()
         End Try
         未FD0102 = True
     End Function
@@ -332,7 +332,7 @@ Partial Public Class FPDCLASSck
             Else
                 CHKCNT += OUTCNT
             End If
-            objReader.Dispose()
+            If objReader IsNot Nothing Then objReader.Dispose()
         End Try
         未FD0103 = True
     End Function
