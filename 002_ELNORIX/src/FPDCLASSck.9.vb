@@ -168,7 +168,7 @@ Partial Public Class FPDCLASSck
             If fileOpen = True Then
                 sw.Close()
             End If
-            If OUTCNT = 0 And File.Exists(pPATH) Then
+            If OUTCNT = 0 And File.Exists(pPATH) AndAlso (New FileInfo(pPATH)).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
@@ -259,7 +259,7 @@ Partial Public Class FPDCLASSck
             If fileOpen = True Then
                 sw.Close()
             End If
-            If OUTCNT = 0 And File.Exists(pPATH) Then
+            If OUTCNT = 0 And File.Exists(pPATH) AndAlso (New FileInfo(pPATH)).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
