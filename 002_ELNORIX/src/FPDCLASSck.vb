@@ -118,7 +118,7 @@ Partial Public Class FPDCLASSck
                 dT = dT.AddDays(CInt(KAZU))
             End If
 
-            wstr = dT.ToString()
+            wstr = dT.ToString("yyyy/MM/dd", System.Globalization.CultureInfo.InvariantCulture)
             HIdukeWA = wstr
 
         Catch ex As Exception
@@ -161,7 +161,7 @@ Partial Public Class FPDCLASSck
         Catch ex As Exception
             Throw New Exception("GetWareki " & ex.Message, ex)
         Finally
-            myReader.Dispose()
+            If myReader IsNot Nothing Then myReader.Dispose()
         End Try
 
     End Function
@@ -199,7 +199,7 @@ Partial Public Class FPDCLASSck
         Catch ex As Exception
             Throw New Exception("GetWarekiYM " & ex.Message, ex)
         Finally
-            myReader.Dispose()
+            If myReader IsNot Nothing Then myReader.Dispose()
         End Try
 
     End Function
@@ -253,7 +253,7 @@ Partial Public Class FPDCLASSck
         Catch ex As Exception
             Throw New Exception("GetWarekiYM2 " & ex.Message, ex)
         Finally
-            myReader.Dispose()
+            If myReader IsNot Nothing Then myReader.Dispose()
         End Try
 
     End Function
@@ -470,6 +470,8 @@ Partial Public Class FPDCLASSck
 
         Catch ex As Exception
             Throw New Exception("Refer", ex)
+        Finally
+            If myReader IsNot Nothing Then myReader.Dispose()
         End Try
 
     End Function
@@ -498,7 +500,7 @@ Partial Public Class FPDCLASSck
 
             If myReader.HasRows = True Then
                 myReader.Read()
-                Refer2 = myReader(0)
+                If Not myReader.IsDBNull(0) Then Refer2 = myReader(0)
             End If
 
             myReader.Dispose()
@@ -593,7 +595,7 @@ Partial Public Class FPDCLASSck
         Catch ex As Exception
             Throw New Exception("Exist1 " & ex.Message, ex)
         Finally
-
+            If myReader IsNot Nothing Then myReader.Dispose()
         End Try
 
     End Function
@@ -639,7 +641,7 @@ Partial Public Class FPDCLASSck
         Catch ex As Exception
             Throw New Exception("Exist2 " & ex.Message, ex)
         Finally
-
+            If myReader IsNot Nothing Then myReader.Dispose()
         End Try
 
     End Function
@@ -685,7 +687,7 @@ Partial Public Class FPDCLASSck
         Catch ex As Exception
             Throw New Exception("Exist3 " & ex.Message, ex)
         Finally
-
+            If myReader IsNot Nothing Then myReader.Dispose()
         End Try
 
     End Function
