@@ -159,6 +159,10 @@ Partial Public Class NET読選
             ' inner exception.
             Throw New Exception("Refer " & ex.Message, ex)
 
+        Finally
+            If myReader IsNot Nothing Then
+                myReader.Dispose()
+            End If
         End Try
     End Function
 
