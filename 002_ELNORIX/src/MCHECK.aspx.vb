@@ -215,9 +215,11 @@ Public Class MCHECK
             Case "M1", "M2"
                 Call Check01(pPara)
             Case "M3"
+                Call cm2.TaskWrite("9,パラメーターエラー", pPara(3))
             Case "F2"
                 Call Check01_Kuni(pPara)
             Case Else
+                Call cm2.TaskWrite("9,パラメーターエラー", pPara(3))
         End Select
     End Function
 
@@ -501,9 +503,9 @@ Public Class MCHECK
             odb.Disconnect()
             dr.Dispose()
         Catch ex As Exception
-            ' The failure is swallowed. The caller goes on with the flags set so far, which are
-            ' all zero if the connection or query failed.
+            ' The failure is passed on to the caller, which reports it through the result file.
             Call JMsgBox2("有無Set", ex.Message)
+            Throw
         Finally
         End Try
 
