@@ -88,11 +88,11 @@ Public Class MSUMM
             If Para = "" Then
                 Err_Rtn("県集計処理,未就学児集計処理エラー", "パラメータエラー")
             End If
-            ' The query value P must hold exactly two comma-separated fields, because Sum01 reads
-            ' the DSN from index 2 and the result file from index 3. For example, P="M,1" gives
+            ' Only the first two comma-separated fields of the query value P are used, because Sum01
+            ' reads the DSN from index 2 and the result file from index 3. For example, P="M,1" gives
             ' {"M","1","kokuho",file}.
-            Para = Para + "," + DSN + "," + ResultFile
-            Dim pPara() As String = Para.Split(",")
+            Dim pIn() As String = Para.Split(",")
+            Dim pPara() As String = {pIn(0), If(pIn.Length > 1, pIn(1), ""), DSN, ResultFile}
             ' The job runs detached from the request. Its only way back to the page is the result
             ' file that TaskWrite fills and TaskRead polls.
             Task.Run(Sub() Task_Run(pPara))
@@ -167,6 +167,8 @@ Public Class MSUMM
         Select Case pPara(0)
             Case "M"        '未就学児集計
                 Sum01(pPara)
+            Case Else
+                cm2.TaskWrite(Tenki_Main, pPara(3))
         End Select
     End Function
     ''' <summary>
@@ -261,14 +263,16 @@ Public Class MSUMM
                     SkDb.ExecuteSql5(SQL, -1)
                 Loop
             End If
-            SkDb.Disconnect()
-            SkDr.Dispose()
 
         Catch Ex As Exception
-            ' Errors are not rethrown, so Sum01 still reports completion.
+            ' Errors are rethrown, so Sum01 reports the failure.
             JMsgBox2("Prs_未SK集", Ex.Message)
+            Throw
         Finally
-
+            If SkDr IsNot Nothing Then
+                SkDr.Dispose()
+            End If
+            SkDb.Disconnect()
         End Try
     End Sub
 
@@ -280,7 +284,7 @@ Public Class MSUMM
     ''' <param name="pData">取得項目</param>
     ''' <param name="pCond">条件</param>
     Public Function Exist(ByVal pPara() As String, ByVal pKbn As Integer, ByVal pTable As String, ByVal pData As String, Optional pCond As String = "") As Boolean
-        Dim RecDr As System.Data.Odbc.OdbcDataReader
+        Dim RecDr As System.Data.Odbc.OdbcDataReader = Nothing
         Dim SQL As String = ""
         Dim SkDb As New OdbcDbIf2
         Dim DbName As String = pPara(2)
@@ -311,11 +315,14 @@ Public Class MSUMM
                     Exist = True
                 End If
             End If
-            SkDb.Disconnect()
-            RecDr.Dispose()
 
         Catch Ex As Exception
             Throw New Exception("Exist " + Ex.Message, Ex)
+        Finally
+            If RecDr IsNot Nothing Then
+                RecDr.Dispose()
+            End If
+            SkDb.Disconnect()
         End Try
 
     End Function
