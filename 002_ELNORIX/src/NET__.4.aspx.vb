@@ -109,8 +109,10 @@ Partial Public Class NET読選
                 Dim FLPATH As String = file.Name
                 ' File names are read by position: characters 3-4 are the prefecture code, 5-7 the
                 ' insurer code and 8-11 the year. For example, "CHM271232024.zip" gives 27, 123
-                ' and 2024. A name shorter than 12 characters throws here, before the extension
-                ' check, and the whole run then ends in the Catch.
+                ' and 2024. A name shorter than 12 characters is skipped before it is read.
+                If FLPATH.Length < 12 Then
+                    Continue For
+                End If
                 Dim WWYY = FLPATH.Substring(8, 4)
                 Dim WTCD = FLPATH.Substring(3, 2)
                 Dim WHCD = FLPATH.Substring(5, 3)
@@ -550,7 +552,7 @@ Partial Public Class NET読選
         Catch ex As Exception
             Throw New Exception("GetWareki " & ex.Message, ex)
         Finally
-            dbread.Dispose()
+            If dbread IsNot Nothing Then dbread.Dispose()
         End Try
 
     End Function
