@@ -130,6 +130,8 @@ Public Class 未02画
             ' Errors are only shown as an alert, and the caller goes on with whatever was filled
             ' in.
             Call JMsgBox("Data_Set", ex.Message)
+            If Not Rd Is Nothing Then Rd.Dispose()
+            db.Disconnect()
         End Try
     End Function
 
@@ -411,7 +413,6 @@ Public Class 未02画
             Call Data_Update(db)
 
             '集計処理用排他制御
-            戻るボタン.OnClientClick = ""
             Dim objKOUSIN As New ClsKousin(db)
             objKOUSIN.gﾈﾝﾄﾞ = gﾈﾝﾄﾞ
             objKOUSIN.gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ = gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ
@@ -424,6 +425,7 @@ Public Class 未02画
             ' Commit only after the update, 未02更 and the re-read all succeed; any exception rolls
             ' all of them back.
             db.CommitTransaction()
+            戻るボタン.OnClientClick = ""
 
             Call JMsgBox("データ登録", "入力したデータを登録しました。")
 
