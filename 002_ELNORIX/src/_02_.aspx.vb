@@ -86,8 +86,6 @@ Public Class 未02印
             ' PDF ends the response without an error alert being written.
             Response.End()
 
-            odbc.Disconnect()
-
             ds.Dispose()
             rptds = Nothing
         Catch ex2 As System.Threading.ThreadAbortException
@@ -95,7 +93,7 @@ Public Class 未02印
         Catch ex As Exception
             JMsgBox("Page_Load", ex.Message)
         Finally
-
+            odbc.Disconnect()
         End Try
 
     End Sub
