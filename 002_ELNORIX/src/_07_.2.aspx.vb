@@ -154,6 +154,8 @@ Public Class 未07画
 
             ret = True
         Catch ex As Exception
+            If Rd IsNot Nothing Then Rd.Dispose()
+            db.Disconnect()
             Call JMsgBox("Data_Set", ex.Message)
         End Try
 
@@ -543,8 +545,6 @@ Public Class 未07画
             ' rolled back.
             Call Data_Update(db)
 
-            戻るボタン.OnClientClick = ""
-
             '収納管理表に記録
             Dim klog As New ClsKousin(db)
             klog.gﾈﾝﾄﾞ = gﾈﾝﾄﾞ
@@ -561,6 +561,8 @@ Public Class 未07画
             ' コミット                         '
             '----------------------------------'
             db.CommitTransaction()
+
+            戻るボタン.OnClientClick = ""
 
             Call JMsgBox("データ登録", "入力したデータを登録しました。")
 
