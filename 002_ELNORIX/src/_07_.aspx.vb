@@ -86,7 +86,6 @@ Public Class 未07印
 
 
             '終了処理
-            objDb.Disconnect()
             ds.Dispose()
             rptSrc = Nothing
         Catch ex1 As Threading.ThreadAbortException
@@ -95,6 +94,8 @@ Public Class 未07印
 
             JMsgBox("Page_Load", ex.Message)
 
+        Finally
+            objDb.Disconnect()
         End Try
 
 
