@@ -1086,6 +1086,7 @@ Public Class 未FMENU1
             Dim w_RTN As Long
             '終了コードを取得する
             w_RTN = PRC.ExitCode
+            PRC.Dispose()
 
             If Not w_RTN = 0 Then
                 'LZH化エラー
@@ -1246,26 +1247,28 @@ Public Class 未FMENU1
                 Dim upFile As HttpPostedFile
                 For i As Integer = 0 To Request.Files.Count - 1
                     upFile = Request.Files(i)
-                    If FileUp県.FileName.Length < 4 Then
+                    If Request.Files.AllKeys(i) <> FileUp県.UniqueID Then Continue For
+                    Dim wUpName As String = IO.Path.GetFileName(upFile.FileName)
+                    If wUpName.Length < 4 Then
                         MSG_STR.Value = "正しい入力ファイルを選択して下さい。"
                         MSG_KBN.Value = "1"
                         県読込チェック = False
                         Exit Function
                     End If
-                    If (FileUp県.FileName.Substring(FileUp県.FileName.Length - 4, 4).ToLower <> ".lzh") And
-                       (FileUp県.FileName.Substring(FileUp県.FileName.Length - 4, 4).ToLower <> ".zip") Then
+                    If (wUpName.Substring(wUpName.Length - 4, 4).ToLower <> ".lzh") And
+                       (wUpName.Substring(wUpName.Length - 4, 4).ToLower <> ".zip") Then
                         MSG_STR.Value = "圧縮ファイルを選択して下さい。"
                         MSG_KBN.Value = "1"
                         県読込チェック = False
                         Exit Function
                     End If
-                    If FileUp県.FileName.Substring(0, 3).ToLower <> "chm" Then
+                    If wUpName.Substring(0, 3).ToLower <> "chm" Then
                         MSG_STR.Value = "正しいファイルを選択して下さい。"
                         MSG_KBN.Value = "1"
                         県読込チェック = False
                         Exit Function
                     End If
-                    If FileUp県.FileName.Length <> 16 Then
+                    If wUpName.Length <> 16 Then
                         MSG_STR.Value = "正しいファイルを選択して下さい。"
                         MSG_KBN.Value = "1"
                         県読込チェック = False
@@ -1407,6 +1410,7 @@ Public Class 未FMENU1
                     Dim W_RTN As Long
                     '終了コードを取得する
                     W_RTN = PRC.ExitCode
+                    PRC.Dispose()
                     If Not W_RTN = 0 Then
                         'LZH解凍エラー
                         WW_NoFile = WW_NoFile + 1
@@ -1500,7 +1504,7 @@ Public Class 未FMENU1
                         SQL_Text &= " WHERE TCD = " & Val(FD.CONTLWK(0, ix).Substring(7, 2))
                         SQL_Text &= "   AND HCD = " & Val(FD.CONTLWK(0, ix).Substring(9, 3))
                         SQL_Reader = FD.DBC.ExecuteSql2(SQL_Text)
-                        If SQL_Reader.HasRows Then
+                        If SQL_Reader.Read() Then
                             D_NM = SQL_Reader("HNM")
                         End If
                         SQL_Reader.Close()
@@ -1625,7 +1629,7 @@ Public Class 未FMENU1
         Catch ex As Exception
             Throw New Exception("未SFPD1 " & ex.Message, ex)
         Finally
-            DBDR.Dispose()
+            If DBDR IsNot Nothing Then DBDR.Dispose()
         End Try
 
     End Function
@@ -1673,7 +1677,7 @@ Public Class 未FMENU1
         Catch ex As Exception
             Throw New Exception("未SFPD1_HYMD " & ex.Message, ex)
         Finally
-            DBDR.Dispose()
+            If DBDR IsNot Nothing Then DBDR.Dispose()
         End Try
 
     End Function
@@ -1797,6 +1801,11 @@ Public Class 未FMENU1
         WW_HCD = WW_FILENAME.Substring(5, 3)
         WW_YYYY = WW_FILENAME.Substring(8, 4)
         WW_NENDO = WW_YYYY & "/01/01"
+        If WW_TCD <> Val(TCD_SV.Value) OrElse WW_HCD <> Val(HCD_SV.Value) Then
+            MSG_STR.Value = "正しい報告ファイルを選択して下さい。"
+            MSG_KBN.Value = "1"
+            Exit Sub
+        End If
         'チェック作成チェック processing ﾌﾛｯﾋﾟｨＦ
         If CM_CLS.Exist(1, 1, "調状況Ｆ", "ﾌﾛｯﾋﾟｨＦ", "TCD=" & Decimal.Parse(WW_TCD) & " AND HCD=" & Decimal.Parse(WW_HCD) & " AND NENDO = '" & WW_NENDO & "' AND DIV='M'") = False Then
             MSG_STR.Value = "「チェック処理」を行っていません。"
@@ -1858,7 +1867,7 @@ Public Class 未FMENU1
             SQL_Text &= "   and HCD = (select HCD from KLUSER where ID = '" & SqlQuote(guserid) & "')"
             SQL_Text &= ";"
             DRA = DBA.ExecuteSql2(SQL_Text, -1)
-            If DRA.HasRows Then
+            If DRA.Read() Then
                 If IsDBNull(DRA("ELNORIX_YM")) = False Then
                     SQL_Day = DRA("ELNORIX_YM") & "/01/01"
                 Else
@@ -1879,10 +1888,10 @@ Public Class 未FMENU1
             End If
         Catch ex As Exception
         Finally
-            DRA.Dispose()
+            If DRA IsNot Nothing Then DRA.Dispose()
 
-            DBA.Dispose()
             DBA.Disconnect()
+            DBA.Dispose()
         End Try
     End Function
 
