@@ -675,6 +675,7 @@ Partial Public Class 未FMENU2
                 Session.Remove("HCD選択")
             End If
             Session.Add("HCD選択", New Object)
+            pm = DirectCast(Session.Item("Param"), ClsCommon.Param_Struct)
             pm.gﾈﾝﾄﾞ = 年度_SV.Value
             pm.gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ = TCD_SV.Value
             pm.gmenu = "未MENU3.aspx"    'Menu
@@ -1189,6 +1190,11 @@ Partial Public Class 未FMENU2
             読込処理 = False
 
         Finally
+            If bBegin = True Then
+                bBegin = False
+                FDC.DBC.RollbackTransaction()
+            End If
+            If IO.Directory.Exists(IO.Path.Combine(gWorkPath, gFold1)) Then IO.Directory.Delete(IO.Path.Combine(gWorkPath, gFold1), True)
             If bOpen = True Then FDC.Close()
             実行中.Hide()
 
@@ -1754,6 +1760,7 @@ Partial Public Class 未FMENU2
                     sql += "   AND TCD   =  " & FD.CONTL(cntlFld(1), i)
                     sql += "   AND HCD   =  " & FD.CONTL(cntlFld(2), i)
 
+                    If dr IsNot Nothing Then dr.Dispose()
                     dr = FD.DBC.ExecuteSql2(sql)
                     If dr.HasRows Then
                         Do Until dr.Read = False
@@ -2079,7 +2086,7 @@ Partial Public Class 未FMENU2
         Catch ex As Exception
 
         Finally
-            dr.Dispose()
+            If dr IsNot Nothing Then dr.Dispose()
             CmDB.Dispose()
             CmDB.Disconnect()
         End Try
