@@ -79,8 +79,6 @@ Public Class 未繰印
             Response.BinaryWrite(file)
             Response.End()
 
-            odc.Disconnect()
-
             ds.Dispose()
             rds = Nothing
 
@@ -88,6 +86,8 @@ Public Class 未繰印
             '何もしない
         Catch ex As Exception
             JMsgBox("Page_Load", ex.Message)
+        Finally
+            odc.Disconnect()
         End Try
 
     End Sub
