@@ -311,4 +311,14 @@ Public Class Part002Tests
         Assert.Contains("他のユーザが処理しました。", a.Html)
         Assert.Equal("7", Q("kl001", "SELECT m011 FROM 繰入金額 WHERE 保険者番号 = 1"))
     End Sub
+
+    <Fact>
+    Public Sub Entry_AYenSignedAmountSavesAsItsNumber()
+        SiteFixture.Execute("kl001", "DELETE FROM 繰入金額 WHERE 保険者番号 = 1")
+        Dim s = Start("hoken001", "pass001")
+        s.Post(F("処理区分", "処理2"), "様繰入")
+        s.Post(F("M011", "￥1,000"), "登録ボタン")
+        Assert.Contains("入力したデータを登録しました。", s.Html)
+        Assert.Equal("1000", Q("kl001", "SELECT m011 FROM 繰入金額 WHERE 保険者番号 = 1"))
+    End Sub
 End Class

@@ -170,6 +170,8 @@ Partial Public Class 未繰入金額画
             flg = True
 
         Catch ex As Exception
+            If odr IsNot Nothing Then odr.Dispose()
+            db.Disconnect()
             JMsgBox("Data_Set", ex.Message)
         End Try
 
@@ -463,7 +465,7 @@ Partial Public Class 未繰入金額画
         Else
             ' A valid value is redisplayed with separators, for example 1234567 becomes
             ' "1,234,567".
-            M011.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(M011.Text))
+            M011.Text = String.Format("{0:###,###,###,##0}", CDec(M011.Text))
 
         End If
 
@@ -475,7 +477,7 @@ Partial Public Class 未繰入金額画
                 txtError = M012
             End If
         Else
-            M012.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(M012.Text))
+            M012.Text = String.Format("{0:###,###,###,##0}", CDec(M012.Text))
 
         End If
 
@@ -487,7 +489,7 @@ Partial Public Class 未繰入金額画
                 txtError = M013
             End If
         Else
-            M013.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(M013.Text))
+            M013.Text = String.Format("{0:###,###,###,##0}", CDec(M013.Text))
 
         End If
 
@@ -499,7 +501,7 @@ Partial Public Class 未繰入金額画
                 txtError = M014
             End If
         Else
-            M014.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(M014.Text))
+            M014.Text = String.Format("{0:###,###,###,##0}", CDec(M014.Text))
 
         End If
 
@@ -511,7 +513,7 @@ Partial Public Class 未繰入金額画
                 txtError = M021
             End If
         Else
-            M021.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(M021.Text))
+            M021.Text = String.Format("{0:###,###,###,##0}", CDec(M021.Text))
 
         End If
 
@@ -523,7 +525,7 @@ Partial Public Class 未繰入金額画
                 txtError = M022
             End If
         Else
-            M022.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(M022.Text))
+            M022.Text = String.Format("{0:###,###,###,##0}", CDec(M022.Text))
 
         End If
 
@@ -535,7 +537,7 @@ Partial Public Class 未繰入金額画
                 txtError = M023
             End If
         Else
-            M023.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(M023.Text))
+            M023.Text = String.Format("{0:###,###,###,##0}", CDec(M023.Text))
 
         End If
 
@@ -547,7 +549,7 @@ Partial Public Class 未繰入金額画
                 txtError = M024
             End If
         Else
-            M024.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(M024.Text))
+            M024.Text = String.Format("{0:###,###,###,##0}", CDec(M024.Text))
 
         End If
 
@@ -589,8 +591,6 @@ Partial Public Class 未繰入金額画
             ' The Boolean result is not checked. A failure arrives as the exception rethrown
             ' inside, which sends control to the rollback below.
             Data_Update(db)
-
-            戻るボタン.OnClientClick = ""
             '繰入金額更新処理
             Dim kousin As New ClsKousin(db) With {.gﾈﾝﾄﾞ = gﾈﾝﾄﾞ, .gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ = gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ, .gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ = gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ}
             ' The recalculation runs on the same connection and transaction, so it commits or
@@ -602,6 +602,7 @@ Partial Public Class 未繰入金額画
 
             'コミット
             db.CommitTransaction()
+            戻るボタン.OnClientClick = ""
             JMsgBox("データ登録", "入力したデータを登録しました。")
             戻るボタン.Focus()
 
