@@ -101,10 +101,9 @@ Public Class 未繰入金額印
             Response.ContentType = "Application/pdf"
             Response.BinaryWrite(bytes)
             ' Response.End raises ThreadAbortException, which the first Catch absorbs, so the
-            ' three cleanup lines below are not reached on this path.
+            ' cleanup lines below are not reached on this path; Finally disconnects.
             Response.End()
 
-            db1.Disconnect()
             ds1.Dispose()
             obj = Nothing
 
@@ -114,6 +113,9 @@ Public Class 未繰入金額印
         Catch ex As Exception
             JMsgBox("Page_Load", ex.Message)
             Exit Sub
+
+        Finally
+            db1.Disconnect()
 
         End Try
 
@@ -220,7 +222,7 @@ Public Class 未繰入金額印
         Dim sMsg As String
 
         sMsg = "<script language=javascript>"
-        sMsg = sMsg & "alert('" & pMsg1 & "\n" & pMsg2 & "');"
+        sMsg = sMsg & "alert('" & HttpUtility.JavaScriptStringEncode(pMsg1) & "\n" & HttpUtility.JavaScriptStringEncode(pMsg2) & "');"
         sMsg = sMsg & "</script>"
 
         Response.Write(sMsg)
