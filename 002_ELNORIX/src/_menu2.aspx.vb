@@ -66,7 +66,7 @@ Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Han
                     gdiv = CInt(wVals(5))
                     gken = CStr(wVals(6))
                     ggap = CStr(wVals(7))
-                    gopt3 = CStr(wVals(12))
+                    If wVals.Length > 12 Then gopt3 = CStr(wVals(12))
 
                 End If
                 Response.Cookies("klparam").Value = Nothing
@@ -462,6 +462,9 @@ Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Han
         Catch ex As Exception
             JMsgBox("有無Set", ex.Message)
         Finally
+            If OdbcReader IsNot Nothing Then
+                OdbcReader.Dispose()
+            End If
             OdbcDBA.Dispose()
         End Try
 
@@ -656,7 +659,9 @@ Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Han
         Finally
             If OdbcConnect Then
                 OdbcDBA.Disconnect()
-                OdbcReader.Dispose()
+                If OdbcReader IsNot Nothing Then
+                    OdbcReader.Dispose()
+                End If
             End If
             OdbcDBA.Dispose()
         End Try
@@ -869,6 +874,8 @@ Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Han
             OdbcReader.Dispose()
             Prs_様式ボタンAllCtrl = True
         Catch ex As Exception
+            If OdbcReader IsNot Nothing Then OdbcReader.Dispose()
+            OdbcDBA.Disconnect()
             LogWrite("未menu2", System.Reflection.MethodBase.GetCurrentMethod.Name, ex)
         Finally
             OdbcDBA.Dispose()
@@ -1266,7 +1273,11 @@ Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Han
                     .SuppressContent = True
                 End With
             Catch ex As Exception
-
+                LogWrite("未menu2", System.Reflection.MethodBase.GetCurrentMethod.Name, ex)
+                Response.ClearHeaders()
+                Response.ContentType = "text/html"
+                MSG_STR.Value = ex.Message
+                MSG_KBN.Value = "1"
             End Try
         End If
 
@@ -1299,9 +1310,9 @@ Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Han
         Dim wOpen As Boolean = False
         Dim wTran As Boolean = False
 
-        wNendo = 年度_SV.Value         '2020/10/30 追加
-        wtcd = CStr(Val(TCD_SV.Value))
-        whcd = CStr(Val(HCD_SV.Value))
+        wNendo = gﾈﾝﾄﾞ.ToString("yyyy/MM/dd")         '2020/10/30 追加
+        wtcd = CStr(gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ)
+        whcd = CStr(gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ)
         Dim wCsvName As String = System.IO.Path.GetFileName(CSV.Value)
 
         Dim MENU_DIR As String = System.Configuration.ConfigurationManager.AppSettings("WorkPath")
@@ -1443,11 +1454,16 @@ Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Han
             Session("Param") = pm
 
         Catch ex As Exception
-
+            LogWrite("未menu2", System.Reflection.MethodBase.GetCurrentMethod.Name, ex)
+            SysLock_Get = 1
+            pm.gLock = 1
+            Session("Param") = pm
         Finally
-            OdbcReader.Dispose()
-            OdbcDBA.Dispose()
+            If OdbcReader IsNot Nothing Then
+                OdbcReader.Dispose()
+            End If
             OdbcDBA.Disconnect()
+            OdbcDBA.Dispose()
         End Try
 
     End Function
