@@ -67,7 +67,7 @@ Partial Public Class 未menu3
                         gken = klparam(6)
                         ggap = klparam(7)
                         hKakuchoF = CType(klparam(8), Integer)
-                        gopt3 = klparam(12)
+                        If klparam.Length > 12 Then gopt3 = klparam(12)
                     End If
                     '引き渡されたパラメータのセット
                     pm.gklpara = values
@@ -152,8 +152,12 @@ Partial Public Class 未menu3
                 'KLSUMM.aspx用
                 Dim odbc As OdbcDbIf = New OdbcDbIf
                 odbc.Connect("kokuho", "kokuho", "DB_PASSWORD", -1)
-                odbc.ExecuteSql("UPDATE 運用環境 SET SYSTEM = 2;", -1)
-                odbc.Disconnect()
+                Try
+                    odbc.ExecuteSql("UPDATE 運用環境 SET SYSTEM = 2;", -1)
+                Finally
+                    odbc.Disconnect()
+                    odbc.Dispose()
+                End Try
             End If
             '戻り制御
             If Session("未menu3") Is Nothing Then
@@ -317,7 +321,7 @@ Partial Public Class 未menu3
         Finally
             If ldbF = True Then
                 odbc.Disconnect()
-                dr.Dispose()
+                If dr IsNot Nothing Then dr.Dispose()
             End If
             odbc.Dispose()
         End Try
@@ -538,10 +542,14 @@ Partial Public Class 未menu3
             Session("Param") = pm
 
         Catch ex As Exception
+            Rtn = 1
+            pm.gLock = 1
+            Session("Param") = pm
+            Call JMsgBox("SysLock", ex.Message)
         Finally
-            dr.Dispose()
-            odbc.Dispose()
+            If dr IsNot Nothing Then dr.Dispose()
             odbc.Disconnect()
+            odbc.Dispose()
         End Try
         SysLock_Get = Rtn
     End Function
