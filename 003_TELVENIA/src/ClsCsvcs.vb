@@ -180,7 +180,7 @@ Public Class ClsCsvcs
         Catch ex As Exception
             Throw New Exception("GetWareki " & ex.Message, ex)
         Finally
-            myReader.Dispose()
+            If myReader IsNot Nothing Then myReader.Dispose()
         End Try
 
     End Function
@@ -275,7 +275,7 @@ Public Class ClsCsvcs
         Catch ex As Exception
             Throw New Exception("GetWarekiYM2 " & ex.Message, ex)
         Finally
-            myReader.Dispose()
+            If myReader IsNot Nothing Then myReader.Dispose()
         End Try
 
     End Function
@@ -403,7 +403,7 @@ Public Class ClsCsvcs
             myReader = DBC.ExecuteSql2(mySql)
             If myReader.HasRows Then
                 myReader.Read()
-                Refer2 = myReader.Item(0)
+                If Not myReader.IsDBNull(0) Then Refer2 = myReader.Item(0)
             End If
             myReader.Dispose()
 
@@ -508,6 +508,7 @@ Public Class ClsCsvcs
         Catch ex As Exception
             Throw New Exception("Exist1 " & ex.Message, ex)
         Finally
+            If myReader IsNot Nothing Then myReader.Dispose()
         End Try
 
     End Function
@@ -547,6 +548,7 @@ Public Class ClsCsvcs
         Catch ex As Exception
             Throw New Exception("Exist2 " & ex.Message, ex)
         Finally
+            If myReader IsNot Nothing Then myReader.Dispose()
         End Try
 
     End Function
@@ -586,6 +588,7 @@ Public Class ClsCsvcs
         Catch ex As Exception
             Throw New Exception("Exist3 " & ex.Message, ex)
         Finally
+            If myReader IsNot Nothing Then myReader.Dispose()
         End Try
 
     End Function
@@ -757,7 +760,7 @@ Public Class ClsCsvcs
                 CHKCNT = CHKCNT + OUTCNT
             End If
 
-            myReader.Dispose()
+            If myReader IsNot Nothing Then myReader.Dispose()
         End Try
 
         産繰入金額CSV出力 = True
