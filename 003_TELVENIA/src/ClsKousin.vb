@@ -195,7 +195,7 @@ Public Class ClsKousin
         Catch ex As Exception
             Throw New Exception("産繰入金額更 " & ex.Message, ex)
         Finally
-            myReader.Dispose()
+            If myReader IsNot Nothing Then myReader.Dispose()
         End Try
         Return bRet
     End Function
@@ -274,7 +274,7 @@ Public Class ClsKousin
         Catch ex As Exception
             Throw New Exception("産02更 " & ex.Message, ex)
         Finally
-            myReader.Dispose()
+            If myReader IsNot Nothing Then myReader.Dispose()
         End Try
         Return bRet
     End Function
@@ -365,7 +365,7 @@ Public Class ClsKousin
         Catch ex As Exception
             Throw New Exception("産07更 " & ex.Message, ex)
         Finally
-            myReader.Dispose()
+            If myReader IsNot Nothing Then myReader.Dispose()
         End Try
         Return bRet
     End Function
@@ -458,9 +458,10 @@ Public Class ClsKousin
                 ' value cannot be converted and makes the call fail.
                 bRet = CDec(myReader(0))
             End If
-            myReader.Dispose()
         Catch ex As Exception
             Throw New Exception("Refer2 " & ex.Message, ex)
+        Finally
+            If myReader IsNot Nothing Then myReader.Dispose()
         End Try
         Return bRet
     End Function
@@ -484,12 +485,14 @@ Public Class ClsKousin
             myReader = db3.ExecuteSql2(strSQL, -1)
             If myReader.HasRows Then
                 myReader.Read()
-                bRet = CDec(myReader(0))
+                If Not IsDBNull(myReader(0)) Then bRet = CDec(myReader(0))
             End If
-            db3.Disconnect()
-            myReader.Dispose()
         Catch ex As Exception
             Throw New Exception("Refer3 " & ex.Message, ex)
+        Finally
+            If myReader IsNot Nothing Then myReader.Dispose()
+            db3.Disconnect()
+            db3.Dispose()
         End Try
         Return bRet
     End Function
