@@ -101,7 +101,7 @@ Public Class ClsPrints
 
         Dim document As Document = Nothing
         Dim writer As PdfCopy = Nothing
-        Dim pdfReader As PdfReader
+        Dim pdfReader As PdfReader = Nothing
 
         ' The name is "Pdfg", the insurer number padded to three digits and a timestamp, so number
         ' 7 gives "Pdfg007…". The "Pdfg" prefix keeps merged files apart from single report files.
@@ -139,9 +139,9 @@ Public Class ClsPrints
                 ' Form fields are copied only when the source has an AcroForm.
                 If IsNothing(pdfReader.AcroForm) = False Then
                     writer.CopyAcroForm(pdfReader)
-                    pdfReader.Close()
-                    pdfReader = Nothing
                 End If
+                pdfReader.Close()
+                pdfReader = Nothing
 
                 System.IO.File.Delete(pPdf(i))
 
@@ -164,6 +164,7 @@ Public Class ClsPrints
             ' output file handle is released.
             If IsNothing(writer) = False Then writer.Close()
             If IsNothing(document) = False Then document.Close()
+            If IsNothing(pdfReader) = False Then pdfReader.Close()
 
         End Try
 
