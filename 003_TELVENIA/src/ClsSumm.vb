@@ -850,12 +850,17 @@ Public Class ClsSumm
             If dr.HasRows Then
                 dr.Read()
 
-                Refer2 = dr(0)
+                If Not dr.IsDBNull(0) Then
+                    Refer2 = dr(0)
+                End If
             End If
-            dr.Dispose()
 
         Catch ex As Exception
             Throw New Exception("Refer2 " + ex.Message, ex)
+        Finally
+            If dr IsNot Nothing Then
+                dr.Dispose()
+            End If
         End Try
     End Function
 
