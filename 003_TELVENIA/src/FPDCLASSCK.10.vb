@@ -130,13 +130,15 @@ Partial Public Class FPDCLASSck
             End If
 
             '-0件の場合はファイルを削除する
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) = True AndAlso New FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 ' CHKCNT is never reset here and totals rows across every export call.
                 CHKCNT += OUTCNT
             End If
-            DR.Dispose()
+            If DR IsNot Nothing Then
+                DR.Dispose()
+            End If
         End Try
 
         産FD02国 = True
@@ -277,7 +279,9 @@ Partial Public Class FPDCLASSck
             Else
                 CHKCNT += OUTCNT
             End If
-            DR.Dispose()
+            If DR IsNot Nothing Then
+                DR.Dispose()
+            End If
         End Try
 
         産FD07国 = True
