@@ -143,9 +143,11 @@ Partial Public Class FPDCLASSck
             End If
             '出力件数無ければファイル消し
             If OUTCNT = 0 And File.Exists(pPATH) Then
-                ' Because the file was opened in append mode, this also removes lines written into
-                ' the same file by earlier calls.
-                File.Delete(pPATH)
+                ' Because the file was opened in append mode, it is deleted only when it holds no
+                ' lines at all, so lines written into the same file by earlier calls are kept.
+                If New FileInfo(pPATH).Length = 0 Then
+                    File.Delete(pPATH)
+                End If
             Else
                 ' This runs even while an exception is propagating, so rows written before a
                 ' failure are still counted.
@@ -296,6 +298,7 @@ STEP_END:
         Dim idx As Integer
         Dim i_Col As Integer
         Dim WW_READ As Integer
+        Dim csvParser As FileIO.TextFieldParser = Nothing
 
         産001国WKIN = False
 
@@ -309,7 +312,7 @@ STEP_END:
             WW_CNT = 0
 
             Dim textEnc As Text.Encoding = System.Text.Encoding.GetEncoding(932)
-            Dim csvParser As New FileIO.TextFieldParser(gFILE, textEnc)
+            csvParser = New FileIO.TextFieldParser(gFILE, textEnc)
             csvParser.TextFieldType = FileIO.FieldType.Delimited
             csvParser.Delimiters = New String() {","}
 
@@ -321,7 +324,7 @@ STEP_END:
             Else
                 ' On later calls this adds one slot, and WW_CNT points at it. For example, 5
                 ' records (indexes 0 to 4) give a length of 6 and WW_CNT of 5. If the file has no
-                ' lines, this slot stays unfilled.
+                ' lines, this slot is removed again after reading.
                 ReDim Preserve 繰入金額SWK(300, 繰入金額SWK.GetLength(1))
                 WW_CNT = 繰入金額SWK.GetLength(1) - 1
             End If
@@ -388,6 +391,7 @@ STEP_END:
 
             csvParser.Close()
 
+            If WW_READ < 0 Then ReDim Preserve 繰入金額SWK(300, WW_CNT - 1)
             If WW_READ >= 0 Then
                 産001国WKIN = True
             End If
@@ -395,6 +399,9 @@ STEP_END:
         Catch ex As Exception
             Throw New Exception("産001国WKIN " & ex.Message, ex)
         Finally
+            If csvParser IsNot Nothing Then
+                csvParser.Close()
+            End If
         End Try
     End Function
 
@@ -407,6 +414,7 @@ STEP_END:
         Dim idx As Integer
         Dim i_Col As Integer
         Dim WW_READ As Integer
+        Dim csvParser As FileIO.TextFieldParser = Nothing
 
         産02国WKIN = False
 
@@ -420,7 +428,7 @@ STEP_END:
             WW_CNT = 0
 
             Dim textEnc As Text.Encoding = System.Text.Encoding.GetEncoding(932)
-            Dim csvParser As New FileIO.TextFieldParser(gFILE, textEnc)
+            csvParser = New FileIO.TextFieldParser(gFILE, textEnc)
             csvParser.TextFieldType = FileIO.FieldType.Delimited
             csvParser.Delimiters = New String() {","}
 
@@ -475,6 +483,7 @@ STEP_END:
 
             csvParser.Close()
 
+            If WW_READ < 0 Then ReDim Preserve 様式2SWK(300, WW_CNT - 1)
             If WW_READ >= 0 Then
                 産02国WKIN = True
             End If
@@ -482,6 +491,9 @@ STEP_END:
         Catch ex As Exception
             Throw New Exception("産02国WKIN " & ex.Message, ex)
         Finally
+            If csvParser IsNot Nothing Then
+                csvParser.Close()
+            End If
         End Try
     End Function
 
