@@ -9,7 +9,7 @@ Partial Public Class FPDCLASSck
     ''' </summary>
     Public Function 産07国WKIN(ByVal gFILE As String) As Boolean
         Dim RETBOOL As Boolean = False
-        Dim objCSVFile As Microsoft.VisualBasic.FileIO.TextFieldParser
+        Dim objCSVFile As Microsoft.VisualBasic.FileIO.TextFieldParser = Nothing
 
         Try
             ' A missing file returns False rather than throwing, so callers must check the result.
@@ -108,6 +108,7 @@ Partial Public Class FPDCLASSck
             ' exception kept as the inner exception.
             Throw New Exception("産07国WKIN " & ex.Message, ex)
         Finally
+            If objCSVFile IsNot Nothing Then objCSVFile.Close()
         End Try
         Return RETBOOL
     End Function
@@ -119,7 +120,7 @@ Partial Public Class FPDCLASSck
     ''' </summary>
     Public Function 産繰入国WKIN(ByVal gFILE As String) As Boolean
         Dim RETBOOL As Boolean = False
-        Dim objCSVFile As Microsoft.VisualBasic.FileIO.TextFieldParser
+        Dim objCSVFile As Microsoft.VisualBasic.FileIO.TextFieldParser = Nothing
 
         Try
             If System.IO.File.Exists(gFILE) = False Then
@@ -209,6 +210,7 @@ Partial Public Class FPDCLASSck
         Catch ex As Exception
             Throw New Exception("産繰入国WKIN " & ex.Message, ex)
         Finally
+            If objCSVFile IsNot Nothing Then objCSVFile.Close()
         End Try
         Return RETBOOL
     End Function
