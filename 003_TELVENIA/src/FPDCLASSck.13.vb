@@ -399,6 +399,10 @@ Partial Public Class FPDCLASSck
             RDR.Dispose()
         Catch ex As Exception
             Throw New Exception("F産繰入計2 " & ex.Message, ex)
+        Finally
+            If RDR IsNot Nothing Then
+                RDR.Dispose()
+            End If
         End Try
 
         F産繰入計2 = True
