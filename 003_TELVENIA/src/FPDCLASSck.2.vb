@@ -164,12 +164,12 @@ L_0500:
                     Exit For
                 End If
             Next
-            WORK = Split(CStr(FDWFLD(MAX_RETU, 1)), ",")
+            WORK = Split(CStr(FDWFLD(MAX_RETU, 1)).Replace("""", ""), ",")
             '   保険者項目の対応位置
             For tt = 0 To JYOKEN.GetLength(0) - 1
-                WORK(ss) = WORK(ss).Replace("""", "")
                 If JYOKEN(tt, 0) = "" Then Exit For
                 For ss = 0 To WORK.Length - 1
+                    WORK(ss) = WORK(ss).Replace("""", "")
                     If JYOKEN(tt, 0) = WORK(ss) Then
                         JYOKEN(tt, 2) = CStr(ss)
                         Exit For
@@ -266,12 +266,12 @@ L_0500:
                     Exit For
                 End If
             Next
-            WORK = Split(CStr(FDWFLD(MAX_RETU, 1)), ",")
+            WORK = Split(CStr(FDWFLD(MAX_RETU, 1)).Replace("""", ""), ",")
             '   保険者項目の対応位置
             For tt = 0 To JYOKEN.GetLength(0) - 1
-                WORK(ss) = WORK(ss).Replace("""", "")
                 If JYOKEN(tt, 0) = "" Then Exit For
                 For ss = 0 To WORK.Length - 1
+                    WORK(ss) = WORK(ss).Replace("""", "")
                     If JYOKEN(tt, 0) = WORK(ss) Then
                         JYOKEN(tt, 2) = CStr(ss)
                         Exit For
@@ -474,12 +474,12 @@ L_0500:
                     Exit For
                 End If
             Next
-            WORK = Split(CStr(FDWFLD(MAX_RETU, 1)), ",")
+            WORK = Split(CStr(FDWFLD(MAX_RETU, 1)).Replace("""", ""), ",")
             '   保険者項目の対応位置
             For tt = 0 To JYOKEN.GetLength(0) - 1
-                WORK(ss) = WORK(ss).Replace("""", "")
                 If JYOKEN(tt, 0) = "" Then Exit For
                 For ss = 0 To WORK.Length - 1
+                    WORK(ss) = WORK(ss).Replace("""", "")
                     If JYOKEN(tt, 0) = WORK(ss) Then
                         JYOKEN(tt, 2) = CStr(ss)
                         Exit For
