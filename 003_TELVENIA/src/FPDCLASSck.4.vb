@@ -46,7 +46,7 @@ Partial Public Class FPDCLASSck
             ' Code page 932 is Shift-JIS.
             Dim sjis_enc As System.Text.Encoding = System.Text.Encoding.GetEncoding(932)
 
-            Dim lcsv As New FileIO.TextFieldParser(gFILE, sjis_enc)
+            Using lcsv As New FileIO.TextFieldParser(gFILE, sjis_enc)
             lcsv.TextFieldType = FileIO.FieldType.Delimited
             lcsv.SetDelimiters(",")
 
@@ -128,6 +128,7 @@ Partial Public Class FPDCLASSck
 
             Loop
             lcsv.Close()
+            End Using
 
 
             ' True only when the file held at least one record.
@@ -436,7 +437,7 @@ Partial Public Class FPDCLASSck
 
             Dim sjis_enc As System.Text.Encoding = System.Text.Encoding.GetEncoding(932)
 
-            Dim lcsv As New FileIO.TextFieldParser(gFILE, sjis_enc)
+            Using lcsv As New FileIO.TextFieldParser(gFILE, sjis_enc)
             lcsv.TextFieldType = FileIO.FieldType.Delimited
             lcsv.SetDelimiters(",")
 
@@ -492,6 +493,7 @@ Partial Public Class FPDCLASSck
 
             Loop
             lcsv.Close()
+            End Using
 
 
             ' True only when at least one CTL01 row was read.
@@ -575,8 +577,8 @@ Partial Public Class FPDCLASSck
                     Dim wTNM As String
                     Dim wHNM As String
 
-                    wTNM = dtmpmst("tb1_TNM")
-                    wHNM = dtmpmst("tb1_HNM")
+                    wTNM = Convert.ToString(dtmpmst("tb1_TNM"))
+                    wHNM = Convert.ToString(dtmpmst("tb1_HNM"))
 
 
                     'ファイル明細出力
@@ -624,6 +626,9 @@ Partial Public Class FPDCLASSck
         Catch ex As Exception
             Throw New Exception("産CNT1出 " + ex.Message, ex)
         Finally
+            If dtmpmst IsNot Nothing Then
+                dtmpmst.Close()
+            End If
             ' The writer is still open only when an exception came before the normal close.
             If swMsg = True Then
                 sw.Close()
