@@ -7,6 +7,7 @@ Partial Public Class FPDCLASSck
 #Region "産CNT2"
     Public Function 産CNT2入(ByVal gFILE As String) As Boolean
         産CNT2入 = False
+        Dim objCsvParser As Microsoft.VisualBasic.FileIO.TextFieldParser = Nothing
         Try
             If Not System.IO.File.Exists(gFILE) Then
                 産CNT2入 = False
@@ -19,7 +20,7 @@ Partial Public Class FPDCLASSck
             Dim tmp(500) As String
 
             Dim sjis As Encoding = System.Text.Encoding.GetEncoding(932)
-            Dim objCsvParser As Microsoft.VisualBasic.FileIO.TextFieldParser = New Microsoft.VisualBasic.FileIO.TextFieldParser(gFILE, sjis)
+            objCsvParser = New Microsoft.VisualBasic.FileIO.TextFieldParser(gFILE, sjis)
             objCsvParser.TextFieldType = FieldType.Delimited
             objCsvParser.SetDelimiters(",")
 
@@ -111,6 +112,9 @@ Partial Public Class FPDCLASSck
             ' as the inner exception.
             Throw New Exception("産CNT2入 " & ex.Message, ex)
         Finally
+            If objCsvParser IsNot Nothing Then
+                objCsvParser.Close()
+            End If
 
         End Try
     End Function
@@ -181,14 +185,17 @@ Partial Public Class FPDCLASSck
             If CLOUTF Then
                 objFile2.Close()
             End If
-            ' A zero count deletes the whole file, not only this call's rows. With the append-mode
-            ' writer, lines that earlier calls wrote to the same path are lost too. The count is
-            ' reset before the query, so a failure before any write also deletes the file.
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            ' A zero count deletes the file only while it is empty. Lines that earlier calls
+            ' wrote to the same path are kept. The count is reset before the query, so a failure
+            ' before any write also deletes a file that is still empty.
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 ' CHKCNT adds up across calls and is never reset here.
                 CHKCNT = CHKCNT + OUTCNT
+            End If
+            If myReader IsNot Nothing Then
+                myReader.Dispose()
             End If
         End Try
     End Function
@@ -288,7 +295,9 @@ Partial Public Class FPDCLASSck
                 CHKCNT = CHKCNT + OUTCNT
             End If
 
-            myReader.Dispose()
+            If myReader IsNot Nothing Then
+                myReader.Dispose()
+            End If
         End Try
         産FD0201 = True
     End Function
@@ -355,13 +364,15 @@ Partial Public Class FPDCLASSck
             If CLOUTF Then
                 objFile2.Close()
             End If
-            If OUTCNT = 0 And System.IO.File.Exists(pPATH) Then
+            If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
             End If
 
-            myReader.Dispose()
+            If myReader IsNot Nothing Then
+                myReader.Dispose()
+            End If
         End Try
         産FD0202 = True
     End Function
