@@ -101,7 +101,7 @@ Partial Public Class FPDCLASSck
             Else
                 CHKCNT = CHKCNT + OUTCNT
             End If
-            Wﾃﾞｰﾀﾘｰﾀﾞ.Dispose()
+            If Wﾃﾞｰﾀﾘｰﾀﾞ IsNot Nothing Then Wﾃﾞｰﾀﾘｰﾀﾞ.Dispose()
         End Try
 
 endroutine:
