@@ -114,9 +114,6 @@ Partial Class 基023F2続印
             ' text is written after the PDF.
             Response.[End]()
 
-            'DB切断
-            odb.Disconnect()
-
             'Dataset破棄
             ds.Dispose()
             rds = Nothing
@@ -126,6 +123,9 @@ Partial Class 基023F2続印
         Catch ex As Exception
             ' Any other error yields a browser alert instead of a PDF.
             JMsgBox("Page_Load", ex.Message)
+        Finally
+            'DB切断
+            odb.Disconnect()
         End Try
 
     End Sub
