@@ -65,10 +65,10 @@ Partial Public Class FPDCLASSck
             Throw New Exception("未FD0702 " & ex.Message, ex)
         Finally
             If fin = True Then sw.Close()
-            ' An empty result deletes the whole file, including lines an earlier call appended to
-            ' the same path. This also runs after an exception, and then any rows already written
-            ' are still added to CHKCNT.
-            If OUTCNT = 0 And File.Exists(pPATH) Then
+            ' An empty result deletes the file only while it is empty, keeping lines an earlier
+            ' call appended to the same path. This also runs after an exception, and then any rows
+            ' already written are still added to CHKCNT.
+            If OUTCNT = 0 And File.Exists(pPATH) AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -137,7 +137,7 @@ Partial Public Class FPDCLASSck
             Throw New Exception("未FD0703 " & ex.Message, ex)
         Finally
             If fin = True Then sw.Close()
-            If OUTCNT = 0 And File.Exists(pPATH) Then
+            If OUTCNT = 0 And File.Exists(pPATH) AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -201,7 +201,7 @@ Partial Public Class FPDCLASSck
             Throw New Exception("未FD0101 " & ex.Message, ex)
         Finally
             If fin = True Then sw.Close()
-            If OUTCNT = 0 And File.Exists(pPATH) Then
+            If OUTCNT = 0 And File.Exists(pPATH) AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -263,7 +263,7 @@ Partial Public Class FPDCLASSck
             Throw New Exception("未FD0102 " & ex.Message, ex)
         Finally
             If fin = True Then sw.Close()
-            If OUTCNT = 0 And File.Exists(pPATH) Then
+            If OUTCNT = 0 And File.Exists(pPATH) AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
@@ -327,7 +327,7 @@ Partial Public Class FPDCLASSck
             Throw New Exception("未FD0103 " & ex.Message, ex)
         Finally
             If fin = True Then sw.Close()
-            If OUTCNT = 0 And File.Exists(pPATH) Then
+            If OUTCNT = 0 And File.Exists(pPATH) AndAlso New FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT += OUTCNT
