@@ -973,9 +973,10 @@ Partial Public Class 未FMENU2
                     For i As Integer = 0 To Request.Files.Count - 1
                         'ファイルをワークフォルダに保存
                         Dim postedFile As HttpPostedFile = Request.Files(i)
+                        If Request.Files.AllKeys(i) <> FileUp県.UniqueID Then Continue For
 
                         If "CM" & System.DateTime.Parse(年度_SV.Value).ToString("yyyy") &
-                           Val(TCD.Text).ToString("00") & ".LZH" <> FileUp県.FileName.ToUpper Then
+                           Val(TCD.Text).ToString("00") & ".LZH" <> System.IO.Path.GetFileName(postedFile.FileName).ToUpper Then
 
                             Me.MSG_STR.Value = System.DateTime.Parse(年度_SV.Value).ToString("yyyy") & "年度の未就学児均等割データではありません。"
                             Me.MSG_KBN.Value = "1"
