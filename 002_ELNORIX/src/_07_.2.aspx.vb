@@ -458,7 +458,7 @@ Public Class 未07画
                 pFocus = M036
             End If
         Else
-            M036.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(M036.Text))
+            M036.Text = String.Format("{0:###,###,###,##0}", CDec(M036.Text))
         End If
 
         If blnFlag = True Then
