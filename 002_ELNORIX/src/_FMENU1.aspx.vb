@@ -1887,6 +1887,7 @@ Public Class 未FMENU1
                 SysLock_Get = 0
             End If
         Catch ex As Exception
+            SysLock_Get = 1
         Finally
             If DRA IsNot Nothing Then DRA.Dispose()
 

@@ -2085,7 +2085,7 @@ Partial Public Class 未FMENU2
             End If
 
         Catch ex As Exception
-
+            SysLock_Get = 1
         Finally
             If dr IsNot Nothing Then dr.Dispose()
             CmDB.Dispose()

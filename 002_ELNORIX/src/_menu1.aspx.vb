@@ -1494,9 +1494,12 @@ Partial Public Class 未menu1
             Session("Param") = pm
 
         Catch ex As Exception
-
+            LogWrite("未menu1", System.Reflection.MethodBase.GetCurrentMethod.Name, ex)
+            SysLock_Get = 1
+            pm.gLock = 1
+            Session("Param") = pm
         Finally
-            rs.Dispose()
+            If rs IsNot Nothing Then rs.Dispose()
             con.Dispose()
             con.Disconnect()
         End Try
