@@ -98,12 +98,14 @@ Public Class HK実行中
                 Err_Rtn("実行処理,未就学児均等割実行処理エラー", "パラメータエラー")
             End If
 
-            ' The query value P must hold exactly five comma-separated fields so that DSN lands at
-            ' index 5 and the work file at index 6. For example, P="I1,1,a,0,b" gives
+            ' The query value P holds five comma-separated fields; DSN is placed at index 5 and the
+            ' work file at index 6. For example, P="I1,1,a,0,b" gives
             ' pPara(0)="I1", pPara(3)="0", pPara(5)=DSN and pPara(6)=the work file path. A comma
-            ' inside any field shifts every later index.
-            sPara = sPara & "," & DSN & "," & WorkFileName
+            ' inside any field shifts the later P fields.
             Dim pPara() As String = sPara.Split(",")
+            ReDim Preserve pPara(6)
+            pPara(5) = DSN
+            pPara(6) = WorkFileName
 
             If pPara(0) = "I1" Then
                 ' Step 1 is shown by the page itself; the background task reports steps 2 to 10.
@@ -586,9 +588,9 @@ Public Class HK実行中
         Catch ex As Exception
             ' Errors are rethrown with the function name in front of the message so the status
             ' line shows where the import stopped.
-            Throw New Exception("未SFPD2 " & ex.Message, New Exception)
+            Throw New Exception("未SFPD2 " & ex.Message, ex)
         Finally
-            dr.Dispose()
+            If dr IsNot Nothing Then dr.Dispose()
         End Try
 
     End Function
@@ -834,6 +836,7 @@ Public Class HK実行中
                     sql = sql & "   AND TCD   =  " & Integer.Parse(FD.CONTL(iKey(1), i))  '        '都道府県コード
                     sql = sql & "   AND HCD   =  " & Integer.Parse(FD.CONTL(iKey(2), i))  '        '保険者コード
 
+                    If dr IsNot Nothing Then dr.Dispose()
                     dr = FD.DBC.ExecuteSql2(sql)
 
                     If dr.HasRows Then
