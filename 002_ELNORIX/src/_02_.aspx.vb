@@ -195,7 +195,7 @@ Public Class 未02印
 
         Dim ECode As String
         ECode = "<script language=javascript>"
-        ECode = ECode & "alert('" & pMsg1 & "\n" & pMsg2 & "');"
+        ECode = ECode & "alert('" & HttpUtility.JavaScriptStringEncode(pMsg1) & "\n" & HttpUtility.JavaScriptStringEncode(pMsg2) & "');"
         ECode = ECode & "</script>"
         Response.Write(ECode)
     End Sub
