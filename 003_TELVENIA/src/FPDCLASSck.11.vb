@@ -272,7 +272,7 @@ STEP_END:
                 objWriter.Close()
             End If
             '出力件数無ければファイル消し
-            If OUTCNT = 0 And File.Exists(pPATH) Then
+            If OUTCNT = 0 And File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT

@@ -93,10 +93,10 @@ Partial Public Class FPDCLASSck
             ' Closing here only when the Try did not reach its own Close keeps the stream from
             ' closing twice. It also frees the file before the delete below.
             If is_create = True Then CSV_FILE.Close()
-            ' The file is opened for append, so when this call writes no rows the whole file is
-            ' deleted, including any rows an earlier call left in it. Otherwise this call's count
-            ' is added to CHKCNT, which this class never resets.
-            If (OUTCNT = 0) And System.IO.File.Exists(pPATH) Then
+            ' The file is opened for append, so when this call writes no rows it is deleted only
+            ' while it is empty, keeping any rows an earlier call left in it. Otherwise this call's
+            ' count is added to CHKCNT, which this class never resets.
+            If (OUTCNT = 0) And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
@@ -196,7 +196,7 @@ endroutine:
 
         Finally
             If is_create = True Then CSV_FILE.Close()
-            If (OUTCNT = 0) And System.IO.File.Exists(pPATH) Then
+            If (OUTCNT = 0) And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
@@ -275,7 +275,7 @@ endroutine:
 
         Finally
             If is_create = True Then CSV_FILE.Close()
-            If (OUTCNT = 0) And System.IO.File.Exists(pPATH) Then
+            If (OUTCNT = 0) And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
@@ -367,7 +367,7 @@ endroutine:
 
         Finally
             If is_create = True Then CSV_FILE.Close()
-            If (OUTCNT = 0) And System.IO.File.Exists(pPATH) Then
+            If (OUTCNT = 0) And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
                 CHKCNT = CHKCNT + OUTCNT
