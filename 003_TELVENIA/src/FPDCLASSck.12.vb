@@ -93,6 +93,7 @@ Partial Public Class FPDCLASSck
 
                 End While
 
+                If intRecCnt < 0 Then ReDim Preserve 様式7SWK(300, 開始行 - 1)
                 objCSVFile.Close()
 
                 ' False here means the file held no lines, the same result as a missing file.
@@ -198,6 +199,7 @@ Partial Public Class FPDCLASSck
 
                 End While
 
+                If intRecCnt < 0 Then ReDim Preserve 繰入金額表SW(300, 開始行 - 1)
                 objCSVFile.Close()
 
                 If intRecCnt < 0 Then
