@@ -217,7 +217,7 @@ Public Class ClsCsvcs
         Catch ex As Exception
             Throw New Exception("GetWarekiYM " & ex.Message, ex)
         Finally
-            myReader.Dispose()
+            If myReader IsNot Nothing Then myReader.Dispose()
         End Try
 
     End Function
@@ -888,7 +888,7 @@ Public Class ClsCsvcs
                 CHKCNT = CHKCNT + OUTCNT
             End If
 
-            myReader.Dispose()
+            If myReader IsNot Nothing Then myReader.Dispose()
         End Try
 
         産2CSV出力 = True
@@ -1027,7 +1027,7 @@ Public Class ClsCsvcs
                 CHKCNT = CHKCNT + OUTCNT
             End If
 
-            myReader.Dispose()
+            If myReader IsNot Nothing Then myReader.Dispose()
         End Try
 
         産7CSV出力 = True
