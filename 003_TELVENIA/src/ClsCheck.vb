@@ -136,7 +136,7 @@ Public Class ClsCheck
         Catch ex As Exception
             Throw New Exception("GetWareki " & ex.Message, ex)
         Finally
-            reader.Dispose()
+            If reader IsNot Nothing Then reader.Dispose()
         End Try
 
         Return wkSTR
@@ -175,7 +175,7 @@ Public Class ClsCheck
         Catch ex As Exception
             Throw New Exception("GetWarekiYM " & ex.Message, ex)
         Finally
-            reader.Dispose()
+            If reader IsNot Nothing Then reader.Dispose()
         End Try
 
         Return wkSTR
@@ -220,7 +220,7 @@ Public Class ClsCheck
         Catch ex As Exception
             Throw New Exception("GetWarekiYM " & ex.Message, ex)
         Finally
-            reader.Dispose()
+            If reader IsNot Nothing Then reader.Dispose()
         End Try
 
         Return wkSTR
@@ -489,7 +489,7 @@ Public Class ClsCheck
         Catch ex As Exception
             Throw New Exception("Exist1 " & ex.Message, ex)
         Finally
-            myReader.Dispose()
+            If myReader IsNot Nothing Then myReader.Dispose()
         End Try
     End Function
     Public Function Exist(ByVal pKbn As Integer _
@@ -539,7 +539,7 @@ Public Class ClsCheck
         Catch ex As Exception
             Throw New Exception("Exist2 " & ex.Message, ex)
         Finally
-            myReader.Dispose()
+            If myReader IsNot Nothing Then myReader.Dispose()
         End Try
     End Function
     Public Function Exist(ByVal pKbn As Integer _
@@ -589,7 +589,7 @@ Public Class ClsCheck
         Catch ex As Exception
             Throw New Exception("Exist3 " & ex.Message, ex)
         Finally
-            myReader.Dispose()
+            If myReader IsNot Nothing Then myReader.Dispose()
         End Try
     End Function
 
@@ -1155,7 +1155,7 @@ Public Class ClsCheck
             Throw New Exception("SELSET " & ex.Message, ex)
 
         Finally
-            reader.Dispose()
+            If reader IsNot Nothing Then reader.Dispose()
 
         End Try
     End Function

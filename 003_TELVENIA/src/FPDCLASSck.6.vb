@@ -201,7 +201,7 @@ endroutine:
             Else
                 CHKCNT = CHKCNT + OUTCNT
             End If
-            Wﾃﾞｰﾀﾘｰﾀﾞ.Dispose()
+            If Wﾃﾞｰﾀﾘｰﾀﾞ IsNot Nothing Then Wﾃﾞｰﾀﾘｰﾀﾞ.Dispose()
         End Try
 
 endroutine:
@@ -280,7 +280,7 @@ endroutine:
             Else
                 CHKCNT = CHKCNT + OUTCNT
             End If
-            Wﾃﾞｰﾀﾘｰﾀﾞ.Dispose()
+            If Wﾃﾞｰﾀﾘｰﾀﾞ IsNot Nothing Then Wﾃﾞｰﾀﾘｰﾀﾞ.Dispose()
         End Try
 
 endroutine:
@@ -372,7 +372,7 @@ endroutine:
             Else
                 CHKCNT = CHKCNT + OUTCNT
             End If
-            Wﾃﾞｰﾀﾘｰﾀﾞ.Dispose()
+            If Wﾃﾞｰﾀﾘｰﾀﾞ IsNot Nothing Then Wﾃﾞｰﾀﾘｰﾀﾞ.Dispose()
         End Try
 
 endroutine:

@@ -100,7 +100,7 @@ Partial Public Class FPDCLASSck
                 CHKCNT += OUTCNT
             End If
 
-            DR.Dispose()
+            If DR IsNot Nothing Then DR.Dispose()
         End Try
         ' The result is True whenever the method returns; failures surface only as exceptions
         ' carrying the method name.
@@ -184,7 +184,7 @@ Partial Public Class FPDCLASSck
                 CHKCNT += OUTCNT
             End If
 
-            DR.Dispose()
+            If DR IsNot Nothing Then DR.Dispose()
         End Try
         Return True
     End Function
@@ -270,7 +270,7 @@ Partial Public Class FPDCLASSck
                 CHKCNT += OUTCNT
             End If
 
-            DR.Dispose()
+            If DR IsNot Nothing Then DR.Dispose()
         End Try
         Return True
     End Function
@@ -339,7 +339,7 @@ Partial Public Class FPDCLASSck
                 CHKCNT += OUTCNT
             End If
 
-            DR.Dispose()
+            If DR IsNot Nothing Then DR.Dispose()
         End Try
         Return True
     End Function
@@ -408,7 +408,7 @@ Partial Public Class FPDCLASSck
                 CHKCNT += OUTCNT
             End If
 
-            DR.Dispose()
+            If DR IsNot Nothing Then DR.Dispose()
         End Try
         Return True
     End Function

@@ -489,7 +489,7 @@ Public Class HK実行中
         Catch ex As Exception
             Throw New Exception("産SFPD2 " & ex.Message, New Exception())
         Finally
-            R_Reader.Dispose()
+            If R_Reader IsNot Nothing Then R_Reader.Dispose()
         End Try
     End Function
     Private Function 産SFPD4(ByVal FD As FPDCLASSck) As Boolean
@@ -625,7 +625,7 @@ Public Class HK実行中
         Catch ex As Exception
             Throw New Exception("産AN作成 " & ex.Message, ex)
         Finally
-            R_Reader.Dispose()
+            If R_Reader IsNot Nothing Then R_Reader.Dispose()
         End Try
     End Function
     Private Function 産AN更新(ByVal FD As FPDCLASSck) As Boolean
@@ -817,7 +817,7 @@ Public Class HK実行中
         Catch ex As Exception
             Throw New Exception("産様作 " & ex.Message, ex)
         Finally
-            R_Reader.Dispose()
+            If R_Reader IsNot Nothing Then R_Reader.Dispose()
         End Try
     End Function
     Private Function 産様FD更(ByVal FD As FPDCLASSck, ByVal NENDO As String) As Boolean
@@ -863,7 +863,7 @@ Public Class HK実行中
         Catch ex As Exception
             Throw New Exception("産様FD更 " & ex.Message, ex)
         Finally
-            R_Reader.Dispose()
+            If R_Reader IsNot Nothing Then R_Reader.Dispose()
         End Try
     End Function
 
@@ -959,7 +959,7 @@ Public Class HK実行中
         Catch ex As Exception
             Throw New Exception("産FPDLOG " & ex.Message, ex)
         Finally
-            R_Reader.Dispose()
+            If R_Reader IsNot Nothing Then R_Reader.Dispose()
         End Try
     End Function
 End Class
