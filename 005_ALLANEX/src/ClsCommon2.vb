@@ -101,11 +101,11 @@ Public Class ClsCommon2
                 Seireki = (Integer.Parse(pDate.Substring(0, 4)) - Integer.Parse(Seireki) + 1).ToString
                 retSeireki = Gengou + " " + Seireki.ToString
             End If
-            DB.Disconnect()
-            DR.Dispose()
         Catch ex As Exception
             Throw New Exception("GetWareki " + ex.Message, ex)
         Finally
+            If DR IsNot Nothing Then DR.Dispose()
+            DB.Disconnect()
         End Try
 
         Return retSeireki
@@ -157,11 +157,11 @@ Public Class ClsCommon2
                 DR.Read()
                 Gengou = DR.Item("GENGO")
             End If
-            DB.Disconnect()
-            DR.Dispose()
         Catch ex As Exception
             Throw New Exception("GetGengou " + ex.Message, ex)
         Finally
+            If DR IsNot Nothing Then DR.Dispose()
+            DB.Disconnect()
         End Try
 
         Return Gengou
