@@ -396,12 +396,11 @@ Public Class ClsCommon
 
             End If
 
-            myDB.Disconnect()
-            dr.Dispose()
-
         Catch thr As Exception
             Throw New Exception("GetWareki " & thr.Message, thr)
         Finally
+            If dr IsNot Nothing Then dr.Dispose()
+            myDB.Disconnect()
             myDB.Dispose()
         End Try
     End Function
@@ -432,12 +431,11 @@ Public Class ClsCommon
                 GetSeireki = nen.ToString & pDate.Substring(2)
             End If
 
-            myDB.Disconnect()
-            dr.Dispose()
-
         Catch thr As Exception
             Throw New Exception("GetSeireki " & thr.Message, thr)
         Finally
+            If dr IsNot Nothing Then dr.Dispose()
+            myDB.Disconnect()
             myDB.Dispose()
         End Try
     End Function

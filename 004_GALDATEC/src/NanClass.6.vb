@@ -397,9 +397,10 @@ Partial Public Class NanClass
                 ' empty when no era covers pDate.
                 vYMD = "  " & WGengo & " " & WNedo.ToString
             End If
-            WDb.Disconnect()
-            OdbcReader.Dispose()
         Catch ex As Exception
+        Finally
+            If OdbcReader IsNot Nothing Then OdbcReader.Dispose()
+            WDb.Disconnect()
         End Try
         Return vYMD
     End Function
