@@ -454,4 +454,17 @@ Public Class Part001ExchangeTests
         Assert.Equal("100,11,0,0,50,22,0,0,20,33,170,66,33", row(1))
         Assert.Equal("0,0,101,11,0,0,50,22,0,0,151,33,16", row(2))
     End Sub
+
+    ''' <summary>A user with opt3 whose insurer the system lock holds for the year (KLSYSLOCK CHKIB, CHKIB_YM): 基FMENU1
+    ''' forces 出力 and shuts 入力 with its 種別.</summary>
+    <Fact>
+    Public Sub Fmenu1_SystemLockShutsReadingAndItsKind()
+        SiteFixture.Execute("klkyo", "UPDATE kluser SET opt3 = '1' WHERE id = 'ken13'; INSERT INTO klsyslock (tcd, hcd, chkib, chkib_ym) VALUES (13, 0, 1, '2024');")
+        Try
+            Dim s = PrefectureFmenu1()
+            Assert.Equal({True, True, True}, {s.IsDisabled("入出2"), s.IsDisabled("種別1"), s.IsDisabled("種別2")})
+        Finally
+            SiteFixture.Execute("klkyo", "UPDATE kluser SET opt3 = '0' WHERE id = 'ken13'; DELETE FROM klsyslock WHERE hcd = 0;")
+        End Try
+    End Sub
 End Class
