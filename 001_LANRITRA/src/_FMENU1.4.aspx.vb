@@ -433,7 +433,9 @@ Partial Public Class 基FMENU1
         Catch ex As Exception
             Throw New Exception("基SFPD1_HYMD " & ex.Message, ex)
         Finally
-            r_rec.Dispose()
+            If r_rec IsNot Nothing Then
+                r_rec.Dispose()
+            End If
         End Try
     End Function
 
