@@ -316,4 +316,27 @@ Public Class Part001FormsTests
         Assert.Equal("", s.Value("K0013MK"))
         Assert.Equal("", s.Value("K0037MK"))
     End Sub
+
+    ''' <summary>基様選画: 全様式解除 unticks every form 全様式選択 ticks (2-1 … 2-5, 2 and 1 too), so 実行 finds none chosen.</summary>
+    <Fact>
+    Public Sub ChooseForms_ClearAllUnticksEveryForm()
+        Dim s = ChooseAllForms()
+        Shori(s, 1)
+        s.Post(Nothing, "様式選択")
+        s.Post(Nothing, "全様式選択ボタン")
+        s.Post(Nothing, "全様式解除ボタン")
+        s.Post(Nothing, "実行ボタン")
+        Assert.Contains("様式が選択されていません", Alerts(s))
+    End Sub
+
+    ''' <summary>2-4 附表(その2)続 chosen but without its row: the menu makes the row (様式24HF02N) and opens the entry.</summary>
+    <Fact>
+    Public Sub Entry_Form24Annex2ContinuedWithoutItsRowIsMade()
+        ChooseAllForms()
+        SiteFixture.Execute("kl001", "DELETE FROM 様式24HF02N WHERE " & FormKey & ";")
+        Dim s = Kiban()
+        OpenForm(s, "様02_4F2N")
+        Assert.EndsWith("/基024F2続画.aspx", Page(s))
+        Assert.Equal("1", SiteFixture.Scalar("kl001", "SELECT count(*) FROM 様式24HF02N WHERE " & FormKey))
+    End Sub
 End Class
