@@ -648,6 +648,7 @@ Public Class 別添1削除
             DR = db.ExecuteSql2(sql, -1)
 
             If DR.HasRows Then
+                DR.Read()
                 If Not IsDBNull(DR("KLGET_YM")) Then
                     SYM1_new = DR("KLGET_YM") & "/01"
                 Else
@@ -665,10 +666,10 @@ Public Class 別添1削除
             End If
 
         Catch ex As Exception
-
+            SysLock_Get = 1
         Finally
 
-            DR.Dispose()
+            If DR IsNot Nothing Then DR.Dispose()
             db.Dispose()
             db.Disconnect()
 

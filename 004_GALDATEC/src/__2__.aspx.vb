@@ -906,6 +906,7 @@ Public Class 別添2削除
             strSql = strSql & ";"
             dr = db.ExecuteSql2(strSql, -1)
             If dr.HasRows = True Then
+                dr.Read()
                 If IsDBNull(dr("KLJIS_YM")) = False Then
                     strKLJIS_YM = dr("KLJIS_YM") & "/01/01"
                 Else
@@ -925,8 +926,9 @@ Public Class 別添2削除
             End If
 
         Catch ex As Exception
+            SysLock_Get = 1
         Finally
-            dr.Dispose()
+            If dr IsNot Nothing Then dr.Dispose()
             db.Dispose()
             db.Disconnect()
         End Try

@@ -1348,7 +1348,7 @@ Public Class 変申削除
 #Region "Option Lock Get"
     ''' <summary>
     ''' Returns 1 only when KLHEN_YM forms a date on or after gﾈﾝﾄﾞ. Example: "2020" becomes
-    ''' 2020/01/01. No row, a non-date value, or any exception gives 0.
+    ''' 2020/01/01. No row or a non-date value gives 0; an exception gives 1.
     ''' </summary>
     Protected Function SysLock_Get() As Integer
 
@@ -1376,6 +1376,7 @@ Public Class 変申削除
             RdOdbc = db.ExecuteSql2(dbSql, -1)
 
             If RdOdbc.HasRows = True Then
+                RdOdbc.Read()
 
                 If Not IsDBNull(RdOdbc("KLHEN_YM")) Then
                     klhen_ym1 = RdOdbc("KLHEN_YM") & "/01/01"
@@ -1403,10 +1404,11 @@ Public Class 変申削除
             End If
 
         Catch
+            SysLock_Get = 1
 
         Finally
 
-            RdOdbc.Dispose()
+            If RdOdbc IsNot Nothing Then RdOdbc.Dispose()
             db.Dispose()
             db.Disconnect()
 

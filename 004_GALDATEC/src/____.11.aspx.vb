@@ -738,8 +738,9 @@ Public Class 実態削除
                 SysLock_Get = 0
             End If
         Catch ex As Exception
+            SysLock_Get = 1
         Finally
-            dr.Dispose()
+            If dr IsNot Nothing Then dr.Dispose()
             db.Dispose()
             db.Disconnect()
         End Try

@@ -141,9 +141,10 @@ Partial Public Class 実績削除
                 SysLock_Get = 0
             End If
         Catch ex As Exception
+            SysLock_Get = 1
         Finally
             'ここに終了処理を記述します(例外が発生しようがしまいが実行されます)
-            OdbcDr.Dispose()
+            If OdbcDr IsNot Nothing Then OdbcDr.Dispose()
             dbKyo.Dispose()
             dbKyo.Disconnect()
 

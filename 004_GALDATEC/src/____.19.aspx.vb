@@ -870,6 +870,7 @@ Public Class 年報削除
             odr = odbc.ExecuteSql2(sqlstr, -1)
 
             If odr.HasRows Then
+                odr.Read()
                 If Not IsDBNull(odr("KLNEN_YM")) Then
                     Lock_nen = odr("KLNEN_YM") & "/01/01"
                 Else
@@ -891,8 +892,9 @@ Public Class 年報削除
             End If
 
         Catch
+            SysLock_Get = 1
         Finally
-            odr.Dispose()
+            If odr IsNot Nothing Then odr.Dispose()
             odbc.Dispose()
             odbc.Disconnect()
         End Try

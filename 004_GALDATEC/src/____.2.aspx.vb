@@ -1030,6 +1030,7 @@ Public Class 基礎削除
 
             wOdrDr = OdbcDbIf.ExecuteSql2(wSQL, -1)
             If wOdrDr.HasRows = True Then
+                wOdrDr.Read()
                 If IsDBNull(wOdrDr.Item("KLGET_YM")) = False Then
                     Lckym = wOdrDr.Item("KLGET_YM") & "/01"
                 Else
@@ -1050,9 +1051,9 @@ Public Class 基礎削除
             End If
 
         Catch ex As Exception
-
+            SysLock_Get = 1
         Finally
-            wOdrDr.Dispose()
+            If wOdrDr IsNot Nothing Then wOdrDr.Dispose()
             OdbcDbIf.Dispose()
             OdbcDbIf.Disconnect()
         End Try

@@ -1107,8 +1107,8 @@ Public Class 産前削除
                     SysLock_Get = 0
                 Else
                     ' TELVENIA_YM is read as a year and completed with "/01/01". The period counts as
-                    ' locked when that date is on or after gﾈﾝﾄﾞ. A null or unparsable value, no
-                    ' row, or any error all give 0, meaning unlocked.
+                    ' locked when that date is on or after gﾈﾝﾄﾞ. A null or unparsable value or no
+                    ' row gives 0, meaning unlocked; an error gives 1.
                     If Date.Parse(telvenia_ym) >= gﾈﾝﾄﾞ Then
                         SysLock_Get = 1
                     Else
@@ -1121,10 +1121,10 @@ Public Class 産前削除
             Exit Function
 
         Catch ex As Exception
-            '戻り値はデフォルトのまま
+            SysLock_Get = 1
 
         Finally
-            rd.Dispose()
+            If rd IsNot Nothing Then rd.Dispose()
             db.Dispose()
             db.Disconnect()
 

@@ -1162,7 +1162,7 @@ Public Class 基盤削除2
 
         SysLock_Get = 0
 
-        ' Exceptions are swallowed, so a failed lookup leaves the result 0, which means unlocked.
+        ' A failed lookup gives 1, as the lock cannot be shown to be off.
         Try
             db.ConnectKyo("klkyo", "kokuho", "YOUR_DB_PASSWORD", -1)
 
@@ -1208,8 +1208,9 @@ Public Class 基盤削除2
             End If
 
         Catch ex As Exception
+            SysLock_Get = 1
         Finally
-            dr.Dispose()
+            If dr IsNot Nothing Then dr.Dispose()
             db.Dispose()
             db.Disconnect()
         End Try
