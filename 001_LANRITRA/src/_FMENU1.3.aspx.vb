@@ -617,21 +617,23 @@ Partial Public Class 基FMENU1
                 For i As Integer = 0 To Request.Files.Count - 1
 
                     Dim upFile = Request.Files(i)
+                    If Request.Files.AllKeys(i) <> FileUp県.UniqueID Then Continue For
+                    Dim wUpName As String = IO.Path.GetFileName(upFile.FileName)
                     ''圧縮ファイルの拡張子判定
-                    If FileUp県.FileName.Length < 4 Then
+                    If wUpName.Length < 4 Then
                         MSG_STR.Value = "正しい入力ファイルを選択して下さい。"
                         MSG_KBN.Value = "1"
                         県読込チェック = False
                         Exit Function
-                    ElseIf FileUp県.FileName.Substring(FileUp県.FileName.Length - 4, 4).ToLower <> ".lzh" And
-                        FileUp県.FileName.Substring(FileUp県.FileName.Length - 4, 4).ToLower <> ".zip" Then
+                    ElseIf wUpName.Substring(wUpName.Length - 4, 4).ToLower <> ".lzh" And
+                        wUpName.Substring(wUpName.Length - 4, 4).ToLower <> ".zip" Then
                         MSG_STR.Value = "圧縮ファイルを選択して下さい。"
                         MSG_KBN.Value = "1"
                         県読込チェック = False
                         Exit Function
                     Else
 
-                        If FileUp県.FileName.Substring(0, 3).ToLower <> "chh" Then '県は"chh"　市町村"chh"
+                        If wUpName.Substring(0, 3).ToLower <> "chh" Then '県は"chh"　市町村"chh"
                             MSG_STR.Value = "正しいファイルを選択して下さい。"
                             MSG_KBN.Value = "1"
                             県読込チェック = False
@@ -639,7 +641,7 @@ Partial Public Class 基FMENU1
                         End If
 
                         '20250925 受領時の桁数に適応
-                        If FileUp県.FileName.Length <> 16 Then
+                        If wUpName.Length <> 16 Then
                             MSG_STR.Value = "正しいファイルを選択して下さい。"
                             MSG_KBN.Value = "1"
                             県読込チェック = False
