@@ -95,6 +95,7 @@ Partial Public Class 基menu1
 
             Dim strDWNAME As String = DWNAME.Value
             Dim strDWPATH As String = DWPATH.Value
+            Dim encSV As System.Text.Encoding = Response.ContentEncoding
 
             Try
 
@@ -104,8 +105,8 @@ Partial Public Class 基menu1
                 DWPATH.Value = ""
 
                 ' DWPATH comes back from a hidden field, so it must resolve under WorkPath before
-                ' any file is sent. A path outside it throws, and the empty Catch below ends the
-                ' request with nothing written.
+                ' any file is sent. A path outside it throws, and the Catch below reports the
+                ' failure.
                 If Not IsInWorkPath(strDWPATH) Then
                     Throw New UnauthorizedAccessException()
                 End If
@@ -132,8 +133,13 @@ Partial Public Class 基menu1
 
 
             Catch ex As Exception
-                '再描画された場合
-
+                Response.Clear()
+                Response.ClearHeaders()
+                Response.ContentType = "text/html"
+                Response.ContentEncoding = encSV
+                MSG_STR.Value = "ダウンロードファイルの送信に失敗しました。" & vbCrLf & vbCrLf & ex.Message
+                MSG_KBN.Value = "1"
+                Exit Sub
             End Try
         End If
 
