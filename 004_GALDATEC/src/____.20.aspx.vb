@@ -710,6 +710,7 @@ Public Class 月報削除
 
             fc_rder = OdbcKyo.ExecuteSql2(sql, -1)
             If fc_rder.HasRows Then
+                fc_rder.Read()
                 If Not (IsDBNull(fc_rder.Item("KLGET_YM"))) Then
                     sZenNG = fc_rder.Item("KLGET_YM") & "/01"
                 Else
@@ -728,9 +729,9 @@ Public Class 月報削除
                 SysLock_Get = 0
             End If
         Catch ex As Exception
-
+            SysLock_Get = 1
         Finally
-            fc_rder.Dispose()
+            If fc_rder IsNot Nothing Then fc_rder.Dispose()
             OdbcKyo.Dispose()
             OdbcKyo.Disconnect()
         End Try

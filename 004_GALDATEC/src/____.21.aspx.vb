@@ -1075,6 +1075,7 @@ Public Class 未就削除
             SQL &= ";"
             dr = db.ExecuteSql2(SQL)
             If dr.HasRows Then
+                dr.Read()
                 If IsDBNull(dr("ELNORIX_YM")) = False Then
                     ELNORIX_YM = dr("ELNORIX_YM") & "/01/01"
                 Else
@@ -1097,9 +1098,9 @@ Public Class 未就削除
             End If
 
         Catch ex As Exception
-
+            SysLock_Get = 1
         Finally
-            dr.Dispose()
+            If dr IsNot Nothing Then dr.Dispose()
             db.Dispose()
             db.Disconnect()
         End Try

@@ -1555,6 +1555,7 @@ Public Class 変決削除
             strSQL = strSQL & ";"
             rdr = db.ExecuteSql2(strSQL, -1)
             If rdr.HasRows = True Then
+                rdr.Read()
                 If IsDBNull(rdr("CHHEN_YM")) = False Then
                     ' CHHEN_YM holds a year. For example, 2024 becomes 2024/01/01, which is ≥ a
                     ' gﾈﾝﾄﾞ of 2024/01/01, so the result is 1 (locked); for gﾈﾝﾄﾞ 2025/01/01 the
@@ -1578,8 +1579,9 @@ Public Class 変決削除
             End If
 
         Catch ex As Exception
+            SysLock_Get = 1
         Finally
-            rdr.Dispose()
+            If rdr IsNot Nothing Then rdr.Dispose()
             db.Dispose()
             db.Disconnect()
         End Try

@@ -1369,6 +1369,7 @@ Public Class 事業削除
             gsqlstr = gsqlstr & ";"
             ds = db.ExecuteSql2(gsqlstr, -1)
             If ds.HasRows Then
+                ds.Read()
                 If Not IsDBNull(ds("CHJIG_YM")) Then
                     ' The stored value is given "/01/01", so 2019 becomes 2019/01/01. The period
                     ' counts as locked when that date is on or after gﾈﾝﾄﾞ.
@@ -1376,8 +1377,8 @@ Public Class 事業削除
                 Else
                     gCHJIG_YM = ""
                 End If
-                ' NULL, a value that does not parse as a date, no matching row, or any exception
-                ' all count as unlocked (0).
+                ' NULL, a value that does not parse as a date, or no matching row count as unlocked
+                ' (0); an exception counts as locked (1).
                 If Not IsDate(gCHJIG_YM) Then
                     SysLock_Get = 0
                 ElseIf Date.Parse(gCHJIG_YM) >= gﾈﾝﾄﾞ Then
@@ -1392,6 +1393,7 @@ Public Class 事業削除
             Exit Function
 
         Catch ex As Exception
+            SysLock_Get = 1
             Exit Function
         Finally
             If ds IsNot Nothing Then

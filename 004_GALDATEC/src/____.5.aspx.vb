@@ -1306,10 +1306,10 @@ Public Class 基盤削除
 
         Catch ex As Exception
             ' 異常終了時の処理
-
+            SysLock_Get = 1
         Finally
             '終了処理
-            rs.Dispose()
+            If rs IsNot Nothing Then rs.Dispose()
             db.Dispose()
             db.Disconnect()
 
