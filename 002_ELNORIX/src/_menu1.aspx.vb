@@ -82,8 +82,8 @@ Partial Public Class 未menu1
                         gken = arval(6)
                         ggap = arval(7)
                         w_doumei = arval(8)
-                        gopt2 = arval(10)
-                        gopt3 = arval(12)
+                        If arval.Length > 10 Then gopt2 = arval(10)
+                        If arval.Length > 12 Then gopt3 = arval(12)
                     End If
                     Response.Cookies("klparam").Value = Nothing
                     Response.Cookies("klparam").Expires = DateTime.Now.AddDays(-1)

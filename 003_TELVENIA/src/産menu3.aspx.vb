@@ -25,8 +25,8 @@ Partial Public Class 産menu3
                 pm.gdiv = arval(5)
                 pm.gken = arval(6)
                 pm.ggap = arval(7)
-                pm.gopt2 = arval(10)
-                pm.gopt3 = arval(12)
+                If arval.Length > 10 Then pm.gopt2 = arval(10)
+                If arval.Length > 12 Then pm.gopt3 = arval(12)
                 pm.gmenu = "産menu3.aspx"
                 Session("Param") = pm
                 Session("DSN") = "kl" & CInt(arval(8)).ToString("d3")

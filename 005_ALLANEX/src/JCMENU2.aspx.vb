@@ -72,7 +72,7 @@ Public Class JCMENU2
                         gken = CType(keywords(6), String)
                         ggap = CType(keywords(7), String)
                         strDBNO = CType(keywords(8), Integer)
-                        gopt3 = keywords(12)
+                        If keywords.Length > 12 Then gopt3 = keywords(12)
                     End If
 
 
