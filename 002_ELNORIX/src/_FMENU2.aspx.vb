@@ -912,6 +912,7 @@ Partial Public Class 未FMENU2
                 'コマンドの終了を待機
                 p.WaitForExit()
                 Dim rtc As Long = p.ExitCode()
+                p.Dispose()
 
                 'エラー
                 If rtc <> 0 Then
@@ -1062,6 +1063,7 @@ Partial Public Class 未FMENU2
             'コマンドの終了を待機
             p.WaitForExit()
             Dim rtc As Long = p.ExitCode()
+            p.Dispose()
 
             If rtc <> 0 Then
                 OutCnt += 1

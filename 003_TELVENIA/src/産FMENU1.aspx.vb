@@ -89,7 +89,9 @@ Partial Public Class 産FMENU1
                 Dim PRC As System.Diagnostics.Process = System.Diagnostics.Process.Start(Server.MapPath("./") & "/bin/LHA32.EXE",
                     """e"" ""-a1 -r2 -jp0 -c1 -m1 -n1"" """ & Path.GetFullPath(Path.Combine(PATH_Work, upName)) & """ """ & Path.GetFullPath(Path.Combine(PATH_Work, PATH_Folder1)) & """")
                 PRC.WaitForExit()
-                If PRC.ExitCode <> 0 Then
+                Dim exitCode As Long = PRC.ExitCode
+                PRC.Dispose()
+                If exitCode <> 0 Then
                     MSG_STR.Value = "読込に失敗しました。"
                     MSG_KBN.Value = "1"
                     cm.CyouLog_Put(pm.guserid, pm.gﾈﾝﾄﾞ, pm.gﾈﾝﾄﾞ, HNAME.Text, "産前産後", "データ入力：LHA解凍エラー:" & FileUp市.FileName, "")
@@ -171,8 +173,10 @@ Partial Public Class 産FMENU1
             Dim PRC As System.Diagnostics.Process = System.Diagnostics.Process.Start(Server.MapPath("./") & "/bin/LHA32.EXE",
                 """a"" ""-r1 -jp0 -c1 -m1 -n1"" """ & Path.Combine(PATH_Folder, strZIP) & """ """ & PATH_Folder & "\*.*""")
             PRC.WaitForExit()
-            If PRC.ExitCode <> 0 Then
-                MSG_STR.Value = "ファイルの圧縮に失敗しました。ERR:" & PRC.ExitCode
+            Dim exitCode As Long = PRC.ExitCode
+            PRC.Dispose()
+            If exitCode <> 0 Then
+                MSG_STR.Value = "ファイルの圧縮に失敗しました。ERR:" & exitCode
                 MSG_KBN.Value = "1"
                 Exit Sub
             End If
@@ -260,7 +264,9 @@ Partial Public Class 産FMENU1
                     Dim PRC As System.Diagnostics.Process = System.Diagnostics.Process.Start(Server.MapPath("./") & "/bin/LHA32.EXE",
                         """e"" ""-a1 -r2 -jp0 -c1 -m1 -n1"" """ & Path.GetFullPath(Path.Combine(PATH_Up, wName)) & """ """ & Path.GetFullPath(Path.Combine(PATH_Work, Folder)) & """")
                     PRC.WaitForExit()
-                    If PRC.ExitCode <> 0 Then
+                    Dim exitCode As Long = PRC.ExitCode
+                    PRC.Dispose()
+                    If exitCode <> 0 Then
                         cm.CyouLog_Put(pm.guserid, pm.gﾈﾝﾄﾞ, pm.gﾈﾝﾄﾞ, TNAME.Text, "産前産後", "データ入力：LHA解凍エラー:" & wName, "")
                         Continue For
                     End If

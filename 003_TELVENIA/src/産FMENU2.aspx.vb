@@ -54,7 +54,9 @@ Partial Public Class 産FMENU2
             Dim p As Process = Process.Start(Server.MapPath("./") & "/bin/LHA32.EXE",
                 """a"" ""-r1 -jp0 -c1 -m1 -n1"" """ & Path.Combine(gPath, gFold, LHAFile) & """ """ & Path.Combine(gPath, gFold) & "\*.*""")
             p.WaitForExit()
-            If p.ExitCode <> 0 Then Throw New Exception("ファイルの圧縮に失敗しました。")
+            Dim exitCode As Long = p.ExitCode
+            p.Dispose()
+            If exitCode <> 0 Then Throw New Exception("ファイルの圧縮に失敗しました。")
         Catch ex As Exception
             cm.CyouLog_Put(pm.guserid, HtuNo, HtuNo, TNAME.Text, "産前産後", "データ出力処理（失敗）都道府県レイアウト", "")
             MSG_STR.Value = ex.Message
@@ -89,7 +91,9 @@ Partial Public Class 産FMENU2
             Dim p As Process = Process.Start(Server.MapPath("./") & "/bin/LHA32.EXE",
                 """e"" ""-a1 -r2 -jp0 -c1 -m1 -n1"" """ & Path.GetFullPath(Path.Combine(UpDir, upName)) & """ """ & Path.GetFullPath(Path.Combine(gWorkPath, gFold1)) & """")
             p.WaitForExit()
-            If p.ExitCode <> 0 Then Throw New Exception("LHAの解凍に失敗しました。")
+            Dim exitCode As Long = p.ExitCode
+            p.Dispose()
+            If exitCode <> 0 Then Throw New Exception("LHAの解凍に失敗しました。")
             '進達情報（年度２桁,都道府県）
             Dim 進達() As String = File.ReadAllText(Path.Combine(gWorkPath, gFold1, "CSSINTAT.KEN"), Encoding.GetEncoding(932)).Split(",")
             If 進達(0) <> pm.gﾈﾝﾄﾞ.ToString("yy") OrElse 進達.Length < 2 OrElse Val(進達(1)) <> pm.gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ Then
