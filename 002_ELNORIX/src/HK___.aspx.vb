@@ -764,7 +764,7 @@ Public Class HK実行中
         Catch ex As Exception
             Throw New Exception("未AN作成 " & ex.Message, ex)
         Finally
-            dr.Dispose()
+            If dr IsNot Nothing Then dr.Dispose()
         End Try
 
     End Function
@@ -984,7 +984,7 @@ Public Class HK実行中
         Catch ex As Exception
             Throw New Exception("未様作 " & ex.Message, ex)
         Finally
-            dr.Dispose()
+            If dr IsNot Nothing Then dr.Dispose()
         End Try
 
     End Function
@@ -1040,7 +1040,7 @@ Public Class HK実行中
         Catch ex As Exception
             Throw New Exception("未様FD更 " & ex.Message, ex)
         Finally
-            dr.Dispose()
+            If dr IsNot Nothing Then dr.Dispose()
         End Try
 
 
@@ -1162,7 +1162,7 @@ Public Class HK実行中
         Catch ex As Exception
             Throw New Exception("未FPDLOG " & ex.Message, ex)
         Finally
-            dr.Dispose()
+            If dr IsNot Nothing Then dr.Dispose()
         End Try
 
     End Function
