@@ -477,10 +477,10 @@ EXITTORIKOMI:
 
     ''' <summary>
     ''' Returns the value trimmed but otherwise unchanged, so text such as "-5" or "1E3" reaches the
-    ''' SQL as written. Nothing and "" fail TryParse and throw, so an empty numeric column stops the
-    ''' whole import.
+    ''' SQL as written. Nothing and "" become null.
     ''' </summary>
     Private Shared Function 数値項目(ByVal 値 As String) As String
+        If String.IsNullOrEmpty(値) Then Return "null"
         Dim 数値 As Decimal
         If 値 Is Nothing OrElse Not Decimal.TryParse(値, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, 数値) Then
             Throw New FormatException("数値項目が不正です: " & 値)
