@@ -85,6 +85,7 @@ Public Class Part003PrefectureTests
             "INSERT INTO 県集計保険者 (nendo, tcd, hcd, div, 集計sel01) VALUES ('2024-01-01', 13, 1, 'S', 1), ('2024-01-01', 13, 2, 'S', 0);")
         Dim s = Start()
         s.Post(Part003Tests.F("処理", "処理1"), "県01")
+        SiteFixture.Execute("kl000", "UPDATE 繰入金額S SET s012 = NULL WHERE 保険者番号 = 1;")   'a blank numeric cell in CS00100.KEN
         s.Post(Nothing, "データ入出力")
         Assert.EndsWith("/産FMENU2.aspx", Part003Tests.PathOf(s))
         Dim html = s.Html
@@ -96,7 +97,7 @@ Public Class Part003PrefectureTests
         s.Html = html
         s.PostFile(Part003Tests.F("入出", "入出2"), "FileUp県", "CS202413.lzh", lzh, "事業月報保険者")
         Assert.Equal("「産前産後」データ入力処理が完了しました。", s.Value("MSG_STR"))
-        Assert.Equal("1:7.00", Q("SELECT string_agg(保険者番号 || ':' || s011, ',') FROM 繰入金額S"))
+        Assert.Equal("1:7.00,", Q("SELECT string_agg(保険者番号 || ':' || s011 || ',' || COALESCE(s012::text, ''), ';') FROM 繰入金額S"))
         Assert.Equal("1:7.00,3.00", Q("SELECT string_agg(保険者番号 || ':' || s023 || ',' || s024, ';') FROM 繰入金額表S"))
         Assert.Equal("0:7.00,3.00", Q("SELECT string_agg(保険者番号 || ':' || s123 || ',' || s124, ';') FROM 繰入金額計S"))
     End Sub
