@@ -91,9 +91,6 @@ Partial Public Class 基023F2印
             ' it is not reported as an error.
             Response.End()
 
-            'DB切り離し
-            dbICHK.Disconnect()
-            dst.Dispose()
             ds = Nothing
 
         Catch ex As Threading.ThreadAbortException
@@ -213,16 +210,11 @@ Partial Public Class 基023F2印
         ' The script is written straight into the response output instead of being registered with
         ' the page.
         Dim msg As String = "<script language=javascript>"
-        msg &= "alert('" & JsEsc(pMsg1) & "\n" & JsEsc(pMsg2) & "');"
+        msg &= "alert('" & HttpUtility.JavaScriptStringEncode(pMsg1) & "\n" & HttpUtility.JavaScriptStringEncode(pMsg2) & "');"
         msg &= "</script>"
 
         Response.Write(msg)
 
     End Sub
-
-    Private Function JsEsc(ByVal s As String) As String
-        If s Is Nothing Then Return ""
-        Return s.Replace("\", "\\").Replace("'", "\'").Replace("""", "\""").Replace(vbCr, "\r").Replace(vbLf, "\n").Replace("<", "\x3c").Replace(">", "\x3e")
-    End Function
 
 End Class

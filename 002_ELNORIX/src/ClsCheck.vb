@@ -201,7 +201,6 @@ Public Class ClsCheck
                     pRet = ""
                 End If
             End If
-            myReader.Dispose()
         Catch ex As Exception
             Throw New Exception("Refer", ex)
         Finally

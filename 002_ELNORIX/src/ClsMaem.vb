@@ -144,7 +144,6 @@ Public Class ClsMaem
                 End If
                 adoRec1.Dispose()
             Loop
-            adoRec.Dispose()
 
             MIS前 = True
             Exit Function

@@ -265,7 +265,6 @@ Partial Public Class FPDCLASSck
                 w_strsql = w_strsql & " AND 保険者番号 = 0"
                 DBC.ExecuteSql5(w_strsql)
             End If
-            DR.Dispose()
         Catch ex As Exception
             Throw New Exception("F未繰入計2 " & ex.Message, ex)
         Finally

@@ -466,7 +466,6 @@ Partial Public Class FPDCLASSck
                     Refer = ""
                 End If
             End If
-            myReader.Dispose()
 
         Catch ex As Exception
             Throw New Exception("Refer", ex)

@@ -149,7 +149,6 @@ Partial Public Class NET読選
                 End If
 
             End If
-            myReader.Dispose()
 
 
             Return v

@@ -458,7 +458,6 @@ Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Han
                 有無Y07.Text = ""
             End If
             OdbcDBA.Disconnect()
-            OdbcReader.Dispose()
         Catch ex As Exception
             JMsgBox("有無Set", ex.Message)
         Finally

@@ -396,7 +396,6 @@ Partial Public Class FPDCLASSck
                 DBC.ExecuteSql5(SQLSTR)
 
             End If
-            RDR.Dispose()
         Catch ex As Exception
             Throw New Exception("F産繰入計2 " & ex.Message, ex)
         Finally
