@@ -71,11 +71,11 @@ Partial Public Class FPDCLASSck
                         End If
                         strDel = ","
                         '請求先都道府県
-                        strSQL = strSQL & strDel & "S034 = " & 入力WK(4, iX) & "" : strDel = ","
+                        strSQL = strSQL & strDel & "S034 = " & Val(入力WK(4, iX)) & "" : strDel = ","
                         '請求先保険者
-                        strSQL = strSQL & strDel & "S035 = " & 入力WK(5, iX) & "" : strDel = ","
-                        strSQL = strSQL & strDel & "S036 = " & 入力WK(6, iX) & "" : strDel = ","
-                        strSQL = strSQL & strDel & "S037 = " & 入力WK(7, iX) & "" : strDel = ","
+                        strSQL = strSQL & strDel & "S035 = " & Val(入力WK(5, iX)) & "" : strDel = ","
+                        strSQL = strSQL & strDel & "S036 = " & Val(入力WK(6, iX)) & "" : strDel = ","
+                        strSQL = strSQL & strDel & "S037 = " & Val(入力WK(7, iX)) & "" : strDel = ","
                     End If
 
                     strSQL = strSQL & strDel & "省令8条 = '" & ワーク参照2("CONTL", "算定省令", "NENDO=" & wdt1 & " AND TCD=" & wTCD & " AND HCD=" & wHCD, 0) & "'" : strDel = ","
