@@ -412,9 +412,12 @@ Partial Public Class FPDCLASSck
                     Refer = ""
                 End If
             End If
-            CmReader.Dispose()
         Catch ex As Exception
             Throw New Exception("Refer", ex)
+        Finally
+            If CmReader IsNot Nothing Then
+                CmReader.Dispose()
+            End If
         End Try
 
         Exit Function
@@ -440,11 +443,16 @@ Partial Public Class FPDCLASSck
             CmReader = DBC.ExecuteSql2(strSQL)
             If CmReader.HasRows = True Then
                 CmReader.Read()
-                Refer2 = CmReader(0)
+                If Not CmReader.IsDBNull(0) Then
+                    Refer2 = CmReader(0)
+                End If
             End If
-            CmReader.Dispose()
         Catch ex As Exception
             Throw New Exception("Refer2 " + ex.Message, ex)
+        Finally
+            If CmReader IsNot Nothing Then
+                CmReader.Dispose()
+            End If
         End Try
         Exit Function
     End Function
@@ -517,6 +525,9 @@ Partial Public Class FPDCLASSck
         Catch ex As Exception
             Throw New Exception("Exist1 " + ex.Message, ex)
         Finally
+            If CmReader IsNot Nothing Then
+                CmReader.Dispose()
+            End If
         End Try
         Exit Function
     End Function
@@ -552,6 +563,9 @@ Partial Public Class FPDCLASSck
         Catch ex As Exception
             Throw New Exception("Exist2 " + ex.Message, ex)
         Finally
+            If CmReader IsNot Nothing Then
+                CmReader.Dispose()
+            End If
         End Try
         Exit Function
     End Function
@@ -587,6 +601,9 @@ Partial Public Class FPDCLASSck
         Catch ex As Exception
             Throw New Exception("Exist3 " + ex.Message, ex)
         Finally
+            If CmReader IsNot Nothing Then
+                CmReader.Dispose()
+            End If
         End Try
         Exit Function
     End Function
