@@ -136,6 +136,8 @@ Public Class 産02画
             Return True
 
         Catch ex As Exception
+            If rs IsNot Nothing Then rs.Dispose()
+            db.Disconnect()
             JMsgBox("Data_Set", ex.Message)
         End Try
 
