@@ -109,9 +109,6 @@ Public Class 産02印
             'レポート出力
             '---<<MOD 2017/11/10 002 納品（2）>>---START------------------------------------------------------------------------
             Dim bytes As Byte() = ReportViewer1.LocalReport.Render("PDF", Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
-            ' The rows are already rendered into bytes, so the connection is closed before
-            ' streaming.
-            dbc.Disconnect()    'ADD 2018/01/26 DB切断
             Response.ContentType = "Application/pdf"
             Response.BinaryWrite(bytes)
             ' Response.End raises ThreadAbortException. The catch below ignores it so a sent PDF
@@ -126,6 +123,8 @@ Public Class 産02印
         Catch ex As Exception
             ' Any other failure reaches the user only as a browser alert.
             JMsgBox("Page_Load", ex.Message)
+        Finally
+            dbc.Disconnect()    'ADD 2018/01/26 DB切断
         End Try
         '---<<MOD 2017/11/06 Q7-1>>---END-----------------------------------------------------------------------------------------------
     End Sub
@@ -223,7 +222,7 @@ Public Class 産02印
 
         Dim prtString As String
         prtString = "<script language=javascript>"
-        prtString &= "alert('" & pMsg1 & "\n" & pMsg2 & "');"
+        prtString &= "alert('" & HttpUtility.JavaScriptStringEncode(pMsg1) & "\n" & HttpUtility.JavaScriptStringEncode(pMsg2) & "');"
         prtString &= "</script>"
 
         Response.Write(prtString)
