@@ -130,6 +130,8 @@ Partial Class 産07画
             Rd.Dispose()
             RtnCode = True
         Catch ex As Exception
+            If Rd IsNot Nothing Then Rd.Dispose()
+            db.Disconnect()
             Call JMsgBox("Data_Set", ex.Message)
         End Try
         Return RtnCode
