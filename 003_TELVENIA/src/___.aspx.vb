@@ -96,12 +96,13 @@ Public Class 産繰印
             ' swallows so it is not shown as an error.
             Response.End()
 
-            dbCustomer.Disconnect()
             DtSet.Dispose()
             rds = Nothing
         Catch ex3 As System.Threading.ThreadAbortException
         Catch ex As Exception
             Call JMsgBox("Page_Load", ex.Message)
+        Finally
+            dbCustomer.Disconnect()
         End Try
     End Sub
 
