@@ -178,6 +178,8 @@ Public Class 産繰入金額画
             Rd.Dispose()
             Data_Set_Err = True
         Catch ex As Exception
+            If Rd IsNot Nothing Then Rd.Dispose()
+            dbaccess.Disconnect()
             Call JMsgBox("Data_Set", ex.Message)
             Exit Function
         End Try
@@ -420,7 +422,7 @@ Public Class 産繰入金額画
                 ctlTextBox = S011
             End If
         Else
-            S011.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(S011.Text))
+            S011.Text = String.Format("{0:###,###,###,##0}", CDec(S011.Text))
         End If
         'Text in textbox convert.(zenkaku text to hankaku text)
         S012.Text = StrConv(S012.Text, VbStrConv.Narrow)
@@ -433,7 +435,7 @@ Public Class 産繰入金額画
                 ctlTextBox = S012
             End If
         Else
-            S012.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(S012.Text))
+            S012.Text = String.Format("{0:###,###,###,##0}", CDec(S012.Text))
         End If
         'Text in textbox convert.(zenkaku text to hankaku text)
         S014.Text = StrConv(S014.Text, VbStrConv.Narrow)
@@ -446,7 +448,7 @@ Public Class 産繰入金額画
                 ctlTextBox = S014
             End If
         Else
-            S014.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(S014.Text))
+            S014.Text = String.Format("{0:###,###,###,##0}", CDec(S014.Text))
         End If
         'Text in textbox convert.(zenkaku text to hankaku text)
         S015.Text = StrConv(S015.Text, VbStrConv.Narrow)
@@ -459,7 +461,7 @@ Public Class 産繰入金額画
                 ctlTextBox = S015
             End If
         Else
-            S015.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(S015.Text))
+            S015.Text = String.Format("{0:###,###,###,##0}", CDec(S015.Text))
         End If
         'Text in textbox convert.(zenkaku text to hankaku text)
         S017.Text = StrConv(S017.Text, VbStrConv.Narrow)
@@ -472,7 +474,7 @@ Public Class 産繰入金額画
                 ctlTextBox = S017
             End If
         Else
-            S017.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(S017.Text))
+            S017.Text = String.Format("{0:###,###,###,##0}", CDec(S017.Text))
         End If
         'Text in textbox convert.(zenkaku text to hankaku text)
         S018.Text = StrConv(S018.Text, VbStrConv.Narrow)
@@ -485,7 +487,7 @@ Public Class 産繰入金額画
                 ctlTextBox = S018
             End If
         Else
-            S018.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(S018.Text))
+            S018.Text = String.Format("{0:###,###,###,##0}", CDec(S018.Text))
         End If
         'Text in textbox convert.(zenkaku text to hankaku text)
         S021.Text = StrConv(S021.Text, VbStrConv.Narrow)
@@ -498,7 +500,7 @@ Public Class 産繰入金額画
                 ctlTextBox = S021
             End If
         Else
-            S021.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(S021.Text))
+            S021.Text = String.Format("{0:###,###,###,##0}", CDec(S021.Text))
         End If
         'Text in textbox convert.(zenkaku text to hankaku text)
         S022.Text = StrConv(S022.Text, VbStrConv.Narrow)
@@ -511,7 +513,7 @@ Public Class 産繰入金額画
                 ctlTextBox = S022
             End If
         Else
-            S022.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(S022.Text))
+            S022.Text = String.Format("{0:###,###,###,##0}", CDec(S022.Text))
         End If
         'Text in textbox convert.(zenkaku text to hankaku text)
         S024.Text = StrConv(S024.Text, VbStrConv.Narrow)
@@ -524,7 +526,7 @@ Public Class 産繰入金額画
                 ctlTextBox = S024
             End If
         Else
-            S024.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(S024.Text))
+            S024.Text = String.Format("{0:###,###,###,##0}", CDec(S024.Text))
         End If
         'Text in textbox convert.(zenkaku text to hankaku text)
         S025.Text = StrConv(S025.Text, VbStrConv.Narrow)
@@ -537,7 +539,7 @@ Public Class 産繰入金額画
                 ctlTextBox = S025
             End If
         Else
-            S025.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(S025.Text))
+            S025.Text = String.Format("{0:###,###,###,##0}", CDec(S025.Text))
         End If
         'Text in textbox convert.(zenkaku text to hankaku text)
         S027.Text = StrConv(S027.Text, VbStrConv.Narrow)
@@ -550,7 +552,7 @@ Public Class 産繰入金額画
                 ctlTextBox = S027
             End If
         Else
-            S027.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(S027.Text))
+            S027.Text = String.Format("{0:###,###,###,##0}", CDec(S027.Text))
         End If
         'Text in textbox convert.(zenkaku text to hankaku text)
         S028.Text = StrConv(S028.Text, VbStrConv.Narrow)
@@ -563,7 +565,7 @@ Public Class 産繰入金額画
                 ctlTextBox = S028
             End If
         Else
-            S028.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(S028.Text))
+            S028.Text = String.Format("{0:###,###,###,##0}", CDec(S028.Text))
         End If
         ' Only one alert is shown per request, however many boxes failed.
         If hasErr = True Then
