@@ -97,7 +97,6 @@ Public Class 産繰入金額印
             ' Catch below takes so a finished PDF is not shown as an error.
             Response.End()
 
-            clsDataConnect.Disconnect()
             DS.Dispose()
             myRptDS = Nothing
 
@@ -105,6 +104,8 @@ Public Class 産繰入金額印
 
         Catch ex As Exception
             JMsgBox("Page_Load", ex.Message)
+        Finally
+            clsDataConnect.Disconnect()
         End Try
 
     End Sub
