@@ -184,13 +184,13 @@ Public Class ClsCommon
                 End If
             End If
 
-            myDB.Disconnect()
-            dr.Dispose()
-
         Catch thr As Exception
             Throw New Exception("Refer " & thr.Message, thr)
+        Finally
+            If dr IsNot Nothing Then dr.Dispose()
+            myDB.Disconnect()
+            myDB.Dispose()
         End Try
-        myDB.Dispose()
     End Function
 
 
@@ -225,16 +225,16 @@ Public Class ClsCommon
 
             If dr.HasRows Then
                 dr.Read()
-                Refer2 = dr(0)
+                If Not dr.IsDBNull(0) Then Refer2 = dr(0)
             End If
-
-            myDB.Disconnect()
-            dr.Dispose()
 
         Catch thr As Exception
             Throw New Exception("Refer2 " & thr.Message, thr)
+        Finally
+            If dr IsNot Nothing Then dr.Dispose()
+            myDB.Disconnect()
+            myDB.Dispose()
         End Try
-        myDB.Dispose()
     End Function
 
 
@@ -251,10 +251,9 @@ Public Class ClsCommon
         End If
         mySQL = mySQL & ";"
 
+        Dim myReader As Odbc.OdbcDataReader = Nothing
         Try
             myDB.Connect("kokuho", "kokuho", "kokuho", -1)
-
-            Dim myReader As Odbc.OdbcDataReader
 
             myReader = myDB.ExecuteSql2(mySQL, -1)
 
@@ -274,13 +273,13 @@ Public Class ClsCommon
                 End If
             End If
 
-            myDB.Disconnect()
-            myReader.Dispose()
-
         Catch thr As Exception
             Throw New Exception("Exist " & thr.Message, thr)
+        Finally
+            If myReader IsNot Nothing Then myReader.Dispose()
+            myDB.Disconnect()
+            myDB.Dispose()
         End Try
-        myDB.Dispose()
     End Function
 
 
@@ -746,20 +745,25 @@ Public Class ClsCommon
         mySQL = mySQL & ";"
 
         Try
-            myDB.Connect("kokuho", "kokuho", "kokuho", -1)
+            If pDsn = "" Then
+                myDB.Connect("kokuho", "kokuho", "kokuho", -1)
+            Else
+                myDB.Connect(pDsn, "kokuho", "kokuho", -1)
+            End If
 
             dr = myDB.ExecuteSql2(mySQL, -1)
 
             If dr.HasRows Then
                 dr.Read()
-                Refer3 = dr(0)
+                If Not dr.IsDBNull(0) Then Refer3 = dr(0)
             End If
-
-            myDB.Disconnect()
-            dr.Dispose()
 
         Catch thr As Exception
             Throw New Exception("Refer3 " & thr.Message, thr)
+        Finally
+            If dr IsNot Nothing Then dr.Dispose()
+            myDB.Disconnect()
+            myDB.Dispose()
         End Try
     End Function
 
