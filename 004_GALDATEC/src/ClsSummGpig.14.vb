@@ -255,11 +255,14 @@ Partial Public Class ClsSummGpig
                     Refer = ""
                 End If
             End If
-            r1.Dispose()
 
         Catch ex As Exception
 
             Throw New Exception("Refer " & ex.Message, ex)
+
+        Finally
+
+            If r1 IsNot Nothing Then r1.Dispose()
 
         End Try
 
@@ -318,11 +321,14 @@ Partial Public Class ClsSummGpig
                 ' result stays 0.
                 Refer2 = r1(0)
             End If
-            r1.Dispose()
 
         Catch ex As Exception
 
             Throw New Exception("Refer2 " & ex.Message, ex)
+
+        Finally
+
+            If r1 IsNot Nothing Then r1.Dispose()
 
         End Try
 
@@ -523,13 +529,14 @@ Partial Public Class ClsSummGpig
                 ' With no matching era the result stays "".
                 GetWareki = rtn & " " & num.ToString()
             End If
-            r1.Dispose()
 
         Catch ex As Exception
 
             Throw New Exception("GetWareki " & ex.Message, ex)
 
         Finally
+
+            If r1 IsNot Nothing Then r1.Dispose()
 
         End Try
 
@@ -564,13 +571,14 @@ Partial Public Class ClsSummGpig
                 ' The rest of pDate after the era year is appended unchanged.
                 GetSeireki = num.ToString() & pDate.Substring(2)
             End If
-            r1.Dispose()
 
         Catch ex As Exception
 
             Throw New Exception("GetSeireki " & ex.Message, ex)
 
         Finally
+
+            If r1 IsNot Nothing Then r1.Dispose()
 
         End Try
 
