@@ -510,7 +510,9 @@ Partial Public Class ClsSummGpig
             End If
             Throw New Exception("合_GB合 " & ex.Message, ex)
         Finally
-            R.Dispose()
+            If R IsNot Nothing Then
+                R.Dispose()
+            End If
         End Try
 
         Return Ret
