@@ -457,7 +457,7 @@ Public Class ClsUploadList
     ''' </summary>
     Private Sub LogWrite(ByVal ClassName As String, ByVal FunctionName As String, ByVal ex As Exception)
         Dim userIP As String = System.Web.HttpContext.Current.Request.UserHostAddress
-        Dim brauzer As String = Request.Browser.Browser + Request.Browser.Version
+        Dim brauzer As String = If(Request Is Nothing, String.Empty, Request.Browser.Browser + Request.Browser.Version)
         Dim sesid As String = String.Empty
         Dim user As String = String.Empty
         Dim fmt As String = "USERIP={0} BROWSER={1} SSID={2} USER={3} {4}_{5}  {6}: {7}"
@@ -472,7 +472,7 @@ Public Class ClsUploadList
     ''' </summary>
     Private Sub LogWrite(ByVal ClassName As String, ByVal FunctionName As String, ByVal Msg As String)
         Dim userIP As String = System.Web.HttpContext.Current.Request.UserHostAddress
-        Dim brauzer As String = Request.Browser.Browser + Request.Browser.Version
+        Dim brauzer As String = If(Request Is Nothing, String.Empty, Request.Browser.Browser + Request.Browser.Version)
         Dim sesid As String = String.Empty
         Dim user As String = String.Empty
         Dim fmt As String = "USERIP={0} BROWSER={1} SSID={2} USER={3} {4}_{5}  {6}"
