@@ -516,9 +516,8 @@ Partial Public Class GanClass
                     SQLstr = ""
                     SQLstr += "UPDATE 状況県F"
                     SQLstr += "   SET 保険者F = "
-                    ' This test has no TUKI, so a 'G' row for the prefecture in any month
-                    ' satisfies it.
-                    If Exist(1, "状況F", "TUKI", "TCD=" & dr("TCD") & " And DIV='G'") Then
+                    ' This test needs a 'G' row for the prefecture in this same month.
+                    If Exist(1, "状況F", "TUKI", "TUKI = '" & dr("TUKI") & "' And TCD=" & dr("TCD") & " And DIV='G'") Then
                         ' If 状況WK has no rows at all for this month and prefecture, this test is
                         ' false, and the row counts as fully printed.
                         If Exist(1, "状況WK", "印刷F", "TUKI = '" & dr("TUKI") & "' And TCD=" & dr("TCD") & " AND 印刷F=0") Then
@@ -533,7 +532,7 @@ Partial Public Class GanClass
 
                     SQLstr += "      ,集計F = "
                     ' 集計F uses the same two tests as 保険者F, so the two always end up equal.
-                    If Exist(1, "状況F", "TUKI", "TCD=" & dr("TCD") & " And DIV='G'") Then
+                    If Exist(1, "状況F", "TUKI", "TUKI = '" & dr("TUKI") & "' And TCD=" & dr("TCD") & " And DIV='G'") Then
                         If Exist(1, "状況WK", "印刷F", "TUKI = '" & dr("TUKI") & "' And TCD=" & dr("TCD") & " AND 印刷F=0") Then
                             SQLstr += "0"
                         Else
