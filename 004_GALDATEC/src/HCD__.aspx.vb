@@ -106,10 +106,11 @@ Public Class HCD選択
                 hs.hsPage = 0
                 Call Gamen_Set(1)
             End If
-            sqlcm.Disconnect()
-            Rd.Dispose()
         Catch ex As Exception
             Call JMsgBox(NameOf(Data_Set), ex.Message)
+        Finally
+            If Rd IsNot Nothing Then Rd.Dispose()
+            sqlcm.Disconnect()
         End Try
         Return True
 
@@ -197,10 +198,11 @@ Public Class HCD選択
                 Loop
             End If
 
-            sqlcm.Disconnect()
-            Rd.Dispose()
         Catch ex As Exception
             Call JMsgBox(NameOf(Data_Insert), ex.Message)
+        Finally
+            If Rd IsNot Nothing Then Rd.Dispose()
+            sqlcm.Disconnect()
         End Try
         Return bRtn
 
@@ -330,10 +332,11 @@ Public Class HCD選択
         Try
             sqlcm.Connect("kokuho", "kokuho", "kokuho", -1)
             sqlcm.ExecuteSql(state, -1)
-            sqlcm.Disconnect()
             bRtn = True
         Catch ex As Exception
             Throw New Exception(NameOf(Data_Delete), ex)
+        Finally
+            sqlcm.Disconnect()
         End Try
         Return bRtn
 
