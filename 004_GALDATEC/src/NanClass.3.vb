@@ -99,13 +99,13 @@ Partial Public Class NanClass
                     db.ExecuteSql5(sqlCommand, -1)
                 End While
             End If
-            dbDataReader.Dispose()
 
         Catch ex As Exception
             ' The method name is prefixed and the original exception kept as the inner exception.
             Throw New Exception("NS削1 " & ex.Message, ex)
         Finally
             ' Runs on success and on failure, including when Connect itself throws.
+            If dbDataReader IsNot Nothing Then dbDataReader.Dispose()
             db.Disconnect()
         End Try
         Return True
