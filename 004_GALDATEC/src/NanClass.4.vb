@@ -227,7 +227,6 @@ Partial Public Class NanClass
                     Db.ExecuteSql5(SQL, -1)
                 Loop
             End If
-            OdbcReader.Dispose()
 
         Catch ex As Exception
             ' Failures are rethrown with the method name prefixed and the original exception kept
@@ -235,7 +234,7 @@ Partial Public Class NanClass
             Throw New Exception("NS削1 " & ex.Message, ex)
 
         Finally
-
+            If OdbcReader IsNot Nothing Then OdbcReader.Dispose()
         End Try
 
         ' This is reached only when nothing threw, including when no rows matched, so the result
