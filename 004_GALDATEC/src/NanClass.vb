@@ -430,7 +430,6 @@ Partial Public Class NanClass
 
             End If
 
-            wReader.Dispose()
 
 
         Catch ex As Exception
@@ -440,6 +439,7 @@ Partial Public Class NanClass
             Throw New Exception("NANFD作 " & ex.Message, ex)
         Finally
             ' Disconnect runs whether or not an error occurred.
+            If wReader IsNot Nothing Then wReader.Dispose()
             db.Disconnect()
         End Try
 
