@@ -200,12 +200,11 @@ Public Class SMST2
             ' ordered by SCD and then DIV, and that order decides which slot each row lands in.
             Call GAMEN_DISP(Db, rd, TCD, HCD)
 
-            rd.Dispose()
-
         Catch ex As Exception
             '例外が発生した時の処理
             Throw New Exception(THIS_PROC_NAME & " " & ex.Message, ex)
         Finally
+            If rd IsNot Nothing Then rd.Dispose()
             '切断
             If wf = True Then Db.Disconnect()                   'Odbc
         End Try
@@ -240,6 +239,7 @@ Public Class SMST2
             sql += "           AND SCD=" & SCD & " AND DIV='" & DIV & "')"
             sql += " ORDER BY HCD ASC"
 
+            If rd IsNot Nothing Then rd.Close()
             rd = Db.ExecuteSql2(sql, -1) 'Odbc
 
             SMST_RD = True
@@ -367,6 +367,7 @@ Public Class SMST2
         Catch ex As Exception
             Throw New Exception(THIS_PROC_NAME & ex.Message, ex)
         Finally
+            If rd IsNot Nothing Then rd.Close()
         End Try
 
     End Function
