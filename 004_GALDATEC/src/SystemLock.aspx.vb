@@ -180,8 +180,10 @@ Public Class システムロック
                     SQLtxt += ";"
                     OdbcDT2 = OdbcDB.ExecuteSql2(SQLtxt, -1)
                     If OdbcDT2.HasRows = True Then
+                        OdbcDT2.Read()
                         ckhnm = OdbcDT2("tb1_HNM")
                     End If
+                    OdbcDT2.Dispose()
 
                     SQLtxt = ""
                     SQLtxt += " select"
@@ -259,9 +261,8 @@ Public Class システムロック
                         SQLtxt += ");"
                         OdbcDB2.ExecuteSql(SQLtxt, -1)
                     End If
+                    OdbcDT3.Dispose()
                 Loop
-                OdbcDT2.Dispose()
-                OdbcDT3.Dispose()
             End If
 
             ' This runs after the loop, so only rows whose insurer has no KLUSER row are removed.
@@ -276,7 +277,9 @@ Public Class システムロック
         Catch ex As Exception
             JMsgBox("Data_Create", ex.Message)
         Finally
-            OdbcDT.Dispose()
+            If OdbcDT2 IsNot Nothing Then OdbcDT2.Dispose()
+            If OdbcDT3 IsNot Nothing Then OdbcDT3.Dispose()
+            If OdbcDT IsNot Nothing Then OdbcDT.Dispose()
             OdbcDB.Dispose()
             OdbcDB2.Dispose()
 
@@ -372,7 +375,7 @@ Public Class システムロック
         Catch ex As Exception
             JMsgBox("Data_Create", ex.Message)
         Finally
-            OdbcDT.Dispose()
+            If OdbcDT IsNot Nothing Then OdbcDT.Dispose()
             OdbcDB2.Disconnect()
         End Try
 
