@@ -422,9 +422,9 @@ Public Class clsHMNT
                     End If
 
                     If .eflg(3) Then
-                        nm.Style.Item("background-color") = "red"
+                        dv.Style.Item("background-color") = "red"
                     Else
-                        nm.Style.Item("background-color") = "#FFFFFF"
+                        dv.Style.Item("background-color") = "#FFFFFF"
                     End If
 
                     Dim Zkm As CheckBox = CType(Page.FindControl("ZKM" & J.ToString("00")), CheckBox)
@@ -437,9 +437,9 @@ Public Class clsHMNT
                     End If
 
                     If .eflg(4) Then
-                        nm.Style.Item("background-color") = "red"
+                        Zkm.Style.Item("background-color") = "red"
                     Else
-                        nm.Style.Item("background-color") = "#FFFFFF"
+                        Zkm.Style.Item("background-color") = "#FFFFFF"
                     End If
                     ' Disabled unless the row has a code that validateZkmCheckBoxEnable accepts.
                     Zkm.Enabled = False
@@ -507,9 +507,9 @@ Public Class clsHMNT
                     End If
 
                     If .eflg(9) Then
-                        add2.Style.Item("background-color") = "red"
+                        oldkbn.Style.Item("background-color") = "red"
                     Else
-                        add2.Style.Item("background-color") = "#FFFFFF"
+                        oldkbn.Style.Item("background-color") = "#FFFFFF"
                     End If
 
                     old = CType(Page.FindControl("OLDHCD" & J.ToString("00")), TextBox)
@@ -556,9 +556,9 @@ Public Class clsHMNT
                     End If
 
                     If .eflg(12) Then
-                        de.Style.Item("background-color") = "red"
+                        koukbn.Style.Item("background-color") = "red"
                     Else
-                        de.Style.Item("background-color") = "#FFFFFF"
+                        koukbn.Style.Item("background-color") = "#FFFFFF"
                     End If
 
                 End With
@@ -1228,7 +1228,7 @@ Public Class clsHMNT
                         M = (Integer.Parse(NOW_PAGE.Value) - 1) * 12 + I - 2
 
                         '' 挿入場所から見つけた行まで全て一行ずつ下げる
-                        For K = J + 1 To M + 1 Step -1
+                        For K = J + 1 To M + 2 Step -1
                             ' M + 1 is the array index of the checked row; e.g. page 2, row 3
                             ' gives M = 13 and index 14. Copying from the bottom up moves indices
                             ' M+1..J to M+2..J+1 without overwriting an entry still to be moved.
@@ -1310,9 +1310,10 @@ Public Class clsHMNT
                         Next
 
                         H_BUF(M + 2).Initialize()
-                        ' Structure assignment copies the fields. The copy and its source share
-                        ' one eflg array until either is reinitialized.
+                        ' Structure assignment copies the fields. The copy then gets its own
+                        ' eflg array so the two rows keep separate marks.
                         H_BUF(M + 2) = H_BUF(M + 1)
+                        H_BUF(M + 2).eflg = CType(H_BUF(M + 1).eflg.Clone(), Boolean())
 
                         DEL.Checked = False
 
