@@ -115,7 +115,12 @@ Public Class 合算MENU
         Dim sSql As String
         Call Data_Clear()
         If HCD.Text <> "" Then
-            gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ = CInt(HCD.Text)
+            Try
+                gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ = CInt(HCD.Text)
+            Catch ex As Exception When TypeOf ex Is InvalidCastException OrElse TypeOf ex Is OverflowException
+                JMsgBox("エラー", "合算先の保険者番号に誤りがあります！")
+                Exit Sub
+            End Try
             ' Reformats to three digits, so "7" is shown and queried as "007".
             HCD.Text = gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ.ToString("000")
 
