@@ -128,6 +128,8 @@ Partial Public Class 給付率2
             CN.Disconnect()
             Rd.Dispose()
         Catch ex As Exception
+            If Rd IsNot Nothing Then Rd.Dispose()
+            CN.Disconnect()
             Call JMsgBox("Data_Set", ex.Message)
         End Try
 
