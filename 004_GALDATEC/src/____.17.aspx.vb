@@ -89,7 +89,7 @@ Partial Public Class 実績削除
                 ' end of the iteration.
                 dr1 = db.ExecuteSql2(strSQL, -1)
                 ' その１　実績有無表に処理年度のデータがある場合
-                If dr1.HasRows Then
+                If dr1.HasRows AndAlso dr1.Read Then
                     ' Only insurers that already have a 実績有無表 row for the year reach the checks
                     ' and the update. No row is inserted here, so an insurer without one is passed
                     ' over and gets no record. MaxTCD counts the insurers handled this way.
@@ -1483,7 +1483,8 @@ Partial Public Class 実績削除
             Throw New Exception(String.Format("{0} {1}", MethodName, ex.Message), ex)
 
         Finally
-
+            If dr1 IsNot Nothing Then dr1.Dispose()
+            If dr IsNot Nothing Then dr.Dispose()
         End Try
 
 
