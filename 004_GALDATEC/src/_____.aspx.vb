@@ -325,7 +325,7 @@ Public Class 賦課限度画
                     End If
                 End If
                 ' Normalises DIV to a whole number, e.g. "3.6" becomes "4".
-                obj.Text = String.Format("{0:0}", Decimal.Parse(obj.Text))
+                obj.Text = String.Format("{0:0}", CDec(obj.Text))
             End If
             obj = Nothing
 
@@ -341,7 +341,7 @@ Public Class 賦課限度画
                 End If
                 ' Same grouping as Gamen_Set, so a re-displayed page and the update parser agree
                 ' on one form.
-                obj.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(obj.Text))
+                obj.Text = String.Format("{0:###,###,###,##0}", CDec(obj.Text))
             End If
         Next
 
