@@ -104,10 +104,9 @@ Public Class 入力制御調交
         g有無23F = Convert.ToInt32(cm.Refer2("基様式選択表", "Y023F", "NENDO = '" & gﾈﾝﾄﾞ & "' And TCD = " & gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ & " And HCD = " & gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ, ""))
         g有無23FN = Convert.ToInt32(cm.Refer2("基様式選択表", "Y023FN", "NENDO = '" & gﾈﾝﾄﾞ & "' And TCD = " & gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ & " And HCD = " & gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ, ""))
 
-        ' The list is built once per visit and kept in Session, so postbacks reuse the entries
-        ' chosen by the g有無 values of the first load. Both buttons remove the key so the next
-        ' visit rebuilds it.
-        If Session("UpdateTableInfoTbl") Is Nothing Then
+        ' The list is built on each first load and kept in Session, so postbacks reuse the
+        ' entries chosen by the g有無 values of that load.
+        If Not IsPostBack OrElse Session("UpdateTableInfoTbl") Is Nothing Then
             With UpdateTableInfoTbl
                 .Clear()
                 .Add(New ControlTargetTableInfo("FlagR1C1", 1, "様式第２－１号", "様式2H", "入力フラグ"))
@@ -380,6 +379,7 @@ Public Class 入力制御調交
                 Next
             End If
 
+            rd.Close()
             rd = ODBC.ExecuteSql2(sql_Set_Jg, -1)
 
             If rd.HasRows = True Then
@@ -394,6 +394,7 @@ Public Class 入力制御調交
                 Next
             End If
 
+            rd.Close()
             rd = ODBC.ExecuteSql2(sql_Set_Hk, -1)
 
             If rd.HasRows = True Then
@@ -551,6 +552,7 @@ Public Class 入力制御調交
                 If name.Equals("様式Y12") Then
                     Dim upd_count As Integer = 0
                     For Each ctlinfo In UpdateTableInfoTbl.Where(Function(x) x._TableNames = name)
+                        sbSQL.Clear()
                         sbSQL.Append(String.Format("Update {0} Set updchk = '{1}'", name, gupdchk(0)))
                         flg = If(CType(Me.Page.FindControl(ctlinfo._Id), System.Web.UI.WebControls.CheckBox).Checked, 1, 0)
                         sbSQL.Append(String.Format(", {0} = {1}", ctlinfo._TableItem, flg.ToString))
@@ -1000,7 +1002,7 @@ Public Class 入力制御調交
 
         If Gamen_Check() = True Then
 
-            Data_Update()
+            If Data_Update() = False Then Exit Sub
 
             キャンセルボタン.OnClientClick = ""
 
