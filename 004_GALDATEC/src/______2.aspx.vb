@@ -105,7 +105,7 @@ Public Class 入力制御調交2
 
         ' Because the list is cached, presence flags read on later postbacks do not change which
         ' appendix rows are included until the session entry is removed.
-        If Session("UpdateTableInfoTbl") Is Nothing Then
+        If Session("UpdateTableInfoTbl") Is Nothing OrElse IsPostBack = False Then
             UpdateTableInfoTbl.Clear()
             UpdateTableInfoTbl.Add(New ControlTargetTableInfo("FlagR1C1", 1, "様式第２－１号", "様式2H", "入力フラグ"))
             UpdateTableInfoTbl.Add(New ControlTargetTableInfo("FlagR1C2", 1, "様式第２－１号", "様式2H", "入力フラグ２"))
@@ -385,6 +385,7 @@ Public Class 入力制御調交2
             End If
 
             'SQL実行
+            myDr.Dispose()
             myDr = cn.ExecuteSql2(strSql1, -1)
             If myDr.HasRows Then
                 ' One row per 区分; each sets at most one checkbox.
@@ -400,6 +401,7 @@ Public Class 入力制御調交2
             End If
 
             'SQL実行
+            myDr.Dispose()
             myDr = cn.ExecuteSql2(strSql2, -1)
 
             ' 様式Z is the base of this query, so without a 様式Z row the whole group is locked even
@@ -454,7 +456,7 @@ Public Class 入力制御調交2
             'テーブル名を格納するSQL用リストに詰める
             Dim sqlParams As New List(Of String)
 
-            For Each UpdateTableInfoElement As ControlTargetTableInfo In UpdateTableInfoTbl.Where(Function(x) x._YoshikiName.Contains("様式第２"))
+            For Each UpdateTableInfoElement As ControlTargetTableInfo In UpdateTableInfoTbl.Where(Function(x) x._YoshikiName.Contains("様式第２") And CType(Page.FindControl(x._Id), CheckBox).Enabled)
                 sqlParams.Add(UpdateTableInfoElement._TableNames)
             Next
 
@@ -485,8 +487,8 @@ Public Class 入力制御調交2
 
                 'UpdateTableInfoTblに登録されている更新制御対象項目を取り出してSet句を作成     
                 For Each ItemToBeRegisterd In UpdateTableInfoTbl.Where(Function(x) x._TableNames = TableItem)
-                    ' Checked writes 1 and unchecked 0. In these first two phases, locked boxes
-                    ' are written with whatever state they hold.
+                    ' Checked writes 1 and unchecked 0. Locked 様式第２ boxes were left out above, so
+                    ' their tables keep the flags already stored.
                     nUpdateFlag = IIf(CType(Page.FindControl(ItemToBeRegisterd._Id), CheckBox).Checked, 1, 0)
                     sql.Append(String.Format(", {0} = {1}", ItemToBeRegisterd._TableItem, nUpdateFlag.ToString))
                 Next
@@ -1008,9 +1010,10 @@ Public Class 入力制御調交2
         ' this request still uses the copy loaded in Page_Load.
         Session.Remove("UpdateTableInfoTbl")
         If Gamen_Check() Then
-            Call Data_Update()
-            キャンセルボタン.OnClientClick = ""
-            Response.Redirect("補助MENU.aspx")
+            If Data_Update() Then
+                キャンセルボタン.OnClientClick = ""
+                Response.Redirect("補助MENU.aspx")
+            End If
         End If
         Exit Sub
     End Sub
