@@ -149,7 +149,6 @@ Public Class 補正係数設定印刷
         sql += String.Format("Select '別表第６' as Format, * From 別表06 Where NENDO = '{0}' And DIV = '{1}'", gﾈﾝﾄﾞ, gdiv)
         sql += " Union All"
         sql += String.Format(" Select '別表第７' as Format, * From 別表07 Where NENDO = '{0}' And DIV = '{1}'", gﾈﾝﾄﾞ, gdiv)
-        sql += "Order By FORMAT, DIV, SH, 区分"
         sql += " )"
 
         '------------------------------------------------------
@@ -167,6 +166,7 @@ Public Class 補正係数設定印刷
             sql += String.Format(" Left Join GENGO as gm1 On gm1.SDATE <= '{0}' AND gm1.EDATE >= '{1}'", gﾈﾝﾄﾞ.ToString("yyyyMMdd"), gﾈﾝﾄﾞ.ToString("yyyyMMdd"))
         End If
 
+        sql += " Order By FORMAT, DIV, SH, 区分"
         sql += ";"
 
         Return sql
