@@ -814,9 +814,9 @@ Public Class システムロック一覧
             戻る = btnEnd
 
         Catch ex As Exception
-
+            JMsgBox("データ取得エラー", ex.Message)
         Finally
-            Odr.Dispose()
+            If Odr IsNot Nothing Then Odr.Dispose()
             OdbcDb.Disconnect()
         End Try
 
