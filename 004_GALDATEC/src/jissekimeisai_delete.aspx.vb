@@ -531,7 +531,7 @@ Partial Public Class 実績削除
 
             If pDate = "" Then
 
-                Return CDate(rtn)
+                Return Nothing
 
             End If
 
@@ -656,7 +656,7 @@ Partial Public Class 実績削除
 
                 rt = db.ExecuteSql2(q取得状況, -1)
 
-                If rt.HasRows Then
+                If rt.Read Then
 
                     qCountS = qCountS + 1
                     Dim f県状況OK As Boolean = ValidateCheckState(gNENDO, gTCD, gHCD)
@@ -734,6 +734,9 @@ Partial Public Class 実績削除
             Throw New Exception(String.Format("{0} {1}", ProcName, ex.Message), ex)
 
         Finally
+
+            If rt IsNot Nothing Then rt.Dispose()
+            If rs IsNot Nothing Then rs.Dispose()
 
         End Try
 
