@@ -123,8 +123,10 @@ Partial Public Class ClsCommon
             dR.Dispose()
         Catch ex As Exception
             Throw New Exception("Refer " & ex.Message, ex)
+        Finally
+            If dR IsNot Nothing Then dR.Dispose()
+            oDB.Dispose()
         End Try
-        oDB.Dispose()
     End Function
 
     ''' <summary>
@@ -169,8 +171,10 @@ Partial Public Class ClsCommon
             dR.Dispose()
         Catch ex As Exception
             Throw New Exception("Refer2 " & ex.Message, ex)
+        Finally
+            If dR IsNot Nothing Then dR.Dispose()
+            oDB.Dispose()
         End Try
-        oDB.Dispose()
     End Function
 
     ''' <summary>
@@ -214,8 +218,10 @@ Partial Public Class ClsCommon
             miOpRs.Dispose()
         Catch ex As Exception
             Throw New Exception("Exist " & ex.Message, ex)
+        Finally
+            If miOpRs IsNot Nothing Then miOpRs.Dispose()
+            oDB.Dispose()
         End Try
-        oDB.Dispose()
     End Function
 
     Public Function Exist(ByVal pKbn As Integer, ByVal pData As Long, ByVal pTable As String, ByVal pItem As String, Optional ByVal pCond As String = "") As Boolean
@@ -583,16 +589,23 @@ Partial Public Class ClsCommon
         End If
         cmdText += ";"
         Try
-            oDB.Connect("kokuho", "kokuho", "kokuho", -1)
+            If pDsn = "" Then
+                oDB.Connect("kokuho", "kokuho", "kokuho", -1)
+            Else
+                oDB.Connect(pDsn, "kokuho", "kokuho", -1)
+            End If
             dR = oDB.ExecuteSql2(cmdText, -1)
             If dR.HasRows Then
                 dR.Read()
-                Refer3 = CDec(dR(0))
+                If Not dR.IsDBNull(0) Then Refer3 = CDec(dR(0))
             End If
             oDB.Disconnect()
             dR.Dispose()
         Catch ex As Exception
             Throw New Exception("Refer3 " & ex.Message, ex)
+        Finally
+            If dR IsNot Nothing Then dR.Dispose()
+            oDB.Dispose()
         End Try
     End Function
 
