@@ -108,15 +108,18 @@ Public Class ClsPrintJT
                 ' Every page of each input is copied and the input file is then deleted, so this
                 ' call consumes its inputs.
                 Dim reader As New PdfReader(pPdf(i))
-                For page As Integer = 1 To reader.NumberOfPages
-                    Dim Page1 As PdfImportedPage = writer.GetImportedPage(reader, page)
-                    writer.AddPage(Page1)
-                Next
-                If IsNothing(reader.AcroForm) = False Then
-                    writer.CopyAcroForm(reader)
+                Try
+                    For page As Integer = 1 To reader.NumberOfPages
+                        Dim Page1 As PdfImportedPage = writer.GetImportedPage(reader, page)
+                        writer.AddPage(Page1)
+                    Next
+                    If IsNothing(reader.AcroForm) = False Then
+                        writer.CopyAcroForm(reader)
+                    End If
+                Finally
                     reader.Close()
                     reader = Nothing
-                End If
+                End Try
 
                 '削除
                 System.IO.File.Delete(pPdf(i))
