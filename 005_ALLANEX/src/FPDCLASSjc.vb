@@ -130,7 +130,7 @@ Public Class FPDCLASSjc
             Throw New Exception("GetWareki " & ex.Message, ex)
         Finally
 
-            myreader.Dispose()
+            If myreader IsNot Nothing Then myreader.Dispose()
         End Try
     End Function
     Public Function GetWarekiYM(pDate As String) As String
@@ -202,7 +202,7 @@ Public Class FPDCLASSjc
                 YY = YY.Substring(0, 4)
                 YY = (Integer.Parse(pDate.Substring(0, 4)) - Integer.Parse(YY) + 1)
                 retstr = FMT_YMD
-                retstr = retstr.Replace("gg", WAREKI)
+                retstr = retstr.Replace("GG", WAREKI)
                 retstr = retstr.Replace("JJ", Val(YY).ToString("00"))
                 retstr = retstr.Replace("MM", wymd.Substring(4, 2))
                 retstr = retstr.Replace("DD", wymd.Substring(6, 2))
@@ -231,8 +231,8 @@ Public Class FPDCLASSjc
 
     ''' <summary>
     ''' Returns the index of the first SAKI entry whose KEY_ITEM fields equal those of entry
-    ''' MOTO_POS in MOTO, or -1 if none does. Both arrays are indexed here with the entry first and
-    ''' the field second.
+    ''' MOTO_POS in MOTO, or -1 if none does. Both arrays are indexed here with the field first and
+    ''' the entry second.
     ''' </summary>
     Public Function HYOU_SEARCH_FPD(ByVal MOTO As String, ByVal MOTO_POS As Integer _
                                     , ByVal SAKI As String _
@@ -312,12 +312,12 @@ Public Class FPDCLASSjc
 
             POS_CNT1 = -1
 
-            For ix = 0 To WK2.GetLength(0) - 1
+            For ix = 0 To WK2.GetLength(1) - 1
                 KEY_FLG = ""
                 ' POS_CNT2 is the number of keys found in SAKI minus one. If none was found, this
                 ' loop does not run and the result stays -1.
                 For ix2 = 0 To POS_CNT2
-                    If WK2(ix, ARY2(ix2)) <> WK1(MOTO_POS, ARY1(ix2)) Then
+                    If WK2(ARY2(ix2), ix) <> WK1(ARY1(ix2), MOTO_POS) Then
                         KEY_FLG = ""
                         Exit For
                     Else
@@ -439,6 +439,7 @@ Public Class FPDCLASSjc
             myreader.Dispose()
 
         Catch ex As Exception
+            If myreader IsNot Nothing Then myreader.Dispose()
             ' The message holds only "Refer". The cause is in InnerException.
             Throw New Exception("Refer", ex)
         End Try
@@ -1603,9 +1604,9 @@ Public Class FPDCLASSjc
                     ' And does not short-circuit, so the in-memory SEL lookup runs even for rows
                     ' of another year. gﾈﾝﾄﾞ must arrive as the year with "/01/01" in this format.
                     ' "/" in a custom format is the current culture's date separator. ワーク参照2
-                    ' returns text, which is compared here with the number 1.
+                    ' returns text, which Val turns into a number for the comparison with 1.
                     If Date.Parse(JCY01FWI(0, cnt) & "/" & "01" & "/" & "01").ToString("yyyy/MM/dd") = gﾈﾝﾄﾞ And
-                        ワーク参照2("保険者マスタ", "SEL", "TCD=" & JCY01FWI(1, cnt) & " AND HCD=" & JCY01FWI(2, cnt), 1) = 1 Then
+                        Val(ワーク参照2("保険者マスタ", "SEL", "TCD=" & JCY01FWI(1, cnt) & " AND HCD=" & JCY01FWI(2, cnt), 1)) = 1 Then
                         '対象年度であれば
                         '------------------------------------------------------------------
                         ws_TCD = Val(JCY01FWI(1, cnt)).ToString("00")
