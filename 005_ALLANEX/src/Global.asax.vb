@@ -40,11 +40,15 @@ Public Class Global_asax
         Dim uid As String = ""
         Dim cc As New ClsCommon
 
-        If Not Session("USERID") Is Nothing Then
-            uid = CStr(Session("USERID"))
+        Dim ssid As String = ""
+        If Not Context.Session Is Nothing Then
+            ssid = Context.Session.SessionID
+            If Not Context.Session("USERID") Is Nothing Then
+                uid = CStr(Context.Session("USERID"))
+            End If
         End If
 
-        msg = "USERIP=" & uip & " BROWSER=" & brs & " SSID=" & Session.SessionID & " USER=" & uid
+        msg = "USERIP=" & uip & " BROWSER=" & brs & " SSID=" & ssid & " USER=" & uid
         msg = msg & "ERROR=" & er.Source & ":" & er.TargetSite.ToString() & ":" & er.Message
 
         cc.LogWrite(msg)
