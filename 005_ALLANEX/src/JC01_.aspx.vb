@@ -100,14 +100,15 @@ Public Class JC01印
             ' is not followed by an error alert.
             Response.End()
 
-            'DB切断
-            dbAccess.Disconnect()
             dsConsent.Dispose()
             reportDataSource = Nothing
 
         Catch ex As Threading.ThreadAbortException
         Catch ex As Exception
             JMsgBox("Page_Load", ex.Message)
+        Finally
+            'DB切断
+            dbAccess.Disconnect()
         End Try
 
     End Sub
@@ -296,7 +297,7 @@ Public Class JC01印
     ''' </summary>
     Private Sub JMsgBox(ByVal pMsg1 As String, ByVal pMsg2 As String)
         Dim tmpMsg As String = "<script language=javascript>"
-        tmpMsg = tmpMsg & "alert('" & pMsg1 & "\n" & pMsg2 & "');"
+        tmpMsg = tmpMsg & "alert('" & HttpUtility.JavaScriptStringEncode(pMsg1) & "\n" & HttpUtility.JavaScriptStringEncode(pMsg2) & "');"
         tmpMsg = tmpMsg & "</script>"
         Response.Write(tmpMsg)
     End Sub
