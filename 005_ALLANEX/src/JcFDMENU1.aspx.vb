@@ -624,7 +624,7 @@ Public Class JcFDMENU1
             End If
 
         Catch ex As Exception
-            cm.Log_Put(userid.Value, 年度_SV.Value, 年度_SV.Value, HNAME.Text, "実態調査", "データ入力処理（失敗）", "")
+            cm.Log_Put(userid.Value, 年度_SV.Value, 年度_SV.Value, TNAME.Text, "実態調査", "データ入力処理（失敗）", "")
 
             ' Rollback runs only while the transaction is still open. After the commit above, a
             ' failure is logged and shown, but nothing is undone.
@@ -764,6 +764,9 @@ Public Class JcFDMENU1
 
         Try
             'SELECT条件分=====================================================
+            If FD.JCY01FWI Is Nothing Then
+                Return False
+            End If
             For i As Integer = 0 To FD.JCY01FWI.GetLength(1) - 1
                 wTCD = Val(FD.JCY01FWI(1, i))
                 wHCD = Val(FD.JCY01FWI(2, i))
