@@ -234,12 +234,19 @@ Public Class KLMENU
                     Dim msgID As String = "USERIP=" & stIP & " BROWSER=" & browser_info & " SSID=" & Session.SessionID & " USER=" & stUserId
                     cm.LogWrite(msgID & " KLMENU_Page_Load  " & ex.Source & ":" & ex.TargetSite.ToString & ":" & ex.Message)
                     JMsgBox("Page_Load", ex.Message)
+                    If ﾄﾞﾗｲﾊﾞ IsNot Nothing Then ﾄﾞﾗｲﾊﾞ.Dispose()
+                    If pm.gken = "1" Or pm.ggap = "1" Then db.Disconnect()
                 End Try
 
             End If
 
         Catch ex As ThreadAbortException
         Catch ex As NullReferenceException
+            Dim stIP As String = HttpContext.Current.Request.UserHostAddress
+            Dim browser_info As String = Request.Browser.Browser + Request.Browser.Version
+            Dim msgID As String = "USERIP=" & stIP & " BROWSER=" & browser_info & " SSID=" & Session.SessionID & " USER=" & stUserId
+            cm.LogWrite(msgID & " KLMENU_Page_Load  " & ex.Source & ":" & ex.Message)
+            JMsgBox("Page_Load", ex.Message)
         Catch ex As Exception
             Dim stIP As String = HttpContext.Current.Request.UserHostAddress
             Dim browser_info As String = Request.Browser.Browser + Request.Browser.Version
@@ -299,6 +306,8 @@ Public Class KLMENU
                 ﾄﾞﾗｲﾊﾞ_.Read()
             Else
                 JMsgBox("Btn_Ctl", "ユーザテーブルが読み込めません。")
+                db.Disconnect()
+                ﾄﾞﾗｲﾊﾞ_.Dispose()
                 Exit Sub
             End If
 
@@ -309,6 +318,9 @@ Public Class KLMENU
                 ﾄﾞﾗｲﾊﾞ.Read()
             Else
                 JMsgBox("Btn_Ctl", "年度テーブルが読み込めません。")
+                db.Disconnect()
+                ﾄﾞﾗｲﾊﾞ_.Dispose()
+                ﾄﾞﾗｲﾊﾞ.Dispose()
                 Exit Sub
             End If
 
@@ -441,6 +453,9 @@ Public Class KLMENU
             Dim msgID As String = "USERIP=" & stIP & " BROWSER=" & browser_info & " SSID=" & Session.SessionID & " USER=" & stUserId
             cm.LogWrite(msgID & " Btn_Ctl  " & ex.Source & ":" & ex.TargetSite.ToString & ":" & ex.Message)
             JMsgBox("Btn_Ctl", ex.Message)
+            If ﾄﾞﾗｲﾊﾞ_ IsNot Nothing Then ﾄﾞﾗｲﾊﾞ_.Dispose()
+            If ﾄﾞﾗｲﾊﾞ IsNot Nothing Then ﾄﾞﾗｲﾊﾞ.Dispose()
+            db.Disconnect()
         End Try
 
 
@@ -662,7 +677,7 @@ Public Class KLMENU
 
             If dlTuki.Items(dlTuki.SelectedIndex).Value > 4 Then
                 If dlNen.Items(dlNen.SelectedIndex).Text.IndexOf("平成") >= 0 Then
-                    dlNen.SelectedIndex = dlNen.SelectedIndex + 1
+                    dlNen.SelectedIndex = dlNen.SelectedIndex - 1
                 End If
             Else
                 If dlNen.Items(dlNen.SelectedIndex).Text.IndexOf("令和") >= 0 Then
