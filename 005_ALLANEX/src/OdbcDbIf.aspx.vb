@@ -48,8 +48,8 @@ Public Class OdbcDbIf : Inherits System.Web.UI.Page
             Dim msg As String = ""
             For i As Integer = 0 To er.Errors.Count - 1
                 msg = msg & er.Errors(i).Message & " "
-                Throw New Exception(msg)
             Next
+            Throw New Exception(If(msg = "", er.Message, msg), er)
 
         Catch er As Exception
 
