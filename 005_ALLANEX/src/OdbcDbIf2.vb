@@ -61,6 +61,8 @@ Public Class OdbcDbIf2
             Next
         Catch ex As Exception
             Throw New Exception("Disconnect Error " + ex.Message, ex)
+        Finally
+            _trn = Nothing
         End Try
     End Sub
 
