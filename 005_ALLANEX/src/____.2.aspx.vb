@@ -113,6 +113,8 @@ Public Class 複数選択
             Rs.Dispose()
         Catch ex As Exception
             JMsgBox("Data_Set", ex.Message)
+            If Rs IsNot Nothing Then Rs.Dispose()
+            ODBC.Disconnect()
         End Try
         Return True
     End Function
@@ -302,6 +304,7 @@ Public Class 複数選択
         ODBC.Connect("kokuho", "kokuho", "kokuho", -1)
         ' One UPDATE is run per insurer, whether or not its value changed. With no records, no
         ' connection is opened and the function returns False.
+        Try
         For x = 1 To hm.hmERec
             Sql = "Update 保険者マスタ"
             Sql = Sql & " Set SEL = " & hm.hmSEL(x)
@@ -310,7 +313,9 @@ Public Class 複数選択
             Sql = Sql & ";"
             ODBC.ExecuteSql5(Sql, -1)
         Next x
-        ODBC.Disconnect()
+        Finally
+            ODBC.Disconnect()
+        End Try
         Return True
     End Function
 #End Region
