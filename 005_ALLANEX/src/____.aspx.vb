@@ -196,9 +196,9 @@ Public Class 態読込選
                         End If
                         Y = Y + 1
                         Call ITEM_DSP(X, Y, Z)
-                        ' Stops after the 60th slot and records its HCD as the resume point for
-                        ' 次頁. When a page holds fewer than 60 entries, LAST_HCD stays empty, which
-                        ' marks the last page.
+                        ' Stops after the 60th slot and records its HCD in LAST_HCD, which tells
+                        ' 次頁 that the page is full. When a page holds fewer than 60 entries,
+                        ' LAST_HCD stays empty, which marks the last page.
                         If X >= 3 And Y >= 20 Then
                             LAST_HCD.Value = KU.NETWK(Z).HCD.ToString
                             Exit For
@@ -237,11 +237,10 @@ Public Class 態読込選
                         Exit Function
                     End If
 
-                    ' Finds the last entry before the first one on screen. HCD is compared as a
-                    ' number against TOP_HCD, so paging lands on the right entries only when the
-                    ' list is in ascending HCD order with no repeated codes.
+                    ' Finds the last entry before the first one on screen, by list position from
+                    ' NOW_PAGE, so the order of HCD in the list does not matter.
                     For Z = KU.NETWK.Length - 1 To 0 Step -1
-                        If KU.NETWK(Z).HCD < Int32.Parse(TOP_HCD.Value) Then
+                        If Z < (Int32.Parse(NOW_PAGE.Value) - 1) * 60 Then
                             Exit For
                         End If
                     Next Z
@@ -255,8 +254,8 @@ Public Class 態読込選
                     For LP1 = Z To 0 Step -1
                         X = X + 1
                         If X = 60 Then
-                            ' Subtracting one makes the forward search below, which looks for the
-                            ' first HCD greater than LAST_HCD, start exactly at this entry.
+                            ' LAST_HCD only needs to be non-empty here; the forward search below
+                            ' starts from the position given by NOW_PAGE, which is this entry.
                             ' Setting ZENGO to 1 then lets the next block draw the page.
                             LAST_HCD.Value = KU.NETWK(LP1).HCD - 1
                             ZENGO = 1
@@ -276,7 +275,7 @@ Public Class 態読込選
 
                     ' Finds the first entry past the last one shown; the new page begins there.
                     For Z = 0 To KU.NETWK.Length - 1
-                        If KU.NETWK(Z).HCD > Int32.Parse(LAST_HCD.Value) Then
+                        If Z >= Int32.Parse(NOW_PAGE.Value) * 60 Then
                             Exit For
                         End If
                     Next
