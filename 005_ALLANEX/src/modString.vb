@@ -60,7 +60,7 @@ Public Module modString
     Function MidB(stTarget As String, iStart As Integer, iByteSize As Integer) As String
         Dim Enc As Encoding = Encoding.GetEncoding("Shift_JIS")
         Dim byts() As Byte = Enc.GetBytes(stTarget)
-        Return Enc.GetString(byts, iStart - 1, iByteSize)
+        Return Enc.GetString(byts, iStart - 1, Math.Min(iByteSize, byts.Length - iStart + 1))
     End Function
 
     '1バイト/2バイト文字の両対応 
