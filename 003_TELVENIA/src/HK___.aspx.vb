@@ -81,12 +81,12 @@ Public Class HK実行中
             If PARAM = "" Then
                 Err_Rtn("実行処理,産前産後実行処理エラー", "パラメータエラー")
             End If
-            PARAM = PARAM & "," & ODBC_DSN & "," & ﾌｧｲﾙ
-            ' workPara positions come from P followed by the two appended values: 0 operation, 1
-            ' mode, 3 record-replace flag, 4 log key, 5 DSN, 6 result file. P must therefore carry
-            ' exactly five comma-separated fields, and neither the DSN nor the result file path
-            ' may contain a comma.
-            Dim workPara = PARAM.Split(",")
+            ' workPara positions come from P: 0 operation, 1 mode, 3 record-replace flag, 4 log
+            ' key; the DSN and the result file are placed at 5 and 6.
+            Dim workPara As String() = PARAM.Split(",")
+            ReDim Preserve workPara(6)
+            workPara(5) = ODBC_DSN
+            workPara(6) = ﾌｧｲﾙ
             If workPara(0) = "I1" Then
                 lbMess2.Text = "処理状況：1 / 10"
             End If
@@ -688,6 +688,7 @@ Public Class HK実行中
 
                     SQL += "   AND TCD   =  " & Val(FD.CONTL(Col_Idx(1), i))
                     SQL += "   AND HCD   =  " & Val(FD.CONTL(Col_Idx(2), i))
+                    If R_Reader IsNot Nothing Then R_Reader.Dispose()
                     R_Reader = FD.DBC.ExecuteSql2(SQL)
                     If R_Reader.HasRows Then
                         Do Until R_Reader.Read = False
