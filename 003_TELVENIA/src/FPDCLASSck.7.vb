@@ -92,8 +92,8 @@ Partial Public Class FPDCLASSck
                 sw.Close()
             End If
 
-            ' With no rows the file is deleted. Otherwise the count is added to CHKCNT, which this
-            ' method never resets, so it totals across calls.
+            ' With no rows the file is deleted only while it is empty, keeping lines earlier calls
+            ' wrote. Otherwise the count is added to CHKCNT, which this method never resets.
             If OUTCNT = 0 And System.IO.File.Exists(pPATH) AndAlso New System.IO.FileInfo(pPATH).Length = 0 Then
                 System.IO.File.Delete(pPATH)
             Else
