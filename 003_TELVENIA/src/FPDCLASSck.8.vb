@@ -364,8 +364,8 @@ Partial Public Class FPDCLASSck
                         Case 2
                             SQL += カンマ & "S021 = '" & 入力WK(1, ix) & "'" : カンマ = "," '差引額　注 CONTLにて+-あり
                         Case 3
-                            SQL += カンマ & "S031 = " & 入力WK(1, ix) : カンマ = ","  '差引額　注 CONTLにて+-あり
-                            SQL += カンマ & "S032 = " & 入力WK(2, ix) : カンマ = ","  '備考01
+                            SQL += カンマ & "S031 = " & Val(入力WK(1, ix)) : カンマ = ","  '差引額　注 CONTLにて+-あり
+                            SQL += カンマ & "S032 = " & Val(入力WK(2, ix)) : カンマ = ","  '備考01
 
                     End Select
                     SQL += カンマ & "省令8条 = '" & ワーク参照2("CONTL", "算定省令", "NENDO=" & 和暦 & " AND TCD=" & tcd & " AND HCD=" & hcd, 0) & "'" : カンマ = ","
