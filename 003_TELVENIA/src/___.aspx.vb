@@ -228,7 +228,7 @@ Public Class 産繰印
     Private Sub JMsgBox(ByVal pMsg1 As String, ByVal pMsg2 As String)
         Dim sTarget As String
         sTarget = "<script language=javascript>"
-        sTarget = sTarget & "alert('" & pMsg1 & "\n" & pMsg2 & "');"
+        sTarget = sTarget & "alert('" & HttpUtility.JavaScriptStringEncode(pMsg1) & "\n" & HttpUtility.JavaScriptStringEncode(pMsg2) & "');"
         sTarget = sTarget & "</script>"
         Response.Write(sTarget)
     End Sub

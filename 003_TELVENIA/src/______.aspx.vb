@@ -217,7 +217,7 @@ Public Class 産繰入金額印
 
         ' pMsg1 and pMsg2 are shown on two lines of one browser alert.
         msg = "<script language=javascript>"
-        msg &= "alert('" & pMsg1 & "\n" & pMsg2 & "');"
+        msg &= "alert('" & HttpUtility.JavaScriptStringEncode(pMsg1) & "\n" & HttpUtility.JavaScriptStringEncode(pMsg2) & "');"
         msg &= "<" & "/script>"
 
         Response.Write(msg)
