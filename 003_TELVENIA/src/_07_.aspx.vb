@@ -360,7 +360,7 @@ Partial Class 産07画
             S036.Text = 0
             If ErrFlg = False Then ErrFlg = True : wkTarget = S036
         Else
-            S036.Text = String.Format("{0:###,###,###,##0}", Decimal.Parse(S036.Text))
+            S036.Text = String.Format("{0:###,###,###,##0}", CDec(S036.Text))
         End If
 
         If ErrFlg = True Then
