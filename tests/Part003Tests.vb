@@ -171,7 +171,7 @@ Public Class Part003Tests
         Directory.CreateDirectory(dir)
         Dim sjis = Encoding.GetEncoding(932)
         File.WriteAllText(Path.Combine(dir, "CSCONTL"), """CTL012413001"",13,001,""東京都"",""一番市"",""有""" & vbCrLf & """CTL022413001"",1,1,1" & vbCrLf, sjis)
-        File.WriteAllText(Path.Combine(dir, "CS00100"), """001012413001"",30,40,0,6,8,0,0,0" & vbCrLf, sjis)
+        File.WriteAllText(Path.Combine(dir, "CS00100"), """001012413001"",30,40,0,6,8,0,0,0" & vbCrLf & """001022413001"",,5" & vbCrLf, sjis)   'a blank numeric cell
         File.WriteAllText(Path.Combine(dir, "CS02000"), """020012413001"",""読込"",""7"",0,0,0,""a"",""b"",""c"",""d""" & vbCrLf & """020022413001"",""e""" & vbCrLf, sjis)
         File.WriteAllText(Path.Combine(dir, "CS07000"), """070012413001"",""七"",""8"",0,0,0,""f"",""g"",""h"",""i""" & vbCrLf, sjis)
         Dim zip = dir & ".zip"
@@ -190,8 +190,11 @@ Public Class Part003Tests
         Assert.Equal("「産前産後」データ入力処理が完了しました。", s.Value("MSG_STR"))
         Assert.Equal("読込,e,有", Q("SELECT s011 || ',' || s021 || ',' || 省令8条 FROM 様式2S WHERE 保険者番号 = 1"))
         Assert.Equal("七,i", Q("SELECT s011 || ',' || s020 FROM 様式7S WHERE 保険者番号 = 1"))
-        Assert.Equal("30,40", Q("SELECT s011::int || ',' || s012::int FROM 繰入金額S WHERE 保険者番号 = 1"))
+        Assert.Equal("30,40,0,5", Q("SELECT s011::int || ',' || s012::int || ',' || s021::int || ',' || s022::int FROM 繰入金額S WHERE 保険者番号 = 1"))
         Assert.Equal("1,1", Q("SELECT 完了Ｆ || ',' || ﾁｪｯｸＦ FROM 調状況Ｆ WHERE hcd = 1 AND div = 'S'"))
+        s.Post(Nothing, "終了")
+        s.Post(F("処理", "処理2"), "様繰入")                    'the recount of 繰入金額S takes the imported amounts
+        Assert.EndsWith("/産繰入金額画.aspx", PathOf(s))
     End Sub
 
     <Fact>
