@@ -296,9 +296,9 @@ Public Class ClsCommon
         End If
         mySQL = mySQL & ";"
 
+        Dim myReader As Odbc.OdbcDataReader = Nothing
         Try
             myDB.Connect("kokuho", "kokuho", "kokuho", -1)
-            Dim myReader As Odbc.OdbcDataReader
             myReader = myDB.ExecuteSql2(mySQL, -1)
 
             If myReader.HasRows Then
@@ -317,13 +317,13 @@ Public Class ClsCommon
                 End If
             End If
 
-            myDB.Disconnect()
-            myReader.Dispose()
-
         Catch thr As Exception
             Throw New Exception("Exist " & thr.Message, thr)
+        Finally
+            If myReader IsNot Nothing Then myReader.Dispose()
+            myDB.Disconnect()
+            myDB.Dispose()
         End Try
-        myDB.Dispose()
     End Function
 
 
@@ -340,9 +340,9 @@ Public Class ClsCommon
         End If
         mySQL = mySQL & ";"
 
+        Dim myReader As Odbc.OdbcDataReader = Nothing
         Try
             myDB.Connect("kokuho", "kokuho", "kokuho", -1)
-            Dim myReader As Odbc.OdbcDataReader
             myReader = myDB.ExecuteSql2(mySQL, -1)
 
             If myReader.HasRows Then
@@ -361,13 +361,13 @@ Public Class ClsCommon
                 End If
             End If
 
-            myDB.Disconnect()
-            myReader.Dispose()
-
         Catch thr As Exception
             Throw New Exception("Exist " & thr.Message, thr)
+        Finally
+            If myReader IsNot Nothing Then myReader.Dispose()
+            myDB.Disconnect()
+            myDB.Dispose()
         End Try
-        myDB.Dispose()
     End Function
 
     Public Function GetWareki(ByVal pDate As String) As String
