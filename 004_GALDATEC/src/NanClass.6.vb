@@ -216,12 +216,12 @@ Partial Public Class NanClass
 
                 End While
             End If
-            OdbcReader.Dispose()
         Catch ex As Exception
             ' Errors are rethrown with the method name prefixed. Otherwise the result is always
             ' True.
             Throw New Exception("NS削4 " & ex.Message, ex)
         Finally
+            If OdbcReader IsNot Nothing Then OdbcReader.Dispose()
         End Try
         Return True
     End Function
