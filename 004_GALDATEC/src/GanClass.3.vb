@@ -75,10 +75,12 @@ Partial Public Class GanClass
                     Db.ExecuteSql5(SQL, -1)
                 Loop
             End If
-            OdbcReader.Dispose()
 
         Catch ex As Exception
             Throw New Exception("GS削2 " & ex.Message, ex)
+        Finally
+            If OdbcReader IsNot Nothing Then OdbcReader.Dispose()
+            If UmuReader IsNot Nothing Then UmuReader.Dispose()
         End Try
 
         Return True
@@ -133,10 +135,11 @@ Partial Public Class GanClass
                     Db.ExecuteSql5(SQL, -1)
                 Loop
             End If
-            OdbcReader.Dispose()
 
         Catch ex As Exception
             Throw New Exception(p名 & " " & ex.Message, ex)
+        Finally
+            If OdbcReader IsNot Nothing Then OdbcReader.Dispose()
         End Try
 
         Return True

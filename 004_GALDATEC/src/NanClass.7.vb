@@ -62,10 +62,12 @@ Partial Public Class NanClass
                     Db.ExecuteSql5(SQL, -1)
                 Loop
             End If
-            OdbcReader.Dispose()
 
         Catch ex As Exception
             Throw New Exception("NS削2 " & ex.Message, ex)
+        Finally
+            If OdbcReader IsNot Nothing Then OdbcReader.Dispose()
+            If UmuReader IsNot Nothing Then UmuReader.Dispose()
         End Try
 
         Return True
