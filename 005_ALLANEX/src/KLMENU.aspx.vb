@@ -661,7 +661,7 @@ Public Class KLMENU
         Dim StrMsg As String = "<script language=javascript>"
 
         'メッセージボックス
-        StrMsg = StrMsg + "alert('" + pMsg1 + "\n" + pMsg2 + "');"
+        StrMsg = StrMsg + "alert('" + pMsg1 + "\n" + HttpUtility.JavaScriptStringEncode(pMsg2) + "');"
         StrMsg = StrMsg + "</script>"
         Response.Write(StrMsg)
         Return False
