@@ -255,8 +255,10 @@ Partial Public Class ClsCommon
             miOpRs.Dispose()
         Catch ex As Exception
             Throw New Exception("Exist " & ex.Message, ex)
+        Finally
+            If miOpRs IsNot Nothing Then miOpRs.Dispose()
+            oDB.Dispose()
         End Try
-        oDB.Dispose()
     End Function
 
     Public Function Exist(ByVal pKbn As Integer, ByVal pData As Decimal, ByVal pTable As String, ByVal pItem As String, Optional ByVal pCond As String = "") As Boolean
@@ -290,8 +292,10 @@ Partial Public Class ClsCommon
             miOpRs.Dispose()
         Catch ex As Exception
             Throw New Exception("Exist " & ex.Message, ex)
+        Finally
+            If miOpRs IsNot Nothing Then miOpRs.Dispose()
+            oDB.Dispose()
         End Try
-        oDB.Dispose()
     End Function
 
     ''' <summary>
@@ -324,6 +328,7 @@ Partial Public Class ClsCommon
         Catch ex As Exception
             Throw New Exception("GetWareki " & ex.Message, ex)
         Finally
+            If dR IsNot Nothing Then dR.Dispose()
             oDB.Dispose()
         End Try
         Exit Function
@@ -356,6 +361,7 @@ Partial Public Class ClsCommon
         Catch ex As Exception
             Throw New Exception("GetSeireki " & ex.Message, ex)
         Finally
+            If dR IsNot Nothing Then dR.Dispose()
             oDB.Dispose()
         End Try
         Exit Function
