@@ -164,7 +164,7 @@ Public Class FPDCLASSjc
             Throw New Exception("GetWarekiYM " & ex.Message, ex)
         Finally
 
-            myreader.Dispose()
+            If myreader IsNot Nothing Then myreader.Dispose()
         End Try
         Return retstr
     End Function
@@ -211,7 +211,7 @@ Public Class FPDCLASSjc
             Throw New Exception("GetWarekiYM " & ex.Message, ex)
         Finally
 
-            myreader.Dispose()
+            If myreader IsNot Nothing Then myreader.Dispose()
         End Try
         Return retstr
     End Function
@@ -490,6 +490,7 @@ Public Class FPDCLASSjc
             myreader.Dispose()
 
         Catch ex As Exception
+            If myreader IsNot Nothing Then myreader.Dispose()
             Throw New Exception("Refer2 " & ex.Message, ex)
         End Try
 
@@ -596,7 +597,7 @@ Public Class FPDCLASSjc
             Throw New Exception("Exist1 " & ex.Message, ex)
         Finally
 
-            myreader.Dispose()
+            If myreader IsNot Nothing Then myreader.Dispose()
         End Try
     End Function
 
@@ -650,7 +651,7 @@ Public Class FPDCLASSjc
             Throw New Exception("Exist2 " & ex.Message, ex)
         Finally
 
-            myreader.Dispose()
+            If myreader IsNot Nothing Then myreader.Dispose()
         End Try
     End Function
 
@@ -705,7 +706,7 @@ Public Class FPDCLASSjc
             Throw New Exception("Exist3 " & ex.Message, ex)
         Finally
 
-            myreader.Dispose()
+            If myreader IsNot Nothing Then myreader.Dispose()
         End Try
     End Function
 
@@ -1360,7 +1361,7 @@ Public Class FPDCLASSjc
             Throw New Exception("保険者マスタ取得エラー " & ex.Message, ex)
         Finally
 
-            myreader.Dispose()
+            If myreader IsNot Nothing Then myreader.Dispose()
         End Try
 
     End Function
@@ -1461,7 +1462,7 @@ Public Class FPDCLASSjc
             Throw New Exception("FILENAME " & ex.Message, ex)
         Finally
 
-            myreader.Dispose()
+            If myreader IsNot Nothing Then myreader.Dispose()
         End Try
     End Function
 
