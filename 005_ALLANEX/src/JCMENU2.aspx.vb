@@ -288,7 +288,7 @@ Public Class JCMENU2
             If flg_DBCon Then
                 db.Disconnect()
             End If
-            dbReader.Dispose()
+            If dbReader IsNot Nothing Then dbReader.Dispose()
         End Try
     End Sub
     Private Sub Prs_状況Set()
@@ -351,7 +351,7 @@ Public Class JCMENU2
             If flg_DBCon Then
                 db.Disconnect()
             End If
-            dbReader.Dispose()
+            If dbReader IsNot Nothing Then dbReader.Dispose()
         End Try
     End Sub
     Private Sub Prs_ボタンCtrl()
@@ -517,7 +517,7 @@ Public Class JCMENU2
         If 処理1.Checked Then
             Window_Open("JTPRINT.aspx?P=J", "一括印刷")
             'ログ
-            cm.Log_Put(guserid, gﾈﾝﾄﾞ, gﾈﾝﾄﾞ, HNAME.Text, "実態調査", "印刷処理（一括）", "")
+            cm.Log_Put(guserid, gﾈﾝﾄﾞ, gﾈﾝｹﾞﾂ, HNAME.Text, "実態調査", "印刷処理（一括）", "")
         End If
     End Sub
     Private Sub 終了_Click(sender As Object, e As EventArgs) Handles 終了.Click
@@ -581,6 +581,8 @@ Public Class JCMENU2
         Catch ex As Exception
             LogWrite("JCMENU2", System.Reflection.MethodBase.GetCurrentMethod().Name, ex)
         Finally
+            If dbReader2 IsNot Nothing Then dbReader2.Dispose()
+            If dbReader IsNot Nothing Then dbReader.Dispose()
         End Try
         Return flg_Success
     End Function
@@ -707,6 +709,7 @@ Public Class JCMENU2
             dbReader = db_sl.ExecuteSql2(strsql, -1)
 
             If dbReader.HasRows Then
+                dbReader.Read()
                 If Not IsDBNull(dbReader("ALLANEX_YM")) Then
                     strYM = dbReader("ALLANEX_YM") & "/01/01"
                 Else
@@ -730,10 +733,14 @@ Public Class JCMENU2
             End If
             Session("Param") = pm
         Catch ex As Exception
+            LogWrite("JCMENU2", System.Reflection.MethodBase.GetCurrentMethod().Name, ex)
+            flg_LockF = 1
+            pm.gLock = 1
+            Session("Param") = pm
         Finally
-            dbReader.Dispose()
-            db_sl.Dispose()
+            If dbReader IsNot Nothing Then dbReader.Dispose()
             db_sl.Disconnect()
+            db_sl.Dispose()
         End Try
         SysLock_Get = flg_LockF
     End Function
