@@ -88,8 +88,8 @@ Public Class OdbcDbIf : Inherits System.Web.UI.Page
             Dim msg As String = ""
             For i As Integer = 0 To er.Errors.Count - 1
                 msg = msg & er.Errors(i).Message & " "
-                Throw New Exception(msg)
             Next
+            Throw New Exception(If(msg = "", er.Message, msg), er)
 
         Catch er As Exception
 
@@ -128,8 +128,8 @@ Public Class OdbcDbIf : Inherits System.Web.UI.Page
             Dim msg As String = ""
             For i As Integer = 0 To er.Errors.Count - 1
                 msg = msg & er.Errors(i).Message & " "
-                Throw New Exception(msg)
             Next
+            Throw New Exception(If(msg = "", er.Message, msg), er)
 
         Catch er As Exception
 
@@ -151,8 +151,8 @@ Public Class OdbcDbIf : Inherits System.Web.UI.Page
             Dim msg As String = ""
             For i As Integer = 0 To er.Errors.Count - 1
                 msg = msg & er.Errors(i).Message & " "
-                Throw New Exception(msg)
             Next
+            Throw New Exception(If(msg = "", er.Message, msg), er)
 
         Catch er As Exception
 
@@ -190,8 +190,8 @@ Public Class OdbcDbIf : Inherits System.Web.UI.Page
             Dim msg As String = ""
             For i As Integer = 0 To er.Errors.Count - 1
                 msg = msg & er.Errors(i).Message & " "
-                Throw New Exception(msg)
             Next
+            Throw New Exception(If(msg = "", er.Message, msg), er)
 
         Catch er As Exception
 
@@ -228,8 +228,8 @@ Public Class OdbcDbIf : Inherits System.Web.UI.Page
             Dim msg As String = ""
             For i As Integer = 0 To er.Errors.Count - 1
                 msg = msg & er.Errors(i).Message & " "
-                Throw New Exception(msg)
             Next
+            Throw New Exception(If(msg = "", er.Message, msg), er)
 
         Catch er As Exception
 
@@ -268,8 +268,8 @@ Public Class OdbcDbIf : Inherits System.Web.UI.Page
             Dim msg As String = ""
             For i As Integer = 0 To er.Errors.Count - 1
                 msg = msg & er.Errors(i).Message & " "
-                Throw New Exception(msg)
             Next
+            Throw New Exception(If(msg = "", er.Message, msg), er)
 
         Catch er As Exception
 
@@ -308,8 +308,8 @@ Public Class OdbcDbIf : Inherits System.Web.UI.Page
             Dim msg As String = ""
             For i As Integer = 0 To er.Errors.Count - 1
                 msg = msg & er.Errors(i).Message & " "
-                Throw New Exception(msg)
             Next
+            Throw New Exception(If(msg = "", er.Message, msg), er)
 
         Catch er As Exception
 
@@ -335,8 +335,8 @@ Public Class OdbcDbIf : Inherits System.Web.UI.Page
             Dim msg As String = ""
             For i As Integer = 0 To er.Errors.Count - 1
                 msg = msg & er.Errors(i).Message & " "
-                Throw New Exception(msg)
             Next
+            Throw New Exception(If(msg = "", er.Message, msg), er)
 
         Catch er As Exception
 
@@ -357,8 +357,8 @@ Public Class OdbcDbIf : Inherits System.Web.UI.Page
             Dim msg As String = ""
             For i As Integer = 0 To er.Errors.Count - 1
                 msg = msg & er.Errors(i).Message & " "
-                Throw New Exception(msg)
             Next
+            Throw New Exception(If(msg = "", er.Message, msg), er)
 
         Catch er As Exception
 
@@ -384,8 +384,8 @@ Public Class OdbcDbIf : Inherits System.Web.UI.Page
             Dim msg As String = ""
             For i As Integer = 0 To er.Errors.Count - 1
                 msg = msg & er.Errors(i).Message & " "
-                Throw New Exception(msg)
             Next
+            Throw New Exception(If(msg = "", er.Message, msg), er)
 
         Catch er As Exception
 
@@ -409,8 +409,8 @@ Public Class OdbcDbIf : Inherits System.Web.UI.Page
             Dim msg As String = ""
             For i As Integer = 0 To er.Errors.Count - 1
                 msg = msg & er.Errors(i).Message & " "
-                Throw New Exception(msg)
             Next
+            Throw New Exception(If(msg = "", er.Message, msg), er)
 
         Catch er As Exception
 

@@ -41,8 +41,8 @@ Public Class OdbcDbIf2
             Dim s As String = ""
             For i As Integer = 0 To ex.Errors.Count - 1
                 s = s + ex.Errors(i).Message + " "
-                Throw New Exception(s)
             Next
+            Throw New Exception(If(s = "", ex.Message, s), ex)
 
         Catch ex As Exception
             Throw New Exception("Connect Error " + ex.Message, ex)
@@ -57,8 +57,8 @@ Public Class OdbcDbIf2
             Dim s As String = ""
             For i As Integer = 0 To ex.Errors.Count - 1
                 s = s + ex.Errors(i).Message + " "
-                Throw New Exception(s)
             Next
+            Throw New Exception(If(s = "", ex.Message, s), ex)
         Catch ex As Exception
             Throw New Exception("Disconnect Error " + ex.Message, ex)
         Finally
@@ -86,8 +86,8 @@ Public Class OdbcDbIf2
             Dim s As String = ""
             For i As Integer = 0 To ex.Errors.Count - 1
                 s = s + ex.Errors(i).Message + " "
-                Throw New Exception(s)
             Next
+            Throw New Exception(If(s = "", ex.Message, s), ex)
 
         Catch ex As Exception
             Throw New Exception("ExecuteSql Error " + ex.Message, ex)
@@ -115,8 +115,8 @@ Public Class OdbcDbIf2
             Dim s As String = ""
             For i As Integer = 0 To ex.Errors.Count - 1
                 s = s + ex.Errors(i).Message + " "
-                Throw New Exception(s)
             Next
+            Throw New Exception(If(s = "", ex.Message, s), ex)
 
         Catch ex As Exception
             Throw New Exception("ExecuteSql2 Error " + ex.Message, ex)
@@ -144,8 +144,8 @@ Public Class OdbcDbIf2
             Dim s As String = ""
             For i As Integer = 0 To ex.Errors.Count - 1
                 s = s & ex.Errors(i).Message & " "
-                Throw New Exception(s)
             Next
+            Throw New Exception(If(s = "", ex.Message, s), ex)
 
         Catch ex As Exception
             Throw New Exception("ExecuteSql3 Error " & ex.Message, ex)
@@ -180,8 +180,8 @@ Public Class OdbcDbIf2
             Dim s As String = ""
             For i As Integer = 0 To ex.Errors.Count - 1
                 s = s + ex.Errors(i).Message + " "
-                Throw New Exception(s)
             Next
+            Throw New Exception(If(s = "", ex.Message, s), ex)
 
         Catch ex As Exception
             Throw New Exception("ExecuteSql5 Error " + ex.Message, ex)
@@ -201,8 +201,8 @@ Public Class OdbcDbIf2
             Dim s As String = ""
             For i As Integer = 0 To ex.Errors.Count - 1
                 s = s + ex.Errors(i).Message + " "
-                Throw New Exception(s)
             Next
+            Throw New Exception(If(s = "", ex.Message, s), ex)
         Catch ex As Exception
             Throw New Exception("BeginTransaction Error " + ex.Message, ex)
         End Try
@@ -217,8 +217,8 @@ Public Class OdbcDbIf2
             Dim s As String = ""
             For i As Integer = 0 To ex.Errors.Count - 1
                 s = s + ex.Errors(i).Message + " "
-                Throw New Exception(s)
             Next
+            Throw New Exception(If(s = "", ex.Message, s), ex)
         Catch ex As Exception
             Throw New Exception("CommitTransaction Error " + ex.Message, ex)
         Finally
@@ -236,8 +236,8 @@ Public Class OdbcDbIf2
             Dim s As String = ""
             For i As Integer = 0 To ex.Errors.Count - 1
                 s = s + ex.Errors(i).Message + " "
-                Throw New Exception(s)
             Next
+            Throw New Exception(If(s = "", ex.Message, s), ex)
         Catch ex As Exception
             Throw New Exception("RollbackTransaction Error " + ex.Message, ex)
         Finally
@@ -254,8 +254,8 @@ Public Class OdbcDbIf2
             Dim s As String = ""
             For i As Integer = 0 To ex.Errors.Count - 1
                 s = s + ex.Errors(i).Message + " "
-                Throw New Exception(s)
             Next
+            Throw New Exception(If(s = "", ex.Message, s), ex)
 
         Catch ex As Exception
             Throw New Exception("GetSchema Error " + ex.Message, ex)
