@@ -67,7 +67,7 @@ Public Module modString
     Function RightB(stTarget As String, iByteSize As Integer) As String
         Dim Enc As Encoding = Encoding.GetEncoding("Shift_JIS")
         Dim byts() As Byte = Enc.GetBytes(stTarget)
-        Return Enc.GetString(byts, byts.Length - iByteSize, iByteSize)
+        Return Enc.GetString(byts, Math.Max(0, byts.Length - iByteSize), Math.Min(iByteSize, byts.Length))
     End Function
 
     '1バイト/2バイト文字の両対応 
