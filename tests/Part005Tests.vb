@@ -105,6 +105,34 @@ Public Class Part005Tests
         Next
     End Sub
 
+    ''' <summary>態読込選 lists the files in the order the folder gives them, 60 a page: 次頁 and 前頁 go by
+    ''' list position, so the two pages hold every file once and 前頁 brings the first page back.</summary>
+    <Fact>
+    Public Sub DataLoadList_PagesThroughMoreThan60Files()
+        Dim up = Path.Combine(SiteFixture.RunDir, "up")
+        Dim clear = Sub()
+                        For Each f In Directory.GetFiles(up)
+                            File.Delete(f)
+                        Next
+                    End Sub
+        clear()
+        Try
+            Dim s = JcMenu("ken13", "pass13")
+            s.Post(Nothing, "データ入出力")
+            Dim more = Enumerable.Range(2, 69).ToDictionary(Function(n) "KJ_R06" & n.ToString("000") & "_HS.txt", Function(n) JcFile(Year, n.ToString("000")))
+            Upload(s, "KJ_R06001_HS.txt", JcFile(Year, "001"), more)
+            Dim shown = Function() (From x In {1, 2, 3} From y In Enumerable.Range(1, 20) Select s.Value("HCD" & x & y.ToString("00"))).Where(Function(h) h <> "").ToList()
+            Dim page1 = shown()
+            s.Post(Nothing, "次頁")
+            Dim page2 = shown()
+            Assert.Equal(Enumerable.Range(1, 70).Select(Function(n) n.ToString("000")), page1.Concat(page2).OrderBy(Function(h) h))
+            s.Post(Nothing, "前頁")
+            Assert.Equal(page1, shown())
+        Finally
+            clear()
+        End Try
+    End Sub
+
     ''' <summary>JTPRINT as the browser runs it: the page's script posts it back to ?subdisp=true.</summary>
     Private Shared Sub JtPrint(s As WebClientSession)
         s.Get("JTPRINT.aspx?P=J")

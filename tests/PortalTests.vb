@@ -74,5 +74,10 @@ Public Class PortalTests
         Assert.EndsWith("/KLKYO/ComErr.aspx", s.Url.AbsolutePath)
         Assert.Contains("ログインし直して下さい。", s.Text)
         Assert.Equal(before + 1, LogLines())
+
+        ' A page that is not there runs without session state: it is logged and lands on ComErr too.
+        s.Get("/KLKYO/nothere.aspx")
+        Assert.EndsWith("/KLKYO/ComErr.aspx", s.Url.AbsolutePath)
+        Assert.Equal(before + 2, LogLines())
     End Sub
 End Class
