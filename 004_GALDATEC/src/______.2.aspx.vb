@@ -446,7 +446,7 @@ Public Class 入力制御調交
             ' Each entry adds its table name, so 様式2H appears three times. Distinct below then
             ' gives one UPDATE per table that sets all of its flag columns at once, for example
             ' 入力フラグ, 入力フラグ２ and 入力フラグ３ for 様式2H.
-            For Each ctlinfo In UpdateTableInfoTbl.Where(Function(x) x._YoshikiName.Contains("様式第２"))
+            For Each ctlinfo In UpdateTableInfoTbl.Where(Function(x) x._YoshikiName.Contains("様式第２") And CType(Me.Page.FindControl(x._Id), System.Web.UI.WebControls.CheckBox).Enabled)
                 TableNames.Add(ctlinfo._TableNames)
             Next
             Dim NowDateTime As DateTime = DateTime.Now
