@@ -181,7 +181,7 @@ Public Class 別添1削除
             EYM.Focus()
             Exit Sub
         End If
-        If SYM.Text & "/01" > EYM.Text & "/01" Then
+        If CDate(SYM.Text & "/01") > CDate(EYM.Text & "/01") Then
             MSG_STR.Value = "処理年月の範囲に誤りがあります。"
             MSG_KBN.Value = "1"
             SYM.Focus()
@@ -283,7 +283,7 @@ Public Class 別添1削除
                 db.CommitTransaction()
 
                 '進行状況更新
-                DeleteJyoukyouF(db, gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ, gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ, Date.Parse(TUKIS.Value), da)
+                DeleteJyoukyouF(db, gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ, gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ, Date.Parse(TUKIS.Value), Date.Parse(TUKIE.Value), da)
 
                 If String.IsNullOrEmpty(Result) Then
                     MSG_STR.Value = "別添１データ削除処理が終了しました。"
@@ -368,7 +368,7 @@ Public Class 別添1削除
             EYM.Focus()
             Exit Sub
         End If
-        If SYM.Text & "/01" > EYM.Text & "/01" Then
+        If CDate(SYM.Text & "/01") > CDate(EYM.Text & "/01") Then
             MSG_STR.Value = "処理年月の範囲に誤りがあります。"
             MSG_KBN.Value = "1"
             SYM.Focus()
@@ -510,7 +510,7 @@ Public Class 別添1削除
         Return IsError
     End Function
 
-    Private Function DeleteJyoukyouF(db As OdbcDbIf, gTCD As Integer, gHCD As Integer, gTuki As Date, Optional g選択 As Integer = 0) As Boolean
+    Private Function DeleteJyoukyouF(db As OdbcDbIf, gTCD As Integer, gHCD As Integer, gTukiS As Date, gTukiE As Date, Optional g選択 As Integer = 0) As Boolean
 
         Dim IsRtn As Boolean = False
         Dim SQL As New System.Text.StringBuilder
@@ -520,8 +520,8 @@ Public Class 別添1削除
         Try
 
             SQL.Append("Select * From 状況F as t1")
-            SQL.Append(String.Format(" Where t1.TUKI = '{0}' And t1.TCD = {1} And t1.DIV = 'B'", gTuki, gTCD))
-            SQL.Append(String.Format(" AND (({0} = 0) OR ((SELECT SEL FROM 保険者マスタ WHERE TCD=t1.TCD AND HCD=t1.HCD)=1 AND {0} = 1))", g選択))
+            SQL.Append(String.Format(" Where t1.TUKI Between '{0}' And '{1}' And t1.TCD = {2} And t1.DIV = 'B'", gTukiS, gTukiE, gTCD))
+            SQL.Append(String.Format(" AND (({0} = 0 AND t1.HCD = {1}) OR ((SELECT SEL FROM 保険者マスタ WHERE TCD=t1.TCD AND HCD=t1.HCD)=1 AND {0} = 1))", g選択, gHCD))
             SQL.Append(";")
             DR = db.ExecuteSql2(SQL.ToString, -1)
 
@@ -533,8 +533,6 @@ Public Class 別添1削除
                     SQL.Append(";")
                     db.ExecuteSql5(SQL.ToString, -1)
                 End While
-
-                DR.Dispose()
             End If
 
             If String.IsNullOrEmpty(sResult) Then
@@ -545,6 +543,8 @@ Public Class 別添1削除
         Catch ex As Exception
             LogWrite("別添1削除", System.Reflection.MethodBase.GetCurrentMethod().Name, ex)
             Throw ex
+        Finally
+            If DR IsNot Nothing Then DR.Dispose()
         End Try
 
         Return IsRtn
