@@ -610,7 +610,7 @@ Public Class 別添2削除
             複数保険者.Enabled = False
             複数保険者.ForeColor = Color.Gray
             HCD.Text = gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ.ToString("000")
-            HNM.Text = cm.Refer("保険者マスタ", "HNM", "HCD = " & HCD.Text, "")
+            HNM.Text = cm.Refer("保険者マスタ", "HNM", "TCD = " & gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ & " AND HCD = " & HCD.Text, "")
         End If
     End Sub
 
@@ -718,7 +718,7 @@ Public Class 別添2削除
             ' データの条件検索、削除
             sb.Append("Select * From 状況F as t1")
             sb.Append(String.Format(" Where t1.NENDO Between '{0}' And '{1}' And t1.TCD = {2} And t1.DIV = '{3}'", gNendoS, gNendoE, gTCD, gDivKbn))
-            sb.Append(String.Format(" AND (({0} = 0) OR ((SELECT SEL FROM 保険者マスタ WHERE TCD=t1.TCD AND HCD=t1.HCD)=1 AND {0} = 1))", g選択))
+            sb.Append(String.Format(" AND (({0} = 0 AND t1.HCD = {1}) OR ((SELECT SEL FROM 保険者マスタ WHERE TCD=t1.TCD AND HCD=t1.HCD)=1 AND {0} = 1))", g選択, gHCD))
             sb.Append(";")
             dr = db.ExecuteSql2(sb.ToString, -1)
             If dr.HasRows Then
@@ -729,7 +729,6 @@ Public Class 別添2削除
                     sb.Append(";")
                     db.ExecuteSql5(sb.ToString, -1)
                 End While
-                dr.Dispose()
             Else
                 strErrMsg = String.Format("状況Ｆテーブルに該当レコードがありませんでした。 (年度:{0}年～{1}年 都道府県コード:{2})", gNendoS.ToString("yyyy"), gNendoE.ToString("yyyy"), gTCD)
             End If
@@ -742,6 +741,8 @@ Public Class 別添2削除
         Catch ex As Exception
             LogWrite("別添2削除", System.Reflection.MethodBase.GetCurrentMethod().Name, ex)
             Throw ex
+        Finally
+            If dr IsNot Nothing Then dr.Dispose()
         End Try
 
     End Function
