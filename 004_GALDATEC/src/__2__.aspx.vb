@@ -644,6 +644,7 @@ Public Class 別添2削除
             dr = db.ExecuteSql2(strSql, -1)
             If dr.HasRows Then
                 While dr.Read
+                    sb2.Clear()
                     sb2.Append(String.Format("Delete From {0}", gTBL))
                     sb2.Append(String.Format(" Where TCD = '{0}' And HCD = {1} And", dr("TCD"), dr("HCD"), gNendoS, gNendoE))
                     sb2.Append(String.Format(" NENDO Between '{0}' And '{1}'", gNendoS, gNendoE))
@@ -653,11 +654,11 @@ Public Class 別添2削除
                 blnErr = True
             End If
 
-            dr.Dispose()
-
         Catch ex As Exception
             LogWrite("別添2削除", System.Reflection.MethodBase.GetCurrentMethod().Name, ex)
             Throw ex
+        Finally
+            If dr IsNot Nothing Then dr.Dispose()
         End Try
 
         Return blnErr
