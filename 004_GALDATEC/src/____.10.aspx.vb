@@ -585,7 +585,7 @@ Public Class 変申削除
             Me.複数保険者.ForeColor = Drawing.Color.Gray
 
             Me.HCD.Text = gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ.ToString("000")
-            Me.HNM.Text = cm.Refer("保険者マスタ", "HNM", "HCD = " & Me.HCD.Text, "")
+            Me.HNM.Text = cm.Refer("保険者マスタ", "HNM", "TCD = " & gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ & " AND HCD = " & Me.HCD.Text, "")
 
         End If
 
@@ -969,9 +969,9 @@ Public Class 変申削除
 
             sb.Append("Select * From 変更有無表 as t1")
             sb.Append(String.Format(" Where t1.NENDO = '{0}' And t1.TCD = {1}", gNendo, gTCD))
-            ' With g選択 = 0 this keeps every HCD under gTCD for the year, not only the chosen
-            ' insurer. With 1 it keeps only insurers whose SEL in 保険者マスタ is 1.
-            sb.Append(String.Format(" AND (({0} = 0) OR ((SELECT SEL FROM 保険者マスタ WHERE TCD=t1.TCD AND HCD=t1.HCD)=1 AND {0} = 1))", g選択))
+            ' With g選択 = 0 this keeps only the chosen insurer gHCD under gTCD for the year.
+            ' With 1 it keeps only insurers whose SEL in 保険者マスタ is 1.
+            sb.Append(String.Format(" AND (({0} = 0 AND t1.HCD = {1}) OR ((SELECT SEL FROM 保険者マスタ WHERE TCD=t1.TCD AND HCD=t1.HCD)=1 AND {0} = 1))", g選択, gHCD))
             sb.Append(";")
 
             rd = db.ExecuteSql2(sb.ToString, -1)
@@ -1048,8 +1048,6 @@ Public Class 変申削除
 
                 End While
 
-                rd.Dispose()
-
             End If
 
             If String.IsNullOrEmpty(retInfo) = True Then
@@ -1069,6 +1067,10 @@ Public Class 変申削除
             LogWrite("変申削除", System.Reflection.MethodBase.GetCurrentMethod().Name, ex)
 
             Throw ex
+
+        Finally
+
+            If rd IsNot Nothing Then rd.Dispose()
 
         End Try
 
@@ -1095,7 +1097,7 @@ Public Class 変申削除
         Try
             sb.Append("Select * From 状況F as t1")
             sb.Append(String.Format(" Where t1.NENDO = '{0}' And t1.TCD = {1} And t1.DIV = 'H'", gNendo, gTCD))
-            sb.Append(String.Format(" AND (({0} = 0) OR ((SELECT SEL FROM 保険者マスタ WHERE TCD=t1.TCD AND HCD=t1.HCD)=1 AND {0} = 1))", g選択))
+            sb.Append(String.Format(" AND (({0} = 0 AND t1.HCD = {1}) OR ((SELECT SEL FROM 保険者マスタ WHERE TCD=t1.TCD AND HCD=t1.HCD)=1 AND {0} = 1))", g選択, gHCD))
             sb.Append(";")
 
             rd = db.ExecuteSql2(sb.ToString, -1)
@@ -1158,8 +1160,6 @@ Public Class 変申削除
 
                 End While
 
-                rd.Dispose()
-
             End If
 
             If String.IsNullOrEmpty(retInfo) = True Then
@@ -1179,6 +1179,10 @@ Public Class 変申削除
             LogWrite("変申削除", System.Reflection.MethodBase.GetCurrentMethod().Name, ex)
 
             Throw ex
+
+        Finally
+
+            If rd IsNot Nothing Then rd.Dispose()
 
         End Try
 
