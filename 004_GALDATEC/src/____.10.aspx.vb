@@ -827,6 +827,7 @@ Public Class 変申削除
 
             While rd.Read
 
+                sbDelSQL.Clear()
                 sbDelSQL.Append(String.Format("Delete From {0}", gTBL))
                 ' TCD is compared as a quoted literal and HCD as a number. Both NENDO bounds are
                 ' the same date.
@@ -839,8 +840,6 @@ Public Class 変申削除
 
             End While
 
-            rd.Dispose()
-
             DeleteHenkouShinseiData = True
 
         Catch ex As Exception
@@ -852,6 +851,7 @@ Public Class 変申削除
 
         Finally
 
+            If rd IsNot Nothing Then rd.Dispose()
 
         End Try
 
