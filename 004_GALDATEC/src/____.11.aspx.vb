@@ -389,7 +389,7 @@ Public Class 実態削除
             複数保険者.Enabled = False
             複数保険者.ForeColor = Drawing.Color.Gray
             HCD.Text = gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ.ToString("000")
-            HNM.Text = cm.Refer("保険者マスタ", "HNM", "HCD = " & HCD.Text, "")
+            HNM.Text = cm.Refer("保険者マスタ", "HNM", "TCD = " & gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ & " AND HCD = " & HCD.Text, "")
         End If
     End Sub
 
@@ -464,6 +464,7 @@ Public Class 実態削除
         Try
             dr = db.ExecuteSql2(sqlStr.ToString, -1)
             While dr.Read
+                updStr.Clear()
                 updStr.Append(String.Format("Delete From {0}", gTBL))
                 updStr.Append(String.Format(" Where TCD = '{0}' And HCD = {1} And NENDO Between '{2}' And '{3}'", dr("TCD"), dr("HCD"), gNendoS, gNendoE))
                 updStr.Append(";")
@@ -537,7 +538,6 @@ Public Class 実態削除
                     updStr.Append(";")
                     db.ExecuteSql5(updStr.ToString, -1)
                 End While
-                dr.Dispose()
             End If
             If error_flg = String.Empty Then
                 UpdateGetsunenUmu = True
@@ -547,6 +547,8 @@ Public Class 実態削除
         Catch ex As Exception
             LogWrite("実態削除", MethodBase.GetCurrentMethod.Name, ex)
             Throw ex
+        Finally
+            If dr IsNot Nothing Then dr.Dispose()
         End Try
 
         Return UpdateGetsunenUmu
@@ -591,7 +593,6 @@ Public Class 実態削除
                     updStr.Append(";")
                     db.ExecuteSql5(updStr.ToString, -1)
                 End While
-                dr.Dispose()
             End If
             If error_flg = String.Empty Then
                 UpdateJyoukyouF = True
@@ -601,6 +602,8 @@ Public Class 実態削除
         Catch ex As Exception
             LogWrite("実態削除", MethodBase.GetCurrentMethod.Name, ex)
             Throw ex
+        Finally
+            If dr IsNot Nothing Then dr.Dispose()
         End Try
 
         Return UpdateJyoukyouF
