@@ -470,13 +470,12 @@ Public Class 実態削除
                 updStr.Append(";")
                 db.ExecuteSql2(updStr.ToString, -1).Dispose()
             End While
-            dr.Dispose()
             DeletJittaiCyousaData = True
         Catch ex As Exception
             LogWrite("基盤削除", MethodBase.GetCurrentMethod.Name, ex)
             Throw ex
         Finally
-
+            If dr IsNot Nothing Then dr.Dispose()
         End Try
         Return DeletJittaiCyousaData
     End Function
@@ -497,7 +496,7 @@ Public Class 実態削除
         Try
             updStr.Append("Select * From 月年有無表 as t1")
             updStr.Append(String.Format(" Where t1.NENDO Between '{0}' AND '{1}' And t1.TCD = {2} And t1.DIV = 3", gNendoS, gNendoE, gTCD))
-            updStr.Append(String.Format(" AND (({0} = 0) OR ((SELECT SEL FROM 保険者マスタ WHERE TCD=t1.TCD AND HCD=t1.HCD)=1 AND {0} = 1))", g選択))
+            updStr.Append(String.Format(" AND (({0} = 0 AND t1.HCD = {1}) OR ((SELECT SEL FROM 保険者マスタ WHERE TCD=t1.TCD AND HCD=t1.HCD)=1 AND {0} = 1))", g選択, gHCD))
             updStr.Append(";")
             dr = db.ExecuteSql2(updStr.ToString, -1)
             If dr.HasRows Then
@@ -565,7 +564,7 @@ Public Class 実態削除
         Try
             updStr.Append("Select * From 状況F as t1")
             updStr.Append(String.Format(" Where t1.NENDO Between '{0}' AND '{1}' And t1.TCD = {2} And t1.DIV = 'T'", gNendoS, gNendoE, gTCD))
-            updStr.Append(String.Format(" AND (({0} = 0) OR ((SELECT SEL FROM 保険者マスタ WHERE TCD=t1.TCD AND HCD=t1.HCD)=1 AND {0} = 1))", g選択))
+            updStr.Append(String.Format(" AND (({0} = 0 AND t1.HCD = {1}) OR ((SELECT SEL FROM 保険者マスタ WHERE TCD=t1.TCD AND HCD=t1.HCD)=1 AND {0} = 1))", g選択, gHCD))
             updStr.Append(";")
             dr = db.ExecuteSql2(updStr.ToString, -1)
             If dr.HasRows Then
