@@ -78,6 +78,7 @@ Partial Public Class 実績削除
             ' function name.
             Throw New Exception(String.Format("{0} {1}", strFuncName, ex.Message), ex)
         Finally
+            If OdbcDR IsNot Nothing Then OdbcDR.Dispose()
         End Try
 
         ' No matching row is not an error: it is logged and False is returned.
