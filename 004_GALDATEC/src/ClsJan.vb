@@ -94,7 +94,7 @@ Public Class ClsJan
 
                 rt = db.ExecuteSql2(q取得状況, -1)
 
-                If rt.HasRows Then
+                If rt.Read Then
 
                     qCountS = qCountS + 1
                     Dim f県状況OK As Boolean = ValidateCheckState(gNENDO, gTCD, gHCD)
@@ -172,6 +172,9 @@ Public Class ClsJan
             Throw New Exception(String.Format("{0} {1}", ProcName, ex.Message), ex)
 
         Finally
+
+            If rt IsNot Nothing Then rt.Dispose()
+            If rs IsNot Nothing Then rs.Dispose()
 
         End Try
 
@@ -319,6 +322,7 @@ Public Class ClsJan
             ' function name.
             Throw New Exception(String.Format("{0} {1}", strFuncName, ex.Message), ex)
         Finally
+            If OdbcDR IsNot Nothing Then OdbcDR.Dispose()
         End Try
 
         ' No matching row is not an error: it is logged and False is returned.
