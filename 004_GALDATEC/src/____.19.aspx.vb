@@ -79,6 +79,7 @@ Public Class 年報削除
 
         TCD_INI.Value = gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ
         HCD_INI.Value = gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ
+        USERID.Value = guserid
 
         If Not IsPostBack Then
 
@@ -113,8 +114,6 @@ Public Class 年報削除
             SYYYY.Text = gﾈﾝﾄﾞ.ToString("yyyy")
             EYYYY.Text = gﾈﾝﾄﾞ.ToString("yyyy")
             年度.Text = cm.GetWareki(gﾈﾝﾄﾞ.ToString("yyyyMMdd")) & "年度"
-
-            USERID.Value = guserid
 
             SYYYY.Attributes.Add("onfocus", "this.select();")
             EYYYY.Attributes.Add("onfocus", "this.select();")
@@ -270,7 +269,7 @@ Public Class 年報削除
             複数保険者.Enabled = False
             複数保険者.ForeColor = Color.Gray
             HCD.Text = gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ.ToString("000")
-            HNM.Text = cm.Refer("保険者マスタ", "HNM", "HCD = " & (HCD.Text), "")
+            HNM.Text = cm.Refer("保険者マスタ", "HNM", "TCD = " & gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ & " AND HCD = " & (HCD.Text), "")
         End If
     End Sub
 
