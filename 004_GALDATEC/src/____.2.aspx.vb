@@ -83,6 +83,10 @@ Public Class 基礎削除
         gskbn2 = pm.gskbn2
         gskbn3 = pm.gskbn3
 
+        TCD_INI.Value = gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ
+        HCD_INI.Value = gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ
+        USERID.Value = guserid
+
         If Not IsPostBack Then
             bodyid.Style("background-color") = "#F0F8F1"    'Mintcolor
             '運用環境
@@ -91,10 +95,8 @@ Public Class 基礎削除
             'メニュー
             MENU.Value = gmenu
 
-            TCD_INI.Value = gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ
             TCD.Text = gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ.ToString("00").ToUpper
             TNM.Text = cm.Refer("都道府県ﾏｽﾀ", "TNM", "TCD = " & gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ, "")
-            HCD_INI.Value = gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ
             HNM_INI.Value = cm.Refer("保険者マスタ", "HNM", "TCD = " & gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ & " AND HCD=" & gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ, "")
 
             HCD.Text = gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ.ToString("000")
@@ -119,9 +121,6 @@ Public Class 基礎削除
             EYM.Text = gﾈﾝｹﾞﾂ.ToString("yyyy/MM")
             年月.Text = cm.GetWareki(gﾈﾝｹﾞﾂ.ToString("yyyyMMdd")) & "年" & gﾈﾝｹﾞﾂ.ToString("M月")
             年度.Text = cm.GetWareki(gﾈﾝﾄﾞ.ToString("yyyyMMdd")) & "年度"
-
-            'ログインID
-            USERID.Value = guserid
 
             'OnFocus
             SYM.Attributes.Add("onfocus", "this.select();")
@@ -357,7 +356,7 @@ Public Class 基礎削除
             複数保険者.Enabled = False
             複数保険者.ForeColor = Drawing.Color.Gray
             HCD.Text = gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ.ToString("000")
-            HNM.Text = cm.Refer("保険者マスタ", "HNM", "HCD = " & HCD.Text, "")
+            HNM.Text = cm.Refer("保険者マスタ", "HNM", "TCD = " & gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ & " AND HCD = " & HCD.Text, "")
         End If
 
     End Sub
@@ -399,7 +398,7 @@ Public Class 基礎削除
             Exit Sub
         End If
 
-        If (SYM.Text & "/01") > (EYM.Text & "/01") Then
+        If CDate(SYM.Text & "/01") > CDate(EYM.Text & "/01") Then
             MSG_STR.Value = "処理年月の範囲に誤りがあります。"
             MSG_KBN.Value = "1"
             SYM.Focus()
@@ -915,7 +914,7 @@ Public Class 基礎削除
             Exit Sub
         End If
 
-        If (SYM.Text & "/01") > (EYM.Text & "/01") Then
+        If CDate(SYM.Text & "/01") > CDate(EYM.Text & "/01") Then
             MSG_STR.Value = "処理年月の範囲に誤りがあります。"
             MSG_KBN.Value = "1"
             SYM.Focus()
