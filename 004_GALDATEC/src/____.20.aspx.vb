@@ -75,17 +75,18 @@ Public Class 月報削除
         gskbn1 = pm.gskbn1
         gskbn2 = pm.gskbn2
         gskbn3 = pm.gskbn3
+        TCD_INI.Value = CStr(gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ)
+        HCD_INI.Value = CStr(gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ)
+        USERID.Value = guserid
         If Not Page.IsPostBack Then
 
             bodyid.Style("background-color") = "#F0F8F1"
 
             SYSTEM1.Value = cm.Refer("運用環境", "SYSTEM", "", "")
             MENU.Value = gmenu
-            TCD_INI.Value = CStr(gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ)
             TCD.Text = gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ.ToString("00").ToUpper
             TNM.Text = cm.Refer("都道府県ﾏｽﾀ", "TNM", "TCD = " & CStr(gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ), "")
 
-            HCD_INI.Value = CStr(gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ)
             HNM_INI.Value = cm.Refer("保険者マスタ", "HNM", "TCD = " & CStr(gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ) & " AND HCD=" & CStr(gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ), "")
             HCD.Text = gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ.ToString("000")
             HNM.Text = HNM_INI.Value
@@ -112,8 +113,6 @@ Public Class 月報削除
             SYY.Text = gﾈﾝﾄﾞ.ToString("yyyy")
             EYY.Text = gﾈﾝﾄﾞ.ToString("yyyy")
             年度.Text = cm.GetWareki(gﾈﾝﾄﾞ.ToString("yyyyMMdd")) & "年度"
-
-            USERID.Value = guserid
 
             SYM.Attributes.Add("onfocus", "this.select();")
             EYM.Attributes.Add("onfocus", "this.select();")
@@ -245,7 +244,7 @@ Public Class 月報削除
             複数保険者.Enabled = False
             複数保険者.ForeColor = System.Drawing.Color.Gray
             HCD.Text = gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ.ToString("000")
-            HNM.Text = cm.Refer("保険者マスタ", "HNM", "HCD = " & HCD.Text, "")
+            HNM.Text = cm.Refer("保険者マスタ", "HNM", "TCD = " & CStr(gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ) & " AND HCD = " & HCD.Text, "")
         End If
     End Sub
 
@@ -277,7 +276,7 @@ Public Class 月報削除
             EYM.Focus()
             Exit Sub
         End If
-        If (SYM.Text & "/01") > (EYM.Text & "/01") Then
+        If CDate(SYM.Text & "/01") > CDate(EYM.Text & "/01") Then
             MSG_STR.Value = "処理年月の範囲に誤りがあります。"
             MSG_KBN.Value = "1"
             SYM.Focus()
@@ -615,7 +614,7 @@ Public Class 月報削除
             EYM.Focus()
             Exit Sub
         End If
-        If (SYM.Text & "/01") > (EYM.Text & "/01") Then
+        If CDate(SYM.Text & "/01") > CDate(EYM.Text & "/01") Then
             MSG_STR.Value = "処理年月の範囲に誤りがあります。"
             MSG_KBN.Value = "1"
             SYM.Focus()
