@@ -97,6 +97,8 @@ Public Class 別添1削除
             DeleteTableInfoTbl = CType(Session("DeleteTableInfoTbl"), List(Of ControlTargetTableInfo))
         End If
 
+        USERID.Value = guserid
+
         If Not IsPostBack Then
             bodyid.Style.Item("background-color") = "#F0F8F1"   ' 色に変更があればここで設定
             SYSTEM1.Value = cm.Refer("運用環境", "SYSTEM", "", "")           ' KLGG運用管理のO/P環境設定
@@ -131,8 +133,6 @@ Public Class 別添1削除
             Else
                 年度.Text = cm.GetWareki(gﾈﾝﾄﾞ.ToString("yyyyMMdd")) & "年度"
             End If
-
-            USERID.Value = guserid
 
             SYM.Attributes.Add("onfocus", "this.select();")
             EYM.Attributes.Add("onfocus", "this.select();")

@@ -135,6 +135,8 @@ Public Class 別添2削除
             YoshikiCheckBoxInfoList = Session("YoshikiCheckBoxInfoList")
         End If
 
+        USERID.Value = guserid
+
         If Not IsPostBack Then
 
             bodyid.Style("background-color") = "#F0F8F1"
@@ -159,8 +161,6 @@ Public Class 別添2削除
             Else
                 年度.Text = cm.GetWareki(gﾈﾝﾄﾞ.ToString("yyyyMMdd")) & "年度"
             End If
-
-            USERID.Value = guserid
 
             SYY.Attributes.Add("onfocus", "this.select();")      '対象年度開始
             EYY.Attributes.Add("onfocus", "this.select();")      '対象年度終了

@@ -189,6 +189,8 @@ Public Class 変申削除
             DeleteTableInfoTbl = CType(Session("DeleteTableInfoTbl"), List(Of ControlTargetTableInfo))
         End If
 
+        USERID.Value = guserid
+
         '######初期処理######
         If IsPostBack = False Then
 
@@ -223,7 +225,6 @@ Public Class 変申削除
             Else
                 年度.Text = cm.GetWareki(gﾈﾝﾄﾞ.ToString("yyyyMMdd")) & "年度"
             End If
-            USERID.Value = guserid
 
             '複数保険者処理の権限確認
             複保.Visible = False

@@ -117,6 +117,8 @@ Public Class 実態削除
 
         End If
 
+        USERID.Value = guserid
+
         If Not IsPostBack Then
             'Ajexの部分更新に対する背景色対応
             bodyid.Style.Item("background-color") = "#F0F8F1"
@@ -151,7 +153,6 @@ Public Class 実態削除
             Else
                 年度.Text = cm.GetWareki(gﾈﾝﾄﾞ.ToString("yyyyMMdd")) & "年度"
             End If
-            USERID.Value = guserid
 
             SYY.Attributes.Add("onfocus", "this.select();")
             EYY.Attributes.Add("onfocus", "this.select();")
