@@ -749,6 +749,7 @@ Public Class 未就削除
                 dr2 = db.ExecuteSql2(sbSql2.ToString())
 
                 If dr2.HasRows Then
+                    dr2.Read()
 
                     TargetInsCount += 1
 
@@ -1023,6 +1024,8 @@ Public Class 未就削除
         Catch ex As Exception
             LogWrite("未就削除", System.Reflection.MethodBase.GetCurrentMethod().Name, ex)
         Finally
+            If dr2 IsNot Nothing Then dr2.Dispose()
+            If dr1 IsNot Nothing Then dr1.Dispose()
         End Try
 
         'エラーがある場合はファイル出力
