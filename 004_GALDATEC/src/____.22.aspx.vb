@@ -581,7 +581,6 @@ Public Class 産前削除
                 db.ExecuteSql2(delSql.ToString()).Dispose()
 
             End While
-            del_rd.Dispose()
             KBN削 = True
 
             Exit Function
@@ -591,7 +590,7 @@ Public Class 産前削除
             Throw ex
 
         Finally
-
+            If del_rd IsNot Nothing Then del_rd.Dispose()
         End Try
     End Function
 
@@ -984,7 +983,6 @@ Public Class 産前削除
                     End If
                     sel_rd.Dispose()
                 End While
-                del_rd.Dispose()
             End If
 
             If String.IsNullOrEmpty(chkMsg) Then
@@ -995,7 +993,8 @@ Public Class 産前削除
             LogWrite("産前削除", MethodBase.GetCurrentMethod.Name, ex)
 
         Finally
-
+            If sel_rd IsNot Nothing Then sel_rd.Dispose()
+            If del_rd IsNot Nothing Then del_rd.Dispose()
         End Try
         Return retResult
     End Function
@@ -1037,7 +1036,8 @@ Public Class 産前削除
         Catch ex As Exception
             LogWrite("産前削除", MethodBase.GetCurrentMethod.Name, ex)
         Finally
-
+            If selYoshikiSel IsNot Nothing Then selYoshikiSel.Dispose()
+            If selRd IsNot Nothing Then selRd.Dispose()
         End Try
         If Not String.IsNullOrEmpty(validateMsg) Then
             cm.LogWrite(String.Format("{0} {1}", FunctionName, validateMsg))
