@@ -580,6 +580,7 @@ Public Class 未就削除
         Try
             dr = db.ExecuteSql2(sb.ToString())
             While dr.Read()
+                sb2.Clear()
                 sb2.Append(String.Format("Delete From {0}", gTBL))
                 ' The year is written as the Date's current-culture string inside quotes.
                 sb2.Append(String.Format(" Where 年度 = '{0}' And 都道府県番号 = {1} And 保険者番号 = {2}", gNENDO, dr("TCD"), dr("HCD")))

@@ -574,6 +574,7 @@ Public Class 産前削除
             While del_rd.Read()
 
                 ''削除
+                delSql.Clear()
                 delSql.Append(String.Format("Delete From {0}", gTBL))
                 delSql.Append(String.Format(" Where 年度 = '{0}' And 都道府県番号 = {1} And 保険者番号 = {2}", gNENDO, del_rd("TCD"), del_rd("HCD")))
                 delSql.Append(";")

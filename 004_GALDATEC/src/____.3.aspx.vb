@@ -1018,6 +1018,7 @@ Public Class 変決削除
 
             rdr = db.ExecuteSql2(strSQL1.ToString(), -1)
             Do Until rdr.Read = False
+                strSQL2.Clear()
                 strSQL2.Append(String.Format("Delete From {0}", gTBL))
                 strSQL2.Append(String.Format(" Where 年度 = '{0}' And 都道府県番号 = {1} And 保険者番号 = {2}",
                                             gNENDO, rdr("TCD"), rdr("HCD")))

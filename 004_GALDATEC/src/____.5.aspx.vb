@@ -680,6 +680,7 @@ Public Class 基盤削除
             ' prefecture and insurer number. When no insurer matches, nothing is deleted and the
             ' function still returns True.
             While read_保険者マスタ.Read()
+                sql_sb2.Clear()
                 sql_sb2.Append(String.Format("Delete From {0}", gTBL))                     '選択したテーブル名
                 sql_sb2.Append(String.Format(" Where 年度 = '{0}' And 都道府県番号 = {1} And 保険者番号 = {2}", gNENDO, read_保険者マスタ("TCD"), read_保険者マスタ("HCD")))   '保険者の属する都道府県コードと保険者コード
                 sql_sb2.Append(";")

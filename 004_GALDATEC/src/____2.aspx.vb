@@ -604,6 +604,7 @@ Public Class 基盤削除2
             Do Until dr.Read = False
                 '削除処理
                 '[基盤突合DB]
+                psb.Clear()
                 psb.Append(String.Format("Delete From {0}", gTBL))
                 ' Rows are removed per insurer, for one fiscal year and prefecture, with insurers
                 ' in ascending HCD order. When no insurer matches, nothing is deleted and True is
