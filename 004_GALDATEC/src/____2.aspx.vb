@@ -615,13 +615,13 @@ Public Class 基盤削除2
                 ' reader stays open.
                 db.ExecuteSql2(psb.ToString, -1).Dispose()
             Loop
-            dr.Dispose()
             Return True
 
         Catch ex As Exception
             LogWrite("基盤削除", System.Reflection.MethodBase.GetCurrentMethod().Name, ex)
             Throw ex
         Finally
+            If dr IsNot Nothing Then dr.Dispose()
         End Try
 
     End Function
@@ -1059,7 +1059,6 @@ Public Class 基盤削除2
                     End If
                     dr2.Dispose()
                 Loop
-                dr1.Dispose()
             End If
 
             If String.IsNullOrEmpty(errorMessage) Then
@@ -1072,6 +1071,8 @@ Public Class 基盤削除2
             ' caller reports that 基盤有無表 was not updated.
             LogWrite("基盤削除", System.Reflection.MethodBase.GetCurrentMethod().Name, ex)
         Finally
+            If dr2 IsNot Nothing Then dr2.Dispose()
+            If dr1 IsNot Nothing Then dr1.Dispose()
         End Try
 
         Return blnSuccessResult
@@ -1114,6 +1115,8 @@ Public Class 基盤削除2
         Catch ex As Exception
             LogWrite("基盤削除", System.Reflection.MethodBase.GetCurrentMethod().Name, ex)
         Finally
+            If drBaseYosikiSentaku IsNot Nothing Then drBaseYosikiSentaku.Dispose()
+            If drBaseKibanUmu IsNot Nothing Then drBaseKibanUmu.Dispose()
         End Try
 
         If Not String.IsNullOrEmpty(errorMessage) Then
