@@ -1190,6 +1190,7 @@ Public Class 変決削除
                 strSQL2.Append(";")
                 rdr = db.ExecuteSql2(strSQL2.ToString(), -1)
                 If rdr.HasRows = True Then
+                    rdr.Read()
                     '一覧再構築
                     dCnt2 = dCnt2 + 1
                     ' The result decides whether the check, print, floppy and completion flags
@@ -1458,6 +1459,8 @@ Public Class 変決削除
                 '特特・別形定内モード
                 sSQL = String.Format("SELECT * FROM 特々有無表 WHERE NENDO = '{0}' AND TCD = {1} AND HCD = {2};", gNENDO, gTCD, gHCD)
                 bSQL = String.Format("SELECT * FROM 特様式選択表 WHERE NENDO = '{0}' AND TCD = {1} AND HCD = {2};", gNENDO, gTCD, gHCD)
+                If rdr IsNot Nothing Then rdr.Dispose()
+                If rBr IsNot Nothing Then rBr.Dispose()
                 rdr = db.ExecuteSql2(sSQL, -1)
                 If rdr.HasRows = True Then
                     rdr.Read()
@@ -1475,6 +1478,8 @@ Public Class 変決削除
                 '連動定内モード
                 sSQL = String.Format("SELECT * FROM 連動有無表 WHERE NENDO = '{0}' AND TCD = {1} AND HCD = {2};", gNENDO, gTCD, gHCD)
                 bSQL = String.Format("SELECT * FROM 連様式選択表 WHERE NENDO = '{0}' AND TCD = {1} AND HCD = {2};", gNENDO, gTCD, gHCD)
+                If rdr IsNot Nothing Then rdr.Dispose()
+                If rBr IsNot Nothing Then rBr.Dispose()
                 rdr = db.ExecuteSql2(sSQL, -1)
                 If rdr.HasRows = True Then
                     rdr.Read()
@@ -1498,6 +1503,8 @@ Public Class 変決削除
         Catch ex As Exception
             LogWrite("変決削除", System.Reflection.MethodBase.GetCurrentMethod().Name, ex)
         Finally
+            If rdr IsNot Nothing Then rdr.Dispose()
+            If rBr IsNot Nothing Then rBr.Dispose()
         End Try
 
         If String.IsNullOrEmpty(ErrWork) = False Then
