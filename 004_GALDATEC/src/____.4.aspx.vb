@@ -210,7 +210,7 @@ Public Class 事業削除
             TCD.Text = gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ.ToString("00")
             TNM.Text = cm.Refer("都道府県ﾏｽﾀ", "TNM", "TCD = " & TCD.Text, "")
             HCD.Text = gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ.ToString("000")
-            HNM.Text = cm.Refer("保険者マスタ", "HNM", "HCD = " & HCD.Text, "")
+            HNM.Text = cm.Refer("保険者マスタ", "HNM", "TCD = " & TCD.Text & " AND HCD = " & HCD.Text, "")
 
             'タイトル
             Label1.Text = "調交　保健事業データ削除"
@@ -963,6 +963,7 @@ Public Class 事業削除
                 sbSrcSql.Append(";")
                 SrcReader = db.ExecuteSql2(sbSrcSql.ToString, -1)
                 If SrcReader.HasRows Then
+                    SrcReader.Read()
                     gSyoriCnt += 1
                     Dim bAllSelected As Boolean = ValidateTotalCount(SrcReader("NENDO"), SrcReader("TCD"), SrcReader("HCD"))
 
@@ -1306,6 +1307,9 @@ Public Class 事業削除
             End If
         Catch ex As Exception
             LogWrite(NameOf(事業削除), FUNCTION_NAME, ex)
+        Finally
+            If SubReader IsNot Nothing Then SubReader.Dispose()
+            If ReaderList IsNot Nothing Then ReaderList.Dispose()
         End Try
 
         If Not String.IsNullOrEmpty(DbErrorMessage) Then
