@@ -1133,7 +1133,6 @@ Public Class 基盤削除
                     read_基盤有無表.Dispose()
 
                 End While
-                read_保険者マスタ.Dispose()
             End If
             If String.IsNullOrEmpty(strErrMsg) Then
                 UpdateKibanUmu = True
@@ -1145,7 +1144,8 @@ Public Class 基盤削除
             Call LogWrite("基盤削除", MethodBase.GetCurrentMethod().Name, ex)
             ' 例外処理は行わない
         Finally
-
+            If read_基盤有無表 IsNot Nothing Then read_基盤有無表.Dispose()
+            If read_保険者マスタ IsNot Nothing Then read_保険者マスタ.Dispose()
         End Try
 
         Return UpdateKibanUmu
@@ -1203,7 +1203,8 @@ Public Class 基盤削除
         Catch ex As Exception
             Call LogWrite("基盤削除", MethodBase.GetCurrentMethod().Name, ex)   ' 発生元の関数名をメッセージの先頭に加え、呼び戻しスタックに送る
         Finally
-
+            If read_基様式選択表 IsNot Nothing Then read_基様式選択表.Dispose()
+            If read_基盤有無表 IsNot Nothing Then read_基盤有無表.Dispose()
         End Try
 
         If String.IsNullOrEmpty(strErrMsg) = False Then
