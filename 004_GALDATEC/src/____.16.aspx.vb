@@ -18,7 +18,7 @@ Partial Public Class 実績削除
             ' Pads to three digits, so 7 becomes "007"; it must be set before the lookup below,
             ' which reads HCD.Text.
             HCD.Text = gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ.ToString("000")
-            HNM.Text = cm.Refer("保険者マスタ", "HNM", "HCD = " & HCD.Text, "")
+            HNM.Text = cm.Refer("保険者マスタ", "HNM", "TCD = " & gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ & " AND HCD = " & HCD.Text, "")
         End If
     End Sub
 End Class

@@ -635,7 +635,7 @@ Public Class 事業削除
             Me.複数保険者.Enabled = False
             Me.複数保険者.ForeColor = Color.Gray
             HCD.Text = gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ.ToString("000")
-            HNM.Text = cm.Refer("保険者マスタ", "HNM", "HCD = " & HCD.Text, "")
+            HNM.Text = cm.Refer("保険者マスタ", "HNM", "TCD = " & gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ & " AND HCD = " & HCD.Text, "")
         End If
     End Sub
 
