@@ -249,4 +249,13 @@ Public Class Part004Tests
         Assert.Equal("0,1,1", SiteFixture.Scalar("kl001", "SELECT concat_ws(',', flg01, flg02, total) FROM 事業有無表 WHERE hcd = 1"))
         Assert.Equal("1", SiteFixture.Scalar("kl001", "SELECT count(*) FROM 調log情報 WHERE 業務 = '保健事業' AND 動作内容 = '削除処理（一括）'"))
     End Sub
+
+    ''' <summary>保険者マスタ (H-MNT): 行挿入 with the first row ticked opens a blank first row and moves the insurers down one.</summary>
+    <Fact>
+    Public Sub InsurerMaster_InsertsARowAboveTheFirst()
+        Dim s = Hojyo("hoken001", "pass001")
+        s.Post(Nothing, "保険者マスタ")
+        s.Post(New Dictionary(Of String, String) From {{"DEL01", "on"}}, "行挿入")
+        Assert.Equal({"", "001", "002", "003"}, {s.Value("HCD01"), s.Value("HCD02"), s.Value("HCD03"), s.Value("HCD04")})
+    End Sub
 End Class
