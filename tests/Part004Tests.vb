@@ -258,4 +258,17 @@ Public Class Part004Tests
         s.Post(New Dictionary(Of String, String) From {{"DEL01", "on"}}, "行挿入")
         Assert.Equal({"", "001", "002", "003"}, {s.Value("HCD01"), s.Value("HCD02"), s.Value("HCD03"), s.Value("HCD04")})
     End Sub
+
+    ''' <summary>入力制御調交: with a 様式第２ table lacking its row the 様式第２ boxes are greyed, and 登録 leaves the flags
+    ''' that the other 様式第２ tables hold.</summary>
+    <Fact>
+    Public Sub InputControl_SaveLeavesTheFlagsOfTheGreyedForms()
+        SiteFixture.Execute("kl001", "DELETE FROM 様式2h; DELETE FROM 様式22h; INSERT INTO 様式2h (年度, 都道府県番号, 保険者番号, 入力フラグ, 入力フラグ２, 入力フラグ３) VALUES ('2024-01-01', 13, 1, 1, 1, 1);")
+        Dim s = Hojyo("hoken001", "pass001")
+        s.Post(Nothing, "入力制御調交")
+        Assert.True(s.IsDisabled("FlagR1C1"))
+        s.Post(Nothing, "登録ボタン")
+        Assert.EndsWith("/補助MENU.aspx", Uri.UnescapeDataString(s.Url.AbsolutePath))
+        Assert.Equal("1,1,1", SiteFixture.Scalar("kl001", "SELECT concat_ws(',', 入力フラグ, 入力フラグ２, 入力フラグ３) FROM 様式2h"))
+    End Sub
 End Class
