@@ -271,4 +271,27 @@ Public Class Part004Tests
         Assert.EndsWith("/補助MENU.aspx", Uri.UnescapeDataString(s.Url.AbsolutePath))
         Assert.Equal("1,1,1", SiteFixture.Scalar("kl001", "SELECT concat_ws(',', 入力フラグ, 入力フラグ２, 入力フラグ３) FROM 様式2h"))
     End Sub
+
+    ''' <summary>別添２削除 by the prefecture for one insurer (300) clears that insurer's progress (状況F DIV 'K') and no other's.</summary>
+    <Fact>
+    Public Sub Annex2Delete_ClearsTheProgressOfTheChosenInsurerOnly()
+        SiteFixture.Execute("kl000", "DELETE FROM 保険者マスタ WHERE hcd = 300; INSERT INTO 保険者マスタ (tcd, hcd, hnm) VALUES (13, 300, '三百組合'); DELETE FROM henkt02; DELETE FROM 状況F WHERE div = 'K';" &
+            "INSERT INTO henkt02 (nendo, tcd, hcd) VALUES ('2024-01-01', 13, 300);" &
+            "INSERT INTO 状況F (nendo, tcd, hcd, div, 更新f) VALUES ('2024-01-01', 13, 300, 'K', 1), ('2024-01-01', 13, 1, 'K', 1);")
+        Try
+            Dim s As New WebClientSession()
+            s.Get("KLKYO/Login.aspx")
+            s.Post(New Dictionary(Of String, String) From {{"txtUser", "ken13"}, {"txtPswd", "pass13"}}, "btnLogin")
+            s.Post(New Dictionary(Of String, String) From {{"dlNendo", "2024/01/01 0:00:00"}, {"dlNen", "2024/01/01 0:00:00"}, {"dlTuki", "4"}, {"dlHokensya", "300"}},
+                   imageButton:="btnHojyo")
+            s.Post(Nothing, "別添２削除")
+            Tick(s, "CHK_JISB2")
+            Tick(s, "CHK_B2DEL_H", New Dictionary(Of String, String) From {{"CHK_JISB2", "on"}})
+            s.Post(Nothing, "削除実行")
+            Assert.Equal("別添２データ削除処理が終了しました。", s.Value("MSG_STR"))
+            Assert.Equal("0,1", SiteFixture.Scalar("kl000", "SELECT concat_ws(',', (SELECT count(*) FROM henkt02), (SELECT string_agg(hcd::text, ',') FROM 状況F WHERE div = 'K'))"))
+        Finally
+            SiteFixture.Execute("kl000", "DELETE FROM 保険者マスタ WHERE hcd = 300; DELETE FROM 状況F WHERE div = 'K';")
+        End Try
+    End Sub
 End Class
