@@ -152,6 +152,8 @@ Public Class 合算MENU
             ' True means the query ran, even when it returned no rows.
             ret = True
         Catch e As Exception
+            If Da IsNot Nothing Then Da.Dispose()
+            ODB.Disconnect()
             JMsgBox("Data_Set", e.Message)
         Finally
             ODB.Dispose()
