@@ -1,4 +1,0 @@
-Partial Public Class 基023F4続画
-    Inherits System.Web.UI.Page
-
-End Class

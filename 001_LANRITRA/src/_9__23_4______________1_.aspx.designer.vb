@@ -1,8 +1,0 @@
-Option Strict On
-Option Explicit On
-
-
-Partial Public Class 基023F4続画
-    Inherits Global.System.Web.UI.Page
-
-End Class
