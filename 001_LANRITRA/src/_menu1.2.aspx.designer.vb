@@ -1,4 +1,0 @@
-Partial Public Class 基menu1
-    Inherits System.Web.UI.Page
-
-End Class
