@@ -309,7 +309,7 @@ INSERT INTO errmast VALUES ('2024-01-01', 'EM02001', 1, 'M013', 'EM02001 のチ�
                            ('2024-01-01', 'EM07004', 1, 'M031', 'EM07004 のチェック');
 
 -- ==== 001_LANRITRA ====
--- 保険基盤安定: which forms each insurer has data for (FLG01-42 as HK___'s 基AN更新 lists them), which
+-- 保険基盤安定: which forms each insurer has data for (FLG01-42 as HK実行中's 基AN更新 lists them), which
 -- forms it chose (基様選画) and the log of those choices.
 CREATE TABLE 基盤有無表 (
     nendo date NOT NULL, tcd integer NOT NULL, hcd integer NOT NULL,
