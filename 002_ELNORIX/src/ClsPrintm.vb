@@ -300,7 +300,7 @@ Public Class ClsPrintm
         ' every era row leaves these columns null instead of dropping the row.
         Sql = Sql & " left join GENGO as gm1 on gm1.SDATE <= '" & gﾈﾝﾄﾞ.ToString("yyyyMMdd") & "' AND gm1.EDATE >= '" & gﾈﾝﾄﾞ.ToString("yyyyMMdd") & "'"
         Sql = Sql & " left join GENGO as gm2 on gm2.SDATE <= '" & gﾈﾝｹﾞﾂ.ToString("yyyyMMdd") & "' AND gm2.EDATE >= '" & gﾈﾝｹﾞﾂ.ToString("yyyyMMdd") & "'"
-        Sql = Sql & " left join GENGO as gm3 on gm3.SDATE <= '" & CDate(dt_stuki).ToString("yyyyMMdd") & "' AND gm3.EDATE >= '" & CDate(dt_stuki).ToString("yyyyMMdd") & "'"
+        Sql = Sql & " left join GENGO as gm3 on gm3.SDATE <= '" & dt_stuki.ToString("yyyyMMdd") & "' AND gm3.EDATE >= '" & dt_stuki.ToString("yyyyMMdd") & "'"
         ' With gikbn1 = 0 only the insurer in gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ is printed. With 1, every insurer whose
         ' master row has SEL = 1 is printed, and any other value matches no row. The Y繰入金額 flag in
         ' 未様式選択表 must also be 1, so a missing selection row excludes the insurer. Each lookup
@@ -390,7 +390,7 @@ Public Class ClsPrintm
         Sql = Sql & " left join (select NENDO , TCD , HCD , DIV , 印刷Ｆ , ﾁｪｯｸ日付 , ﾁｪｯｸ時間 from 調状況Ｆ group by NENDO , TCD , HCD , DIV , 印刷Ｆ , ﾁｪｯｸ日付 , ﾁｪｯｸ時間) as jm1 on jm1.NENDO=tb1.年度 and jm1.TCD=tb1.都道府県番号 and jm1.HCD=tb1.保険者番号 and jm1.DIV='M'"
         Sql = Sql & " left join GENGO as gm1 on gm1.SDATE <= '" & gﾈﾝﾄﾞ.ToString("yyyyMMdd") & "' AND gm1.EDATE >= '" & gﾈﾝﾄﾞ.ToString("yyyyMMdd") & "'"
         Sql = Sql & " left join GENGO as gm2 on gm2.SDATE <= '" & gﾈﾝｹﾞﾂ.ToString("yyyyMMdd") & "' AND gm2.EDATE >= '" & gﾈﾝｹﾞﾂ.ToString("yyyyMMdd") & "'"
-        Sql = Sql & " left join GENGO as gm3 on gm3.SDATE <= '" & CDate(dt_stuki).ToString("yyyyMMdd") & "' AND gm3.EDATE >= '" & CDate(dt_stuki).ToString("yyyyMMdd") & "'"
+        Sql = Sql & " left join GENGO as gm3 on gm3.SDATE <= '" & dt_stuki.ToString("yyyyMMdd") & "' AND gm3.EDATE >= '" & dt_stuki.ToString("yyyyMMdd") & "'"
         ' Same selection rule as 未繰入金額印, gated by the Y02 flag instead.
         Sql = Sql & "  where tb1.年度 =  '" & gﾈﾝﾄﾞ & "'" &
                     "   and   tb1.都道府県番号 =  " & gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ.ToString() &
@@ -478,7 +478,7 @@ Public Class ClsPrintm
         Sql = Sql & " left join (select NENDO , TCD , HCD , DIV , 印刷Ｆ , ﾁｪｯｸ日付 , ﾁｪｯｸ時間 from 調状況Ｆ group by NENDO , TCD , HCD , DIV , 印刷Ｆ , ﾁｪｯｸ日付 , ﾁｪｯｸ時間) as jm1 on jm1.NENDO=tb1.年度 and jm1.TCD=tb1.都道府県番号 and jm1.HCD=tb1.保険者番号 and jm1.DIV='M'"
         Sql = Sql & " left join GENGO as gm1 on gm1.SDATE <= '" & gﾈﾝﾄﾞ.ToString("yyyyMMdd") & "' AND gm1.EDATE >= '" & gﾈﾝﾄﾞ.ToString("yyyyMMdd") & "'"
         Sql = Sql & " left join GENGO as gm2 on gm2.SDATE <= '" & gﾈﾝｹﾞﾂ.ToString("yyyyMMdd") & "' AND gm2.EDATE >= '" & gﾈﾝｹﾞﾂ.ToString("yyyyMMdd") & "'"
-        Sql = Sql & " left join GENGO as gm3 on gm3.SDATE <= '" & CDate(dt_stuki).ToString("yyyyMMdd") & "' AND gm3.EDATE >= '" & CDate(dt_stuki).ToString("yyyyMMdd") & "'"
+        Sql = Sql & " left join GENGO as gm3 on gm3.SDATE <= '" & dt_stuki.ToString("yyyyMMdd") & "' AND gm3.EDATE >= '" & dt_stuki.ToString("yyyyMMdd") & "'"
         ' Same selection rule as 未繰入金額印, gated by the Y07 flag instead.
         Sql = Sql & "  where tb1.年度 =  '" & gﾈﾝﾄﾞ & "'" &
                     "   and   tb1.都道府県番号 =  " & gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ.ToString() &
@@ -576,7 +576,7 @@ Public Class ClsPrintm
         Sql = Sql & " left join (select NENDO , TCD , HCD , DIV , 印刷Ｆ from 調状県Ｆ group by NENDO , TCD , HCD , DIV , 印刷Ｆ) as jm1 on jm1.NENDO=tb1.年度 and jm1.TCD=tb1.都道府県番号 and jm1.DIV='M'"
         Sql = Sql & " left join GENGO as gm1 on gm1.SDATE <= '" & gﾈﾝﾄﾞ.ToString("yyyyMMdd") & "' AND gm1.EDATE >= '" & gﾈﾝﾄﾞ.ToString("yyyyMMdd") & "'"
         Sql = Sql & " left join GENGO as gm2 on gm2.SDATE <= '" & gﾈﾝｹﾞﾂ.ToString("yyyyMMdd") & "' AND gm2.EDATE >= '" & gﾈﾝｹﾞﾂ.ToString("yyyyMMdd") & "'"
-        Sql = Sql & " left join GENGO as gm3 on gm3.SDATE <= '" & CDate(dt_stuki).ToString("yyyyMMdd") & "' AND gm3.EDATE >= '" & CDate(dt_stuki).ToString("yyyyMMdd") & "'"
+        Sql = Sql & " left join GENGO as gm3 on gm3.SDATE <= '" & dt_stuki.ToString("yyyyMMdd") & "' AND gm3.EDATE >= '" & dt_stuki.ToString("yyyyMMdd") & "'"
         ' Insurer number 0 is excluded. No insurer selection or form flag applies to this report.
         Sql = Sql & "  where tb1.年度 =  '" & gﾈﾝﾄﾞ & "'" &
                     "   and   tb1.都道府県番号 =  " & gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ.ToString() &
