@@ -64,9 +64,9 @@ Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Han
                     gﾈﾝｹﾞﾂ = CDate(wVals(3))
                     gﾈﾝﾄﾞ = CDate(wVals(4))   '2020/06/02 追加
                     gdiv = CInt(wVals(5))
-                    gken = CStr(wVals(6))
-                    ggap = CStr(wVals(7))
-                    If wVals.Length > 12 Then gopt3 = CStr(wVals(12))
+                    gken = wVals(6)
+                    ggap = wVals(7)
+                    If wVals.Length > 12 Then gopt3 = wVals(12)
 
                 End If
                 Response.Cookies("klparam").Value = Nothing
