@@ -246,7 +246,7 @@ Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Han
                     複保.Checked = False
                 End If
 
-                For i As Integer = 1 To 3
+                For i As Integer = 1 To 選択数
                     If Mn.選択F(i) = 1 Then
                         CType(Page.FindControl("SEL_" + i.ToString("000")), CheckBox).Checked = True
                     End If
