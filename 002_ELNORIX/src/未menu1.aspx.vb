@@ -490,12 +490,12 @@ Partial Public Class 未menu1
             If rs.HasRows = True Then
                 rs.Read()
                 If IsDate(rs.Item("ﾁｪｯｸ日付")) = True Then
-                    ﾁｪｯｸ日時.Text = cm.GetWareki(Format(rs.Item("ﾁｪｯｸ日付"), "yyyyMMdd").ToString()) & "年" & Format(rs.Item("ﾁｪｯｸ日付"), "M月d日 ") & rs.Item("ﾁｪｯｸ時間").ToString()
+                    ﾁｪｯｸ日時.Text = cm.GetWareki(Format(rs.Item("ﾁｪｯｸ日付"), "yyyyMMdd")) & "年" & Format(rs.Item("ﾁｪｯｸ日付"), "M月d日 ") & rs.Item("ﾁｪｯｸ時間").ToString()
                 Else
                     ﾁｪｯｸ日時.Text = ""
                 End If
                 If IsDate(rs.Item("印刷日付")) = True Then
-                    印刷日時.Text = cm.GetWareki(Format(rs.Item("印刷日付"), "yyyyMMdd").ToString()) & "年" & Format(rs.Item("印刷日付"), "M月d日 ") & rs.Item("印刷時間").ToString()
+                    印刷日時.Text = cm.GetWareki(Format(rs.Item("印刷日付"), "yyyyMMdd")) & "年" & Format(rs.Item("印刷日付"), "M月d日 ") & rs.Item("印刷時間").ToString()
                 Else
                     印刷日時.Text = ""
                 End If
