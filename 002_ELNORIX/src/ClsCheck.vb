@@ -257,7 +257,6 @@ Public Class ClsCheck
     Private Function CNM_CUT(inSTR As String) As String
         Dim iCnt As Integer = 0
         Dim KETA As Integer = inSTR.Length
-        Dim OUTSTR As String
         Dim pchr As String
         iCnt = inSTR.Length
         While iCnt >= 1
@@ -268,8 +267,7 @@ Public Class ClsCheck
             End If
             iCnt = iCnt - 1
         End While
-        OUTSTR = Mid(inSTR, 1, KETA)
-        Return OUTSTR
+        Return Mid(inSTR, 1, KETA)
     End Function
 
     Public Function Exist(pKbn As Integer, pData As String, pTable As String, pItem As String, Optional pCond As String = "") As Boolean
