@@ -62,13 +62,13 @@ Public Class KSCK1
             ' 0 restricts the run to the session's own insurer. After the check of several insurers
             ' (gskbn2 F, whose record leads here as KSCK2) 1 takes those chosen in 複数選択 (SEL = 1).
             ' 1 to 299 is the HCD range applied unless that insurer is 900 to 998.
-            w(gﾈﾝﾄﾞ, gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ, gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ, IIf(gskbn2 = "F", 1, 0), 1, 299)
+            保険者CHKnn実施(gﾈﾝﾄﾞ, gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ, gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ, IIf(gskbn2 = "F", 1, 0), 1, 299)
         End If
         Response.Redirect(gmenu)
 
     End Sub
 
-    Function w(ByVal gNENDO As Date, ByVal gTCD As Integer, ByVal gHCD As Integer,
+    Function 保険者CHKnn実施(ByVal gNENDO As Date, ByVal gTCD As Integer, ByVal gHCD As Integer,
                ByVal gSEL As Integer, ByVal gSHCD As Integer, ByVal gEHCD As Integer) As Boolean
 
         Dim dr, dr2 As OdbcDataReader
@@ -77,7 +77,7 @@ Public Class KSCK1
         Dim dbif As New OdbcDbIf
 
         ' The function either returns True or throws, so False is never returned.
-        w = False
+        保険者CHKnn実施 = False
         Dim sql As String
 
         ''''保険者マスタ読込
