@@ -754,7 +754,7 @@ Public Class ClsSumm
 
         Refer = ""
 
-        Dim legacy As Boolean = False
+        Dim complexitem As Boolean = False
         Dim dr As OdbcDataReader = Nothing
 
         Dim strSQL As String = ""
@@ -764,7 +764,7 @@ Public Class ClsSumm
         Dim numFlg As Boolean = False
 
         If pItem.IndexOf("+") >= 0 Or pItem.IndexOf("-") >= 0 Or pItem.IndexOf("*") >= 0 Or pItem.IndexOf("/") >= 0 Then
-            legacy = True
+            complexitem = True
             numFlg = True
             pItem = pItem & " As item"
         End If
@@ -776,7 +776,7 @@ Public Class ClsSumm
         strSQL += ";"
 
         Try
-            If legacy = False Then
+            If complexitem = False Then
                 dt = db.GetSchema(pTable.ToLower)
                 For i As Integer = 0 To dt.Rows.Count - 1
                     If dt.Rows(i)("COLUMN_NAME").ToString = pItem.ToLower Then
@@ -798,7 +798,7 @@ Public Class ClsSumm
             dr = db.ExecuteSql2(strSQL)
             If dr.HasRows Then
                 dr.Read()
-                If legacy = True Then
+                If complexitem = True Then
                     Refer = Me.GetValue(dr, "item", numFlg)
                 Else
                     Refer = Me.GetValue(dr, pItem, numFlg)
