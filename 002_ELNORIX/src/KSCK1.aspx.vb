@@ -134,7 +134,7 @@ Public Class KSCK1
                     If gmenu = "未MENU2.aspx" Then
                         sql3 += "  ,完了Ｆ = 1"
                     End If
-                    sql3 += "   ,ﾁｪｯｸ日付 = '" & CDate(Date.Today) & "'"
+                    sql3 += "   ,ﾁｪｯｸ日付 = '" & Date.Today & "'"
                     sql3 += "   ,ﾁｪｯｸ時間 = '" & System.DateTime.Now.ToLongTimeString & "'"
                     ' The key is taken from the row just read, so only that DIV 'M' record is
                     ' updated.
