@@ -17,7 +17,7 @@ Partial Public Class 実績削除
             ' Both bounds are inclusive: 1 and 887 enable these boxes, 0 and 888 do not. The three
             ' range tests are independent and may overlap, so one insurer number can enable boxes
             ' from all three blocks.
-            If gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ >= 1 And gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ <= 887 Then
+            If gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ >= StHcd全 And gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ <= EdHcd全 Then
                 ' Each enabled box is also set to black. Enabled alone does not change ForeColor,
                 ' so a box enabled without this line keeps whatever color it had.
                 CHK_Y003.Enabled = True
@@ -60,9 +60,9 @@ Partial Public Class 実績削除
                 CHK_Y186.ForeColor = Drawing.Color.Black
             End If
 
-            ' The upper bound here is EdHcd市 rather than 887, so this block can end before or
+            ' The upper bound here is EdHcd市 rather than EdHcd全, so this block can end before or
             ' after the other two ranges.
-            If gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ >= 1 And gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ <= EdHcd市 Then
+            If gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ >= StHcd市 And gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ <= EdHcd市 Then
                 CHK_Y008.Enabled = True
                 CHK_Y008.ForeColor = Drawing.Color.Black
                 CHK_Y009.Enabled = True
@@ -159,9 +159,9 @@ Partial Public Class 実績削除
                 CHK_Y183.ForeColor = Drawing.Color.Black
 
                 ' Dates before 2018/01/01 pass this test, and that day itself does not. CHK_Y188
-                ' to CHK_Y191 are enabled again with no date test in the StHcd組 to 887 block. So
+                ' to CHK_Y191 are enabled again with no date test in the StHcd組 to EdHcd組 block. So
                 ' this date test only decides their state when the insurer number is from 1 to
-                ' EdHcd市 but outside StHcd組 to 887.
+                ' EdHcd市 but outside StHcd組 to EdHcd組.
                 If gﾈﾝﾄﾞ < CDate("2018/01/01") Then
                     CHK_Y188.Enabled = True
                     CHK_Y188.ForeColor = Drawing.Color.Black
@@ -175,9 +175,9 @@ Partial Public Class 実績削除
 
             End If
 
-            ' Both bounds are inclusive. If StHcd組 is greater than 887, no insurer number passes
+            ' Both bounds are inclusive. If StHcd組 is greater than EdHcd組, no insurer number passes
             ' and none of these boxes is enabled here.
-            If gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ >= StHcd組 And gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ <= 887 Then
+            If gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ >= StHcd組 And gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ <= EdHcd組 Then
                 CHK_Y001.Enabled = True
                 CHK_Y001.ForeColor = Drawing.Color.Black
                 CHK_Y002.Enabled = True
