@@ -929,7 +929,7 @@ Public Class 未就削除
             Else
                 ' In multi-insurer mode the range is fixed at 1 to 887 and has no 900 to 998
                 ' exception.
-                sb.Append(String.Format(" And SEL = 1 And HCD Between {0} And {1}", 1, 887))
+                sb.Append(String.Format(" And SEL = 1 And HCD Between {0} And {1}", StHcd全, EdHcd全))
             End If
             sb.Append(" Order By HCD")
             sb.Append(";")
