@@ -270,7 +270,7 @@ Public Class 産前削除
                     '選択されている場合
                     For Each tableName As String In item._TableNames
                         '削除
-                        KBN削(tableName, gﾈﾝﾄﾞ, gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ, gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ, selectall, 1, 887)
+                        KBN削(tableName, gﾈﾝﾄﾞ, gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ, gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ, selectall, StHcd全, EdHcd全)
                     Next
                 End If
             Next
@@ -285,7 +285,7 @@ Public Class 産前削除
             '産前有無表の更新
             If Not UpdateSanhuUmu(gﾈﾝﾄﾞ, gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ, gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ, selectall) Then
                 msg = "産前有無表テーブルは更新されませんでした。"
-            ElseIf Not UpdateCyouJyoukyou(gﾈﾝﾄﾞ, gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ, gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ, 0, selectall, 1, EdHcd市) Then
+            ElseIf Not UpdateCyouJyoukyou(gﾈﾝﾄﾞ, gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ, gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ, 0, selectall, StHcd市, EdHcd市) Then
                 msg = "調状況Ｆテーブルは更新されませんでした。"
             End If
 
@@ -936,7 +936,7 @@ Public Class 産前削除
             Else
                 ' Unlike KBN削, selected-insurer mode here always limits HCD to 1–887, whatever the
                 ' current insurer code is.
-                selectSQL.Append(String.Format(" And SEL = 1 And HCD Between {0} And {1}", 1, 887))
+                selectSQL.Append(String.Format(" And SEL = 1 And HCD Between {0} And {1}", StHcd全, EdHcd全))
             End If
             selectSQL.Append(" Order By HCD")
             selectSQL.Append(";")
