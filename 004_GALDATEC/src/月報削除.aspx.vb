@@ -216,7 +216,7 @@ Public Class 月報削除
         Dim hasChecked As Boolean = False
 
         ' 全てのチェックボックスをチェック
-        For i As Integer = 1 To 7
+        For i As Integer = 1 To 様式数
             Dim chk As CheckBox = CType(Me.Page.FindControl("CHK_Y" & i.ToString("00")), CheckBox)
             If chk.Checked Then
                 hasChecked = True          ' 一つでもチェックが入っている
