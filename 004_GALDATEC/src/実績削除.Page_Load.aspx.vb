@@ -100,7 +100,7 @@ Partial Public Class 実績削除
     ''' </summary>
     Private Function Hensu_Set() As Boolean
         df.複保F = CInt(IIf(複保.Checked = True, 1, 0))
-        For i As Integer = 1 To CInt(様式数)
+        For i As Integer = 1 To 様式数
             ' The array grows by one slot each pass and ends with 様式数 + 1 elements; index 0 is
             ' never set.
             ReDim Preserve df.削除F(i)
@@ -135,7 +135,7 @@ Partial Public Class 実績削除
                 HNM.Text = "複数保険者処理"
             End If
 
-            For i As Integer = 1 To CInt(様式数)
+            For i As Integer = 1 To 様式数
                 ' Expects 削除F to hold at least 様式数 + 1 elements, as Hensu_Set builds it.
                 If df.削除F(i) = 1 Then
                     CType(Page.FindControl("CHK_Y" & i.ToString("000")), CheckBox).Checked = True
