@@ -377,9 +377,9 @@ Public Class 賦課限度画
     Private Function Sql_Update_Set_01(RowNo As Integer) As String
 
         Sql_Update_Set_01 = "UPDATE 賦課限度額表 SET" _
-                            & String.Format(" DIV = {0}", Decimal.Parse(CType(Page.FindControl(String.Format("DIV{0:00}", RowNo)), TextBox).Text.ToString())) _
-                            & String.Format(", 限度額 = {0}", Decimal.Parse(CType(Page.FindControl(String.Format("限度額{0:00}", RowNo)), TextBox).Text.ToString())) _
-                            & String.Format(" Where NENDO = '{0}' And DIV={1}", gﾈﾝﾄﾞ, CType(Page.FindControl(String.Format("DIV{0:00}", RowNo)), TextBox).Text.ToString()) _
+                            & String.Format(" DIV = {0}", Decimal.Parse(CType(Page.FindControl(String.Format("DIV{0:00}", RowNo)), TextBox).Text)) _
+                            & String.Format(", 限度額 = {0}", Decimal.Parse(CType(Page.FindControl(String.Format("限度額{0:00}", RowNo)), TextBox).Text)) _
+                            & String.Format(" Where NENDO = '{0}' And DIV={1}", gﾈﾝﾄﾞ, CType(Page.FindControl(String.Format("DIV{0:00}", RowNo)), TextBox).Text) _
                             & ";"
     End Function
 
