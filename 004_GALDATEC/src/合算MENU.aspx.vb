@@ -201,7 +201,7 @@ Public Class 合算MENU
                         ' text.
                         gﾈﾝﾄﾞ = CStr(Left(gﾈﾝｹﾞﾂ, 4) - 1) & "/" & "01" & "/" & "01"
                     Case "04" To "12"
-                        gﾈﾝﾄﾞ = CStr(Left(gﾈﾝｹﾞﾂ, 4)) & "/" & "01" & "/" & "01"
+                        gﾈﾝﾄﾞ = Left(gﾈﾝｹﾞﾂ, 4) & "/" & "01" & "/" & "01"
                 End Select
             Case "C", "F"
                 Select Case gﾈﾝｹﾞﾂ.ToString("MM")
@@ -210,7 +210,7 @@ Public Class 合算MENU
                     Case "01" To "05"
                         gﾈﾝﾄﾞ = CStr(Left(gﾈﾝｹﾞﾂ, 4) - 1) & "/" & "01" & "/" & "01"
                     Case "06" To "12"
-                        gﾈﾝﾄﾞ = CStr(Left(gﾈﾝｹﾞﾂ, 4)) & "/" & "01" & "/" & "01"
+                        gﾈﾝﾄﾞ = Left(gﾈﾝｹﾞﾂ, 4) & "/" & "01" & "/" & "01"
                 End Select
             Case "BZ", "EZ"
                 ' BZ and EZ always use the previous year, whatever the month.
