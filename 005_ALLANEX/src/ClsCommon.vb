@@ -321,7 +321,7 @@ Partial Public Class ClsCommon
                 sValue = sValue.Substring(0, 4)
                 sValue = (Integer.Parse(pDate.Substring(0, 4)) - Integer.Parse(sValue) + 1)
 
-                GetWareki = sGengo & " " & sValue.ToString
+                GetWareki = sGengo & " " & sValue
             End If
             oDB.Disconnect()
             dR.Dispose()
@@ -354,7 +354,7 @@ Partial Public Class ClsCommon
                 dR.Read()
                 sValue = dR("ADDNEN")
                 sValue = (Integer.Parse(pDate.Substring(0, 2)) + Integer.Parse(sValue))
-                GetSeireki = sValue.ToString & pDate.Substring(2)
+                GetSeireki = sValue & pDate.Substring(2)
             End If
             oDB.Disconnect()
             dR.Dispose()

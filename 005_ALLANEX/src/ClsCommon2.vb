@@ -58,7 +58,7 @@ Public Class ClsCommon2
                 ' Era year is the Western year minus the era's start year plus 1; a date in 2020
                 ' in an era starting in 2019 gives 2.
                 Seireki = (Integer.Parse(pDate.Substring(0, 4)) - Integer.Parse(Seireki) + 1).ToString
-                retSeireki = Gengou + " " + Seireki.ToString
+                retSeireki = Gengou + " " + Seireki
             End If
         Catch ex As Exception
             Throw New Exception("GetWareki " + ex.Message, ex)
@@ -99,7 +99,7 @@ Public Class ClsCommon2
                 Seireki = DR.Item("SDATE")
                 Seireki = Seireki.Substring(0, 4)
                 Seireki = (Integer.Parse(pDate.Substring(0, 4)) - Integer.Parse(Seireki) + 1).ToString
-                retSeireki = Gengou + " " + Seireki.ToString
+                retSeireki = Gengou + " " + Seireki
             End If
         Catch ex As Exception
             Throw New Exception("GetWareki " + ex.Message, ex)
@@ -131,7 +131,7 @@ Public Class ClsCommon2
                 ' The first two characters of pDate are the era year, and ADDNEN is added to them;
                 ' "02" with ADDNEN 2018 gives "2020", followed by the rest of pDate.
                 Seireki = (Integer.Parse(pDate.Substring(0, 2)) + Integer.Parse(Seireki)).ToString
-                retSeireki = Seireki.ToString + pDate.Substring(2)
+                retSeireki = Seireki + pDate.Substring(2)
             End If
         Catch ex As Exception
             Throw New Exception("GetSeireki " + ex.Message, ex)
