@@ -696,7 +696,6 @@ Partial Public Class ClsCommon
         Dim buf() As Byte
         Dim iLen As Integer
         Dim mStr As String
-        Dim retStr As String
 
         enc = System.Text.Encoding.GetEncoding("Shift_JIS")
 
@@ -716,9 +715,7 @@ Partial Public Class ClsCommon
             mStr = enc.GetString(buf, 0, pLen - 1)
         End If
 
-        retStr = mStr
-
-        Return retStr
+        Return mStr
     End Function
 
     ''' <summary>
