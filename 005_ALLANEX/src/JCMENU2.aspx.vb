@@ -63,14 +63,14 @@ Public Class JCMENU2
                     Dim strDBNO As Integer = 0
                     If keywords(0) = Nothing Then
                     Else
-                        guserid = CType(keywords(0), String)
+                        guserid = keywords(0)
                         gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ = CType(keywords(1), Integer)                  '都道府県番号
                         gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ = CType(keywords(2), Integer)                     '保険者番号
                         gﾈﾝｹﾞﾂ = CType(keywords(3), DateTime)                  'システム日付の設定
                         gﾈﾝﾄﾞ = CType(keywords(4), DateTime)                   'システム日付の設定
                         gdiv = CType(keywords(5), Integer)               'データ区分
-                        gken = CType(keywords(6), String)
-                        ggap = CType(keywords(7), String)
+                        gken = keywords(6)
+                        ggap = keywords(7)
                         strDBNO = CType(keywords(8), Integer)
                         If keywords.Length > 12 Then gopt3 = keywords(12)
                     End If
@@ -309,7 +309,7 @@ Public Class JCMENU2
             dbReader = db.ExecuteSql2(strsql.ToString, -1)
             If dbReader.HasRows Then
                 If IsDate(dbReader("印刷日付")) Then
-                    印刷日時.Text = cm.GetWareki(Format(dbReader("印刷日付"), "yyyyMMdd").ToString) & "年" & Format(dbReader("印刷日付"), "M月d日 ") & dbReader("印刷時間").ToString
+                    印刷日時.Text = cm.GetWareki(Format(dbReader("印刷日付"), "yyyyMMdd")) & "年" & Format(dbReader("印刷日付"), "M月d日 ") & dbReader("印刷時間").ToString
                 End If
                 If dbReader("前処理F") + dbReader("画面F") + dbReader("更新F") + dbReader("ﾁｪｯｸF") + dbReader("印刷F") + dbReader("ﾌﾛｯﾋﾟｨF") + dbReader("完了f") = 7 Then
                     状況1.BackColor = Color.FromArgb(255, 237, 169)
