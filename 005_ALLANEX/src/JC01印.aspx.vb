@@ -242,7 +242,7 @@ Public Class JC01印
         ' VB And binds tighter than Or, so the test is (1 to 299) or 0 or 999. Those insurers get
         ' a notice date three months before the processing month, all others two. For example,
         ' 2020/06/01 gives 2020/03/01 or 2020/04/01. IIf evaluates both DateAdd calls either way.
-        wdate = IIf(gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ >= 1 And gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ <= 299 Or gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ = 0 Or gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ = 999, DateAdd("m", -3, CDate(gﾈﾝｹﾞﾂ)), DateAdd("m", -2, CDate(gﾈﾝｹﾞﾂ)))
+        wdate = IIf(gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ >= 1 And gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ <= 299 Or gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ = 0 Or gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ = 999, DateAdd("m", -3, gﾈﾝｹﾞﾂ), DateAdd("m", -2, gﾈﾝｹﾞﾂ))
         ' The notice date goes into the SQL text in the default DateTime string form, so the
         ' report's stuki field is that string.
         Sql_Select_Set += ",'" & wdate & "' as stuki"
