@@ -200,7 +200,7 @@ Public Class 態読込選
                         ' 次頁 that the page is full. When a page holds fewer than 60 entries,
                         ' LAST_HCD stays empty, which marks the last page.
                         If X >= 3 And Y >= 20 Then
-                            LAST_HCD.Value = KU.NETWK(Z).HCD.ToString
+                            LAST_HCD.Value = KU.NETWK(Z).HCD
                             Exit For
                         End If
                     Next
