@@ -648,19 +648,19 @@ Partial Public Class ClsCommon
 
     Public Function LogFileOpen(ByVal FilePath As String, ByRef StrWrt As IO.StreamWriter) As Boolean
 
-        Dim now As Integer = 0
-        While now < 10
+        Dim tries As Integer = 0
+        While tries < 10
             Try
                 StrWrt = New IO.StreamWriter(FilePath, True, System.Text.Encoding.Default)
                 LogFileOpen = True
             Catch ex As Exception
                 System.Threading.Thread.Sleep(100)
-                now += 1
+                tries += 1
                 Continue While
             End Try
             Exit While
         End While
-        If now >= 10 Then
+        If tries >= 10 Then
             LogFileOpen = False
         End If
 
