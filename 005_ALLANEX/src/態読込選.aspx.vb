@@ -437,7 +437,7 @@ Public Class 態読込選
         Dim sjis As System.Text.Encoding = System.Text.Encoding.GetEncoding(932)
         Dim di As New DirectoryInfo(rootPic)
         'サブフォルダも含めて報告データファイルを検索
-        Dim pngList As IEnumerable(Of FileInfo) = di.EnumerateFiles("KJ_R*_HS.*", SearchOption.AllDirectories)
+        Dim fileList As IEnumerable(Of FileInfo) = di.EnumerateFiles("KJ_R*_HS.*", SearchOption.AllDirectories)
         ' The list starts as one blank entry with ZZ at -1, so the first matching file reuses slot
         ' 0 through ReDim Preserve. With no match the blank entry stays and nothing is put in the
         ' session.
@@ -450,7 +450,7 @@ Public Class 態読込選
             btncn = True
 
             ZZ = -1
-            For Each file As FileInfo In pngList
+            For Each file As FileInfo In fileList
                 Dim sr As New StreamReader(file.FullName, sjis)
                 Dim stString As String = sr.ReadToEnd()
                 sr.Close()
