@@ -1,5 +1,5 @@
 ''' <summary>
-''' ClsKousin の基底クラス（ClsKousin.29.vb の Inherits）。
+''' ClsKousin の基底クラス（ClsKousin の 基023F4更 の部分にある Inherits）。
 ''' </summary>
 Public Class ClsComFunc
 

@@ -2,7 +2,7 @@ Partial Public Class FPDCLASSck
 
     ''' <summary>
     ''' ワークテーブルのレイアウト（FDWFLD）を設定する。各行の 0 列がテーブル名、1 列が項目名、2～4 列が型・件数・桁。
-    ''' CONTL は 105 が算定省令、106 が SEL、CONTLWK は 6 が算定省令（CNT作・FD算定更・HK___ が読む位置）。
+    ''' CONTL は 105 が算定省令、106 が SEL、CONTLWK は 6 が算定省令（CNT作・FD算定更・HK実行中 が読む位置）。
     ''' FLG = "0" のときは保険者マスタも読み込む。
     ''' </summary>
     Public Function WORK_SET(Optional ByVal FLG As String = "0") As Boolean
