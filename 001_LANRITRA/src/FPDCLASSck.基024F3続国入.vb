@@ -400,13 +400,13 @@ Partial Public Class FPDCLASSck
                     Dim ダミー年度 As Date = WR_READOLEDB("tb1_年度")
                     Dim tb1_年度 As String = WR_READOLEDB("tb1_年度")
                     Dim tb1_都道府県番号 As String = WR_READOLEDB("tb1_都道府県番号")
-                    Dim ダミー保険者 As String = Refer("保険者マスタ", "OLDHCD", "HCD=" & WR_READOLEDB("tb1_保険者番号"))
-                    If ダミー保険者 = "0" Then
-                        ダミー保険者 = ""
+                    Dim wOLDHCD As String = Refer("保険者マスタ", "OLDHCD", "HCD=" & WR_READOLEDB("tb1_保険者番号"))
+                    If wOLDHCD = "0" Then
+                        wOLDHCD = ""
                     End If
                     ' A non-empty OLDHCD from the insurer master replaces the table's insurer
                     ' number. A stored "0" counts as empty, so the table's number is used.
-                    Dim tb1_保険者番号 As String = Val(CStr(If(ダミー保険者 <> "", ダミー保険者, WR_READOLEDB("tb1_保険者番号")))).ToString("000")
+                    Dim tb1_保険者番号 As String = Val(CStr(If(wOLDHCD <> "", wOLDHCD, WR_READOLEDB("tb1_保険者番号")))).ToString("000")
                     Dim 行番号 As String = p行.ToString("00")
 
                     STRDAT = ""

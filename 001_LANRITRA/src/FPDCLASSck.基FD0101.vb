@@ -64,17 +64,17 @@ Partial Public Class FPDCLASSck
                     p2 = cn("tb1_年度")
                     Dim p3 As String
                     p3 = cn("tb1_都道府県番号")
-                    Dim p13 As String
-                    p13 = Refer("保険者マスタ", "OLDHCD", "HCD=" & cn("tb1_保険者番号"))
+                    Dim wOLDHCD As String
+                    wOLDHCD = Refer("保険者マスタ", "OLDHCD", "HCD=" & cn("tb1_保険者番号"))
                     ' An OLDHCD of "0" in the master means no older code, and the current insurer
                     ' number is used instead.
-                    If p13 = "0" Then
-                        p13 = ""
+                    If wOLDHCD = "0" Then
+                        wOLDHCD = ""
                     End If
                     Dim p4 As String
                     ' Val then "000" pads to three digits, e.g. 12 becomes "012"; a value over 999
                     ' keeps all its digits and makes the key longer.
-                    p4 = Val(CStr(If(p13 <> "", p13, cn("tb1_保険者番号")))).ToString("000")
+                    p4 = Val(CStr(If(wOLDHCD <> "", wOLDHCD, cn("tb1_保険者番号")))).ToString("000")
 
                     BUFSTR = ""
                     ' The key is the record code, a two-digit year, a two-digit prefecture and the
@@ -169,13 +169,13 @@ Partial Public Class FPDCLASSck
                     p2 = cn("tb1_年度")
                     Dim p3 As String
                     p3 = cn("tb1_都道府県番号")
-                    Dim p13 As String
-                    p13 = Refer("保険者マスタ", "OLDHCD", "HCD=" & cn("tb1_保険者番号"))
-                    If p13 = "0" Then
-                        p13 = ""
+                    Dim wOLDHCD As String
+                    wOLDHCD = Refer("保険者マスタ", "OLDHCD", "HCD=" & cn("tb1_保険者番号"))
+                    If wOLDHCD = "0" Then
+                        wOLDHCD = ""
                     End If
                     Dim p4 As String
-                    p4 = Val(CStr(If(p13 <> "", p13, cn("tb1_保険者番号")))).ToString("000")
+                    p4 = Val(CStr(If(wOLDHCD <> "", wOLDHCD, cn("tb1_保険者番号")))).ToString("000")
 
                     BUFSTR = ""
                     BUFSTR &= """" & "02002" & p1.ToString("yyyy").Substring(2, 2) & Val(cn("tb1_都道府県番号")).ToString("00") & p4 & """"
@@ -251,13 +251,13 @@ Partial Public Class FPDCLASSck
                     p2 = cn("tb1_年度")
                     Dim p3 As String
                     p3 = cn("tb1_都道府県番号")
-                    Dim p13 As String
-                    p13 = Refer("保険者マスタ", "OLDHCD", "HCD=" & cn("tb1_保険者番号"))
-                    If p13 = "0" Then
-                        p13 = ""
+                    Dim wOLDHCD As String
+                    wOLDHCD = Refer("保険者マスタ", "OLDHCD", "HCD=" & cn("tb1_保険者番号"))
+                    If wOLDHCD = "0" Then
+                        wOLDHCD = ""
                     End If
                     Dim p4 As String
-                    p4 = Val(CStr(If(p13 <> "", p13, cn("tb1_保険者番号")))).ToString("000")
+                    p4 = Val(CStr(If(wOLDHCD <> "", wOLDHCD, cn("tb1_保険者番号")))).ToString("000")
 
                     BUFSTR = ""
                     ' Record code 02003. H031 and H032 are written unquoted, as numbers.

@@ -71,14 +71,14 @@ Partial Public Class FPDCLASSck
                     Dim 都道府県COD As String = CStr(objReader("tb1_都道府県番号"))
                     ' A result of "0" is treated like an empty one, so the row's own insurer
                     ' number is used instead.
-                    Dim 保険者ERC As String = Refer("保険者マスタ", "OLDHCD", "HCD=" & objReader("tb1_保険者番号"))
-                    If 保険者ERC = "0" Then
-                        保険者ERC = ""
+                    Dim wOLDHCD As String = Refer("保険者マスタ", "OLDHCD", "HCD=" & objReader("tb1_保険者番号"))
+                    If wOLDHCD = "0" Then
+                        wOLDHCD = ""
                     End If
                     ' A nonzero OLDHCD from the master replaces the row's own number. Val keeps
                     ' only the leading number and "000" pads it to at least three digits, e.g.
                     ' "12" becomes "012", "1234" stays "1234", and nonnumeric text becomes "000".
-                    Dim 保険者番号 As String = Val(If(保険者ERC <> "", 保険者ERC, CStr(objReader("tb1_保険者番号")))).ToString("000")
+                    Dim 保険者番号 As String = Val(If(wOLDHCD <> "", wOLDHCD, CStr(objReader("tb1_保険者番号")))).ToString("000")
 
                     sWork1 = ""
                     ' The identifier is the record code, the last two digits of the year, a
@@ -175,11 +175,11 @@ Partial Public Class FPDCLASSck
                     Dim YYYY As DateTime = objReader("tb1_年度")
                     Dim setYYYY As String = CStr(objReader("tb1_年度"))
                     Dim 都道府県COD As String = CStr(objReader("tb1_都道府県番号"))
-                    Dim 保険者ERC As String = Refer("保険者マスタ", "OLDHCD", "HCD=" & objReader("tb1_保険者番号"))
-                    If 保険者ERC = "0" Then
-                        保険者ERC = ""
+                    Dim wOLDHCD As String = Refer("保険者マスタ", "OLDHCD", "HCD=" & objReader("tb1_保険者番号"))
+                    If wOLDHCD = "0" Then
+                        wOLDHCD = ""
                     End If
-                    Dim 保険者番号 As String = Val(If(保険者ERC <> "", 保険者ERC, CStr(objReader("tb1_保険者番号")))).ToString("000")
+                    Dim 保険者番号 As String = Val(If(wOLDHCD <> "", wOLDHCD, CStr(objReader("tb1_保険者番号")))).ToString("000")
 
                     sWork1 = ""
                     sWork1 = sWork1 & """" & "1F126" & YYYY.ToString("yyyy").Substring(2, 2) & Val(objReader("tb1_都道府県番号")).ToString("00") & 保険者番号 & """"                     '1:識別情報・任意コード、見出ID
@@ -262,11 +262,11 @@ Partial Public Class FPDCLASSck
                     Dim YYYY As DateTime = objReader("tb1_年度")
                     Dim setYYYY As String = CStr(objReader("tb1_年度"))
                     Dim 都道府県COD As String = CStr(objReader("tb1_都道府県番号"))
-                    Dim 保険者ERC As String = Refer("保険者マスタ", "OLDHCD", "HCD=" & objReader("tb1_保険者番号"))
-                    If 保険者ERC = "0" Then
-                        保険者ERC = ""
+                    Dim wOLDHCD As String = Refer("保険者マスタ", "OLDHCD", "HCD=" & objReader("tb1_保険者番号"))
+                    If wOLDHCD = "0" Then
+                        wOLDHCD = ""
                     End If
-                    Dim 保険者番号 As String = Val(If(保険者ERC <> "", 保険者ERC, CStr(objReader("tb1_保険者番号")))).ToString("000")
+                    Dim 保険者番号 As String = Val(If(wOLDHCD <> "", wOLDHCD, CStr(objReader("tb1_保険者番号")))).ToString("000")
 
                     sWork1 = ""
                     sWork1 = sWork1 & """" & "1F127" & YYYY.ToString("yyyy").Substring(2, 2) & Val(objReader("tb1_都道府県番号")).ToString("00") & 保険者番号 & """"                     '1:識別情報・任意コード、見出ID
@@ -351,11 +351,11 @@ Partial Public Class FPDCLASSck
                     Dim YYYY As DateTime = objReader("tb1_年度")
                     Dim setYYYY As String = CStr(objReader("tb1_年度"))
                     Dim 都道府県COD As String = CStr(objReader("tb1_都道府県番号"))
-                    Dim 保険者ERC As String = Refer("保険者マスタ", "OLDHCD", "HCD=" & objReader("tb1_保険者番号"))
-                    If 保険者ERC = "0" Then
-                        保険者ERC = ""
+                    Dim wOLDHCD As String = Refer("保険者マスタ", "OLDHCD", "HCD=" & objReader("tb1_保険者番号"))
+                    If wOLDHCD = "0" Then
+                        wOLDHCD = ""
                     End If
-                    Dim 保険者番号 As String = Val(If(保険者ERC <> "", 保険者ERC, CStr(objReader("tb1_保険者番号")))).ToString("000")
+                    Dim 保険者番号 As String = Val(If(wOLDHCD <> "", wOLDHCD, CStr(objReader("tb1_保険者番号")))).ToString("000")
 
                     sWork1 = ""
                     sWork1 = sWork1 & """" & "1F128" & YYYY.ToString("yyyy").Substring(2, 2) & Val(objReader("tb1_都道府県番号")).ToString("00") & 保険者番号 & """"                     '1:識別情報・任意コード、見出ID
@@ -441,11 +441,11 @@ Partial Public Class FPDCLASSck
                     Dim YYYY As DateTime = objReader("tb1_年度")
                     Dim setYYYY As String = CStr(objReader("tb1_年度"))
                     Dim 都道府県COD As String = CStr(objReader("tb1_都道府県番号"))
-                    Dim 保険者ERC As String = Refer("保険者マスタ", "OLDHCD", "HCD=" & objReader("tb1_保険者番号"))
-                    If 保険者ERC = "0" Then
-                        保険者ERC = ""
+                    Dim wOLDHCD As String = Refer("保険者マスタ", "OLDHCD", "HCD=" & objReader("tb1_保険者番号"))
+                    If wOLDHCD = "0" Then
+                        wOLDHCD = ""
                     End If
-                    Dim 保険者番号 As String = Val(If(保険者ERC <> "", 保険者ERC, CStr(objReader("tb1_保険者番号")))).ToString("000")
+                    Dim 保険者番号 As String = Val(If(wOLDHCD <> "", wOLDHCD, CStr(objReader("tb1_保険者番号")))).ToString("000")
 
                     sWork1 = ""
                     sWork1 = sWork1 & """" & "1F129" & YYYY.ToString("yyyy").Substring(2, 2) & Val(objReader("tb1_都道府県番号")).ToString("00") & 保険者番号 & """"                     '1:識別情報・任意コード、見出ID

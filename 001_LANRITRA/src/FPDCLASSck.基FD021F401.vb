@@ -67,14 +67,14 @@ Partial Public Class FPDCLASSck
                     wk = CStr(READER("tb1_都道府県番号"))
                     ' A returned "0" is treated the same as having no old code, so the current
                     ' insurer number is used instead.
-                    Dim YOU As String = Refer("保険者マスタ", "OLDHCD", "HCD=" & READER("tb1_保険者番号"))
-                    If YOU = "0" Then
-                        YOU = ""
+                    Dim wOLDHCD As String = Refer("保険者マスタ", "OLDHCD", "HCD=" & READER("tb1_保険者番号"))
+                    If wOLDHCD = "0" Then
+                        wOLDHCD = ""
                     End If
                     ' The old code wins unless it is blank. Otherwise the current insurer number
                     ' is used. Val then "000" pads short codes, so "12" becomes "012". Codes over
                     ' three digits keep all their digits and lengthen the key.
-                    Dim Youchk As String = Val(CStr(If(YOU <> "", YOU, READER("tb1_保険者番号")))).ToString("000")
+                    Dim w保険者番号 As String = Val(CStr(If(wOLDHCD <> "", wOLDHCD, READER("tb1_保険者番号")))).ToString("000")
                     Dim YYY As String = p行.ToString("00")
 
                     wk = ""
@@ -82,7 +82,7 @@ Partial Public Class FPDCLASSck
                     ' year, the two-digit prefecture and the three-digit insurer. For example, row
                     ' 3, year 2021, prefecture 13 and insurer 12 give "1F4032113012". 年度 must
                     ' convert with CDate, and only its year is used.
-                    wk = wk & Chr(34) & "1F4" & YYY & dtt.ToString("yyyy").Substring(2, 2) & Val(READER("tb1_都道府県番号")).ToString("00") & Youchk & Chr(34)
+                    wk = wk & Chr(34) & "1F4" & YYY & dtt.ToString("yyyy").Substring(2, 2) & Val(READER("tb1_都道府県番号")).ToString("00") & w保険者番号 & Chr(34)
                     ' Only H010 is written quoted as text. The remaining values are written bare.
                     wk = wk & ",""" & READER("tb1_H010").ToString().Replace("""", """""") & """"
                     wk = wk & "," & READER("tb1_H091")
@@ -179,15 +179,15 @@ SKIP:
                     Dim dtt As Date = CDate(READER("tb1_年度"))
                     wk = CStr(READER("tb1_年度"))
                     wk = CStr(READER("tb1_都道府県番号"))
-                    Dim YOU As String = Refer("保険者マスタ", "OLDHCD", "HCD=" & READER("tb1_保険者番号"))
-                    If YOU = "0" Then
-                        YOU = ""
+                    Dim wOLDHCD As String = Refer("保険者マスタ", "OLDHCD", "HCD=" & READER("tb1_保険者番号"))
+                    If wOLDHCD = "0" Then
+                        wOLDHCD = ""
                     End If
-                    Dim Youchk As String = Val(CStr(If(YOU <> "", YOU, READER("tb1_保険者番号")))).ToString("000")
+                    Dim w保険者番号 As String = Val(CStr(If(wOLDHCD <> "", wOLDHCD, READER("tb1_保険者番号")))).ToString("000")
                     Dim YYY As String = p行.ToString("00")
 
                     wk = ""
-                    wk = wk & Chr(34) & "1F4" & YYY & dtt.ToString("yyyy").Substring(2, 2) & Val(READER("tb1_都道府県番号")).ToString("00") & Youchk & Chr(34)
+                    wk = wk & Chr(34) & "1F4" & YYY & dtt.ToString("yyyy").Substring(2, 2) & Val(READER("tb1_都道府県番号")).ToString("00") & w保険者番号 & Chr(34)
                     ' The fixed zeros pad the line to nine values after the key. Table values fill
                     ' only the third, sixth and ninth positions.
                     wk = wk & "," & CStr(0)
@@ -271,15 +271,15 @@ SKIP:
                     Dim dtt As Date = CDate(READER("tb1_年度"))
                     wk = CStr(READER("tb1_年度"))
                     wk = CStr(READER("tb1_都道府県番号"))
-                    Dim YOU As String = Refer("保険者マスタ", "OLDHCD", "HCD=" & READER("tb1_保険者番号"))
-                    If YOU = "0" Then
-                        YOU = ""
+                    Dim wOLDHCD As String = Refer("保険者マスタ", "OLDHCD", "HCD=" & READER("tb1_保険者番号"))
+                    If wOLDHCD = "0" Then
+                        wOLDHCD = ""
                     End If
-                    Dim Youchk As String = Val(CStr(If(YOU <> "", YOU, READER("tb1_保険者番号")))).ToString("000")
+                    Dim w保険者番号 As String = Val(CStr(If(wOLDHCD <> "", wOLDHCD, READER("tb1_保険者番号")))).ToString("000")
                     Dim YYY As String = p行.ToString("00")
 
                     wk = ""
-                    wk = wk & Chr(34) & "1F4" & YYY & dtt.ToString("yyyy").Substring(2, 2) & Val(READER("tb1_都道府県番号")).ToString("00") & Youchk & Chr(34)
+                    wk = wk & Chr(34) & "1F4" & YYY & dtt.ToString("yyyy").Substring(2, 2) & Val(READER("tb1_都道府県番号")).ToString("00") & w保険者番号 & Chr(34)
                     ' The fixed zeros pad the line to nine values after the key. Table values fill
                     ' only the third, sixth and ninth positions.
                     wk = wk & "," & CStr(0)
@@ -370,15 +370,15 @@ SKIP:
                     Dim dtt As Date = CDate(READER("tb1_年度"))
                     wk = CStr(READER("tb1_年度"))
                     wk = CStr(READER("tb1_都道府県番号"))
-                    Dim YOU As String = Refer("保険者マスタ", "OLDHCD", "HCD=" & READER("tb1_保険者番号"))
-                    If YOU = "0" Then
-                        YOU = ""
+                    Dim wOLDHCD As String = Refer("保険者マスタ", "OLDHCD", "HCD=" & READER("tb1_保険者番号"))
+                    If wOLDHCD = "0" Then
+                        wOLDHCD = ""
                     End If
-                    Dim Youchk As String = Val(CStr(If(YOU <> "", YOU, READER("tb1_保険者番号")))).ToString("000")
+                    Dim w保険者番号 As String = Val(CStr(If(wOLDHCD <> "", wOLDHCD, READER("tb1_保険者番号")))).ToString("000")
                     Dim YYY As String = p行.ToString("00")
 
                     wk = ""
-                    wk = wk & Chr(34) & "1F4" & YYY & dtt.ToString("yyyy").Substring(2, 2) & Val(READER("tb1_都道府県番号")).ToString("00") & Youchk & Chr(34)
+                    wk = wk & Chr(34) & "1F4" & YYY & dtt.ToString("yyyy").Substring(2, 2) & Val(READER("tb1_都道府県番号")).ToString("00") & w保険者番号 & Chr(34)
                     ' The single leading zero makes eleven values after the key, the same count as
                     ' 基FD021F401.
                     wk = wk & "," & CStr(0)
@@ -464,15 +464,15 @@ SKIP:
                     Dim dtt As Date = CDate(READER("tb1_年度"))
                     wk = CStr(READER("tb1_年度"))
                     wk = CStr(READER("tb1_都道府県番号"))
-                    Dim YOU As String = Refer("保険者マスタ", "OLDHCD", "HCD=" & READER("tb1_保険者番号"))
-                    If YOU = "0" Then
-                        YOU = ""
+                    Dim wOLDHCD As String = Refer("保険者マスタ", "OLDHCD", "HCD=" & READER("tb1_保険者番号"))
+                    If wOLDHCD = "0" Then
+                        wOLDHCD = ""
                     End If
-                    Dim Youchk As String = Val(CStr(If(YOU <> "", YOU, READER("tb1_保険者番号")))).ToString("000")
+                    Dim w保険者番号 As String = Val(CStr(If(wOLDHCD <> "", wOLDHCD, READER("tb1_保険者番号")))).ToString("000")
                     Dim YYY As String = p行.ToString("00")
 
                     wk = ""
-                    wk = wk & Chr(34) & "1F4" & YYY & dtt.ToString("yyyy").Substring(2, 2) & Val(READER("tb1_都道府県番号")).ToString("00") & Youchk & Chr(34)
+                    wk = wk & Chr(34) & "1F4" & YYY & dtt.ToString("yyyy").Substring(2, 2) & Val(READER("tb1_都道府県番号")).ToString("00") & w保険者番号 & Chr(34)
                     ' The fixed zeros pad the line to nine values after the key. Table values fill
                     ' only the third, sixth and ninth positions.
                     wk = wk & "," & CStr(0)

@@ -249,13 +249,13 @@ Partial Public Class FPDCLASSck
 
                     ' The insurer is looked up in 保険者マスタ for its OLDHCD. A result of "0" means
                     ' there is no old code and is treated the same as an empty result.
-                    Dim wok1 As String = Refer("保険者マスタ", "OLDHCD", "HCD=" & R1("tb1_保険者番号"))
-                    If wok1 = "0" Then
-                        wok1 = ""
+                    Dim wOLDHCD As String = Refer("保険者マスタ", "OLDHCD", "HCD=" & R1("tb1_保険者番号"))
+                    If wOLDHCD = "0" Then
+                        wOLDHCD = ""
                     End If
                     ' Without an old code the current insurer number from the query is written
                     ' instead.
-                    Dim wHCD As String = If(wok1 <> "", wok1, R1("tb1_保険者番号"))
+                    Dim wHCD As String = If(wOLDHCD <> "", wOLDHCD, R1("tb1_保険者番号"))
                     EditWork = ""
                     ' Only the two-digit year is written, e.g. a year value of 2023/04/01 gives
                     ' "23".

@@ -63,18 +63,18 @@ Partial Public Class FPDCLASSck
                     Dim w被ニュウゲツ As DateTime = dbRD("tb1_年度")
                     Dim w被年度 As String = dbRD("tb1_年度")
                     Dim w被都道府県番号 As String = dbRD("tb1_都道府県番号")
-                    Dim w被保険者番号 As String = Refer("保険者マスタ", "OLDHCD", "HCD=" & dbRD("tb1_保険者番号"))
+                    Dim wOLDHCD As String = Refer("保険者マスタ", "OLDHCD", "HCD=" & dbRD("tb1_保険者番号"))
                     ' An OLDHCD of "0" counts as having no old code, so the key falls back to the
                     ' table's 保険者番号.
-                    If w被保険者番号 = "0" Then w被保険者番号 = ""
+                    If wOLDHCD = "0" Then wOLDHCD = ""
                     ' Codes are padded to three digits, e.g. 45 becomes "045". Codes over 999 keep
                     ' all their digits and lengthen the key.
-                    Dim w被保険者番号_3桁 As String = Val(If(w被保険者番号 <> "", w被保険者番号, dbRD("tb1_保険者番号"))).ToString("000")
+                    Dim w保険者番号_3桁 As String = Val(If(wOLDHCD <> "", wOLDHCD, dbRD("tb1_保険者番号"))).ToString("000")
 
                     Dim w_行 As String = p行.ToString("00")
 
                     strOUT = ""
-                    strOUT &= """" & "2F4" & w_行 & w被ニュウゲツ.ToString("yyyy").Substring(2, 2) & Val(dbRD("tb1_都道府県番号")).ToString("00") & w被保険者番号_3桁 & """"
+                    strOUT &= """" & "2F4" & w_行 & w被ニュウゲツ.ToString("yyyy").Substring(2, 2) & Val(dbRD("tb1_都道府県番号")).ToString("00") & w保険者番号_3桁 & """"
 
                     ' H010 is the only value written in quotes. The other values are written bare.
                     strOUT &= ",""" & dbRD("tb1_H010").ToString().Replace("""", """""") & """"
@@ -164,14 +164,14 @@ exitPROC:
                     Dim w被ニュウゲツ As DateTime = dbRD("tb1_年度")
                     Dim w被年度 As String = dbRD("tb1_年度")
                     Dim w被都道府県番号 As String = dbRD("tb1_都道府県番号")
-                    Dim w被保険者番号 As String = Refer("保険者マスタ", "OLDHCD", "HCD=" & dbRD("tb1_保険者番号"))
-                    If w被保険者番号 = "0" Then w被保険者番号 = ""
-                    Dim w被保険者番号_3桁 As String = Val(If(w被保険者番号 <> "", w被保険者番号, dbRD("tb1_保険者番号"))).ToString("000")
+                    Dim wOLDHCD As String = Refer("保険者マスタ", "OLDHCD", "HCD=" & dbRD("tb1_保険者番号"))
+                    If wOLDHCD = "0" Then wOLDHCD = ""
+                    Dim w保険者番号_3桁 As String = Val(If(wOLDHCD <> "", wOLDHCD, dbRD("tb1_保険者番号"))).ToString("000")
 
                     Dim w_行 As String = p行.ToString("00")
 
                     strOUT = ""
-                    strOUT &= """" & "2F4" & w_行 & w被ニュウゲツ.ToString("yyyy").Substring(2, 2) & Val(dbRD("tb1_都道府県番号")).ToString("00") & w被保険者番号_3桁 & """"
+                    strOUT &= """" & "2F4" & w_行 & w被ニュウゲツ.ToString("yyyy").Substring(2, 2) & Val(dbRD("tb1_都道府県番号")).ToString("00") & w保険者番号_3桁 & """"
 
 
                     ' Zeros fill the gaps, so the three read values land in the 3rd, 6th and 9th
@@ -253,14 +253,14 @@ exitPROC:
                     Dim w被ニュウゲツ As DateTime = dbRD("tb1_年度")
                     Dim w被年度 As String = dbRD("tb1_年度")
                     Dim w被都道府県番号 As String = dbRD("tb1_都道府県番号")
-                    Dim w被保険者番号 As String = Refer("保険者マスタ", "OLDHCD", "HCD=" & dbRD("tb1_保険者番号"))
-                    If w被保険者番号 = "0" Then w被保険者番号 = ""
-                    Dim w被保険者番号_3桁 As String = Val(If(w被保険者番号 <> "", w被保険者番号, dbRD("tb1_保険者番号"))).ToString("000")
+                    Dim wOLDHCD As String = Refer("保険者マスタ", "OLDHCD", "HCD=" & dbRD("tb1_保険者番号"))
+                    If wOLDHCD = "0" Then wOLDHCD = ""
+                    Dim w保険者番号_3桁 As String = Val(If(wOLDHCD <> "", wOLDHCD, dbRD("tb1_保険者番号"))).ToString("000")
 
                     Dim w_行 As String = p行.ToString("00")
 
                     strOUT = ""
-                    strOUT &= """" & "2F4" & w_行 & w被ニュウゲツ.ToString("yyyy").Substring(2, 2) & Val(dbRD("tb1_都道府県番号")).ToString("00") & w被保険者番号_3桁 & """"
+                    strOUT &= """" & "2F4" & w_行 & w被ニュウゲツ.ToString("yyyy").Substring(2, 2) & Val(dbRD("tb1_都道府県番号")).ToString("00") & w保険者番号_3桁 & """"
 
 
                     ' Same layout as 基FD022F402: the read values go in value columns 3, 6 and 9,
@@ -349,14 +349,14 @@ exitPROC:
                     Dim w被ニュウゲツ As DateTime = dbRD("tb1_年度")
                     Dim w被年度 As String = dbRD("tb1_年度")
                     Dim w被都道府県番号 As String = dbRD("tb1_都道府県番号")
-                    Dim w被保険者番号 As String = Refer("保険者マスタ", "OLDHCD", "HCD=" & dbRD("tb1_保険者番号"))
-                    If w被保険者番号 = "0" Then w被保険者番号 = ""
-                    Dim w被保険者番号_3桁 As String = Val(If(w被保険者番号 <> "", w被保険者番号, dbRD("tb1_保険者番号"))).ToString("000")
+                    Dim wOLDHCD As String = Refer("保険者マスタ", "OLDHCD", "HCD=" & dbRD("tb1_保険者番号"))
+                    If wOLDHCD = "0" Then wOLDHCD = ""
+                    Dim w保険者番号_3桁 As String = Val(If(wOLDHCD <> "", wOLDHCD, dbRD("tb1_保険者番号"))).ToString("000")
 
                     Dim w_行 As String = p行.ToString("00")
 
                     strOUT = ""
-                    strOUT &= """" & "2F4" & w_行 & w被ニュウゲツ.ToString("yyyy").Substring(2, 2) & Val(dbRD("tb1_都道府県番号")).ToString("00") & w被保険者番号_3桁 & """"
+                    strOUT &= """" & "2F4" & w_行 & w被ニュウゲツ.ToString("yyyy").Substring(2, 2) & Val(dbRD("tb1_都道府県番号")).ToString("00") & w保険者番号_3桁 & """"
 
 
                     ' A fixed 0 takes the first value column. The ten read values follow it, all
@@ -443,14 +443,14 @@ exitPROC:
                     Dim w被ニュウゲツ As DateTime = dbRD("tb1_年度")
                     Dim w被年度 As String = dbRD("tb1_年度")
                     Dim w被都道府県番号 As String = dbRD("tb1_都道府県番号")
-                    Dim w被保険者番号 As String = Refer("保険者マスタ", "OLDHCD", "HCD=" & dbRD("tb1_保険者番号"))
-                    If w被保険者番号 = "0" Then w被保険者番号 = ""
-                    Dim w被保険者番号_3桁 As String = Val(If(w被保険者番号 <> "", w被保険者番号, dbRD("tb1_保険者番号"))).ToString("000")
+                    Dim wOLDHCD As String = Refer("保険者マスタ", "OLDHCD", "HCD=" & dbRD("tb1_保険者番号"))
+                    If wOLDHCD = "0" Then wOLDHCD = ""
+                    Dim w保険者番号_3桁 As String = Val(If(wOLDHCD <> "", wOLDHCD, dbRD("tb1_保険者番号"))).ToString("000")
 
                     Dim w_行 As String = p行.ToString("00")
 
                     strOUT = ""
-                    strOUT &= """" & "2F4" & w_行 & w被ニュウゲツ.ToString("yyyy").Substring(2, 2) & Val(dbRD("tb1_都道府県番号")).ToString("00") & w被保険者番号_3桁 & """"
+                    strOUT &= """" & "2F4" & w_行 & w被ニュウゲツ.ToString("yyyy").Substring(2, 2) & Val(dbRD("tb1_都道府県番号")).ToString("00") & w保険者番号_3桁 & """"
 
 
                     ' Same layout as 基FD022F402: the read values go in value columns 3, 6 and 9,

@@ -66,12 +66,12 @@ Partial Public Class FPDCLASSck
                     ' Holds the insurer part of the key. It is the legacy code from Refer, or the
                     ' row's own 保険者番号 when Refer gives empty or "0". Val keeps only a leading
                     ' number, so a value that does not start with a digit becomes "000".
-                    Dim 住所地特例者 As String = ""
+                    Dim w保険者番号 As String = ""
                     Dim 都道府県番号 As String = drZ0ZIKx.Item("tb1_都道府県番号")
 
-                    住所地特例者 = Refer("保険者マスタ", "OLDHCD", "HCD=" & drZ0ZIKx.Item("tb1_保険者番号"))
-                    住所地特例者 = If(住所地特例者 = "0", "", 住所地特例者)
-                    住所地特例者 = Val(CStr(If(住所地特例者 <> "", 住所地特例者, drZ0ZIKx.Item("tb1_保険者番号")))).ToString("000")
+                    w保険者番号 = Refer("保険者マスタ", "OLDHCD", "HCD=" & drZ0ZIKx.Item("tb1_保険者番号"))
+                    w保険者番号 = If(w保険者番号 = "0", "", w保険者番号)
+                    w保険者番号 = Val(CStr(If(w保険者番号 <> "", w保険者番号, drZ0ZIKx.Item("tb1_保険者番号")))).ToString("000")
 
 
 
@@ -82,7 +82,7 @@ Partial Public Class FPDCLASSck
                     ' Example: p行 24, year 2021, prefecture 13 and code 5 give "2F8242113005". A
                     ' p行 over 99 or a code over 999 widens its part and shifts the rest of the
                     ' key.
-                    clmAry = clmAry & """" & "2F8" & p行.ToString("00") & 年度.ToString("yyyy").Substring(2, 2) & Val(drZ0ZIKx.Item("tb1_都道府県番号")).ToString("00") & 住所地特例者 & """" & ","
+                    clmAry = clmAry & """" & "2F8" & p行.ToString("00") & 年度.ToString("yyyy").Substring(2, 2) & Val(drZ0ZIKx.Item("tb1_都道府県番号")).ToString("00") & w保険者番号 & """" & ","
                     ' There are nine value fields, with data only in the third, sixth and ninth.
                     ' The others are fixed zeros that keep the layout.
                     clmAry = clmAry & 0 & ","
@@ -204,18 +204,18 @@ err1:
                 Do Until drZ0ZIKx.Read = False
 
                     Dim 年度 As Date = drZ0ZIKx.Item("tb1_年度")
-                    Dim 住所地特例者 As String = ""
+                    Dim w保険者番号 As String = ""
                     Dim 都道府県番号 As String = drZ0ZIKx.Item("tb1_都道府県番号")
 
-                    住所地特例者 = Refer("保険者マスタ", "OLDHCD", "HCD=" & drZ0ZIKx.Item("tb1_保険者番号"))
-                    住所地特例者 = If(住所地特例者 = "0", "", 住所地特例者)
-                    住所地特例者 = Val(CStr(If(住所地特例者 <> "", 住所地特例者, drZ0ZIKx.Item("tb1_保険者番号")))).ToString("000")
+                    w保険者番号 = Refer("保険者マスタ", "OLDHCD", "HCD=" & drZ0ZIKx.Item("tb1_保険者番号"))
+                    w保険者番号 = If(w保険者番号 = "0", "", w保険者番号)
+                    w保険者番号 = Val(CStr(If(w保険者番号 <> "", w保険者番号, drZ0ZIKx.Item("tb1_保険者番号")))).ToString("000")
 
 
 
 
                     clmAry = ""        '項目名
-                    clmAry = clmAry & """" & "2F825" & 年度.ToString("yyyy").Substring(2, 2) & Val(drZ0ZIKx.Item("tb1_都道府県番号")).ToString("00") & 住所地特例者 & """" & ","
+                    clmAry = clmAry & """" & "2F825" & 年度.ToString("yyyy").Substring(2, 2) & Val(drZ0ZIKx.Item("tb1_都道府県番号")).ToString("00") & w保険者番号 & """" & ","
                     clmAry = clmAry & 0 & ","
                     clmAry = clmAry & drZ0ZIKx.Item("tb1_H091I") & ","
                     clmAry = clmAry & drZ0ZIKx.Item("tb1_H092I") & ","
@@ -313,18 +313,18 @@ err1:
                 Do Until drZ0ZIKx.Read = False
 
                     Dim 年度 As Date = drZ0ZIKx.Item("tb1_年度")
-                    Dim 住所地特例者 As String = ""
+                    Dim w保険者番号 As String = ""
                     Dim 都道府県番号 As String = drZ0ZIKx.Item("tb1_都道府県番号")
 
-                    住所地特例者 = Refer("保険者マスタ", "OLDHCD", "HCD=" & drZ0ZIKx.Item("tb1_保険者番号"))
-                    住所地特例者 = If(住所地特例者 = "0", "", 住所地特例者)
-                    住所地特例者 = Val(CStr(If(住所地特例者 <> "", 住所地特例者, drZ0ZIKx.Item("tb1_保険者番号")))).ToString("000")
+                    w保険者番号 = Refer("保険者マスタ", "OLDHCD", "HCD=" & drZ0ZIKx.Item("tb1_保険者番号"))
+                    w保険者番号 = If(w保険者番号 = "0", "", w保険者番号)
+                    w保険者番号 = Val(CStr(If(w保険者番号 <> "", w保険者番号, drZ0ZIKx.Item("tb1_保険者番号")))).ToString("000")
 
 
 
 
                     clmAry = ""        '項目名
-                    clmAry = clmAry & """" & "2F826" & 年度.ToString("yyyy").Substring(2, 2) & Val(drZ0ZIKx.Item("tb1_都道府県番号")).ToString("00") & 住所地特例者 & """" & ","
+                    clmAry = clmAry & """" & "2F826" & 年度.ToString("yyyy").Substring(2, 2) & Val(drZ0ZIKx.Item("tb1_都道府県番号")).ToString("00") & w保険者番号 & """" & ","
                     clmAry = clmAry & 0 & ","
                     clmAry = clmAry & 0 & ","
                     clmAry = clmAry & drZ0ZIKx.Item("tb1_H112I") & ","
@@ -421,16 +421,16 @@ err1:
                 Do Until drZ0ZIKx.Read = False
 
                     Dim 年度 As Date = drZ0ZIKx.Item("tb1_年度")
-                    Dim 住所地特例者 As String = ""
+                    Dim w保険者番号 As String = ""
                     Dim 都道府県番号 As String = drZ0ZIKx.Item("tb1_都道府県番号")
 
-                    住所地特例者 = Refer("保険者マスタ", "OLDHCD", "HCD=" & drZ0ZIKx.Item("tb1_保険者番号"))
-                    住所地特例者 = If(住所地特例者 = "0", "", 住所地特例者)
-                    住所地特例者 = Val(CStr(If(住所地特例者 <> "", 住所地特例者, drZ0ZIKx.Item("tb1_保険者番号")))).ToString("000")
+                    w保険者番号 = Refer("保険者マスタ", "OLDHCD", "HCD=" & drZ0ZIKx.Item("tb1_保険者番号"))
+                    w保険者番号 = If(w保険者番号 = "0", "", w保険者番号)
+                    w保険者番号 = Val(CStr(If(w保険者番号 <> "", w保険者番号, drZ0ZIKx.Item("tb1_保険者番号")))).ToString("000")
 
 
                     clmAry = ""        '項目名
-                    clmAry = clmAry & """" & "2F827" & 年度.ToString("yyyy").Substring(2, 2) & Val(drZ0ZIKx.Item("tb1_都道府県番号")).ToString("00") & 住所地特例者 & """" & ","
+                    clmAry = clmAry & """" & "2F827" & 年度.ToString("yyyy").Substring(2, 2) & Val(drZ0ZIKx.Item("tb1_都道府県番号")).ToString("00") & w保険者番号 & """" & ","
                     clmAry = clmAry & 0 & ","
                     clmAry = clmAry & 0 & ","
                     clmAry = clmAry & drZ0ZIKx.Item("tb1_H172I") & ","
@@ -534,16 +534,16 @@ err1:
                 Do Until drZ0ZIKx.Read = False
 
                     Dim 年度 As Date = drZ0ZIKx.Item("tb1_年度")
-                    Dim 住所地特例者 As String = ""
+                    Dim w保険者番号 As String = ""
                     Dim 都道府県番号 As String = drZ0ZIKx.Item("tb1_都道府県番号")
 
-                    住所地特例者 = Refer("保険者マスタ", "OLDHCD", "HCD=" & drZ0ZIKx.Item("tb1_保険者番号"))
-                    住所地特例者 = If(住所地特例者 = "0", "", 住所地特例者)
-                    住所地特例者 = Val(CStr(If(住所地特例者 <> "", 住所地特例者, drZ0ZIKx.Item("tb1_保険者番号")))).ToString("000")
+                    w保険者番号 = Refer("保険者マスタ", "OLDHCD", "HCD=" & drZ0ZIKx.Item("tb1_保険者番号"))
+                    w保険者番号 = If(w保険者番号 = "0", "", w保険者番号)
+                    w保険者番号 = Val(CStr(If(w保険者番号 <> "", w保険者番号, drZ0ZIKx.Item("tb1_保険者番号")))).ToString("000")
 
 
                     clmAry = ""        '項目名
-                    clmAry = clmAry & """" & "2F828" & 年度.ToString("yyyy").Substring(2, 2) & Val(drZ0ZIKx.Item("tb1_都道府県番号")).ToString("00") & 住所地特例者 & """" & ","
+                    clmAry = clmAry & """" & "2F828" & 年度.ToString("yyyy").Substring(2, 2) & Val(drZ0ZIKx.Item("tb1_都道府県番号")).ToString("00") & w保険者番号 & """" & ","
                     clmAry = clmAry & 0 & ","
                     clmAry = clmAry & drZ0ZIKx.Item("tb1_H131I") & ","
                     clmAry = clmAry & drZ0ZIKx.Item("tb1_H132I") & ","

@@ -57,13 +57,13 @@ Partial Public Class FPDCLASSck
 
                     ' An old insurer code from the master takes precedence. "0" counts as no old
                     ' code, so the current insurer number is used.
-                    Dim SCD As String = Refer("保険者マスタ", "OLDHCD", "HCD=" & odrFD("tb1_保険者番号"))
-                    If SCD = "0" Then
-                        SCD = ""
+                    Dim wOLDHCD As String = Refer("保険者マスタ", "OLDHCD", "HCD=" & odrFD("tb1_保険者番号"))
+                    If wOLDHCD = "0" Then
+                        wOLDHCD = ""
                     End If
                     ' Val drops trailing non-numeric text, and "000" pads to three digits, so "12"
                     ' becomes "012". Codes above 999 keep all their digits.
-                    Dim wHCD As String = Val(CStr(If(SCD <> "", SCD, odrFD("tb1_保険者番号")))).ToString("000")
+                    Dim wHCD As String = Val(CStr(If(wOLDHCD <> "", wOLDHCD, odrFD("tb1_保険者番号")))).ToString("000")
 
                     wSTR = ""
                     ' The quoted record key is "3F606", then the last two digits of the year, the

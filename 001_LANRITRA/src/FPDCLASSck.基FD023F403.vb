@@ -62,12 +62,12 @@ Partial Public Class FPDCLASSck
                     Dim w2都道府県番号 As String = CStr(rrＭ("tb1_年度"))
                     Dim w3都道府県番号 As String = CStr(rrＭ("tb1_都道府県番号"))
 
-                    Dim w_優先 As String = Refer("保険者マスタ", "OLDHCD", "HCD=" & rrＭ("tb1_保険者番号"))
+                    Dim wOLDHCD As String = Refer("保険者マスタ", "OLDHCD", "HCD=" & rrＭ("tb1_保険者番号"))
                     ' An OLDHCD of "0" means no older code, so the current number is used.
-                    If w_優先 = "0" Then
-                        w_優先 = ""
+                    If wOLDHCD = "0" Then
+                        wOLDHCD = ""
                     End If
-                    保険者番号 = Val(If(w_優先 <> "", w_優先, rrＭ("tb1_保険者番号"))).ToString("000")
+                    保険者番号 = Val(If(wOLDHCD <> "", wOLDHCD, rrＭ("tb1_保険者番号"))).ToString("000")
 
                     strCSV = ""
                     ' The key is "3F409", the year's last two digits, a two-digit prefecture and a
@@ -172,11 +172,11 @@ Partial Public Class FPDCLASSck
                     Dim w2都道府県番号 As String = CStr(rrＭ("tb1_年度"))
                     Dim w3都道府県番号 As String = CStr(rrＭ("tb1_都道府県番号"))
 
-                    Dim w_優先 As String = Refer("保険者マスタ", "OLDHCD", "HCD=" & rrＭ("tb1_保険者番号"))
-                    If w_優先 = "0" Then
-                        w_優先 = ""
+                    Dim wOLDHCD As String = Refer("保険者マスタ", "OLDHCD", "HCD=" & rrＭ("tb1_保険者番号"))
+                    If wOLDHCD = "0" Then
+                        wOLDHCD = ""
                     End If
-                    保険者番号 = Val(If(w_優先 <> "", w_優先, rrＭ("tb1_保険者番号"))).ToString("000")
+                    保険者番号 = Val(If(wOLDHCD <> "", wOLDHCD, rrＭ("tb1_保険者番号"))).ToString("000")
 
                     strCSV = ""
                     strCSV &= """3F410" &

@@ -23,7 +23,7 @@ Partial Public Class FPDCLASSck
 
         Dim blnFileOPEN As Boolean = False
 
-        Dim wzenkaihi As String
+        Dim wOLDHCD As String
 
         '出力条件=満たしている歯科基本情報と全レコード
         strSQL = "select "
@@ -187,13 +187,13 @@ Partial Public Class FPDCLASSck
 
                         ' The lookup key is the current insurer number. An old code of "0" counts
                         ' as none, so the current number is written instead.
-                        wzenkaihi = Refer("保険者マスタ", "OLDHCD", "HCD=" & DR("tb1_保険者番号"))
-                        If wzenkaihi = "0" Then
-                            wzenkaihi = ""
+                        wOLDHCD = Refer("保険者マスタ", "OLDHCD", "HCD=" & DR("tb1_保険者番号"))
+                        If wOLDHCD = "0" Then
+                            wOLDHCD = ""
                         End If
                         ' The old code, when present, replaces the current number only in the
                         ' output. Rows are still ordered by the current number.
-                        Dim HIHONUM As String = If(wzenkaihi <> "", wzenkaihi, DR("tb1_保険者番号"))
+                        Dim w保険者番号 As String = If(wOLDHCD <> "", wOLDHCD, DR("tb1_保険者番号"))
 
                         ' Each line has 107 fields, in the order set by the appends below, not by
                         ' the SELECT list. It starts with year, prefecture and insurer number.
@@ -217,7 +217,7 @@ Partial Public Class FPDCLASSck
                         ' "000" pads but never truncates, so 7 gives "007" and 1234 stays "1234".
                         ' Val reads only the leading digits, so a code such as "12A" comes out as
                         ' "012".
-                        wstrOUT1 &= SPC & Val(HIHONUM).ToString("000")
+                        wstrOUT1 &= SPC & Val(w保険者番号).ToString("000")
                         '保険者名称のコピー
                         wstrOUT1 &= SPC & If(DR("tb1_H01001") <> "", """" & DR("tb1_H01001") & """", "")
 

@@ -309,12 +309,12 @@ Partial Public Class FPDCLASSck
                     Dim ws_date As Date = pﾈﾝﾄﾞ
                     ' Looks up the insurer's former number in 保険者マスタ by its current number. The
                     ' comment above explains why the former number is wanted.
-                    Dim HD03 As String = Refer("保険者マスタ", "OLDHCD", "HCD=" & RS("tb1_保険者番号"))
+                    Dim wOLDHCD As String = Refer("保険者マスタ", "OLDHCD", "HCD=" & RS("tb1_保険者番号"))
                     ' A stored "0" means there is no former number, the same as an empty result.
-                    If HD03 = "0" Then HD03 = ""
+                    If wOLDHCD = "0" Then wOLDHCD = ""
                     ' For example, OLDHCD "0" or "" gives the current number from the row, and
                     ' OLDHCD "12" gives "12".
-                    Dim OLDHCD As String = If(HD03 <> "", HD03, RS("tb1_保険者番号"))
+                    Dim OLDHCD As String = If(wOLDHCD <> "", wOLDHCD, RS("tb1_保険者番号"))
                     'ヘッダー項目出力
                     PRINT_DATA1 = ""
                     ' pﾈﾝﾄﾞ is converted to a Date on the line above, so a year string that cannot

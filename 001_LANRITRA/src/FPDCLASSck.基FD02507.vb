@@ -62,25 +62,25 @@ Partial Public Class FPDCLASSck
                     WK_年度S = rs("tb1_年度")
                     Dim WK_都道府県番号 As String
                     WK_都道府県番号 = rs("tb1_都道府県番号")
-                    Dim WK_H081 As String
+                    Dim wOLDHCD As String
                     ' The lookup runs once per row, keyed on the table's insurer number.
-                    WK_H081 = Refer("保険者マスタ", "OLDHCD", "HCD=" & rs("tb1_保険者番号"))
+                    wOLDHCD = Refer("保険者マスタ", "OLDHCD", "HCD=" & rs("tb1_保険者番号"))
                     ' A lookup result of "0" counts as having no old code, so the table's own
                     ' insurer number is used instead.
-                    If WK_H081 = "0" Then
-                        WK_H081 = ""
+                    If wOLDHCD = "0" Then
+                        wOLDHCD = ""
                     End If
-                    Dim WK_H081S As String
+                    Dim w保険者番号 As String
                     ' The old code is used when present; otherwise the table's insurer number is
                     ' used. Val keeps only a leading number. "000" pads to at least three digits
                     ' but does not cut longer values, so 5 becomes "005" and 1234 stays "1234".
-                    WK_H081S = Val(CStr(If(WK_H081 <> "", WK_H081, rs("tb1_保険者番号")))).ToString("000")
+                    w保険者番号 = Val(CStr(If(wOLDHCD <> "", wOLDHCD, rs("tb1_保険者番号")))).ToString("000")
 
                     dataRecord = ""
                     ' Key is the form number, the last two digits of the year, the two-digit
                     ' prefecture and the three-digit insurer code. For example, year 2019-04-01,
                     ' prefecture 13 and insurer code 5 give "025071913005".
-                    dataRecord = dataRecord & """" & "02507" & WK_年度.ToString("yyyy").Substring(2, 2) & Val(rs("tb1_都道府県番号")).ToString("00") & WK_H081S & """"
+                    dataRecord = dataRecord & """" & "02507" & WK_年度.ToString("yyyy").Substring(2, 2) & Val(rs("tb1_都道府県番号")).ToString("00") & w保険者番号 & """"
                     ' Every form writes six figure columns after the key; forms with fewer figures
                     ' put 0 in the unused positions so the columns line up.
                     dataRecord &= "," & 0
@@ -176,16 +176,16 @@ Partial Public Class FPDCLASSck
                     WK_年度S = rs("tb1_年度")
                     Dim WK_都道府県番号 As String
                     WK_都道府県番号 = rs("tb1_都道府県番号")
-                    Dim WK_H081 As String
-                    WK_H081 = Refer("保険者マスタ", "OLDHCD", "HCD=" & rs("tb1_保険者番号"))
-                    If WK_H081 = "0" Then
-                        WK_H081 = ""
+                    Dim wOLDHCD As String
+                    wOLDHCD = Refer("保険者マスタ", "OLDHCD", "HCD=" & rs("tb1_保険者番号"))
+                    If wOLDHCD = "0" Then
+                        wOLDHCD = ""
                     End If
-                    Dim WK_H081S As String
-                    WK_H081S = Val(CStr(If(WK_H081 <> "", WK_H081, rs("tb1_保険者番号")))).ToString("000")
+                    Dim w保険者番号 As String
+                    w保険者番号 = Val(CStr(If(wOLDHCD <> "", wOLDHCD, rs("tb1_保険者番号")))).ToString("000")
 
                     dataRecord = ""
-                    dataRecord = dataRecord & """" & "02508" & WK_年度.ToString("yyyy").Substring(2, 2) & Val(rs("tb1_都道府県番号")).ToString("00") & WK_H081S & """"
+                    dataRecord = dataRecord & """" & "02508" & WK_年度.ToString("yyyy").Substring(2, 2) & Val(rs("tb1_都道府県番号")).ToString("00") & w保険者番号 & """"
                     ' Column order differs from the name order: H087 to H089 come first, then H084
                     ' to H086.
                     dataRecord &= "," & rs("tb1_H087")
@@ -271,17 +271,17 @@ Partial Public Class FPDCLASSck
                     WK_年度S = rs("tb1_年度")
                     Dim WK_都道府県番号 As String
                     WK_都道府県番号 = rs("tb1_都道府県番号")
-                    Dim WK_H081 As String
-                    WK_H081 = Refer("保険者マスタ", "OLDHCD", "HCD=" & rs("tb1_保険者番号"))
-                    If WK_H081 = "0" Then
-                        WK_H081 = ""
+                    Dim wOLDHCD As String
+                    wOLDHCD = Refer("保険者マスタ", "OLDHCD", "HCD=" & rs("tb1_保険者番号"))
+                    If wOLDHCD = "0" Then
+                        wOLDHCD = ""
                     End If
-                    Dim WK_H081S As String
-                    WK_H081S = Val(CStr(If(WK_H081 <> "", WK_H081, rs("tb1_保険者番号")))).ToString("000")
+                    Dim w保険者番号 As String
+                    w保険者番号 = Val(CStr(If(wOLDHCD <> "", wOLDHCD, rs("tb1_保険者番号")))).ToString("000")
 
 
                     dataRecord = ""
-                    dataRecord = dataRecord & """" & "02509" & WK_年度.ToString("yyyy").Substring(2, 2) & Val(rs("tb1_都道府県番号")).ToString("00") & WK_H081S & """"
+                    dataRecord = dataRecord & """" & "02509" & WK_年度.ToString("yyyy").Substring(2, 2) & Val(rs("tb1_都道府県番号")).ToString("00") & w保険者番号 & """"
                     dataRecord &= "," & 0
                     dataRecord &= "," & 0
                     dataRecord &= "," & 0
@@ -365,17 +365,17 @@ Partial Public Class FPDCLASSck
                     WK_年度S = rs("tb1_年度")
                     Dim WK_都道府県番号 As String
                     WK_都道府県番号 = rs("tb1_都道府県番号")
-                    Dim WK_H081 As String
-                    WK_H081 = Refer("保険者マスタ", "OLDHCD", "HCD=" & rs("tb1_保険者番号"))
-                    If WK_H081 = "0" Then
-                        WK_H081 = ""
+                    Dim wOLDHCD As String
+                    wOLDHCD = Refer("保険者マスタ", "OLDHCD", "HCD=" & rs("tb1_保険者番号"))
+                    If wOLDHCD = "0" Then
+                        wOLDHCD = ""
                     End If
-                    Dim WK_H081S As String
-                    WK_H081S = Val(CStr(If(WK_H081 <> "", WK_H081, rs("tb1_保険者番号")))).ToString("000")
+                    Dim w保険者番号 As String
+                    w保険者番号 = Val(CStr(If(wOLDHCD <> "", wOLDHCD, rs("tb1_保険者番号")))).ToString("000")
 
 
                     dataRecord = ""
-                    dataRecord = dataRecord & """" & "02510" & WK_年度.ToString("yyyy").Substring(2, 2) & Val(rs("tb1_都道府県番号")).ToString("00") & WK_H081S & """"
+                    dataRecord = dataRecord & """" & "02510" & WK_年度.ToString("yyyy").Substring(2, 2) & Val(rs("tb1_都道府県番号")).ToString("00") & w保険者番号 & """"
                     dataRecord &= "," & 0
                     dataRecord &= "," & 0
                     dataRecord &= "," & 0
@@ -459,17 +459,17 @@ Partial Public Class FPDCLASSck
                     WK_年度S = rs("tb1_年度")
                     Dim WK_都道府県番号 As String
                     WK_都道府県番号 = rs("tb1_都道府県番号")
-                    Dim WK_H081 As String
-                    WK_H081 = Refer("保険者マスタ", "OLDHCD", "HCD=" & rs("tb1_保険者番号"))
-                    If WK_H081 = "0" Then
-                        WK_H081 = ""
+                    Dim wOLDHCD As String
+                    wOLDHCD = Refer("保険者マスタ", "OLDHCD", "HCD=" & rs("tb1_保険者番号"))
+                    If wOLDHCD = "0" Then
+                        wOLDHCD = ""
                     End If
-                    Dim WK_H081S As String
-                    WK_H081S = Val(CStr(If(WK_H081 <> "", WK_H081, rs("tb1_保険者番号")))).ToString("000")
+                    Dim w保険者番号 As String
+                    w保険者番号 = Val(CStr(If(wOLDHCD <> "", wOLDHCD, rs("tb1_保険者番号")))).ToString("000")
 
 
                     dataRecord = ""
-                    dataRecord = dataRecord & """" & "02511" & WK_年度.ToString("yyyy").Substring(2, 2) & Val(rs("tb1_都道府県番号")).ToString("00") & WK_H081S & """"
+                    dataRecord = dataRecord & """" & "02511" & WK_年度.ToString("yyyy").Substring(2, 2) & Val(rs("tb1_都道府県番号")).ToString("00") & w保険者番号 & """"
                     dataRecord &= "," & 0
                     dataRecord &= "," & 0
                     dataRecord &= "," & 0
@@ -553,17 +553,17 @@ Partial Public Class FPDCLASSck
                     WK_年度S = rs("tb1_年度")
                     Dim WK_都道府県番号 As String
                     WK_都道府県番号 = rs("tb1_都道府県番号")
-                    Dim WK_H081 As String
-                    WK_H081 = Refer("保険者マスタ", "OLDHCD", "HCD=" & rs("tb1_保険者番号"))
-                    If WK_H081 = "0" Then
-                        WK_H081 = ""
+                    Dim wOLDHCD As String
+                    wOLDHCD = Refer("保険者マスタ", "OLDHCD", "HCD=" & rs("tb1_保険者番号"))
+                    If wOLDHCD = "0" Then
+                        wOLDHCD = ""
                     End If
-                    Dim WK_H081S As String
-                    WK_H081S = Val(CStr(If(WK_H081 <> "", WK_H081, rs("tb1_保険者番号")))).ToString("000")
+                    Dim w保険者番号 As String
+                    w保険者番号 = Val(CStr(If(wOLDHCD <> "", wOLDHCD, rs("tb1_保険者番号")))).ToString("000")
 
 
                     dataRecord = ""
-                    dataRecord = dataRecord & """" & "02512" & WK_年度.ToString("yyyy").Substring(2, 2) & Val(rs("tb1_都道府県番号")).ToString("00") & WK_H081S & """"
+                    dataRecord = dataRecord & """" & "02512" & WK_年度.ToString("yyyy").Substring(2, 2) & Val(rs("tb1_都道府県番号")).ToString("00") & w保険者番号 & """"
                     dataRecord &= "," & 0
                     dataRecord &= "," & 0
                     dataRecord &= "," & 0

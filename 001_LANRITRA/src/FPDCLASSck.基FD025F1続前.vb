@@ -227,16 +227,16 @@ Partial Public Class FPDCLASSck
             If RS.HasRows = True Then
                 While RS.Read()
                     Dim pNEN As Date = CDate(pﾈﾝﾄﾞ)
-                    Dim bunkatsu As String
-                    bunkatsu = Refer("保険者マスタ", "OLDHCD", "HCD=" & RS("tb1_保険者番号"))
+                    Dim wOLDHCD As String
+                    wOLDHCD = Refer("保険者マスタ", "OLDHCD", "HCD=" & RS("tb1_保険者番号"))
 
 
-                    If bunkatsu = "0" Then
-                        bunkatsu = ""
+                    If wOLDHCD = "0" Then
+                        wOLDHCD = ""
                     End If
                     ' A lookup result of "0", empty or Nothing falls back to the current insurer
                     ' number. Any other value is written in its place.
-                    Dim OldHcd As String = If(bunkatsu <> "", bunkatsu, RS("tb1_保険者番号"))
+                    Dim OldHcd As String = If(wOLDHCD <> "", wOLDHCD, RS("tb1_保険者番号"))
 
 
                     tmpWS = ""

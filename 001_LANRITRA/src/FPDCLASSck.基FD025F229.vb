@@ -60,17 +60,17 @@ Partial Public Class FPDCLASSck
                     Dim myDate As Date = RS("tb1_年度")
                     Dim p保険者地方区分 As String
                     Dim p都道府県番号 As String
-                    Dim p保険者名 As String
+                    Dim wOLDHCD As String
                     Dim p保険者番号 As String
                     p保険者地方区分 = RS("tb1_年度")
                     p都道府県番号 = RS("tb1_都道府県番号")
-                    p保険者名 = Refer("保険者マスタ", "OLDHCD", "HCD=" & RS("tb1_保険者番号"))
+                    wOLDHCD = Refer("保険者マスタ", "OLDHCD", "HCD=" & RS("tb1_保険者番号"))
                     ' The lookup gives "0" when there is no old code. Blanking it here makes the
                     ' next line fall back to the current insurer number.
-                    If p保険者名 = "0" Then p保険者名 = ""
+                    If wOLDHCD = "0" Then wOLDHCD = ""
                     ' Val keeps only the leading digits, and "000" pads to three places. For
                     ' example, an insurer number of 5 becomes "005".
-                    p保険者番号 = Val(CStr(If(p保険者名 <> "", p保険者名, RS("tb1_保険者番号")))).ToString("000")
+                    p保険者番号 = Val(CStr(If(wOLDHCD <> "", wOLDHCD, RS("tb1_保険者番号")))).ToString("000")
                     '作成
                     OutWork = ""
                     ' The quoted key is the form id, a two-digit year, a two-digit prefecture and
@@ -153,13 +153,13 @@ Partial Public Class FPDCLASSck
                     Dim myDate As Date = RS("tb1_年度")
                     Dim p保険者地方区分 As String
                     Dim p都道府県番号 As String
-                    Dim p保険者名 As String
+                    Dim wOLDHCD As String
                     Dim p保険者番号 As String
                     p保険者地方区分 = RS("tb1_年度")
                     p都道府県番号 = RS("tb1_都道府県番号")
-                    p保険者名 = Refer("保険者マスタ", "OLDHCD", "HCD=" & RS("tb1_保険者番号"))
-                    If p保険者名 = "0" Then p保険者名 = ""
-                    p保険者番号 = Val(CStr(If(p保険者名 <> "", p保険者名, RS("tb1_保険者番号")))).ToString("000")
+                    wOLDHCD = Refer("保険者マスタ", "OLDHCD", "HCD=" & RS("tb1_保険者番号"))
+                    If wOLDHCD = "0" Then wOLDHCD = ""
+                    p保険者番号 = Val(CStr(If(wOLDHCD <> "", wOLDHCD, RS("tb1_保険者番号")))).ToString("000")
                     '作成
                     OutWork = ""
                     ' The key is built the same way as 5F229, with 5F230 as the id.
@@ -237,13 +237,13 @@ Partial Public Class FPDCLASSck
                     Dim myDate As Date = RS("tb1_年度")
                     Dim p保険者地方区分 As String
                     Dim p都道府県番号 As String
-                    Dim p保険者名 As String
+                    Dim wOLDHCD As String
                     Dim p保険者番号 As String
                     p保険者地方区分 = RS("tb1_年度")
                     p都道府県番号 = RS("tb1_都道府県番号")
-                    p保険者名 = Refer("保険者マスタ", "OLDHCD", "HCD=" & RS("tb1_保険者番号"))
-                    If p保険者名 = "0" Then p保険者名 = ""
-                    p保険者番号 = Val(CStr(If(p保険者名 <> "", p保険者名, RS("tb1_保険者番号")))).ToString("000")
+                    wOLDHCD = Refer("保険者マスタ", "OLDHCD", "HCD=" & RS("tb1_保険者番号"))
+                    If wOLDHCD = "0" Then wOLDHCD = ""
+                    p保険者番号 = Val(CStr(If(wOLDHCD <> "", wOLDHCD, RS("tb1_保険者番号")))).ToString("000")
                     '作成
                     OutWork = ""
                     OutWork &= """" & "5F231" & myDate.ToString("yyyy").Substring(2, 2) & Val(RS("tb1_都道府県番号")).ToString("00") & p保険者番号 & """"
@@ -319,13 +319,13 @@ Partial Public Class FPDCLASSck
                     Dim myDate As Date = RS("tb1_年度")
                     Dim p保険者地方区分 As String
                     Dim p都道府県番号 As String
-                    Dim p保険者名 As String
+                    Dim wOLDHCD As String
                     Dim p保険者番号 As String
                     p保険者地方区分 = RS("tb1_年度")
                     p都道府県番号 = RS("tb1_都道府県番号")
-                    p保険者名 = Refer("保険者マスタ", "OLDHCD", "HCD=" & RS("tb1_保険者番号"))
-                    If p保険者名 = "0" Then p保険者名 = ""
-                    p保険者番号 = Val(CStr(If(p保険者名 <> "", p保険者名, RS("tb1_保険者番号")))).ToString("000")
+                    wOLDHCD = Refer("保険者マスタ", "OLDHCD", "HCD=" & RS("tb1_保険者番号"))
+                    If wOLDHCD = "0" Then wOLDHCD = ""
+                    p保険者番号 = Val(CStr(If(wOLDHCD <> "", wOLDHCD, RS("tb1_保険者番号")))).ToString("000")
                     '作成
                     OutWork = ""
                     OutWork &= """" & "5F232" & myDate.ToString("yyyy").Substring(2, 2) & Val(RS("tb1_都道府県番号")).ToString("00") & p保険者番号 & """"
@@ -403,13 +403,13 @@ Partial Public Class FPDCLASSck
                     Dim myDate As Date = RS("tb1_年度")
                     Dim p保険者地方区分 As String
                     Dim p都道府県番号 As String
-                    Dim p保険者名 As String
+                    Dim wOLDHCD As String
                     Dim p保険者番号 As String
                     p保険者地方区分 = RS("tb1_年度")
                     p都道府県番号 = RS("tb1_都道府県番号")
-                    p保険者名 = Refer("保険者マスタ", "OLDHCD", "HCD=" & RS("tb1_保険者番号"))
-                    If p保険者名 = "0" Then p保険者名 = ""
-                    p保険者番号 = Val(CStr(If(p保険者名 <> "", p保険者名, RS("tb1_保険者番号")))).ToString("000")
+                    wOLDHCD = Refer("保険者マスタ", "OLDHCD", "HCD=" & RS("tb1_保険者番号"))
+                    If wOLDHCD = "0" Then wOLDHCD = ""
+                    p保険者番号 = Val(CStr(If(wOLDHCD <> "", wOLDHCD, RS("tb1_保険者番号")))).ToString("000")
                     '作成
                     OutWork = ""
                     OutWork &= """" & "5F233" & myDate.ToString("yyyy").Substring(2, 2) & Val(RS("tb1_都道府県番号")).ToString("00") & p保険者番号 & """"

@@ -57,14 +57,14 @@ Partial Public Class FPDCLASSck
 
                     Dim w年度 As String = MDR("tb1_年度")
                     Dim w都道府県番号 As String = MDR("tb1_都道府県番号")
-                    Dim w都道府県名 As String = Refer("保険者マスタ", "OLDHCD", "HCD=" & MDR("tb1_保険者番号"))
+                    Dim wOLDHCD As String = Refer("保険者マスタ", "OLDHCD", "HCD=" & MDR("tb1_保険者番号"))
                     ' A mapped value of "0" counts as no mapping, so the insurer number from the
                     ' row is used instead.
-                    If w都道府県名 = "0" Then w都道府県名 = ""
+                    If wOLDHCD = "0" Then wOLDHCD = ""
                     ' Val and ToString("000") pad to three digits. A mapping of "12" gives "012",
                     ' and no mapping with insurer 5 gives "005". Text that Val cannot read becomes
                     ' "000", and numbers above 999 keep all their digits, which widens the code.
-                    Dim w保険者番号 As String = Val(CStr(If(w都道府県名 <> "", w都道府県名, MDR("tb1_保険者番号")))).ToString("000")
+                    Dim w保険者番号 As String = Val(CStr(If(wOLDHCD <> "", wOLDHCD, MDR("tb1_保険者番号")))).ToString("000")
                     ' Each line starts with a quoted code: the format name, a two-digit year, a
                     ' two-digit prefecture and a three-digit insurer. Year 2019, prefecture 13 and
                     ' insurer 12 give "5F2341913012". The figures follow, comma-separated.
@@ -142,9 +142,9 @@ Partial Public Class FPDCLASSck
 
                     Dim w年度 As String = MDR("tb1_年度")
                     Dim w都道府県番号 As String = MDR("tb1_都道府県番号")
-                    Dim w都道府県名 As String = Refer("保険者マスタ", "OLDHCD", "HCD=" & MDR("tb1_保険者番号"))
-                    If w都道府県名 = "0" Then w都道府県名 = ""
-                    Dim w保険者番号 As String = Val(CStr(If(w都道府県名 <> "", w都道府県名, MDR("tb1_保険者番号")))).ToString("000")
+                    Dim wOLDHCD As String = Refer("保険者マスタ", "OLDHCD", "HCD=" & MDR("tb1_保険者番号"))
+                    If wOLDHCD = "0" Then wOLDHCD = ""
+                    Dim w保険者番号 As String = Val(CStr(If(wOLDHCD <> "", wOLDHCD, MDR("tb1_保険者番号")))).ToString("000")
                     wLINE = ""
                     '形式番号
                     wLINE &= """" & "5F235" & w改定日.ToString("yyyy").Substring(2, 2) & Val(MDR("tb1_都道府県番号")).ToString("00") & w保険者番号 & """"
@@ -214,9 +214,9 @@ Partial Public Class FPDCLASSck
 
                     Dim w年度 As String = MDR("tb1_年度")
                     Dim w都道府県番号 As String = MDR("tb1_都道府県番号")
-                    Dim w都道府県名 As String = Refer("保険者マスタ", "OLDHCD", "HCD=" & MDR("tb1_保険者番号"))
-                    If w都道府県名 = "0" Then w都道府県名 = ""
-                    Dim w保険者番号 As String = Val(CStr(If(w都道府県名 <> "", w都道府県名, MDR("tb1_保険者番号")))).ToString("000")
+                    Dim wOLDHCD As String = Refer("保険者マスタ", "OLDHCD", "HCD=" & MDR("tb1_保険者番号"))
+                    If wOLDHCD = "0" Then wOLDHCD = ""
+                    Dim w保険者番号 As String = Val(CStr(If(wOLDHCD <> "", wOLDHCD, MDR("tb1_保険者番号")))).ToString("000")
                     wLINE = ""
                     '形式番号
                     wLINE &= """" & "5F236" & w改定日.ToString("yyyy").Substring(2, 2) & Val(MDR("tb1_都道府県番号")).ToString("00") & w保険者番号 & """"
@@ -285,9 +285,9 @@ Partial Public Class FPDCLASSck
 
                     Dim w年度 As String = MDR("tb1_年度")
                     Dim w都道府県番号 As String = MDR("tb1_都道府県番号")
-                    Dim w都道府県名 As String = Refer("保険者マスタ", "OLDHCD", "HCD=" & MDR("tb1_保険者番号"))
-                    If w都道府県名 = "0" Then w都道府県名 = ""
-                    Dim w保険者番号 As String = Val(CStr(If(w都道府県名 <> "", w都道府県名, MDR("tb1_保険者番号")))).ToString("000")
+                    Dim wOLDHCD As String = Refer("保険者マスタ", "OLDHCD", "HCD=" & MDR("tb1_保険者番号"))
+                    If wOLDHCD = "0" Then wOLDHCD = ""
+                    Dim w保険者番号 As String = Val(CStr(If(wOLDHCD <> "", wOLDHCD, MDR("tb1_保険者番号")))).ToString("000")
                     wLINE = ""
                     '形式番号
                     wLINE &= """" & "5F237" & w改定日.ToString("yyyy").Substring(2, 2) & Val(MDR("tb1_都道府県番号")).ToString("00") & w保険者番号 & """"
@@ -356,9 +356,9 @@ Partial Public Class FPDCLASSck
 
                     Dim w年度 As String = MDR("tb1_年度")
                     Dim w都道府県番号 As String = MDR("tb1_都道府県番号")
-                    Dim w都道府県名 As String = Refer("保険者マスタ", "OLDHCD", "HCD=" & MDR("tb1_保険者番号"))
-                    If w都道府県名 = "0" Then w都道府県名 = ""
-                    Dim w保険者番号 As String = Val(CStr(If(w都道府県名 <> "", w都道府県名, MDR("tb1_保険者番号")))).ToString("000")
+                    Dim wOLDHCD As String = Refer("保険者マスタ", "OLDHCD", "HCD=" & MDR("tb1_保険者番号"))
+                    If wOLDHCD = "0" Then wOLDHCD = ""
+                    Dim w保険者番号 As String = Val(CStr(If(wOLDHCD <> "", wOLDHCD, MDR("tb1_保険者番号")))).ToString("000")
                     wLINE = ""
                     '形式番号
                     wLINE &= """" & "5F238" & w改定日.ToString("yyyy").Substring(2, 2) & Val(MDR("tb1_都道府県番号")).ToString("00") & w保険者番号 & """"
@@ -427,9 +427,9 @@ Partial Public Class FPDCLASSck
 
                     Dim w年度 As String = MDR("tb1_年度")
                     Dim w都道府県番号 As String = MDR("tb1_都道府県番号")
-                    Dim w都道府県名 As String = Refer("保険者マスタ", "OLDHCD", "HCD=" & MDR("tb1_保険者番号"))
-                    If w都道府県名 = "0" Then w都道府県名 = ""
-                    Dim w保険者番号 As String = Val(CStr(If(w都道府県名 <> "", w都道府県名, MDR("tb1_保険者番号")))).ToString("000")
+                    Dim wOLDHCD As String = Refer("保険者マスタ", "OLDHCD", "HCD=" & MDR("tb1_保険者番号"))
+                    If wOLDHCD = "0" Then wOLDHCD = ""
+                    Dim w保険者番号 As String = Val(CStr(If(wOLDHCD <> "", wOLDHCD, MDR("tb1_保険者番号")))).ToString("000")
                     wLINE = ""
                     '形式番号
                     wLINE &= """" & "5F239" & w改定日.ToString("yyyy").Substring(2, 2) & Val(MDR("tb1_都道府県番号")).ToString("00") & w保険者番号 & """"

@@ -101,11 +101,11 @@ Partial Public Class FPDCLASSck
                                 ' If the master holds a non-zero OLDHCD for this insurer, that old
                                 ' code is written instead of the current one. A value of "0"
                                 ' counts as no old code.
-                                Dim handan As String = Refer("保険者マスタ", "OLDHCD", "TCD=" & dr("tb1_都道府県番号") & " AND " & "HCD=" & dr("tb1_保険者番号"))
-                                If handan = "0" Then
-                                    handan = ""
+                                Dim wOLDHCD As String = Refer("保険者マスタ", "OLDHCD", "TCD=" & dr("tb1_都道府県番号") & " AND " & "HCD=" & dr("tb1_保険者番号"))
+                                If wOLDHCD = "0" Then
+                                    wOLDHCD = ""
                                 End If
-                                保険者番号 = If(handan <> "", handan, dr("tb1_保険者番号"))
+                                保険者番号 = If(wOLDHCD <> "", wOLDHCD, dr("tb1_保険者番号"))
                                 保険者番号 = Val(保険者番号).ToString("000")
                                 STR = ""
                                 ' The year is printed with two digits, for example 2005 becomes
