@@ -105,7 +105,7 @@ Public Class OdbcDbIf2
             If ctm > -1 Then cmd.CommandTimeout = ctm
             Dim da As OdbcDataAdapter = New OdbcDataAdapter(cmd)
             ' The connection is already open, so Fill leaves it open after reading.
-            da.Fill(CType(ExecuteSql, DataTable))
+            da.Fill(ExecuteSql)
             da.Dispose()
             cmd.Dispose()
         Catch ex As OdbcException
@@ -173,7 +173,7 @@ Public Class OdbcDbIf2
             Dim cmd As OdbcCommand = New OdbcCommand(sql, _con, _trn)    'コマンドインスタンス作成
             If ctm > -1 Then cmd.CommandTimeout = ctm
             Dim da As OdbcDataAdapter = New OdbcDataAdapter(cmd)
-            da.Fill(CType(ExecuteSql3, DataSet))
+            da.Fill(ExecuteSql3)
             da.Dispose()
             cmd.Dispose()
         Catch ex As OdbcException
