@@ -372,7 +372,7 @@ Partial Public Class ClsKousin
                 ' Era year = Western year - first year of the era + 1; for example, 2020 in an era
                 ' starting in 2019 gives 2.
                 tmp = Integer.Parse(pDate.Substring(0, 4)) - Integer.Parse(tmp) + 1
-                RET = strWareki & " " & tmp.ToString
+                RET = strWareki & " " & tmp
             Else
             End If
             myReader.Dispose()
@@ -399,7 +399,7 @@ Partial Public Class ClsKousin
                 myReader.Read()
                 tmp = myReader("ADDNEN")
                 tmp = Integer.Parse(pDate.Substring(0, 2)) + Integer.Parse(tmp)
-                RET = tmp.ToString & pDate.Substring(2)
+                RET = tmp & pDate.Substring(2)
             Else
             End If
             myReader.Dispose()

@@ -224,7 +224,7 @@ Partial Public Class ClsSumm
                 retNen = retNen.Substring(0, 4)
                 retNen = Integer.Parse(pDate.Substring(0, 4)) - Integer.Parse(retNen) + 1
 
-                retWareki = wstr & " " & retNen.ToString
+                retWareki = wstr & " " & retNen
             End If
             myReader2.Dispose()
         Catch ex As Exception
@@ -250,7 +250,7 @@ Partial Public Class ClsSumm
                 retNen = myReader2("ADDNEN")
                 retNen = Integer.Parse(pDate.Substring(0, 2)) + Integer.Parse(retNen)
 
-                retSeireki = retNen.ToString & pDate.Substring(2)
+                retSeireki = retNen & pDate.Substring(2)
             End If
             myReader2.Dispose()
         Catch ex As Exception
