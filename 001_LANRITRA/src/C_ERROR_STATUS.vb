@@ -1,5 +1,5 @@
 ''' <summary>
-''' 処理結果の状態コード（FPDCLASSck.86 の出力処理）。
+''' 処理結果の状態コード（FPDCLASSck の 基FD021F3続01～05 の出力処理）。
 ''' </summary>
 Public NotInheritable Class C_ERROR_STATUS
 
