@@ -59,7 +59,7 @@ Partial Public Class ClsCheck
             End If
             ' Column 0 must hold a record. If it does not, nothing is written and False is
             ' returned, even when later columns hold errors.
-            If CHERRW(0, 0) Is Nothing Then
+            If CHERRW(dc.年度, 0) Is Nothing Then
                 ERR作 = False
                 Exit Function
             End If
@@ -110,12 +110,12 @@ Partial Public Class ClsCheck
                             C_SQL = C_SQL & ",右辺"
                             C_SQL = C_SQL & ",正誤"
                             C_SQL = C_SQL & ") VALUES ("
-                            C_SQL = C_SQL & "'" & CHERRW(0, r) & "'"      '//年度
-                            C_SQL = C_SQL & "," & CHERRW(1, r)          '//都道府県
-                            C_SQL = C_SQL & "," & CHERRW(2, r)        '//保険者
-                            C_SQL = C_SQL & "," & CHERRW(3, r)             '//単体
+                            C_SQL = C_SQL & "'" & CHERRW(dc.年度, r) & "'"      '//年度
+                            C_SQL = C_SQL & "," & CHERRW(dc.都道府県番号, r)          '//都道府県
+                            C_SQL = C_SQL & "," & CHERRW(dc.保険者番号, r)        '//保険者
+                            C_SQL = C_SQL & "," & CHERRW(dc.ﾊﾟﾀｰﾝ番号, r)             '//単体
                             C_SQL = C_SQL & "," & level                   '//基礎or単体
-                            C_SQL = C_SQL & ",'" & Replace(CHERRW(4, r), "'", "''") & "'"              '//様式
+                            C_SQL = C_SQL & ",'" & Replace(CHERRW(dc.様式名, r), "'", "''") & "'"              '//様式
                             C_SQL = C_SQL & ",'" & Replace(errcd, "'", "''") & "'"              '//様式
                             C_SQL = C_SQL & ",'" & Replace(subject, "'", "''") & "'"         '//項目名
                             C_SQL = C_SQL & ",'" & Replace(naiyou, "'", "''") & "'"        '//項目型
@@ -194,7 +194,7 @@ Partial Public Class ClsCheck
                 ERR作 = False
                 Exit Function
             End If
-            If CHERRW(0, 0) Is Nothing Then
+            If CHERRW(dc.年度, 0) Is Nothing Then
                 ERR作 = False
                 Exit Function
             End If
@@ -239,12 +239,12 @@ Partial Public Class ClsCheck
                             ' The values follow the column list one to one: KBN, then the master
                             ' level, then the form name from field 4. TCD, HCD, KBN and LEVEL go
                             ' in unquoted, so they must be numeric text.
-                            C_SQL = C_SQL & "'" & CHERRW(0, r) & "'"      '//年度
-                            C_SQL = C_SQL & "," & CHERRW(1, r)          '//都道府県
-                            C_SQL = C_SQL & "," & CHERRW(2, r)        '//保険者
-                            C_SQL = C_SQL & "," & CHERRW(3, r)             '//単体
+                            C_SQL = C_SQL & "'" & CHERRW(dc.年度, r) & "'"      '//年度
+                            C_SQL = C_SQL & "," & CHERRW(dc.都道府県番号, r)          '//都道府県
+                            C_SQL = C_SQL & "," & CHERRW(dc.保険者番号, r)        '//保険者
+                            C_SQL = C_SQL & "," & CHERRW(dc.ﾊﾟﾀｰﾝ番号, r)             '//単体
                             C_SQL = C_SQL & "," & level                   '//基礎or単体
-                            C_SQL = C_SQL & ",'" & Replace(CHERRW(4, r), "'", "''") & "'"              '//様式
+                            C_SQL = C_SQL & ",'" & Replace(CHERRW(dc.様式名, r), "'", "''") & "'"              '//様式
                             C_SQL = C_SQL & ",'" & Replace(errcd, "'", "''") & "'"              '//項目名
                             C_SQL = C_SQL & ",'" & Replace(subject, "'", "''") & "'"         '//項目型
                             C_SQL = C_SQL & ",'" & Replace(naiyou, "'", "''") & "'"        '//項目型
@@ -425,11 +425,11 @@ Partial Public Class ClsCheck
                     ' ReDim Preserve can only grow the last dimension, so records run along the
                     ' second index. The whole array is copied on every row read.
                     ReDim Preserve CHERRW(400, OUTCNT)
-                    CHERRW(0, OUTCNT) = READ_DR("tb1_年度")
-                    CHERRW(1, OUTCNT) = READ_DR("tb1_都道府県番号")
-                    CHERRW(2, OUTCNT) = READ_DR("tb1_保険者番号")
-                    CHERRW(3, OUTCNT) = 29
-                    CHERRW(4, OUTCNT) = "様式第２"
+                    CHERRW(dc.年度, OUTCNT) = READ_DR("tb1_年度")
+                    CHERRW(dc.都道府県番号, OUTCNT) = READ_DR("tb1_都道府県番号")
+                    CHERRW(dc.保険者番号, OUTCNT) = READ_DR("tb1_保険者番号")
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 29
+                    CHERRW(dc.様式名, OUTCNT) = "様式第２"
                     CHERRW(5, OUTCNT) = "K020001"
                     ' If short-circuits, so Parse runs only on a non-null H013. A null gives an
                     ' empty left side and × as the result. Every row read adds a record, whether

@@ -69,11 +69,11 @@ Partial Public Class ClsCheck
                     ' second index and each keeps 401 fixed slots. OUTCNT is incremented first and
                     ' never reset here, so new rows follow those of earlier checks.
                     ReDim Preserve CHERRW(400, OUTCNT)
-                    CHERRW(0, OUTCNT) = cmd("tb1_年度")
-                    CHERRW(1, OUTCNT) = cmd("tb1_都道府県番号")
-                    CHERRW(2, OUTCNT) = cmd("tb1_保険者番号")
-                    CHERRW(3, OUTCNT) = 2
-                    CHERRW(4, OUTCNT) = "様式2-1附表(その1)続"
+                    CHERRW(dc.年度, OUTCNT) = cmd("tb1_年度")
+                    CHERRW(dc.都道府県番号, OUTCNT) = cmd("tb1_都道府県番号")
+                    CHERRW(dc.保険者番号, OUTCNT) = cmd("tb1_保険者番号")
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 2
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-1附表(その1)続"
 
                     ' Each item uses four slots 84 apart: code at n, value at n+84, allowed values
                     ' at n+168 and ○/× at n+252, e.g. 5, 89, 173, 257. The code is set only when

@@ -69,11 +69,11 @@ Partial Public Class ClsCheck
                     ' OUTCNT is never reset here, so rows from successive calls are appended after
                     ' earlier ones. Column 0 stays unused while OUTCNT starts at 0.
                     ReDim Preserve CHERRW(400, OUTCNT)
-                    CHERRW(0, OUTCNT) = tp("tb1_年度") '0:年度
-                    CHERRW(1, OUTCNT) = tp("tb1_都道府県番号") '1:都道府県番号
-                    CHERRW(2, OUTCNT) = tp("tb1_保険者番号") '2:保険者番号
-                    CHERRW(3, OUTCNT) = 25 '3:注目帳票名
-                    CHERRW(4, OUTCNT) = "様式第２－１号" '4:注目帳票
+                    CHERRW(dc.年度, OUTCNT) = tp("tb1_年度") '0:年度
+                    CHERRW(dc.都道府県番号, OUTCNT) = tp("tb1_都道府県番号") '1:都道府県番号
+                    CHERRW(dc.保険者番号, OUTCNT) = tp("tb1_保険者番号") '2:保険者番号
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 25 '3:注目帳票名
+                    CHERRW(dc.様式名, OUTCNT) = "様式第２－１号" '4:注目帳票
                     ' Item layout: an error code in slot k (5 to 88) has value 1 at k+84, value 2
                     ' at k+168 and its ○/× mark at k+252. For example, code slot 27 pairs with
                     ' 111, 195 and 279. Every check has to keep these offsets, or values end up
@@ -230,11 +230,11 @@ Partial Public Class ClsCheck
                     ' This grows the same shared table as CHK1, so CHK2's rows follow whatever
                     ' rows are already there.
                     ReDim Preserve CHERRW(400, OUTCNT)
-                    CHERRW(0, OUTCNT) = tp("tb1_年度") '0:年度
-                    CHERRW(1, OUTCNT) = tp("tb1_都道府県番号") '1:都道府県番号
-                    CHERRW(2, OUTCNT) = tp("tb1_保険者番号") '2:保険者番号
-                    CHERRW(3, OUTCNT) = 25 '3:注目帳票名
-                    CHERRW(4, OUTCNT) = "様式第２－１号" '4:注目帳票
+                    CHERRW(dc.年度, OUTCNT) = tp("tb1_年度") '0:年度
+                    CHERRW(dc.都道府県番号, OUTCNT) = tp("tb1_都道府県番号") '1:都道府県番号
+                    CHERRW(dc.保険者番号, OUTCNT) = tp("tb1_保険者番号") '2:保険者番号
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 25 '3:注目帳票名
+                    CHERRW(dc.様式名, OUTCNT) = "様式第２－１号" '4:注目帳票
                     ' CHK2 writes its own row for the same record, so slots it shares with CHK1
                     ' (35, 41, 46 and others) do not overwrite CHK1's results.
                     CHERRW(5, OUTCNT) = "K021051" '5:エラーコード

@@ -47,11 +47,11 @@ Partial Public Class ClsCheck
                     ' dimension must stay 400 or Preserve fails.
                     ReDim Preserve CHERRW(400, OUTCNT)
 
-                    CHERRW(0, OUTCNT) = RSCHK("tb1_年度")
-                    CHERRW(1, OUTCNT) = RSCHK("tb1_都道府県番号")
-                    CHERRW(2, OUTCNT) = RSCHK("tb1_保険者番号")
-                    CHERRW(3, OUTCNT) = 25
-                    CHERRW(4, OUTCNT) = "様式第２－１号"
+                    CHERRW(dc.年度, OUTCNT) = RSCHK("tb1_年度")
+                    CHERRW(dc.都道府県番号, OUTCNT) = RSCHK("tb1_都道府県番号")
+                    CHERRW(dc.保険者番号, OUTCNT) = RSCHK("tb1_保険者番号")
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 25
+                    CHERRW(dc.様式名, OUTCNT) = "様式第２－１号"
                     CHERRW(6, OUTCNT) = "K021102"
                     CHERRW(90, OUTCNT) = Val(RSCHK("tb1_H013B")).ToString("#,0")
                     CHERRW(174, OUTCNT) = Val(RSCHK("tb1_H023B")).ToString("#,0")
@@ -165,11 +165,11 @@ Partial Public Class ClsCheck
                     OUTCNT = OUTCNT + 1
                     ReDim Preserve CHERRW(400, OUTCNT)
 
-                    CHERRW(0, OUTCNT) = RSCHK("tb1_年度")
-                    CHERRW(1, OUTCNT) = RSCHK("tb1_都道府県番号")
-                    CHERRW(2, OUTCNT) = RSCHK("tb1_保険者番号")
-                    CHERRW(3, OUTCNT) = 1
-                    CHERRW(4, OUTCNT) = "様式2-1附表(その1)"
+                    CHERRW(dc.年度, OUTCNT) = RSCHK("tb1_年度")
+                    CHERRW(dc.都道府県番号, OUTCNT) = RSCHK("tb1_都道府県番号")
+                    CHERRW(dc.保険者番号, OUTCNT) = RSCHK("tb1_保険者番号")
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 1
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-1附表(その1)"
                     ' The check code is left blank when its H010 column is empty, but the value
                     ' and mark are still written.
                     CHERRW(5, OUTCNT) = IIf(RSCHK("tb1_H01001") <> "", "K1F1001", "")

@@ -88,11 +88,11 @@ Partial Public Class ClsCheck
                     ' ReDim Preserve can only change the last dimension, so every writer to CHERRW
                     ' must keep the first bound at 400.
                     ReDim Preserve CHERRW(400, OUTCNT)
-                    CHERRW(0, OUTCNT) = drj.Item("tb1_年度")
-                    CHERRW(1, OUTCNT) = drj.Item("tb1_都道府県番号")
-                    CHERRW(2, OUTCNT) = drj.Item("tb1_保険者番号")
-                    CHERRW(3, OUTCNT) = 1
-                    CHERRW(4, OUTCNT) = "様式2-1附表(その1)"
+                    CHERRW(dc.年度, OUTCNT) = drj.Item("tb1_年度")
+                    CHERRW(dc.都道府県番号, OUTCNT) = drj.Item("tb1_都道府県番号")
+                    CHERRW(dc.保険者番号, OUTCNT) = drj.Item("tb1_保険者番号")
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 1
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-1附表(その1)"
 
                     ' Each check uses a code slot and three slots at steps of 84: the value, the
                     ' total and the mark. For K1F1156 these are slots 10, 94, 178 and 262, and for

@@ -74,11 +74,11 @@ Partial Public Class ClsCheck
 
                     '抽出データをDATAGRIDに表示
                     ReDim Preserve CHERRW(400, OUTCNT)
-                    CHERRW(0, OUTCNT) = myReader("tb1_年度")     '年度
-                    CHERRW(1, OUTCNT) = myReader("tb1_都道府県番号")     '都道府県番号
-                    CHERRW(2, OUTCNT) = myReader("tb1_保険者番号")     '保険者番号
-                    CHERRW(3, OUTCNT) = 1   '様式番号
-                    CHERRW(4, OUTCNT) = "様式2-1附表(その1)"
+                    CHERRW(dc.年度, OUTCNT) = myReader("tb1_年度")     '年度
+                    CHERRW(dc.都道府県番号, OUTCNT) = myReader("tb1_都道府県番号")     '都道府県番号
+                    CHERRW(dc.保険者番号, OUTCNT) = myReader("tb1_保険者番号")     '保険者番号
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 1   '様式番号
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-1附表(その1)"
                     CHERRW(8, OUTCNT) = "K1F1254"
                     ' Column layout for each check: ID in column n, left figure in n+84, right
                     ' figure in n+168, mark in n+252. For example K1F1254 sits in 8, so its
@@ -230,11 +230,11 @@ Partial Public Class ClsCheck
 
                     '抽出データをDATAGRIDに表示
                     ReDim Preserve CHERRW(400, OUTCNT)
-                    CHERRW(0, OUTCNT) = myReader("tb1_年度")     '年度
-                    CHERRW(1, OUTCNT) = myReader("tb1_都道府県番号")     '都道府県番号
-                    CHERRW(2, OUTCNT) = myReader("tb1_保険者番号")     '保険者番号
-                    CHERRW(3, OUTCNT) = 1   '様式番号
-                    CHERRW(4, OUTCNT) = "様式2-1附表(その1)"
+                    CHERRW(dc.年度, OUTCNT) = myReader("tb1_年度")     '年度
+                    CHERRW(dc.都道府県番号, OUTCNT) = myReader("tb1_都道府県番号")     '都道府県番号
+                    CHERRW(dc.保険者番号, OUTCNT) = myReader("tb1_保険者番号")     '保険者番号
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 1   '様式番号
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-1附表(その1)"
                     CHERRW(14, OUTCNT) = "K1F1310"
                     CHERRW(98, OUTCNT) = Val(myReader("tb1_H01501")).ToString("#,0")
                     CHERRW(182, OUTCNT) = Val(myReader("tb2_H05501")).ToString("#,0")

@@ -62,11 +62,11 @@ Partial Public Class ClsCheck
                     ' ReDim Preserve can only grow the last dimension. That is why the result
                     ' number is the second index and the 401 item slots (0 to 400) are the first.
                     ReDim Preserve CHERRW(400, OUTCNT)
-                    CHERRW(0, OUTCNT) = dr.Item("tb1_年度")
-                    CHERRW(1, OUTCNT) = dr.Item("tb1_都道府県番号")
-                    CHERRW(2, OUTCNT) = dr.Item("tb1_保険者番号")
-                    CHERRW(3, OUTCNT) = 1       '帳票番号　様式番号にできればよかった
-                    CHERRW(4, OUTCNT) = "様式2-1附表(その1)"
+                    CHERRW(dc.年度, OUTCNT) = dr.Item("tb1_年度")
+                    CHERRW(dc.都道府県番号, OUTCNT) = dr.Item("tb1_都道府県番号")
+                    CHERRW(dc.保険者番号, OUTCNT) = dr.Item("tb1_保険者番号")
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 1       '帳票番号　様式番号にできればよかった
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-1附表(その1)"
                     CHERRW(6, OUTCNT) = "K1F1352"
                     ' Each item uses four slots spaced 84 apart: the code at N, the first value at
                     ' N+84, the second value at N+168 and the mark at N+252. Here that is 6, 90,
@@ -198,11 +198,11 @@ Partial Public Class ClsCheck
 
                     OUTCNT = OUTCNT + 1
                     ReDim Preserve CHERRW(400, OUTCNT)
-                    CHERRW(0, OUTCNT) = dr.Item("tb1_年度")
-                    CHERRW(1, OUTCNT) = dr.Item("tb1_都道府県番号")
-                    CHERRW(2, OUTCNT) = dr.Item("tb1_保険者番号")
-                    CHERRW(3, OUTCNT) = 1       '帳票番号　様式番号にできればよかった
-                    CHERRW(4, OUTCNT) = "様式2-1附表(その1)"
+                    CHERRW(dc.年度, OUTCNT) = dr.Item("tb1_年度")
+                    CHERRW(dc.都道府県番号, OUTCNT) = dr.Item("tb1_都道府県番号")
+                    CHERRW(dc.保険者番号, OUTCNT) = dr.Item("tb1_保険者番号")
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 1       '帳票番号　様式番号にできればよかった
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-1附表(その1)"
 
                     ' This function writes the odd slots from 29 to 51, and 基021F1CHK8 writes the
                     ' even slots from 6 to 26. Their codes and marks therefore never overwrite

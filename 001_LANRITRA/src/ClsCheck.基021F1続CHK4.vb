@@ -90,12 +90,12 @@ Partial Public Class ClsCheck
                     ' stays fixed at 400 (slots 0 to 400), and each result row is one column,
                     ' indexed by OUTCNT. Existing columns from earlier checks are kept.
                     ReDim Preserve CHERRW(400, OUTCNT)
-                    CHERRW(0, OUTCNT) = rd.Item("tb1_年度")                         '年度
-                    CHERRW(1, OUTCNT) = rd.Item("tb1_都道府県番号")            'エラー都道府県番号
-                    CHERRW(2, OUTCNT) = rd.Item("tb1_保険者番号")              'エラー保険者番号
+                    CHERRW(dc.年度, OUTCNT) = rd.Item("tb1_年度")                         '年度
+                    CHERRW(dc.都道府県番号, OUTCNT) = rd.Item("tb1_都道府県番号")            'エラー都道府県番号
+                    CHERRW(dc.保険者番号, OUTCNT) = rd.Item("tb1_保険者番号")              'エラー保険者番号
                     ' The sheet number is stored as text, like every other slot in CHERRW.
-                    CHERRW(3, OUTCNT) = 2.ToString          'シート番号
-                    CHERRW(4, OUTCNT) = "様式2-1附表(その1)続"                  'シート
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 2.ToString          'シート番号
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-1附表(その1)続"                  'シート
                     ' Each check uses four slots spaced 84 apart: the check number at n, the
                     ' breakdown at n+84, the total at n+168 and the mark at n+252. For example,
                     ' K1F1156 uses 10, 94, 178 and 262.

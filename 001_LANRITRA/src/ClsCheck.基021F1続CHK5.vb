@@ -105,11 +105,11 @@ Partial Public Class ClsCheck
                     ReDim Preserve CHERRW(400, OUTCNT)
                     ' Slots 0 to 4 identify the record: year, prefecture, insurer, form number and
                     ' form name.
-                    CHERRW(0, OUTCNT) = RS("tb1_年度")               '年度
-                    CHERRW(1, OUTCNT) = RS("tb1_都道府県番号")               '都道府県
-                    CHERRW(2, OUTCNT) = RS("tb1_保険者番号")               '保険者
-                    CHERRW(3, OUTCNT) = 2                '様式
-                    CHERRW(4, OUTCNT) = "様式2-1附表(その1)続"            '様式名
+                    CHERRW(dc.年度, OUTCNT) = RS("tb1_年度")               '年度
+                    CHERRW(dc.都道府県番号, OUTCNT) = RS("tb1_都道府県番号")               '都道府県
+                    CHERRW(dc.保険者番号, OUTCNT) = RS("tb1_保険者番号")               '保険者
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 2                '様式
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-1附表(その1)続"            '様式名
                     CHERRW(6, OUTCNT) = "K1F1202"        'チェック名1
                     ' Each check uses four slots, each 84 apart: the name at n, the sum at n+84,
                     ' the total at n+168 and the mark at n+252. For example, K1F1202 uses 6, 90,

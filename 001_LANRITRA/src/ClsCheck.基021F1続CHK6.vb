@@ -83,13 +83,13 @@ Partial Public Class ClsCheck
                     ' Preserve, so rows are the second index and the 401 columns (0 to 400) stay
                     ' fixed. Each result row is one new slot at OUTCNT.
                     ReDim Preserve CHERRW(400, OUTCNT)
-                    CHERRW(0, OUTCNT) = dbReader("tb1_年度")
-                    CHERRW(1, OUTCNT) = dbReader("tb1_都道府県番号")
-                    CHERRW(2, OUTCNT) = dbReader("tb1_保険者番号")
+                    CHERRW(dc.年度, OUTCNT) = dbReader("tb1_年度")
+                    CHERRW(dc.都道府県番号, OUTCNT) = dbReader("tb1_都道府県番号")
+                    CHERRW(dc.保険者番号, OUTCNT) = dbReader("tb1_保険者番号")
                     ' Column 3 is stored as the text "2", column 4 holds the form name, and
                     ' columns 0 to 2 hold the year, prefecture and insurer keys of the row.
-                    CHERRW(3, OUTCNT) = 2
-                    CHERRW(4, OUTCNT) = "様式2-1附表(その1)続"
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 2
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-1附表(その1)続"
                     CHERRW(8, OUTCNT) = "K1F1254"
                     ' Column layout: a check code at column c, the first amount at c+84, the
                     ' second amount at c+168 and the mark at c+252. For example, code 8 goes with
@@ -243,11 +243,11 @@ Partial Public Class ClsCheck
                     Dim 年度 As Date = dbReader("tb1_年度")
                     OUTCNT = OUTCNT + 1
                     ReDim Preserve CHERRW(400, OUTCNT)
-                    CHERRW(0, OUTCNT) = dbReader("tb1_年度")
-                    CHERRW(1, OUTCNT) = dbReader("tb1_都道府県番号")
-                    CHERRW(2, OUTCNT) = dbReader("tb1_保険者番号")
-                    CHERRW(3, OUTCNT) = 2
-                    CHERRW(4, OUTCNT) = "様式2-1附表(その1)続"
+                    CHERRW(dc.年度, OUTCNT) = dbReader("tb1_年度")
+                    CHERRW(dc.都道府県番号, OUTCNT) = dbReader("tb1_都道府県番号")
+                    CHERRW(dc.保険者番号, OUTCNT) = dbReader("tb1_保険者番号")
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 2
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-1附表(その1)続"
                     ' This check writes its own new rows, so reusing columns 44 and 48 (also used
                     ' by CHK6) does not overwrite CHK6 results.
                     CHERRW(14, OUTCNT) = "K1F1310"

@@ -62,11 +62,11 @@ Partial Public Class ClsCheck
                     ' Only the last dimension can grow under Preserve, so the field count must
                     ' stay 400 wherever CHERRW is resized.
                     ReDim Preserve CHERRW(400, OUTCNT)
-                    CHERRW(0, OUTCNT) = RS1.Item("tb1_年度")
-                    CHERRW(1, OUTCNT) = RS1.Item("tb1_都道府県番号")
-                    CHERRW(2, OUTCNT) = RS1.Item("tb1_保険者番号")
-                    CHERRW(3, OUTCNT) = 2
-                    CHERRW(4, OUTCNT) = "様式2-1附表(その1)続"
+                    CHERRW(dc.年度, OUTCNT) = RS1.Item("tb1_年度")
+                    CHERRW(dc.都道府県番号, OUTCNT) = RS1.Item("tb1_都道府県番号")
+                    CHERRW(dc.保険者番号, OUTCNT) = RS1.Item("tb1_保険者番号")
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 2
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-1附表(その1)続"
                     ' Slot k=1: check code in field 6, first value in 90 (6+84), second value in
                     ' 174 (6+168) and mark in 258 (6+252).
                     CHERRW(6, OUTCNT) = "K1F1352"
@@ -185,13 +185,13 @@ Partial Public Class ClsCheck
                     Dim w年度 As Date = CType(RS1.Item("tb1_年度"), Date)
                     OUTCNT = OUTCNT + 1
                     ReDim Preserve CHERRW(400, OUTCNT)
-                    CHERRW(0, OUTCNT) = RS1.Item("tb1_年度")
-                    CHERRW(1, OUTCNT) = RS1.Item("tb1_都道府県番号")
-                    CHERRW(2, OUTCNT) = RS1.Item("tb1_保険者番号")
-                    CHERRW(3, OUTCNT) = 2
+                    CHERRW(dc.年度, OUTCNT) = RS1.Item("tb1_年度")
+                    CHERRW(dc.都道府県番号, OUTCNT) = RS1.Item("tb1_都道府県番号")
+                    CHERRW(dc.保険者番号, OUTCNT) = RS1.Item("tb1_保険者番号")
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 2
                     ' Same sheet number and form name as 基021F1続CHK8, so its rows use the same
                     ' sheet number and form name.
-                    CHERRW(4, OUTCNT) = "様式2-1附表(その1)続"
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-1附表(その1)続"
 
                     ' This check uses odd slots from 24 upward, so in its rows the even slots and
                     ' the slots below 24 stay Nothing.
@@ -289,12 +289,12 @@ Partial Public Class ClsCheck
                     Dim w年度 As Date = CType(RS1.Item("tb1_年度"), Date)
                     OUTCNT = OUTCNT + 1
                     ReDim Preserve CHERRW(400, OUTCNT)
-                    CHERRW(0, OUTCNT) = RS1.Item("tb1_年度")
-                    CHERRW(1, OUTCNT) = RS1.Item("tb1_都道府県番号")
-                    CHERRW(2, OUTCNT) = RS1.Item("tb1_保険者番号")
+                    CHERRW(dc.年度, OUTCNT) = RS1.Item("tb1_年度")
+                    CHERRW(dc.都道府県番号, OUTCNT) = RS1.Item("tb1_都道府県番号")
+                    CHERRW(dc.保険者番号, OUTCNT) = RS1.Item("tb1_保険者番号")
                     ' Sheet 3, unlike the two checks above, which both use 2.
-                    CHERRW(3, OUTCNT) = 3
-                    CHERRW(4, OUTCNT) = "様式2-1附表(その2)"
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 3
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-1附表(その2)"
                     CHERRW(5, OUTCNT) = "K1F2001"
                     CHERRW(89, OUTCNT) = (Val(RS1.Item("tb1_H001"))).ToString("#,0")
                     ' The second value here is the text of the allowed answers rather than a

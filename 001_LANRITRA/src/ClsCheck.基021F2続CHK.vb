@@ -33,11 +33,11 @@ Partial Public Class ClsCheck
                     ' ReDim Preserve can only resize the last dimension, so every caller must keep
                     ' the first bound at 400. Slots not set here stay Nothing.
                     ReDim Preserve CHERRW(400, OUTCNT)
-                    CHERRW(0, OUTCNT) = cmd1("tb1_年度")
-                    CHERRW(1, OUTCNT) = cmd1("tb1_都道府県番号")
-                    CHERRW(2, OUTCNT) = cmd1("tb1_保険者番号")
-                    CHERRW(3, OUTCNT) = 4
-                    CHERRW(4, OUTCNT) = "様式2-1附表(その2)続"
+                    CHERRW(dc.年度, OUTCNT) = cmd1("tb1_年度")
+                    CHERRW(dc.都道府県番号, OUTCNT) = cmd1("tb1_都道府県番号")
+                    CHERRW(dc.保険者番号, OUTCNT) = cmd1("tb1_保険者番号")
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 4
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-1附表(その2)続"
                     CHERRW(5, OUTCNT) = "K1F2001"
                     CHERRW(89, OUTCNT) = Val(cmd1("tb1_H001")).ToString("#,0")
                     CHERRW(173, OUTCNT) = "「１」・「２」"
@@ -122,11 +122,11 @@ Partial Public Class ClsCheck
 
                     OUTCNT = OUTCNT + 1
                     ReDim Preserve CHERRW(400, OUTCNT)
-                    CHERRW(0, OUTCNT) = cmd1("tb1_年度")
-                    CHERRW(1, OUTCNT) = cmd1("tb1_都道府県番号")
-                    CHERRW(2, OUTCNT) = cmd1("tb1_保険者番号")
-                    CHERRW(3, OUTCNT) = 5
-                    CHERRW(4, OUTCNT) = "様式2-1附表(その4)"
+                    CHERRW(dc.年度, OUTCNT) = cmd1("tb1_年度")
+                    CHERRW(dc.都道府県番号, OUTCNT) = cmd1("tb1_都道府県番号")
+                    CHERRW(dc.保険者番号, OUTCNT) = cmd1("tb1_保険者番号")
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 5
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-1附表(その4)"
 
                     CHERRW(31, OUTCNT) = "K1F4127"
                     CHERRW(115, OUTCNT) = Val(cmd1("tb1_H09101")).ToString("#,0")

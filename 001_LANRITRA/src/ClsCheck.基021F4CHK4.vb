@@ -78,11 +78,11 @@ Partial Public Class ClsCheck
                     ' Changing 400 here would make Preserve throw, since only the row dimension
                     ' may change.
                     ReDim Preserve CHERRW(400, OUTCNT)
-                    CHERRW(0, OUTCNT) = dbReader("tb1_年度")
-                    CHERRW(1, OUTCNT) = dbReader("tb1_都道府県番号")
-                    CHERRW(2, OUTCNT) = dbReader("tb1_保険者番号")
-                    CHERRW(3, OUTCNT) = 5
-                    CHERRW(4, OUTCNT) = "様式2-1附表(その4)"
+                    CHERRW(dc.年度, OUTCNT) = dbReader("tb1_年度")
+                    CHERRW(dc.都道府県番号, OUTCNT) = dbReader("tb1_都道府県番号")
+                    CHERRW(dc.保険者番号, OUTCNT) = dbReader("tb1_保険者番号")
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 5
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-1附表(その4)"
 
                     CHERRW(7, OUTCNT) = "K1F4153"
                     ' Val gives a Double, and "#,0" rounds it and groups digits by the current
@@ -245,11 +245,11 @@ Partial Public Class ClsCheck
                     ' The slot dimension must stay 400 to match the rows already written by other
                     ' checks.
                     ReDim Preserve CHERRW(400, OUTCNT)
-                    CHERRW(0, OUTCNT) = dbReader("tb1_年度")
-                    CHERRW(1, OUTCNT) = dbReader("tb1_都道府県番号")
-                    CHERRW(2, OUTCNT) = dbReader("tb1_保険者番号")
-                    CHERRW(3, OUTCNT) = 5
-                    CHERRW(4, OUTCNT) = "様式2-1附表(その4)"
+                    CHERRW(dc.年度, OUTCNT) = dbReader("tb1_年度")
+                    CHERRW(dc.都道府県番号, OUTCNT) = dbReader("tb1_都道府県番号")
+                    CHERRW(dc.保険者番号, OUTCNT) = dbReader("tb1_保険者番号")
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 5
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-1附表(その4)"
 
                     CHERRW(15, OUTCNT) = "K1F4211"
                     CHERRW(99, OUTCNT) = Val(dbReader("tb1_H09701")).ToString("#,0")

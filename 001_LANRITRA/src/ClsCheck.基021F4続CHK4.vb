@@ -82,11 +82,11 @@ Partial Public Class ClsCheck
                     ' the 401 item slots are rows. Each matched row adds one column at the new
                     ' OUTCNT, leaving earlier results intact.
                     ReDim Preserve CHERRW(400, OUTCNT)
-                    CHERRW(0, OUTCNT) = _rs("tb1_年度")
-                    CHERRW(1, OUTCNT) = _rs("tb1_都道府県番号")
-                    CHERRW(2, OUTCNT) = _rs("tb1_保険者番号")
-                    CHERRW(3, OUTCNT) = 6
-                    CHERRW(4, OUTCNT) = "様式2-1附表(その4)続"
+                    CHERRW(dc.年度, OUTCNT) = _rs("tb1_年度")
+                    CHERRW(dc.都道府県番号, OUTCNT) = _rs("tb1_都道府県番号")
+                    CHERRW(dc.保険者番号, OUTCNT) = _rs("tb1_保険者番号")
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 6
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-1附表(その4)続"
                     CHERRW(7, OUTCNT) = "K1F4153"
                     ' Each check keeps a fixed offset from its code slot: the first value sits 84
                     ' slots later, the second 168 later and the mark 252 later. For example, code
@@ -235,11 +235,11 @@ Partial Public Class ClsCheck
 
                     OUTCNT += 1
                     ReDim Preserve CHERRW(400, OUTCNT)
-                    CHERRW(0, OUTCNT) = _rs("tb1_年度")
-                    CHERRW(1, OUTCNT) = _rs("tb1_都道府県番号")
-                    CHERRW(2, OUTCNT) = _rs("tb1_保険者番号")
-                    CHERRW(3, OUTCNT) = 6
-                    CHERRW(4, OUTCNT) = "様式2-1附表(その4)続"
+                    CHERRW(dc.年度, OUTCNT) = _rs("tb1_年度")
+                    CHERRW(dc.都道府県番号, OUTCNT) = _rs("tb1_都道府県番号")
+                    CHERRW(dc.保険者番号, OUTCNT) = _rs("tb1_保険者番号")
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 6
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-1附表(その4)続"
                     CHERRW(15, OUTCNT) = "K1F4211"
                     CHERRW(99, OUTCNT) = Val(_rs("tb1_H09701")).ToString("#,0")
                     CHERRW(183, OUTCNT) = Val(_rs("tb2_H13701")).ToString("#,0")

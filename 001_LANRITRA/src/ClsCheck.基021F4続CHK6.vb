@@ -70,13 +70,13 @@ Partial Public Class ClsCheck
                         ' to match every earlier ReDim, or this throws. Each result row gets its
                         ' own column, growing CHERRW by one.
                         ReDim Preserve CHERRW(400, OUTCNT)
-                        CHERRW(0, OUTCNT) = MyView("tb1_年度")
-                        CHERRW(1, OUTCNT) = MyView("tb1_都道府県番号")
-                        CHERRW(2, OUTCNT) = MyView("tb1_保険者番号")
+                        CHERRW(dc.年度, OUTCNT) = MyView("tb1_年度")
+                        CHERRW(dc.都道府県番号, OUTCNT) = MyView("tb1_都道府県番号")
+                        CHERRW(dc.保険者番号, OUTCNT) = MyView("tb1_保険者番号")
                         ' Columns 0 to 4 identify the row: year, prefecture, insurer, check group
                         ' 6 and the section title.
-                        CHERRW(3, OUTCNT) = 6
-                        CHERRW(4, OUTCNT) = "様式2-1附表(その4)続"
+                        CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 6
+                        CHERRW(dc.様式名, OUTCNT) = "様式2-1附表(その4)続"
                         ' Each check k uses slots 29+2k (code), +84 (first figure), +168 (second
                         ' figure) and +252 (mark). K1F4277 uses 29, 113, 197 and 281; the next
                         ' check starts at 31.

@@ -66,14 +66,14 @@ Partial Public Class ClsCheck
                     ' The first bound must stay 400, because Preserve cannot change it. Every
                     ' index written below must stay at 400 or less.
                     ReDim Preserve CHERRW(400, OUTCNT)
-                    CHERRW(0, OUTCNT) = cnIB.Item("tb1_年度")
-                    CHERRW(1, OUTCNT) = cnIB.Item("tb1_都道府県番号")
-                    CHERRW(2, OUTCNT) = cnIB.Item("tb1_保険者番号")
+                    CHERRW(dc.年度, OUTCNT) = cnIB.Item("tb1_年度")
+                    CHERRW(dc.都道府県番号, OUTCNT) = cnIB.Item("tb1_都道府県番号")
+                    CHERRW(dc.保険者番号, OUTCNT) = cnIB.Item("tb1_保険者番号")
                     ' Rows 0 to 4 identify the record and the form. Each rule then uses four rows
                     ' 84 apart: code at n, value at n+84, compared value or range at n+168, mark
                     ' at n+252. For example, K021023 uses 27, 111, 195 and 279.
-                    CHERRW(3, OUTCNT) = 26
-                    CHERRW(4, OUTCNT) = "様式第２－２号"
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 26
+                    CHERRW(dc.様式名, OUTCNT) = "様式第２－２号"
                     ' The slot is 4 plus the code's last digits, for example K021023 goes to 27. A
                     ' new rule must keep this offset, or it will overwrite another rule's rows.
                     CHERRW(5, OUTCNT) = "K021001"
@@ -246,11 +246,11 @@ Partial Public Class ClsCheck
                     ' Each record again gets its own new column. The rows reused here, such as 35,
                     ' 41 and 46, do not overwrite the results of 基022CHK1.
                     ReDim Preserve CHERRW(400, OUTCNT)
-                    CHERRW(0, OUTCNT) = cnIB.Item("tb1_年度")
-                    CHERRW(1, OUTCNT) = cnIB.Item("tb1_都道府県番号")
-                    CHERRW(2, OUTCNT) = cnIB.Item("tb1_保険者番号")
-                    CHERRW(3, OUTCNT) = 26
-                    CHERRW(4, OUTCNT) = "様式第２－２号"
+                    CHERRW(dc.年度, OUTCNT) = cnIB.Item("tb1_年度")
+                    CHERRW(dc.都道府県番号, OUTCNT) = cnIB.Item("tb1_都道府県番号")
+                    CHERRW(dc.保険者番号, OUTCNT) = cnIB.Item("tb1_保険者番号")
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 26
+                    CHERRW(dc.様式名, OUTCNT) = "様式第２－２号"
                     ' Here the slot is the code's last digits minus 46, for example K021051 goes
                     ' to 5 and K021078 goes to 32.
                     CHERRW(5, OUTCNT) = "K021051"

@@ -50,11 +50,11 @@ Partial Public Class ClsCheck
                     ' OUTCNT+1 after results from earlier checks.
                     ReDim Preserve CHERRW(400, OUTCNT)
 
-                    CHERRW(0, OUTCNT) = rs("tb1_年度")               '年度
-                    CHERRW(1, OUTCNT) = rs("tb1_都道府県番号")               '都道府県番号
-                    CHERRW(2, OUTCNT) = rs("tb1_保険者番号")               '保険者番号
-                    CHERRW(3, OUTCNT) = 26                                   '様式コード
-                    CHERRW(4, OUTCNT) = "様式第２－２号"
+                    CHERRW(dc.年度, OUTCNT) = rs("tb1_年度")               '年度
+                    CHERRW(dc.都道府県番号, OUTCNT) = rs("tb1_都道府県番号")               '都道府県番号
+                    CHERRW(dc.保険者番号, OUTCNT) = rs("tb1_保険者番号")               '保険者番号
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 26                                   '様式コード
+                    CHERRW(dc.様式名, OUTCNT) = "様式第２－２号"
                     ' Each check fills four columns 84 apart: code n, value n+84, compared value
                     ' n+168, result n+252. Here that is 6, 90, 174, 258.
                     CHERRW(6, OUTCNT) = "K021102"
@@ -169,11 +169,11 @@ Partial Public Class ClsCheck
                     OUTCNT += 1
                     ReDim Preserve CHERRW(400, OUTCNT)
 
-                    CHERRW(0, OUTCNT) = rs("tb1_年度")               '年度
-                    CHERRW(1, OUTCNT) = rs("tb1_都道府県番号")               '都道府県番号
-                    CHERRW(2, OUTCNT) = rs("tb1_保険者番号")               '保険者番号
-                    CHERRW(3, OUTCNT) = 7                                   '様式コード
-                    CHERRW(4, OUTCNT) = "様式2-2附表(その1)"
+                    CHERRW(dc.年度, OUTCNT) = rs("tb1_年度")               '年度
+                    CHERRW(dc.都道府県番号, OUTCNT) = rs("tb1_都道府県番号")               '都道府県番号
+                    CHERRW(dc.保険者番号, OUTCNT) = rs("tb1_保険者番号")               '保険者番号
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 7                                   '様式コード
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-2附表(その1)"
                     ' The code is set only when item H01001 is non-empty. The value and the ○/×
                     ' result are stored either way.
                     CHERRW(5, OUTCNT) = If(rs("tb1_H01001") <> "", "K1F1001", "")

@@ -98,13 +98,13 @@ Partial Public Class ClsCheck
                     ' fixed and each insurer grows the array by one row. Rows start at index 1
                     ' when OUTCNT starts at 0.
                     ReDim Preserve CHERRW(400, OUTCNT)
-                    CHERRW(0, OUTCNT) = daoRs("tb1_年度")    ''年度
-                    CHERRW(1, OUTCNT) = daoRs("tb1_都道府県番号")  ''都道府県
-                    CHERRW(2, OUTCNT) = daoRs("tb1_保険者番号")  ''保険者番号
+                    CHERRW(dc.年度, OUTCNT) = daoRs("tb1_年度")    ''年度
+                    CHERRW(dc.都道府県番号, OUTCNT) = daoRs("tb1_都道府県番号")  ''都道府県
+                    CHERRW(dc.保険者番号, OUTCNT) = daoRs("tb1_保険者番号")  ''保険者番号
                     ' Table number 7 and the name identify which table produced this row in the
                     ' shared check-error table.
-                    CHERRW(3, OUTCNT) = 7              ''表番号
-                    CHERRW(4, OUTCNT) = "様式2-2附表(その1)"    ''表名称
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 7              ''表番号
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-2附表(その1)"    ''表名称
                     CHERRW(10, OUTCNT) = "K1F1156"    ''エラーコード
                     CHERRW(94, OUTCNT) = Val(daoRs("tb1_H01101")).ToString("#,0")    '' Ａ欄計
                     CHERRW(178, OUTCNT) = Val(daoRs("tb1_H01201")).ToString("#,0")    '' 再掲

@@ -118,11 +118,11 @@ Partial Public Class ClsCheck
                     ' if it changes a dimension other than the last. OUTCNT is raised first, so
                     ' each reader row goes into a new index.
                     ReDim Preserve CHERRW(400, OUTCNT)
-                    CHERRW(0, OUTCNT) = reader("tb1_年度")
-                    CHERRW(1, OUTCNT) = reader("tb1_都道府県番号")
-                    CHERRW(2, OUTCNT) = reader("tb1_保険者番号")
-                    CHERRW(3, OUTCNT) = 7
-                    CHERRW(4, OUTCNT) = "様式2-2附表(その1)"
+                    CHERRW(dc.年度, OUTCNT) = reader("tb1_年度")
+                    CHERRW(dc.都道府県番号, OUTCNT) = reader("tb1_都道府県番号")
+                    CHERRW(dc.保険者番号, OUTCNT) = reader("tb1_保険者番号")
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 7
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-2附表(その1)"
                     CHERRW(6, OUTCNT) = "K1F1202"
                     ' Column layout for each check: the code sits at column n, the summed value at
                     ' n + 84, the compared total at n + 168 and the mark at n + 252. For example,

@@ -70,11 +70,11 @@ Partial Public Class ClsCheck
                     ' fixed in the first dimension and each result row becomes a new column. Every
                     ' row reallocates and copies the whole array.
                     ReDim Preserve CHERRW(400, OUTCNT)
-                    CHERRW(0, OUTCNT) = myReader.Item("tb1_年度")
-                    CHERRW(1, OUTCNT) = myReader.Item("tb1_都道府県番号")
-                    CHERRW(2, OUTCNT) = myReader.Item("tb1_保険者番号")
-                    CHERRW(3, OUTCNT) = 7
-                    CHERRW(4, OUTCNT) = "様式2-2附表(その1)"
+                    CHERRW(dc.年度, OUTCNT) = myReader.Item("tb1_年度")
+                    CHERRW(dc.都道府県番号, OUTCNT) = myReader.Item("tb1_都道府県番号")
+                    CHERRW(dc.保険者番号, OUTCNT) = myReader.Item("tb1_保険者番号")
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 7
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-2附表(その1)"
 
                     CHERRW(8, OUTCNT) = "K1F1254"
                     ' Val gives a Double, and "#,0" rounds it to a whole number with group
@@ -237,11 +237,11 @@ Partial Public Class ClsCheck
                     wYear = myReader.Item("tb1_年度")
                     OUTCNT = OUTCNT + 1
                     ReDim Preserve CHERRW(400, OUTCNT)
-                    CHERRW(0, OUTCNT) = myReader.Item("tb1_年度")
-                    CHERRW(1, OUTCNT) = myReader.Item("tb1_都道府県番号")
-                    CHERRW(2, OUTCNT) = myReader.Item("tb1_保険者番号")
-                    CHERRW(3, OUTCNT) = 7
-                    CHERRW(4, OUTCNT) = "様式2-2附表(その1)"
+                    CHERRW(dc.年度, OUTCNT) = myReader.Item("tb1_年度")
+                    CHERRW(dc.都道府県番号, OUTCNT) = myReader.Item("tb1_都道府県番号")
+                    CHERRW(dc.保険者番号, OUTCNT) = myReader.Item("tb1_保険者番号")
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 7
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-2附表(その1)"
                     CHERRW(14, OUTCNT) = "K1F1310"
                     CHERRW(98, OUTCNT) = Val(myReader.Item("tb1_H01501")).ToString("#,0")
                     CHERRW(182, OUTCNT) = Val(myReader.Item("tb2_H05501")).ToString("#,0")

@@ -54,11 +54,11 @@ Partial Public Class ClsCheck
                     ' at 0 lands at index 1.
                     OUTCNT = OUTCNT + 1
                     ReDim Preserve CHERRW(400, OUTCNT)
-                    CHERRW(0, OUTCNT) = r("tb1_年度")
-                    CHERRW(1, OUTCNT) = r("tb1_都道府県番号")
-                    CHERRW(2, OUTCNT) = r("tb1_保険者番号")
-                    CHERRW(3, OUTCNT) = 7
-                    CHERRW(4, OUTCNT) = "様式2-2附表(その1)"
+                    CHERRW(dc.年度, OUTCNT) = r("tb1_年度")
+                    CHERRW(dc.都道府県番号, OUTCNT) = r("tb1_都道府県番号")
+                    CHERRW(dc.保険者番号, OUTCNT) = r("tb1_保険者番号")
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 7
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-2附表(その1)"
                     ' Each item uses four slots 84 apart: the item code, the first value, the
                     ' second value and the mark. For example K1F1352 uses 6, 90, 174 and 258.
                     CHERRW(6, OUTCNT) = "K1F1352"
@@ -162,11 +162,11 @@ Partial Public Class ClsCheck
                     Dim 年度 As Date = r("tb1_年度")
                     OUTCNT = OUTCNT + 1
                     ReDim Preserve CHERRW(400, OUTCNT)
-                    CHERRW(0, OUTCNT) = r("tb1_年度")
-                    CHERRW(1, OUTCNT) = r("tb1_都道府県番号")
-                    CHERRW(2, OUTCNT) = r("tb1_保険者番号")
-                    CHERRW(3, OUTCNT) = 7
-                    CHERRW(4, OUTCNT) = "様式2-2附表(その1)"
+                    CHERRW(dc.年度, OUTCNT) = r("tb1_年度")
+                    CHERRW(dc.都道府県番号, OUTCNT) = r("tb1_都道府県番号")
+                    CHERRW(dc.保険者番号, OUTCNT) = r("tb1_保険者番号")
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 7
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-2附表(その1)"
                     ' The layout is the same as 基022F1CHK8 and uses odd code slots 29 to 51. For
                     ' example K1F1404 uses 29, 113, 197 and 281.
                     CHERRW(29, OUTCNT) = "K1F1404"

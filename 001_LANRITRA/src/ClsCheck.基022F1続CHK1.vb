@@ -76,12 +76,12 @@ Partial Public Class ClsCheck
                     ' written here because OUTCNT is incremented first.
                     ReDim Preserve CHERRW(400, OUTCNT)
 
-                    CHERRW(0, OUTCNT) = cn("tb1_年度")
-                    CHERRW(1, OUTCNT) = cn("tb1_都道府県番号")
-                    CHERRW(2, OUTCNT) = cn("tb1_保険者番号")
-                    CHERRW(3, OUTCNT) = 8
+                    CHERRW(dc.年度, OUTCNT) = cn("tb1_年度")
+                    CHERRW(dc.都道府県番号, OUTCNT) = cn("tb1_都道府県番号")
+                    CHERRW(dc.保険者番号, OUTCNT) = cn("tb1_保険者番号")
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 8
 
-                    CHERRW(4, OUTCNT) = "様式2-2附表(その1)続"
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-2附表(その1)続"
 
                     CHERRW(5, OUTCNT) = If(cn("tb1_H01001") <> "", "K1F1001", "")
                     ' Val turns empty or non-numeric text into 0, which is then shown as "0"; 1234

@@ -103,11 +103,11 @@ Partial Public Class ClsCheck
                     ' stay 400 in every check that writes CHERRW.
                     ReDim Preserve CHERRW(400, OUTCNT)
 
-                    CHERRW(0, OUTCNT) = dr("tb1_年度")                          '年度
-                    CHERRW(1, OUTCNT) = dr("tb1_都道府県番号")                  '都道府県番号
-                    CHERRW(2, OUTCNT) = dr("tb1_保険者番号")                    '保険者番号
-                    CHERRW(3, OUTCNT) = 8           '１種目　選択ページ　
-                    CHERRW(4, OUTCNT) = "様式2-2附表(その1)続"             'シート
+                    CHERRW(dc.年度, OUTCNT) = dr("tb1_年度")                          '年度
+                    CHERRW(dc.都道府県番号, OUTCNT) = dr("tb1_都道府県番号")                  '都道府県番号
+                    CHERRW(dc.保険者番号, OUTCNT) = dr("tb1_保険者番号")                    '保険者番号
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 8           '１種目　選択ページ　
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-2附表(その1)続"             'シート
                     ' Each item code goes in slot n, its total in n+84, its limit in n+168 and its
                     ' mark in n+252, e.g. 10 → 94, 178, 262.
                     CHERRW(10, OUTCNT) = "K1F1156"

@@ -87,13 +87,13 @@ Partial Public Class ClsCheck
                     ' index and the first must stay 400. OUTCNT is not reset here, so rows from
                     ' earlier checks are kept and these are appended after them.
                     ReDim Preserve CHERRW(400, OUTCNT)
-                    CHERRW(0, OUTCNT) = CStr(dr("tb1_年度"))
-                    CHERRW(1, OUTCNT) = CStr(dr("tb1_都道府県番号"))
-                    CHERRW(2, OUTCNT) = CStr(dr("tb1_保険者番号"))
+                    CHERRW(dc.年度, OUTCNT) = CStr(dr("tb1_年度"))
+                    CHERRW(dc.都道府県番号, OUTCNT) = CStr(dr("tb1_都道府県番号"))
+                    CHERRW(dc.保険者番号, OUTCNT) = CStr(dr("tb1_保険者番号"))
                     ' Each row holds year, prefecture and insurer in 0-2, the sheet number in 3
                     ' and the sheet name in 4.
-                    CHERRW(3, OUTCNT) = CStr(8)
-                    CHERRW(4, OUTCNT) = "様式2-2附表(その1)続"
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = CStr(8)
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-2附表(その1)続"
                     ' Each check item code sits at an even index n, its sum at n+84, its reported
                     ' total at n+168 and its mark at n+252. For example, the code at 8 has its sum
                     ' at 92, its total at 176 and its mark at 260.

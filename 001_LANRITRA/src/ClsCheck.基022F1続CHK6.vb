@@ -99,15 +99,15 @@ Partial Public Class ClsCheck
 					ReDim Preserve CHERRW(400, OUTCNT)
 
 					'年度
-					CHERRW(0, OUTCNT) = READER1("tb1_年度")
+					CHERRW(dc.年度, OUTCNT) = READER1("tb1_年度")
 					'都道府県番号
-					CHERRW(1, OUTCNT) = READER1("tb1_都道府県番号")
+					CHERRW(dc.都道府県番号, OUTCNT) = READER1("tb1_都道府県番号")
 					'保険者番号
-					CHERRW(2, OUTCNT) = READER1("tb1_保険者番号")
+					CHERRW(dc.保険者番号, OUTCNT) = READER1("tb1_保険者番号")
 					'様式番号
-					CHERRW(3, OUTCNT) = 8
+					CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 8
 					'様式名
-					CHERRW(4, OUTCNT) = "様式2-2附表(その1)続"
+					CHERRW(dc.様式名, OUTCNT) = "様式2-2附表(その1)続"
 
 					' 20251016 ADD
 					' * ③【利用人数】1号認定（２－３号認定を受けない満３歳以上の小学校就学前子ども）　※日中一時支援事業を含む
@@ -306,15 +306,15 @@ Partial Public Class ClsCheck
 					ReDim Preserve CHERRW(400, OUTCNT)
 
 					'年度
-					CHERRW(0, OUTCNT) = READER1("tb1_年度")
+					CHERRW(dc.年度, OUTCNT) = READER1("tb1_年度")
 					'都道府県番号
-					CHERRW(1, OUTCNT) = READER1("tb1_都道府県番号")
+					CHERRW(dc.都道府県番号, OUTCNT) = READER1("tb1_都道府県番号")
 					'保険者番号
-					CHERRW(2, OUTCNT) = READER1("tb1_保険者番号")
+					CHERRW(dc.保険者番号, OUTCNT) = READER1("tb1_保険者番号")
 					'様式番号
-					CHERRW(3, OUTCNT) = 8
+					CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 8
 					'様式名
-					CHERRW(4, OUTCNT) = "様式2-2附表(その1)続"
+					CHERRW(dc.様式名, OUTCNT) = "様式2-2附表(その1)続"
 
 					' 20251016 ADD
 					' * ①後期放課後児童クラブ：　

@@ -55,11 +55,11 @@ Partial Public Class ClsCheck
                     ' Grows the array by one row and keeps the rows already written. The slots
                     ' this check does not use in the new row stay Nothing.
                     ReDim Preserve CHERRW(400, OUTCNT)
-                    CHERRW(0, OUTCNT) = dp("tb1_年度")
-                    CHERRW(1, OUTCNT) = dp("tb1_都道府県番号")
-                    CHERRW(2, OUTCNT) = dp("tb1_保険者番号")
-                    CHERRW(3, OUTCNT) = 8
-                    CHERRW(4, OUTCNT) = "様式2-2附表(その1)続"
+                    CHERRW(dc.年度, OUTCNT) = dp("tb1_年度")
+                    CHERRW(dc.都道府県番号, OUTCNT) = dp("tb1_都道府県番号")
+                    CHERRW(dc.保険者番号, OUTCNT) = dp("tb1_保険者番号")
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 8
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-2附表(その1)続"
 
                     CHERRW(6, OUTCNT) = "K1F1352"
                     ' Val turns the figure into a Double only for display, and "#,0" rounds it and
@@ -177,11 +177,11 @@ Partial Public Class ClsCheck
                     tmpdate = dp("tb1_年度")
                     OUTCNT = OUTCNT + 1
                     ReDim Preserve CHERRW(400, OUTCNT)
-                    CHERRW(0, OUTCNT) = dp("tb1_年度")
-                    CHERRW(1, OUTCNT) = dp("tb1_都道府県番号")
-                    CHERRW(2, OUTCNT) = dp("tb1_保険者番号")
-                    CHERRW(3, OUTCNT) = 8
-                    CHERRW(4, OUTCNT) = "様式2-2附表(その1)続"
+                    CHERRW(dc.年度, OUTCNT) = dp("tb1_年度")
+                    CHERRW(dc.都道府県番号, OUTCNT) = dp("tb1_都道府県番号")
+                    CHERRW(dc.保険者番号, OUTCNT) = dp("tb1_保険者番号")
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 8
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-2附表(その1)続"
 
                     ' This check uses the odd slots 29 to 51, so its rows do not overlap the slots
                     ' filled by 基022F1続CHK8.
@@ -283,11 +283,11 @@ Partial Public Class ClsCheck
                     tmpdate = dp("tb1_年度")
                     OUTCNT = OUTCNT + 1
                     ReDim Preserve CHERRW(400, OUTCNT)
-                    CHERRW(0, OUTCNT) = dp("tb1_年度")
-                    CHERRW(1, OUTCNT) = dp("tb1_都道府県番号")
-                    CHERRW(2, OUTCNT) = dp("tb1_保険者番号")
-                    CHERRW(3, OUTCNT) = 9
-                    CHERRW(4, OUTCNT) = "様式2-2附表(その2)"
+                    CHERRW(dc.年度, OUTCNT) = dp("tb1_年度")
+                    CHERRW(dc.都道府県番号, OUTCNT) = dp("tb1_都道府県番号")
+                    CHERRW(dc.保険者番号, OUTCNT) = dp("tb1_保険者番号")
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 9
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-2附表(その2)"
 
                     CHERRW(5, OUTCNT) = "K1F2001"
                     CHERRW(89, OUTCNT) = Val(dp("tb1_H001")).ToString("#,0")

@@ -48,11 +48,11 @@ Partial Public Class ClsCheck
                     ' 173+n and verdict at 257+n. For example, K1F2001 uses 5, 89, 173 and 257.
                     ReDim Preserve CHERRW(400, OUTCNT)
 
-                    CHERRW(0, OUTCNT) = Dr3("tb1_年度")
-                    CHERRW(1, OUTCNT) = Dr3("tb1_都道府県番号")
-                    CHERRW(2, OUTCNT) = Dr3("tb1_保険者番号")
-                    CHERRW(3, OUTCNT) = 10 '行No
-                    CHERRW(4, OUTCNT) = "様式2-2附表(その2)続"
+                    CHERRW(dc.年度, OUTCNT) = Dr3("tb1_年度")
+                    CHERRW(dc.都道府県番号, OUTCNT) = Dr3("tb1_都道府県番号")
+                    CHERRW(dc.保険者番号, OUTCNT) = Dr3("tb1_保険者番号")
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 10 '行No
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-2附表(その2)続"
                     CHERRW(5, OUTCNT) = "K1F2001"
                     ' Val yields a Double, and "#,0" adds group separators with no decimals, so
                     ' 12345 becomes "12,345".
@@ -159,11 +159,11 @@ Partial Public Class ClsCheck
                     OUTCNT = OUTCNT + 1
                     ReDim Preserve CHERRW(400, OUTCNT)
 
-                    CHERRW(0, OUTCNT) = Dr3("tb1_年度")
-                    CHERRW(1, OUTCNT) = Dr3("tb1_都道府県番号")
-                    CHERRW(2, OUTCNT) = Dr3("tb1_保険者番号")
-                    CHERRW(3, OUTCNT) = 11 '行No
-                    CHERRW(4, OUTCNT) = "様式2-2附表(その4)"
+                    CHERRW(dc.年度, OUTCNT) = Dr3("tb1_年度")
+                    CHERRW(dc.都道府県番号, OUTCNT) = Dr3("tb1_都道府県番号")
+                    CHERRW(dc.保険者番号, OUTCNT) = Dr3("tb1_保険者番号")
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 11 '行No
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-2附表(その4)"
 
                     CHERRW(31, OUTCNT) = "K1F4127"
                     CHERRW(115, OUTCNT) = Val(Dr3("tb1_H09101")).ToString("#,0")

@@ -81,11 +81,11 @@ Partial Public Class ClsCheck
                     ' never share a column.
                     ReDim Preserve CHERRW(400, OUTCNT)
 
-                    CHERRW(0, OUTCNT) = rs("tb1_年度")
-                    CHERRW(1, OUTCNT) = rs("tb1_都道府県番号")
-                    CHERRW(2, OUTCNT) = rs("tb1_保険者番号")
-                    CHERRW(3, OUTCNT) = 11
-                    CHERRW(4, OUTCNT) = "様式2-2附表(その4)"
+                    CHERRW(dc.年度, OUTCNT) = rs("tb1_年度")
+                    CHERRW(dc.都道府県番号, OUTCNT) = rs("tb1_都道府県番号")
+                    CHERRW(dc.保険者番号, OUTCNT) = rs("tb1_保険者番号")
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 11
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-2附表(その4)"
 
                     ' Each item uses four slots 84 apart: the code at n, the current value at
                     ' n+84, the earlier value at n+168 and the mark at n+252. For n=7 that gives
@@ -266,11 +266,11 @@ Partial Public Class ClsCheck
                     '「該当レコードあり」
                     OUTCNT += 1
                     ReDim Preserve CHERRW(400, OUTCNT)
-                    CHERRW(0, OUTCNT) = rs("tb1_年度")
-                    CHERRW(1, OUTCNT) = rs("tb1_都道府県番号")
-                    CHERRW(2, OUTCNT) = rs("tb1_保険者番号")
-                    CHERRW(3, OUTCNT) = 11
-                    CHERRW(4, OUTCNT) = "様式2-2附表(その4)"
+                    CHERRW(dc.年度, OUTCNT) = rs("tb1_年度")
+                    CHERRW(dc.都道府県番号, OUTCNT) = rs("tb1_都道府県番号")
+                    CHERRW(dc.保険者番号, OUTCNT) = rs("tb1_保険者番号")
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 11
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-2附表(その4)"
 
                     ' With n=15 the four slots are 15, 99, 183 and 267.
                     CHERRW(15, OUTCNT) = "K1F4211"

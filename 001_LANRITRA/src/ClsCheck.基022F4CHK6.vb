@@ -63,13 +63,13 @@ Partial Public Class ClsCheck
                     ' Adds one column per row and keeps earlier columns, including those written
                     ' by other checks. The bound 400 gives slots 0 to 400.
                     ReDim Preserve CHERRW(400, OUTCNT)
-                    CHERRW(0, OUTCNT) = cnReader.Item("tb1_年度")
-                    CHERRW(1, OUTCNT) = cnReader.Item("tb1_都道府県番号")
-                    CHERRW(2, OUTCNT) = cnReader.Item("tb1_保険者番号")
+                    CHERRW(dc.年度, OUTCNT) = cnReader.Item("tb1_年度")
+                    CHERRW(dc.都道府県番号, OUTCNT) = cnReader.Item("tb1_都道府県番号")
+                    CHERRW(dc.保険者番号, OUTCNT) = cnReader.Item("tb1_保険者番号")
                     ' The form number tells which form a column came from: 11 here, 12 for the
                     ' continuation sheet.
-                    CHERRW(3, OUTCNT) = 11
-                    CHERRW(4, OUTCNT) = "様式2-2附表(その4)"
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 11
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-2附表(その4)"
                     CHERRW(29, OUTCNT) = "K1F4277"
                     ' Val gives a Double, and "#,0" groups thousands without decimals, so 1234567
                     ' becomes "1,234,567". The mark is computed from the raw database values, not
@@ -201,11 +201,11 @@ Partial Public Class ClsCheck
                     Dim wk年度 As Date = cnReader.Item("tb1_年度")
                     OUTCNT = OUTCNT + 1
                     ReDim Preserve CHERRW(400, OUTCNT)
-                    CHERRW(0, OUTCNT) = cnReader.Item("tb1_年度")
-                    CHERRW(1, OUTCNT) = cnReader.Item("tb1_都道府県番号")
-                    CHERRW(2, OUTCNT) = cnReader.Item("tb1_保険者番号")
-                    CHERRW(3, OUTCNT) = 12
-                    CHERRW(4, OUTCNT) = "様式2-2附表(その4)続"
+                    CHERRW(dc.年度, OUTCNT) = cnReader.Item("tb1_年度")
+                    CHERRW(dc.都道府県番号, OUTCNT) = cnReader.Item("tb1_都道府県番号")
+                    CHERRW(dc.保険者番号, OUTCNT) = cnReader.Item("tb1_保険者番号")
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 12
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-2附表(その4)続"
                     '20230127 チェックリスト番号修正（K1F4127）
                     CHERRW(31, OUTCNT) = "K1F4127"
                     CHERRW(115, OUTCNT) = Val(cnReader.Item("tb1_H09101")).ToString("#,0")

@@ -88,11 +88,11 @@ Partial Public Class ClsCheck
                     ' of 401 slots (0 to 400) and OUTCNT picks the column. Every call adds to the
                     ' columns already there, because OUTCNT is never reset here.
                     ReDim Preserve CHERRW(400, OUTCNT)
-                    CHERRW(0, OUTCNT) = dtrThisD("tb1_年度")
-                    CHERRW(1, OUTCNT) = dtrThisD("tb1_都道府県番号")
-                    CHERRW(2, OUTCNT) = dtrThisD("tb1_保険者番号")
-                    CHERRW(3, OUTCNT) = 12
-                    CHERRW(4, OUTCNT) = "様式2-2附表(その4)続"
+                    CHERRW(dc.年度, OUTCNT) = dtrThisD("tb1_年度")
+                    CHERRW(dc.都道府県番号, OUTCNT) = dtrThisD("tb1_都道府県番号")
+                    CHERRW(dc.保険者番号, OUTCNT) = dtrThisD("tb1_保険者番号")
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 12
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-2附表(その4)続"
 
                     ' Each check uses four slots spaced 84 apart: the code at k, the first amount
                     ' at k+84, the second at k+168 and the mark at k+252. For example, code slot 7
@@ -254,11 +254,11 @@ Partial Public Class ClsCheck
                     ' Same column layout as 基022F4続CHK4: code at k, amounts at k+84 and k+168,
                     ' mark at k+252.
                     ReDim Preserve CHERRW(400, OUTCNT)
-                    CHERRW(0, OUTCNT) = dtrThisD("tb1_年度")
-                    CHERRW(1, OUTCNT) = dtrThisD("tb1_都道府県番号")
-                    CHERRW(2, OUTCNT) = dtrThisD("tb1_保険者番号")
-                    CHERRW(3, OUTCNT) = 12
-                    CHERRW(4, OUTCNT) = "様式2-2附表(その4)続"
+                    CHERRW(dc.年度, OUTCNT) = dtrThisD("tb1_年度")
+                    CHERRW(dc.都道府県番号, OUTCNT) = dtrThisD("tb1_都道府県番号")
+                    CHERRW(dc.保険者番号, OUTCNT) = dtrThisD("tb1_保険者番号")
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 12
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-2附表(その4)続"
 
                     ' Some slots such as 29, 37 and 41 are also used by 基022F4続CHK4. No clash
                     ' occurs, because each check writes into its own new column.

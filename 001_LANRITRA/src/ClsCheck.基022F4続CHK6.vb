@@ -69,11 +69,11 @@ Partial Public Class ClsCheck
                     ' that no check writes stay empty.
                     ReDim Preserve CHERRW(400, OUTCNT)
 
-                    CHERRW(0, OUTCNT) = drj("tb1_年度")
-                    CHERRW(1, OUTCNT) = drj("tb1_都道府県番号")
-                    CHERRW(2, OUTCNT) = drj("tb1_保険者番号")
-                    CHERRW(3, OUTCNT) = 12
-                    CHERRW(4, OUTCNT) = "様式2-2附表(その4)続"
+                    CHERRW(dc.年度, OUTCNT) = drj("tb1_年度")
+                    CHERRW(dc.都道府県番号, OUTCNT) = drj("tb1_都道府県番号")
+                    CHERRW(dc.保険者番号, OUTCNT) = drj("tb1_保険者番号")
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 12
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-2附表(その4)続"
 
                     CHERRW(29, OUTCNT) = "K1F4277"
                     CHERRW(113, OUTCNT) = (Val(drj("tb2_H17201"))).ToString("#,0")
@@ -205,11 +205,11 @@ Partial Public Class ClsCheck
                     OUTCNT = OUTCNT + 1
                     ReDim Preserve CHERRW(400, OUTCNT)
 
-                    CHERRW(0, OUTCNT) = drj("tb1_年度")
-                    CHERRW(1, OUTCNT) = drj("tb1_都道府県番号")
-                    CHERRW(2, OUTCNT) = drj("tb1_保険者番号")
-                    CHERRW(3, OUTCNT) = 27
-                    CHERRW(4, OUTCNT) = "様式第２－３号"
+                    CHERRW(dc.年度, OUTCNT) = drj("tb1_年度")
+                    CHERRW(dc.都道府県番号, OUTCNT) = drj("tb1_都道府県番号")
+                    CHERRW(dc.保険者番号, OUTCNT) = drj("tb1_保険者番号")
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 27
+                    CHERRW(dc.様式名, OUTCNT) = "様式第２－３号"
 
                     CHERRW(5, OUTCNT) = "K023001"
                     CHERRW(89, OUTCNT) = (Val(drj("tb1_H041"))).ToString("#,0")

@@ -68,14 +68,14 @@ Partial Public Class ClsCheck
                     ' number is the second index and the 401 fields per row are fixed as the
                     ' first.
                     ReDim Preserve CHERRW(400, OUTCNT)
-                    CHERRW(0, OUTCNT) = tdbread("tb1_年度")
-                    CHERRW(1, OUTCNT) = tdbread("tb1_都道府県番号")
-                    CHERRW(2, OUTCNT) = tdbread("tb1_保険者番号")
+                    CHERRW(dc.年度, OUTCNT) = tdbread("tb1_年度")
+                    CHERRW(dc.都道府県番号, OUTCNT) = tdbread("tb1_都道府県番号")
+                    CHERRW(dc.保険者番号, OUTCNT) = tdbread("tb1_保険者番号")
                     ' Fields 0 to 4 hold the row header. Each check code in field n has its
                     ' reported figure in n+84, its comparison figure or allowed range in n+168,
                     ' and ○ or × in n+252. For example, a code in 5 uses fields 89, 173 and 257.
-                    CHERRW(3, OUTCNT) = 27
-                    CHERRW(4, OUTCNT) = "様式第２－３号"
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 27
+                    CHERRW(dc.様式名, OUTCNT) = "様式第２－３号"
 
                     'K023039
                     CHERRW(5, OUTCNT) = "K023039"
@@ -214,11 +214,11 @@ Partial Public Class ClsCheck
                     OUTCNT = OUTCNT + 1
 
                     ReDim Preserve CHERRW(400, OUTCNT)
-                    CHERRW(0, OUTCNT) = tdbread("tb1_年度")
-                    CHERRW(1, OUTCNT) = tdbread("tb1_都道府県番号")
-                    CHERRW(2, OUTCNT) = tdbread("tb1_保険者番号")
-                    CHERRW(3, OUTCNT) = 13
-                    CHERRW(4, OUTCNT) = "様式2-3附表(その1)"
+                    CHERRW(dc.年度, OUTCNT) = tdbread("tb1_年度")
+                    CHERRW(dc.都道府県番号, OUTCNT) = tdbread("tb1_都道府県番号")
+                    CHERRW(dc.保険者番号, OUTCNT) = tdbread("tb1_保険者番号")
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 13
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-3附表(その1)"
 
                     'K3F1001
                     CHERRW(5, OUTCNT) = If(tdbread("tb1_H01001") <> "", "K3F1001", "")

@@ -67,13 +67,13 @@ Partial Public Class ClsCheck
                     OUTCNT += 1
                     ' Each row copies the whole grid into a new one of 401 slots by OUTCNT+1 rows.
                     ReDim Preserve CHERRW(400, OUTCNT)
-                    CHERRW(0, OUTCNT) = adr("tb1_年度")
-                    CHERRW(1, OUTCNT) = adr("tb1_都道府県番号")
-                    CHERRW(2, OUTCNT) = adr("tb1_保険者番号")
+                    CHERRW(dc.年度, OUTCNT) = adr("tb1_年度")
+                    CHERRW(dc.都道府県番号, OUTCNT) = adr("tb1_都道府県番号")
+                    CHERRW(dc.保険者番号, OUTCNT) = adr("tb1_保険者番号")
                     ' Slots 3 and 4 hold the same fixed values for every row written by both
                     ' methods.
-                    CHERRW(3, OUTCNT) = 13
-                    CHERRW(4, OUTCNT) = "様式2-3附表(その1)" '2020/02/19
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 13
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-3附表(その1)" '2020/02/19
                     ' First check: label in slot 10, figures in 94 and 178 (10+84, 10+168), mark
                     ' in 262 (10+252).
                     CHERRW(10, OUTCNT) = "K3F1114"
@@ -217,11 +217,11 @@ Partial Public Class ClsCheck
                     ' 基023F1CHK4 for the same insurer.
                     OUTCNT += 1
                     ReDim Preserve CHERRW(400, OUTCNT)
-                    CHERRW(0, OUTCNT) = adr("tb1_年度")
-                    CHERRW(1, OUTCNT) = adr("tb1_都道府県番号")
-                    CHERRW(2, OUTCNT) = adr("tb1_保険者番号")
-                    CHERRW(3, OUTCNT) = 13
-                    CHERRW(4, OUTCNT) = "様式2-3附表(その1)" '2020/02/19
+                    CHERRW(dc.年度, OUTCNT) = adr("tb1_年度")
+                    CHERRW(dc.都道府県番号, OUTCNT) = adr("tb1_都道府県番号")
+                    CHERRW(dc.保険者番号, OUTCNT) = adr("tb1_保険者番号")
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 13
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-3附表(その1)" '2020/02/19
                     ' First check: label in slot 6, figures in 90 and 174, mark in 258.
                     CHERRW(6, OUTCNT) = "K3F1160"
                     CHERRW(90, OUTCNT) = Val(adr("tb1_H01402")).ToString("#,0")

@@ -64,11 +64,11 @@ Partial Public Class ClsCheck
                     ' fixed at 0 to 400 and each result adds one column. The whole array is copied
                     ' on every row.
                     ReDim Preserve CHERRW(400, OUTCNT)
-                    CHERRW(0, OUTCNT) = dataReader("tb1_年度")                       '1.年度
-                    CHERRW(1, OUTCNT) = dataReader("tb1_都道府県番号")               '2.県番号
-                    CHERRW(2, OUTCNT) = dataReader("tb1_保険者番号")                 '3.保険者番号
-                    CHERRW(3, OUTCNT) = CInt(13)                                     '4.帳表番号
-                    CHERRW(4, OUTCNT) = "様式2-3附表(その1)"                         '5.帳票名称
+                    CHERRW(dc.年度, OUTCNT) = dataReader("tb1_年度")                       '1.年度
+                    CHERRW(dc.都道府県番号, OUTCNT) = dataReader("tb1_都道府県番号")               '2.県番号
+                    CHERRW(dc.保険者番号, OUTCNT) = dataReader("tb1_保険者番号")                 '3.保険者番号
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = CInt(13)                                     '4.帳表番号
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-3附表(その1)"                         '5.帳票名称
                     ' The slot numbers fix where the output reads each figure, so changing k alone
                     ' breaks the pairing with its values and mark.
                     CHERRW(8, OUTCNT) = "K3F1212"                                    '10.項目ID
@@ -178,11 +178,11 @@ Partial Public Class ClsCheck
                     ReDim Preserve CHERRW(400, OUTCNT)
                     ' The year, prefecture and insurer keys in slots 0 to 2 identify which insurer
                     ' each column belongs to.
-                    CHERRW(0, OUTCNT) = dataReader("tb1_年度")                       '1.年度
-                    CHERRW(1, OUTCNT) = dataReader("tb1_都道府県番号")               '2.県番号
-                    CHERRW(2, OUTCNT) = dataReader("tb1_保険者番号")                 '3.保険者番号
-                    CHERRW(3, OUTCNT) = CInt(13)                                     '4.帳表番号
-                    CHERRW(4, OUTCNT) = "様式2-3附表(その1)"                         '5.帳票名称
+                    CHERRW(dc.年度, OUTCNT) = dataReader("tb1_年度")                       '1.年度
+                    CHERRW(dc.都道府県番号, OUTCNT) = dataReader("tb1_都道府県番号")               '2.県番号
+                    CHERRW(dc.保険者番号, OUTCNT) = dataReader("tb1_保険者番号")                 '3.保険者番号
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = CInt(13)                                     '4.帳表番号
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-3附表(その1)"                         '5.帳票名称
                     ' The slot base k differs from 基023F1CHK6 (14, 18, 22, 26, 42 to 48). Shared
                     ' slots such as 44 do not clash, because each row writes its own column.
                     CHERRW(14, OUTCNT) = "K3F1240"                                    '10.項目ID
@@ -279,11 +279,11 @@ Partial Public Class ClsCheck
 
                     OUTCNT = OUTCNT + 1
                     ReDim Preserve CHERRW(400, OUTCNT)
-                    CHERRW(0, OUTCNT) = dataReader("tb1_年度")                       '1.年度
-                    CHERRW(1, OUTCNT) = dataReader("tb1_都道府県番号")               '2.県番号
-                    CHERRW(2, OUTCNT) = dataReader("tb1_保険者番号")                 '3.保険者番号
-                    CHERRW(3, OUTCNT) = CInt(13)                                     '4.帳表番号
-                    CHERRW(4, OUTCNT) = "様式2-3附表(その1)"                         '5.帳票名称
+                    CHERRW(dc.年度, OUTCNT) = dataReader("tb1_年度")                       '1.年度
+                    CHERRW(dc.都道府県番号, OUTCNT) = dataReader("tb1_都道府県番号")               '2.県番号
+                    CHERRW(dc.保険者番号, OUTCNT) = dataReader("tb1_保険者番号")                 '3.保険者番号
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = CInt(13)                                     '4.帳表番号
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-3附表(その1)"                         '5.帳票名称
                     ' The same rule holds with lower bases: ID 6 puts its values at 90 and 174 and
                     ' its mark at 258.
                     CHERRW(6, OUTCNT) = "K3F1268"                                    '10.項目ID

@@ -61,12 +61,12 @@ Partial Public Class ClsCheck
                     ' Grows the grid by one row per record while keeping earlier rows. All 401
                     ' columns exist even where this sheet leaves them Nothing.
                     ReDim Preserve CHERRW(400, OUTCNT)
-                    CHERRW(0, OUTCNT) = rs("tb1_年度") '             年度
-                    CHERRW(1, OUTCNT) = rs("tb1_都道府県番号") '             都道府県番号
-                    CHERRW(2, OUTCNT) = rs("tb1_保険者番号") '             保険者番号
+                    CHERRW(dc.年度, OUTCNT) = rs("tb1_年度") '             年度
+                    CHERRW(dc.都道府県番号, OUTCNT) = rs("tb1_都道府県番号") '             都道府県番号
+                    CHERRW(dc.保険者番号, OUTCNT) = rs("tb1_保険者番号") '             保険者番号
                     ' Sheet number and label identify which form each result row came from.
-                    CHERRW(3, OUTCNT) = 14
-                    CHERRW(4, OUTCNT) = "様式2-3附表(その1)続"
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 14
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-3附表(その1)続"
                     ' The item code appears only when the source count field is non-empty. The ○/×
                     ' column is still filled either way.
                     CHERRW(5, OUTCNT) = If(rs("tb1_H01001") <> "", "K3F1001", "") '【K3 F100】（カ22）医科入院　食事回数　１食目
@@ -179,11 +179,11 @@ Partial Public Class ClsCheck
                     Dim wKey年度 As Date = rs("tb1_年度")
                     OUTCNT = OUTCNT + 1
                     ReDim Preserve CHERRW(400, OUTCNT)
-                    CHERRW(0, OUTCNT) = rs("tb1_年度") '             年度
-                    CHERRW(1, OUTCNT) = rs("tb1_都道府県番号") '             都道府県番号
-                    CHERRW(2, OUTCNT) = rs("tb1_保険者番号") '             保険者番号
-                    CHERRW(3, OUTCNT) = 14
-                    CHERRW(4, OUTCNT) = "様式2-3附表(その1)続"
+                    CHERRW(dc.年度, OUTCNT) = rs("tb1_年度") '             年度
+                    CHERRW(dc.都道府県番号, OUTCNT) = rs("tb1_都道府県番号") '             都道府県番号
+                    CHERRW(dc.保険者番号, OUTCNT) = rs("tb1_保険者番号") '             保険者番号
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 14
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-3附表(その1)続"
                     ' Item codes here are fixed, not conditional on field presence. Codes step by
                     ' two, so the codes, values, comparisons and results each leave alternate
                     ' columns unused.

@@ -78,11 +78,11 @@ Partial Public Class ClsCheck
                     ' Grows the array by one record per row. Earlier records, including those from
                     ' other checks, are kept.
                     ReDim Preserve CHERRW(400, OUTCNT)
-                    CHERRW(0, OUTCNT) = R_reader("tb1_年度")
-                    CHERRW(1, OUTCNT) = R_reader("tb1_都道府県番号")
-                    CHERRW(2, OUTCNT) = R_reader("tb1_保険者番号")
-                    CHERRW(3, OUTCNT) = CInt(14)
-                    CHERRW(4, OUTCNT) = "様式2-3附表(その1)続"
+                    CHERRW(dc.年度, OUTCNT) = R_reader("tb1_年度")
+                    CHERRW(dc.都道府県番号, OUTCNT) = R_reader("tb1_都道府県番号")
+                    CHERRW(dc.保険者番号, OUTCNT) = R_reader("tb1_保険者番号")
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = CInt(14)
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-3附表(その1)続"
 
                     ' Each item uses four slots at fixed offsets: code at n, first value at n+84,
                     ' second value at n+168 and mark at n+252. For n = 6 these are 90, 174 and
@@ -223,11 +223,11 @@ Partial Public Class ClsCheck
                     OUTCNT += 1
                     ' Appends one record per row after everything already in CHERRW.
                     ReDim Preserve CHERRW(400, OUTCNT)
-                    CHERRW(0, OUTCNT) = R_reader("tb1_年度")
-                    CHERRW(1, OUTCNT) = R_reader("tb1_都道府県番号")
-                    CHERRW(2, OUTCNT) = R_reader("tb1_保険者番号")
-                    CHERRW(3, OUTCNT) = CInt(14)
-                    CHERRW(4, OUTCNT) = "様式2-3附表(その1)続"
+                    CHERRW(dc.年度, OUTCNT) = R_reader("tb1_年度")
+                    CHERRW(dc.都道府県番号, OUTCNT) = R_reader("tb1_都道府県番号")
+                    CHERRW(dc.保険者番号, OUTCNT) = R_reader("tb1_保険者番号")
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = CInt(14)
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-3附表(その1)続"
 
                     ' Item codes start at slot 8 and go up in steps of 4. Their values go at n+84
                     ' and n+168 and the mark at n+252, so the marks land in 260 to 300.

@@ -92,11 +92,11 @@ Partial Public Class ClsCheck
                     ' copies the whole array to add one row.
                     ReDim Preserve CHERRW(400, OUTCNT)
 
-                    CHERRW(0, OUTCNT) = SelRec("tb1_年度")                      '年度
-                    CHERRW(1, OUTCNT) = SelRec("tb1_都道府県番号")          '都道府県番号
-                    CHERRW(2, OUTCNT) = SelRec("tb1_保険者番号")          '保険者番号
-                    CHERRW(3, OUTCNT) = 14                             '帳票ID
-                    CHERRW(4, OUTCNT) = "様式2-3附表(その1)続"             '帳票名
+                    CHERRW(dc.年度, OUTCNT) = SelRec("tb1_年度")                      '年度
+                    CHERRW(dc.都道府県番号, OUTCNT) = SelRec("tb1_都道府県番号")          '都道府県番号
+                    CHERRW(dc.保険者番号, OUTCNT) = SelRec("tb1_保険者番号")          '保険者番号
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 14                             '帳票ID
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-3附表(その1)続"             '帳票名
 
 
                     CHERRW(14, OUTCNT) = "K3F1240"
@@ -243,13 +243,13 @@ Partial Public Class ClsCheck
                     OUTCNT += 1
                     ReDim Preserve CHERRW(400, OUTCNT)
 
-                    CHERRW(0, OUTCNT) = SelRec("tb1_年度")                      '年度
-                    CHERRW(1, OUTCNT) = SelRec("tb1_都道府県番号")          '都道府県番号
-                    CHERRW(2, OUTCNT) = SelRec("tb1_保険者番号")          '保険者番号
+                    CHERRW(dc.年度, OUTCNT) = SelRec("tb1_年度")                      '年度
+                    CHERRW(dc.都道府県番号, OUTCNT) = SelRec("tb1_都道府県番号")          '都道府県番号
+                    CHERRW(dc.保険者番号, OUTCNT) = SelRec("tb1_保険者番号")          '保険者番号
                     ' CHK7 and CHK8 both tag their rows with form ID 14, so the form name alone
                     ' does not show which check produced a row.
-                    CHERRW(3, OUTCNT) = 14                             '帳票ID
-                    CHERRW(4, OUTCNT) = "様式2-3附表(その1)続"             '帳票名
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 14                             '帳票ID
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-3附表(その1)続"             '帳票名
 
 
                     ' CHK8 reuses some columns that CHK7 also fills, such as 22 and 26. There is
@@ -367,11 +367,11 @@ Partial Public Class ClsCheck
                     OUTCNT += 1
                     ReDim Preserve CHERRW(400, OUTCNT)
 
-                    CHERRW(0, OUTCNT) = SelRec("tb1_年度")                      '年度
-                    CHERRW(1, OUTCNT) = SelRec("tb1_都道府県番号")          '都道府県番号
-                    CHERRW(2, OUTCNT) = SelRec("tb1_保険者番号")          '保険者番号
-                    CHERRW(3, OUTCNT) = 15                             '帳票ID
-                    CHERRW(4, OUTCNT) = "様式2-3附表(その2)"             '帳票名
+                    CHERRW(dc.年度, OUTCNT) = SelRec("tb1_年度")                      '年度
+                    CHERRW(dc.都道府県番号, OUTCNT) = SelRec("tb1_都道府県番号")          '都道府県番号
+                    CHERRW(dc.保険者番号, OUTCNT) = SelRec("tb1_保険者番号")          '保険者番号
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 15                             '帳票ID
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-3附表(その2)"             '帳票名
 
                     CHERRW(5, OUTCNT) = "K1F2001"
                     CHERRW(89, OUTCNT) = Val(SelRec("tb1_H001")).ToString("#,0")
@@ -448,13 +448,13 @@ Partial Public Class ClsCheck
                     OUTCNT += 1
                     ReDim Preserve CHERRW(400, OUTCNT)
 
-                    CHERRW(0, OUTCNT) = SelRec("tb1_年度")                      '年度
-                    CHERRW(1, OUTCNT) = SelRec("tb1_都道府県番号")          '都道府県番号
-                    CHERRW(2, OUTCNT) = SelRec("tb1_保険者番号")          '保険者番号
+                    CHERRW(dc.年度, OUTCNT) = SelRec("tb1_年度")                      '年度
+                    CHERRW(dc.都道府県番号, OUTCNT) = SelRec("tb1_都道府県番号")          '都道府県番号
+                    CHERRW(dc.保険者番号, OUTCNT) = SelRec("tb1_保険者番号")          '保険者番号
                     ' This uses form ID 16, while 基023F2CHK uses 15. Both check H001 against the
                     ' same allowed values, but they read different tables.
-                    CHERRW(3, OUTCNT) = 16                             '帳票ID
-                    CHERRW(4, OUTCNT) = "様式2-3附表(その2)続"             '帳票名
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 16                             '帳票ID
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-3附表(その2)続"             '帳票名
 
                     CHERRW(5, OUTCNT) = "K1F2001"
                     CHERRW(89, OUTCNT) = Val(SelRec("tb1_H001")).ToString("#,0")

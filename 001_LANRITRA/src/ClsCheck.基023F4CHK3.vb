@@ -78,12 +78,12 @@ Partial Public Class ClsCheck
 
                     ' The ReDim Preserve above can only grow the last bound. Every method must
                     ' keep the first bound at 400, or the resize fails at run time.
-                    CHERRW(0, OUTCNT) = CStr(dbReader("tb1_年度"))                       '年度
-                    CHERRW(1, OUTCNT) = CStr(dbReader("tb1_都道府県番号"))               '都道府県
-                    CHERRW(2, OUTCNT) = CStr(dbReader("tb1_保険者番号"))                 '保険者
+                    CHERRW(dc.年度, OUTCNT) = CStr(dbReader("tb1_年度"))                       '年度
+                    CHERRW(dc.都道府県番号, OUTCNT) = CStr(dbReader("tb1_都道府県番号"))               '都道府県
+                    CHERRW(dc.保険者番号, OUTCNT) = CStr(dbReader("tb1_保険者番号"))                 '保険者
 
-                    CHERRW(3, OUTCNT) = CStr(17)                                                   '帳票ID
-                    CHERRW(4, OUTCNT) = "様式2-3附表(その4)"  '帳票名称
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = CStr(17)                                                   '帳票ID
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-3附表(その4)"  '帳票名称
 
                     ' Each item uses four slots 84 apart: the ID at k, the current year at k+84,
                     ' the previous year at k+168 and the mark at k+252. For example, 31 gives 115,
@@ -207,12 +207,12 @@ Partial Public Class ClsCheck
 
                     ' Slots 0 to 4 are filled the same way in all three methods, so every row
                     ' identifies its year, prefecture, insurer and form on its own.
-                    CHERRW(0, OUTCNT) = CStr(dbReader("tb1_年度"))                       '年度
-                    CHERRW(1, OUTCNT) = CStr(dbReader("tb1_都道府県番号"))               '都道府県
-                    CHERRW(2, OUTCNT) = CStr(dbReader("tb1_保険者番号"))                 '保険者
+                    CHERRW(dc.年度, OUTCNT) = CStr(dbReader("tb1_年度"))                       '年度
+                    CHERRW(dc.都道府県番号, OUTCNT) = CStr(dbReader("tb1_都道府県番号"))               '都道府県
+                    CHERRW(dc.保険者番号, OUTCNT) = CStr(dbReader("tb1_保険者番号"))                 '保険者
 
-                    CHERRW(3, OUTCNT) = CStr(17)                                                   '帳票ID
-                    CHERRW(4, OUTCNT) = "様式2-3附表(その4)"  '帳票名称
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = CStr(17)                                                   '帳票ID
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-3附表(その4)"  '帳票名称
 
                     ' Same four-slot spacing: 7 gives 91, 175 and 259.
                     CHERRW(7, OUTCNT) = "K1F4153"                             '項目ID
@@ -331,12 +331,12 @@ Partial Public Class ClsCheck
                     '（注１）
                     ReDim Preserve CHERRW(400, OUTCNT)
 
-                    CHERRW(0, OUTCNT) = CStr(dbReader("tb1_年度"))                       '年度
-                    CHERRW(1, OUTCNT) = CStr(dbReader("tb1_都道府県番号"))               '都道府県
-                    CHERRW(2, OUTCNT) = CStr(dbReader("tb1_保険者番号"))                 '保険者
+                    CHERRW(dc.年度, OUTCNT) = CStr(dbReader("tb1_年度"))                       '年度
+                    CHERRW(dc.都道府県番号, OUTCNT) = CStr(dbReader("tb1_都道府県番号"))               '都道府県
+                    CHERRW(dc.保険者番号, OUTCNT) = CStr(dbReader("tb1_保険者番号"))                 '保険者
 
-                    CHERRW(3, OUTCNT) = CStr(17)                                                   '帳票ID
-                    CHERRW(4, OUTCNT) = "様式2-3附表(その4)"  '帳票名称
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = CStr(17)                                                   '帳票ID
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-3附表(その4)"  '帳票名称
 
                     ' Same four-slot spacing: 15 gives 99, 183 and 267.
                     CHERRW(15, OUTCNT) = "K1F4211"                             '項目ID

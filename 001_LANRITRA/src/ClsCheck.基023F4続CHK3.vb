@@ -62,13 +62,13 @@ Partial Public Class ClsCheck
                     ' throws, this partly filled row and any earlier rows stay in CHERRW.
                     OUTCNT = OUTCNT + 1
                     ReDim Preserve CHERRW(400, OUTCNT)
-                    CHERRW(0, OUTCNT) = rs.item("tb1_年度")
-                    CHERRW(1, OUTCNT) = rs.item("tb1_都道府県番号")
-                    CHERRW(2, OUTCNT) = rs.item("tb1_保険者番号")
+                    CHERRW(dc.年度, OUTCNT) = rs.item("tb1_年度")
+                    CHERRW(dc.都道府県番号, OUTCNT) = rs.item("tb1_都道府県番号")
+                    CHERRW(dc.保険者番号, OUTCNT) = rs.item("tb1_保険者番号")
                     ' Rows from all three methods carry 18 here and the same form label in column
                     ' 4.
-                    CHERRW(3, OUTCNT) = 18
-                    CHERRW(4, OUTCNT) = "様式2-3附表(その4)続"
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 18
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-3附表(その4)続"
 
                     '新総人口（65～74歳）'
 
@@ -193,11 +193,11 @@ Partial Public Class ClsCheck
                     ' insurer two separate rows, and their column sets do not merge.
                     OUTCNT = OUTCNT + 1
                     ReDim Preserve CHERRW(400, OUTCNT)
-                    CHERRW(0, OUTCNT) = rs.item("tb1_年度")
-                    CHERRW(1, OUTCNT) = rs.item("tb1_都道府県番号")
-                    CHERRW(2, OUTCNT) = rs.item("tb1_保険者番号")
-                    CHERRW(3, OUTCNT) = 18
-                    CHERRW(4, OUTCNT) = "様式2-3附表(その4)続"
+                    CHERRW(dc.年度, OUTCNT) = rs.item("tb1_年度")
+                    CHERRW(dc.都道府県番号, OUTCNT) = rs.item("tb1_都道府県番号")
+                    CHERRW(dc.保険者番号, OUTCNT) = rs.item("tb1_保険者番号")
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 18
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-3附表(その4)続"
 
                     '新保険給付の種類ごとの件数・日数'
 
@@ -317,11 +317,11 @@ Partial Public Class ClsCheck
                     ' failing read leaves a partly filled row counted in OUTCNT.
                     OUTCNT = OUTCNT + 1
                     ReDim Preserve CHERRW(400, OUTCNT)
-                    CHERRW(0, OUTCNT) = rs.item("tb1_年度")
-                    CHERRW(1, OUTCNT) = rs.item("tb1_都道府県番号")
-                    CHERRW(2, OUTCNT) = rs.item("tb1_保険者番号")
-                    CHERRW(3, OUTCNT) = 18
-                    CHERRW(4, OUTCNT) = "様式2-3附表(その4)続"
+                    CHERRW(dc.年度, OUTCNT) = rs.item("tb1_年度")
+                    CHERRW(dc.都道府県番号, OUTCNT) = rs.item("tb1_都道府県番号")
+                    CHERRW(dc.保険者番号, OUTCNT) = rs.item("tb1_保険者番号")
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 18
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-3附表(その4)続"
 
                     '保険給付費等交付金（特別交付金を除く)'
 

@@ -58,11 +58,11 @@ Partial Public Class ClsCheck
                     ' and only the column count grows. Any new check must keep its rows within 0
                     ' to 400.
                     ReDim Preserve CHERRW(400, OUTCNT)
-                    CHERRW(0, OUTCNT) = dr("tb1_年度")   '年度
-                    CHERRW(1, OUTCNT) = dr("tb1_都道府県番号")   '都道府県番号
-                    CHERRW(2, OUTCNT) = dr("tb1_保険者番号")   '保険者番号
-                    CHERRW(3, OUTCNT) = 28 '項目長 
-                    CHERRW(4, OUTCNT) = "様式第２－４号"     '様式
+                    CHERRW(dc.年度, OUTCNT) = dr("tb1_年度")   '年度
+                    CHERRW(dc.都道府県番号, OUTCNT) = dr("tb1_都道府県番号")   '都道府県番号
+                    CHERRW(dc.保険者番号, OUTCNT) = dr("tb1_保険者番号")   '保険者番号
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 28 '項目長 
+                    CHERRW(dc.様式名, OUTCNT) = "様式第２－４号"     '様式
                     ' A code's row is its number plus 4. For example, K021001 goes to row 5 and
                     ' K021037 goes to row 41. Keep this mapping when adding a check so that rows
                     ' do not collide.
@@ -216,11 +216,11 @@ Partial Public Class ClsCheck
                     ' same record therefore gets one column from each function, and each column is
                     ' marked with its own codes.
                     ReDim Preserve CHERRW(400, OUTCNT)
-                    CHERRW(0, OUTCNT) = dr("tb1_年度")   '年度
-                    CHERRW(1, OUTCNT) = dr("tb1_都道府県番号")   '都道府県番号
-                    CHERRW(2, OUTCNT) = dr("tb1_保険者番号")   '保険者番号
-                    CHERRW(3, OUTCNT) = 28 '項目長 
-                    CHERRW(4, OUTCNT) = "様式第２－４号"     '様式
+                    CHERRW(dc.年度, OUTCNT) = dr("tb1_年度")   '年度
+                    CHERRW(dc.都道府県番号, OUTCNT) = dr("tb1_都道府県番号")   '都道府県番号
+                    CHERRW(dc.保険者番号, OUTCNT) = dr("tb1_保険者番号")   '保険者番号
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 28 '項目長 
+                    CHERRW(dc.様式名, OUTCNT) = "様式第２－４号"     '様式
                     ' In this function a code's row is its number minus 46. For example, K021051
                     ' goes to row 5 and K021078 goes to row 32.
                     CHERRW(5, OUTCNT) = "K021051"            '精査CODE

@@ -61,11 +61,11 @@ Partial Public Class ClsCheck
                     ' index and every row keeps 401 slots (0 to 400). Because OUTCNT is shared,
                     ' each new row is appended after any rows added by earlier checks.
                     ReDim Preserve CHERRW(400, OUTCNT)
-                    CHERRW(0, OUTCNT) = odrProcess.Item("tb1_年度")
-                    CHERRW(1, OUTCNT) = odrProcess.Item("tb1_都道府県番号")
-                    CHERRW(2, OUTCNT) = odrProcess.Item("tb1_保険者番号")
-                    CHERRW(3, OUTCNT) = 28
-                    CHERRW(4, OUTCNT) = "様式第２－４号"
+                    CHERRW(dc.年度, OUTCNT) = odrProcess.Item("tb1_年度")
+                    CHERRW(dc.都道府県番号, OUTCNT) = odrProcess.Item("tb1_都道府県番号")
+                    CHERRW(dc.保険者番号, OUTCNT) = odrProcess.Item("tb1_保険者番号")
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 28
+                    CHERRW(dc.様式名, OUTCNT) = "様式第２－４号"
 
                     CHERRW(6, OUTCNT) = "K021102"
                     ' Val with "#,0" is only for display: 1234567 shows as 1,234,567.
@@ -204,11 +204,11 @@ Partial Public Class ClsCheck
                     Dim w年度 As Date = odrProcess.Item("tb1_年度")
                     OUTCNT += 1
                     ReDim Preserve CHERRW(400, OUTCNT)
-                    CHERRW(0, OUTCNT) = odrProcess.Item("tb1_年度")
-                    CHERRW(1, OUTCNT) = odrProcess.Item("tb1_都道府県番号")
-                    CHERRW(2, OUTCNT) = odrProcess.Item("tb1_保険者番号")
-                    CHERRW(3, OUTCNT) = 19
-                    CHERRW(4, OUTCNT) = "様式2-4附表(その1)"
+                    CHERRW(dc.年度, OUTCNT) = odrProcess.Item("tb1_年度")
+                    CHERRW(dc.都道府県番号, OUTCNT) = odrProcess.Item("tb1_都道府県番号")
+                    CHERRW(dc.保険者番号, OUTCNT) = odrProcess.Item("tb1_保険者番号")
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 19
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-4附表(その1)"
 
                     ' The item code is set only when H01001 is not empty. The value and verdict
                     ' slots are filled either way, so an empty code slot marks the check as not

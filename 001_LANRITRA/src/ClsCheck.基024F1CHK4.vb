@@ -64,13 +64,13 @@ Partial Public Class ClsCheck
                     OUTCNT += 1
                     ' Each row copies the whole grid into a new one of 401 slots by OUTCNT+1 rows.
                     ReDim Preserve CHERRW(400, OUTCNT)
-                    CHERRW(0, OUTCNT) = adr("tb1_年度")
-                    CHERRW(1, OUTCNT) = adr("tb1_都道府県番号")
-                    CHERRW(2, OUTCNT) = adr("tb1_保険者番号")
+                    CHERRW(dc.年度, OUTCNT) = adr("tb1_年度")
+                    CHERRW(dc.都道府県番号, OUTCNT) = adr("tb1_都道府県番号")
+                    CHERRW(dc.保険者番号, OUTCNT) = adr("tb1_保険者番号")
                     ' Slots 3 and 4 hold the same fixed values for every row written by both
                     ' methods.
-                    CHERRW(3, OUTCNT) = 19
-                    CHERRW(4, OUTCNT) = "様式2-4附表(その1)"
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 19
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-4附表(その1)"
                     ' First check: label in slot 10, figures in 94 and 178 (10+84, 10+168), mark
                     ' in 262 (10+252).
                     CHERRW(10, OUTCNT) = "K1F1156"

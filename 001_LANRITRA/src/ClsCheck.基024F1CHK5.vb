@@ -106,11 +106,11 @@ Partial Public Class ClsCheck
                     ' The column count stays fixed at 0..400, and only the row count grows, by one
                     ' per insurer.
                     ReDim Preserve CHERRW(400, OUTCNT)
-                    CHERRW(0, OUTCNT) = RS.Item("tb1_年度")
-                    CHERRW(1, OUTCNT) = RS.Item("tb1_都道府県番号")
-                    CHERRW(2, OUTCNT) = RS.Item("tb1_保険者番号")
-                    CHERRW(3, OUTCNT) = 19
-                    CHERRW(4, OUTCNT) = "様式2-4附表(その1)"
+                    CHERRW(dc.年度, OUTCNT) = RS.Item("tb1_年度")
+                    CHERRW(dc.都道府県番号, OUTCNT) = RS.Item("tb1_都道府県番号")
+                    CHERRW(dc.保険者番号, OUTCNT) = RS.Item("tb1_保険者番号")
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 19
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-4附表(その1)"
                     ' Each check uses four columns spaced 84 apart: item code at n, sum at n+84,
                     ' reported total at n+168 and mark at n+252. For example 6, 90, 174 and 258.
                     CHERRW(6, OUTCNT) = "K1F1202"

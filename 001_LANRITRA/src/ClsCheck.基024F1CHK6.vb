@@ -79,12 +79,12 @@ Partial Public Class ClsCheck
                     ReDim Preserve CHERRW(400, OUTCNT)
 
                     '変数にデータのセット
-                    CHERRW(0, OUTCNT) = SqlrdJ("tb1_年度")             '年度
-                    CHERRW(1, OUTCNT) = SqlrdJ("tb1_都道府県番号")   '都道府県番号
-                    CHERRW(2, OUTCNT) = SqlrdJ("tb1_保険者番号")    '保険者番号
+                    CHERRW(dc.年度, OUTCNT) = SqlrdJ("tb1_年度")             '年度
+                    CHERRW(dc.都道府県番号, OUTCNT) = SqlrdJ("tb1_都道府県番号")   '都道府県番号
+                    CHERRW(dc.保険者番号, OUTCNT) = SqlrdJ("tb1_保険者番号")    '保険者番号
                     ' Stored as the string "19", since CHERRW holds strings.
-                    CHERRW(3, OUTCNT) = 19         'シート番号
-                    CHERRW(4, OUTCNT) = "様式2-4附表(その1)"         'シートID
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 19         'シート番号
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-4附表(その1)"         'シートID
                     CHERRW(8, OUTCNT) = "K1F1254"        'エラーコード
                     ' Each check uses four slots spaced 84 apart: the code at n, the form amount
                     ' at n+84, the table amount at n+168 and the mark at n+252. Here that is 8,
@@ -240,11 +240,11 @@ Partial Public Class ClsCheck
                     ReDim Preserve CHERRW(400, OUTCNT)
 
                     '変数にデータのセット
-                    CHERRW(0, OUTCNT) = SqlrdJ("tb1_年度")             '年度
-                    CHERRW(1, OUTCNT) = SqlrdJ("tb1_都道府県番号")   '都道府県番号
-                    CHERRW(2, OUTCNT) = SqlrdJ("tb1_保険者番号")    '保険者番号
-                    CHERRW(3, OUTCNT) = 19         'シート番号
-                    CHERRW(4, OUTCNT) = "様式2-4附表(その1)"         'シートID
+                    CHERRW(dc.年度, OUTCNT) = SqlrdJ("tb1_年度")             '年度
+                    CHERRW(dc.都道府県番号, OUTCNT) = SqlrdJ("tb1_都道府県番号")   '都道府県番号
+                    CHERRW(dc.保険者番号, OUTCNT) = SqlrdJ("tb1_保険者番号")    '保険者番号
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 19         'シート番号
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-4附表(その1)"         'シートID
                     ' Where this row shares slot numbers with the rows from 基024F1CHK6 (44, 48,
                     ' 128, 132, 212, 216, 296, 300), it is still a different row, since each
                     ' record gets its own OUTCNT.

@@ -56,14 +56,14 @@ Partial Public Class ClsCheck
                     ' filled when OUTCNT starts at 0.
                     ReDim Preserve CHERRW(400, OUTCNT)
 
-                    CHERRW(0, OUTCNT) = SR.Item("tb1_年度") '年度
-                    CHERRW(1, OUTCNT) = SR.Item("tb1_都道府県番号") '都道府県番号
-                    CHERRW(2, OUTCNT) = SR.Item("tb1_保険者番号") '保険者番号
+                    CHERRW(dc.年度, OUTCNT) = SR.Item("tb1_年度") '年度
+                    CHERRW(dc.都道府県番号, OUTCNT) = SR.Item("tb1_都道府県番号") '都道府県番号
+                    CHERRW(dc.保険者番号, OUTCNT) = SR.Item("tb1_保険者番号") '保険者番号
                     ' Both checks write sequence 19 and the same form name. Their rows differ only
                     ' in which code slots are filled: even 6 to 26 here, odd 29 to 51 in
                     ' 基024F1CHK9.
-                    CHERRW(3, OUTCNT) = 19 ' 連番
-                    CHERRW(4, OUTCNT) = "様式2-4附表(その1)" '帳票名
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 19 ' 連番
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-4附表(その1)" '帳票名
                     '                            チェック条件        列 項目                        行  盤面項目
                     CHERRW(6, OUTCNT) = "K1F1352"
                     ' Slots follow one layout: code at n, first value at n+84, second value at
@@ -178,11 +178,11 @@ Partial Public Class ClsCheck
                     OUTCNT = OUTCNT + 1
                     ReDim Preserve CHERRW(400, OUTCNT)
 
-                    CHERRW(0, OUTCNT) = SR.Item("tb1_年度") '年度
-                    CHERRW(1, OUTCNT) = SR.Item("tb1_都道府県番号") '都道府県番号
-                    CHERRW(2, OUTCNT) = SR.Item("tb1_保険者番号") '保険者番号
-                    CHERRW(3, OUTCNT) = 19 ' 連番
-                    CHERRW(4, OUTCNT) = "様式2-4附表(その1)" '帳票名
+                    CHERRW(dc.年度, OUTCNT) = SR.Item("tb1_年度") '年度
+                    CHERRW(dc.都道府県番号, OUTCNT) = SR.Item("tb1_都道府県番号") '都道府県番号
+                    CHERRW(dc.保険者番号, OUTCNT) = SR.Item("tb1_保険者番号") '保険者番号
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 19 ' 連番
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-4附表(その1)" '帳票名
                     '                            チェック条件        列 項目                        行  盤面項目
                     CHERRW(29, OUTCNT) = "K1F1404"
                     CHERRW(113, OUTCNT) = CDbl(Val(SR.Item("tb2_H09301"))).ToString("#,0")

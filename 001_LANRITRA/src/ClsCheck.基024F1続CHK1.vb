@@ -74,11 +74,11 @@ Partial Public Class ClsCheck
                     ' rows start at 1.
                     ReDim Preserve CHERRW(400, OUTCNT)
 
-                    CHERRW(0, OUTCNT) = dbRead("tb1_年度")
-                    CHERRW(1, OUTCNT) = dbRead("tb1_都道府県番号")
-                    CHERRW(2, OUTCNT) = dbRead("tb1_保険者番号")
-                    CHERRW(3, OUTCNT) = 20
-                    CHERRW(4, OUTCNT) = "様式2-4附表(その1)続"
+                    CHERRW(dc.年度, OUTCNT) = dbRead("tb1_年度")
+                    CHERRW(dc.都道府県番号, OUTCNT) = dbRead("tb1_都道府県番号")
+                    CHERRW(dc.保険者番号, OUTCNT) = dbRead("tb1_保険者番号")
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 20
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-4附表(その1)続"
 
                     'K1F1001
                     CHERRW(5, OUTCNT) = If(dbRead("tb1_H01001") <> "", "K1F1001", "")

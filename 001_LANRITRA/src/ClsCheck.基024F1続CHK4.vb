@@ -95,11 +95,11 @@ Partial Public Class ClsCheck
                     ' sharing OUTCNT.
                     ReDim Preserve CHERRW(400, OUTCNT)
 
-                    CHERRW(0, OUTCNT) = DRa("tb1_年度")
-                    CHERRW(1, OUTCNT) = DRa("tb1_都道府県番号")
-                    CHERRW(2, OUTCNT) = DRa("tb1_保険者番号")
-                    CHERRW(3, OUTCNT) = 20
-                    CHERRW(4, OUTCNT) = "様式2-4附表(その1)続"
+                    CHERRW(dc.年度, OUTCNT) = DRa("tb1_年度")
+                    CHERRW(dc.都道府県番号, OUTCNT) = DRa("tb1_都道府県番号")
+                    CHERRW(dc.保険者番号, OUTCNT) = DRa("tb1_保険者番号")
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 20
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-4附表(その1)続"
 
                     ' Each check uses four columns spaced 84 apart: item code at c, summed value
                     ' at c+84, total at c+168 and result at c+252. For example, 10 gives 94, 178

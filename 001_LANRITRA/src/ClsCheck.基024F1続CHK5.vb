@@ -127,12 +127,12 @@ Partial Public Class ClsCheck
                     ' second index while the 401 item slots (0 to 400) stay fixed.
                     ReDim Preserve CHERRW(400, OUTCNT)
 
-                    CHERRW(0, OUTCNT) = dtCHK.Item("tb1_年度").ToString
-                    CHERRW(1, OUTCNT) = dtCHK.Item("tb1_都道府県番号").ToString
-                    CHERRW(2, OUTCNT) = dtCHK.Item("tb1_保険者番号").ToString
+                    CHERRW(dc.年度, OUTCNT) = dtCHK.Item("tb1_年度").ToString
+                    CHERRW(dc.都道府県番号, OUTCNT) = dtCHK.Item("tb1_都道府県番号").ToString
+                    CHERRW(dc.保険者番号, OUTCNT) = dtCHK.Item("tb1_保険者番号").ToString
                     ' Under Option Strict Off the number is stored as the string "20".
-                    CHERRW(3, OUTCNT) = 20
-                    CHERRW(4, OUTCNT) = "様式2-4附表(その1)続"
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 20
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-4附表(その1)続"
 
                     ' Each category uses four slots 84 apart: the code at 6+2k, the sum at +84,
                     ' the total at +168 and the mark at +252, e.g. code 30, sum 114, total 198,

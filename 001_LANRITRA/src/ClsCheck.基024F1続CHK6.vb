@@ -94,12 +94,12 @@ Partial Public Class ClsCheck
                     OUTCNT += 1
                     ReDim Preserve CHERRW(400, OUTCNT)
 
-                    CHERRW(0, OUTCNT) = DR("tb1_年度")
-                    CHERRW(1, OUTCNT) = DR("tb1_都道府県番号")
-                    CHERRW(2, OUTCNT) = DR("tb1_保険者番号")
+                    CHERRW(dc.年度, OUTCNT) = DR("tb1_年度")
+                    CHERRW(dc.都道府県番号, OUTCNT) = DR("tb1_都道府県番号")
+                    CHERRW(dc.保険者番号, OUTCNT) = DR("tb1_保険者番号")
 
-                    CHERRW(3, OUTCNT) = 20
-                    CHERRW(4, OUTCNT) = "様式2-4附表(その1)続"
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 20
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-4附表(その1)続"
                     CHERRW(8, OUTCNT) = "K1F1254"
                     ' Each pair uses four slots 84 apart: check code at n, left amount at n+84,
                     ' right amount at n+168 and mark at n+252. Here n=8 gives 92, 176 and 260, so
@@ -258,12 +258,12 @@ Partial Public Class ClsCheck
                     OUTCNT += 1
                     ReDim Preserve CHERRW(400, OUTCNT)
 
-                    CHERRW(0, OUTCNT) = DR("tb1_年度")
-                    CHERRW(1, OUTCNT) = DR("tb1_都道府県番号")
-                    CHERRW(2, OUTCNT) = DR("tb1_保険者番号")
+                    CHERRW(dc.年度, OUTCNT) = DR("tb1_年度")
+                    CHERRW(dc.都道府県番号, OUTCNT) = DR("tb1_都道府県番号")
+                    CHERRW(dc.保険者番号, OUTCNT) = DR("tb1_保険者番号")
 
-                    CHERRW(3, OUTCNT) = 20
-                    CHERRW(4, OUTCNT) = "様式2-4附表(その1)続"
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 20
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-4附表(その1)続"
 
                     ' Slot layout is the same as in 基024F1続CHK6: code at n, amounts at n+84 and
                     ' n+168, mark at n+252. Here n=14 gives 98, 182 and 266.

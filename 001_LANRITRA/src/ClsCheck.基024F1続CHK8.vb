@@ -66,11 +66,11 @@ Partial Public Class ClsCheck
                     ' 401 slots in the first dimension and grows one result row per record in the
                     ' second dimension. The row index must therefore stay second in every access.
                     ReDim Preserve CHERRW(400, OUTCNT)
-                    CHERRW(0, OUTCNT) = RS.Item("tb1_年度") '0.年度 4
-                    CHERRW(1, OUTCNT) = RS.Item("tb1_都道府県番号") '00.都道府県コード 2
-                    CHERRW(2, OUTCNT) = RS.Item("tb1_保険者番号") '00.保険者番号 2
-                    CHERRW(3, OUTCNT) = idCHKKBN.基024F1続 '21.帳票種別コード
-                    CHERRW(4, OUTCNT) = "様式2-4附表(その1)続"
+                    CHERRW(dc.年度, OUTCNT) = RS.Item("tb1_年度") '0.年度 4
+                    CHERRW(dc.都道府県番号, OUTCNT) = RS.Item("tb1_都道府県番号") '00.都道府県コード 2
+                    CHERRW(dc.保険者番号, OUTCNT) = RS.Item("tb1_保険者番号") '00.保険者番号 2
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = idCHKKBN.基024F1続 '21.帳票種別コード
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-4附表(その1)続"
 
                     CHERRW(6, OUTCNT) = "K1F1352"
                     ' Val yields a Double and "#,0" adds group separators and drops any fraction.
@@ -196,11 +196,11 @@ Partial Public Class ClsCheck
                     Dim wwGetYear As Date = RS("tb1_年度")
                     OUTCNT += 1
                     ReDim Preserve CHERRW(400, OUTCNT)
-                    CHERRW(0, OUTCNT) = RS.Item("tb1_年度") '0.年度 4
-                    CHERRW(1, OUTCNT) = RS.Item("tb1_都道府県番号") '00.都道府県コード 2
-                    CHERRW(2, OUTCNT) = RS.Item("tb1_保険者番号") '00.保険者番号 2
-                    CHERRW(3, OUTCNT) = idCHKKBN.基024F1続 '21.帳票種別コード
-                    CHERRW(4, OUTCNT) = "様式2-4附表(その1)続"
+                    CHERRW(dc.年度, OUTCNT) = RS.Item("tb1_年度") '0.年度 4
+                    CHERRW(dc.都道府県番号, OUTCNT) = RS.Item("tb1_都道府県番号") '00.都道府県コード 2
+                    CHERRW(dc.保険者番号, OUTCNT) = RS.Item("tb1_保険者番号") '00.保険者番号 2
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = idCHKKBN.基024F1続 '21.帳票種別コード
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-4附表(その1)続"
 
                     CHERRW(29, OUTCNT) = "K1F1404"
                     CHERRW(113, OUTCNT) = Val(RS.Item("tb2_H09301")).ToString("#,0")
@@ -304,11 +304,11 @@ Partial Public Class ClsCheck
                     Dim wwGetYear As Date = RS("tb1_年度")
                     OUTCNT += 1
                     ReDim Preserve CHERRW(400, OUTCNT)
-                    CHERRW(0, OUTCNT) = RS.Item("tb1_年度") '0.年度 4
-                    CHERRW(1, OUTCNT) = RS.Item("tb1_都道府県番号") '00.都道府県コード 2
-                    CHERRW(2, OUTCNT) = RS.Item("tb1_保険者番号") '00.保険者番号 2
-                    CHERRW(3, OUTCNT) = idCHKKBN.基024F2 '21.帳票種別コード
-                    CHERRW(4, OUTCNT) = "様式2-4附表(その2)"
+                    CHERRW(dc.年度, OUTCNT) = RS.Item("tb1_年度") '0.年度 4
+                    CHERRW(dc.都道府県番号, OUTCNT) = RS.Item("tb1_都道府県番号") '00.都道府県コード 2
+                    CHERRW(dc.保険者番号, OUTCNT) = RS.Item("tb1_保険者番号") '00.保険者番号 2
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = idCHKKBN.基024F2 '21.帳票種別コード
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-4附表(その2)"
 
                     CHERRW(5, OUTCNT) = "K1F2001"
                     CHERRW(89, OUTCNT) = Val(RS.Item("tb1_H001")).ToString("#,0")

@@ -48,12 +48,12 @@ Partial Public Class ClsCheck
                     ' OUTCNT + 1, so with a count of 0 index 0 is never filled.
                     ReDim Preserve CHERRW(400, OUTCNT)
 
-                    CHERRW(0, OUTCNT) = READDR.Item("tb1_年度")
-                    CHERRW(1, OUTCNT) = READDR.Item("tb1_都道府県番号")
+                    CHERRW(dc.年度, OUTCNT) = READDR.Item("tb1_年度")
+                    CHERRW(dc.都道府県番号, OUTCNT) = READDR.Item("tb1_都道府県番号")
 
-                    CHERRW(2, OUTCNT) = READDR.Item("tb1_保険者番号")
-                    CHERRW(3, OUTCNT) = 22
-                    CHERRW(4, OUTCNT) = "様式2-4附表(その2)続"
+                    CHERRW(dc.保険者番号, OUTCNT) = READDR.Item("tb1_保険者番号")
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 22
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-4附表(その2)続"
                     CHERRW(5, OUTCNT) = "K1F2001"
                     ' Same 84-column layout: code at 5, figure at 89, expected values at 173 and
                     ' mark at 257. Val then "#,0" turns 1234567 into "1,234,567".
@@ -148,11 +148,11 @@ Partial Public Class ClsCheck
                     OUTCNT = OUTCNT + 1
                     ReDim Preserve CHERRW(400, OUTCNT)
 
-                    CHERRW(0, OUTCNT) = READDR.Item("tb1_年度")
-                    CHERRW(1, OUTCNT) = READDR.Item("tb1_都道府県番号")
-                    CHERRW(2, OUTCNT) = READDR.Item("tb1_保険者番号")
-                    CHERRW(3, OUTCNT) = 23
-                    CHERRW(4, OUTCNT) = "様式2-4附表(その4)"
+                    CHERRW(dc.年度, OUTCNT) = READDR.Item("tb1_年度")
+                    CHERRW(dc.都道府県番号, OUTCNT) = READDR.Item("tb1_都道府県番号")
+                    CHERRW(dc.保険者番号, OUTCNT) = READDR.Item("tb1_保険者番号")
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 23
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-4附表(その4)"
                     ' Each check uses four columns 84 apart: the code, the first figure, the
                     ' second figure and the mark. For example, 31 holds the code, 115 the first
                     ' figure, 199 the second and 283 the mark.

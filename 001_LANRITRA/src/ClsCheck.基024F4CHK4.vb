@@ -69,12 +69,12 @@ Partial Public Class ClsCheck
                     ' Must follow the OUTCNT increment so the new row exists before any slot of it
                     ' is written.
                     ReDim Preserve CHERRW(400, OUTCNT)
-                    CHERRW(0, OUTCNT) = myReader("tb1_年度")
-                    CHERRW(1, OUTCNT) = myReader("tb1_都道府県番号")
-                    CHERRW(2, OUTCNT) = myReader("tb1_保険者番号")
+                    CHERRW(dc.年度, OUTCNT) = myReader("tb1_年度")
+                    CHERRW(dc.都道府県番号, OUTCNT) = myReader("tb1_都道府県番号")
+                    CHERRW(dc.保険者番号, OUTCNT) = myReader("tb1_保険者番号")
                     ' Both checks tag their rows with the same form number and name.
-                    CHERRW(3, OUTCNT) = "23"
-                    CHERRW(4, OUTCNT) = "様式2-4附表(その4)"
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = "23"
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-4附表(その4)"
 
                     ' Each item uses four slots 84 apart: code at n, left value at n+84, right
                     ' value at n+168 and mark at n+252 (here 7, 91, 175, 259). Keep the offsets
@@ -227,11 +227,11 @@ Partial Public Class ClsCheck
 
                     OUTCNT += 1
                     ReDim Preserve CHERRW(400, OUTCNT)
-                    CHERRW(0, OUTCNT) = myReader("tb1_年度")
-                    CHERRW(1, OUTCNT) = myReader("tb1_都道府県番号")
-                    CHERRW(2, OUTCNT) = myReader("tb1_保険者番号")
-                    CHERRW(3, OUTCNT) = "23"
-                    CHERRW(4, OUTCNT) = "様式2-4附表(その4)"
+                    CHERRW(dc.年度, OUTCNT) = myReader("tb1_年度")
+                    CHERRW(dc.都道府県番号, OUTCNT) = myReader("tb1_都道府県番号")
+                    CHERRW(dc.保険者番号, OUTCNT) = myReader("tb1_保険者番号")
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = "23"
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-4附表(その4)"
 
                     ' Follows the same offset-84 layout: 15, 99, 183, 267.
                     CHERRW(15, OUTCNT) = "K1F4211"

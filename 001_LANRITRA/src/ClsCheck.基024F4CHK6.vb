@@ -63,11 +63,11 @@ Partial Public Class ClsCheck
                     ' The array grows by one column for each record read. Preserve keeps the rows
                     ' from earlier records and earlier checks.
                     ReDim Preserve CHERRW(400, OUTCNT)
-                    CHERRW(0, OUTCNT) = wexRs("tb1_年度")
-                    CHERRW(1, OUTCNT) = wexRs("tb1_都道府県番号")
-                    CHERRW(2, OUTCNT) = wexRs("tb1_保険者番号")
-                    CHERRW(3, OUTCNT) = 23
-                    CHERRW(4, OUTCNT) = "様式2-4附表(その4)"
+                    CHERRW(dc.年度, OUTCNT) = wexRs("tb1_年度")
+                    CHERRW(dc.都道府県番号, OUTCNT) = wexRs("tb1_都道府県番号")
+                    CHERRW(dc.保険者番号, OUTCNT) = wexRs("tb1_保険者番号")
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 23
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-4附表(その4)"
 
                     ' Each check uses four linked fields: the code at slot k, the first value at
                     ' k+84, the second at k+168, and the mark at k+252. For example, slot 29 uses
@@ -249,11 +249,11 @@ Partial Public Class ClsCheck
                     ' Rows from this check follow on after any rows already written, because
                     ' OUTCNT is shared and never reset here.
                     ReDim Preserve CHERRW(400, OUTCNT)
-                    CHERRW(0, OUTCNT) = wexRs("tb1_年度")
-                    CHERRW(1, OUTCNT) = wexRs("tb1_都道府県番号")
-                    CHERRW(2, OUTCNT) = wexRs("tb1_保険者番号")
-                    CHERRW(3, OUTCNT) = 23
-                    CHERRW(4, OUTCNT) = "様式2-4附表(その4)"
+                    CHERRW(dc.年度, OUTCNT) = wexRs("tb1_年度")
+                    CHERRW(dc.都道府県番号, OUTCNT) = wexRs("tb1_都道府県番号")
+                    CHERRW(dc.保険者番号, OUTCNT) = wexRs("tb1_保険者番号")
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 23
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-4附表(その4)"
 
                     ' Slot 5 uses 89, 173 and 257. Slot 16 uses 100, 184 and 268, which does not
                     ' overlap slots 29 to 303 used by 基024F4CHK6.

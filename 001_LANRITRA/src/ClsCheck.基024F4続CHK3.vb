@@ -77,13 +77,13 @@ Partial Public Class ClsCheck
                     ' CHERRW makes Preserve throw.
                     ReDim Preserve CHERRW(400, OUTCNT)
 
-                    CHERRW(0, OUTCNT) = dcl("tb1_年度")
-                    CHERRW(1, OUTCNT) = dcl("tb1_都道府県番号")
-                    CHERRW(2, OUTCNT) = dcl("tb1_保険者番号")
+                    CHERRW(dc.年度, OUTCNT) = dcl("tb1_年度")
+                    CHERRW(dc.都道府県番号, OUTCNT) = dcl("tb1_都道府県番号")
+                    CHERRW(dc.保険者番号, OUTCNT) = dcl("tb1_保険者番号")
                     ' Slots 0 to 4 hold the row's key and form label. They are written for every
                     ' check method, so each result row stands on its own in the grid.
-                    CHERRW(3, OUTCNT) = 24
-                    CHERRW(4, OUTCNT) = "様式2-4附表(その4)続"
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 24
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-4附表(その4)続"
 
                     ' Each check fills four slots 84 apart. For example, the code goes in 31, the
                     ' left amount in 115 (31+84), the right amount in 199 (31+168) and the mark in
@@ -218,11 +218,11 @@ Partial Public Class ClsCheck
                     ' Preserve throws.
                     ReDim Preserve CHERRW(400, OUTCNT)
 
-                    CHERRW(0, OUTCNT) = dcl("tb1_年度")
-                    CHERRW(1, OUTCNT) = dcl("tb1_都道府県番号")
-                    CHERRW(2, OUTCNT) = dcl("tb1_保険者番号")
-                    CHERRW(3, OUTCNT) = 24
-                    CHERRW(4, OUTCNT) = "様式2-4附表(その4)続"
+                    CHERRW(dc.年度, OUTCNT) = dcl("tb1_年度")
+                    CHERRW(dc.都道府県番号, OUTCNT) = dcl("tb1_都道府県番号")
+                    CHERRW(dc.保険者番号, OUTCNT) = dcl("tb1_保険者番号")
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 24
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-4附表(その4)続"
 
                     CHERRW(7, OUTCNT) = "K1F4153"
                     CHERRW(91, OUTCNT) = Val(dcl("tb1_H09204")).ToString("#,0")

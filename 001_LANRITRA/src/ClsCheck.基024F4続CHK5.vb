@@ -68,12 +68,12 @@ Partial Public Class ClsCheck
                     OUTCNT = OUTCNT + 1
                     '配列のサイズを再定義
                     ReDim Preserve CHERRW(400, OUTCNT)
-                    CHERRW(0, OUTCNT) = DR("tb1_年度")
-                    CHERRW(1, OUTCNT) = DR("tb1_都道府県番号")
-                    CHERRW(2, OUTCNT) = DR("tb1_保険者番号")
+                    CHERRW(dc.年度, OUTCNT) = DR("tb1_年度")
+                    CHERRW(dc.都道府県番号, OUTCNT) = DR("tb1_都道府県番号")
+                    CHERRW(dc.保険者番号, OUTCNT) = DR("tb1_保険者番号")
                     ' The integer 24 is stored in the String array as "24".
-                    CHERRW(3, OUTCNT) = 24
-                    CHERRW(4, OUTCNT) = "様式2-4附表(その4)続"
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 24
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-4附表(その4)続"
 
                     '①～④が③～⑨に等しい又は大きい
                     'ﾁｪｯｸ項目を設定
@@ -226,11 +226,11 @@ Partial Public Class ClsCheck
                     OUTCNT = OUTCNT + 1
                     '配列のサイズを再定義
                     ReDim Preserve CHERRW(400, OUTCNT)
-                    CHERRW(0, OUTCNT) = DR("tb1_年度")
-                    CHERRW(1, OUTCNT) = DR("tb1_都道府県番号")
-                    CHERRW(2, OUTCNT) = DR("tb1_保険者番号")
-                    CHERRW(3, OUTCNT) = 24
-                    CHERRW(4, OUTCNT) = "様式2-4附表(その4)続"
+                    CHERRW(dc.年度, OUTCNT) = DR("tb1_年度")
+                    CHERRW(dc.都道府県番号, OUTCNT) = DR("tb1_都道府県番号")
+                    CHERRW(dc.保険者番号, OUTCNT) = DR("tb1_保険者番号")
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 24
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-4附表(その4)続"
 
                     'ﾁｪｯｸ項目を設定
                     CHERRW(29, OUTCNT) = "K1F4277"

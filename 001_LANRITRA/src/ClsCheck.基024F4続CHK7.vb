@@ -53,11 +53,11 @@ Partial Public Class ClsCheck
                     ' OUTCNT starts at 0. Each resize copies the whole grid.
                     ReDim Preserve CHERRW(400, OUTCNT)
 
-                    CHERRW(0, OUTCNT) = ASQL3dr("tb1_年度").ToString '年度
-                    CHERRW(1, OUTCNT) = ASQL3dr("tb1_都道府県番号").ToString '都道府県番号
-                    CHERRW(2, OUTCNT) = ASQL3dr("tb1_保険者番号").ToString '保険者番号
-                    CHERRW(3, OUTCNT) = 24 '様式番号
-                    CHERRW(4, OUTCNT) = "様式2-4附表(その4)続" '様式名
+                    CHERRW(dc.年度, OUTCNT) = ASQL3dr("tb1_年度").ToString '年度
+                    CHERRW(dc.都道府県番号, OUTCNT) = ASQL3dr("tb1_都道府県番号").ToString '都道府県番号
+                    CHERRW(dc.保険者番号, OUTCNT) = ASQL3dr("tb1_保険者番号").ToString '保険者番号
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 24 '様式番号
+                    CHERRW(dc.様式名, OUTCNT) = "様式2-4附表(その4)続" '様式名
                     CHERRW(5, OUTCNT) = "K4F4001" 'チェック番号
                     ' "#,0" groups thousands and drops decimals, e.g. 12345 shows as "12,345".
                     CHERRW(89, OUTCNT) = Val(ASQL3dr("tb1_H21101")).ToString("#,0") '向精神薬多剤投与者数　計　集計
@@ -154,11 +154,11 @@ Partial Public Class ClsCheck
                     OUTCNT += 1
                     ReDim Preserve CHERRW(400, OUTCNT)
 
-                    CHERRW(0, OUTCNT) = ASQL3dr("tb1_年度").ToString '年度
-                    CHERRW(1, OUTCNT) = ASQL3dr("tb1_都道府県番号").ToString '都道府県番号
-                    CHERRW(2, OUTCNT) = ASQL3dr("tb1_保険者番号").ToString '保険者番号
-                    CHERRW(3, OUTCNT) = 30 '様式番号
-                    CHERRW(4, OUTCNT) = "様式第７" '様式名
+                    CHERRW(dc.年度, OUTCNT) = ASQL3dr("tb1_年度").ToString '年度
+                    CHERRW(dc.都道府県番号, OUTCNT) = ASQL3dr("tb1_都道府県番号").ToString '都道府県番号
+                    CHERRW(dc.保険者番号, OUTCNT) = ASQL3dr("tb1_保険者番号").ToString '保険者番号
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 30 '様式番号
+                    CHERRW(dc.様式名, OUTCNT) = "様式第７" '様式名
                     CHERRW(5, OUTCNT) = "K070001" 'チェック番号
                     ' A missing application date is shown as blank and fails the check on the next
                     ' lines.
