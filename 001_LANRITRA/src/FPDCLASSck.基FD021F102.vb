@@ -74,9 +74,9 @@ Partial Public Class FPDCLASSck
                     ' give "1F1031913045".
                     WT &= """" & "1F1" & WW_行 & FD_NEN.ToString("yyyy").Substring(2, 2) & Val(dr("tb1_都道府県番号")).ToString("00") & WW_HCD & """"
                     ' Three zero filler fields sit between the key and the values.
-                    WT &= "," & CStr(0)
-                    WT &= "," & CStr(0)
-                    WT &= "," & CStr(0)
+                    WT &= "," & "0"
+                    WT &= "," & "0"
+                    WT &= "," & "0"
                     WT &= "," & dr("tb1_H023")
                     WT &= "," & dr("tb1_H024")
                     WT &= "," & dr("tb1_H025")
@@ -163,9 +163,9 @@ Partial Public Class FPDCLASSck
                     Dim WW_行 As String = p行.ToString("00")
                     WT = ""
                     WT &= """" & "1F1" & WW_行 & FD_NEN.ToString("yyyy").Substring(2, 2) & Val(dr("tb1_都道府県番号")).ToString("00") & WW_HCD & """"
-                    WT &= "," & CStr(0)
-                    WT &= "," & CStr(0)
-                    WT &= "," & CStr(0)
+                    WT &= "," & "0"
+                    WT &= "," & "0"
+                    WT &= "," & "0"
                     WT &= "," & dr("tb1_H093")
                     WT &= "," & dr("tb1_H094")
                     WT &= "," & dr("tb1_H095")
@@ -257,9 +257,9 @@ Partial Public Class FPDCLASSck
                     Dim WW_行 As String = p行.ToString("00")
                     WT = ""
                     WT &= """" & "1F1" & WW_行 & FD_NEN.ToString("yyyy").Substring(2, 2) & Val(dr("tb1_都道府県番号")).ToString("00") & WW_HCD & """"
-                    WT &= "," & CStr(0)
-                    WT &= "," & CStr(0)
-                    WT &= "," & CStr(0)
+                    WT &= "," & "0"
+                    WT &= "," & "0"
+                    WT &= "," & "0"
                     WT &= "," & dr("tb1_H053")
                     WT &= "," & dr("tb1_H054")
                     WT &= "," & dr("tb1_H055")
@@ -348,9 +348,9 @@ Partial Public Class FPDCLASSck
                     Dim WW_行 As String = p行.ToString("00")
                     WT = ""
                     WT &= """" & "1F1" & WW_行 & FD_NEN.ToString("yyyy").Substring(2, 2) & Val(dr("tb1_都道府県番号")).ToString("00") & WW_HCD & """"
-                    WT &= "," & CStr(0)
-                    WT &= "," & CStr(0)
-                    WT &= "," & CStr(0)
+                    WT &= "," & "0"
+                    WT &= "," & "0"
+                    WT &= "," & "0"
                     WT &= "," & dr("tb1_H063")
                     WT &= "," & dr("tb1_H064")
                     WT &= "," & dr("tb1_H065")
@@ -433,9 +433,9 @@ Partial Public Class FPDCLASSck
                     Dim WW_行 As String = p行.ToString("00")
                     WT = ""
                     WT &= """" & "1F1" & WW_行 & FD_NEN.ToString("yyyy").Substring(2, 2) & Val(dr("tb1_都道府県番号")).ToString("00") & WW_HCD & """"
-                    WT &= "," & CStr(0)
-                    WT &= "," & CStr(0)
-                    WT &= "," & CStr(0)
+                    WT &= "," & "0"
+                    WT &= "," & "0"
+                    WT &= "," & "0"
                     WT &= "," & dr("tb1_H113")
                     WT &= "," & dr("tb1_H114")
                     WT &= "," & dr("tb1_H115")

@@ -190,14 +190,14 @@ SKIP:
                     wk = wk & Chr(34) & "1F4" & YYY & dtt.ToString("yyyy").Substring(2, 2) & Val(READER("tb1_都道府県番号")).ToString("00") & w保険者番号 & Chr(34)
                     ' The fixed zeros pad the line to nine values after the key. Table values fill
                     ' only the third, sixth and ninth positions.
-                    wk = wk & "," & CStr(0)
-                    wk = wk & "," & CStr(0)
+                    wk = wk & "," & "0"
+                    wk = wk & "," & "0"
                     wk = wk & "," & READER("tb1_H112")
-                    wk = wk & "," & CStr(0)
-                    wk = wk & "," & CStr(0)
+                    wk = wk & "," & "0"
+                    wk = wk & "," & "0"
                     wk = wk & "," & READER("tb1_H115")
-                    wk = wk & "," & CStr(0)
-                    wk = wk & "," & CStr(0)
+                    wk = wk & "," & "0"
+                    wk = wk & "," & "0"
                     wk = wk & "," & READER("tb1_H118")
                     writer.WriteLine(CNM_CUT(wk))
 
@@ -282,14 +282,14 @@ SKIP:
                     wk = wk & Chr(34) & "1F4" & YYY & dtt.ToString("yyyy").Substring(2, 2) & Val(READER("tb1_都道府県番号")).ToString("00") & w保険者番号 & Chr(34)
                     ' The fixed zeros pad the line to nine values after the key. Table values fill
                     ' only the third, sixth and ninth positions.
-                    wk = wk & "," & CStr(0)
-                    wk = wk & "," & CStr(0)
+                    wk = wk & "," & "0"
+                    wk = wk & "," & "0"
                     wk = wk & "," & READER("tb1_H172")
-                    wk = wk & "," & CStr(0)
-                    wk = wk & "," & CStr(0)
+                    wk = wk & "," & "0"
+                    wk = wk & "," & "0"
                     wk = wk & "," & READER("tb1_H175")
-                    wk = wk & "," & CStr(0)
-                    wk = wk & "," & CStr(0)
+                    wk = wk & "," & "0"
+                    wk = wk & "," & "0"
                     wk = wk & "," & READER("tb1_H178")
                     writer.WriteLine(CNM_CUT(wk))
 
@@ -381,7 +381,7 @@ SKIP:
                     wk = wk & Chr(34) & "1F4" & YYY & dtt.ToString("yyyy").Substring(2, 2) & Val(READER("tb1_都道府県番号")).ToString("00") & w保険者番号 & Chr(34)
                     ' The single leading zero makes eleven values after the key, the same count as
                     ' 基FD021F401.
-                    wk = wk & "," & CStr(0)
+                    wk = wk & "," & "0"
                     wk = wk & "," & READER("tb1_H131")
                     wk = wk & "," & READER("tb1_H132")
                     wk = wk & "," & READER("tb1_H133")
@@ -475,14 +475,14 @@ SKIP:
                     wk = wk & Chr(34) & "1F4" & YYY & dtt.ToString("yyyy").Substring(2, 2) & Val(READER("tb1_都道府県番号")).ToString("00") & w保険者番号 & Chr(34)
                     ' The fixed zeros pad the line to nine values after the key. Table values fill
                     ' only the third, sixth and ninth positions.
-                    wk = wk & "," & CStr(0)
-                    wk = wk & "," & CStr(0)
+                    wk = wk & "," & "0"
+                    wk = wk & "," & "0"
                     wk = wk & "," & READER("tb1_H152")
-                    wk = wk & "," & CStr(0)
-                    wk = wk & "," & CStr(0)
+                    wk = wk & "," & "0"
+                    wk = wk & "," & "0"
                     wk = wk & "," & READER("tb1_H155")
-                    wk = wk & "," & CStr(0)
-                    wk = wk & "," & CStr(0)
+                    wk = wk & "," & "0"
+                    wk = wk & "," & "0"
                     wk = wk & "," & READER("tb1_H158")
                     writer.WriteLine(CNM_CUT(wk))
 

@@ -94,11 +94,11 @@ Partial Public Class FPDCLASSck
                             wHKNJACD & """"
 
                         '05	制度区分	数値	2バイト	01：後期
-                        s += "," & CStr(0)
+                        s += "," & "0"
                         '06	件数   	数値	9バイト	 該当件数
-                        s += "," & CStr(0)
+                        s += "," & "0"
                         '07	点数	数値	13バイト	請求点数
-                        s += "," & CStr(0)
+                        s += "," & "0"
                         ' Fields are positional: the key, three zero fields, then H063–H066 in
                         ' this order. Reordering these lines changes the file layout.
                         s = s & "," & .Item("tb1_H063")
@@ -200,11 +200,11 @@ Partial Public Class FPDCLASSck
                             wHKNJACD & """"
 
                         '05	制度区分	数値	2バイト	01：後期
-                        s += "," & CStr(0)
+                        s += "," & "0"
                         '06	件数   	数値	9バイト	 該当件数
-                        s += "," & CStr(0)
+                        s += "," & "0"
                         '07	点数	数値	13バイト	請求点数
-                        s += "," & CStr(0)
+                        s += "," & "0"
                         ' Layout matches 基FD022F1続05: the key, three zero fields, then H113–H116
                         ' in this order.
                         s = s & "," & .Item("tb1_H113")
@@ -310,7 +310,7 @@ Partial Public Class FPDCLASSck
                             Val(.Item("tb1_都道府県番号")).ToString("00") & _
                             wHKNJACD & """"
                         '05	制度区分	数値	2バイト	01：後期
-                        s += "," & CStr(0)
+                        s += "," & "0"
                         '11	療養の給付等（入院）	数値	9バイト		<== 11幅(H011)-21幅(H021)入院金額
                         s = s & "," & .Item("tb1_H011I")
                         s = s & "," & .Item("tb1_H012I")
@@ -406,11 +406,11 @@ Partial Public Class FPDCLASSck
                             Val(.Item("tb1_都道府県番号")).ToString("00") & _
                             wHKNJACD & """"
                         '05	制度区分	数値	2バイト	01：後期
-                        s += "," & CStr(0)
+                        s += "," & "0"
                         '06	件数   	数値	9バイト
-                        s += "," & CStr(0)
+                        s += "," & "0"
                         '07	点数	数値	13バイト	請求点数
-                        s += "," & CStr(0)
+                        s += "," & "0"
                         '入院外
                         s = s & "," & .Item("tb1_H023I")
                         '通院外訪問看護
@@ -500,11 +500,11 @@ Partial Public Class FPDCLASSck
                             Val(.Item("tb1_都道府県番号")).ToString("00") & _
                             wHKNJACD & """"
                         '05	制度区分	数値	2バイト	01：後期
-                        s += "," & CStr(0)
+                        s += "," & "0"
                         '06	件数   	数値	9バイト
-                        s += "," & CStr(0)
+                        s += "," & "0"
                         '07	点数	数値	13バイト	請求点数
-                        s += "," & CStr(0)
+                        s += "," & "0"
                         '入院
                         s = s & "," & .Item("tb1_H093I")
                         '外来診療

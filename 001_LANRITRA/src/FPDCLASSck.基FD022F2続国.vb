@@ -338,7 +338,7 @@ Partial Public Class FPDCLASSck
                     wSTR &= """2F3" & wKEY_ & wDATE.ToString("yyyy").Substring(2, 2) & Val(RS("tb1_都道府県番号")).ToString("00") & wHCD2 & """"
                     ' 2022/02/07 連携仕様書_検診計画.xlsxの発行
                     '在宅・訪問診療等に関する様式（５）の内容を連携仕様に含めないため、空データ（0）で出力
-                    wSTR &= "," & CStr(0)
+                    wSTR &= "," & "0"
                     '医療機関訪問に関する項目1   (H082)医療機関訪問等で実施した項目名1の項目に対しての回答(H081)が含まれるように。
                     wSTR &= "," & Fix(RS("tb1_H081"))
                     wSTR &= "," & Fix(RS("tb1_H088"))

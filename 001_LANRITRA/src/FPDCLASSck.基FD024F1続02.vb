@@ -81,9 +81,9 @@ Partial Public Class FPDCLASSck
                     WW_HDKNSGYOINF2 &= """" & "4F5" & Ｐ行 & W_年度.ToString("yyyy").Substring(2, 2) & Val(dr("tb1_都道府県番号")).ToString("00") & Ｐ保険者番号 & """"
                     ' Three fixed zero fields come between the key and the figures. The figures
                     ' after them must stay in the order the SELECT aliases them.
-                    WW_HDKNSGYOINF2 &= "," & CStr(0)
-                    WW_HDKNSGYOINF2 &= "," & CStr(0)
-                    WW_HDKNSGYOINF2 &= "," & CStr(0)
+                    WW_HDKNSGYOINF2 &= "," & "0"
+                    WW_HDKNSGYOINF2 &= "," & "0"
+                    WW_HDKNSGYOINF2 &= "," & "0"
 
                     WW_HDKNSGYOINF2 &= "," & dr("tb1_H023")
                     WW_HDKNSGYOINF2 &= "," & dr("tb1_H024")
@@ -185,9 +185,9 @@ Partial Public Class FPDCLASSck
 
                     WW_HDKNSGYOINF2 = ""
                     WW_HDKNSGYOINF2 &= """" & "4F5" & Ｐ行 & W_年度.ToString("yyyy").Substring(2, 2) & Val(dr("tb1_都道府県番号")).ToString("00") & Ｐ保険者番号 & """"
-                    WW_HDKNSGYOINF2 &= "," & CStr(0)
-                    WW_HDKNSGYOINF2 &= "," & CStr(0)
-                    WW_HDKNSGYOINF2 &= "," & CStr(0)
+                    WW_HDKNSGYOINF2 &= "," & "0"
+                    WW_HDKNSGYOINF2 &= "," & "0"
+                    WW_HDKNSGYOINF2 &= "," & "0"
 
                     WW_HDKNSGYOINF2 &= "," & dr("tb1_H093")
                     WW_HDKNSGYOINF2 &= "," & dr("tb1_H094")
@@ -280,9 +280,9 @@ Partial Public Class FPDCLASSck
 
                     WW_HDKNSGYOINF2 = ""
                     WW_HDKNSGYOINF2 &= """" & "4F5" & Ｐ行 & W_年度.ToString("yyyy").Substring(2, 2) & Val(dr("tb1_都道府県番号")).ToString("00") & Ｐ保険者番号 & """"
-                    WW_HDKNSGYOINF2 &= "," & CStr(0)
-                    WW_HDKNSGYOINF2 &= "," & CStr(0)
-                    WW_HDKNSGYOINF2 &= "," & CStr(0)
+                    WW_HDKNSGYOINF2 &= "," & "0"
+                    WW_HDKNSGYOINF2 &= "," & "0"
+                    WW_HDKNSGYOINF2 &= "," & "0"
                     WW_HDKNSGYOINF2 &= "," & dr("tb1_H053")
                     WW_HDKNSGYOINF2 &= "," & dr("tb1_H054")
                     WW_HDKNSGYOINF2 &= "," & dr("tb1_H055")
@@ -383,9 +383,9 @@ Partial Public Class FPDCLASSck
 
                     WW_HDKNSGYOINF2 = ""
                     WW_HDKNSGYOINF2 &= """" & "4F5" & Ｐ行 & W_年度.ToString("yyyy").Substring(2, 2) & Val(dr("tb1_都道府県番号")).ToString("00") & Ｐ保険者番号 & """"
-                    WW_HDKNSGYOINF2 &= "," & CStr(0)
-                    WW_HDKNSGYOINF2 &= "," & CStr(0)
-                    WW_HDKNSGYOINF2 &= "," & CStr(0)
+                    WW_HDKNSGYOINF2 &= "," & "0"
+                    WW_HDKNSGYOINF2 &= "," & "0"
+                    WW_HDKNSGYOINF2 &= "," & "0"
                     WW_HDKNSGYOINF2 &= "," & dr("tb1_H063")
                     WW_HDKNSGYOINF2 &= "," & dr("tb1_H064")
                     WW_HDKNSGYOINF2 &= "," & dr("tb1_H065")

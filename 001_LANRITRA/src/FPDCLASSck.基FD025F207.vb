@@ -156,9 +156,9 @@ Partial Public Class FPDCLASSck
                                             & w保険者番号cut & """"
                     ' These zeros keep the six-value layout of 5F207 for a form that carries only
                     ' the last three values.
-                    strw = strw & "," & CStr(0)
-                    strw = strw & "," & CStr(0)
-                    strw = strw & "," & CStr(0)
+                    strw = strw & "," & "0"
+                    strw = strw & "," & "0"
+                    strw = strw & "," & "0"
 
                     strw = strw & "," & dr("tb1_A044")
                     strw = strw & "," & dr("tb1_A045")
@@ -235,9 +235,9 @@ Partial Public Class FPDCLASSck
                     strw = strw & """5F209" & wDATE.ToString("yyyy").Substring(2, 2) _
                                             & Val(dr("tb1_都道府県番号")).ToString("00") _
                                             & w保険者番号cut & """"
-                    strw = strw & "," & CStr(0)
-                    strw = strw & "," & CStr(0)
-                    strw = strw & "," & CStr(0)
+                    strw = strw & "," & "0"
+                    strw = strw & "," & "0"
+                    strw = strw & "," & "0"
 
                     strw = strw & "," & dr("tb1_A184")
                     strw = strw & "," & dr("tb1_A185")
@@ -312,9 +312,9 @@ Partial Public Class FPDCLASSck
                     strw = strw & """5F210" & wDATE.ToString("yyyy").Substring(2, 2) _
                                             & Val(dr("tb1_都道府県番号")).ToString("00") _
                                             & w保険者番号cut & """"
-                    strw = strw & "," & CStr(0)
-                    strw = strw & "," & CStr(0)
-                    strw = strw & "," & CStr(0)
+                    strw = strw & "," & "0"
+                    strw = strw & "," & "0"
+                    strw = strw & "," & "0"
 
                     strw = strw & "," & dr("tb1_A194")
                     strw = strw & "," & dr("tb1_A195")
@@ -398,7 +398,7 @@ Partial Public Class FPDCLASSck
                     strw = strw & "," & dr("tb1_A054")
                     ' A zero fills the fifth column because no A055 is selected, which keeps the
                     ' record at six values.
-                    strw = strw & "," & CStr(0)
+                    strw = strw & "," & "0"
 
                     strw = strw & "," & dr("tb1_A056")
 

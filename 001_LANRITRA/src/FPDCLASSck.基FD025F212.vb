@@ -219,9 +219,9 @@ Partial Public Class FPDCLASSck
                         """"
                     '客区分単位の固定部分を付加
                     '★商品計
-                    WW_LINEstr = WW_LINEstr & "," & CStr(0)
-                    WW_LINEstr = WW_LINEstr & "," & CStr(0)
-                    WW_LINEstr = WW_LINEstr & "," & CStr(0)
+                    WW_LINEstr = WW_LINEstr & "," & "0"
+                    WW_LINEstr = WW_LINEstr & "," & "0"
+                    WW_LINEstr = WW_LINEstr & "," & "0"
 
                     WW_LINEstr = WW_LINEstr & "," & wR("tb1_A124")
                     WW_LINEstr = WW_LINEstr & "," & wR("tb1_A125")
@@ -329,9 +329,9 @@ Partial Public Class FPDCLASSck
                     '客区分単位の固定部分を付加
                     '★商品計
 
-                    WW_LINEstr = WW_LINEstr & "," & CStr(0)
-                    WW_LINEstr = WW_LINEstr & "," & CStr(0)
-                    WW_LINEstr = WW_LINEstr & "," & CStr(0)
+                    WW_LINEstr = WW_LINEstr & "," & "0"
+                    WW_LINEstr = WW_LINEstr & "," & "0"
+                    WW_LINEstr = WW_LINEstr & "," & "0"
 
                     WW_LINEstr = WW_LINEstr & "," & wR("tb1_A304")
                     WW_LINEstr = WW_LINEstr & "," & wR("tb1_A305")
@@ -436,9 +436,9 @@ Partial Public Class FPDCLASSck
                     '客区分単位の固定部分を付加
                     '★商品計
 
-                    WW_LINEstr = WW_LINEstr & "," & CStr(0)
-                    WW_LINEstr = WW_LINEstr & "," & CStr(0)
-                    WW_LINEstr = WW_LINEstr & "," & CStr(0)
+                    WW_LINEstr = WW_LINEstr & "," & "0"
+                    WW_LINEstr = WW_LINEstr & "," & "0"
+                    WW_LINEstr = WW_LINEstr & "," & "0"
 
                     WW_LINEstr = WW_LINEstr & "," & wR("tb1_A204")
                     WW_LINEstr = WW_LINEstr & "," & wR("tb1_A205")
@@ -543,9 +543,9 @@ Partial Public Class FPDCLASSck
                     '客区分単位の固定部分を付加
                     '★商品計
 
-                    WW_LINEstr = WW_LINEstr & "," & CStr(0)
-                    WW_LINEstr = WW_LINEstr & "," & CStr(0)
-                    WW_LINEstr = WW_LINEstr & "," & CStr(0)
+                    WW_LINEstr = WW_LINEstr & "," & "0"
+                    WW_LINEstr = WW_LINEstr & "," & "0"
+                    WW_LINEstr = WW_LINEstr & "," & "0"
 
                     WW_LINEstr = WW_LINEstr & "," & wR("tb1_A214")
                     WW_LINEstr = WW_LINEstr & "," & wR("tb1_A215")
@@ -651,9 +651,9 @@ Partial Public Class FPDCLASSck
                     '客区分単位の固定部分を付加
                     '★商品計
 
-                    WW_LINEstr = WW_LINEstr & "," & CStr(0)
-                    WW_LINEstr = WW_LINEstr & "," & CStr(0)
-                    WW_LINEstr = WW_LINEstr & "," & CStr(0)
+                    WW_LINEstr = WW_LINEstr & "," & "0"
+                    WW_LINEstr = WW_LINEstr & "," & "0"
+                    WW_LINEstr = WW_LINEstr & "," & "0"
 
                     WW_LINEstr = WW_LINEstr & "," & wR("tb1_A314")
                     WW_LINEstr = WW_LINEstr & "," & wR("tb1_A315")
