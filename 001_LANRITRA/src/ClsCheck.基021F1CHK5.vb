@@ -105,7 +105,7 @@ Partial Public Class ClsCheck
                     CHERRW(dc.都道府県番号, OUTCNT) = CStr(myReader("tb1_都道府県番号"))
                     CHERRW(dc.保険者番号, OUTCNT) = CStr(myReader("tb1_保険者番号"))
                     ' Columns 3 and 4 identify the source table for this row.
-                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = CStr(1)
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = "1"
                     CHERRW(dc.様式名, OUTCNT) = "様式2-1附表(その1)"
                     ' Each check uses four columns spaced 84 apart: code at n, sub-count sum at
                     ' n+84, total at n+168, mark at n+252. For example, K1F1202 goes in 6, 90, 174

@@ -92,7 +92,7 @@ Partial Public Class ClsCheck
                     CHERRW(dc.保険者番号, OUTCNT) = CStr(dr("tb1_保険者番号"))
                     ' Each row holds year, prefecture and insurer in 0-2, the sheet number in 3
                     ' and the sheet name in 4.
-                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = CStr(8)
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = "8"
                     CHERRW(dc.様式名, OUTCNT) = "様式2-2附表(その1)続"
                     ' Each check item code sits at an even index n, its sum at n+84, its reported
                     ' total at n+168 and its mark at n+252. For example, the code at 8 has its sum

@@ -67,7 +67,7 @@ Partial Public Class ClsCheck
                     CHERRW(dc.年度, OUTCNT) = dataReader("tb1_年度")                       '1.年度
                     CHERRW(dc.都道府県番号, OUTCNT) = dataReader("tb1_都道府県番号")               '2.県番号
                     CHERRW(dc.保険者番号, OUTCNT) = dataReader("tb1_保険者番号")                 '3.保険者番号
-                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = CInt(13)                                     '4.帳表番号
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 13                                     '4.帳表番号
                     CHERRW(dc.様式名, OUTCNT) = "様式2-3附表(その1)"                         '5.帳票名称
                     ' The slot numbers fix where the output reads each figure, so changing k alone
                     ' breaks the pairing with its values and mark.
@@ -181,7 +181,7 @@ Partial Public Class ClsCheck
                     CHERRW(dc.年度, OUTCNT) = dataReader("tb1_年度")                       '1.年度
                     CHERRW(dc.都道府県番号, OUTCNT) = dataReader("tb1_都道府県番号")               '2.県番号
                     CHERRW(dc.保険者番号, OUTCNT) = dataReader("tb1_保険者番号")                 '3.保険者番号
-                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = CInt(13)                                     '4.帳表番号
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 13                                     '4.帳表番号
                     CHERRW(dc.様式名, OUTCNT) = "様式2-3附表(その1)"                         '5.帳票名称
                     ' The slot base k differs from 基023F1CHK6 (14, 18, 22, 26, 42 to 48). Shared
                     ' slots such as 44 do not clash, because each row writes its own column.
@@ -282,7 +282,7 @@ Partial Public Class ClsCheck
                     CHERRW(dc.年度, OUTCNT) = dataReader("tb1_年度")                       '1.年度
                     CHERRW(dc.都道府県番号, OUTCNT) = dataReader("tb1_都道府県番号")               '2.県番号
                     CHERRW(dc.保険者番号, OUTCNT) = dataReader("tb1_保険者番号")                 '3.保険者番号
-                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = CInt(13)                                     '4.帳表番号
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 13                                     '4.帳表番号
                     CHERRW(dc.様式名, OUTCNT) = "様式2-3附表(その1)"                         '5.帳票名称
                     ' The same rule holds with lower bases: ID 6 puts its values at 90 and 174 and
                     ' its mark at 258.

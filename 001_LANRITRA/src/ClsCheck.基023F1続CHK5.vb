@@ -81,7 +81,7 @@ Partial Public Class ClsCheck
                     CHERRW(dc.年度, OUTCNT) = R_reader("tb1_年度")
                     CHERRW(dc.都道府県番号, OUTCNT) = R_reader("tb1_都道府県番号")
                     CHERRW(dc.保険者番号, OUTCNT) = R_reader("tb1_保険者番号")
-                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = CInt(14)
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 14
                     CHERRW(dc.様式名, OUTCNT) = "様式2-3附表(その1)続"
 
                     ' Each item uses four slots at fixed offsets: code at n, first value at n+84,
@@ -226,7 +226,7 @@ Partial Public Class ClsCheck
                     CHERRW(dc.年度, OUTCNT) = R_reader("tb1_年度")
                     CHERRW(dc.都道府県番号, OUTCNT) = R_reader("tb1_都道府県番号")
                     CHERRW(dc.保険者番号, OUTCNT) = R_reader("tb1_保険者番号")
-                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = CInt(14)
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 14
                     CHERRW(dc.様式名, OUTCNT) = "様式2-3附表(その1)続"
 
                     ' Item codes start at slot 8 and go up in steps of 4. Their values go at n+84

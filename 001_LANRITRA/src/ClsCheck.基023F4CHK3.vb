@@ -82,7 +82,7 @@ Partial Public Class ClsCheck
                     CHERRW(dc.都道府県番号, OUTCNT) = CStr(dbReader("tb1_都道府県番号"))               '都道府県
                     CHERRW(dc.保険者番号, OUTCNT) = CStr(dbReader("tb1_保険者番号"))                 '保険者
 
-                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = CStr(17)                                                   '帳票ID
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = "17"                                                   '帳票ID
                     CHERRW(dc.様式名, OUTCNT) = "様式2-3附表(その4)"  '帳票名称
 
                     ' Each item uses four slots 84 apart: the ID at k, the current year at k+84,
@@ -211,7 +211,7 @@ Partial Public Class ClsCheck
                     CHERRW(dc.都道府県番号, OUTCNT) = CStr(dbReader("tb1_都道府県番号"))               '都道府県
                     CHERRW(dc.保険者番号, OUTCNT) = CStr(dbReader("tb1_保険者番号"))                 '保険者
 
-                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = CStr(17)                                                   '帳票ID
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = "17"                                                   '帳票ID
                     CHERRW(dc.様式名, OUTCNT) = "様式2-3附表(その4)"  '帳票名称
 
                     ' Same four-slot spacing: 7 gives 91, 175 and 259.
@@ -335,7 +335,7 @@ Partial Public Class ClsCheck
                     CHERRW(dc.都道府県番号, OUTCNT) = CStr(dbReader("tb1_都道府県番号"))               '都道府県
                     CHERRW(dc.保険者番号, OUTCNT) = CStr(dbReader("tb1_保険者番号"))                 '保険者
 
-                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = CStr(17)                                                   '帳票ID
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = "17"                                                   '帳票ID
                     CHERRW(dc.様式名, OUTCNT) = "様式2-3附表(その4)"  '帳票名称
 
                     ' Same four-slot spacing: 15 gives 99, 183 and 267.
