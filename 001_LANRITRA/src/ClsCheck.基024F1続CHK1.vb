@@ -77,7 +77,7 @@ Partial Public Class ClsCheck
                     CHERRW(dc.年度, OUTCNT) = dbRead("tb1_年度")
                     CHERRW(dc.都道府県番号, OUTCNT) = dbRead("tb1_都道府県番号")
                     CHERRW(dc.保険者番号, OUTCNT) = dbRead("tb1_保険者番号")
-                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 20
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = idCHKKBN.基024F1続
                     CHERRW(dc.様式名, OUTCNT) = "様式2-4附表(その1)続"
 
                     'K1F1001

@@ -98,7 +98,7 @@ Partial Public Class ClsCheck
                     CHERRW(dc.年度, OUTCNT) = DRa("tb1_年度")
                     CHERRW(dc.都道府県番号, OUTCNT) = DRa("tb1_都道府県番号")
                     CHERRW(dc.保険者番号, OUTCNT) = DRa("tb1_保険者番号")
-                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 20
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = idCHKKBN.基024F1続
                     CHERRW(dc.様式名, OUTCNT) = "様式2-4附表(その1)続"
 
                     ' Each check uses four columns spaced 84 apart: item code at c, summed value

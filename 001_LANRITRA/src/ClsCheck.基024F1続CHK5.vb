@@ -131,7 +131,7 @@ Partial Public Class ClsCheck
                     CHERRW(dc.都道府県番号, OUTCNT) = dtCHK.Item("tb1_都道府県番号").ToString
                     CHERRW(dc.保険者番号, OUTCNT) = dtCHK.Item("tb1_保険者番号").ToString
                     ' Under Option Strict Off the number is stored as the string "20".
-                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 20
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = idCHKKBN.基024F1続
                     CHERRW(dc.様式名, OUTCNT) = "様式2-4附表(その1)続"
 
                     ' Each category uses four slots 84 apart: the code at 6+2k, the sum at +84,

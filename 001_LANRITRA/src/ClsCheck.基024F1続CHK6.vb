@@ -98,7 +98,7 @@ Partial Public Class ClsCheck
                     CHERRW(dc.都道府県番号, OUTCNT) = DR("tb1_都道府県番号")
                     CHERRW(dc.保険者番号, OUTCNT) = DR("tb1_保険者番号")
 
-                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 20
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = idCHKKBN.基024F1続
                     CHERRW(dc.様式名, OUTCNT) = "様式2-4附表(その1)続"
                     CHERRW(8, OUTCNT) = "K1F1254"
                     ' Each pair uses four slots 84 apart: check code at n, left amount at n+84,
@@ -262,7 +262,7 @@ Partial Public Class ClsCheck
                     CHERRW(dc.都道府県番号, OUTCNT) = DR("tb1_都道府県番号")
                     CHERRW(dc.保険者番号, OUTCNT) = DR("tb1_保険者番号")
 
-                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = 20
+                    CHERRW(dc.ﾊﾟﾀｰﾝ番号, OUTCNT) = idCHKKBN.基024F1続
                     CHERRW(dc.様式名, OUTCNT) = "様式2-4附表(その1)続"
 
                     ' Slot layout is the same as in 基024F1続CHK6: code at n, amounts at n+84 and
