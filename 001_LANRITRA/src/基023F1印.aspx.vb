@@ -48,20 +48,20 @@ Public Class 基023F1印
         End If
 
         '前計算画面からの情報取得
-        guserid = CType(pm.guserid, String)     'ユーザーＩＤ
-        gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ = CType(pm.gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ, Integer)    'ｸﾞﾛｰﾊﾞﾙ 都道府県番号
-        gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ = CType(pm.gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ, Integer)        'ｸﾞﾛｰﾊﾞﾙ 保険者番号
-        gﾈﾝｹﾞﾂ = CType(pm.gﾈﾝｹﾞﾂ, Date)                 'ｸﾞﾛｰﾊﾞﾙ 処理年月
-        gﾈﾝﾄﾞ = CType(pm.gﾈﾝﾄﾞ, Date)        'ｸﾞﾛｰﾊﾞﾙ 処理年度
-        gdiv = CType(pm.gdiv, Integer)        'ｸﾞﾛｰﾊﾞﾙ データ区分
-        gmenu = CType(pm.gmenu, String)        'ｸﾞﾛｰﾊﾞﾙ メニュー
+        guserid = pm.guserid     'ユーザーＩＤ
+        gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ = pm.gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ    'ｸﾞﾛｰﾊﾞﾙ 都道府県番号
+        gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ = pm.gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ        'ｸﾞﾛｰﾊﾞﾙ 保険者番号
+        gﾈﾝｹﾞﾂ = pm.gﾈﾝｹﾞﾂ                 'ｸﾞﾛｰﾊﾞﾙ 処理年月
+        gﾈﾝﾄﾞ = pm.gﾈﾝﾄﾞ        'ｸﾞﾛｰﾊﾞﾙ 処理年度
+        gdiv = pm.gdiv        'ｸﾞﾛｰﾊﾞﾙ データ区分
+        gmenu = pm.gmenu        'ｸﾞﾛｰﾊﾞﾙ メニュー
 
-        gikbn1 = CType(pm.gikbn1, Integer)    '一般区分１
-        gikbn2 = CType(pm.gikbn2, Integer)    '一般区分２
-        gikbn3 = CType(pm.gikbn3, Integer)    '一般区分３
-        gskbn1 = CType(pm.gskbn1, String)    'システム区分１
-        gskbn2 = CType(pm.gskbn2, String)    'システム区分２
-        gskbn3 = CType(pm.gskbn3, String)    'システム区分３
+        gikbn1 = pm.gikbn1    '一般区分１
+        gikbn2 = pm.gikbn2    '一般区分２
+        gikbn3 = pm.gikbn3    '一般区分３
+        gskbn1 = pm.gskbn1    'システム区分１
+        gskbn2 = pm.gskbn2    'システム区分２
+        gskbn3 = pm.gskbn3    'システム区分３
 
         ' This builds a fixed-width check key: year (4), processing month yyyyMM (6), prefecture
         ' d2, insurer d3 and data division d2, 17 characters in all. For example, prefecture 1,
