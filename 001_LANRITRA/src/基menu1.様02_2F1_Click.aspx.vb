@@ -70,7 +70,7 @@ Partial Public Class 基menu1
         If 処理5.Checked = True Then CSVFILE_NAME_SET(Mn.複保F, "K22F1", "様式第２－２号附表（その１）", "基様2-2附(1).csv")
         ' The file name takes the four-digit calendar year of gﾈﾝﾄﾞ. For example, a date in 2023
         ' gives PDF/K020201F_2023.pdf, so one file is looked up per year.
-        If 処理6.Checked = True Then Window_Open("PDF/K020201F_" & CType(gﾈﾝﾄﾞ, Date).ToString("yyyy") & ".pdf", "計算式表示")
+        If 処理6.Checked = True Then Window_Open("PDF/K020201F_" & gﾈﾝﾄﾞ.ToString("yyyy") & ".pdf", "計算式表示")
         ' This skips the label, which is reached only from the locked, no-data exit.
         Return
 Lbl_Return:
@@ -112,7 +112,7 @@ Lbl_Return:
             Prs_状況Set()
         End If
         If 処理5.Checked = True Then CSVFILE_NAME_SET(Mn.複保F, "K22F1Z", "様式第２－２号附表（その１）続き", "基様2-2附(1)続.csv")
-        If 処理6.Checked = True Then Window_Open("PDF/K020201FN_" & CType(gﾈﾝﾄﾞ, Date).ToString("yyyy") & ".pdf", "計算式表示")
+        If 処理6.Checked = True Then Window_Open("PDF/K020201FN_" & gﾈﾝﾄﾞ.ToString("yyyy") & ".pdf", "計算式表示")
         Return
 Lbl_Return:
 
@@ -150,7 +150,7 @@ Lbl_Return:
             Prs_状況Set()
         End If
         If 処理5.Checked = True Then CSVFILE_NAME_SET(Mn.複保F, "K22F3", "様式第２－２号附表（その３）", "基様2-2附(3).csv")
-        If 処理6.Checked = True Then Window_Open("PDF/K020203F_" & CType(gﾈﾝﾄﾞ, Date).ToString("yyyy") & ".pdf", "計算式表示")
+        If 処理6.Checked = True Then Window_Open("PDF/K020203F_" & gﾈﾝﾄﾞ.ToString("yyyy") & ".pdf", "計算式表示")
         Return
 Lbl_Return:
 
@@ -189,7 +189,7 @@ Lbl_Return:
             Prs_状況Set()
         End If
         If 処理5.Checked = True Then CSVFILE_NAME_SET(Mn.複保F, "K22F3Z", "様式第２－２号附表（その３）続き", "基様2-2附(3)続.csv")
-        If 処理6.Checked = True Then Window_Open("PDF/K020203FN_" & CType(gﾈﾝﾄﾞ, Date).ToString("yyyy") & ".pdf", "計算式表示")
+        If 処理6.Checked = True Then Window_Open("PDF/K020203FN_" & gﾈﾝﾄﾞ.ToString("yyyy") & ".pdf", "計算式表示")
         Return
 Lbl_Return:
 
@@ -228,7 +228,7 @@ Lbl_Return:
             Prs_状況Set()
         End If
         If 処理5.Checked = True Then CSVFILE_NAME_SET(Mn.複保F, "K22F4", "様式第２－２号附表（その４）", "基様2-2附(4).csv")
-        If 処理6.Checked = True Then Window_Open("PDF/K020204F_" & CType(gﾈﾝﾄﾞ, Date).ToString("yyyy") & ".pdf", "計算式表示")
+        If 処理6.Checked = True Then Window_Open("PDF/K020204F_" & gﾈﾝﾄﾞ.ToString("yyyy") & ".pdf", "計算式表示")
         Return
 Lbl_Return:
 
@@ -268,7 +268,7 @@ Lbl_Return:
             Prs_状況Set()
         End If
         If 処理5.Checked = True Then CSVFILE_NAME_SET(Mn.複保F, "K22F4Z", "様式第２－２号附表（その４）続き", "基様2-2附(4)続.csv")
-        If 処理6.Checked = True Then Window_Open("PDF/K020204FN_" & CType(gﾈﾝﾄﾞ, Date).ToString("yyyy") & ".pdf", "計算式表示")
+        If 処理6.Checked = True Then Window_Open("PDF/K020204FN_" & gﾈﾝﾄﾞ.ToString("yyyy") & ".pdf", "計算式表示")
         Return
 Lbl_Return:
 
@@ -308,7 +308,7 @@ Lbl_Return:
             Prs_状況Set()
         End If
         If 処理5.Checked = True Then CSVFILE_NAME_SET(Mn.複保F, "K23F2", "様式第２－３号附表（その２）", "基様2-3附(2).csv")
-        If 処理6.Checked = True Then Window_Open("PDF/K020302F_" & CType(gﾈﾝﾄﾞ, Date).ToString("yyyy") & ".pdf", "計算式表示")
+        If 処理6.Checked = True Then Window_Open("PDF/K020302F_" & gﾈﾝﾄﾞ.ToString("yyyy") & ".pdf", "計算式表示")
         Return
 Lbl_Return:
 
@@ -349,7 +349,7 @@ Lbl_Return:
             Prs_状況Set()
         End If
         If 処理5.Checked = True Then CSVFILE_NAME_SET(Mn.複保F, "K23F2Z", "様式第２－３号附表（その２）続き", "基様2-3附(2)続.csv")
-        If 処理6.Checked = True Then Window_Open("PDF/K020302FN_" & CType(gﾈﾝﾄﾞ, Date).ToString("yyyy") & ".pdf", "計算式表示")
+        If 処理6.Checked = True Then Window_Open("PDF/K020302FN_" & gﾈﾝﾄﾞ.ToString("yyyy") & ".pdf", "計算式表示")
         Return
 Lbl_Return:
 
@@ -391,7 +391,7 @@ Lbl_Return:
             Prs_状況Set()
         End If
         If 処理5.Checked = True Then CSVFILE_NAME_SET(Mn.複保F, "K23F1", "様式第２－３号附表（その１）", "基様2-3附(1).csv")
-        If 処理6.Checked = True Then Window_Open("PDF/K020301F_" & CType(gﾈﾝﾄﾞ, Date).ToString("yyyy") & ".pdf", "計算式表示")
+        If 処理6.Checked = True Then Window_Open("PDF/K020301F_" & gﾈﾝﾄﾞ.ToString("yyyy") & ".pdf", "計算式表示")
         Return
 Lbl_Return:
 
@@ -430,7 +430,7 @@ Lbl_Return:
             Prs_状況Set()
         End If
         If 処理5.Checked = True Then CSVFILE_NAME_SET(Mn.複保F, "K23F1Z", "様式第２－３号附表（その１）続き", "基様2-3附(1)続.csv")
-        If 処理6.Checked = True Then Window_Open("PDF/K020301FN_" & CType(gﾈﾝﾄﾞ, Date).ToString("yyyy") & ".pdf", "計算式表示")
+        If 処理6.Checked = True Then Window_Open("PDF/K020301FN_" & gﾈﾝﾄﾞ.ToString("yyyy") & ".pdf", "計算式表示")
         Return
 Lbl_Return:
 
@@ -468,7 +468,7 @@ Lbl_Return:
             Prs_状況Set()
         End If
         If 処理5.Checked = True Then CSVFILE_NAME_SET(Mn.複保F, "K23F3", "様式第２－３号附表（その３）", "基様2-3附(3).csv")
-        If 処理6.Checked = True Then Window_Open("PDF/K020303F_" & CType(gﾈﾝﾄﾞ, Date).ToString("yyyy") & ".pdf", "計算式表示")
+        If 処理6.Checked = True Then Window_Open("PDF/K020303F_" & gﾈﾝﾄﾞ.ToString("yyyy") & ".pdf", "計算式表示")
         Return
 Lbl_Return:
 
