@@ -217,7 +217,7 @@ Public Class 基022F3印
         rtn = rtn & ", gm3.GENGO as gm3_GENGO"
         rtn = rtn & ", gm3.SDATE as gm3_SDATE"
         ' The start month is passed as text so the report can print it.
-        rtn = rtn & ",'" & CDate(dt) & "' as stuki"
+        rtn = rtn & ",'" & dt & "' as stuki"
         rtn = rtn & " from 様式22HF3 as tb1"
         rtn = rtn & " inner join 様式22HF32 as tb2 on tb1.年度 =  tb2.年度 and tb1.都道府県番号 =  tb2.都道府県番号 and tb1.保険者番号 =  tb2.保険者番号"
         rtn = rtn & " left join 保険者マスタ as hm1 on hm1.TCD = tb1.都道府県番号 and  hm1.HCD = tb1.保険者番号"

@@ -373,7 +373,7 @@ Public Class 基024F1印
         Dim s_date As Date = CDate(IIf((gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ >= 1 And gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ <= 299) Or gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ = 0 Or gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ = 999, DateAdd("m", -3, gﾈﾝｹﾞﾂ), DateAdd("m", -2, gﾈﾝｹﾞﾂ)))
         ' The stuki literal is written in the thread's culture date format, not the yyyyMMdd form
         ' that the GENGO joins use.
-        wstr = wstr & ",'" & CDate(s_date) & "' as stuki"
+        wstr = wstr & ",'" & s_date & "' as stuki"
 
         ' These are inner joins, so an insurer appears only when all three form tables hold a row
         ' for the same year, prefecture and insurer.
