@@ -92,7 +92,7 @@ Partial Public Class 基FMENU2
             End If
 
             arrfiles_idx = arrfiles_idx + 1
-            ReDim Preserve arrFiles(CInt(arrfiles_idx))
+            ReDim Preserve arrFiles(arrfiles_idx)
             arrFiles(arrfiles_idx) = Me.upNAME.Value
 
             If arrfiles_idx > -1 Then
