@@ -228,11 +228,11 @@ Public Class 基021印
         ' In VB, And binds tighter than Or. Insurer numbers 1–299, 0 or 999 go back three months;
         ' all others go back two. For example, with gﾈﾝｹﾞﾂ 2024-05-01, insurer 100 gives
         ' 2024-02-01 and insurer 300 gives 2024-03-01.
-        Dim aa As Date = CDate(IIf(gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ >= 1 And gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ <= 299 Or gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ = 0 Or gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ = 999, (DateAdd("m", -3, gﾈﾝｹﾞﾂ)), (DateAdd("m", -2, gﾈﾝｹﾞﾂ))))
+        Dim s_date As Date = CDate(IIf(gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ >= 1 And gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ <= 299 Or gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ = 0 Or gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ = 999, (DateAdd("m", -3, gﾈﾝｹﾞﾂ)), (DateAdd("m", -2, gﾈﾝｹﾞﾂ))))
 
         ' An implicit Date-to-String conversion uses the current culture's format, so the text in
         ' stuki depends on the server culture.
-        Sql = Sql & ",'" & aa & "' as stuki"
+        Sql = Sql & ",'" & s_date & "' as stuki"
 
         Sql = Sql & " from 様式2H as tb1"
         Sql = Sql & " left join 保険者マスタ as hm1 on hm1.TCD = tb1.都道府県番号 and  hm1.HCD = tb1.保険者番号"
@@ -246,7 +246,7 @@ Public Class 基021印
         ' rows are duplicated.
         Sql = Sql & " left join GENGO as gm1 on gm1.SDATE <= '" & gﾈﾝﾄﾞ.ToString("yyyyMMdd") & "' AND gm1.EDATE >= '" & gﾈﾝﾄﾞ.ToString("yyyyMMdd") & "'"
         Sql = Sql & " left join GENGO as gm2 on gm2.SDATE <= '" & gﾈﾝｹﾞﾂ.ToString("yyyyMMdd") & "' AND gm2.EDATE >= '" & gﾈﾝｹﾞﾂ.ToString("yyyyMMdd") & "'"
-        Sql = Sql & " left join GENGO as gm3 on gm3.SDATE <= '" & aa.ToString("yyyyMMdd") & "' AND gm3.EDATE >= '" & aa.ToString("yyyyMMdd") & "'"
+        Sql = Sql & " left join GENGO as gm3 on gm3.SDATE <= '" & s_date.ToString("yyyyMMdd") & "' AND gm3.EDATE >= '" & s_date.ToString("yyyyMMdd") & "'"
         ' gﾈﾝﾄﾞ is also turned into text with the culture default here, not yyyyMMdd. 年度 and NENDO
         ' must be stored in that same text form. When gikbn1 is 0, only the session insurer is
         ' selected. When it is 1, every insurer in the prefecture with SEL = 1 is selected. Any

@@ -201,11 +201,11 @@ Public Class 基022F3続印
         WW_SQL &= ", gm3.SDATE as gm3_SDATE"
 
         '前々月15日
-        Dim MM15 As Date = IIf(gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ >= 1 And gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ <= 299 Or gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ = 0 Or gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ = 999, DateAdd("m", -3, gﾈﾝｹﾞﾂ), DateAdd("m", -2, gﾈﾝｹﾞﾂ))
-        ' MM15 is three months before gﾈﾝｹﾞﾂ for insurer numbers 0, 1 to 299 and 999, and two
+        Dim s_date As Date = IIf(gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ >= 1 And gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ <= 299 Or gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ = 0 Or gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ = 999, DateAdd("m", -3, gﾈﾝｹﾞﾂ), DateAdd("m", -2, gﾈﾝｹﾞﾂ))
+        ' s_date is three months before gﾈﾝｹﾞﾂ for insurer numbers 0, 1 to 299 and 999, and two
         ' months before for any other number. For example, 2020-06-01 with insurer 150 gives
         ' 2020-03-01. It is written as a literal with the default Date-to-String conversion.
-        WW_SQL &= ",'" & MM15 & "' as stuki"
+        WW_SQL &= ",'" & s_date & "' as stuki"
 
 
         WW_SQL &= " from 様式22HF3N as tb1"
@@ -222,7 +222,7 @@ Public Class 基022F3続印
         ' dates. If no era covers the date, the gm columns are null.
         WW_SQL &= " left join GENGO as gm1 on gm1.SDATE <= '" & gﾈﾝﾄﾞ.ToString("yyyyMMdd") & "' AND gm1.EDATE >= '" & gﾈﾝﾄﾞ.ToString("yyyyMMdd") & "'"
         WW_SQL &= " left join GENGO as gm2 on gm2.SDATE <= '" & gﾈﾝｹﾞﾂ.ToString("yyyyMMdd") & "' AND gm2.EDATE >= '" & gﾈﾝｹﾞﾂ.ToString("yyyyMMdd") & "'"
-        WW_SQL &= " left join GENGO as gm3 on gm3.SDATE <= '" & MM15.ToString("yyyyMMdd") & "' AND gm3.EDATE >= '" & MM15.ToString("yyyyMMdd") & "'"
+        WW_SQL &= " left join GENGO as gm3 on gm3.SDATE <= '" & s_date.ToString("yyyyMMdd") & "' AND gm3.EDATE >= '" & s_date.ToString("yyyyMMdd") & "'"
 
         ' gikbn1 = 0 selects the single session insurer, and gikbn1 = 1 selects every insurer
         ' whose master SEL is 1. Any other value matches no rows. Each insurer must also have

@@ -134,7 +134,7 @@ Public Class 基024F1続印
     '-----------------------------------------------------------
     Private Function Sql_Select_Set() As String
         Dim sSql As String
-        Dim logic As Date
+        Dim s_date As Date
         ' SQL文
         sSql = ""
 
@@ -443,10 +443,10 @@ Public Class 基024F1続印
         ' and every other number steps back two. For example, a 年月 in June gives March for the
         ' first group and April for the rest. IIf evaluates both DateAdd calls whichever branch is
         ' chosen.
-        logic = CDate(IIf(gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ >= 1 And gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ <= 299 Or gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ = 0 Or gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ = 999, DateAdd("m", -3, gﾈﾝｹﾞﾂ), DateAdd("m", -2, gﾈﾝｹﾞﾂ)))
+        s_date = CDate(IIf(gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ >= 1 And gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ <= 299 Or gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ = 0 Or gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ = 999, DateAdd("m", -3, gﾈﾝｹﾞﾂ), DateAdd("m", -2, gﾈﾝｹﾞﾂ)))
         ' The date is written with the default Date-to-string conversion, so the text of stuki
         ' follows the server's current culture, not a fixed pattern.
-        sSql += ",'" & logic & "' as stuki"
+        sSql += ",'" & s_date & "' as stuki"
 
         ' The inner joins require a row in all three form tables for the same year, prefecture and
         ' insurer. Missing any one of them drops the insurer from the report.
@@ -470,7 +470,7 @@ Public Class 基024F1続印
         ' 和暦元号マスタ（年月）
         sSql += " left join GENGO as gm2 on gm2.SDATE <= '" & gﾈﾝｹﾞﾂ.ToString("yyyyMMdd") & "' AND gm2.EDATE >= '" & gﾈﾝｹﾞﾂ.ToString("yyyyMMdd") & "'"
         ' 和暦元号マスタ（前のstuki）
-        sSql += " left join GENGO as gm3 on gm3.SDATE <= '" & logic.ToString("yyyyMMdd") & "' AND gm3.EDATE >= '" & logic.ToString("yyyyMMdd") & "'"
+        sSql += " left join GENGO as gm3 on gm3.SDATE <= '" & s_date.ToString("yyyyMMdd") & "' AND gm3.EDATE >= '" & s_date.ToString("yyyyMMdd") & "'"
 
         ' 年度 is compared as the default string form of a Date, so the match depends on that text
         ' being read back as the stored year value.
