@@ -479,14 +479,14 @@ Partial Public Class 基021F1続画
         Dim SqlCmd As String = ""
         Dim Ret As Boolean = False
         Dim strMethodNme As String
-        Dim noe As DateTime = Date.Now()
+        Dim dtNow As DateTime = Date.Now()
 
         strMethodNme = System.Reflection.MethodBase.GetCurrentMethod().Name
         ' The stamp is "yyyy/MM/dd HH:mm:ss" (19 characters) plus the millisecond, which is not
         ' zero-padded. Keeping 20 characters leaves only its first digit: 456 ms gives "4", and
         ' both 7 ms and 700 ms give "7". The millisecond always adds at least one digit, so
         ' Substring never runs short.
-        gupdchk(0) = noe.ToString("yyyy/MM/dd HH:mm:ss") & noe.Millisecond
+        gupdchk(0) = dtNow.ToString("yyyy/MM/dd HH:mm:ss") & dtNow.Millisecond
         gupdchk(0) = gupdchk(0).Substring(0, 20)
 
         Try
