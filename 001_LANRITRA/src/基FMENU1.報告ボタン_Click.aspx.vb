@@ -14,7 +14,7 @@ Partial Public Class 基FMENU1
         Dim CL As New ClsCommon
         Dim FPD As New FPDCLASSck
         Dim wSysDate As String = System.DateTime.Now.ToString("yyyy/MM/dd")
-        Dim bmitu As Boolean = False
+        Dim FLG_FPD As Boolean = False
 
         If FileUp市.FileName.Length = 0 Then
             MSG_STR.Value = "報告ファイルを選択して下さい。"
@@ -61,7 +61,7 @@ Partial Public Class 基FMENU1
         Dim UpPath As String = System.Configuration.ConfigurationManager.AppSettings("UpPath")
         Try
             FPD.Open()
-            bmitu = True
+            FLG_FPD = True
             wrk2 = "/" & FileUp市.FileName
             FileUp市.PostedFile.SaveAs((UpPath & wrk2))
             MSG_STR.Value = "県への報告を行いました。"
@@ -81,7 +81,7 @@ Partial Public Class 基FMENU1
             MSG_STR.Value = "県への報告に失敗しました。"
             MSG_KBN.Value = "1"
         Finally
-            If bmitu Then
+            If FLG_FPD Then
                 FPD.Close()
 
             End If
