@@ -168,9 +168,9 @@ Partial Public Class 基FMENU2
 
                         For i As Integer = 0 To arrfiles_idx
                             'UPファイルの移動＆削除
-                            file = arrFiles(CInt(i))
-                            System.IO.File.Copy(PATH_SAV & "\" & file.ToString, 保存パス & "\" & file.ToString, True)
-                            System.IO.File.Delete(System.IO.Path.Combine(PATH_SAV, file.ToString))
+                            file = arrFiles(i)
+                            System.IO.File.Copy(PATH_SAV & "\" & file, 保存パス & "\" & file, True)
+                            System.IO.File.Delete(System.IO.Path.Combine(PATH_SAV, file))
                         Next i
 
                         If Obln仮トラン = True Then
