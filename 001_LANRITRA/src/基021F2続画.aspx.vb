@@ -423,7 +423,7 @@ Partial Public Class 基021F2続画
         ' A non-numeric value is replaced by 0, and checking goes on through all fields. Only the
         ' first failing field receives focus.
         If Not IsNumeric(H05601.Text) Then
-            H05601.Text = CStr(0)
+            H05601.Text = "0"
             If errFlag = False Then
                 errFlag = True
                 errObj = H05601
@@ -434,7 +434,7 @@ Partial Public Class 基021F2続画
 
         H05701.Text = StrConv(H05701.Text, VbStrConv.Narrow)
         If Not IsNumeric(H05701.Text) Then
-            H05701.Text = CStr(0)
+            H05701.Text = "0"
             If errFlag = False Then
                 errFlag = True
                 errObj = H05701
@@ -445,7 +445,7 @@ Partial Public Class 基021F2続画
 
         H05801.Text = StrConv(H05801.Text, VbStrConv.Narrow)
         If Not IsNumeric(H05801.Text) Then
-            H05801.Text = CStr(0)
+            H05801.Text = "0"
             If errFlag = False Then
                 errFlag = True
                 errObj = H05801
@@ -456,7 +456,7 @@ Partial Public Class 基021F2続画
 
         H05901.Text = StrConv(H05901.Text, VbStrConv.Narrow)
         If Not IsNumeric(H05901.Text) Then
-            H05901.Text = CStr(0)
+            H05901.Text = "0"
             If errFlag = False Then
                 errFlag = True
                 errObj = H05901
@@ -467,7 +467,7 @@ Partial Public Class 基021F2続画
 
         H06001.Text = StrConv(H06001.Text, VbStrConv.Narrow)
         If Not IsNumeric(H06001.Text) Then
-            H06001.Text = CStr(0)
+            H06001.Text = "0"
             If errFlag = False Then
                 errFlag = True
                 errObj = H06001
@@ -480,7 +480,7 @@ Partial Public Class 基021F2続画
 
         H05602.Text = StrConv(H05602.Text, VbStrConv.Narrow)
         If Not IsNumeric(H05602.Text) Then
-            H05602.Text = CStr(0)
+            H05602.Text = "0"
             If errFlag = False Then
                 errFlag = True
                 errObj = H05602
@@ -491,7 +491,7 @@ Partial Public Class 基021F2続画
 
         H05702.Text = StrConv(H05702.Text, VbStrConv.Narrow)
         If Not IsNumeric(H05702.Text) Then
-            H05702.Text = CStr(0)
+            H05702.Text = "0"
             If errFlag = False Then
                 errFlag = True
                 errObj = H05702
@@ -502,7 +502,7 @@ Partial Public Class 基021F2続画
 
         H05802.Text = StrConv(H05802.Text, VbStrConv.Narrow)
         If Not IsNumeric(H05802.Text) Then
-            H05802.Text = CStr(0)
+            H05802.Text = "0"
             If errFlag = False Then
                 errFlag = True
                 errObj = H05802
@@ -513,7 +513,7 @@ Partial Public Class 基021F2続画
 
         H05902.Text = StrConv(H05902.Text, VbStrConv.Narrow)
         If Not IsNumeric(H05902.Text) Then
-            H05902.Text = CStr(0)
+            H05902.Text = "0"
             If errFlag = False Then
                 errFlag = True
                 errObj = H05902
@@ -524,7 +524,7 @@ Partial Public Class 基021F2続画
 
         H06002.Text = StrConv(H06002.Text, VbStrConv.Narrow)
         If Not IsNumeric(H06002.Text) Then
-            H06002.Text = CStr(0)
+            H06002.Text = "0"
             If errFlag = False Then
                 errFlag = True
                 errObj = H06002
@@ -537,7 +537,7 @@ Partial Public Class 基021F2続画
 
         H05603.Text = StrConv(H05603.Text, VbStrConv.Narrow)
         If Not IsNumeric(H05603.Text) Then
-            H05603.Text = CStr(0)
+            H05603.Text = "0"
             If errFlag = False Then
                 errFlag = True
                 errObj = H05603
@@ -548,7 +548,7 @@ Partial Public Class 基021F2続画
 
         H05703.Text = StrConv(H05703.Text, VbStrConv.Narrow)
         If Not IsNumeric(H05703.Text) Then
-            H05703.Text = CStr(0)
+            H05703.Text = "0"
             If errFlag = False Then
                 errFlag = True
                 errObj = H05703
@@ -559,7 +559,7 @@ Partial Public Class 基021F2続画
 
         H05803.Text = StrConv(H05803.Text, VbStrConv.Narrow)
         If Not IsNumeric(H05803.Text) Then
-            H05803.Text = CStr(0)
+            H05803.Text = "0"
             If errFlag = False Then
                 errFlag = True
                 errObj = H05803
@@ -570,7 +570,7 @@ Partial Public Class 基021F2続画
 
         H05903.Text = StrConv(H05903.Text, VbStrConv.Narrow)
         If Not IsNumeric(H05903.Text) Then
-            H05903.Text = CStr(0)
+            H05903.Text = "0"
             If errFlag = False Then
                 errFlag = True
                 errObj = H05903
@@ -581,7 +581,7 @@ Partial Public Class 基021F2続画
 
         H06003.Text = StrConv(H06003.Text, VbStrConv.Narrow)
         If Not IsNumeric(H06003.Text) Then
-            H06003.Text = CStr(0)
+            H06003.Text = "0"
             If errFlag = False Then
                 errFlag = True
                 errObj = H06003
@@ -594,7 +594,7 @@ Partial Public Class 基021F2続画
 
         H05604.Text = StrConv(H05604.Text, VbStrConv.Narrow)
         If Not IsNumeric(H05604.Text) Then
-            H05604.Text = CStr(0)
+            H05604.Text = "0"
             If errFlag = False Then
                 errFlag = True
                 errObj = H05604
@@ -605,7 +605,7 @@ Partial Public Class 基021F2続画
 
         H05704.Text = StrConv(H05704.Text, VbStrConv.Narrow)
         If Not IsNumeric(H05704.Text) Then
-            H05704.Text = CStr(0)
+            H05704.Text = "0"
             If errFlag = False Then
                 errFlag = True
                 errObj = H05704
@@ -616,7 +616,7 @@ Partial Public Class 基021F2続画
 
         H05804.Text = StrConv(H05804.Text, VbStrConv.Narrow)
         If Not IsNumeric(H05804.Text) Then
-            H05804.Text = CStr(0)
+            H05804.Text = "0"
             If errFlag = False Then
                 errFlag = True
                 errObj = H05804
@@ -627,7 +627,7 @@ Partial Public Class 基021F2続画
 
         H05904.Text = StrConv(H05904.Text, VbStrConv.Narrow)
         If Not IsNumeric(H05904.Text) Then
-            H05904.Text = CStr(0)
+            H05904.Text = "0"
             If errFlag = False Then
                 errFlag = True
                 errObj = H05904
@@ -638,7 +638,7 @@ Partial Public Class 基021F2続画
 
         H06004.Text = StrConv(H06004.Text, VbStrConv.Narrow)
         If Not IsNumeric(H06004.Text) Then
-            H06004.Text = CStr(0)
+            H06004.Text = "0"
             If errFlag = False Then
                 errFlag = True
                 errObj = H06004

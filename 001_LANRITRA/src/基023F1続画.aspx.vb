@@ -32,7 +32,7 @@ Partial Public Class 基023F1続画
         If Not IsNumeric(H01101.Text) Then
             ' A rejected entry is overwritten with "0" rather than kept. After the warning the
             ' user sees 0 in that field, not what was typed.
-            H01101.Text = CStr(0)
+            H01101.Text = "0"
             ' Every field is still checked after a failure, and later bad fields are reset to 0
             ' too. Only the first one is remembered for the focus.
             If Not have_error Then
@@ -51,7 +51,7 @@ Partial Public Class 基023F1続画
 
         H01201.Text = StrConv(H01201.Text, VbStrConv.Narrow)
         If Not IsNumeric(H01201.Text) Then
-            H01201.Text = CStr(0)
+            H01201.Text = "0"
             If Not have_error Then
                 have_error = True
                 first_error = H01201
@@ -63,7 +63,7 @@ Partial Public Class 基023F1続画
 
         H01301.Text = StrConv(H01301.Text, VbStrConv.Narrow)
         If Not IsNumeric(H01301.Text) Then
-            H01301.Text = CStr(0)
+            H01301.Text = "0"
             If Not have_error Then
                 have_error = True
                 first_error = H01301
@@ -75,7 +75,7 @@ Partial Public Class 基023F1続画
 
         H01401.Text = StrConv(H01401.Text, VbStrConv.Narrow)
         If Not IsNumeric(H01401.Text) Then
-            H01401.Text = CStr(0)
+            H01401.Text = "0"
             If Not have_error Then
                 have_error = True
                 first_error = H01401
@@ -87,7 +87,7 @@ Partial Public Class 基023F1続画
 
         H01501.Text = StrConv(H01501.Text, VbStrConv.Narrow)
         If Not IsNumeric(H01501.Text) Then
-            H01501.Text = CStr(0)
+            H01501.Text = "0"
             If Not have_error Then
                 have_error = True
                 first_error = H01501
@@ -98,7 +98,7 @@ Partial Public Class 基023F1続画
 
         H01701.Text = StrConv(H01701.Text, VbStrConv.Narrow)
         If Not IsNumeric(H01701.Text) Then
-            H01701.Text = CStr(0)
+            H01701.Text = "0"
             If Not have_error Then
                 have_error = True
                 first_error = H01701
@@ -109,7 +109,7 @@ Partial Public Class 基023F1続画
 
         H01801.Text = StrConv(H01801.Text, VbStrConv.Narrow)
         If Not IsNumeric(H01801.Text) Then
-            H01801.Text = CStr(0)
+            H01801.Text = "0"
             If Not have_error Then
                 have_error = True
                 first_error = H01801
@@ -120,7 +120,7 @@ Partial Public Class 基023F1続画
 
         H01901.Text = StrConv(H01901.Text, VbStrConv.Narrow)
         If Not IsNumeric(H01901.Text) Then
-            H01901.Text = CStr(0)
+            H01901.Text = "0"
             If Not have_error Then
                 have_error = True
                 first_error = H01901
@@ -131,7 +131,7 @@ Partial Public Class 基023F1続画
 
         H04101.Text = StrConv(H04101.Text, VbStrConv.Narrow)
         If Not IsNumeric(H04101.Text) Then
-            H04101.Text = CStr(0)
+            H04101.Text = "0"
             If Not have_error Then
                 have_error = True
                 first_error = H04101
@@ -145,7 +145,7 @@ Partial Public Class 基023F1続画
 
         H05301.Text = StrConv(H05301.Text, VbStrConv.Narrow)
         If Not IsNumeric(H05301.Text) Then
-            H05301.Text = CStr(0)
+            H05301.Text = "0"
             If Not have_error Then
                 have_error = True
                 first_error = H05301
@@ -156,7 +156,7 @@ Partial Public Class 基023F1続画
 
         H05401.Text = StrConv(H05401.Text, VbStrConv.Narrow)
         If Not IsNumeric(H05401.Text) Then
-            H05401.Text = CStr(0)
+            H05401.Text = "0"
             If Not have_error Then
                 have_error = True
                 first_error = H05401
@@ -167,7 +167,7 @@ Partial Public Class 基023F1続画
 
         H05501.Text = StrConv(H05501.Text, VbStrConv.Narrow)
         If Not IsNumeric(H05501.Text) Then
-            H05501.Text = CStr(0)
+            H05501.Text = "0"
             If Not have_error Then
                 have_error = True
                 first_error = H05501
@@ -178,7 +178,7 @@ Partial Public Class 基023F1続画
 
         H05701.Text = StrConv(H05701.Text, VbStrConv.Narrow)
         If Not IsNumeric(H05701.Text) Then
-            H05701.Text = CStr(0)
+            H05701.Text = "0"
             If Not have_error Then
                 have_error = True
                 first_error = H05701
@@ -189,7 +189,7 @@ Partial Public Class 基023F1続画
 
         H05801.Text = StrConv(H05801.Text, VbStrConv.Narrow)
         If Not IsNumeric(H05801.Text) Then
-            H05801.Text = CStr(0)
+            H05801.Text = "0"
             If Not have_error Then
                 have_error = True
                 first_error = H05801
@@ -200,7 +200,7 @@ Partial Public Class 基023F1続画
 
         H05901.Text = StrConv(H05901.Text, VbStrConv.Narrow)
         If Not IsNumeric(H05901.Text) Then
-            H05901.Text = CStr(0)
+            H05901.Text = "0"
             If Not have_error Then
                 have_error = True
                 first_error = H05901
@@ -214,7 +214,7 @@ Partial Public Class 基023F1続画
         ' column had no errors.
         H01102.Text = StrConv(H01102.Text, VbStrConv.Narrow)
         If Not IsNumeric(H01102.Text) Then
-            H01102.Text = CStr(0)
+            H01102.Text = "0"
             If Not have_error Then
                 have_error = True
                 first_error = H01102
@@ -226,7 +226,7 @@ Partial Public Class 基023F1続画
 
         H01202.Text = StrConv(H01202.Text, VbStrConv.Narrow)
         If Not IsNumeric(H01202.Text) Then
-            H01202.Text = CStr(0)
+            H01202.Text = "0"
             If Not have_error Then
                 have_error = True
                 first_error = H01202
@@ -238,7 +238,7 @@ Partial Public Class 基023F1続画
 
         H01302.Text = StrConv(H01302.Text, VbStrConv.Narrow)
         If Not IsNumeric(H01302.Text) Then
-            H01302.Text = CStr(0)
+            H01302.Text = "0"
             If Not have_error Then
                 have_error = True
                 first_error = H01302
@@ -250,7 +250,7 @@ Partial Public Class 基023F1続画
 
         H01402.Text = StrConv(H01402.Text, VbStrConv.Narrow)
         If Not IsNumeric(H01402.Text) Then
-            H01402.Text = CStr(0)
+            H01402.Text = "0"
             If Not have_error Then
                 have_error = True
                 first_error = H01402
@@ -262,7 +262,7 @@ Partial Public Class 基023F1続画
 
         H01502.Text = StrConv(H01502.Text, VbStrConv.Narrow)
         If Not IsNumeric(H01502.Text) Then
-            H01502.Text = CStr(0)
+            H01502.Text = "0"
             If Not have_error Then
                 have_error = True
                 first_error = H01502
@@ -273,7 +273,7 @@ Partial Public Class 基023F1続画
 
         H01702.Text = StrConv(H01702.Text, VbStrConv.Narrow)
         If Not IsNumeric(H01702.Text) Then
-            H01702.Text = CStr(0)
+            H01702.Text = "0"
             If Not have_error Then
                 have_error = True
                 first_error = H01702
@@ -284,7 +284,7 @@ Partial Public Class 基023F1続画
 
         H01802.Text = StrConv(H01802.Text, VbStrConv.Narrow)
         If Not IsNumeric(H01802.Text) Then
-            H01802.Text = CStr(0)
+            H01802.Text = "0"
             If Not have_error Then
                 have_error = True
                 first_error = H01802
@@ -295,7 +295,7 @@ Partial Public Class 基023F1続画
 
         H01902.Text = StrConv(H01902.Text, VbStrConv.Narrow)
         If Not IsNumeric(H01902.Text) Then
-            H01902.Text = CStr(0)
+            H01902.Text = "0"
             If Not have_error Then
                 have_error = True
                 first_error = H01902
@@ -306,7 +306,7 @@ Partial Public Class 基023F1続画
 
         H04102.Text = StrConv(H04102.Text, VbStrConv.Narrow)
         If Not IsNumeric(H04102.Text) Then
-            H04102.Text = CStr(0)
+            H04102.Text = "0"
             If Not have_error Then
                 have_error = True
                 first_error = H04102
@@ -317,7 +317,7 @@ Partial Public Class 基023F1続画
 
         H05302.Text = StrConv(H05302.Text, VbStrConv.Narrow)
         If Not IsNumeric(H05302.Text) Then
-            H05302.Text = CStr(0)
+            H05302.Text = "0"
             If Not have_error Then
                 have_error = True
                 first_error = H05302
@@ -328,7 +328,7 @@ Partial Public Class 基023F1続画
 
         H05402.Text = StrConv(H05402.Text, VbStrConv.Narrow)
         If Not IsNumeric(H05402.Text) Then
-            H05402.Text = CStr(0)
+            H05402.Text = "0"
             If Not have_error Then
                 have_error = True
                 first_error = H05402
@@ -339,7 +339,7 @@ Partial Public Class 基023F1続画
 
         H05502.Text = StrConv(H05502.Text, VbStrConv.Narrow)
         If Not IsNumeric(H05502.Text) Then
-            H05502.Text = CStr(0)
+            H05502.Text = "0"
             If Not have_error Then
                 have_error = True
                 first_error = H05502
@@ -350,7 +350,7 @@ Partial Public Class 基023F1続画
 
         H05702.Text = StrConv(H05702.Text, VbStrConv.Narrow)
         If Not IsNumeric(H05702.Text) Then
-            H05702.Text = CStr(0)
+            H05702.Text = "0"
             If Not have_error Then
                 have_error = True
                 first_error = H05702
@@ -361,7 +361,7 @@ Partial Public Class 基023F1続画
 
         H05802.Text = StrConv(H05802.Text, VbStrConv.Narrow)
         If Not IsNumeric(H05802.Text) Then
-            H05802.Text = CStr(0)
+            H05802.Text = "0"
             If Not have_error Then
                 have_error = True
                 first_error = H05802
@@ -372,7 +372,7 @@ Partial Public Class 基023F1続画
 
         H05902.Text = StrConv(H05902.Text, VbStrConv.Narrow)
         If Not IsNumeric(H05902.Text) Then
-            H05902.Text = CStr(0)
+            H05902.Text = "0"
             If Not have_error Then
                 have_error = True
                 first_error = H05902
@@ -386,7 +386,7 @@ Partial Public Class 基023F1続画
         ' Third column, same row order. Focus reaches this column only when the first two columns
         ' were clean.
         If Not IsNumeric(H01103.Text) Then
-            H01103.Text = CStr(0)
+            H01103.Text = "0"
             If Not have_error Then
                 have_error = True
                 first_error = H01103
@@ -396,7 +396,7 @@ Partial Public Class 基023F1続画
         End If
         H01203.Text = StrConv(H01203.Text, VbStrConv.Narrow)
         If Not IsNumeric(H01203.Text) Then
-            H01203.Text = CStr(0)
+            H01203.Text = "0"
             If Not have_error Then
                 have_error = True
                 first_error = H01203
@@ -406,7 +406,7 @@ Partial Public Class 基023F1続画
         End If
         H01303.Text = StrConv(H01303.Text, VbStrConv.Narrow)
         If Not IsNumeric(H01303.Text) Then
-            H01303.Text = CStr(0)
+            H01303.Text = "0"
             If Not have_error Then
                 have_error = True
                 first_error = H01303
@@ -416,7 +416,7 @@ Partial Public Class 基023F1続画
         End If
         H01403.Text = StrConv(H01403.Text, VbStrConv.Narrow)
         If Not IsNumeric(H01403.Text) Then
-            H01403.Text = CStr(0)
+            H01403.Text = "0"
             If Not have_error Then
                 have_error = True
                 first_error = H01403
@@ -426,7 +426,7 @@ Partial Public Class 基023F1続画
         End If
         H01503.Text = StrConv(H01503.Text, VbStrConv.Narrow)
         If Not IsNumeric(H01503.Text) Then
-            H01503.Text = CStr(0)
+            H01503.Text = "0"
             If Not have_error Then
                 have_error = True
                 first_error = H01503
@@ -436,7 +436,7 @@ Partial Public Class 基023F1続画
         End If
         H01703.Text = StrConv(H01703.Text, VbStrConv.Narrow)
         If Not IsNumeric(H01703.Text) Then
-            H01703.Text = CStr(0)
+            H01703.Text = "0"
             If Not have_error Then
                 have_error = True
                 first_error = H01703
@@ -446,7 +446,7 @@ Partial Public Class 基023F1続画
         End If
         H01803.Text = StrConv(H01803.Text, VbStrConv.Narrow)
         If Not IsNumeric(H01803.Text) Then
-            H01803.Text = CStr(0)
+            H01803.Text = "0"
             If Not have_error Then
                 have_error = True
                 first_error = H01803
@@ -456,7 +456,7 @@ Partial Public Class 基023F1続画
         End If
         H01903.Text = StrConv(H01903.Text, VbStrConv.Narrow)
         If Not IsNumeric(H01903.Text) Then
-            H01903.Text = CStr(0)
+            H01903.Text = "0"
             If Not have_error Then
                 have_error = True
                 first_error = H01903
@@ -466,7 +466,7 @@ Partial Public Class 基023F1続画
         End If
         H04103.Text = StrConv(H04103.Text, VbStrConv.Narrow)
         If Not IsNumeric(H04103.Text) Then
-            H04103.Text = CStr(0)
+            H04103.Text = "0"
             If Not have_error Then
                 have_error = True
                 first_error = H04103
@@ -477,7 +477,7 @@ Partial Public Class 基023F1続画
 
         H05303.Text = StrConv(H05303.Text, VbStrConv.Narrow)
         If Not IsNumeric(H05303.Text) Then
-            H05303.Text = CStr(0)
+            H05303.Text = "0"
             If Not have_error Then
                 have_error = True
                 first_error = H05303
@@ -488,7 +488,7 @@ Partial Public Class 基023F1続画
 
         H05403.Text = StrConv(H05403.Text, VbStrConv.Narrow)
         If Not IsNumeric(H05403.Text) Then
-            H05403.Text = CStr(0)
+            H05403.Text = "0"
             If Not have_error Then
                 have_error = True
                 first_error = H05403
@@ -499,7 +499,7 @@ Partial Public Class 基023F1続画
 
         H05503.Text = StrConv(H05503.Text, VbStrConv.Narrow)
         If Not IsNumeric(H05503.Text) Then
-            H05503.Text = CStr(0)
+            H05503.Text = "0"
             If Not have_error Then
                 have_error = True
                 first_error = H05503
@@ -510,7 +510,7 @@ Partial Public Class 基023F1続画
 
         H05703.Text = StrConv(H05703.Text, VbStrConv.Narrow)
         If Not IsNumeric(H05703.Text) Then
-            H05703.Text = CStr(0)
+            H05703.Text = "0"
             If Not have_error Then
                 have_error = True
                 first_error = H05703
@@ -521,7 +521,7 @@ Partial Public Class 基023F1続画
 
         H05803.Text = StrConv(H05803.Text, VbStrConv.Narrow)
         If Not IsNumeric(H05803.Text) Then
-            H05803.Text = CStr(0)
+            H05803.Text = "0"
             If Not have_error Then
                 have_error = True
                 first_error = H05803
@@ -532,7 +532,7 @@ Partial Public Class 基023F1続画
 
         H05903.Text = StrConv(H05903.Text, VbStrConv.Narrow)
         If Not IsNumeric(H05903.Text) Then
-            H05903.Text = CStr(0)
+            H05903.Text = "0"
             If Not have_error Then
                 have_error = True
                 first_error = H05903
@@ -546,7 +546,7 @@ Partial Public Class 基023F1続画
         ' Fourth column, same row order. The "{0:0}" row is again the one exception to the
         ' separator format.
         If Not IsNumeric(H01104.Text) Then
-            H01104.Text = CStr(0)
+            H01104.Text = "0"
             If Not have_error Then
                 have_error = True
                 first_error = H01104
@@ -556,7 +556,7 @@ Partial Public Class 基023F1続画
         End If
         H01204.Text = StrConv(H01204.Text, VbStrConv.Narrow)
         If Not IsNumeric(H01204.Text) Then
-            H01204.Text = CStr(0)
+            H01204.Text = "0"
             If Not have_error Then
                 have_error = True
                 first_error = H01204
@@ -566,7 +566,7 @@ Partial Public Class 基023F1続画
         End If
         H01304.Text = StrConv(H01304.Text, VbStrConv.Narrow)
         If Not IsNumeric(H01304.Text) Then
-            H01304.Text = CStr(0)
+            H01304.Text = "0"
             If Not have_error Then
                 have_error = True
                 first_error = H01304
@@ -576,7 +576,7 @@ Partial Public Class 基023F1続画
         End If
         H01404.Text = StrConv(H01404.Text, VbStrConv.Narrow)
         If Not IsNumeric(H01404.Text) Then
-            H01404.Text = CStr(0)
+            H01404.Text = "0"
             If Not have_error Then
                 have_error = True
                 first_error = H01404
@@ -586,7 +586,7 @@ Partial Public Class 基023F1続画
         End If
         H01504.Text = StrConv(H01504.Text, VbStrConv.Narrow)
         If Not IsNumeric(H01504.Text) Then
-            H01504.Text = CStr(0)
+            H01504.Text = "0"
             If Not have_error Then
                 have_error = True
                 first_error = H01504
@@ -596,7 +596,7 @@ Partial Public Class 基023F1続画
         End If
         H01704.Text = StrConv(H01704.Text, VbStrConv.Narrow)
         If Not IsNumeric(H01704.Text) Then
-            H01704.Text = CStr(0)
+            H01704.Text = "0"
             If Not have_error Then
                 have_error = True
                 first_error = H01704
@@ -606,7 +606,7 @@ Partial Public Class 基023F1続画
         End If
         H01804.Text = StrConv(H01804.Text, VbStrConv.Narrow)
         If Not IsNumeric(H01804.Text) Then
-            H01804.Text = CStr(0)
+            H01804.Text = "0"
             If Not have_error Then
                 have_error = True
                 first_error = H01804
@@ -616,7 +616,7 @@ Partial Public Class 基023F1続画
         End If
         H01904.Text = StrConv(H01904.Text, VbStrConv.Narrow)
         If Not IsNumeric(H01904.Text) Then
-            H01904.Text = CStr(0)
+            H01904.Text = "0"
             If Not have_error Then
                 have_error = True
                 first_error = H01904
@@ -626,7 +626,7 @@ Partial Public Class 基023F1続画
         End If
         H04104.Text = StrConv(H04104.Text, VbStrConv.Narrow)
         If Not IsNumeric(H04104.Text) Then
-            H04104.Text = CStr(0)
+            H04104.Text = "0"
             If Not have_error Then
                 have_error = True
                 first_error = H04104
@@ -638,7 +638,7 @@ Partial Public Class 基023F1続画
 
         H05304.Text = StrConv(H05304.Text, VbStrConv.Narrow)
         If Not IsNumeric(H05304.Text) Then
-            H05304.Text = CStr(0)
+            H05304.Text = "0"
             If Not have_error Then
                 have_error = True
                 first_error = H05304
@@ -649,7 +649,7 @@ Partial Public Class 基023F1続画
 
         H05404.Text = StrConv(H05404.Text, VbStrConv.Narrow)
         If Not IsNumeric(H05404.Text) Then
-            H05404.Text = CStr(0)
+            H05404.Text = "0"
             If Not have_error Then
                 have_error = True
                 first_error = H05404
@@ -660,7 +660,7 @@ Partial Public Class 基023F1続画
 
         H05504.Text = StrConv(H05504.Text, VbStrConv.Narrow)
         If Not IsNumeric(H05504.Text) Then
-            H05504.Text = CStr(0)
+            H05504.Text = "0"
             If Not have_error Then
                 have_error = True
                 first_error = H05504
@@ -671,7 +671,7 @@ Partial Public Class 基023F1続画
 
         H05704.Text = StrConv(H05704.Text, VbStrConv.Narrow)
         If Not IsNumeric(H05704.Text) Then
-            H05704.Text = CStr(0)
+            H05704.Text = "0"
             If Not have_error Then
                 have_error = True
                 first_error = H05704
@@ -682,7 +682,7 @@ Partial Public Class 基023F1続画
 
         H05804.Text = StrConv(H05804.Text, VbStrConv.Narrow)
         If Not IsNumeric(H05804.Text) Then
-            H05804.Text = CStr(0)
+            H05804.Text = "0"
             If Not have_error Then
                 have_error = True
                 first_error = H05804
@@ -693,7 +693,7 @@ Partial Public Class 基023F1続画
 
         H05904.Text = StrConv(H05904.Text, VbStrConv.Narrow)
         If Not IsNumeric(H05904.Text) Then
-            H05904.Text = CStr(0)
+            H05904.Text = "0"
             If Not have_error Then
                 have_error = True
                 first_error = H05904
