@@ -660,8 +660,8 @@ Partial Public Class 基menu1
         SelStatus = False
         ' This stops at the first checked box. SEL_001 to SEL_042 must all exist as CheckBoxes
         ' that Page.FindControl can reach, because a missing one leaves Myobj1 as Nothing and
-        ' .Checked throws. The count 42 must match 選択数 and the Handles list.
-        For wSel = 1 To 42 'チェックボックスの数
+        ' .Checked throws. 選択数 must match the Handles list.
+        For wSel = 1 To 選択数 'チェックボックスの数
             Dim Myobj = Page.FindControl("SEL_" & wSel.ToString("000"))
             Dim Myobj1 As CheckBox = CType(Myobj, CheckBox)
 
