@@ -1,7 +1,7 @@
 Option Strict Off
 
 ''' <summary>
-''' 保険基盤 保険者処理進行状況（一覧）: written after 002_ELNORIX's 進行状況保未 (KHS3010). 基menu3's
+''' 保険基盤 保険者処理進行状況（一覧）: written after 002_ELNORIX's 進行状況保未. 基menu3's
 ''' 進行状況一覧 opens it; it prints each insurer's progress (調状況Ｆ, DIV 'K') with its 集計 choice as a PDF.
 ''' </summary>
 Public Class 進行状況保基
