@@ -194,11 +194,20 @@ Public Class Part001ExchangeTests
     Public Sub Import_PrefectureReadsTheInsurersArchive_AWrongNameIsRefused()
         InsurerForm()
         ' The 2-2 and 2-4 附表 are chosen too: the import makes their rows (様式22HF4, 様式24HF1) at the prefecture.
-        SiteFixture.Execute("kl001", "UPDATE 基様式選択表 SET y022f = 1, y024f = 1 WHERE " & Key & ";")
+        SiteFixture.Execute("kl001", "UPDATE 基様式選択表 SET y022f = 1, y024f = 1, y02 = 1 WHERE " & Key & ";" &
+            "DELETE FROM 様式2H WHERE " & FormKey & "; INSERT INTO 様式2H (年度, 都道府県番号, 保険者番号, h011, h012) VALUES ('2024-01-01', 13, 1, 5, 7);")
         Dim bytes As Byte()
         Dim s = CheckedInsurer()
         Export(s, "出力先2")
-        bytes = s.Bytes
+        ' 様式2H's H012 cell emptied, as a file that another system writes may leave it.
+        Dim folder = Newest("work", "OUT_13001_*")
+        Dim sjis = Encoding.GetEncoding(932)
+        File.WriteAllText(Path.Combine(folder, "CH02100"), File.ReadAllText(Path.Combine(folder, "CH02100"), sjis).Replace("2413001"",5,7,", "2413001"",5,,"), sjis)
+        File.Delete(Path.Combine(folder, Archive))
+        Using p = Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo("lha", "aq " & Archive & " " & String.Join(" ", Directory.GetFiles(folder).Select(AddressOf Path.GetFileName))) With {.WorkingDirectory = folder, .UseShellExecute = False})
+            p.WaitForExit()
+        End Using
+        bytes = File.ReadAllBytes(Path.Combine(folder, Archive))
         SiteFixture.Execute("kl000", "DELETE FROM 様式1H WHERE " & FormKey & "; DELETE FROM ﾈｯﾄﾜｰｸＦ WHERE " & Key & ";")
 
         s = PrefectureFmenu1()
@@ -215,6 +224,7 @@ Public Class Part001ExchangeTests
         Assert.EndsWith("/基FMENU1.aspx", Page(s))
         Assert.Equal("「保険基盤」データ入力処理が完了しました。", s.Value("MSG_STR"))
         Assert.Equal("一番市", SiteFixture.Scalar("kl000", "SELECT h011 FROM 様式1H WHERE " & FormKey))
+        Assert.Equal("5,0", SiteFixture.Scalar("kl000", "SELECT h011 || ',' || h012 FROM 様式2H WHERE " & FormKey))
         Assert.Equal("1", SiteFixture.Scalar("kl000", "SELECT 完了Ｆ FROM 調状況Ｆ WHERE " & Key & " AND div = 'K'"))
         Assert.False(File.Exists(RunFile("up", Archive)))
         Assert.Equal(bytes, File.ReadAllBytes(RunFile("comp", Archive)))

@@ -48,51 +48,51 @@ Partial Public Class FPDCLASSck
                         UPD_SBN = ","
                     End If
                     If 入力WK(24, i) = gNO1 Then
-                        WHERE = WHERE & UPD_SBN & "H011" & Val(gINDX).ToString("00") & " = " & 入力WK(2, i) & ""
+                        WHERE = WHERE & UPD_SBN & "H011" & Val(gINDX).ToString("00") & " = " & Val(入力WK(2, i)) & ""
                         UPD_SBN = ","
                     End If
                     If 入力WK(24, i) = gNO1 Then
-                        WHERE = WHERE & UPD_SBN & "H012" & Val(gINDX).ToString("00") & " = " & 入力WK(3, i) & ""
+                        WHERE = WHERE & UPD_SBN & "H012" & Val(gINDX).ToString("00") & " = " & Val(入力WK(3, i)) & ""
                         UPD_SBN = ","
                     End If
                     If 入力WK(24, i) = gNO1 Then
-                        WHERE = WHERE & UPD_SBN & "H013" & Val(gINDX).ToString("00") & " = " & 入力WK(4, i) & ""
+                        WHERE = WHERE & UPD_SBN & "H013" & Val(gINDX).ToString("00") & " = " & Val(入力WK(4, i)) & ""
                         UPD_SBN = ","
                     End If
                     If 入力WK(24, i) = gNO1 Then
-                        WHERE = WHERE & UPD_SBN & "H014" & Val(gINDX).ToString("00") & " = " & 入力WK(5, i) & ""
+                        WHERE = WHERE & UPD_SBN & "H014" & Val(gINDX).ToString("00") & " = " & Val(入力WK(5, i)) & ""
                         UPD_SBN = ","
                     End If
                     If 入力WK(24, i) = gNO1 Then
-                        WHERE = WHERE & UPD_SBN & "H015" & Val(gINDX).ToString("00") & " = " & 入力WK(6, i) & ""
+                        WHERE = WHERE & UPD_SBN & "H015" & Val(gINDX).ToString("00") & " = " & Val(入力WK(6, i)) & ""
                         UPD_SBN = ","
                     End If
                     If 入力WK(24, i) = gNO1 Then
-                        WHERE = WHERE & UPD_SBN & "H016" & Val(gINDX).ToString("00") & " = " & 入力WK(7, i) & ""
+                        WHERE = WHERE & UPD_SBN & "H016" & Val(gINDX).ToString("00") & " = " & Val(入力WK(7, i)) & ""
                         UPD_SBN = ","
                     End If
                     If 入力WK(24, i) = gNO1 Then
-                        WHERE = WHERE & UPD_SBN & "H017" & Val(gINDX).ToString("00") & " = " & 入力WK(8, i) & ""
+                        WHERE = WHERE & UPD_SBN & "H017" & Val(gINDX).ToString("00") & " = " & Val(入力WK(8, i)) & ""
                         UPD_SBN = ","
                     End If
                     If 入力WK(24, i) = gNO1 Then
-                        WHERE = WHERE & UPD_SBN & "H018" & Val(gINDX).ToString("00") & " = " & 入力WK(9, i) & ""
+                        WHERE = WHERE & UPD_SBN & "H018" & Val(gINDX).ToString("00") & " = " & Val(入力WK(9, i)) & ""
                         UPD_SBN = ","
                     End If
                     If 入力WK(24, i) = gNO1 Then
-                        WHERE = WHERE & UPD_SBN & "H019" & Val(gINDX).ToString("00") & " = " & 入力WK(10, i) & ""
+                        WHERE = WHERE & UPD_SBN & "H019" & Val(gINDX).ToString("00") & " = " & Val(入力WK(10, i)) & ""
                         UPD_SBN = ","
                     End If
                     If 入力WK(24, i) = gNO1 Then
-                        WHERE = WHERE & UPD_SBN & "H020" & Val(gINDX).ToString("00") & " = " & 入力WK(11, i) & ""
+                        WHERE = WHERE & UPD_SBN & "H020" & Val(gINDX).ToString("00") & " = " & Val(入力WK(11, i)) & ""
                         UPD_SBN = ","
                     End If
                     If 入力WK(24, i) = gNO1 Then
-                        WHERE = WHERE & UPD_SBN & "H022" & Val(gINDX).ToString("00") & " = " & 入力WK(12, i) & ""
+                        WHERE = WHERE & UPD_SBN & "H022" & Val(gINDX).ToString("00") & " = " & Val(入力WK(12, i)) & ""
                         UPD_SBN = ","
                     End If
                     If 入力WK(24, i) = gNO3 Then
-                        WHERE = WHERE & UPD_SBN & "H041" & Val(gINDX).ToString("00") & " = " & 入力WK(12, i) & ""
+                        WHERE = WHERE & UPD_SBN & "H041" & Val(gINDX).ToString("00") & " = " & Val(入力WK(12, i)) & ""
                         UPD_SBN = ","
                     End If
 
@@ -113,69 +113,69 @@ Partial Public Class FPDCLASSck
                     WHERE = WHERE & "   SET "
 
                     If 入力WK(24, i) = gNO2 Then
-                        WHERE = WHERE & UPD_SBN & "H023" & Val(gINDX).ToString("00") & " = " & 入力WK(4, i) & ""
+                        WHERE = WHERE & UPD_SBN & "H023" & Val(gINDX).ToString("00") & " = " & Val(入力WK(4, i)) & ""
                         UPD_SBN = ","
                     End If
                     If 入力WK(24, i) = gNO2 Then
-                        WHERE = WHERE & UPD_SBN & "H024" & Val(gINDX).ToString("00") & " = " & 入力WK(5, i) & ""
+                        WHERE = WHERE & UPD_SBN & "H024" & Val(gINDX).ToString("00") & " = " & Val(入力WK(5, i)) & ""
                         UPD_SBN = ","
                     End If
                     If 入力WK(24, i) = gNO2 Then
-                        WHERE = WHERE & UPD_SBN & "H025" & Val(gINDX).ToString("00") & " = " & 入力WK(6, i) & ""
+                        WHERE = WHERE & UPD_SBN & "H025" & Val(gINDX).ToString("00") & " = " & Val(入力WK(6, i)) & ""
                         UPD_SBN = ","
                     End If
                     If 入力WK(24, i) = gNO2 Then
-                        WHERE = WHERE & UPD_SBN & "H026" & Val(gINDX).ToString("00") & " = " & 入力WK(7, i) & ""
+                        WHERE = WHERE & UPD_SBN & "H026" & Val(gINDX).ToString("00") & " = " & Val(入力WK(7, i)) & ""
                         UPD_SBN = ","
                     End If
 
                     If 入力WK(24, i) = gNO3 Then
-                        WHERE = WHERE & UPD_SBN & "H053" & Val(gINDX).ToString("00") & " = " & 入力WK(4, i) & ""
+                        WHERE = WHERE & UPD_SBN & "H053" & Val(gINDX).ToString("00") & " = " & Val(入力WK(4, i)) & ""
                         UPD_SBN = ","
                     End If
                     If 入力WK(24, i) = gNO3 Then
-                        WHERE = WHERE & UPD_SBN & "H054" & Val(gINDX).ToString("00") & " = " & 入力WK(5, i) & ""
+                        WHERE = WHERE & UPD_SBN & "H054" & Val(gINDX).ToString("00") & " = " & Val(入力WK(5, i)) & ""
                         UPD_SBN = ","
                     End If
                     If 入力WK(24, i) = gNO3 Then
-                        WHERE = WHERE & UPD_SBN & "H055" & Val(gINDX).ToString("00") & " = " & 入力WK(6, i) & ""
+                        WHERE = WHERE & UPD_SBN & "H055" & Val(gINDX).ToString("00") & " = " & Val(入力WK(6, i)) & ""
                         UPD_SBN = ","
                     End If
                     If 入力WK(24, i) = gNO3 Then
-                        WHERE = WHERE & UPD_SBN & "H056" & Val(gINDX).ToString("00") & " = " & 入力WK(7, i) & ""
+                        WHERE = WHERE & UPD_SBN & "H056" & Val(gINDX).ToString("00") & " = " & Val(入力WK(7, i)) & ""
                         UPD_SBN = ","
                     End If
                     If 入力WK(24, i) = gNO3 Then
-                        WHERE = WHERE & UPD_SBN & "H057" & Val(gINDX).ToString("00") & " = " & 入力WK(8, i) & ""
+                        WHERE = WHERE & UPD_SBN & "H057" & Val(gINDX).ToString("00") & " = " & Val(入力WK(8, i)) & ""
                         UPD_SBN = ","
                     End If
                     If 入力WK(24, i) = gNO3 Then
-                        WHERE = WHERE & UPD_SBN & "H058" & Val(gINDX).ToString("00") & " = " & 入力WK(9, i) & ""
+                        WHERE = WHERE & UPD_SBN & "H058" & Val(gINDX).ToString("00") & " = " & Val(入力WK(9, i)) & ""
                         UPD_SBN = ","
                     End If
                     If 入力WK(24, i) = gNO3 Then
-                        WHERE = WHERE & UPD_SBN & "H059" & Val(gINDX).ToString("00") & " = " & 入力WK(10, i) & ""
+                        WHERE = WHERE & UPD_SBN & "H059" & Val(gINDX).ToString("00") & " = " & Val(入力WK(10, i)) & ""
                         UPD_SBN = ","
                     End If
                     If 入力WK(24, i) = gNO3 Then
-                        WHERE = WHERE & UPD_SBN & "H060" & Val(gINDX).ToString("00") & " = " & 入力WK(11, i) & ""
+                        WHERE = WHERE & UPD_SBN & "H060" & Val(gINDX).ToString("00") & " = " & Val(入力WK(11, i)) & ""
                         UPD_SBN = ","
                     End If
 
                     If 入力WK(24, i) = gNO4 Then
-                        WHERE = WHERE & UPD_SBN & "H063" & Val(gINDX).ToString("00") & " = " & 入力WK(4, i) & ""
+                        WHERE = WHERE & UPD_SBN & "H063" & Val(gINDX).ToString("00") & " = " & Val(入力WK(4, i)) & ""
                         UPD_SBN = ","
                     End If
                     If 入力WK(24, i) = gNO4 Then
-                        WHERE = WHERE & UPD_SBN & "H064" & Val(gINDX).ToString("00") & " = " & 入力WK(5, i) & ""
+                        WHERE = WHERE & UPD_SBN & "H064" & Val(gINDX).ToString("00") & " = " & Val(入力WK(5, i)) & ""
                         UPD_SBN = ","
                     End If
                     If 入力WK(24, i) = gNO4 Then
-                        WHERE = WHERE & UPD_SBN & "H065" & Val(gINDX).ToString("00") & " = " & 入力WK(6, i) & ""
+                        WHERE = WHERE & UPD_SBN & "H065" & Val(gINDX).ToString("00") & " = " & Val(入力WK(6, i)) & ""
                         UPD_SBN = ","
                     End If
                     If 入力WK(24, i) = gNO4 Then
-                        WHERE = WHERE & UPD_SBN & "H066" & Val(gINDX).ToString("00") & " = " & 入力WK(7, i) & ""
+                        WHERE = WHERE & UPD_SBN & "H066" & Val(gINDX).ToString("00") & " = " & Val(入力WK(7, i)) & ""
                         UPD_SBN = ","
                     End If
 
@@ -195,36 +195,36 @@ Partial Public Class FPDCLASSck
                     WHERE = WHERE & "   SET "
 
                     If 入力WK(24, i) = gNO5 Then
-                        WHERE = WHERE & UPD_SBN & "H093" & Val(gINDX).ToString("00") & " = " & 入力WK(4, i) & ""
+                        WHERE = WHERE & UPD_SBN & "H093" & Val(gINDX).ToString("00") & " = " & Val(入力WK(4, i)) & ""
                         UPD_SBN = ","
                     End If
                     If 入力WK(24, i) = gNO5 Then
-                        WHERE = WHERE & UPD_SBN & "H094" & Val(gINDX).ToString("00") & " = " & 入力WK(5, i) & ""
+                        WHERE = WHERE & UPD_SBN & "H094" & Val(gINDX).ToString("00") & " = " & Val(入力WK(5, i)) & ""
                         UPD_SBN = ","
                     End If
                     If 入力WK(24, i) = gNO5 Then
-                        WHERE = WHERE & UPD_SBN & "H095" & Val(gINDX).ToString("00") & " = " & 入力WK(6, i) & ""
+                        WHERE = WHERE & UPD_SBN & "H095" & Val(gINDX).ToString("00") & " = " & Val(入力WK(6, i)) & ""
                         UPD_SBN = ","
                     End If
                     If 入力WK(24, i) = gNO5 Then
-                        WHERE = WHERE & UPD_SBN & "H096" & Val(gINDX).ToString("00") & " = " & 入力WK(7, i) & ""
+                        WHERE = WHERE & UPD_SBN & "H096" & Val(gINDX).ToString("00") & " = " & Val(入力WK(7, i)) & ""
                         UPD_SBN = ","
                     End If
 
                     If 入力WK(24, i) = gNO6 Then
-                        WHERE = WHERE & UPD_SBN & "H113" & Val(gINDX).ToString("00") & " = " & 入力WK(4, i) & ""
+                        WHERE = WHERE & UPD_SBN & "H113" & Val(gINDX).ToString("00") & " = " & Val(入力WK(4, i)) & ""
                         UPD_SBN = ","
                     End If
                     If 入力WK(24, i) = gNO6 Then
-                        WHERE = WHERE & UPD_SBN & "H114" & Val(gINDX).ToString("00") & " = " & 入力WK(5, i) & ""
+                        WHERE = WHERE & UPD_SBN & "H114" & Val(gINDX).ToString("00") & " = " & Val(入力WK(5, i)) & ""
                         UPD_SBN = ","
                     End If
                     If 入力WK(24, i) = gNO6 Then
-                        WHERE = WHERE & UPD_SBN & "H115" & Val(gINDX).ToString("00") & " = " & 入力WK(6, i) & ""
+                        WHERE = WHERE & UPD_SBN & "H115" & Val(gINDX).ToString("00") & " = " & Val(入力WK(6, i)) & ""
                         UPD_SBN = ","
                     End If
                     If 入力WK(24, i) = gNO6 Then
-                        WHERE = WHERE & UPD_SBN & "H116" & Val(gINDX).ToString("00") & " = " & 入力WK(7, i) & ""
+                        WHERE = WHERE & UPD_SBN & "H116" & Val(gINDX).ToString("00") & " = " & Val(入力WK(7, i)) & ""
                         UPD_SBN = ","
                     End If
 

@@ -39,36 +39,36 @@ Partial Public Class FPDCLASSck
                         wHENKOU = ","
                     End If
                     If (CType(入力WK(24, i), Double)) = gNO1 Then
-                        wstrSQL += wHENKOU & "H071" & Val(gINDX).ToString("00") & " = " & 入力WK(2, i)
+                        wstrSQL += wHENKOU & "H071" & Val(gINDX).ToString("00") & " = " & Val(入力WK(2, i))
                         wHENKOU = ","
                     End If
                     If (CType(入力WK(24, i), Double)) = gNO1 Then
-                        wstrSQL += wHENKOU & "H078" & Val(gINDX).ToString("00") & " = " & 入力WK(3, i)
+                        wstrSQL += wHENKOU & "H078" & Val(gINDX).ToString("00") & " = " & Val(入力WK(3, i))
                         wHENKOU = ","
                     End If
                     If (CType(入力WK(24, i), Double)) = gNO1 Then
-                        wstrSQL += wHENKOU & "H079" & Val(gINDX).ToString("00") & " = " & 入力WK(4, i)
+                        wstrSQL += wHENKOU & "H079" & Val(gINDX).ToString("00") & " = " & Val(入力WK(4, i))
                         wHENKOU = ","
                     End If
                     If (CType(入力WK(24, i), Double)) = gNO1 Then
-                        wstrSQL += wHENKOU & "H080" & Val(gINDX).ToString("00") & " = " & 入力WK(5, i)
+                        wstrSQL += wHENKOU & "H080" & Val(gINDX).ToString("00") & " = " & Val(入力WK(5, i))
                         wHENKOU = ","
                     End If
 
                     If (CType(入力WK(24, i), Double)) = gNO2 Then
-                        wstrSQL += wHENKOU & "H081" & Val(gINDX).ToString("00") & " = " & 入力WK(2, i)
+                        wstrSQL += wHENKOU & "H081" & Val(gINDX).ToString("00") & " = " & Val(入力WK(2, i))
                         wHENKOU = ","
                     End If
                     If (CType(入力WK(24, i), Double)) = gNO2 Then
-                        wstrSQL += wHENKOU & "H088" & Val(gINDX).ToString("00") & " = " & 入力WK(3, i)
+                        wstrSQL += wHENKOU & "H088" & Val(gINDX).ToString("00") & " = " & Val(入力WK(3, i))
                         wHENKOU = ","
                     End If
                     If (CType(入力WK(24, i), Double)) = gNO2 Then
-                        wstrSQL += wHENKOU & "H089" & Val(gINDX).ToString("00") & " = " & 入力WK(4, i)
+                        wstrSQL += wHENKOU & "H089" & Val(gINDX).ToString("00") & " = " & Val(入力WK(4, i))
                         wHENKOU = ","
                     End If
                     If (CType(入力WK(24, i), Double)) = gNO2 Then
-                        wstrSQL += wHENKOU & "H090" & Val(gINDX).ToString("00") & " = " & 入力WK(5, i)
+                        wstrSQL += wHENKOU & "H090" & Val(gINDX).ToString("00") & " = " & Val(入力WK(5, i))
                         wHENKOU = ","
                     End If
 
@@ -91,35 +91,35 @@ Partial Public Class FPDCLASSck
                     wstrSQL += "UPDATE 様式21HF32N"
                     wstrSQL += "   SET "
                     If (CType(入力WK(24, i), Double)) = gNO3 Then
-                        wstrSQL += wHENKOU & "H091" & Val(gINDX).ToString("00") & " = " & 入力WK(2, i)
+                        wstrSQL += wHENKOU & "H091" & Val(gINDX).ToString("00") & " = " & Val(入力WK(2, i))
                         wHENKOU = ","
                     End If
                     If (CType(入力WK(24, i), Double)) = gNO3 Then
-                        wstrSQL += wHENKOU & "H098" & Val(gINDX).ToString("00") & " = " & 入力WK(3, i)
+                        wstrSQL += wHENKOU & "H098" & Val(gINDX).ToString("00") & " = " & Val(入力WK(3, i))
                         wHENKOU = ","
                     End If
                     If (CType(入力WK(24, i), Double)) = gNO3 Then
-                        wstrSQL += wHENKOU & "H099" & Val(gINDX).ToString("00") & " = " & 入力WK(4, i)
+                        wstrSQL += wHENKOU & "H099" & Val(gINDX).ToString("00") & " = " & Val(入力WK(4, i))
                         wHENKOU = ","
                     End If
                     If (CType(入力WK(24, i), Double)) = gNO3 Then
-                        wstrSQL += wHENKOU & "H100" & Val(gINDX).ToString("00") & " = " & 入力WK(5, i)
+                        wstrSQL += wHENKOU & "H100" & Val(gINDX).ToString("00") & " = " & Val(入力WK(5, i))
                         wHENKOU = ","
                     End If
                     If (CType(入力WK(24, i), Double)) = gNO4 Then
-                        wstrSQL += wHENKOU & "H101" & Val(gINDX).ToString("00") & " = " & 入力WK(2, i)
+                        wstrSQL += wHENKOU & "H101" & Val(gINDX).ToString("00") & " = " & Val(入力WK(2, i))
                         wHENKOU = ","
                     End If
                     If (CType(入力WK(24, i), Double)) = gNO4 Then
-                        wstrSQL += wHENKOU & "H108" & Val(gINDX).ToString("00") & " = " & 入力WK(3, i)
+                        wstrSQL += wHENKOU & "H108" & Val(gINDX).ToString("00") & " = " & Val(入力WK(3, i))
                         wHENKOU = ","
                     End If
                     If (CType(入力WK(24, i), Double)) = gNO4 Then
-                        wstrSQL += wHENKOU & "H109" & Val(gINDX).ToString("00") & " = " & 入力WK(4, i)
+                        wstrSQL += wHENKOU & "H109" & Val(gINDX).ToString("00") & " = " & Val(入力WK(4, i))
                         wHENKOU = ","
                     End If
                     If (CType(入力WK(24, i), Double)) = gNO4 Then
-                        wstrSQL += wHENKOU & "H110" & Val(gINDX).ToString("00") & " = " & 入力WK(5, i)
+                        wstrSQL += wHENKOU & "H110" & Val(gINDX).ToString("00") & " = " & Val(入力WK(5, i))
                         wHENKOU = ","
                     End If
 

@@ -47,43 +47,43 @@ Partial Public Class FPDCLASSck
 
                     strDataItem = ""
                     If 入力WK(24, I) = 25 Then
-                        s = s + strDataItem + "H091I = " + 入力WK(02, I)
+                        s = s + strDataItem + "H091I = " + CStr(Val(入力WK(02, I)))
                         strDataItem = ","
                     End If
                     If 入力WK(24, I) = 25 Then
-                        s = s + strDataItem + "H092I = " + 入力WK(03, I)
+                        s = s + strDataItem + "H092I = " + CStr(Val(入力WK(03, I)))
                         strDataItem = ","
                     End If
                     If 入力WK(24, I) = 25 Then
-                        s = s + strDataItem + "H093I = " + 入力WK(04, I)
+                        s = s + strDataItem + "H093I = " + CStr(Val(入力WK(04, I)))
                         strDataItem = ","
                     End If
                     If 入力WK(24, I) = 25 Then
-                        s = s + strDataItem + "H094I = " + 入力WK(05, I)
+                        s = s + strDataItem + "H094I = " + CStr(Val(入力WK(05, I)))
                         strDataItem = ","
                     End If
                     If 入力WK(24, I) = 25 Then
-                        s = s + strDataItem + "H095I = " + 入力WK(06, I)
+                        s = s + strDataItem + "H095I = " + CStr(Val(入力WK(06, I)))
                         strDataItem = ","
                     End If
                     If 入力WK(24, I) = 25 Then
-                        s = s + strDataItem + "H096I = " + 入力WK(07, I)
+                        s = s + strDataItem + "H096I = " + CStr(Val(入力WK(07, I)))
                         strDataItem = ","
                     End If
                     If 入力WK(24, I) = 25 Then
-                        s = s + strDataItem + "H097I = " + 入力WK(08, I)
+                        s = s + strDataItem + "H097I = " + CStr(Val(入力WK(08, I)))
                         strDataItem = ","
                     End If
                     If 入力WK(24, I) = 25 Then
-                        s = s + strDataItem + "H098I = " + 入力WK(09, I)
+                        s = s + strDataItem + "H098I = " + CStr(Val(入力WK(09, I)))
                         strDataItem = ","
                     End If
                     If 入力WK(24, I) = 25 Then
-                        s = s + strDataItem + "H099I = " + 入力WK(10, I)
+                        s = s + strDataItem + "H099I = " + CStr(Val(入力WK(10, I)))
                         strDataItem = ","
                     End If
                     If 入力WK(24, I) = 25 Then
-                        s = s + strDataItem + "H100I = " + 入力WK(11, I)
+                        s = s + strDataItem + "H100I = " + CStr(Val(入力WK(11, I)))
                         strDataItem = ","
                     End If
 
@@ -106,69 +106,69 @@ Partial Public Class FPDCLASSck
                     s += "UPDATE 様式21HF42"
                     s += "   SET "
                     If 入力WK(24, I) = 26 Then
-                        s = s + strDataItem + "H112I = " + 入力WK(03, I)
+                        s = s + strDataItem + "H112I = " + CStr(Val(入力WK(03, I)))
                         strDataItem = ","
                     End If
                     If 入力WK(24, I) = 26 Then
-                        s = s + strDataItem + "H115I = " + 入力WK(06, I)
+                        s = s + strDataItem + "H115I = " + CStr(Val(入力WK(06, I)))
                         strDataItem = ","
                     End If
                     If 入力WK(24, I) = 26 Then
-                        s = s + strDataItem + "H118I = " + 入力WK(09, I)
+                        s = s + strDataItem + "H118I = " + CStr(Val(入力WK(09, I)))
                         strDataItem = ","
                     End If
 
                     If 入力WK(24, I) = 28 Then
-                        s = s + strDataItem + "H131I = " + 入力WK(02, I)
+                        s = s + strDataItem + "H131I = " + CStr(Val(入力WK(02, I)))
                         strDataItem = ","
                     End If
                     If 入力WK(24, I) = 28 Then
-                        s = s + strDataItem + "H132I = " + 入力WK(03, I)
+                        s = s + strDataItem + "H132I = " + CStr(Val(入力WK(03, I)))
                         strDataItem = ","
                     End If
                     If 入力WK(24, I) = 28 Then
-                        s = s + strDataItem + "H133I = " + 入力WK(04, I)
+                        s = s + strDataItem + "H133I = " + CStr(Val(入力WK(04, I)))
                         strDataItem = ","
                     End If
                     If 入力WK(24, I) = 28 Then
-                        s = s + strDataItem + "H134I = " + 入力WK(05, I)
+                        s = s + strDataItem + "H134I = " + CStr(Val(入力WK(05, I)))
                         strDataItem = ","
                     End If
                     If 入力WK(24, I) = 28 Then
-                        s = s + strDataItem + "H135I = " + 入力WK(06, I)
+                        s = s + strDataItem + "H135I = " + CStr(Val(入力WK(06, I)))
                         strDataItem = ","
                     End If
                     If 入力WK(24, I) = 28 Then
-                        s = s + strDataItem + "H136I = " + 入力WK(07, I)
+                        s = s + strDataItem + "H136I = " + CStr(Val(入力WK(07, I)))
                         strDataItem = ","
                     End If
                     If 入力WK(24, I) = 28 Then
-                        s = s + strDataItem + "H137I = " + 入力WK(08, I)
+                        s = s + strDataItem + "H137I = " + CStr(Val(入力WK(08, I)))
                         strDataItem = ","
                     End If
                     If 入力WK(24, I) = 28 Then
-                        s = s + strDataItem + "H138I = " + 入力WK(09, I)
+                        s = s + strDataItem + "H138I = " + CStr(Val(入力WK(09, I)))
                         strDataItem = ","
                     End If
                     If 入力WK(24, I) = 28 Then
-                        s = s + strDataItem + "H139I = " + 入力WK(10, I)
+                        s = s + strDataItem + "H139I = " + CStr(Val(入力WK(10, I)))
                         strDataItem = ","
                     End If
                     If 入力WK(24, I) = 28 Then
-                        s = s + strDataItem + "H140I = " + 入力WK(11, I)
+                        s = s + strDataItem + "H140I = " + CStr(Val(入力WK(11, I)))
                         strDataItem = ","
                     End If
 
                     If 入力WK(24, I) = 29 Then
-                        s = s + strDataItem + "H152I = " + 入力WK(03, I)
+                        s = s + strDataItem + "H152I = " + CStr(Val(入力WK(03, I)))
                         strDataItem = ","
                     End If
                     If 入力WK(24, I) = 29 Then
-                        s = s + strDataItem + "H155I = " + 入力WK(06, I)
+                        s = s + strDataItem + "H155I = " + CStr(Val(入力WK(06, I)))
                         strDataItem = ","
                     End If
                     If 入力WK(24, I) = 29 Then
-                        s = s + strDataItem + "H158I = " + 入力WK(09, I)
+                        s = s + strDataItem + "H158I = " + CStr(Val(入力WK(09, I)))
                         strDataItem = ","
                     End If
 
@@ -187,28 +187,28 @@ Partial Public Class FPDCLASSck
                     s += "UPDATE 様式21HF43"
                     s += "   SET "
                     If 入力WK(24, I) = 27 Then
-                        s = s + strDataItem + "H172I = " + 入力WK(03, I)
+                        s = s + strDataItem + "H172I = " + CStr(Val(入力WK(03, I)))
                         strDataItem = ","
                     End If
                     If 入力WK(24, I) = 27 Then
-                        s = s + strDataItem + "H175I = " + 入力WK(06, I)
+                        s = s + strDataItem + "H175I = " + CStr(Val(入力WK(06, I)))
                         strDataItem = ","
                     End If
                     If 入力WK(24, I) = 27 Then
-                        s = s + strDataItem + "H178I = " + 入力WK(09, I)
+                        s = s + strDataItem + "H178I = " + CStr(Val(入力WK(09, I)))
                         strDataItem = ","
                     End If
 
                     If 入力WK(24, I) = 30 Then
-                        s = s + strDataItem + "H192I = " + 入力WK(03, I)
+                        s = s + strDataItem + "H192I = " + CStr(Val(入力WK(03, I)))
                         strDataItem = ","
                     End If
                     If 入力WK(24, I) = 30 Then
-                        s = s + strDataItem + "H195I = " + 入力WK(06, I)
+                        s = s + strDataItem + "H195I = " + CStr(Val(入力WK(06, I)))
                         strDataItem = ","
                     End If
                     If 入力WK(24, I) = 30 Then
-                        s = s + strDataItem + "H198I = " + 入力WK(09, I)
+                        s = s + strDataItem + "H198I = " + CStr(Val(入力WK(09, I)))
                         strDataItem = ","
                     End If
 

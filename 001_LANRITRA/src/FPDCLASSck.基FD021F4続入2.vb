@@ -35,34 +35,34 @@ Partial Public Class FPDCLASSck
                     buf += "UPDATE 様式21HF4N"
                     buf += "   SET "
                     If 入力WK(24, i) = 25 Then
-                        buf += dlm + "H091I = " + 入力WK(2, i) : dlm = ","
+                        buf += dlm + "H091I = " + CStr(Val(入力WK(2, i))) : dlm = ","
                     End If
                     If 入力WK(24, i) = 25 Then
-                        buf += dlm + "H092I = " + 入力WK(3, i) : dlm = ","
+                        buf += dlm + "H092I = " + CStr(Val(入力WK(3, i))) : dlm = ","
                     End If
                     If 入力WK(24, i) = 25 Then
-                        buf += dlm + "H093I = " + 入力WK(4, i) : dlm = ","
+                        buf += dlm + "H093I = " + CStr(Val(入力WK(4, i))) : dlm = ","
                     End If
                     If 入力WK(24, i) = 25 Then
-                        buf += dlm + "H094I = " + 入力WK(5, i) : dlm = ","
+                        buf += dlm + "H094I = " + CStr(Val(入力WK(5, i))) : dlm = ","
                     End If
                     If 入力WK(24, i) = 25 Then
-                        buf += dlm + "H095I = " + 入力WK(6, i) : dlm = ","
+                        buf += dlm + "H095I = " + CStr(Val(入力WK(6, i))) : dlm = ","
                     End If
                     If 入力WK(24, i) = 25 Then
-                        buf += dlm + "H096I = " + 入力WK(7, i) : dlm = ","
+                        buf += dlm + "H096I = " + CStr(Val(入力WK(7, i))) : dlm = ","
                     End If
                     If 入力WK(24, i) = 25 Then
-                        buf += dlm + "H097I = " + 入力WK(8, i) : dlm = ","
+                        buf += dlm + "H097I = " + CStr(Val(入力WK(8, i))) : dlm = ","
                     End If
                     If 入力WK(24, i) = 25 Then
-                        buf += dlm + "H098I = " + 入力WK(9, i) : dlm = ","
+                        buf += dlm + "H098I = " + CStr(Val(入力WK(9, i))) : dlm = ","
                     End If
                     If 入力WK(24, i) = 25 Then
-                        buf += dlm + "H099I = " + 入力WK(10, i) : dlm = ","
+                        buf += dlm + "H099I = " + CStr(Val(入力WK(10, i))) : dlm = ","
                     End If
                     If 入力WK(24, i) = 25 Then
-                        buf += dlm + "H100I = " + 入力WK(11, i) : dlm = ","
+                        buf += dlm + "H100I = " + CStr(Val(入力WK(11, i))) : dlm = ","
                     End If
                     buf += dlm + "省令8条 = '" + ワーク参照2("CONTL", "算定省令", "NENDO=" + wk + " AND TCD=" + 都道府県番号 + " AND HCD=" + 保険者番号, 0) + "'" : dlm = ","
 
@@ -79,52 +79,52 @@ Partial Public Class FPDCLASSck
                     buf += "UPDATE 様式21HF42N"
                     buf += "   SET "
                     If 入力WK(24, i) = 26 Then
-                        buf += dlm + "H112I = " + 入力WK(3, i) : dlm = ","
+                        buf += dlm + "H112I = " + CStr(Val(入力WK(3, i))) : dlm = ","
                     End If
                     If 入力WK(24, i) = 26 Then
-                        buf += dlm + "H115I = " + 入力WK(6, i) : dlm = ","
+                        buf += dlm + "H115I = " + CStr(Val(入力WK(6, i))) : dlm = ","
                     End If
                     If 入力WK(24, i) = 26 Then
-                        buf += dlm + "H118I = " + 入力WK(9, i) : dlm = ","
+                        buf += dlm + "H118I = " + CStr(Val(入力WK(9, i))) : dlm = ","
                     End If
                     If 入力WK(24, i) = 28 Then
-                        buf += dlm + "H131I = " + 入力WK(2, i) : dlm = ","
+                        buf += dlm + "H131I = " + CStr(Val(入力WK(2, i))) : dlm = ","
                     End If
                     If 入力WK(24, i) = 28 Then
-                        buf += dlm + "H132I = " + 入力WK(3, i) : dlm = ","
+                        buf += dlm + "H132I = " + CStr(Val(入力WK(3, i))) : dlm = ","
                     End If
                     If 入力WK(24, i) = 28 Then
-                        buf += dlm + "H133I = " + 入力WK(4, i) : dlm = ","
+                        buf += dlm + "H133I = " + CStr(Val(入力WK(4, i))) : dlm = ","
                     End If
                     If 入力WK(24, i) = 28 Then
-                        buf += dlm + "H134I = " + 入力WK(5, i) : dlm = ","
+                        buf += dlm + "H134I = " + CStr(Val(入力WK(5, i))) : dlm = ","
                     End If
                     If 入力WK(24, i) = 28 Then
-                        buf += dlm + "H135I = " + 入力WK(6, i) : dlm = ","
+                        buf += dlm + "H135I = " + CStr(Val(入力WK(6, i))) : dlm = ","
                     End If
                     If 入力WK(24, i) = 28 Then
-                        buf += dlm + "H136I = " + 入力WK(7, i) : dlm = ","
+                        buf += dlm + "H136I = " + CStr(Val(入力WK(7, i))) : dlm = ","
                     End If
                     If 入力WK(24, i) = 28 Then
-                        buf += dlm + "H137I = " + 入力WK(8, i) : dlm = ","
+                        buf += dlm + "H137I = " + CStr(Val(入力WK(8, i))) : dlm = ","
                     End If
                     If 入力WK(24, i) = 28 Then
-                        buf += dlm + "H138I = " + 入力WK(9, i) : dlm = ","
+                        buf += dlm + "H138I = " + CStr(Val(入力WK(9, i))) : dlm = ","
                     End If
                     If 入力WK(24, i) = 28 Then
-                        buf += dlm + "H139I = " + 入力WK(10, i) : dlm = ","
+                        buf += dlm + "H139I = " + CStr(Val(入力WK(10, i))) : dlm = ","
                     End If
                     If 入力WK(24, i) = 28 Then
-                        buf += dlm + "H140I = " + 入力WK(11, i) : dlm = ","
+                        buf += dlm + "H140I = " + CStr(Val(入力WK(11, i))) : dlm = ","
                     End If
                     If 入力WK(24, i) = 29 Then
-                        buf += dlm + "H152I = " + 入力WK(3, i) : dlm = ","
+                        buf += dlm + "H152I = " + CStr(Val(入力WK(3, i))) : dlm = ","
                     End If
                     If 入力WK(24, i) = 29 Then
-                        buf += dlm + "H155I = " + 入力WK(6, i) : dlm = ","
+                        buf += dlm + "H155I = " + CStr(Val(入力WK(6, i))) : dlm = ","
                     End If
                     If 入力WK(24, i) = 29 Then
-                        buf += dlm + "H158I = " + 入力WK(9, i) : dlm = ","
+                        buf += dlm + "H158I = " + CStr(Val(入力WK(9, i))) : dlm = ","
                     End If
 
                     buf += " WHERE "
@@ -140,22 +140,22 @@ Partial Public Class FPDCLASSck
                     buf += "UPDATE 様式21HF43N"
                     buf += "   SET "
                     If 入力WK(24, i) = 27 Then
-                        buf += dlm + "H172I = " + 入力WK(3, i) : dlm = ","
+                        buf += dlm + "H172I = " + CStr(Val(入力WK(3, i))) : dlm = ","
                     End If
                     If 入力WK(24, i) = 27 Then
-                        buf += dlm + "H175I = " + 入力WK(6, i) : dlm = ","
+                        buf += dlm + "H175I = " + CStr(Val(入力WK(6, i))) : dlm = ","
                     End If
                     If 入力WK(24, i) = 27 Then
-                        buf += dlm + "H178I = " + 入力WK(9, i) : dlm = ","
+                        buf += dlm + "H178I = " + CStr(Val(入力WK(9, i))) : dlm = ","
                     End If
                     If 入力WK(24, i) = 30 Then
-                        buf += dlm + "H192I = " + 入力WK(3, i) : dlm = ","
+                        buf += dlm + "H192I = " + CStr(Val(入力WK(3, i))) : dlm = ","
                     End If
                     If 入力WK(24, i) = 30 Then
-                        buf += dlm + "H195I = " + 入力WK(6, i) : dlm = ","
+                        buf += dlm + "H195I = " + CStr(Val(入力WK(6, i))) : dlm = ","
                     End If
                     If 入力WK(24, i) = 30 Then
-                        buf += dlm + "H198I = " + 入力WK(9, i) : dlm = ","
+                        buf += dlm + "H198I = " + CStr(Val(入力WK(9, i))) : dlm = ","
                     End If
 
                     buf += " WHERE "

@@ -30,375 +30,375 @@ Partial Public Class FPDCLASSck
                     wkSQL &= "UPDATE 様式2H"
                     wkSQL &= "   SET "
                     If 入力WK(24, ICNT301) = 1 Then
-                        wkSQL &= WKSyou8jyo & "H011 = " & 入力WK(1, ICNT301)
+                        wkSQL &= WKSyou8jyo & "H011 = " & Val(入力WK(1, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 1 Then
-                        wkSQL &= WKSyou8jyo & "H012 = " & 入力WK(2, ICNT301)
+                        wkSQL &= WKSyou8jyo & "H012 = " & Val(入力WK(2, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 1 Then
-                        wkSQL &= WKSyou8jyo & "H013 = " & 入力WK(3, ICNT301)
+                        wkSQL &= WKSyou8jyo & "H013 = " & Val(入力WK(3, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 1 Then
-                        wkSQL &= WKSyou8jyo & "H014 = " & 入力WK(4, ICNT301)
+                        wkSQL &= WKSyou8jyo & "H014 = " & Val(入力WK(4, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 1 Then
-                        wkSQL &= WKSyou8jyo & "H015 = " & 入力WK(5, ICNT301)
+                        wkSQL &= WKSyou8jyo & "H015 = " & Val(入力WK(5, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 1 Then
-                        wkSQL &= WKSyou8jyo & "H016 = " & 入力WK(6, ICNT301)
+                        wkSQL &= WKSyou8jyo & "H016 = " & Val(入力WK(6, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 1 Then
-                        wkSQL &= WKSyou8jyo & "H017 = " & 入力WK(7, ICNT301)
+                        wkSQL &= WKSyou8jyo & "H017 = " & Val(入力WK(7, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 1 Then
-                        wkSQL &= WKSyou8jyo & "H018 = " & 入力WK(8, ICNT301)
+                        wkSQL &= WKSyou8jyo & "H018 = " & Val(入力WK(8, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 1 Then
-                        wkSQL &= WKSyou8jyo & "H019 = " & 入力WK(9, ICNT301)
+                        wkSQL &= WKSyou8jyo & "H019 = " & Val(入力WK(9, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 1 Then
-                        wkSQL &= WKSyou8jyo & "H020 = " & 入力WK(10, ICNT301)
+                        wkSQL &= WKSyou8jyo & "H020 = " & Val(入力WK(10, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 1 Then
-                        wkSQL &= WKSyou8jyo & "H022 = " & 入力WK(11, ICNT301)
+                        wkSQL &= WKSyou8jyo & "H022 = " & Val(入力WK(11, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 2 Then
-                        wkSQL &= WKSyou8jyo & "H013A = " & 入力WK(3, ICNT301)
+                        wkSQL &= WKSyou8jyo & "H013A = " & Val(入力WK(3, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 2 Then
-                        wkSQL &= WKSyou8jyo & "H014A = " & 入力WK(4, ICNT301)
+                        wkSQL &= WKSyou8jyo & "H014A = " & Val(入力WK(4, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 2 Then
-                        wkSQL &= WKSyou8jyo & "H015A = " & 入力WK(5, ICNT301)
+                        wkSQL &= WKSyou8jyo & "H015A = " & Val(入力WK(5, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 2 Then
-                        wkSQL &= WKSyou8jyo & "H016A = " & 入力WK(6, ICNT301)
+                        wkSQL &= WKSyou8jyo & "H016A = " & Val(入力WK(6, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 3 Then
-                        wkSQL &= WKSyou8jyo & "H013B = " & 入力WK(3, ICNT301)
+                        wkSQL &= WKSyou8jyo & "H013B = " & Val(入力WK(3, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 3 Then
-                        wkSQL &= WKSyou8jyo & "H014B = " & 入力WK(4, ICNT301)
+                        wkSQL &= WKSyou8jyo & "H014B = " & Val(入力WK(4, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 3 Then
-                        wkSQL &= WKSyou8jyo & "H015B = " & 入力WK(5, ICNT301)
+                        wkSQL &= WKSyou8jyo & "H015B = " & Val(入力WK(5, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 3 Then
-                        wkSQL &= WKSyou8jyo & "H016B = " & 入力WK(6, ICNT301)
+                        wkSQL &= WKSyou8jyo & "H016B = " & Val(入力WK(6, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 4 Then
-                        wkSQL &= WKSyou8jyo & "H041 = " & 入力WK(11, ICNT301)
+                        wkSQL &= WKSyou8jyo & "H041 = " & Val(入力WK(11, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 4 Then
-                        wkSQL &= WKSyou8jyo & "H023 = " & 入力WK(3, ICNT301)
+                        wkSQL &= WKSyou8jyo & "H023 = " & Val(入力WK(3, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 4 Then
-                        wkSQL &= WKSyou8jyo & "H024 = " & 入力WK(4, ICNT301)
+                        wkSQL &= WKSyou8jyo & "H024 = " & Val(入力WK(4, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 4 Then
-                        wkSQL &= WKSyou8jyo & "H025 = " & 入力WK(5, ICNT301)
+                        wkSQL &= WKSyou8jyo & "H025 = " & Val(入力WK(5, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 4 Then
-                        wkSQL &= WKSyou8jyo & "H026 = " & 入力WK(6, ICNT301)
+                        wkSQL &= WKSyou8jyo & "H026 = " & Val(入力WK(6, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 4 Then
-                        wkSQL &= WKSyou8jyo & "H027 = " & 入力WK(7, ICNT301)
+                        wkSQL &= WKSyou8jyo & "H027 = " & Val(入力WK(7, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 4 Then
-                        wkSQL &= WKSyou8jyo & "H028 = " & 入力WK(8, ICNT301)
+                        wkSQL &= WKSyou8jyo & "H028 = " & Val(入力WK(8, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 4 Then
-                        wkSQL &= WKSyou8jyo & "H029 = " & 入力WK(9, ICNT301)
+                        wkSQL &= WKSyou8jyo & "H029 = " & Val(入力WK(9, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 4 Then
-                        wkSQL &= WKSyou8jyo & "H030 = " & 入力WK(10, ICNT301)
+                        wkSQL &= WKSyou8jyo & "H030 = " & Val(入力WK(10, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 5 Then
-                        wkSQL &= WKSyou8jyo & "H023A = " & 入力WK(3, ICNT301)
+                        wkSQL &= WKSyou8jyo & "H023A = " & Val(入力WK(3, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 5 Then
-                        wkSQL &= WKSyou8jyo & "H024A = " & 入力WK(4, ICNT301)
+                        wkSQL &= WKSyou8jyo & "H024A = " & Val(入力WK(4, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 5 Then
-                        wkSQL &= WKSyou8jyo & "H025A = " & 入力WK(5, ICNT301)
+                        wkSQL &= WKSyou8jyo & "H025A = " & Val(入力WK(5, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 5 Then
-                        wkSQL &= WKSyou8jyo & "H026A = " & 入力WK(6, ICNT301)
+                        wkSQL &= WKSyou8jyo & "H026A = " & Val(入力WK(6, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 6 Then
-                        wkSQL &= WKSyou8jyo & "H023B = " & 入力WK(3, ICNT301)
+                        wkSQL &= WKSyou8jyo & "H023B = " & Val(入力WK(3, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 6 Then
-                        wkSQL &= WKSyou8jyo & "H024B = " & 入力WK(4, ICNT301)
+                        wkSQL &= WKSyou8jyo & "H024B = " & Val(入力WK(4, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 6 Then
-                        wkSQL &= WKSyou8jyo & "H025B = " & 入力WK(5, ICNT301)
+                        wkSQL &= WKSyou8jyo & "H025B = " & Val(入力WK(5, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 6 Then
-                        wkSQL &= WKSyou8jyo & "H026B = " & 入力WK(6, ICNT301)
+                        wkSQL &= WKSyou8jyo & "H026B = " & Val(入力WK(6, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 7 Then
-                        wkSQL &= WKSyou8jyo & "H056 = " & 入力WK(1, ICNT301)
+                        wkSQL &= WKSyou8jyo & "H056 = " & Val(入力WK(1, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 7 Then
-                        wkSQL &= WKSyou8jyo & "H057 = " & 入力WK(2, ICNT301)
+                        wkSQL &= WKSyou8jyo & "H057 = " & Val(入力WK(2, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 7 Then
-                        wkSQL &= WKSyou8jyo & "H058 = " & 入力WK(3, ICNT301)
+                        wkSQL &= WKSyou8jyo & "H058 = " & Val(入力WK(3, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 7 Then
-                        wkSQL &= WKSyou8jyo & "H059 = " & 入力WK(4, ICNT301)
+                        wkSQL &= WKSyou8jyo & "H059 = " & Val(入力WK(4, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 7 Then
-                        wkSQL &= WKSyou8jyo & "H060 = " & 入力WK(5, ICNT301)
+                        wkSQL &= WKSyou8jyo & "H060 = " & Val(入力WK(5, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 8 Then
-                        wkSQL &= WKSyou8jyo & "H071 = " & 入力WK(1, ICNT301)
+                        wkSQL &= WKSyou8jyo & "H071 = " & Val(入力WK(1, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 8 Then
-                        wkSQL &= WKSyou8jyo & "H078 = " & 入力WK(2, ICNT301)
+                        wkSQL &= WKSyou8jyo & "H078 = " & Val(入力WK(2, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 8 Then
-                        wkSQL &= WKSyou8jyo & "H079 = " & 入力WK(3, ICNT301)
+                        wkSQL &= WKSyou8jyo & "H079 = " & Val(入力WK(3, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 8 Then
-                        wkSQL &= WKSyou8jyo & "H080 = " & 入力WK(4, ICNT301)
+                        wkSQL &= WKSyou8jyo & "H080 = " & Val(入力WK(4, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 9 Then
-                        wkSQL &= WKSyou8jyo & "H081 = " & 入力WK(1, ICNT301)
+                        wkSQL &= WKSyou8jyo & "H081 = " & Val(入力WK(1, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 9 Then
-                        wkSQL &= WKSyou8jyo & "H088 = " & 入力WK(2, ICNT301)
+                        wkSQL &= WKSyou8jyo & "H088 = " & Val(入力WK(2, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 9 Then
-                        wkSQL &= WKSyou8jyo & "H089 = " & 入力WK(3, ICNT301)
+                        wkSQL &= WKSyou8jyo & "H089 = " & Val(入力WK(3, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 9 Then
-                        wkSQL &= WKSyou8jyo & "H090 = " & 入力WK(4, ICNT301)
+                        wkSQL &= WKSyou8jyo & "H090 = " & Val(入力WK(4, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 10 Then
-                        wkSQL &= WKSyou8jyo & "H081A = " & 入力WK(1, ICNT301)
+                        wkSQL &= WKSyou8jyo & "H081A = " & Val(入力WK(1, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 10 Then
-                        wkSQL &= WKSyou8jyo & "H088A = " & 入力WK(2, ICNT301)
+                        wkSQL &= WKSyou8jyo & "H088A = " & Val(入力WK(2, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 10 Then
-                        wkSQL &= WKSyou8jyo & "H089A = " & 入力WK(3, ICNT301)
+                        wkSQL &= WKSyou8jyo & "H089A = " & Val(入力WK(3, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 10 Then
-                        wkSQL &= WKSyou8jyo & "H090A = " & 入力WK(4, ICNT301)
+                        wkSQL &= WKSyou8jyo & "H090A = " & Val(入力WK(4, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 11 Then
-                        wkSQL &= WKSyou8jyo & "H081B = " & 入力WK(1, ICNT301)
+                        wkSQL &= WKSyou8jyo & "H081B = " & Val(入力WK(1, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 11 Then
-                        wkSQL &= WKSyou8jyo & "H088B = " & 入力WK(2, ICNT301)
+                        wkSQL &= WKSyou8jyo & "H088B = " & Val(入力WK(2, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 11 Then
-                        wkSQL &= WKSyou8jyo & "H089B = " & 入力WK(3, ICNT301)
+                        wkSQL &= WKSyou8jyo & "H089B = " & Val(入力WK(3, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 11 Then
-                        wkSQL &= WKSyou8jyo & "H090B = " & 入力WK(4, ICNT301)
+                        wkSQL &= WKSyou8jyo & "H090B = " & Val(入力WK(4, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 12 Then
-                        wkSQL &= WKSyou8jyo & "H091 = " & 入力WK(1, ICNT301)
+                        wkSQL &= WKSyou8jyo & "H091 = " & Val(入力WK(1, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 12 Then
-                        wkSQL &= WKSyou8jyo & "H092 = " & 入力WK(2, ICNT301)
+                        wkSQL &= WKSyou8jyo & "H092 = " & Val(入力WK(2, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 12 Then
-                        wkSQL &= WKSyou8jyo & "H092A = " & 入力WK(3, ICNT301)
+                        wkSQL &= WKSyou8jyo & "H092A = " & Val(入力WK(3, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 12 Then
-                        wkSQL &= WKSyou8jyo & "H092B = " & 入力WK(4, ICNT301)
+                        wkSQL &= WKSyou8jyo & "H092B = " & Val(入力WK(4, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 12 Then
-                        wkSQL &= WKSyou8jyo & "H094 = " & 入力WK(5, ICNT301)
+                        wkSQL &= WKSyou8jyo & "H094 = " & Val(入力WK(5, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 12 Then
-                        wkSQL &= WKSyou8jyo & "H095 = " & 入力WK(6, ICNT301)
+                        wkSQL &= WKSyou8jyo & "H095 = " & Val(入力WK(6, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 12 Then
-                        wkSQL &= WKSyou8jyo & "H095A = " & 入力WK(7, ICNT301)
+                        wkSQL &= WKSyou8jyo & "H095A = " & Val(入力WK(7, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 12 Then
-                        wkSQL &= WKSyou8jyo & "H095B = " & 入力WK(8, ICNT301)
+                        wkSQL &= WKSyou8jyo & "H095B = " & Val(入力WK(8, ICNT301))
                         WKSyou8jyo = ","
                     End If
 
                     If 入力WK(24, ICNT301) = 12 Then
-                        wkSQL &= WKSyou8jyo & "H097 = " & 入力WK(9, ICNT301)
+                        wkSQL &= WKSyou8jyo & "H097 = " & Val(入力WK(9, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 12 Then
-                        wkSQL &= WKSyou8jyo & "H098 = " & 入力WK(10, ICNT301)
+                        wkSQL &= WKSyou8jyo & "H098 = " & Val(入力WK(10, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 12 Then
-                        wkSQL &= WKSyou8jyo & "H098A = " & 入力WK(11, ICNT301)
+                        wkSQL &= WKSyou8jyo & "H098A = " & Val(入力WK(11, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 12 Then
-                        wkSQL &= WKSyou8jyo & "H098B = " & 入力WK(12, ICNT301)
+                        wkSQL &= WKSyou8jyo & "H098B = " & Val(入力WK(12, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 12 Then
-                        wkSQL &= WKSyou8jyo & "H100 = " & 入力WK(13, ICNT301)
+                        wkSQL &= WKSyou8jyo & "H100 = " & Val(入力WK(13, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 13 Then
-                        wkSQL &= WKSyou8jyo & "H093 = " & 入力WK(4, ICNT301)
+                        wkSQL &= WKSyou8jyo & "H093 = " & Val(入力WK(4, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 13 Then
-                        wkSQL &= WKSyou8jyo & "H096 = " & 入力WK(8, ICNT301)
+                        wkSQL &= WKSyou8jyo & "H096 = " & Val(入力WK(8, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 13 Then
-                        wkSQL &= WKSyou8jyo & "H099 = " & 入力WK(12, ICNT301)
+                        wkSQL &= WKSyou8jyo & "H099 = " & Val(入力WK(12, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 14 Then
-                        wkSQL &= WKSyou8jyo & "A111 = " & 入力WK(1, ICNT301)
+                        wkSQL &= WKSyou8jyo & "A111 = " & Val(入力WK(1, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 14 Then
-                        wkSQL &= WKSyou8jyo & "A112 = " & 入力WK(2, ICNT301)
+                        wkSQL &= WKSyou8jyo & "A112 = " & Val(入力WK(2, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 14 Then
-                        wkSQL &= WKSyou8jyo & "A112A = " & 入力WK(3, ICNT301)
+                        wkSQL &= WKSyou8jyo & "A112A = " & Val(入力WK(3, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 14 Then
-                        wkSQL &= WKSyou8jyo & "A112B = " & 入力WK(4, ICNT301)
+                        wkSQL &= WKSyou8jyo & "A112B = " & Val(入力WK(4, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 14 Then
-                        wkSQL &= WKSyou8jyo & "A114 = " & 入力WK(5, ICNT301)
+                        wkSQL &= WKSyou8jyo & "A114 = " & Val(入力WK(5, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 14 Then
-                        wkSQL &= WKSyou8jyo & "A115 = " & 入力WK(6, ICNT301)
+                        wkSQL &= WKSyou8jyo & "A115 = " & Val(入力WK(6, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 14 Then
-                        wkSQL &= WKSyou8jyo & "A115A = " & 入力WK(7, ICNT301)
+                        wkSQL &= WKSyou8jyo & "A115A = " & Val(入力WK(7, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 14 Then
-                        wkSQL &= WKSyou8jyo & "A115B = " & 入力WK(8, ICNT301)
+                        wkSQL &= WKSyou8jyo & "A115B = " & Val(入力WK(8, ICNT301))
                         WKSyou8jyo = ","
                     End If
 
                     If 入力WK(24, ICNT301) = 14 Then
-                        wkSQL &= WKSyou8jyo & "A117 = " & 入力WK(9, ICNT301)
+                        wkSQL &= WKSyou8jyo & "A117 = " & Val(入力WK(9, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 14 Then
-                        wkSQL &= WKSyou8jyo & "A118 = " & 入力WK(10, ICNT301)
+                        wkSQL &= WKSyou8jyo & "A118 = " & Val(入力WK(10, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 14 Then
-                        wkSQL &= WKSyou8jyo & "A118A = " & 入力WK(11, ICNT301)
+                        wkSQL &= WKSyou8jyo & "A118A = " & Val(入力WK(11, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 14 Then
-                        wkSQL &= WKSyou8jyo & "A118B = " & 入力WK(12, ICNT301)
+                        wkSQL &= WKSyou8jyo & "A118B = " & Val(入力WK(12, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 14 Then
-                        wkSQL &= WKSyou8jyo & "A120 = " & 入力WK(13, ICNT301)
+                        wkSQL &= WKSyou8jyo & "A120 = " & Val(入力WK(13, ICNT301))
                         WKSyou8jyo = ","
                     End If
 
 
                     If 入力WK(24, ICNT301) = 15 Then
-                        wkSQL &= WKSyou8jyo & "A113 = " & 入力WK(4, ICNT301)
+                        wkSQL &= WKSyou8jyo & "A113 = " & Val(入力WK(4, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 15 Then
-                        wkSQL &= WKSyou8jyo & "A116 = " & 入力WK(8, ICNT301)
+                        wkSQL &= WKSyou8jyo & "A116 = " & Val(入力WK(8, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 15 Then
-                        wkSQL &= WKSyou8jyo & "A119 = " & 入力WK(12, ICNT301)
+                        wkSQL &= WKSyou8jyo & "A119 = " & Val(入力WK(12, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 16 Then
-                        wkSQL &= WKSyou8jyo & "入力フラグ = " & 入力WK(1, ICNT301)
+                        wkSQL &= WKSyou8jyo & "入力フラグ = " & Val(入力WK(1, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 16 Then
-                        wkSQL &= WKSyou8jyo & "入力フラグ２ = " & 入力WK(2, ICNT301)
+                        wkSQL &= WKSyou8jyo & "入力フラグ２ = " & Val(入力WK(2, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     If 入力WK(24, ICNT301) = 16 Then
-                        wkSQL &= WKSyou8jyo & "入力フラグ３ = " & 入力WK(3, ICNT301)
+                        wkSQL &= WKSyou8jyo & "入力フラグ３ = " & Val(入力WK(3, ICNT301))
                         WKSyou8jyo = ","
                     End If
                     wkSQL &= WKSyou8jyo & "省令8条 = '" & ワーク参照2("CONTL", "算定省令", "NENDO=" & WK年度 & " AND " & "TCD=" & WK都道府県 & " AND " & "HCD=" & WK保険者, 0) & "'"

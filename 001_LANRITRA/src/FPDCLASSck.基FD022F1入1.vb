@@ -36,51 +36,51 @@ Partial Public Class FPDCLASSck
                         バインド項目 = ","
                     End If
                     If 入力WK(24, r) = gNO1 Then
-                        s = s & バインド項目 & "H011" & Val(gINDX).ToString("00") & " = " & 入力WK(2, r)
+                        s = s & バインド項目 & "H011" & Val(gINDX).ToString("00") & " = " & Val(入力WK(2, r))
                         バインド項目 = ","
                     End If
                     If 入力WK(24, r) = gNO1 Then
-                        s = s & バインド項目 & "H012" & Val(gINDX).ToString("00") & " = " & 入力WK(3, r)
+                        s = s & バインド項目 & "H012" & Val(gINDX).ToString("00") & " = " & Val(入力WK(3, r))
                         バインド項目 = ","
                     End If
                     If 入力WK(24, r) = gNO1 Then
-                        s = s & バインド項目 & "H013" & Val(gINDX).ToString("00") & " = " & 入力WK(4, r)
+                        s = s & バインド項目 & "H013" & Val(gINDX).ToString("00") & " = " & Val(入力WK(4, r))
                         バインド項目 = ","
                     End If
                     If 入力WK(24, r) = gNO1 Then
-                        s = s & バインド項目 & "H014" & Val(gINDX).ToString("00") & " = " & 入力WK(5, r)
+                        s = s & バインド項目 & "H014" & Val(gINDX).ToString("00") & " = " & Val(入力WK(5, r))
                         バインド項目 = ","
                     End If
                     If 入力WK(24, r) = gNO1 Then
-                        s = s & バインド項目 & "H015" & Val(gINDX).ToString("00") & " = " & 入力WK(6, r)
+                        s = s & バインド項目 & "H015" & Val(gINDX).ToString("00") & " = " & Val(入力WK(6, r))
                         バインド項目 = ","
                     End If
                     If 入力WK(24, r) = gNO1 Then
-                        s = s & バインド項目 & "H016" & Val(gINDX).ToString("00") & " = " & 入力WK(7, r)
+                        s = s & バインド項目 & "H016" & Val(gINDX).ToString("00") & " = " & Val(入力WK(7, r))
                         バインド項目 = ","
                     End If
                     If 入力WK(24, r) = gNO1 Then
-                        s = s & バインド項目 & "H017" & Val(gINDX).ToString("00") & " = " & 入力WK(8, r)
+                        s = s & バインド項目 & "H017" & Val(gINDX).ToString("00") & " = " & Val(入力WK(8, r))
                         バインド項目 = ","
                     End If
                     If 入力WK(24, r) = gNO1 Then
-                        s = s & バインド項目 & "H018" & Val(gINDX).ToString("00") & " = " & 入力WK(9, r)
+                        s = s & バインド項目 & "H018" & Val(gINDX).ToString("00") & " = " & Val(入力WK(9, r))
                         バインド項目 = ","
                     End If
                     If 入力WK(24, r) = gNO1 Then
-                        s = s & バインド項目 & "H019" & Val(gINDX).ToString("00") & " = " & 入力WK(10, r)
+                        s = s & バインド項目 & "H019" & Val(gINDX).ToString("00") & " = " & Val(入力WK(10, r))
                         バインド項目 = ","
                     End If
                     If 入力WK(24, r) = gNO1 Then
-                        s = s & バインド項目 & "H020" & Val(gINDX).ToString("00") & " = " & 入力WK(11, r)
+                        s = s & バインド項目 & "H020" & Val(gINDX).ToString("00") & " = " & Val(入力WK(11, r))
                         バインド項目 = ","
                     End If
                     If 入力WK(24, r) = gNO1 Then
-                        s = s & バインド項目 & "H022" & Val(gINDX).ToString("00") & " = " & 入力WK(12, r)
+                        s = s & バインド項目 & "H022" & Val(gINDX).ToString("00") & " = " & Val(入力WK(12, r))
                         バインド項目 = ","
                     End If
                     If 入力WK(24, r) = gNO3 Then
-                        s = s & バインド項目 & "H041" & Val(gINDX).ToString("00") & " = " & 入力WK(12, r)
+                        s = s & バインド項目 & "H041" & Val(gINDX).ToString("00") & " = " & Val(入力WK(12, r))
                         バインド項目 = ","
                     End If
                     s = s & " WHERE "
@@ -96,67 +96,67 @@ Partial Public Class FPDCLASSck
                     s = s & "UPDATE 様式22HF12"
                     s = s & "   SET "
                     If 入力WK(24, r) = gNO2 Then
-                        s = s & バインド項目 & "H023" & Val(gINDX).ToString("00") & " = " & 入力WK(4, r)
+                        s = s & バインド項目 & "H023" & Val(gINDX).ToString("00") & " = " & Val(入力WK(4, r))
                         バインド項目 = ","
                     End If
                     If 入力WK(24, r) = gNO2 Then
-                        s = s & バインド項目 & "H024" & Val(gINDX).ToString("00") & " = " & 入力WK(5, r)
+                        s = s & バインド項目 & "H024" & Val(gINDX).ToString("00") & " = " & Val(入力WK(5, r))
                         バインド項目 = ","
                     End If
                     If 入力WK(24, r) = gNO2 Then
-                        s = s & バインド項目 & "H025" & Val(gINDX).ToString("00") & " = " & 入力WK(6, r)
+                        s = s & バインド項目 & "H025" & Val(gINDX).ToString("00") & " = " & Val(入力WK(6, r))
                         バインド項目 = ","
                     End If
                     If 入力WK(24, r) = gNO2 Then
-                        s = s & バインド項目 & "H026" & Val(gINDX).ToString("00") & " = " & 入力WK(7, r)
+                        s = s & バインド項目 & "H026" & Val(gINDX).ToString("00") & " = " & Val(入力WK(7, r))
                         バインド項目 = ","
                     End If
                     If 入力WK(24, r) = gNO3 Then
-                        s = s & バインド項目 & "H053" & Val(gINDX).ToString("00") & " = " & 入力WK(4, r)
+                        s = s & バインド項目 & "H053" & Val(gINDX).ToString("00") & " = " & Val(入力WK(4, r))
                         バインド項目 = ","
                     End If
                     If 入力WK(24, r) = gNO3 Then
-                        s = s & バインド項目 & "H054" & Val(gINDX).ToString("00") & " = " & 入力WK(5, r)
+                        s = s & バインド項目 & "H054" & Val(gINDX).ToString("00") & " = " & Val(入力WK(5, r))
                         バインド項目 = ","
                     End If
                     If 入力WK(24, r) = gNO3 Then
-                        s = s & バインド項目 & "H055" & Val(gINDX).ToString("00") & " = " & 入力WK(6, r)
+                        s = s & バインド項目 & "H055" & Val(gINDX).ToString("00") & " = " & Val(入力WK(6, r))
                         バインド項目 = ","
                     End If
                     If 入力WK(24, r) = gNO3 Then
-                        s = s & バインド項目 & "H056" & Val(gINDX).ToString("00") & " = " & 入力WK(7, r)
+                        s = s & バインド項目 & "H056" & Val(gINDX).ToString("00") & " = " & Val(入力WK(7, r))
                         バインド項目 = ","
                     End If
                     If 入力WK(24, r) = gNO3 Then
-                        s = s & バインド項目 & "H057" & Val(gINDX).ToString("00") & " = " & 入力WK(8, r)
+                        s = s & バインド項目 & "H057" & Val(gINDX).ToString("00") & " = " & Val(入力WK(8, r))
                         バインド項目 = ","
                     End If
                     If 入力WK(24, r) = gNO3 Then
-                        s = s & バインド項目 & "H058" & Val(gINDX).ToString("00") & " = " & 入力WK(9, r)
+                        s = s & バインド項目 & "H058" & Val(gINDX).ToString("00") & " = " & Val(入力WK(9, r))
                         バインド項目 = ","
                     End If
                     If 入力WK(24, r) = gNO3 Then
-                        s = s & バインド項目 & "H059" & Val(gINDX).ToString("00") & " = " & 入力WK(10, r)
+                        s = s & バインド項目 & "H059" & Val(gINDX).ToString("00") & " = " & Val(入力WK(10, r))
                         バインド項目 = ","
                     End If
                     If 入力WK(24, r) = gNO3 Then
-                        s = s & バインド項目 & "H060" & Val(gINDX).ToString("00") & " = " & 入力WK(11, r)
+                        s = s & バインド項目 & "H060" & Val(gINDX).ToString("00") & " = " & Val(入力WK(11, r))
                         バインド項目 = ","
                     End If
                     If 入力WK(24, r) = gNO4 Then
-                        s = s & バインド項目 & "H063" & Val(gINDX).ToString("00") & " = " & 入力WK(4, r)
+                        s = s & バインド項目 & "H063" & Val(gINDX).ToString("00") & " = " & Val(入力WK(4, r))
                         バインド項目 = ","
                     End If
                     If 入力WK(24, r) = gNO4 Then
-                        s = s & バインド項目 & "H064" & Val(gINDX).ToString("00") & " = " & 入力WK(5, r)
+                        s = s & バインド項目 & "H064" & Val(gINDX).ToString("00") & " = " & Val(入力WK(5, r))
                         バインド項目 = ","
                     End If
                     If 入力WK(24, r) = gNO4 Then
-                        s = s & バインド項目 & "H065" & Val(gINDX).ToString("00") & " = " & 入力WK(6, r)
+                        s = s & バインド項目 & "H065" & Val(gINDX).ToString("00") & " = " & Val(入力WK(6, r))
                         バインド項目 = ","
                     End If
                     If 入力WK(24, r) = gNO4 Then
-                        s = s & バインド項目 & "H066" & Val(gINDX).ToString("00") & " = " & 入力WK(7, r)
+                        s = s & バインド項目 & "H066" & Val(gINDX).ToString("00") & " = " & Val(入力WK(7, r))
                         バインド項目 = ","
                     End If
                     s = s & " WHERE "
@@ -172,36 +172,36 @@ Partial Public Class FPDCLASSck
                     s = s & "UPDATE 様式22HF13"
                     s = s & "   SET "
                     If 入力WK(24, r) = gNO5 Then
-                        s = s & バインド項目 & "H093" & Val(gINDX).ToString("00") & " = " & 入力WK(4, r)
+                        s = s & バインド項目 & "H093" & Val(gINDX).ToString("00") & " = " & Val(入力WK(4, r))
                         バインド項目 = ","
                     End If
                     If 入力WK(24, r) = gNO5 Then
-                        s = s & バインド項目 & "H094" & Val(gINDX).ToString("00") & " = " & 入力WK(5, r)
+                        s = s & バインド項目 & "H094" & Val(gINDX).ToString("00") & " = " & Val(入力WK(5, r))
                         バインド項目 = ","
                     End If
                     If 入力WK(24, r) = gNO5 Then
-                        s = s & バインド項目 & "H095" & Val(gINDX).ToString("00") & " = " & 入力WK(6, r)
+                        s = s & バインド項目 & "H095" & Val(gINDX).ToString("00") & " = " & Val(入力WK(6, r))
                         バインド項目 = ","
                     End If
                     If 入力WK(24, r) = gNO5 Then
-                        s = s & バインド項目 & "H096" & Val(gINDX).ToString("00") & " = " & 入力WK(7, r)
+                        s = s & バインド項目 & "H096" & Val(gINDX).ToString("00") & " = " & Val(入力WK(7, r))
                         バインド項目 = ","
                     End If
 
                     If 入力WK(24, r) = gNO6 Then
-                        s = s & バインド項目 & "H113" & Val(gINDX).ToString("00") & " = " & 入力WK(4, r)
+                        s = s & バインド項目 & "H113" & Val(gINDX).ToString("00") & " = " & Val(入力WK(4, r))
                         バインド項目 = ","
                     End If
                     If 入力WK(24, r) = gNO6 Then
-                        s = s & バインド項目 & "H114" & Val(gINDX).ToString("00") & " = " & 入力WK(5, r)
+                        s = s & バインド項目 & "H114" & Val(gINDX).ToString("00") & " = " & Val(入力WK(5, r))
                         バインド項目 = ","
                     End If
                     If 入力WK(24, r) = gNO6 Then
-                        s = s & バインド項目 & "H115" & Val(gINDX).ToString("00") & " = " & 入力WK(6, r)
+                        s = s & バインド項目 & "H115" & Val(gINDX).ToString("00") & " = " & Val(入力WK(6, r))
                         バインド項目 = ","
                     End If
                     If 入力WK(24, r) = gNO6 Then
-                        s = s & バインド項目 & "H116" & Val(gINDX).ToString("00") & " = " & 入力WK(7, r)
+                        s = s & バインド項目 & "H116" & Val(gINDX).ToString("00") & " = " & Val(入力WK(7, r))
                         バインド項目 = ","
                     End If
                     s = s & " WHERE "

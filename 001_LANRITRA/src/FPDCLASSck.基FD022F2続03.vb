@@ -158,23 +158,23 @@ Partial Public Class FPDCLASSck
                         HENGE = ","
                     End If
                     If 入力WK(24, L99) = gNO1 Then
-                        workStr = workStr & HENGE & "H056" & Val(gINDX).ToString("00") & " = " & 入力WK(2, L99)
+                        workStr = workStr & HENGE & "H056" & Val(gINDX).ToString("00") & " = " & Val(入力WK(2, L99))
                         HENGE = ","
                     End If
                     If 入力WK(24, L99) = gNO1 Then
-                        workStr = workStr & HENGE & "H057" & Val(gINDX).ToString("00") & " = " & 入力WK(3, L99)
+                        workStr = workStr & HENGE & "H057" & Val(gINDX).ToString("00") & " = " & Val(入力WK(3, L99))
                         HENGE = ","
                     End If
                     If 入力WK(24, L99) = gNO1 Then
-                        workStr = workStr & HENGE & "H058" & Val(gINDX).ToString("00") & " = " & 入力WK(4, L99)
+                        workStr = workStr & HENGE & "H058" & Val(gINDX).ToString("00") & " = " & Val(入力WK(4, L99))
                         HENGE = ","
                     End If
                     If 入力WK(24, L99) = gNO1 Then
-                        workStr = workStr & HENGE & "H059" & Val(gINDX).ToString("00") & " = " & 入力WK(5, L99)
+                        workStr = workStr & HENGE & "H059" & Val(gINDX).ToString("00") & " = " & Val(入力WK(5, L99))
                         HENGE = ","
                     End If
                     If 入力WK(24, L99) = gNO1 Then
-                        workStr = workStr & HENGE & "H060" & Val(gINDX).ToString("00") & " = " & 入力WK(6, L99)
+                        workStr = workStr & HENGE & "H060" & Val(gINDX).ToString("00") & " = " & Val(入力WK(6, L99))
                         HENGE = ","
                     End If
                     '条件データ
@@ -225,23 +225,23 @@ Partial Public Class FPDCLASSck
                     workStr = workStr & "   SET "
                     '変化データ
                     If 入力WK(24, L99) = 6 Then
-                        workStr = workStr & HENGE & "H056I = " & 入力WK(2, L99)
+                        workStr = workStr & HENGE & "H056I = " & Val(入力WK(2, L99))
                         HENGE = ","
                     End If
                     If 入力WK(24, L99) = 6 Then
-                        workStr = workStr & HENGE & "H057I = " & 入力WK(3, L99)
+                        workStr = workStr & HENGE & "H057I = " & Val(入力WK(3, L99))
                         HENGE = ","
                     End If
                     If 入力WK(24, L99) = 6 Then
-                        workStr = workStr & HENGE & "H058I = " & 入力WK(4, L99)
+                        workStr = workStr & HENGE & "H058I = " & Val(入力WK(4, L99))
                         HENGE = ","
                     End If
                     If 入力WK(24, L99) = 6 Then
-                        workStr = workStr & HENGE & "H059I = " & 入力WK(5, L99)
+                        workStr = workStr & HENGE & "H059I = " & Val(入力WK(5, L99))
                         HENGE = ","
                     End If
                     If 入力WK(24, L99) = 6 Then
-                        workStr = workStr & HENGE & "H060I = " & 入力WK(6, L99)
+                        workStr = workStr & HENGE & "H060I = " & Val(入力WK(6, L99))
                         HENGE = ","
                     End If
                     workStr = workStr & HENGE & "省令8条 = '" & ワーク参照2("CONTL", "算定省令", "NENDO=" & gNENDO & " AND TCD=" & T22 & " AND HCD=" & H23, 0) & "'"

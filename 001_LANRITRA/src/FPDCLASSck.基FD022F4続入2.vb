@@ -38,43 +38,43 @@ Partial Public Class FPDCLASSck
                     SQ = SQ & "   SET "
 
                     If 入力WK(24, I) = 25 Then
-                        SQ = SQ & CMM1 & "H091I = " & 入力WK(2, I)
+                        SQ = SQ & CMM1 & "H091I = " & Val(入力WK(2, I))
                         CMM1 = ","
                     End If
                     If 入力WK(24, I) = 25 Then
-                        SQ = SQ & CMM1 & "H092I = " & 入力WK(3, I)
+                        SQ = SQ & CMM1 & "H092I = " & Val(入力WK(3, I))
                         CMM1 = ","
                     End If
                     If 入力WK(24, I) = 25 Then
-                        SQ = SQ & CMM1 & "H093I = " & 入力WK(4, I)
+                        SQ = SQ & CMM1 & "H093I = " & Val(入力WK(4, I))
                         CMM1 = ","
                     End If
                     If 入力WK(24, I) = 25 Then
-                        SQ = SQ & CMM1 & "H094I = " & 入力WK(5, I)
+                        SQ = SQ & CMM1 & "H094I = " & Val(入力WK(5, I))
                         CMM1 = ","
                     End If
                     If 入力WK(24, I) = 25 Then
-                        SQ = SQ & CMM1 & "H095I = " & 入力WK(6, I)
+                        SQ = SQ & CMM1 & "H095I = " & Val(入力WK(6, I))
                         CMM1 = ","
                     End If
                     If 入力WK(24, I) = 25 Then
-                        SQ = SQ & CMM1 & "H096I = " & 入力WK(7, I)
+                        SQ = SQ & CMM1 & "H096I = " & Val(入力WK(7, I))
                         CMM1 = ","
                     End If
                     If 入力WK(24, I) = 25 Then
-                        SQ = SQ & CMM1 & "H097I = " & 入力WK(8, I)
+                        SQ = SQ & CMM1 & "H097I = " & Val(入力WK(8, I))
                         CMM1 = ","
                     End If
                     If 入力WK(24, I) = 25 Then
-                        SQ = SQ & CMM1 & "H098I = " & 入力WK(9, I)
+                        SQ = SQ & CMM1 & "H098I = " & Val(入力WK(9, I))
                         CMM1 = ","
                     End If
                     If 入力WK(24, I) = 25 Then
-                        SQ = SQ & CMM1 & "H099I = " & 入力WK(10, I)
+                        SQ = SQ & CMM1 & "H099I = " & Val(入力WK(10, I))
                         CMM1 = ","
                     End If
                     If 入力WK(24, I) = 25 Then
-                        SQ = SQ & CMM1 & "H100I = " & 入力WK(11, I)
+                        SQ = SQ & CMM1 & "H100I = " & Val(入力WK(11, I))
                         CMM1 = ","
                     End If
                     SQ = SQ & CMM1 & "省令8条 = '" & ワーク参照2("CONTL", "算定省令", "NENDO=" & W年度 & " AND TCD=" & W都道府県番号 & " AND HCD=" & W保険者番号, 0) & "'"
@@ -96,69 +96,69 @@ Partial Public Class FPDCLASSck
                     SQ = SQ & "   SET "
 
                     If 入力WK(24, I) = 26 Then
-                        SQ = SQ & CMM1 & "H112I = " & 入力WK(3, I)
+                        SQ = SQ & CMM1 & "H112I = " & Val(入力WK(3, I))
                         CMM1 = ","
                     End If
                     If 入力WK(24, I) = 26 Then
-                        SQ = SQ & CMM1 & "H115I = " & 入力WK(6, I)
+                        SQ = SQ & CMM1 & "H115I = " & Val(入力WK(6, I))
                         CMM1 = ","
                     End If
                     If 入力WK(24, I) = 26 Then
-                        SQ = SQ & CMM1 & "H118I = " & 入力WK(9, I)
+                        SQ = SQ & CMM1 & "H118I = " & Val(入力WK(9, I))
                         CMM1 = ","
                     End If
 
                     If 入力WK(24, I) = 28 Then
-                        SQ = SQ & CMM1 & "H131I = " & 入力WK(2, I)
+                        SQ = SQ & CMM1 & "H131I = " & Val(入力WK(2, I))
                         CMM1 = ","
                     End If
                     If 入力WK(24, I) = 28 Then
-                        SQ = SQ & CMM1 & "H132I = " & 入力WK(3, I)
+                        SQ = SQ & CMM1 & "H132I = " & Val(入力WK(3, I))
                         CMM1 = ","
                     End If
                     If 入力WK(24, I) = 28 Then
-                        SQ = SQ & CMM1 & "H133I = " & 入力WK(4, I)
+                        SQ = SQ & CMM1 & "H133I = " & Val(入力WK(4, I))
                         CMM1 = ","
                     End If
                     If 入力WK(24, I) = 28 Then
-                        SQ = SQ & CMM1 & "H134I = " & 入力WK(5, I)
+                        SQ = SQ & CMM1 & "H134I = " & Val(入力WK(5, I))
                         CMM1 = ","
                     End If
                     If 入力WK(24, I) = 28 Then
-                        SQ = SQ & CMM1 & "H135I = " & 入力WK(6, I)
+                        SQ = SQ & CMM1 & "H135I = " & Val(入力WK(6, I))
                         CMM1 = ","
                     End If
                     If 入力WK(24, I) = 28 Then
-                        SQ = SQ & CMM1 & "H136I = " & 入力WK(7, I)
+                        SQ = SQ & CMM1 & "H136I = " & Val(入力WK(7, I))
                         CMM1 = ","
                     End If
                     If 入力WK(24, I) = 28 Then
-                        SQ = SQ & CMM1 & "H137I = " & 入力WK(8, I)
+                        SQ = SQ & CMM1 & "H137I = " & Val(入力WK(8, I))
                         CMM1 = ","
                     End If
                     If 入力WK(24, I) = 28 Then
-                        SQ = SQ & CMM1 & "H138I = " & 入力WK(9, I)
+                        SQ = SQ & CMM1 & "H138I = " & Val(入力WK(9, I))
                         CMM1 = ","
                     End If
                     If 入力WK(24, I) = 28 Then
-                        SQ = SQ & CMM1 & "H139I = " & 入力WK(10, I)
+                        SQ = SQ & CMM1 & "H139I = " & Val(入力WK(10, I))
                         CMM1 = ","
                     End If
                     If 入力WK(24, I) = 28 Then
-                        SQ = SQ & CMM1 & "H140I = " & 入力WK(11, I)
+                        SQ = SQ & CMM1 & "H140I = " & Val(入力WK(11, I))
                         CMM1 = ","
                     End If
 
                     If 入力WK(24, I) = 29 Then
-                        SQ = SQ & CMM1 & "H152I = " & 入力WK(3, I)
+                        SQ = SQ & CMM1 & "H152I = " & Val(入力WK(3, I))
                         CMM1 = ","
                     End If
                     If 入力WK(24, I) = 29 Then
-                        SQ = SQ & CMM1 & "H155I = " & 入力WK(6, I)
+                        SQ = SQ & CMM1 & "H155I = " & Val(入力WK(6, I))
                         CMM1 = ","
                     End If
                     If 入力WK(24, I) = 29 Then
-                        SQ = SQ & CMM1 & "H158I = " & 入力WK(9, I)
+                        SQ = SQ & CMM1 & "H158I = " & Val(入力WK(9, I))
                         CMM1 = ","
                     End If
 
@@ -177,27 +177,27 @@ Partial Public Class FPDCLASSck
                     SQ = SQ & "   SET "
 
                     If 入力WK(24, I) = 27 Then
-                        SQ = SQ & CMM1 & "H172I = " & 入力WK(3, I)
+                        SQ = SQ & CMM1 & "H172I = " & Val(入力WK(3, I))
                         CMM1 = ","
                     End If
                     If 入力WK(24, I) = 27 Then
-                        SQ = SQ & CMM1 & "H175I = " & 入力WK(6, I)
+                        SQ = SQ & CMM1 & "H175I = " & Val(入力WK(6, I))
                         CMM1 = ","
                     End If
                     If 入力WK(24, I) = 27 Then
-                        SQ = SQ & CMM1 & "H178I = " & 入力WK(9, I)
+                        SQ = SQ & CMM1 & "H178I = " & Val(入力WK(9, I))
                         CMM1 = ","
                     End If
                     If 入力WK(24, I) = 30 Then
-                        SQ = SQ & CMM1 & "H192I = " & 入力WK(3, I)
+                        SQ = SQ & CMM1 & "H192I = " & Val(入力WK(3, I))
                         CMM1 = ","
                     End If
                     If 入力WK(24, I) = 30 Then
-                        SQ = SQ & CMM1 & "H195I = " & 入力WK(6, I)
+                        SQ = SQ & CMM1 & "H195I = " & Val(入力WK(6, I))
                         CMM1 = ","
                     End If
                     If 入力WK(24, I) = 30 Then
-                        SQ = SQ & CMM1 & "H198I = " & 入力WK(9, I)
+                        SQ = SQ & CMM1 & "H198I = " & Val(入力WK(9, I))
                         CMM1 = ","
                     End If
 

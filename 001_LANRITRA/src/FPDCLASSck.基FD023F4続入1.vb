@@ -26,34 +26,34 @@ Partial Public Class FPDCLASSck
                         WW_INS += WW_SS & "H010" & gINDX.ToString("00") & " = '" & Replace(CStr(入力WK(1, WW_CNT)), "'", "''") & "'" : WW_SS = "," '年度
                     End If
                     If 入力WK(24, WW_CNT) = gNO1 Then
-                        WW_INS += WW_SS & "H091" & gINDX.ToString("00") & " = " & 入力WK(2, WW_CNT) : WW_SS = "," '都道府県番号
+                        WW_INS += WW_SS & "H091" & gINDX.ToString("00") & " = " & Val(入力WK(2, WW_CNT)) : WW_SS = "," '都道府県番号
                     End If
                     If 入力WK(24, WW_CNT) = gNO1 Then
-                        WW_INS += WW_SS & "H092" & gINDX.ToString("00") & " = " & 入力WK(3, WW_CNT) : WW_SS = "," '保険者番号
+                        WW_INS += WW_SS & "H092" & gINDX.ToString("00") & " = " & Val(入力WK(3, WW_CNT)) : WW_SS = "," '保険者番号
                     End If
                     If 入力WK(24, WW_CNT) = gNO1 Then
-                        WW_INS += WW_SS & "H093" & gINDX.ToString("00") & " = " & 入力WK(4, WW_CNT) : WW_SS = "," '都道府県
+                        WW_INS += WW_SS & "H093" & gINDX.ToString("00") & " = " & Val(入力WK(4, WW_CNT)) : WW_SS = "," '都道府県
                     End If
                     If 入力WK(24, WW_CNT) = gNO1 Then
-                        WW_INS += WW_SS & "H094" & gINDX.ToString("00") & " = " & 入力WK(5, WW_CNT) : WW_SS = "," '市町村
+                        WW_INS += WW_SS & "H094" & gINDX.ToString("00") & " = " & Val(入力WK(5, WW_CNT)) : WW_SS = "," '市町村
                     End If
                     If 入力WK(24, WW_CNT) = gNO1 Then
-                        WW_INS += WW_SS & "H095" & gINDX.ToString("00") & " = " & 入力WK(6, WW_CNT) : WW_SS = "," '保険者名
+                        WW_INS += WW_SS & "H095" & gINDX.ToString("00") & " = " & Val(入力WK(6, WW_CNT)) : WW_SS = "," '保険者名
                     End If
                     If 入力WK(24, WW_CNT) = gNO1 Then
-                        WW_INS += WW_SS & "H096" & gINDX.ToString("00") & " = " & 入力WK(7, WW_CNT) : WW_SS = "," '組織名
+                        WW_INS += WW_SS & "H096" & gINDX.ToString("00") & " = " & Val(入力WK(7, WW_CNT)) : WW_SS = "," '組織名
                     End If
                     If 入力WK(24, WW_CNT) = gNO1 Then
-                        WW_INS += WW_SS & "H097" & gINDX.ToString("00") & " = " & 入力WK(8, WW_CNT) : WW_SS = "," '記載者名
+                        WW_INS += WW_SS & "H097" & gINDX.ToString("00") & " = " & Val(入力WK(8, WW_CNT)) : WW_SS = "," '記載者名
                     End If
                     If 入力WK(24, WW_CNT) = gNO1 Then
-                        WW_INS += WW_SS & "H098" & gINDX.ToString("00") & " = " & 入力WK(9, WW_CNT) : WW_SS = "," '電話番号
+                        WW_INS += WW_SS & "H098" & gINDX.ToString("00") & " = " & Val(入力WK(9, WW_CNT)) : WW_SS = "," '電話番号
                     End If
                     If 入力WK(24, WW_CNT) = gNO1 Then
-                        WW_INS += WW_SS & "H099" & gINDX.ToString("00") & " = " & 入力WK(10, WW_CNT) : WW_SS = "," 'FAX番号
+                        WW_INS += WW_SS & "H099" & gINDX.ToString("00") & " = " & Val(入力WK(10, WW_CNT)) : WW_SS = "," 'FAX番号
                     End If
                     If 入力WK(24, WW_CNT) = gNO1 Then
-                        WW_INS += WW_SS & "H100" & gINDX.ToString("00") & " = " & 入力WK(11, WW_CNT) : WW_SS = "," 'EMAIL
+                        WW_INS += WW_SS & "H100" & gINDX.ToString("00") & " = " & Val(入力WK(11, WW_CNT)) : WW_SS = "," 'EMAIL
                     End If
                     WW_INS += " WHERE "
                     WW_INS += "年度 = '" & WW_NENDO.Replace("'", "''") & "'"
@@ -68,34 +68,34 @@ Partial Public Class FPDCLASSck
                     WW_INS += "UPDATE 様式23HF042N"
                     WW_INS += "   SET "
                     If 入力WK(24, WW_CNT) = gNO2 Then
-                        WW_INS += WW_SS & "H131" & gINDX.ToString("00") & " = " & 入力WK(2, WW_CNT) : WW_SS = "," '都道府県番号
+                        WW_INS += WW_SS & "H131" & gINDX.ToString("00") & " = " & Val(入力WK(2, WW_CNT)) : WW_SS = "," '都道府県番号
                     End If
                     If 入力WK(24, WW_CNT) = gNO2 Then
-                        WW_INS += WW_SS & "H132" & gINDX.ToString("00") & " = " & 入力WK(3, WW_CNT) : WW_SS = "," '保険者番号
+                        WW_INS += WW_SS & "H132" & gINDX.ToString("00") & " = " & Val(入力WK(3, WW_CNT)) : WW_SS = "," '保険者番号
                     End If
                     If 入力WK(24, WW_CNT) = gNO2 Then
-                        WW_INS += WW_SS & "H133" & gINDX.ToString("00") & " = " & 入力WK(4, WW_CNT) : WW_SS = "," '都道府県
+                        WW_INS += WW_SS & "H133" & gINDX.ToString("00") & " = " & Val(入力WK(4, WW_CNT)) : WW_SS = "," '都道府県
                     End If
                     If 入力WK(24, WW_CNT) = gNO2 Then
-                        WW_INS += WW_SS & "H134" & gINDX.ToString("00") & " = " & 入力WK(5, WW_CNT) : WW_SS = "," '市町村
+                        WW_INS += WW_SS & "H134" & gINDX.ToString("00") & " = " & Val(入力WK(5, WW_CNT)) : WW_SS = "," '市町村
                     End If
                     If 入力WK(24, WW_CNT) = gNO2 Then
-                        WW_INS += WW_SS & "H135" & gINDX.ToString("00") & " = " & 入力WK(6, WW_CNT) : WW_SS = "," '保険者名
+                        WW_INS += WW_SS & "H135" & gINDX.ToString("00") & " = " & Val(入力WK(6, WW_CNT)) : WW_SS = "," '保険者名
                     End If
                     If 入力WK(24, WW_CNT) = gNO2 Then
-                        WW_INS += WW_SS & "H136" & gINDX.ToString("00") & " = " & 入力WK(7, WW_CNT) : WW_SS = "," '組織名
+                        WW_INS += WW_SS & "H136" & gINDX.ToString("00") & " = " & Val(入力WK(7, WW_CNT)) : WW_SS = "," '組織名
                     End If
                     If 入力WK(24, WW_CNT) = gNO2 Then
-                        WW_INS += WW_SS & "H137" & gINDX.ToString("00") & " = " & 入力WK(8, WW_CNT) : WW_SS = "," '記載者名
+                        WW_INS += WW_SS & "H137" & gINDX.ToString("00") & " = " & Val(入力WK(8, WW_CNT)) : WW_SS = "," '記載者名
                     End If
                     If 入力WK(24, WW_CNT) = gNO2 Then
-                        WW_INS += WW_SS & "H138" & gINDX.ToString("00") & " = " & 入力WK(9, WW_CNT) : WW_SS = "," '電話番号
+                        WW_INS += WW_SS & "H138" & gINDX.ToString("00") & " = " & Val(入力WK(9, WW_CNT)) : WW_SS = "," '電話番号
                     End If
                     If 入力WK(24, WW_CNT) = gNO2 Then
-                        WW_INS += WW_SS & "H139" & gINDX.ToString("00") & " = " & 入力WK(10, WW_CNT) : WW_SS = "," 'FAX番号
+                        WW_INS += WW_SS & "H139" & gINDX.ToString("00") & " = " & Val(入力WK(10, WW_CNT)) : WW_SS = "," 'FAX番号
                     End If
                     If 入力WK(24, WW_CNT) = gNO2 Then
-                        WW_INS += WW_SS & "H140" & gINDX.ToString("00") & " = " & 入力WK(11, WW_CNT) : WW_SS = "," 'EMAIL
+                        WW_INS += WW_SS & "H140" & gINDX.ToString("00") & " = " & Val(入力WK(11, WW_CNT)) : WW_SS = "," 'EMAIL
                     End If
                     WW_INS += " WHERE "
                     WW_INS += "年度 = '" & WW_NENDO & "'"
@@ -135,34 +135,34 @@ Partial Public Class FPDCLASSck
                     WW_INS += "UPDATE 様式23HF04N"
                     WW_INS += "   SET "
                     If 入力WK(24, WW_CNT) = 9 Then
-                        WW_INS += WW_SS & "H091I = " & 入力WK(2, WW_CNT) : WW_SS = "," '都道府県番号
+                        WW_INS += WW_SS & "H091I = " & Val(入力WK(2, WW_CNT)) : WW_SS = "," '都道府県番号
                     End If
                     If 入力WK(24, WW_CNT) = 9 Then
-                        WW_INS += WW_SS & "H092I = " & 入力WK(3, WW_CNT) : WW_SS = "," '保険者番号
+                        WW_INS += WW_SS & "H092I = " & Val(入力WK(3, WW_CNT)) : WW_SS = "," '保険者番号
                     End If
                     If 入力WK(24, WW_CNT) = 9 Then
-                        WW_INS += WW_SS & "H093I = " & 入力WK(4, WW_CNT) : WW_SS = "," '都道府県
+                        WW_INS += WW_SS & "H093I = " & Val(入力WK(4, WW_CNT)) : WW_SS = "," '都道府県
                     End If
                     If 入力WK(24, WW_CNT) = 9 Then
-                        WW_INS += WW_SS & "H094I = " & 入力WK(5, WW_CNT) : WW_SS = "," '市町村
+                        WW_INS += WW_SS & "H094I = " & Val(入力WK(5, WW_CNT)) : WW_SS = "," '市町村
                     End If
                     If 入力WK(24, WW_CNT) = 9 Then
-                        WW_INS += WW_SS & "H095I = " & 入力WK(6, WW_CNT) : WW_SS = "," '保険者名
+                        WW_INS += WW_SS & "H095I = " & Val(入力WK(6, WW_CNT)) : WW_SS = "," '保険者名
                     End If
                     If 入力WK(24, WW_CNT) = 9 Then
-                        WW_INS += WW_SS & "H096I = " & 入力WK(7, WW_CNT) : WW_SS = "," '組織名
+                        WW_INS += WW_SS & "H096I = " & Val(入力WK(7, WW_CNT)) : WW_SS = "," '組織名
                     End If
                     If 入力WK(24, WW_CNT) = 9 Then
-                        WW_INS += WW_SS & "H097I = " & 入力WK(8, WW_CNT) : WW_SS = "," '記載者名
+                        WW_INS += WW_SS & "H097I = " & Val(入力WK(8, WW_CNT)) : WW_SS = "," '記載者名
                     End If
                     If 入力WK(24, WW_CNT) = 9 Then
-                        WW_INS += WW_SS & "H098I = " & 入力WK(9, WW_CNT) : WW_SS = "," '電話番号
+                        WW_INS += WW_SS & "H098I = " & Val(入力WK(9, WW_CNT)) : WW_SS = "," '電話番号
                     End If
                     If 入力WK(24, WW_CNT) = 9 Then
-                        WW_INS += WW_SS & "H099I = " & 入力WK(10, WW_CNT) : WW_SS = "," 'FAX番号
+                        WW_INS += WW_SS & "H099I = " & Val(入力WK(10, WW_CNT)) : WW_SS = "," 'FAX番号
                     End If
                     If 入力WK(24, WW_CNT) = 9 Then
-                        WW_INS += WW_SS & "H100I = " & 入力WK(11, WW_CNT) : WW_SS = "," 'EMAIL
+                        WW_INS += WW_SS & "H100I = " & Val(入力WK(11, WW_CNT)) : WW_SS = "," 'EMAIL
                     End If
                     WW_INS += WW_SS & "省令8条 = '" & ワーク参照2("CONTL", "算定省令", "NENDO=" & WW_Date & " AND TCD=" & WW_TDFKBG & " AND HCD=" & WW_HKSH_NO, 0) & "'" : WW_SS = ","
 
@@ -180,34 +180,34 @@ Partial Public Class FPDCLASSck
                     WW_INS += "UPDATE 様式23HF042N"
                     WW_INS += "   SET "
                     If 入力WK(24, WW_CNT) = 10 Then
-                        WW_INS += WW_SS & "H131I = " & 入力WK(2, WW_CNT) : WW_SS = "," '都道府県番号
+                        WW_INS += WW_SS & "H131I = " & Val(入力WK(2, WW_CNT)) : WW_SS = "," '都道府県番号
                     End If
                     If 入力WK(24, WW_CNT) = 10 Then
-                        WW_INS += WW_SS & "H132I = " & 入力WK(3, WW_CNT) : WW_SS = "," '保険者番号
+                        WW_INS += WW_SS & "H132I = " & Val(入力WK(3, WW_CNT)) : WW_SS = "," '保険者番号
                     End If
                     If 入力WK(24, WW_CNT) = 10 Then
-                        WW_INS += WW_SS & "H133I = " & 入力WK(4, WW_CNT) : WW_SS = "," '都道府県
+                        WW_INS += WW_SS & "H133I = " & Val(入力WK(4, WW_CNT)) : WW_SS = "," '都道府県
                     End If
                     If 入力WK(24, WW_CNT) = 10 Then
-                        WW_INS += WW_SS & "H134I = " & 入力WK(5, WW_CNT) : WW_SS = "," '市町村
+                        WW_INS += WW_SS & "H134I = " & Val(入力WK(5, WW_CNT)) : WW_SS = "," '市町村
                     End If
                     If 入力WK(24, WW_CNT) = 10 Then
-                        WW_INS += WW_SS & "H135I = " & 入力WK(6, WW_CNT) : WW_SS = "," '保険者名
+                        WW_INS += WW_SS & "H135I = " & Val(入力WK(6, WW_CNT)) : WW_SS = "," '保険者名
                     End If
                     If 入力WK(24, WW_CNT) = 10 Then
-                        WW_INS += WW_SS & "H136I = " & 入力WK(7, WW_CNT) : WW_SS = "," '組織名
+                        WW_INS += WW_SS & "H136I = " & Val(入力WK(7, WW_CNT)) : WW_SS = "," '組織名
                     End If
                     If 入力WK(24, WW_CNT) = 10 Then
-                        WW_INS += WW_SS & "H137I = " & 入力WK(8, WW_CNT) : WW_SS = "," '記載者名
+                        WW_INS += WW_SS & "H137I = " & Val(入力WK(8, WW_CNT)) : WW_SS = "," '記載者名
                     End If
                     If 入力WK(24, WW_CNT) = 10 Then
-                        WW_INS += WW_SS & "H138I = " & 入力WK(9, WW_CNT) : WW_SS = "," '電話番号
+                        WW_INS += WW_SS & "H138I = " & Val(入力WK(9, WW_CNT)) : WW_SS = "," '電話番号
                     End If
                     If 入力WK(24, WW_CNT) = 10 Then
-                        WW_INS += WW_SS & "H139I = " & 入力WK(10, WW_CNT) : WW_SS = "," 'FAX番号
+                        WW_INS += WW_SS & "H139I = " & Val(入力WK(10, WW_CNT)) : WW_SS = "," 'FAX番号
                     End If
                     If 入力WK(24, WW_CNT) = 10 Then
-                        WW_INS += WW_SS & "H140I = " & 入力WK(11, WW_CNT) : WW_SS = "," 'EMAIL
+                        WW_INS += WW_SS & "H140I = " & Val(入力WK(11, WW_CNT)) : WW_SS = "," 'EMAIL
                     End If
                     WW_INS += " WHERE "
                     WW_INS += "年度 = '" & WW_NENDO & "'"

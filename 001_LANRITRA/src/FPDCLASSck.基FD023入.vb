@@ -29,227 +29,227 @@ Partial Public Class FPDCLASSck
                     SqlSTC += "   SET "
 
                     If CDbl(入力WK(24, c1)) = 1 Then    '基第4号様式その1
-                        SqlSTC += ﾄ & "H011 = " & 入力WK(1, c1)
+                        SqlSTC += ﾄ & "H011 = " & Val(入力WK(1, c1))
                         ﾄ = ","
                     End If
                     If CDbl(入力WK(24, c1)) = 1 Then    '基第4号様式その1
-                        SqlSTC += ﾄ & "H012 = " & 入力WK(2, c1)
+                        SqlSTC += ﾄ & "H012 = " & Val(入力WK(2, c1))
                         ﾄ = ","
                     End If
                     If CDbl(入力WK(24, c1)) = 1 Then    '基第4号様式その1
-                        SqlSTC += ﾄ & "H013 = " & 入力WK(3, c1)
+                        SqlSTC += ﾄ & "H013 = " & Val(入力WK(3, c1))
                         ﾄ = ","
                     End If
                     If CDbl(入力WK(24, c1)) = 1 Then    '基第4号様式その1
-                        SqlSTC += ﾄ & "H014 = " & 入力WK(4, c1)
+                        SqlSTC += ﾄ & "H014 = " & Val(入力WK(4, c1))
                         ﾄ = ","
                     End If
                     If CDbl(入力WK(24, c1)) = 1 Then    '基第4号様式その1
-                        SqlSTC += ﾄ & "H015 = " & 入力WK(5, c1)
+                        SqlSTC += ﾄ & "H015 = " & Val(入力WK(5, c1))
                         ﾄ = ","
                     End If
                     If CDbl(入力WK(24, c1)) = 1 Then    '基第4号様式その1
-                        SqlSTC += ﾄ & "H016 = " & 入力WK(6, c1)
+                        SqlSTC += ﾄ & "H016 = " & Val(入力WK(6, c1))
                         ﾄ = ","
                     End If
                     If CDbl(入力WK(24, c1)) = 1 Then    '基第4号様式その1
-                        SqlSTC += ﾄ & "H017 = " & 入力WK(7, c1)
+                        SqlSTC += ﾄ & "H017 = " & Val(入力WK(7, c1))
                         ﾄ = ","
                     End If
                     If CDbl(入力WK(24, c1)) = 1 Then    '基第4号様式その1
-                        SqlSTC += ﾄ & "H018 = " & 入力WK(8, c1)
+                        SqlSTC += ﾄ & "H018 = " & Val(入力WK(8, c1))
                         ﾄ = ","
                     End If
                     If CDbl(入力WK(24, c1)) = 1 Then    '基第4号様式その1
-                        SqlSTC += ﾄ & "H019 = " & 入力WK(9, c1)
+                        SqlSTC += ﾄ & "H019 = " & Val(入力WK(9, c1))
                         ﾄ = ","
                     End If
                     If CDbl(入力WK(24, c1)) = 1 Then    '基第4号様式その1
-                        SqlSTC += ﾄ & "H020 = " & 入力WK(10, c1)
+                        SqlSTC += ﾄ & "H020 = " & Val(入力WK(10, c1))
                         ﾄ = ","
                     End If
                     If CDbl(入力WK(24, c1)) = 1 Then    '基第4号様式その1
-                        SqlSTC += ﾄ & "H022 = " & 入力WK(11, c1)
+                        SqlSTC += ﾄ & "H022 = " & Val(入力WK(11, c1))
                         ﾄ = ","
                     End If
                     If CDbl(入力WK(24, c1)) = 2 Then    '基第4号様式その2
-                        SqlSTC += ﾄ & "H041 = " & 入力WK(11, c1)
+                        SqlSTC += ﾄ & "H041 = " & Val(入力WK(11, c1))
                         ﾄ = ","
                     End If
                     If CDbl(入力WK(24, c1)) = 2 Then    '基第4号様式その2
-                        SqlSTC += ﾄ & "H023 = " & 入力WK(3, c1)
+                        SqlSTC += ﾄ & "H023 = " & Val(入力WK(3, c1))
                         ﾄ = ","
                     End If
                     If CDbl(入力WK(24, c1)) = 2 Then    '基第4号様式その2
-                        SqlSTC += ﾄ & "H024 = " & 入力WK(4, c1)
+                        SqlSTC += ﾄ & "H024 = " & Val(入力WK(4, c1))
                         ﾄ = ","
                     End If
                     If CDbl(入力WK(24, c1)) = 2 Then    '基第4号様式その2
-                        SqlSTC += ﾄ & "H025 = " & 入力WK(5, c1)
+                        SqlSTC += ﾄ & "H025 = " & Val(入力WK(5, c1))
                         ﾄ = ","
                     End If
                     If CDbl(入力WK(24, c1)) = 2 Then    '基第4号様式その2
-                        SqlSTC += ﾄ & "H026 = " & 入力WK(6, c1)
+                        SqlSTC += ﾄ & "H026 = " & Val(入力WK(6, c1))
                         ﾄ = ","
                     End If
                     If CDbl(入力WK(24, c1)) = 2 Then    '基第4号様式その2
-                        SqlSTC += ﾄ & "H027 = " & 入力WK(7, c1)
+                        SqlSTC += ﾄ & "H027 = " & Val(入力WK(7, c1))
                         ﾄ = ","
                     End If
                     If CDbl(入力WK(24, c1)) = 2 Then    '基第4号様式その2
-                        SqlSTC += ﾄ & "H028 = " & 入力WK(8, c1)
+                        SqlSTC += ﾄ & "H028 = " & Val(入力WK(8, c1))
                         ﾄ = ","
                     End If
                     If CDbl(入力WK(24, c1)) = 2 Then    '基第4号様式その2
-                        SqlSTC += ﾄ & "H029 = " & 入力WK(9, c1)
+                        SqlSTC += ﾄ & "H029 = " & Val(入力WK(9, c1))
                         ﾄ = ","
                     End If
                     If CDbl(入力WK(24, c1)) = 2 Then    '基第4号様式その2
-                        SqlSTC += ﾄ & "H030 = " & 入力WK(10, c1)
+                        SqlSTC += ﾄ & "H030 = " & Val(入力WK(10, c1))
                         ﾄ = ","
                     End If
                     If CDbl(入力WK(24, c1)) = 3 Then    '基第4号様式その3
-                        SqlSTC += ﾄ & "H056 = " & 入力WK(1, c1)
+                        SqlSTC += ﾄ & "H056 = " & Val(入力WK(1, c1))
                         ﾄ = ","
                     End If
                     If CDbl(入力WK(24, c1)) = 3 Then    '基第4号様式その3
-                        SqlSTC += ﾄ & "H057 = " & 入力WK(2, c1)
+                        SqlSTC += ﾄ & "H057 = " & Val(入力WK(2, c1))
                         ﾄ = ","
                     End If
                     If CDbl(入力WK(24, c1)) = 3 Then    '基第4号様式その3
-                        SqlSTC += ﾄ & "H058 = " & 入力WK(3, c1)
+                        SqlSTC += ﾄ & "H058 = " & Val(入力WK(3, c1))
                         ﾄ = ","
                     End If
                     If CDbl(入力WK(24, c1)) = 3 Then    '基第4号様式その3
-                        SqlSTC += ﾄ & "H059 = " & 入力WK(4, c1)
+                        SqlSTC += ﾄ & "H059 = " & Val(入力WK(4, c1))
                         ﾄ = ","
                     End If
                     If CDbl(入力WK(24, c1)) = 3 Then    '基第4号様式その3
-                        SqlSTC += ﾄ & "H060 = " & 入力WK(5, c1)
+                        SqlSTC += ﾄ & "H060 = " & Val(入力WK(5, c1))
                         ﾄ = ","
                     End If
                     If CDbl(入力WK(24, c1)) = 4 Then    '基第4号様式その3の2
-                        SqlSTC += ﾄ & "H071 = " & 入力WK(1, c1)
+                        SqlSTC += ﾄ & "H071 = " & Val(入力WK(1, c1))
                         ﾄ = ","
                     End If
                     If CDbl(入力WK(24, c1)) = 4 Then    '基第4号様式その3の2
-                        SqlSTC += ﾄ & "H078 = " & 入力WK(2, c1)
+                        SqlSTC += ﾄ & "H078 = " & Val(入力WK(2, c1))
                         ﾄ = ","
                     End If
                     If CDbl(入力WK(24, c1)) = 4 Then    '基第4号様式その3の2
-                        SqlSTC += ﾄ & "H079 = " & 入力WK(3, c1)
+                        SqlSTC += ﾄ & "H079 = " & Val(入力WK(3, c1))
                         ﾄ = ","
                     End If
                     If CDbl(入力WK(24, c1)) = 4 Then    '基第4号様式その3の2
-                        SqlSTC += ﾄ & "H080 = " & 入力WK(4, c1)
+                        SqlSTC += ﾄ & "H080 = " & Val(入力WK(4, c1))
                         ﾄ = ","
                     End If
                     If CDbl(入力WK(24, c1)) = 5 Then    '基第4号様式その3の3
-                        SqlSTC += ﾄ & "H081 = " & 入力WK(1, c1)
+                        SqlSTC += ﾄ & "H081 = " & Val(入力WK(1, c1))
                         ﾄ = ","
                     End If
                     If CDbl(入力WK(24, c1)) = 5 Then    '基第4号様式その3の3
-                        SqlSTC += ﾄ & "H088 = " & 入力WK(2, c1)
+                        SqlSTC += ﾄ & "H088 = " & Val(入力WK(2, c1))
                         ﾄ = ","
                     End If
                     If CDbl(入力WK(24, c1)) = 5 Then    '基第4号様式その3の3
-                        SqlSTC += ﾄ & "H089 = " & 入力WK(3, c1)
+                        SqlSTC += ﾄ & "H089 = " & Val(入力WK(3, c1))
                         ﾄ = ","
                     End If
                     If CDbl(入力WK(24, c1)) = 5 Then    '基第4号様式その3の3
-                        SqlSTC += ﾄ & "H090 = " & 入力WK(4, c1)
+                        SqlSTC += ﾄ & "H090 = " & Val(入力WK(4, c1))
                         ﾄ = ","
                     End If
                     If CDbl(入力WK(24, c1)) = 6 Then    '基第4号様式その4
-                        SqlSTC += ﾄ & "H091 = " & 入力WK(1, c1)
+                        SqlSTC += ﾄ & "H091 = " & Val(入力WK(1, c1))
                         ﾄ = ","
                     End If
                     If CDbl(入力WK(24, c1)) = 6 Then    '基第4号様式その4
-                        SqlSTC += ﾄ & "H092 = " & 入力WK(2, c1)
+                        SqlSTC += ﾄ & "H092 = " & Val(入力WK(2, c1))
                         ﾄ = ","
                     End If
                     If CDbl(入力WK(24, c1)) = 6 Then    '基第4号様式その4
-                        SqlSTC += ﾄ & "H094 = " & 入力WK(3, c1)
+                        SqlSTC += ﾄ & "H094 = " & Val(入力WK(3, c1))
                         ﾄ = ","
                     End If
                     If CDbl(入力WK(24, c1)) = 6 Then    '基第4号様式その4
-                        SqlSTC += ﾄ & "H095 = " & 入力WK(4, c1)
+                        SqlSTC += ﾄ & "H095 = " & Val(入力WK(4, c1))
                         ﾄ = ","
                     End If
                     If CDbl(入力WK(24, c1)) = 6 Then    '基第4号様式その4
-                        SqlSTC += ﾄ & "H097 = " & 入力WK(5, c1)
+                        SqlSTC += ﾄ & "H097 = " & Val(入力WK(5, c1))
                         ﾄ = ","
                     End If
                     If CDbl(入力WK(24, c1)) = 6 Then    '基第4号様式その4
-                        SqlSTC += ﾄ & "H098 = " & 入力WK(6, c1)
+                        SqlSTC += ﾄ & "H098 = " & Val(入力WK(6, c1))
                         ﾄ = ","
                     End If
                     If CDbl(入力WK(24, c1)) = 6 Then    '基第4号様式その4
-                        SqlSTC += ﾄ & "H100 = " & 入力WK(7, c1)
+                        SqlSTC += ﾄ & "H100 = " & Val(入力WK(7, c1))
                         ﾄ = ","
                     End If
                     If CDbl(入力WK(24, c1)) = 7 Then    '基第4号様式その4
-                        SqlSTC += ﾄ & "H093 = " & 入力WK(2, c1)
+                        SqlSTC += ﾄ & "H093 = " & Val(入力WK(2, c1))
                         ﾄ = ","
                     End If
                     If CDbl(入力WK(24, c1)) = 7 Then    '基第4号様式その4
-                        SqlSTC += ﾄ & "H096 = " & 入力WK(4, c1)
+                        SqlSTC += ﾄ & "H096 = " & Val(入力WK(4, c1))
                         ﾄ = ","
                     End If
                     If CDbl(入力WK(24, c1)) = 7 Then    '基第4号様式その4
-                        SqlSTC += ﾄ & "H099 = " & 入力WK(6, c1)
+                        SqlSTC += ﾄ & "H099 = " & Val(入力WK(6, c1))
                         ﾄ = ","
                     End If
                     If CDbl(入力WK(24, c1)) = 8 Then    '基別表の2のその1
-                        SqlSTC += ﾄ & "A111 = " & 入力WK(1, c1)
+                        SqlSTC += ﾄ & "A111 = " & Val(入力WK(1, c1))
                         ﾄ = ","
                     End If
                     If CDbl(入力WK(24, c1)) = 8 Then    '基別表の2のその1
-                        SqlSTC += ﾄ & "A112 = " & 入力WK(2, c1)
+                        SqlSTC += ﾄ & "A112 = " & Val(入力WK(2, c1))
                         ﾄ = ","
                     End If
                     If CDbl(入力WK(24, c1)) = 8 Then    '基別表の2のその1
-                        SqlSTC += ﾄ & "A114 = " & 入力WK(3, c1)
+                        SqlSTC += ﾄ & "A114 = " & Val(入力WK(3, c1))
                         ﾄ = ","
                     End If
                     If CDbl(入力WK(24, c1)) = 8 Then    '基別表の2のその1
-                        SqlSTC += ﾄ & "A115 = " & 入力WK(4, c1)
+                        SqlSTC += ﾄ & "A115 = " & Val(入力WK(4, c1))
                         ﾄ = ","
                     End If
                     If CDbl(入力WK(24, c1)) = 8 Then    '基別表の2のその1
-                        SqlSTC += ﾄ & "A117 = " & 入力WK(5, c1)
+                        SqlSTC += ﾄ & "A117 = " & Val(入力WK(5, c1))
                         ﾄ = ","
                     End If
                     If CDbl(入力WK(24, c1)) = 8 Then    '基別表の2のその1
-                        SqlSTC += ﾄ & "A118 = " & 入力WK(6, c1)
+                        SqlSTC += ﾄ & "A118 = " & Val(入力WK(6, c1))
                         ﾄ = ","
                     End If
                     If CDbl(入力WK(24, c1)) = 8 Then    '基別表の2のその1
-                        SqlSTC += ﾄ & "A120 = " & 入力WK(7, c1)
+                        SqlSTC += ﾄ & "A120 = " & Val(入力WK(7, c1))
                         ﾄ = ","
                     End If
                     If CDbl(入力WK(24, c1)) = 9 Then    '基別表２の2のその2
-                        SqlSTC += ﾄ & "A113 = " & 入力WK(2, c1)
+                        SqlSTC += ﾄ & "A113 = " & Val(入力WK(2, c1))
                         ﾄ = ","
                     End If
                     If CDbl(入力WK(24, c1)) = 9 Then    '基別表２の2のその2
-                        SqlSTC += ﾄ & "A116 = " & 入力WK(4, c1)
+                        SqlSTC += ﾄ & "A116 = " & Val(入力WK(4, c1))
                         ﾄ = ","
                     End If
                     If CDbl(入力WK(24, c1)) = 9 Then    '基別表２の2のその2
-                        SqlSTC += ﾄ & "A119 = " & 入力WK(6, c1)
+                        SqlSTC += ﾄ & "A119 = " & Val(入力WK(6, c1))
                         ﾄ = ","
                     End If
                     If CDbl(入力WK(24, c1)) = 10 Then    '入力後手入力Fg
-                        SqlSTC += ﾄ & "入力フラグ = " & 入力WK(1, c1)
+                        SqlSTC += ﾄ & "入力フラグ = " & Val(入力WK(1, c1))
                         ﾄ = ","
                     End If
                     If CDbl(入力WK(24, c1)) = 10 Then    '入力後手入力Fg
-                        SqlSTC += ﾄ & "入力フラグ２ = " & 入力WK(2, c1)
+                        SqlSTC += ﾄ & "入力フラグ２ = " & Val(入力WK(2, c1))
                         ﾄ = ","
                     End If
                     If CDbl(入力WK(24, c1)) = 10 Then    '入力後手入力Fg
-                        SqlSTC += ﾄ & "入力フラグ３ = " & 入力WK(3, c1)
+                        SqlSTC += ﾄ & "入力フラグ３ = " & Val(入力WK(3, c1))
                         ﾄ = ","
                     End If
                     SqlSTC += ﾄ & "省令8条 = " & "'" & ワーク参照2("CONTL", "算定省令", "NENDO=" & l_年度 & " AND TCD=" & l_都道府県 & " AND HCD=" & l_保険者, 0) & "'"

@@ -56,468 +56,468 @@ Partial Public Class FPDCLASSck
                     msSQL &= "UPDATE 様式24H0"
                     msSQL &= "   SET "
                     If 入力WK(24, i) = 1 Then
-                        msSQL &= strFD & "H011 = " & 入力WK(1, i)
+                        msSQL &= strFD & "H011 = " & Val(入力WK(1, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 1 Then
-                        msSQL &= strFD & "H012 = " & 入力WK(2, i)
+                        msSQL &= strFD & "H012 = " & Val(入力WK(2, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 1 Then
-                        msSQL &= strFD & "H013 = " & 入力WK(3, i)
+                        msSQL &= strFD & "H013 = " & Val(入力WK(3, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 1 Then
-                        msSQL &= strFD & "H014 = " & 入力WK(4, i)
+                        msSQL &= strFD & "H014 = " & Val(入力WK(4, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 1 Then
-                        msSQL &= strFD & "H015 = " & 入力WK(5, i)
+                        msSQL &= strFD & "H015 = " & Val(入力WK(5, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 1 Then
-                        msSQL &= strFD & "H016 = " & 入力WK(6, i)
+                        msSQL &= strFD & "H016 = " & Val(入力WK(6, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 1 Then
-                        msSQL &= strFD & "H017 = " & 入力WK(7, i)
+                        msSQL &= strFD & "H017 = " & Val(入力WK(7, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 1 Then
-                        msSQL &= strFD & "H018 = " & 入力WK(8, i)
+                        msSQL &= strFD & "H018 = " & Val(入力WK(8, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 1 Then
-                        msSQL &= strFD & "H019 = " & 入力WK(9, i)
+                        msSQL &= strFD & "H019 = " & Val(入力WK(9, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 1 Then
-                        msSQL &= strFD & "H020 = " & 入力WK(10, i)
+                        msSQL &= strFD & "H020 = " & Val(入力WK(10, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 1 Then
-                        msSQL &= strFD & "H022 = " & 入力WK(11, i)
+                        msSQL &= strFD & "H022 = " & Val(入力WK(11, i))
                         strFD = ","
                     End If
 
                     If 入力WK(24, i) = 2 Then
-                        msSQL &= strFD & "H013A = " & 入力WK(3, i)
+                        msSQL &= strFD & "H013A = " & Val(入力WK(3, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 2 Then
-                        msSQL &= strFD & "H014A = " & 入力WK(4, i)
+                        msSQL &= strFD & "H014A = " & Val(入力WK(4, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 2 Then
-                        msSQL &= strFD & "H015A = " & 入力WK(5, i)
+                        msSQL &= strFD & "H015A = " & Val(入力WK(5, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 2 Then
-                        msSQL &= strFD & "H016A = " & 入力WK(6, i)
+                        msSQL &= strFD & "H016A = " & Val(入力WK(6, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 2 Then
-                        msSQL &= strFD & "H037 = " & 入力WK(7, i)
+                        msSQL &= strFD & "H037 = " & Val(入力WK(7, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 2 Then
-                        msSQL &= strFD & "H038 = " & 入力WK(8, i)
+                        msSQL &= strFD & "H038 = " & Val(入力WK(8, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 2 Then
-                        msSQL &= strFD & "H039 = " & 入力WK(9, i)
+                        msSQL &= strFD & "H039 = " & Val(入力WK(9, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 2 Then
-                        msSQL &= strFD & "H040 = " & 入力WK(10, i)
+                        msSQL &= strFD & "H040 = " & Val(入力WK(10, i))
                         strFD = ","
                     End If
 
                     If 入力WK(24, i) = 3 Then
-                        msSQL &= strFD & "H013B = " & 入力WK(3, i)
+                        msSQL &= strFD & "H013B = " & Val(入力WK(3, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 3 Then
-                        msSQL &= strFD & "H014B = " & 入力WK(4, i)
+                        msSQL &= strFD & "H014B = " & Val(入力WK(4, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 3 Then
-                        msSQL &= strFD & "H015B = " & 入力WK(5, i)
+                        msSQL &= strFD & "H015B = " & Val(入力WK(5, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 3 Then
-                        msSQL &= strFD & "H016B = " & 入力WK(6, i)
+                        msSQL &= strFD & "H016B = " & Val(入力WK(6, i))
                         strFD = ","
                     End If
 
                     If 入力WK(24, i) = 4 Then
-                        msSQL &= strFD & "H023 = " & 入力WK(3, i)
+                        msSQL &= strFD & "H023 = " & Val(入力WK(3, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 4 Then
-                        msSQL &= strFD & "H024 = " & 入力WK(4, i)
+                        msSQL &= strFD & "H024 = " & Val(入力WK(4, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 4 Then
-                        msSQL &= strFD & "H025 = " & 入力WK(5, i)
+                        msSQL &= strFD & "H025 = " & Val(入力WK(5, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 4 Then
-                        msSQL &= strFD & "H026 = " & 入力WK(6, i)
+                        msSQL &= strFD & "H026 = " & Val(入力WK(6, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 4 Then
-                        msSQL &= strFD & "H027 = " & 入力WK(7, i)
+                        msSQL &= strFD & "H027 = " & Val(入力WK(7, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 4 Then
-                        msSQL &= strFD & "H028 = " & 入力WK(8, i)
+                        msSQL &= strFD & "H028 = " & Val(入力WK(8, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 4 Then
-                        msSQL &= strFD & "H029 = " & 入力WK(9, i)
+                        msSQL &= strFD & "H029 = " & Val(入力WK(9, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 4 Then
-                        msSQL &= strFD & "H030 = " & 入力WK(10, i)
+                        msSQL &= strFD & "H030 = " & Val(入力WK(10, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 4 Then
-                        msSQL &= strFD & "H041 = " & 入力WK(11, i)
+                        msSQL &= strFD & "H041 = " & Val(入力WK(11, i))
                         strFD = ","
                     End If
 
                     If 入力WK(24, i) = 5 Then
-                        msSQL &= strFD & "H023A = " & 入力WK(3, i)
+                        msSQL &= strFD & "H023A = " & Val(入力WK(3, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 5 Then
-                        msSQL &= strFD & "H024A = " & 入力WK(4, i)
+                        msSQL &= strFD & "H024A = " & Val(入力WK(4, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 5 Then
-                        msSQL &= strFD & "H025A = " & 入力WK(5, i)
+                        msSQL &= strFD & "H025A = " & Val(入力WK(5, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 5 Then
-                        msSQL &= strFD & "H026A = " & 入力WK(6, i)
+                        msSQL &= strFD & "H026A = " & Val(入力WK(6, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 5 Then
-                        msSQL &= strFD & "H047 = " & 入力WK(7, i)
+                        msSQL &= strFD & "H047 = " & Val(入力WK(7, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 5 Then
-                        msSQL &= strFD & "H048 = " & 入力WK(8, i)
+                        msSQL &= strFD & "H048 = " & Val(入力WK(8, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 5 Then
-                        msSQL &= strFD & "H049 = " & 入力WK(9, i)
+                        msSQL &= strFD & "H049 = " & Val(入力WK(9, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 5 Then
-                        msSQL &= strFD & "H050 = " & 入力WK(10, i)
+                        msSQL &= strFD & "H050 = " & Val(入力WK(10, i))
                         strFD = ","
                     End If
 
                     If 入力WK(24, i) = 6 Then
-                        msSQL &= strFD & "H023B = " & 入力WK(3, i)
+                        msSQL &= strFD & "H023B = " & Val(入力WK(3, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 6 Then
-                        msSQL &= strFD & "H024B = " & 入力WK(4, i)
+                        msSQL &= strFD & "H024B = " & Val(入力WK(4, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 6 Then
-                        msSQL &= strFD & "H025B = " & 入力WK(5, i)
+                        msSQL &= strFD & "H025B = " & Val(入力WK(5, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 6 Then
-                        msSQL &= strFD & "H026B = " & 入力WK(6, i)
+                        msSQL &= strFD & "H026B = " & Val(入力WK(6, i))
                         strFD = ","
                     End If
 
                     If 入力WK(24, i) = 7 Then
-                        msSQL &= strFD & "H056 = " & 入力WK(1, i)
+                        msSQL &= strFD & "H056 = " & Val(入力WK(1, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 7 Then
-                        msSQL &= strFD & "H056A = " & 入力WK(2, i)
+                        msSQL &= strFD & "H056A = " & Val(入力WK(2, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 7 Then
-                        msSQL &= strFD & "H057 = " & 入力WK(3, i)
+                        msSQL &= strFD & "H057 = " & Val(入力WK(3, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 7 Then
-                        msSQL &= strFD & "H058 = " & 入力WK(4, i)
+                        msSQL &= strFD & "H058 = " & Val(入力WK(4, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 7 Then
-                        msSQL &= strFD & "H059 = " & 入力WK(5, i)
+                        msSQL &= strFD & "H059 = " & Val(入力WK(5, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 7 Then
-                        msSQL &= strFD & "H060 = " & 入力WK(6, i)
+                        msSQL &= strFD & "H060 = " & Val(入力WK(6, i))
                         strFD = ","
                     End If
 
                     If 入力WK(24, i) = 8 Then
-                        msSQL &= strFD & "H071 = " & 入力WK(1, i)
+                        msSQL &= strFD & "H071 = " & Val(入力WK(1, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 8 Then
-                        msSQL &= strFD & "H078 = " & 入力WK(2, i)
+                        msSQL &= strFD & "H078 = " & Val(入力WK(2, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 8 Then
-                        msSQL &= strFD & "H079 = " & 入力WK(3, i)
+                        msSQL &= strFD & "H079 = " & Val(入力WK(3, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 8 Then
-                        msSQL &= strFD & "H080 = " & 入力WK(4, i)
+                        msSQL &= strFD & "H080 = " & Val(入力WK(4, i))
                         strFD = ","
                     End If
 
                     If 入力WK(24, i) = 9 Then
-                        msSQL &= strFD & "H071A = " & 入力WK(1, i)
+                        msSQL &= strFD & "H071A = " & Val(入力WK(1, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 9 Then
-                        msSQL &= strFD & "H078A = " & 入力WK(2, i)
+                        msSQL &= strFD & "H078A = " & Val(入力WK(2, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 9 Then
-                        msSQL &= strFD & "H079A = " & 入力WK(3, i)
+                        msSQL &= strFD & "H079A = " & Val(入力WK(3, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 9 Then
-                        msSQL &= strFD & "H080A = " & 入力WK(4, i)
+                        msSQL &= strFD & "H080A = " & Val(入力WK(4, i))
                         strFD = ","
                     End If
 
                     If 入力WK(24, i) = 10 Then
-                        msSQL &= strFD & "H081 = " & 入力WK(1, i)
+                        msSQL &= strFD & "H081 = " & Val(入力WK(1, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 10 Then
-                        msSQL &= strFD & "H088 = " & 入力WK(2, i)
+                        msSQL &= strFD & "H088 = " & Val(入力WK(2, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 10 Then
-                        msSQL &= strFD & "H089 = " & 入力WK(3, i)
+                        msSQL &= strFD & "H089 = " & Val(入力WK(3, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 10 Then
-                        msSQL &= strFD & "H090 = " & 入力WK(4, i)
+                        msSQL &= strFD & "H090 = " & Val(入力WK(4, i))
                         strFD = ","
                     End If
 
                     If 入力WK(24, i) = 11 Then
-                        msSQL &= strFD & "H081A = " & 入力WK(1, i)
+                        msSQL &= strFD & "H081A = " & Val(入力WK(1, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 11 Then
-                        msSQL &= strFD & "H088A = " & 入力WK(2, i)
+                        msSQL &= strFD & "H088A = " & Val(入力WK(2, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 11 Then
-                        msSQL &= strFD & "H089A = " & 入力WK(3, i)
+                        msSQL &= strFD & "H089A = " & Val(入力WK(3, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 11 Then
-                        msSQL &= strFD & "H090A = " & 入力WK(4, i)
+                        msSQL &= strFD & "H090A = " & Val(入力WK(4, i))
                         strFD = ","
                     End If
 
                     If 入力WK(24, i) = 12 Then
-                        msSQL &= strFD & "H081B = " & 入力WK(1, i)
+                        msSQL &= strFD & "H081B = " & Val(入力WK(1, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 12 Then
-                        msSQL &= strFD & "H088B = " & 入力WK(2, i)
+                        msSQL &= strFD & "H088B = " & Val(入力WK(2, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 12 Then
-                        msSQL &= strFD & "H089B = " & 入力WK(3, i)
+                        msSQL &= strFD & "H089B = " & Val(入力WK(3, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 12 Then
-                        msSQL &= strFD & "H090B = " & 入力WK(4, i)
+                        msSQL &= strFD & "H090B = " & Val(入力WK(4, i))
                         strFD = ","
                     End If
 
                     If 入力WK(24, i) = 13 Then
-                        msSQL &= strFD & "H091 = " & 入力WK(1, i)
+                        msSQL &= strFD & "H091 = " & Val(入力WK(1, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 13 Then
-                        msSQL &= strFD & "H091A = " & 入力WK(2, i)
+                        msSQL &= strFD & "H091A = " & Val(入力WK(2, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 13 Then
-                        msSQL &= strFD & "H092 = " & 入力WK(3, i)
+                        msSQL &= strFD & "H092 = " & Val(入力WK(3, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 13 Then
-                        msSQL &= strFD & "H094 = " & 入力WK(4, i)
+                        msSQL &= strFD & "H094 = " & Val(入力WK(4, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 13 Then
-                        msSQL &= strFD & "H094A = " & 入力WK(5, i)
+                        msSQL &= strFD & "H094A = " & Val(入力WK(5, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 13 Then
-                        msSQL &= strFD & "H095 = " & 入力WK(6, i)
+                        msSQL &= strFD & "H095 = " & Val(入力WK(6, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 13 Then
-                        msSQL &= strFD & "H097 = " & 入力WK(7, i)
+                        msSQL &= strFD & "H097 = " & Val(入力WK(7, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 13 Then
-                        msSQL &= strFD & "H097A = " & 入力WK(8, i)
+                        msSQL &= strFD & "H097A = " & Val(入力WK(8, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 13 Then
-                        msSQL &= strFD & "H098 = " & 入力WK(9, i)
+                        msSQL &= strFD & "H098 = " & Val(入力WK(9, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 13 Then
-                        msSQL &= strFD & "H100 = " & 入力WK(10, i)
+                        msSQL &= strFD & "H100 = " & Val(入力WK(10, i))
                         strFD = ","
                     End If
 
                     If 入力WK(24, i) = 14 Then
-                        msSQL &= strFD & "H092A = " & 入力WK(3, i)
+                        msSQL &= strFD & "H092A = " & Val(入力WK(3, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 14 Then
-                        msSQL &= strFD & "H095A = " & 入力WK(6, i)
+                        msSQL &= strFD & "H095A = " & Val(入力WK(6, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 14 Then
-                        msSQL &= strFD & "H098A = " & 入力WK(9, i)
+                        msSQL &= strFD & "H098A = " & Val(入力WK(9, i))
                         strFD = ","
                     End If
 
                     If 入力WK(24, i) = 15 Then
-                        msSQL &= strFD & "H092B = " & 入力WK(3, i)
+                        msSQL &= strFD & "H092B = " & Val(入力WK(3, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 15 Then
-                        msSQL &= strFD & "H095B = " & 入力WK(6, i)
+                        msSQL &= strFD & "H095B = " & Val(入力WK(6, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 15 Then
-                        msSQL &= strFD & "H098B = " & 入力WK(9, i)
+                        msSQL &= strFD & "H098B = " & Val(入力WK(9, i))
                         strFD = ","
                     End If
 
                     If 入力WK(24, i) = 16 Then
-                        msSQL &= strFD & "H093 = " & 入力WK(3, i)
+                        msSQL &= strFD & "H093 = " & Val(入力WK(3, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 16 Then
-                        msSQL &= strFD & "H096 = " & 入力WK(6, i)
+                        msSQL &= strFD & "H096 = " & Val(入力WK(6, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 16 Then
-                        msSQL &= strFD & "H099 = " & 入力WK(9, i)
+                        msSQL &= strFD & "H099 = " & Val(入力WK(9, i))
                         strFD = ","
                     End If
 
 
                     If 入力WK(24, i) = 17 Then
-                        msSQL &= strFD & "A111 = " & 入力WK(1, i)
+                        msSQL &= strFD & "A111 = " & Val(入力WK(1, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 17 Then
-                        msSQL &= strFD & "A111A = " & 入力WK(2, i)
+                        msSQL &= strFD & "A111A = " & Val(入力WK(2, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 17 Then
-                        msSQL &= strFD & "A112 = " & 入力WK(3, i)
+                        msSQL &= strFD & "A112 = " & Val(入力WK(3, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 17 Then
-                        msSQL &= strFD & "A114 = " & 入力WK(4, i)
+                        msSQL &= strFD & "A114 = " & Val(入力WK(4, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 17 Then
-                        msSQL &= strFD & "A114A = " & 入力WK(5, i)
+                        msSQL &= strFD & "A114A = " & Val(入力WK(5, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 17 Then
-                        msSQL &= strFD & "A115 = " & 入力WK(6, i)
+                        msSQL &= strFD & "A115 = " & Val(入力WK(6, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 17 Then
-                        msSQL &= strFD & "A117 = " & 入力WK(7, i)
+                        msSQL &= strFD & "A117 = " & Val(入力WK(7, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 17 Then
-                        msSQL &= strFD & "A117A = " & 入力WK(8, i)
+                        msSQL &= strFD & "A117A = " & Val(入力WK(8, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 17 Then
-                        msSQL &= strFD & "A118 = " & 入力WK(9, i)
+                        msSQL &= strFD & "A118 = " & Val(入力WK(9, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 17 Then
-                        msSQL &= strFD & "A120 = " & 入力WK(10, i)
+                        msSQL &= strFD & "A120 = " & Val(入力WK(10, i))
                         strFD = ","
                     End If
 
                     If 入力WK(24, i) = 18 Then
-                        msSQL &= strFD & "A112A = " & 入力WK(3, i)
+                        msSQL &= strFD & "A112A = " & Val(入力WK(3, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 18 Then
-                        msSQL &= strFD & "A115A = " & 入力WK(6, i)
+                        msSQL &= strFD & "A115A = " & Val(入力WK(6, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 18 Then
-                        msSQL &= strFD & "A118A = " & 入力WK(9, i)
+                        msSQL &= strFD & "A118A = " & Val(入力WK(9, i))
                         strFD = ","
                     End If
 
                     If 入力WK(24, i) = 19 Then
-                        msSQL &= strFD & "A112B = " & 入力WK(3, i)
+                        msSQL &= strFD & "A112B = " & Val(入力WK(3, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 19 Then
-                        msSQL &= strFD & "A115B = " & 入力WK(6, i)
+                        msSQL &= strFD & "A115B = " & Val(入力WK(6, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 19 Then
-                        msSQL &= strFD & "A118B = " & 入力WK(9, i)
+                        msSQL &= strFD & "A118B = " & Val(入力WK(9, i))
                         strFD = ","
                     End If
 
                     If 入力WK(24, i) = 20 Then
-                        msSQL &= strFD & "A113 = " & 入力WK(3, i)
+                        msSQL &= strFD & "A113 = " & Val(入力WK(3, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 20 Then
-                        msSQL &= strFD & "A116 = " & 入力WK(6, i)
+                        msSQL &= strFD & "A116 = " & Val(入力WK(6, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 20 Then
-                        msSQL &= strFD & "A119 = " & 入力WK(9, i)
+                        msSQL &= strFD & "A119 = " & Val(入力WK(9, i))
                         strFD = ","
                     End If
 
                     If 入力WK(24, i) = 21 Then
-                        msSQL &= strFD & "入力フラグ = " & 入力WK(1, i)
+                        msSQL &= strFD & "入力フラグ = " & Val(入力WK(1, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 21 Then
-                        msSQL &= strFD & "入力フラグ２ = " & 入力WK(2, i)
+                        msSQL &= strFD & "入力フラグ２ = " & Val(入力WK(2, i))
                         strFD = ","
                     End If
                     If 入力WK(24, i) = 21 Then
-                        msSQL &= strFD & "入力フラグ３ = " & 入力WK(3, i)
+                        msSQL &= strFD & "入力フラグ３ = " & Val(入力WK(3, i))
                         strFD = ","
                     End If
 

@@ -44,435 +44,435 @@ Partial Public Class FPDCLASSck
                     sSql &= "   SET "
 
                     If 入力WK(24, i) = 1 Then
-                        sSql &= csv & "H017 = " & 入力WK(1, i)
+                        sSql &= csv & "H017 = " & Val(入力WK(1, i))
                         csv = ","
                     End If
                     If 入力WK(24, i) = 1 Then
-                        sSql &= csv & "H018 = " & 入力WK(2, i)
+                        sSql &= csv & "H018 = " & Val(入力WK(2, i))
                         csv = ","
                     End If
                     If 入力WK(24, i) = 1 Then
-                        sSql &= csv & "H019 = " & 入力WK(3, i)
+                        sSql &= csv & "H019 = " & Val(入力WK(3, i))
                         csv = ","
                     End If
                     If 入力WK(24, i) = 1 Then
-                        sSql &= csv & "H014 = " & 入力WK(4, i)
+                        sSql &= csv & "H014 = " & Val(入力WK(4, i))
                         csv = ","
                     End If
                     If 入力WK(24, i) = 1 Then
-                        sSql &= csv & "H015 = " & 入力WK(5, i)
+                        sSql &= csv & "H015 = " & Val(入力WK(5, i))
                         csv = ","
                     End If
                     If 入力WK(24, i) = 1 Then
-                        sSql &= csv & "H016 = " & 入力WK(6, i)
+                        sSql &= csv & "H016 = " & Val(入力WK(6, i))
                         csv = ","
                     End If
 
                     If 入力WK(24, i) = 2 Then
-                        sSql &= csv & "H024 = " & 入力WK(4, i)
+                        sSql &= csv & "H024 = " & Val(入力WK(4, i))
                         csv = ","
                     End If
                     If 入力WK(24, i) = 2 Then
-                        sSql &= csv & "H025 = " & 入力WK(5, i)
+                        sSql &= csv & "H025 = " & Val(入力WK(5, i))
                         csv = ","
                     End If
                     If 入力WK(24, i) = 2 Then
-                        sSql &= csv & "H026 = " & 入力WK(6, i)
+                        sSql &= csv & "H026 = " & Val(入力WK(6, i))
                         csv = ","
                     End If
 
                     If 入力WK(24, i) = 3 Then
-                        sSql &= csv & "H174 = " & 入力WK(4, i)
+                        sSql &= csv & "H174 = " & Val(入力WK(4, i))
                         csv = ","
                     End If
                     If 入力WK(24, i) = 3 Then
-                        sSql &= csv & "H175 = " & 入力WK(5, i)
+                        sSql &= csv & "H175 = " & Val(入力WK(5, i))
                         csv = ","
                     End If
                     If 入力WK(24, i) = 3 Then
-                        sSql &= csv & "H176 = " & 入力WK(6, i)
+                        sSql &= csv & "H176 = " & Val(入力WK(6, i))
                         csv = ","
                     End If
 
                     If 入力WK(24, i) = 4 Then
-                        sSql &= csv & "H114 = " & 入力WK(4, i)
+                        sSql &= csv & "H114 = " & Val(入力WK(4, i))
                         csv = ","
                     End If
                     If 入力WK(24, i) = 4 Then
-                        sSql &= csv & "H115 = " & 入力WK(5, i)
+                        sSql &= csv & "H115 = " & Val(入力WK(5, i))
                         csv = ","
                     End If
                     If 入力WK(24, i) = 4 Then
-                        sSql &= csv & "H116 = " & 入力WK(6, i)
+                        sSql &= csv & "H116 = " & Val(入力WK(6, i))
                         csv = ","
                     End If
 
                     If 入力WK(24, i) = 5 Then
-                        sSql &= csv & "H124 = " & 入力WK(4, i)
+                        sSql &= csv & "H124 = " & Val(入力WK(4, i))
                         csv = ","
                     End If
                     If 入力WK(24, i) = 5 Then
-                        sSql &= csv & "H125 = " & 入力WK(5, i)
+                        sSql &= csv & "H125 = " & Val(入力WK(5, i))
                         csv = ","
                     End If
                     If 入力WK(24, i) = 5 Then
-                        sSql &= csv & "H126 = " & 入力WK(6, i)
+                        sSql &= csv & "H126 = " & Val(入力WK(6, i))
                         csv = ","
                     End If
 
                     If 入力WK(24, i) = 6 Then
-                        sSql &= csv & "H184 = " & 入力WK(4, i)
+                        sSql &= csv & "H184 = " & Val(入力WK(4, i))
                         csv = ","
                     End If
                     If 入力WK(24, i) = 6 Then
-                        sSql &= csv & "H185 = " & 入力WK(5, i)
+                        sSql &= csv & "H185 = " & Val(入力WK(5, i))
                         csv = ","
                     End If
                     If 入力WK(24, i) = 6 Then
-                        sSql &= csv & "H186 = " & 入力WK(6, i)
+                        sSql &= csv & "H186 = " & Val(入力WK(6, i))
                         csv = ","
                     End If
 
                     If 入力WK(24, i) = 7 Then
-                        sSql &= csv & "H034 = " & 入力WK(4, i)
+                        sSql &= csv & "H034 = " & Val(入力WK(4, i))
                         csv = ","
                     End If
                     If 入力WK(24, i) = 7 Then
-                        sSql &= csv & "H036 = " & 入力WK(6, i)
+                        sSql &= csv & "H036 = " & Val(入力WK(6, i))
                         csv = ","
                     End If
 
 
                     If 入力WK(24, i) = 8 Then
-                        sSql &= csv & "H087 = " & 入力WK(1, i)
+                        sSql &= csv & "H087 = " & Val(入力WK(1, i))
                         csv = ","
                     End If
                     If 入力WK(24, i) = 8 Then
-                        sSql &= csv & "H088 = " & 入力WK(2, i)
+                        sSql &= csv & "H088 = " & Val(入力WK(2, i))
                         csv = ","
                     End If
                     If 入力WK(24, i) = 8 Then
-                        sSql &= csv & "H089 = " & 入力WK(3, i)
+                        sSql &= csv & "H089 = " & Val(入力WK(3, i))
                         csv = ","
                     End If
                     If 入力WK(24, i) = 8 Then
-                        sSql &= csv & "H084 = " & 入力WK(4, i)
+                        sSql &= csv & "H084 = " & Val(入力WK(4, i))
                         csv = ","
                     End If
                     If 入力WK(24, i) = 8 Then
-                        sSql &= csv & "H085 = " & 入力WK(5, i)
+                        sSql &= csv & "H085 = " & Val(入力WK(5, i))
                         csv = ","
                     End If
                     If 入力WK(24, i) = 8 Then
-                        sSql &= csv & "H086 = " & 入力WK(6, i)
+                        sSql &= csv & "H086 = " & Val(入力WK(6, i))
                         csv = ","
                     End If
 
                     If 入力WK(24, i) = 9 Then
-                        sSql &= csv & "H094 = " & 入力WK(4, i)
+                        sSql &= csv & "H094 = " & Val(入力WK(4, i))
                         csv = ","
                     End If
                     If 入力WK(24, i) = 9 Then
-                        sSql &= csv & "H095 = " & 入力WK(5, i)
+                        sSql &= csv & "H095 = " & Val(入力WK(5, i))
                         csv = ","
                     End If
                     If 入力WK(24, i) = 9 Then
-                        sSql &= csv & "H096 = " & 入力WK(6, i)
+                        sSql &= csv & "H096 = " & Val(入力WK(6, i))
                         csv = ","
                     End If
 
                     If 入力WK(24, i) = 10 Then
-                        sSql &= csv & "H194 = " & 入力WK(4, i)
+                        sSql &= csv & "H194 = " & Val(入力WK(4, i))
                         csv = ","
                     End If
                     If 入力WK(24, i) = 10 Then
-                        sSql &= csv & "H195 = " & 入力WK(5, i)
+                        sSql &= csv & "H195 = " & Val(入力WK(5, i))
                         csv = ","
                     End If
                     If 入力WK(24, i) = 10 Then
-                        sSql &= csv & "H196 = " & 入力WK(6, i)
+                        sSql &= csv & "H196 = " & Val(入力WK(6, i))
                         csv = ","
                     End If
 
                     If 入力WK(24, i) = 11 Then
-                        sSql &= csv & "H134 = " & 入力WK(4, i)
+                        sSql &= csv & "H134 = " & Val(入力WK(4, i))
                         csv = ","
                     End If
                     If 入力WK(24, i) = 11 Then
-                        sSql &= csv & "H135 = " & 入力WK(5, i)
+                        sSql &= csv & "H135 = " & Val(入力WK(5, i))
                         csv = ","
                     End If
                     If 入力WK(24, i) = 11 Then
-                        sSql &= csv & "H136 = " & 入力WK(6, i)
+                        sSql &= csv & "H136 = " & Val(入力WK(6, i))
                         csv = ","
                     End If
 
                     If 入力WK(24, i) = 12 Then
-                        sSql &= csv & "H144 = " & 入力WK(4, i)
+                        sSql &= csv & "H144 = " & Val(入力WK(4, i))
                         csv = ","
                     End If
                     If 入力WK(24, i) = 12 Then
-                        sSql &= csv & "H145 = " & 入力WK(5, i)
+                        sSql &= csv & "H145 = " & Val(入力WK(5, i))
                         csv = ","
                     End If
                     If 入力WK(24, i) = 12 Then
-                        sSql &= csv & "H146 = " & 入力WK(6, i)
+                        sSql &= csv & "H146 = " & Val(入力WK(6, i))
                         csv = ","
                     End If
 
                     If 入力WK(24, i) = 13 Then
-                        sSql &= csv & "H204 = " & 入力WK(4, i)
+                        sSql &= csv & "H204 = " & Val(入力WK(4, i))
                         csv = ","
                     End If
                     If 入力WK(24, i) = 13 Then
-                        sSql &= csv & "H205 = " & 入力WK(5, i)
+                        sSql &= csv & "H205 = " & Val(入力WK(5, i))
                         csv = ","
                     End If
                     If 入力WK(24, i) = 13 Then
-                        sSql &= csv & "H206 = " & 入力WK(6, i)
+                        sSql &= csv & "H206 = " & Val(入力WK(6, i))
                         csv = ","
                     End If
 
                     If 入力WK(24, i) = 14 Then
-                        sSql &= csv & "H104 = " & 入力WK(4, i)
+                        sSql &= csv & "H104 = " & Val(入力WK(4, i))
                         csv = ","
                     End If
                     If 入力WK(24, i) = 14 Then
-                        sSql &= csv & "H106 = " & 入力WK(6, i)
+                        sSql &= csv & "H106 = " & Val(入力WK(6, i))
                         csv = ","
                     End If
 
 
                     If 入力WK(24, i) = 15 Then
-                        sSql &= csv & "H047 = " & 入力WK(1, i)
+                        sSql &= csv & "H047 = " & Val(入力WK(1, i))
                         csv = ","
                     End If
                     If 入力WK(24, i) = 15 Then
-                        sSql &= csv & "H048 = " & 入力WK(2, i)
+                        sSql &= csv & "H048 = " & Val(入力WK(2, i))
                         csv = ","
                     End If
                     If 入力WK(24, i) = 15 Then
-                        sSql &= csv & "H049 = " & 入力WK(3, i)
+                        sSql &= csv & "H049 = " & Val(入力WK(3, i))
                         csv = ","
                     End If
                     If 入力WK(24, i) = 15 Then
-                        sSql &= csv & "H044 = " & 入力WK(4, i)
+                        sSql &= csv & "H044 = " & Val(入力WK(4, i))
                         csv = ","
                     End If
                     If 入力WK(24, i) = 15 Then
-                        sSql &= csv & "H045 = " & 入力WK(5, i)
+                        sSql &= csv & "H045 = " & Val(入力WK(5, i))
                         csv = ","
                     End If
                     If 入力WK(24, i) = 15 Then
-                        sSql &= csv & "H046 = " & 入力WK(6, i)
+                        sSql &= csv & "H046 = " & Val(入力WK(6, i))
                         csv = ","
                     End If
 
                     If 入力WK(24, i) = 16 Then
-                        sSql &= csv & "H054 = " & 入力WK(4, i)
+                        sSql &= csv & "H054 = " & Val(入力WK(4, i))
                         csv = ","
                     End If
                     If 入力WK(24, i) = 16 Then
-                        sSql &= csv & "H055 = " & 入力WK(5, i)
+                        sSql &= csv & "H055 = " & Val(入力WK(5, i))
                         csv = ","
                     End If
                     If 入力WK(24, i) = 16 Then
-                        sSql &= csv & "H056 = " & 入力WK(6, i)
+                        sSql &= csv & "H056 = " & Val(入力WK(6, i))
                         csv = ","
                     End If
 
                     If 入力WK(24, i) = 17 Then
-                        sSql &= csv & "H214 = " & 入力WK(4, i)
+                        sSql &= csv & "H214 = " & Val(入力WK(4, i))
                         csv = ","
                     End If
                     If 入力WK(24, i) = 17 Then
-                        sSql &= csv & "H215 = " & 入力WK(5, i)
+                        sSql &= csv & "H215 = " & Val(入力WK(5, i))
                         csv = ","
                     End If
                     If 入力WK(24, i) = 17 Then
-                        sSql &= csv & "H216 = " & 入力WK(6, i)
+                        sSql &= csv & "H216 = " & Val(入力WK(6, i))
                         csv = ","
                     End If
 
                     If 入力WK(24, i) = 18 Then
-                        sSql &= csv & "H154 = " & 入力WK(4, i)
+                        sSql &= csv & "H154 = " & Val(入力WK(4, i))
                         csv = ","
                     End If
                     If 入力WK(24, i) = 18 Then
-                        sSql &= csv & "H155 = " & 入力WK(5, i)
+                        sSql &= csv & "H155 = " & Val(入力WK(5, i))
                         csv = ","
                     End If
                     If 入力WK(24, i) = 18 Then
-                        sSql &= csv & "H156 = " & 入力WK(6, i)
+                        sSql &= csv & "H156 = " & Val(入力WK(6, i))
                         csv = ","
                     End If
 
                     If 入力WK(24, i) = 19 Then
-                        sSql &= csv & "H164 = " & 入力WK(4, i)
+                        sSql &= csv & "H164 = " & Val(入力WK(4, i))
                         csv = ","
                     End If
                     If 入力WK(24, i) = 19 Then
-                        sSql &= csv & "H165 = " & 入力WK(5, i)
+                        sSql &= csv & "H165 = " & Val(入力WK(5, i))
                         csv = ","
                     End If
                     If 入力WK(24, i) = 19 Then
-                        sSql &= csv & "H166 = " & 入力WK(6, i)
+                        sSql &= csv & "H166 = " & Val(入力WK(6, i))
                         csv = ","
                     End If
 
                     If 入力WK(24, i) = 20 Then
-                        sSql &= csv & "H224 = " & 入力WK(4, i)
+                        sSql &= csv & "H224 = " & Val(入力WK(4, i))
                         csv = ","
                     End If
                     If 入力WK(24, i) = 20 Then
-                        sSql &= csv & "H225 = " & 入力WK(5, i)
+                        sSql &= csv & "H225 = " & Val(入力WK(5, i))
                         csv = ","
                     End If
                     If 入力WK(24, i) = 20 Then
-                        sSql &= csv & "H226 = " & 入力WK(6, i)
+                        sSql &= csv & "H226 = " & Val(入力WK(6, i))
                         csv = ","
                     End If
 
                     If 入力WK(24, i) = 21 Then
-                        sSql &= csv & "H064 = " & 入力WK(4, i)
+                        sSql &= csv & "H064 = " & Val(入力WK(4, i))
                         csv = ","
                     End If
                     If 入力WK(24, i) = 21 Then
-                        sSql &= csv & "H066 = " & 入力WK(6, i)
+                        sSql &= csv & "H066 = " & Val(入力WK(6, i))
                         csv = ","
                     End If
 
                     If 入力WK(24, i) = 22 Then
-                        sSql &= csv & "H237 = " & 入力WK(1, i)
+                        sSql &= csv & "H237 = " & Val(入力WK(1, i))
                         csv = ","
                     End If
                     If 入力WK(24, i) = 22 Then
-                        sSql &= csv & "H238 = " & 入力WK(2, i)
+                        sSql &= csv & "H238 = " & Val(入力WK(2, i))
                         csv = ","
                     End If
                     If 入力WK(24, i) = 22 Then
-                        sSql &= csv & "H239 = " & 入力WK(3, i)
+                        sSql &= csv & "H239 = " & Val(入力WK(3, i))
                         csv = ","
                     End If
                     If 入力WK(24, i) = 22 Then
-                        sSql &= csv & "H234 = " & 入力WK(4, i)
+                        sSql &= csv & "H234 = " & Val(入力WK(4, i))
                         csv = ","
                     End If
                     If 入力WK(24, i) = 22 Then
-                        sSql &= csv & "H235 = " & 入力WK(5, i)
+                        sSql &= csv & "H235 = " & Val(入力WK(5, i))
                         csv = ","
                     End If
                     If 入力WK(24, i) = 22 Then
-                        sSql &= csv & "H236 = " & 入力WK(6, i)
+                        sSql &= csv & "H236 = " & Val(入力WK(6, i))
                         csv = ","
                     End If
 
                     If 入力WK(24, i) = 23 Then
-                        sSql &= csv & "H244 = " & 入力WK(4, i)
+                        sSql &= csv & "H244 = " & Val(入力WK(4, i))
                         csv = ","
                     End If
                     If 入力WK(24, i) = 23 Then
-                        sSql &= csv & "H245 = " & 入力WK(5, i)
+                        sSql &= csv & "H245 = " & Val(入力WK(5, i))
                         csv = ","
                     End If
                     If 入力WK(24, i) = 23 Then
-                        sSql &= csv & "H246 = " & 入力WK(6, i)
+                        sSql &= csv & "H246 = " & Val(入力WK(6, i))
                         csv = ","
                     End If
 
                     If 入力WK(24, i) = 24 Then
-                        sSql &= csv & "H254 = " & 入力WK(4, i)
+                        sSql &= csv & "H254 = " & Val(入力WK(4, i))
                         csv = ","
                     End If
                     If 入力WK(24, i) = 24 Then
-                        sSql &= csv & "H255 = " & 入力WK(5, i)
+                        sSql &= csv & "H255 = " & Val(入力WK(5, i))
                         csv = ","
                     End If
                     If 入力WK(24, i) = 24 Then
-                        sSql &= csv & "H256 = " & 入力WK(6, i)
+                        sSql &= csv & "H256 = " & Val(入力WK(6, i))
                         csv = ","
                     End If
 
                     If 入力WK(24, i) = 25 Then
-                        sSql &= csv & "H264 = " & 入力WK(4, i)
+                        sSql &= csv & "H264 = " & Val(入力WK(4, i))
                         csv = ","
                     End If
                     If 入力WK(24, i) = 25 Then
-                        sSql &= csv & "H265 = " & 入力WK(5, i)
+                        sSql &= csv & "H265 = " & Val(入力WK(5, i))
                         csv = ","
                     End If
                     If 入力WK(24, i) = 25 Then
-                        sSql &= csv & "H266 = " & 入力WK(6, i)
+                        sSql &= csv & "H266 = " & Val(入力WK(6, i))
                         csv = ","
                     End If
 
                     If 入力WK(24, i) = 26 Then
-                        sSql &= csv & "H274 = " & 入力WK(4, i)
+                        sSql &= csv & "H274 = " & Val(入力WK(4, i))
                         csv = ","
                     End If
                     If 入力WK(24, i) = 26 Then
-                        sSql &= csv & "H275 = " & 入力WK(5, i)
+                        sSql &= csv & "H275 = " & Val(入力WK(5, i))
                         csv = ","
                     End If
                     If 入力WK(24, i) = 26 Then
-                        sSql &= csv & "H276 = " & 入力WK(6, i)
+                        sSql &= csv & "H276 = " & Val(入力WK(6, i))
                         csv = ","
                     End If
 
                     If 入力WK(24, i) = 27 Then
-                        sSql &= csv & "H284 = " & 入力WK(4, i)
+                        sSql &= csv & "H284 = " & Val(入力WK(4, i))
                         csv = ","
                     End If
                     If 入力WK(24, i) = 27 Then
-                        sSql &= csv & "H285 = " & 入力WK(5, i)
+                        sSql &= csv & "H285 = " & Val(入力WK(5, i))
                         csv = ","
                     End If
                     If 入力WK(24, i) = 27 Then
-                        sSql &= csv & "H286 = " & 入力WK(6, i)
+                        sSql &= csv & "H286 = " & Val(入力WK(6, i))
                         csv = ","
                     End If
 
                     If 入力WK(24, i) = 28 Then
-                        sSql &= csv & "H294 = " & 入力WK(4, i)
+                        sSql &= csv & "H294 = " & Val(入力WK(4, i))
                         csv = ","
                     End If
                     If 入力WK(24, i) = 28 Then
-                        sSql &= csv & "H296 = " & 入力WK(6, i)
+                        sSql &= csv & "H296 = " & Val(入力WK(6, i))
                         csv = ","
                     End If
 
                     If 入力WK(24, i) = 29 Then
-                        sSql &= csv & "H071 = " & 入力WK(1, i)
+                        sSql &= csv & "H071 = " & Val(入力WK(1, i))
                         csv = ","
                     End If
                     If 入力WK(24, i) = 29 Then
-                        sSql &= csv & "H072 = " & 入力WK(2, i)
+                        sSql &= csv & "H072 = " & Val(入力WK(2, i))
                         csv = ","
                     End If
                     If 入力WK(24, i) = 29 Then
-                        sSql &= csv & "H073 = " & 入力WK(3, i)
+                        sSql &= csv & "H073 = " & Val(入力WK(3, i))
                         csv = ","
                     End If
                     If 入力WK(24, i) = 29 Then
-                        sSql &= csv & "H074 = " & 入力WK(4, i)
+                        sSql &= csv & "H074 = " & Val(入力WK(4, i))
                         csv = ","
                     End If
 
                     If 入力WK(24, i) = 30 Then
-                        sSql &= csv & "H171 = " & 入力WK(1, i)
+                        sSql &= csv & "H171 = " & Val(入力WK(1, i))
                         csv = ","
                     End If
                     If 入力WK(24, i) = 30 Then
-                        sSql &= csv & "H172 = " & 入力WK(2, i)
+                        sSql &= csv & "H172 = " & Val(入力WK(2, i))
                         csv = ","
                     End If
                     If 入力WK(24, i) = 30 Then
-                        sSql &= csv & "H173 = " & 入力WK(3, i)
+                        sSql &= csv & "H173 = " & Val(入力WK(3, i))
                         csv = ","
                     End If
 
                     If 入力WK(24, i) = 31 Then
-                        sSql &= csv & "入力フラグ = " & 入力WK(1, i)
+                        sSql &= csv & "入力フラグ = " & Val(入力WK(1, i))
                         csv = ","
                     End If
 
