@@ -290,7 +290,8 @@ Partial Public Class 基FMENU2
             Try
                 DWNAME.Value = "" : DWPATH.Value = ""
 
-                If System.IO.File.Exists(pathF) = False Then
+                ' DWPATH comes back from a hidden field, so only a file under WorkPath is sent.
+                If System.IO.File.Exists(pathF) = False OrElse Not System.IO.Path.GetFullPath(pathF).StartsWith(System.IO.Path.GetFullPath(ConfigurationManager.AppSettings("WorkPath") & System.IO.Path.DirectorySeparatorChar), StringComparison.OrdinalIgnoreCase) Then
                     MSG_STR.Value = "ダウンロードファイルが見つかりませんでした。"
                     MSG_KBN.Value = "1"
                     Exit Sub
