@@ -23,7 +23,7 @@ Public Class PortalTests
     End Sub
 
     <Fact>
-    Public Sub PasswordChange_StoresTheNewPassword_RefusesTwoDifferentOnes()
+    Public Sub PasswordChange_StoresTheNewPassword_RefusesTwoDifferentOnesAndOnesLoginRefuses()
         SiteFixture.Execute("klkyo", "DELETE FROM kluser WHERE id = 'pwtest'; INSERT INTO kluser (id, pass, name, tcd, hcd) VALUES ('pwtest', 'old1', 'テスト', 13, 1);")
         Dim s As New WebClientSession()
         s.Get("KLKYO/Login.aspx")
@@ -33,6 +33,9 @@ Public Class PortalTests
 
         s.Post(New Dictionary(Of String, String) From {{"txtPswd1", "new1"}, {"txtPswd2", "new2"}}, "btnUpdate")
         Assert.Equal("パスワードが一致しません。", s.Value("lblMess"))
+        Assert.Equal("old1", SiteFixture.Scalar("klkyo", "SELECT pass FROM kluser WHERE id = 'pwtest'"))
+        s.Post(New Dictionary(Of String, String) From {{"txtPswd1", "new;1"}, {"txtPswd2", "new;1"}}, "btnUpdate")
+        Assert.Equal("禁則文字( ’ or ；)は使用出来ません。", s.Value("lblMess"))
         Assert.Equal("old1", SiteFixture.Scalar("klkyo", "SELECT pass FROM kluser WHERE id = 'pwtest'"))
 
         s.Post(New Dictionary(Of String, String) From {{"txtPswd1", "new1"}, {"txtPswd2", "new1"}}, "btnUpdate")

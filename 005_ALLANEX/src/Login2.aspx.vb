@@ -46,6 +46,14 @@ Public Class Login2
                 Exit Sub
             End If
 
+            ' Login refuses these characters, so a password holding them could never be used.
+            If txtPswd1.Text.IndexOf("'") >= 0 Or txtPswd1.Text.IndexOf(";") >= 0 Then
+                Beep()
+                lblMess.Text = "禁則文字( ’ or ；)は使用出来ません。"
+                txtPswd1.Focus()
+                Exit Sub
+            End If
+
             If Pswd_Update() Then
                 Response.Redirect("KLMENU.aspx")
             End If
