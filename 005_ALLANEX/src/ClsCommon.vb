@@ -120,7 +120,6 @@ Partial Public Class ClsCommon
                 End If
             End If
             oDB.Disconnect()
-            dR.Dispose()
         Catch ex As Exception
             Throw New Exception("Refer " & ex.Message, ex)
         Finally
@@ -168,7 +167,6 @@ Partial Public Class ClsCommon
                 Refer2 = CDec(dR(0))
             End If
             oDB.Disconnect()
-            dR.Dispose()
         Catch ex As Exception
             Throw New Exception("Refer2 " & ex.Message, ex)
         Finally
@@ -215,7 +213,6 @@ Partial Public Class ClsCommon
                 End If
             End If
             oDB.Disconnect()
-            miOpRs.Dispose()
         Catch ex As Exception
             Throw New Exception("Exist " & ex.Message, ex)
         Finally
@@ -252,7 +249,6 @@ Partial Public Class ClsCommon
                 End If
             End If
             oDB.Disconnect()
-            miOpRs.Dispose()
         Catch ex As Exception
             Throw New Exception("Exist " & ex.Message, ex)
         Finally
@@ -289,7 +285,6 @@ Partial Public Class ClsCommon
                 End If
             End If
             oDB.Disconnect()
-            miOpRs.Dispose()
         Catch ex As Exception
             Throw New Exception("Exist " & ex.Message, ex)
         Finally
@@ -324,7 +319,6 @@ Partial Public Class ClsCommon
                 GetWareki = sGengo & " " & sValue
             End If
             oDB.Disconnect()
-            dR.Dispose()
         Catch ex As Exception
             Throw New Exception("GetWareki " & ex.Message, ex)
         Finally
@@ -357,7 +351,6 @@ Partial Public Class ClsCommon
                 GetSeireki = sValue & pDate.Substring(2)
             End If
             oDB.Disconnect()
-            dR.Dispose()
         Catch ex As Exception
             Throw New Exception("GetSeireki " & ex.Message, ex)
         Finally
@@ -606,7 +599,6 @@ Partial Public Class ClsCommon
                 If Not dR.IsDBNull(0) Then Refer3 = CDec(dR(0))
             End If
             oDB.Disconnect()
-            dR.Dispose()
         Catch ex As Exception
             Throw New Exception("Refer3 " & ex.Message, ex)
         Finally

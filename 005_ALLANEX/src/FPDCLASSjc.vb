@@ -124,7 +124,6 @@ Public Class FPDCLASSjc
                 YY = (Integer.Parse(pDate.Substring(0, 4)) - Integer.Parse(YY) + 1).ToString("00")
                 retstr = "  " + WAREKI + " " + YY
             End If
-            myreader.Dispose()
             Return retstr
         Catch ex As Exception
             Throw New Exception("GetWareki " & ex.Message, ex)
