@@ -116,11 +116,16 @@ Public Class Part001ExchangeTests
         For Each name In {"CHCONTL", "CH02000"}
             File.WriteAllText(Path.Combine(dir, name), File.ReadAllText(Path.Combine(folder, name), sjis).Replace("2413001""", "2413002""").Replace(",13,001,", ",13,002,").Replace("一番市", "二番町"), sjis)
         Next
-        File.Delete(Path.Combine(dir, "chh130022024.lzh"))
-        Using p = Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo("lha", "aq chh130022024.lzh CHCONTL CH02000") With {.WorkingDirectory = dir, .UseShellExecute = False})
+        Return Packed(dir, "chh130022024.lzh", "CHCONTL", "CH02000")
+    End Function
+
+    ''' <summary>The files packed anew with lha into the archive, in the same folder.</summary>
+    Private Shared Function Packed(dir As String, archive As String, ParamArray names As String()) As Byte()
+        File.Delete(Path.Combine(dir, archive))
+        Using p = Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo("lha", "aq " & archive & " " & String.Join(" ", names)) With {.WorkingDirectory = dir, .UseShellExecute = False})
             p.WaitForExit()
         End Using
-        Return File.ReadAllBytes(Path.Combine(dir, "chh130022024.lzh"))
+        Return File.ReadAllBytes(Path.Combine(dir, archive))
     End Function
 
     ''' <summary>集計保険者選択: only the given insurers are summed.</summary>
@@ -203,11 +208,7 @@ Public Class Part001ExchangeTests
         Dim folder = Newest("work", "OUT_13001_*")
         Dim sjis = Encoding.GetEncoding(932)
         File.WriteAllText(Path.Combine(folder, "CH02100"), File.ReadAllText(Path.Combine(folder, "CH02100"), sjis).Replace("2413001"",5,7,", "2413001"",5,,"), sjis)
-        File.Delete(Path.Combine(folder, Archive))
-        Using p = Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo("lha", "aq " & Archive & " " & String.Join(" ", Directory.GetFiles(folder).Select(AddressOf Path.GetFileName))) With {.WorkingDirectory = folder, .UseShellExecute = False})
-            p.WaitForExit()
-        End Using
-        bytes = File.ReadAllBytes(Path.Combine(folder, Archive))
+        bytes = Packed(folder, Archive, Directory.GetFiles(folder).Select(AddressOf Path.GetFileName).Where(Function(name) name <> Archive).ToArray())
         SiteFixture.Execute("kl000", "DELETE FROM 様式1H WHERE " & FormKey & "; DELETE FROM ﾈｯﾄﾜｰｸＦ WHERE " & Key & ";")
 
         s = PrefectureFmenu1()
