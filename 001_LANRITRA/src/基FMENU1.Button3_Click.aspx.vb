@@ -368,7 +368,7 @@ Partial Public Class 基FMENU1
 
     End Sub
 
-    Private Function 作業パス内(path As String) As Boolean
+    Friend Shared Function 作業パス内(path As String) As Boolean
         If String.IsNullOrEmpty(path) Then Return False
         Dim baseDir As String = System.Configuration.ConfigurationManager.AppSettings("WorkPath")
         Dim root As String = IO.Path.GetFullPath(If(baseDir, "")) & IO.Path.DirectorySeparatorChar
