@@ -13,6 +13,15 @@ Public Class SiteFixture
     Public Sub New()
         Dim output As String = Script("serve")
         If Not output.Contains("HTTP 200") Then Throw New Exception("The site did not start: " & output)
+        ' The applications the tests use are loaded before the first test, by a request that redirects
+        ' nowhere: Mono 6.8 now and then leaves the thread abort of a page's Response.Redirect pending,
+        ' and it ends the next application load on that thread (fastcgi.log: "Thread was being aborted"
+        ' in CreateDomain; nginx answers 502), and a reload can end the same way.
+        Using client As New HttpClient()
+            For Each app In {"KLKYO", "ALLANEX2024", "LANRITRA2024", "ELNORIX", "ELNORIX2024", "ELNORIX2025", "TELVENIA2024", "TELVENIA2025", "GALDATEC2024"}
+                client.GetAsync(BaseUrl & app & "/Images/blank.gif").Result.Dispose()
+            Next
+        End Using
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose

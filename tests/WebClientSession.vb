@@ -147,18 +147,18 @@ Public Class WebClientSession
     ' retry goes through, and so does the session's, once.
     Private Function Send(makeRequest As Func(Of HttpRequestMessage)) As String
         Try
-            Return SendOnce(makeRequest)
+            Return SendOnce(makeRequest())
         Catch ex As HttpRequestException When ex.Message.Contains("Unable to reset abort because no abort was requested")
-            Return SendOnce(makeRequest)
+            Return SendOnce(makeRequest())
         End Try
     End Function
 
-    Private Function SendOnce(makeRequest As Func(Of HttpRequestMessage)) As String
-        Dim response = Exchange(makeRequest)
+    Private Function SendOnce(request As HttpRequestMessage) As String
+        Dim response = SendWithCookies(request)
         While CInt(response.StatusCode) >= 300 AndAlso CInt(response.StatusCode) < 400 AndAlso response.Headers.Contains("Location")
             Dim target = New Uri(response.RequestMessage.RequestUri, HeaderText(Uri.UnescapeDataString(response.Headers.GetValues("Location").First())))
             response.Dispose()
-            response = Exchange(Function() New HttpRequestMessage(HttpMethod.Get, target))
+            response = SendWithCookies(New HttpRequestMessage(HttpMethod.Get, target))
         End While
         Using response
             Url = response.RequestMessage.RequestUri
@@ -170,16 +170,6 @@ Public Class WebClientSession
             End If
             Return Html
         End Using
-    End Function
-
-    ' The same race's abort, left pending on a thread of fastcgi-mono-server4, now and then ends the next
-    ' connection that thread takes before the request reaches the page ("Thread was being aborted" in
-    ' fastcgi.log; nginx answers 502). A browser's reload goes through, and so does the session's, once.
-    Private Function Exchange(makeRequest As Func(Of HttpRequestMessage)) As HttpResponseMessage
-        Dim response = SendWithCookies(makeRequest())
-        If response.StatusCode <> HttpStatusCode.BadGateway Then Return response
-        response.Dispose()
-        Return SendWithCookies(makeRequest())
     End Function
 
     ' Cookies kept as a browser keeps them (name, value, path): the klparam value holds commas,
