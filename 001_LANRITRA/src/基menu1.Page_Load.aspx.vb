@@ -11,7 +11,7 @@ Partial Public Class 基menu1
                 Dim klparam As String
 
                 Dim parameters() As String
-                klparam = Request.Cookies("klparam").Value
+                klparam = ClsCommon2.引数確認(Request.Cookies("klparam").Value)
                 parameters = klparam.Split(","c)
                 If parameters.Length >= 9 Then
                     Dim gDB As Integer = 0

@@ -11,7 +11,7 @@ Partial Public Class 基menu2
         If Not (Request.Cookies("klparam") Is Nothing) Then
 
             ' ＣＯＯＫＩＥを取得する
-            Dim klpara As String = Request.Cookies("klparam").Value
+            Dim klpara As String = ClsCommon2.引数確認(Request.Cookies("klparam").Value)
 
             ' ボタン押下モード
             Dim gm As String() = klpara.Split(","c)

@@ -45,7 +45,7 @@ Partial Class 基menu3
 
             'クッキー情報取得
             If Request.Cookies("klparam") IsNot Nothing Then
-                Dim klpara As String = Request.Cookies("klparam").Value
+                Dim klpara As String = ClsCommon2.引数確認(Request.Cookies("klparam").Value)
                 Dim fld As String() = klpara.Split(","c)
 
                 If fld.Length >= 9 Then

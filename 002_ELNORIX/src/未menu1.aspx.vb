@@ -66,7 +66,7 @@ Partial Public Class 未menu1
         Try
 
             If Request.Cookies("klparam") IsNot Nothing Then
-                Dim val As String = Request.Cookies("klparam").Value
+                Dim val As String = ClsCommon2.引数確認(Request.Cookies("klparam").Value)
                 Dim arval() As String
                 arval = val.Split(",")
                 If arval.Length >= 9 Then

@@ -54,7 +54,7 @@ Public Class 未menu2
 Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
 
         If Request.Cookies("klparam") IsNot Nothing Then
-            Dim wparam As String = Request.Cookies("klparam").Value
+            Dim wparam As String = ClsCommon2.引数確認(Request.Cookies("klparam").Value)
             Dim wVals() As String = wparam.Split(","c)
             If wVals.Length >= 8 Then
                 If wVals(0) <> Nothing Then

@@ -53,7 +53,7 @@ Partial Public Class 未menu3
             '引数情報取得(klparam=userid,tcd,hcd,nendo,saveym,div)
             If Request.Cookies("klparam") IsNot Nothing Then
                 Dim klparam() As String
-                Dim values As String = Request.Cookies("klparam").Value
+                Dim values As String = ClsCommon2.引数確認(Request.Cookies("klparam").Value)
                 klparam = values.Split(","c)
                 If klparam.Length >= 9 Then
                     Dim hKakuchoF As Integer = 0

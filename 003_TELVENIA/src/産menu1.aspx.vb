@@ -21,7 +21,7 @@ Partial Public Class 産menu1
 
     Protected Sub Page_Load(sender As Object, e As System.EventArgs) Handles Me.Load
         If Request.Cookies("klparam") IsNot Nothing Then
-            Dim val As String = Request.Cookies("klparam").Value
+            Dim val As String = ClsCommon2.引数確認(Request.Cookies("klparam").Value)
             Dim arval() As String = val.Split(",")
             If arval.Length >= 9 AndAlso arval(0) <> Nothing Then
                 'ユーザーID,道府県番号,保険者番号,年月,年度,区分,県,市組,道府県名,保険者名,初期ロック解除,new-1,2,pass,opt-1,2,3,4,5=Nothing

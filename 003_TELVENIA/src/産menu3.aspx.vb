@@ -13,7 +13,7 @@ Partial Public Class 産menu3
 
     Protected Sub Page_Load(sender As Object, e As System.EventArgs) Handles Me.Load
         If Request.Cookies("klparam") IsNot Nothing Then
-            Dim val As String = Request.Cookies("klparam").Value
+            Dim val As String = ClsCommon2.引数確認(Request.Cookies("klparam").Value)
             Dim arval() As String = val.Split(",")
             If arval.Length >= 9 AndAlso arval(0) <> Nothing Then
                 pm.gklpara = val

@@ -43,7 +43,7 @@ Public Class 補助MENU
         Try
             ' Cookieキーに該当する値を取得する
             If Not Request.Cookies("klparam") Is Nothing Then
-                PARAMstr = Request.Cookies("klparam").Value
+                PARAMstr = ALLANEX.ClsCommon2.引数確認(Request.Cookies("klparam").Value)
                 PARAMs = PARAMstr.Split(","c)
                 If PARAMs.Length >= 7 Then
                     Dim nect As Integer = 0

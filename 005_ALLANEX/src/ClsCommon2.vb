@@ -274,4 +274,22 @@ Public Class ClsCommon2
         Return ret
     End Function
 
+    '******************************************************************************
+    '****   klparam クッキーの署名（鍵は起動スクリプトが環境変数 KLPARAM_KEY に置く）  ****
+    '******************************************************************************
+    Shared Function 引数署名(ByVal pParam As String) As String
+        Using hmac As New System.Security.Cryptography.HMACSHA256(Encoding.UTF8.GetBytes(Environment.GetEnvironmentVariable("KLPARAM_KEY")))
+            Return pParam + "," + BitConverter.ToString(hmac.ComputeHash(Encoding.UTF8.GetBytes(pParam))).Replace("-", "")
+        End Using
+    End Function
+
+    ' 署名の合うクッキー値はそのまま返し、書き換えられたものは空を返す
+    Shared Function 引数確認(ByVal pCookie As String) As String
+        Dim i As Integer = pCookie.LastIndexOf(",")
+        If i < 0 OrElse 引数署名(pCookie.Substring(0, i)) <> pCookie Then
+            Return ""
+        End If
+        Return pCookie
+    End Function
+
 End Class

@@ -55,7 +55,7 @@ Public Class JCMENU2
                 Dim keywords As String()
                 Dim pcnt As Integer
 
-                pklParam = Request.Cookies("klparam").Value
+                pklParam = ClsCommon2.引数確認(Request.Cookies("klparam").Value)
 
                 keywords = pklParam.Split(New Char() {","c})
                 pcnt = keywords.Length

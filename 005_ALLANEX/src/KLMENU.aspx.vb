@@ -49,7 +49,7 @@ Public Class KLMENU
             '' ﾊﾟﾗﾒｰﾀ分解
             ''------------------------------------------------------------
             If Not Request.Cookies("klparam") Is Nothing Then
-                Dim retcookie As String = Request.Cookies("klparam").Value
+                Dim retcookie As String = ClsCommon2.引数確認(Request.Cookies("klparam").Value)
                 Dim prmarry() As String = retcookie.Split(",")
                 If prmarry Is Nothing Then
                     Dim stIP As String = HttpContext.Current.Request.UserHostAddress
@@ -279,7 +279,7 @@ Public Class KLMENU
         pm.gopt3 = cm.Refer("kluser", "opt3", "id = '" & Replace(stUserId, "'", "''") & "'", "klkyo")
         Dim hcd As String = cm.Refer("kluser", "hcd", "id = '" & Replace(stUserId, "'", "''") & "'", "klkyo")
 
-        Return pm.guserid & "," & pm.gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ & "," & pm.gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ & "," & pm.gﾈﾝｹﾞﾂ & "," & pm.gﾈﾝﾄﾞ & "," & pm.gdiv & "," & pm.gken & "," & pm.ggap & "," & hcd & "," & pm.gopt1 & "," & pm.gopt2 & "," & pm.gkis & "," & pm.gopt3
+        Return ClsCommon2.引数署名(pm.guserid & "," & pm.gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ & "," & pm.gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ & "," & pm.gﾈﾝｹﾞﾂ & "," & pm.gﾈﾝﾄﾞ & "," & pm.gdiv & "," & pm.gken & "," & pm.ggap & "," & hcd & "," & pm.gopt1 & "," & pm.gopt2 & "," & pm.gkis & "," & pm.gopt3)
     End Function
 
     ''' <summary>

@@ -137,7 +137,7 @@ Public Class Login
 
             '//クッキーにユーザID書き込み
             '//有効期間：1日
-            Response.Cookies("klparam").Value = cm.SanitizeSQL(txtUser.Text)        '//ログインユーザーＩＤ
+            Response.Cookies("klparam").Value = ClsCommon2.引数署名(cm.SanitizeSQL(txtUser.Text))        '//ログインユーザーＩＤ
             Response.Cookies("klparam").Expires = DateTime.Now.AddDays(1)
 
             Return True
