@@ -204,10 +204,11 @@ Public Class Part001ExchangeTests
         Dim bytes As Byte()
         Dim s = CheckedInsurer()
         Export(s, "出力先2")
-        ' 様式2H's H012 cell emptied, as a file that another system writes may leave it.
+        ' 様式2H's H012 and 様式24HF042's H11201 cells emptied, as a file that another system writes may leave them.
         Dim folder = Newest("work", "OUT_13001_*")
         Dim sjis = Encoding.GetEncoding(932)
         File.WriteAllText(Path.Combine(folder, "CH02100"), File.ReadAllText(Path.Combine(folder, "CH02100"), sjis).Replace("2413001"",5,7,", "2413001"",5,,"), sjis)
+        File.WriteAllText(Path.Combine(folder, "CH4F400"), """4F4022413001"",0,0,0,,0,0,0,7,0,0,0,0" & vbCrLf, sjis)
         bytes = Packed(folder, Archive, Directory.GetFiles(folder).Select(AddressOf Path.GetFileName).Where(Function(name) name <> Archive).ToArray())
         SiteFixture.Execute("kl000", "DELETE FROM 様式1H WHERE " & FormKey & "; DELETE FROM ﾈｯﾄﾜｰｸＦ WHERE " & Key & ";")
 
@@ -226,6 +227,7 @@ Public Class Part001ExchangeTests
         Assert.Equal("「保険基盤」データ入力処理が完了しました。", s.Value("MSG_STR"))
         Assert.Equal("一番市", SiteFixture.Scalar("kl000", "SELECT h011 FROM 様式1H WHERE " & FormKey))
         Assert.Equal("5,0", SiteFixture.Scalar("kl000", "SELECT h011 || ',' || h012 FROM 様式2H WHERE " & FormKey))
+        Assert.Equal("0,7", SiteFixture.Scalar("kl000", "SELECT h11201 || ',' || h11501 FROM 様式24HF042 WHERE " & FormKey))
         Assert.Equal("1", SiteFixture.Scalar("kl000", "SELECT 完了Ｆ FROM 調状況Ｆ WHERE " & Key & " AND div = 'K'"))
         Assert.False(File.Exists(RunFile("up", Archive)))
         Assert.Equal(bytes, File.ReadAllBytes(RunFile("comp", Archive)))

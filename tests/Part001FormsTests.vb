@@ -125,6 +125,15 @@ Public Class Part001FormsTests
         a.Post(New Dictionary(Of String, String) From {{"H05601", "￥1,000"}}, "登録ボタン")
         Assert.Contains("入力したデータを登録しました", Alerts(a))
         Assert.Equal("1,000", a.Value("H05601"))
+
+        ' An amount too long for a number is refused like any other non-number: the box goes back to 0, with the warning.
+        For Each form In {"様02_2F1N", "様02_3F1"}
+            a.Post(Nothing, "戻るボタン")
+            OpenForm(a, form)
+            a.Post(New Dictionary(Of String, String) From {{"H01301", "100000000000000000000000000000"}}, "登録ボタン")
+            Assert.Contains("入力内容を確認して下さい", Alerts(a))
+            Assert.Equal("0", a.Value("H01301"))
+        Next
     End Sub
 
     <Fact>

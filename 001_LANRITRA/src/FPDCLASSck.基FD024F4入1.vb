@@ -320,14 +320,15 @@ Partial Public Class FPDCLASSck
     End Function
 
     ''' <summary>
-    ''' Returns SQL text for a value: numbers as written, anything else as a quoted literal.
+    ''' Returns SQL text for a value: numbers as written, empty as 0, anything else as a quoted literal.
     ''' </summary>
     Private Shared Function 数値項目_201(ByVal 値 As String) As String
         Dim 数 As Decimal
-        ' Empty or null passes through unchanged, as does anything Decimal accepts under invariant
-        ' culture with Float style. So "12.5" and "1e3" go in unquoted, while "1,000" (no
-        ' thousands style) and "abc" become '1,000' and 'abc', with embedded quotes doubled.
-        If String.IsNullOrEmpty(値) OrElse Decimal.TryParse(値, NumberStyles.Float, CultureInfo.InvariantCulture, 数) Then
+        ' Empty or null becomes 0, as Val reads an empty cell. Anything Decimal accepts under
+        ' invariant culture with Float style passes unchanged: "12.5" and "1e3" go in unquoted,
+        ' while "1,000" (no thousands style) and "abc" become '1,000' and 'abc', quotes doubled.
+        If String.IsNullOrEmpty(値) Then Return "0"
+        If Decimal.TryParse(値, NumberStyles.Float, CultureInfo.InvariantCulture, 数) Then
             Return 値
         End If
         Return "'" & Replace(値, "'", "''") & "'"

@@ -31,12 +31,12 @@ Partial Public Class 基022F1続画
         ' Format制御(3,353,234・・・)
         '① 入院
         H01301.Text = StrConv(H01301.Text, vbNarrow)
-        ' IsNumeric is False for an empty or all-blank string. A box left empty therefore counts
+        ' Decimal.TryParse is False for an empty or all-blank string. A box left empty therefore counts
         ' as an error: it is reset to 0 and can receive the focus. To pass, the user must actually
         ' enter a number, even 0.
-        If Not IsNumeric(H01301.Text) Then
+        If Not Decimal.TryParse(H01301.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             ' The bad entry is overwritten with 0, which ends up as the text "0". That text passes
-            ' IsNumeric, so if the page is submitted again without retyping, this check returns
+            ' Decimal.TryParse, so if the page is submitted again without retyping, this check returns
             ' True and the amount is taken as zero. This method does not keep the rejected text
             ' anywhere.
             H01301.Text = 0
@@ -58,11 +58,11 @@ Partial Public Class 基022F1続画
         End If
 
         ' The narrowed text is always replaced by one of the two branches below. Its only use is
-        ' as the input to IsNumeric and Decimal.Parse, so digits typed in full-width form are
-        ' checked and parsed in their half-width form. Narrowing must stay before the IsNumeric
+        ' as the input to Decimal.TryParse and CDec, so digits typed in full-width form are
+        ' checked and parsed in their half-width form. Narrowing must stay before the TryParse
         ' test, or full-width input would be judged without it.
         H01401.Text = StrConv(H01401.Text, vbNarrow)
-        If Not IsNumeric(H01401.Text) Then
+        If Not Decimal.TryParse(H01401.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01401.Text = 0
             ' As in the first block, only the first failure across all boxes sets the focus
             ' target. Every later block follows this same test.
@@ -77,7 +77,7 @@ Partial Public Class 基022F1続画
         End If
 
         H01501.Text = StrConv(H01501.Text, vbNarrow)
-        If Not IsNumeric(H01501.Text) Then
+        If Not Decimal.TryParse(H01501.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01501.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -88,7 +88,7 @@ Partial Public Class 基022F1続画
         End If
 
         H01101.Text = StrConv(H01101.Text, vbNarrow)
-        If Not IsNumeric(H01101.Text) Then
+        If Not Decimal.TryParse(H01101.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01101.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -99,7 +99,7 @@ Partial Public Class 基022F1続画
         End If
 
         H01201.Text = StrConv(H01201.Text, vbNarrow)
-        If Not IsNumeric(H01201.Text) Then
+        If Not Decimal.TryParse(H01201.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01201.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -110,7 +110,7 @@ Partial Public Class 基022F1続画
         End If
 
         H01701.Text = StrConv(H01701.Text, vbNarrow)
-        If Not IsNumeric(H01701.Text) Then
+        If Not Decimal.TryParse(H01701.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01701.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -121,7 +121,7 @@ Partial Public Class 基022F1続画
         End If
 
         H01801.Text = StrConv(H01801.Text, vbNarrow)
-        If Not IsNumeric(H01801.Text) Then
+        If Not Decimal.TryParse(H01801.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01801.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -132,7 +132,7 @@ Partial Public Class 基022F1続画
         End If
 
         H01901.Text = StrConv(H01901.Text, vbNarrow)
-        If Not IsNumeric(H01901.Text) Then
+        If Not Decimal.TryParse(H01901.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01901.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -143,7 +143,7 @@ Partial Public Class 基022F1続画
         End If
 
         H02301.Text = StrConv(H02301.Text, vbNarrow)
-        If Not IsNumeric(H02301.Text) Then
+        If Not Decimal.TryParse(H02301.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H02301.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -154,7 +154,7 @@ Partial Public Class 基022F1続画
         End If
 
         H02401.Text = StrConv(H02401.Text, vbNarrow)
-        If Not IsNumeric(H02401.Text) Then
+        If Not Decimal.TryParse(H02401.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H02401.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -165,7 +165,7 @@ Partial Public Class 基022F1続画
         End If
 
         H02501.Text = StrConv(H02501.Text, vbNarrow)
-        If Not IsNumeric(H02501.Text) Then
+        If Not Decimal.TryParse(H02501.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H02501.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -176,7 +176,7 @@ Partial Public Class 基022F1続画
         End If
 
         H09301.Text = StrConv(H09301.Text, vbNarrow)
-        If Not IsNumeric(H09301.Text) Then
+        If Not Decimal.TryParse(H09301.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H09301.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -187,7 +187,7 @@ Partial Public Class 基022F1続画
         End If
 
         H09401.Text = StrConv(H09401.Text, vbNarrow)
-        If Not IsNumeric(H09401.Text) Then
+        If Not Decimal.TryParse(H09401.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H09401.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -198,7 +198,7 @@ Partial Public Class 基022F1続画
         End If
 
         H09501.Text = StrConv(H09501.Text, vbNarrow)
-        If Not IsNumeric(H09501.Text) Then
+        If Not Decimal.TryParse(H09501.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H09501.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -209,7 +209,7 @@ Partial Public Class 基022F1続画
         End If
 
         H05301.Text = StrConv(H05301.Text, vbNarrow)
-        If Not IsNumeric(H05301.Text) Then
+        If Not Decimal.TryParse(H05301.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05301.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -220,7 +220,7 @@ Partial Public Class 基022F1続画
         End If
 
         H05401.Text = StrConv(H05401.Text, vbNarrow)
-        If Not IsNumeric(H05401.Text) Then
+        If Not Decimal.TryParse(H05401.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05401.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -231,7 +231,7 @@ Partial Public Class 基022F1続画
         End If
 
         H05501.Text = StrConv(H05501.Text, vbNarrow)
-        If Not IsNumeric(H05501.Text) Then
+        If Not Decimal.TryParse(H05501.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05501.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -242,7 +242,7 @@ Partial Public Class 基022F1続画
         End If
 
         H04101.Text = StrConv(H04101.Text, vbNarrow)
-        If Not IsNumeric(H04101.Text) Then
+        If Not Decimal.TryParse(H04101.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H04101.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -257,7 +257,7 @@ Partial Public Class 基022F1続画
         End If
 
         H06301.Text = StrConv(H06301.Text, vbNarrow)
-        If Not IsNumeric(H06301.Text) Then
+        If Not Decimal.TryParse(H06301.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H06301.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -268,7 +268,7 @@ Partial Public Class 基022F1続画
         End If
 
         H06401.Text = StrConv(H06401.Text, vbNarrow)
-        If Not IsNumeric(H06401.Text) Then
+        If Not Decimal.TryParse(H06401.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H06401.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -279,7 +279,7 @@ Partial Public Class 基022F1続画
         End If
 
         H06501.Text = StrConv(H06501.Text, vbNarrow)
-        If Not IsNumeric(H06501.Text) Then
+        If Not Decimal.TryParse(H06501.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H06501.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -290,7 +290,7 @@ Partial Public Class 基022F1続画
         End If
 
         H05701.Text = StrConv(H05701.Text, vbNarrow)
-        If Not IsNumeric(H05701.Text) Then
+        If Not Decimal.TryParse(H05701.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05701.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -301,7 +301,7 @@ Partial Public Class 基022F1続画
         End If
 
         H05801.Text = StrConv(H05801.Text, vbNarrow)
-        If Not IsNumeric(H05801.Text) Then
+        If Not Decimal.TryParse(H05801.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05801.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -312,7 +312,7 @@ Partial Public Class 基022F1続画
         End If
 
         H05901.Text = StrConv(H05901.Text, vbNarrow)
-        If Not IsNumeric(H05901.Text) Then
+        If Not Decimal.TryParse(H05901.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05901.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -323,7 +323,7 @@ Partial Public Class 基022F1続画
         End If
 
         H11301.Text = StrConv(H11301.Text, vbNarrow)
-        If Not IsNumeric(H11301.Text) Then
+        If Not Decimal.TryParse(H11301.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H11301.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -334,7 +334,7 @@ Partial Public Class 基022F1続画
         End If
 
         H11401.Text = StrConv(H11401.Text, vbNarrow)
-        If Not IsNumeric(H11401.Text) Then
+        If Not Decimal.TryParse(H11401.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H11401.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -345,7 +345,7 @@ Partial Public Class 基022F1続画
         End If
 
         H11501.Text = StrConv(H11501.Text, vbNarrow)
-        If Not IsNumeric(H11501.Text) Then
+        If Not Decimal.TryParse(H11501.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H11501.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -360,7 +360,7 @@ Partial Public Class 基022F1続画
         ' Category ② repeats the same 27 boxes as ①, with the suffix 02, in the same order. Every
         ' box in ① is checked before any box here, so a failure in ① always takes the focus over a
         ' failure in ②, ③ or ④.
-        If Not IsNumeric(H01302.Text) Then
+        If Not Decimal.TryParse(H01302.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01302.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -371,7 +371,7 @@ Partial Public Class 基022F1続画
         End If
 
         H01402.Text = StrConv(H01402.Text, vbNarrow)
-        If Not IsNumeric(H01402.Text) Then
+        If Not Decimal.TryParse(H01402.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01402.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -382,7 +382,7 @@ Partial Public Class 基022F1続画
         End If
 
         H01502.Text = StrConv(H01502.Text, vbNarrow)
-        If Not IsNumeric(H01502.Text) Then
+        If Not Decimal.TryParse(H01502.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01502.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -393,7 +393,7 @@ Partial Public Class 基022F1続画
         End If
 
         H01102.Text = StrConv(H01102.Text, vbNarrow)
-        If Not IsNumeric(H01102.Text) Then
+        If Not Decimal.TryParse(H01102.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01102.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -404,7 +404,7 @@ Partial Public Class 基022F1続画
         End If
 
         H01202.Text = StrConv(H01202.Text, vbNarrow)
-        If Not IsNumeric(H01202.Text) Then
+        If Not Decimal.TryParse(H01202.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01202.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -415,7 +415,7 @@ Partial Public Class 基022F1続画
         End If
 
         H01702.Text = StrConv(H01702.Text, vbNarrow)
-        If Not IsNumeric(H01702.Text) Then
+        If Not Decimal.TryParse(H01702.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01702.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -426,7 +426,7 @@ Partial Public Class 基022F1続画
         End If
 
         H01802.Text = StrConv(H01802.Text, vbNarrow)
-        If Not IsNumeric(H01802.Text) Then
+        If Not Decimal.TryParse(H01802.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01802.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -437,7 +437,7 @@ Partial Public Class 基022F1続画
         End If
 
         H01902.Text = StrConv(H01902.Text, vbNarrow)
-        If Not IsNumeric(H01902.Text) Then
+        If Not Decimal.TryParse(H01902.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01902.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -448,7 +448,7 @@ Partial Public Class 基022F1続画
         End If
 
         H02302.Text = StrConv(H02302.Text, vbNarrow)
-        If Not IsNumeric(H02302.Text) Then
+        If Not Decimal.TryParse(H02302.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H02302.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -459,7 +459,7 @@ Partial Public Class 基022F1続画
         End If
 
         H02402.Text = StrConv(H02402.Text, vbNarrow)
-        If Not IsNumeric(H02402.Text) Then
+        If Not Decimal.TryParse(H02402.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H02402.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -470,7 +470,7 @@ Partial Public Class 基022F1続画
         End If
 
         H02502.Text = StrConv(H02502.Text, vbNarrow)
-        If Not IsNumeric(H02502.Text) Then
+        If Not Decimal.TryParse(H02502.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H02502.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -481,7 +481,7 @@ Partial Public Class 基022F1続画
         End If
 
         H09302.Text = StrConv(H09302.Text, vbNarrow)
-        If Not IsNumeric(H09302.Text) Then
+        If Not Decimal.TryParse(H09302.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H09302.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -492,7 +492,7 @@ Partial Public Class 基022F1続画
         End If
 
         H09402.Text = StrConv(H09402.Text, vbNarrow)
-        If Not IsNumeric(H09402.Text) Then
+        If Not Decimal.TryParse(H09402.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H09402.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -503,7 +503,7 @@ Partial Public Class 基022F1続画
         End If
 
         H09502.Text = StrConv(H09502.Text, vbNarrow)
-        If Not IsNumeric(H09502.Text) Then
+        If Not Decimal.TryParse(H09502.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H09502.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -514,7 +514,7 @@ Partial Public Class 基022F1続画
         End If
 
         H05302.Text = StrConv(H05302.Text, vbNarrow)
-        If Not IsNumeric(H05302.Text) Then
+        If Not Decimal.TryParse(H05302.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05302.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -525,7 +525,7 @@ Partial Public Class 基022F1続画
         End If
 
         H05402.Text = StrConv(H05402.Text, vbNarrow)
-        If Not IsNumeric(H05402.Text) Then
+        If Not Decimal.TryParse(H05402.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05402.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -536,7 +536,7 @@ Partial Public Class 基022F1続画
         End If
 
         H05502.Text = StrConv(H05502.Text, vbNarrow)
-        If Not IsNumeric(H05502.Text) Then
+        If Not Decimal.TryParse(H05502.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05502.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -547,7 +547,7 @@ Partial Public Class 基022F1続画
         End If
 
         H04102.Text = StrConv(H04102.Text, vbNarrow)
-        If Not IsNumeric(H04102.Text) Then
+        If Not Decimal.TryParse(H04102.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H04102.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -560,7 +560,7 @@ Partial Public Class 基022F1続画
         End If
 
         H06302.Text = StrConv(H06302.Text, vbNarrow)
-        If Not IsNumeric(H06302.Text) Then
+        If Not Decimal.TryParse(H06302.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H06302.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -571,7 +571,7 @@ Partial Public Class 基022F1続画
         End If
 
         H06402.Text = StrConv(H06402.Text, vbNarrow)
-        If Not IsNumeric(H06402.Text) Then
+        If Not Decimal.TryParse(H06402.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H06402.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -582,7 +582,7 @@ Partial Public Class 基022F1続画
         End If
 
         H06502.Text = StrConv(H06502.Text, vbNarrow)
-        If Not IsNumeric(H06502.Text) Then
+        If Not Decimal.TryParse(H06502.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H06502.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -593,7 +593,7 @@ Partial Public Class 基022F1続画
         End If
 
         H05702.Text = StrConv(H05702.Text, vbNarrow)
-        If Not IsNumeric(H05702.Text) Then
+        If Not Decimal.TryParse(H05702.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05702.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -604,7 +604,7 @@ Partial Public Class 基022F1続画
         End If
 
         H05802.Text = StrConv(H05802.Text, vbNarrow)
-        If Not IsNumeric(H05802.Text) Then
+        If Not Decimal.TryParse(H05802.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05802.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -615,7 +615,7 @@ Partial Public Class 基022F1続画
         End If
 
         H05902.Text = StrConv(H05902.Text, vbNarrow)
-        If Not IsNumeric(H05902.Text) Then
+        If Not Decimal.TryParse(H05902.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05902.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -626,7 +626,7 @@ Partial Public Class 基022F1続画
         End If
 
         H11302.Text = StrConv(H11302.Text, vbNarrow)
-        If Not IsNumeric(H11302.Text) Then
+        If Not Decimal.TryParse(H11302.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H11302.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -637,7 +637,7 @@ Partial Public Class 基022F1続画
         End If
 
         H11402.Text = StrConv(H11402.Text, vbNarrow)
-        If Not IsNumeric(H11402.Text) Then
+        If Not Decimal.TryParse(H11402.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H11402.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -648,7 +648,7 @@ Partial Public Class 基022F1続画
         End If
 
         H11502.Text = StrConv(H11502.Text, vbNarrow)
-        If Not IsNumeric(H11502.Text) Then
+        If Not Decimal.TryParse(H11502.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H11502.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -662,7 +662,7 @@ Partial Public Class 基022F1続画
         H01303.Text = StrConv(H01303.Text, vbNarrow)
         ' Category ③ repeats the same 27 boxes with the suffix 03. A failure here receives the
         ' focus only if none of the 54 boxes in ① and ② failed.
-        If Not IsNumeric(H01303.Text) Then
+        If Not Decimal.TryParse(H01303.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01303.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -673,7 +673,7 @@ Partial Public Class 基022F1続画
         End If
 
         H01403.Text = StrConv(H01403.Text, vbNarrow)
-        If Not IsNumeric(H01403.Text) Then
+        If Not Decimal.TryParse(H01403.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01403.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -684,7 +684,7 @@ Partial Public Class 基022F1続画
         End If
 
         H01503.Text = StrConv(H01503.Text, vbNarrow)
-        If Not IsNumeric(H01503.Text) Then
+        If Not Decimal.TryParse(H01503.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01503.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -695,7 +695,7 @@ Partial Public Class 基022F1続画
         End If
 
         H01103.Text = StrConv(H01103.Text, vbNarrow)
-        If Not IsNumeric(H01103.Text) Then
+        If Not Decimal.TryParse(H01103.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01103.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -706,7 +706,7 @@ Partial Public Class 基022F1続画
         End If
 
         H01203.Text = StrConv(H01203.Text, vbNarrow)
-        If Not IsNumeric(H01203.Text) Then
+        If Not Decimal.TryParse(H01203.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01203.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -717,7 +717,7 @@ Partial Public Class 基022F1続画
         End If
 
         H01703.Text = StrConv(H01703.Text, vbNarrow)
-        If Not IsNumeric(H01703.Text) Then
+        If Not Decimal.TryParse(H01703.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01703.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -728,7 +728,7 @@ Partial Public Class 基022F1続画
         End If
 
         H01803.Text = StrConv(H01803.Text, vbNarrow)
-        If Not IsNumeric(H01803.Text) Then
+        If Not Decimal.TryParse(H01803.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01803.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -739,7 +739,7 @@ Partial Public Class 基022F1続画
         End If
 
         H01903.Text = StrConv(H01903.Text, vbNarrow)
-        If Not IsNumeric(H01903.Text) Then
+        If Not Decimal.TryParse(H01903.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01903.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -750,7 +750,7 @@ Partial Public Class 基022F1続画
         End If
 
         H02303.Text = StrConv(H02303.Text, vbNarrow)
-        If Not IsNumeric(H02303.Text) Then
+        If Not Decimal.TryParse(H02303.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H02303.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -761,7 +761,7 @@ Partial Public Class 基022F1続画
         End If
 
         H02403.Text = StrConv(H02403.Text, vbNarrow)
-        If Not IsNumeric(H02403.Text) Then
+        If Not Decimal.TryParse(H02403.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H02403.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -772,7 +772,7 @@ Partial Public Class 基022F1続画
         End If
 
         H02503.Text = StrConv(H02503.Text, vbNarrow)
-        If Not IsNumeric(H02503.Text) Then
+        If Not Decimal.TryParse(H02503.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H02503.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -783,7 +783,7 @@ Partial Public Class 基022F1続画
         End If
 
         H09303.Text = StrConv(H09303.Text, vbNarrow)
-        If Not IsNumeric(H09303.Text) Then
+        If Not Decimal.TryParse(H09303.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H09303.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -794,7 +794,7 @@ Partial Public Class 基022F1続画
         End If
 
         H09403.Text = StrConv(H09403.Text, vbNarrow)
-        If Not IsNumeric(H09403.Text) Then
+        If Not Decimal.TryParse(H09403.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H09403.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -805,7 +805,7 @@ Partial Public Class 基022F1続画
         End If
 
         H09503.Text = StrConv(H09503.Text, vbNarrow)
-        If Not IsNumeric(H09503.Text) Then
+        If Not Decimal.TryParse(H09503.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H09503.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -816,7 +816,7 @@ Partial Public Class 基022F1続画
         End If
 
         H05303.Text = StrConv(H05303.Text, vbNarrow)
-        If Not IsNumeric(H05303.Text) Then
+        If Not Decimal.TryParse(H05303.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05303.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -827,7 +827,7 @@ Partial Public Class 基022F1続画
         End If
 
         H05403.Text = StrConv(H05403.Text, vbNarrow)
-        If Not IsNumeric(H05403.Text) Then
+        If Not Decimal.TryParse(H05403.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05403.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -838,7 +838,7 @@ Partial Public Class 基022F1続画
         End If
 
         H05503.Text = StrConv(H05503.Text, vbNarrow)
-        If Not IsNumeric(H05503.Text) Then
+        If Not Decimal.TryParse(H05503.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05503.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -849,7 +849,7 @@ Partial Public Class 基022F1続画
         End If
 
         H04103.Text = StrConv(H04103.Text, vbNarrow)
-        If Not IsNumeric(H04103.Text) Then
+        If Not Decimal.TryParse(H04103.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H04103.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -862,7 +862,7 @@ Partial Public Class 基022F1続画
         End If
 
         H06303.Text = StrConv(H06303.Text, vbNarrow)
-        If Not IsNumeric(H06303.Text) Then
+        If Not Decimal.TryParse(H06303.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H06303.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -873,7 +873,7 @@ Partial Public Class 基022F1続画
         End If
 
         H06403.Text = StrConv(H06403.Text, vbNarrow)
-        If Not IsNumeric(H06403.Text) Then
+        If Not Decimal.TryParse(H06403.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H06403.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -884,7 +884,7 @@ Partial Public Class 基022F1続画
         End If
 
         H06503.Text = StrConv(H06503.Text, vbNarrow)
-        If Not IsNumeric(H06503.Text) Then
+        If Not Decimal.TryParse(H06503.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H06503.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -895,7 +895,7 @@ Partial Public Class 基022F1続画
         End If
 
         H05703.Text = StrConv(H05703.Text, vbNarrow)
-        If Not IsNumeric(H05703.Text) Then
+        If Not Decimal.TryParse(H05703.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05703.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -906,7 +906,7 @@ Partial Public Class 基022F1続画
         End If
 
         H05803.Text = StrConv(H05803.Text, vbNarrow)
-        If Not IsNumeric(H05803.Text) Then
+        If Not Decimal.TryParse(H05803.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05803.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -917,7 +917,7 @@ Partial Public Class 基022F1続画
         End If
 
         H05903.Text = StrConv(H05903.Text, vbNarrow)
-        If Not IsNumeric(H05903.Text) Then
+        If Not Decimal.TryParse(H05903.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05903.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -928,7 +928,7 @@ Partial Public Class 基022F1続画
         End If
 
         H11303.Text = StrConv(H11303.Text, vbNarrow)
-        If Not IsNumeric(H11303.Text) Then
+        If Not Decimal.TryParse(H11303.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H11303.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -939,7 +939,7 @@ Partial Public Class 基022F1続画
         End If
 
         H11403.Text = StrConv(H11403.Text, vbNarrow)
-        If Not IsNumeric(H11403.Text) Then
+        If Not Decimal.TryParse(H11403.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H11403.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -950,7 +950,7 @@ Partial Public Class 基022F1続画
         End If
 
         H11503.Text = StrConv(H11503.Text, vbNarrow)
-        If Not IsNumeric(H11503.Text) Then
+        If Not Decimal.TryParse(H11503.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H11503.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -964,7 +964,7 @@ Partial Public Class 基022F1続画
         H01304.Text = StrConv(H01304.Text, vbNarrow)
         ' Category ④ repeats the same 27 boxes with the suffix 04, and is the last to be checked.
         ' A failure here receives the focus only if none of the 81 boxes before it failed.
-        If Not IsNumeric(H01304.Text) Then
+        If Not Decimal.TryParse(H01304.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01304.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -975,7 +975,7 @@ Partial Public Class 基022F1続画
         End If
 
         H01404.Text = StrConv(H01404.Text, vbNarrow)
-        If Not IsNumeric(H01404.Text) Then
+        If Not Decimal.TryParse(H01404.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01404.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -986,7 +986,7 @@ Partial Public Class 基022F1続画
         End If
 
         H01504.Text = StrConv(H01504.Text, vbNarrow)
-        If Not IsNumeric(H01504.Text) Then
+        If Not Decimal.TryParse(H01504.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01504.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -997,7 +997,7 @@ Partial Public Class 基022F1続画
         End If
 
         H01104.Text = StrConv(H01104.Text, vbNarrow)
-        If Not IsNumeric(H01104.Text) Then
+        If Not Decimal.TryParse(H01104.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01104.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -1008,7 +1008,7 @@ Partial Public Class 基022F1続画
         End If
 
         H01204.Text = StrConv(H01204.Text, vbNarrow)
-        If Not IsNumeric(H01204.Text) Then
+        If Not Decimal.TryParse(H01204.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01204.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -1019,7 +1019,7 @@ Partial Public Class 基022F1続画
         End If
 
         H01704.Text = StrConv(H01704.Text, vbNarrow)
-        If Not IsNumeric(H01704.Text) Then
+        If Not Decimal.TryParse(H01704.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01704.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -1030,7 +1030,7 @@ Partial Public Class 基022F1続画
         End If
 
         H01804.Text = StrConv(H01804.Text, vbNarrow)
-        If Not IsNumeric(H01804.Text) Then
+        If Not Decimal.TryParse(H01804.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01804.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -1041,7 +1041,7 @@ Partial Public Class 基022F1続画
         End If
 
         H01904.Text = StrConv(H01904.Text, vbNarrow)
-        If Not IsNumeric(H01904.Text) Then
+        If Not Decimal.TryParse(H01904.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01904.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -1052,7 +1052,7 @@ Partial Public Class 基022F1続画
         End If
 
         H02304.Text = StrConv(H02304.Text, vbNarrow)
-        If Not IsNumeric(H02304.Text) Then
+        If Not Decimal.TryParse(H02304.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H02304.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -1063,7 +1063,7 @@ Partial Public Class 基022F1続画
         End If
 
         H02404.Text = StrConv(H02404.Text, vbNarrow)
-        If Not IsNumeric(H02404.Text) Then
+        If Not Decimal.TryParse(H02404.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H02404.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -1074,7 +1074,7 @@ Partial Public Class 基022F1続画
         End If
 
         H02504.Text = StrConv(H02504.Text, vbNarrow)
-        If Not IsNumeric(H02504.Text) Then
+        If Not Decimal.TryParse(H02504.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H02504.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -1085,7 +1085,7 @@ Partial Public Class 基022F1続画
         End If
 
         H09304.Text = StrConv(H09304.Text, vbNarrow)
-        If Not IsNumeric(H09304.Text) Then
+        If Not Decimal.TryParse(H09304.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H09304.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -1096,7 +1096,7 @@ Partial Public Class 基022F1続画
         End If
 
         H09404.Text = StrConv(H09404.Text, vbNarrow)
-        If Not IsNumeric(H09404.Text) Then
+        If Not Decimal.TryParse(H09404.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H09404.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -1107,7 +1107,7 @@ Partial Public Class 基022F1続画
         End If
 
         H09504.Text = StrConv(H09504.Text, vbNarrow)
-        If Not IsNumeric(H09504.Text) Then
+        If Not Decimal.TryParse(H09504.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H09504.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -1118,7 +1118,7 @@ Partial Public Class 基022F1続画
         End If
 
         H05304.Text = StrConv(H05304.Text, vbNarrow)
-        If Not IsNumeric(H05304.Text) Then
+        If Not Decimal.TryParse(H05304.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05304.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -1129,7 +1129,7 @@ Partial Public Class 基022F1続画
         End If
 
         H05404.Text = StrConv(H05404.Text, vbNarrow)
-        If Not IsNumeric(H05404.Text) Then
+        If Not Decimal.TryParse(H05404.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05404.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -1140,7 +1140,7 @@ Partial Public Class 基022F1続画
         End If
 
         H05504.Text = StrConv(H05504.Text, vbNarrow)
-        If Not IsNumeric(H05504.Text) Then
+        If Not Decimal.TryParse(H05504.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05504.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -1151,7 +1151,7 @@ Partial Public Class 基022F1続画
         End If
 
         H04104.Text = StrConv(H04104.Text, vbNarrow)
-        If Not IsNumeric(H04104.Text) Then
+        If Not Decimal.TryParse(H04104.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H04104.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -1164,7 +1164,7 @@ Partial Public Class 基022F1続画
         End If
 
         H06304.Text = StrConv(H06304.Text, vbNarrow)
-        If Not IsNumeric(H06304.Text) Then
+        If Not Decimal.TryParse(H06304.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H06304.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -1175,7 +1175,7 @@ Partial Public Class 基022F1続画
         End If
 
         H06404.Text = StrConv(H06404.Text, vbNarrow)
-        If Not IsNumeric(H06404.Text) Then
+        If Not Decimal.TryParse(H06404.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H06404.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -1186,7 +1186,7 @@ Partial Public Class 基022F1続画
         End If
 
         H06504.Text = StrConv(H06504.Text, vbNarrow)
-        If Not IsNumeric(H06504.Text) Then
+        If Not Decimal.TryParse(H06504.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H06504.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -1197,7 +1197,7 @@ Partial Public Class 基022F1続画
         End If
 
         H05704.Text = StrConv(H05704.Text, vbNarrow)
-        If Not IsNumeric(H05704.Text) Then
+        If Not Decimal.TryParse(H05704.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05704.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -1208,7 +1208,7 @@ Partial Public Class 基022F1続画
         End If
 
         H05804.Text = StrConv(H05804.Text, vbNarrow)
-        If Not IsNumeric(H05804.Text) Then
+        If Not Decimal.TryParse(H05804.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05804.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -1219,7 +1219,7 @@ Partial Public Class 基022F1続画
         End If
 
         H05904.Text = StrConv(H05904.Text, vbNarrow)
-        If Not IsNumeric(H05904.Text) Then
+        If Not Decimal.TryParse(H05904.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05904.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -1230,7 +1230,7 @@ Partial Public Class 基022F1続画
         End If
 
         H11304.Text = StrConv(H11304.Text, vbNarrow)
-        If Not IsNumeric(H11304.Text) Then
+        If Not Decimal.TryParse(H11304.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H11304.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -1241,7 +1241,7 @@ Partial Public Class 基022F1続画
         End If
 
         H11404.Text = StrConv(H11404.Text, vbNarrow)
-        If Not IsNumeric(H11404.Text) Then
+        If Not Decimal.TryParse(H11404.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H11404.Text = 0
             If strFirstError = False Then
                 strFirstError = True
@@ -1252,7 +1252,7 @@ Partial Public Class 基022F1続画
         End If
 
         H11504.Text = StrConv(H11504.Text, vbNarrow)
-        If Not IsNumeric(H11504.Text) Then
+        If Not Decimal.TryParse(H11504.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H11504.Text = 0
             If strFirstError = False Then
                 strFirstError = True

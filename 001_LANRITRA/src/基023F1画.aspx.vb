@@ -33,7 +33,7 @@ Partial Public Class 基023F1画
         ' below. Text already carrying commas from an earlier pass, such as "1,234", still passes.
         ' Decimal.Parse with its default number style also accepts the separators, so the check
         ' gives the same result when the page is posted again.
-        If Not IsNumeric(H01101.Text) Then
+        If Not Decimal.TryParse(H01101.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             ' The Integer 0 is converted to the string "0" on assignment. The bad text is
             ' overwritten, so the user sees "0" rather than what was typed.
             H01101.Text = 0
@@ -52,7 +52,7 @@ Partial Public Class 基023F1画
         End If
 
         H01201.Text = StrConv(H01201.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01201.Text) Then
+        If Not Decimal.TryParse(H01201.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01201.Text = 0
             If Not Focus Then
                 Focus = True
@@ -63,7 +63,7 @@ Partial Public Class 基023F1画
         End If
 
         H01301.Text = StrConv(H01301.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01301.Text) Then
+        If Not Decimal.TryParse(H01301.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01301.Text = 0
             If Not Focus Then
                 Focus = True
@@ -74,7 +74,7 @@ Partial Public Class 基023F1画
         End If
 
         H01401.Text = StrConv(H01401.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01401.Text) Then
+        If Not Decimal.TryParse(H01401.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01401.Text = 0
             If Not Focus Then
                 Focus = True
@@ -85,7 +85,7 @@ Partial Public Class 基023F1画
         End If
 
         H01501.Text = StrConv(H01501.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01501.Text) Then
+        If Not Decimal.TryParse(H01501.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01501.Text = 0
             If Not Focus Then
                 Focus = True
@@ -96,7 +96,7 @@ Partial Public Class 基023F1画
         End If
 
         H01701.Text = StrConv(H01701.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01701.Text) Then
+        If Not Decimal.TryParse(H01701.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01701.Text = 0
             If Not Focus Then
                 Focus = True
@@ -107,7 +107,7 @@ Partial Public Class 基023F1画
         End If
 
         H01801.Text = StrConv(H01801.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01801.Text) Then
+        If Not Decimal.TryParse(H01801.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01801.Text = 0
             If Not Focus Then
                 Focus = True
@@ -118,7 +118,7 @@ Partial Public Class 基023F1画
         End If
 
         H01901.Text = StrConv(H01901.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01901.Text) Then
+        If Not Decimal.TryParse(H01901.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01901.Text = 0
             If Not Focus Then
                 Focus = True
@@ -131,7 +131,7 @@ Partial Public Class 基023F1画
         ' The H041 fields follow the same reset rule as the others but are formatted differently
         ' below.
         H04101.Text = StrConv(H04101.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H04101.Text) Then
+        If Not Decimal.TryParse(H04101.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H04101.Text = 0
             If Not Focus Then
                 Focus = True
@@ -145,7 +145,7 @@ Partial Public Class 基023F1画
         End If
 
         H05301.Text = StrConv(H05301.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05301.Text) Then
+        If Not Decimal.TryParse(H05301.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05301.Text = 0
             If Not Focus Then
                 Focus = True
@@ -156,7 +156,7 @@ Partial Public Class 基023F1画
         End If
 
         H05401.Text = StrConv(H05401.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05401.Text) Then
+        If Not Decimal.TryParse(H05401.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05401.Text = 0
             If Not Focus Then
                 Focus = True
@@ -167,7 +167,7 @@ Partial Public Class 基023F1画
         End If
 
         H05501.Text = StrConv(H05501.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05501.Text) Then
+        If Not Decimal.TryParse(H05501.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05501.Text = 0
             If Not Focus Then
                 Focus = True
@@ -178,7 +178,7 @@ Partial Public Class 基023F1画
         End If
 
         H05701.Text = StrConv(H05701.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05701.Text) Then
+        If Not Decimal.TryParse(H05701.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05701.Text = 0
             If Not Focus Then
                 Focus = True
@@ -189,7 +189,7 @@ Partial Public Class 基023F1画
         End If
 
         H05801.Text = StrConv(H05801.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05801.Text) Then
+        If Not Decimal.TryParse(H05801.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05801.Text = 0
             If Not Focus Then
                 Focus = True
@@ -200,7 +200,7 @@ Partial Public Class 基023F1画
         End If
 
         H05901.Text = StrConv(H05901.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05901.Text) Then
+        If Not Decimal.TryParse(H05901.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05901.Text = 0
             If Not Focus Then
                 Focus = True
@@ -215,7 +215,7 @@ Partial Public Class 基023F1画
         ' 01, 02, 03, then 04, so a failure in any 01 field always takes the focus ahead of the
         ' later groups.
         H01102.Text = StrConv(H01102.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01102.Text) Then
+        If Not Decimal.TryParse(H01102.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01102.Text = 0
             If Not Focus Then
                 Focus = True
@@ -226,7 +226,7 @@ Partial Public Class 基023F1画
         End If
 
         H01202.Text = StrConv(H01202.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01202.Text) Then
+        If Not Decimal.TryParse(H01202.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01202.Text = 0
             If Not Focus Then
                 Focus = True
@@ -237,7 +237,7 @@ Partial Public Class 基023F1画
         End If
 
         H01302.Text = StrConv(H01302.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01302.Text) Then
+        If Not Decimal.TryParse(H01302.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01302.Text = 0
             If Not Focus Then
                 Focus = True
@@ -248,7 +248,7 @@ Partial Public Class 基023F1画
         End If
 
         H01402.Text = StrConv(H01402.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01402.Text) Then
+        If Not Decimal.TryParse(H01402.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01402.Text = 0
             If Not Focus Then
                 Focus = True
@@ -259,7 +259,7 @@ Partial Public Class 基023F1画
         End If
 
         H01502.Text = StrConv(H01502.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01502.Text) Then
+        If Not Decimal.TryParse(H01502.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01502.Text = 0
             If Not Focus Then
                 Focus = True
@@ -270,7 +270,7 @@ Partial Public Class 基023F1画
         End If
 
         H01702.Text = StrConv(H01702.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01702.Text) Then
+        If Not Decimal.TryParse(H01702.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01702.Text = 0
             If Not Focus Then
                 Focus = True
@@ -281,7 +281,7 @@ Partial Public Class 基023F1画
         End If
 
         H01802.Text = StrConv(H01802.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01802.Text) Then
+        If Not Decimal.TryParse(H01802.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01802.Text = 0
             If Not Focus Then
                 Focus = True
@@ -292,7 +292,7 @@ Partial Public Class 基023F1画
         End If
 
         H01902.Text = StrConv(H01902.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01902.Text) Then
+        If Not Decimal.TryParse(H01902.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01902.Text = 0
             If Not Focus Then
                 Focus = True
@@ -303,7 +303,7 @@ Partial Public Class 基023F1画
         End If
 
         H04102.Text = StrConv(H04102.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H04102.Text) Then
+        If Not Decimal.TryParse(H04102.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H04102.Text = 0
             If Not Focus Then
                 Focus = True
@@ -314,7 +314,7 @@ Partial Public Class 基023F1画
         End If
 
         H05302.Text = StrConv(H05302.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05302.Text) Then
+        If Not Decimal.TryParse(H05302.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05302.Text = 0
             If Not Focus Then
                 Focus = True
@@ -325,7 +325,7 @@ Partial Public Class 基023F1画
         End If
 
         H05402.Text = StrConv(H05402.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05402.Text) Then
+        If Not Decimal.TryParse(H05402.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05402.Text = 0
             If Not Focus Then
                 Focus = True
@@ -336,7 +336,7 @@ Partial Public Class 基023F1画
         End If
 
         H05502.Text = StrConv(H05502.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05502.Text) Then
+        If Not Decimal.TryParse(H05502.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05502.Text = 0
             If Not Focus Then
                 Focus = True
@@ -347,7 +347,7 @@ Partial Public Class 基023F1画
         End If
 
         H05702.Text = StrConv(H05702.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05702.Text) Then
+        If Not Decimal.TryParse(H05702.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05702.Text = 0
             If Not Focus Then
                 Focus = True
@@ -358,7 +358,7 @@ Partial Public Class 基023F1画
         End If
 
         H05802.Text = StrConv(H05802.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05802.Text) Then
+        If Not Decimal.TryParse(H05802.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05802.Text = 0
             If Not Focus Then
                 Focus = True
@@ -369,7 +369,7 @@ Partial Public Class 基023F1画
         End If
 
         H05902.Text = StrConv(H05902.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05902.Text) Then
+        If Not Decimal.TryParse(H05902.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05902.Text = 0
             If Not Focus Then
                 Focus = True
@@ -383,7 +383,7 @@ Partial Public Class 基023F1画
 
         ' The third group follows the same rules, with the 03 suffix.
         H01103.Text = StrConv(H01103.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01103.Text) Then
+        If Not Decimal.TryParse(H01103.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01103.Text = 0
             If Not Focus Then
                 Focus = True
@@ -394,7 +394,7 @@ Partial Public Class 基023F1画
         End If
 
         H01203.Text = StrConv(H01203.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01203.Text) Then
+        If Not Decimal.TryParse(H01203.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01203.Text = 0
             If Not Focus Then
                 Focus = True
@@ -405,7 +405,7 @@ Partial Public Class 基023F1画
         End If
 
         H01303.Text = StrConv(H01303.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01303.Text) Then
+        If Not Decimal.TryParse(H01303.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01303.Text = 0
             If Not Focus Then
                 Focus = True
@@ -416,7 +416,7 @@ Partial Public Class 基023F1画
         End If
 
         H01403.Text = StrConv(H01403.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01403.Text) Then
+        If Not Decimal.TryParse(H01403.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01403.Text = 0
             If Not Focus Then
                 Focus = True
@@ -427,7 +427,7 @@ Partial Public Class 基023F1画
         End If
 
         H01503.Text = StrConv(H01503.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01503.Text) Then
+        If Not Decimal.TryParse(H01503.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01503.Text = 0
             If Not Focus Then
                 Focus = True
@@ -438,7 +438,7 @@ Partial Public Class 基023F1画
         End If
 
         H01703.Text = StrConv(H01703.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01703.Text) Then
+        If Not Decimal.TryParse(H01703.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01703.Text = 0
             If Not Focus Then
                 Focus = True
@@ -449,7 +449,7 @@ Partial Public Class 基023F1画
         End If
 
         H01803.Text = StrConv(H01803.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01803.Text) Then
+        If Not Decimal.TryParse(H01803.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01803.Text = 0
             If Not Focus Then
                 Focus = True
@@ -460,7 +460,7 @@ Partial Public Class 基023F1画
         End If
 
         H01903.Text = StrConv(H01903.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01903.Text) Then
+        If Not Decimal.TryParse(H01903.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01903.Text = 0
             If Not Focus Then
                 Focus = True
@@ -471,7 +471,7 @@ Partial Public Class 基023F1画
         End If
 
         H04103.Text = StrConv(H04103.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H04103.Text) Then
+        If Not Decimal.TryParse(H04103.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H04103.Text = 0
             If Not Focus Then
                 Focus = True
@@ -482,7 +482,7 @@ Partial Public Class 基023F1画
         End If
 
         H05303.Text = StrConv(H05303.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05303.Text) Then
+        If Not Decimal.TryParse(H05303.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05303.Text = 0
             If Not Focus Then
                 Focus = True
@@ -493,7 +493,7 @@ Partial Public Class 基023F1画
         End If
 
         H05403.Text = StrConv(H05403.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05403.Text) Then
+        If Not Decimal.TryParse(H05403.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05403.Text = 0
             If Not Focus Then
                 Focus = True
@@ -504,7 +504,7 @@ Partial Public Class 基023F1画
         End If
 
         H05503.Text = StrConv(H05503.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05503.Text) Then
+        If Not Decimal.TryParse(H05503.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05503.Text = 0
             If Not Focus Then
                 Focus = True
@@ -515,7 +515,7 @@ Partial Public Class 基023F1画
         End If
 
         H05703.Text = StrConv(H05703.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05703.Text) Then
+        If Not Decimal.TryParse(H05703.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05703.Text = 0
             If Not Focus Then
                 Focus = True
@@ -526,7 +526,7 @@ Partial Public Class 基023F1画
         End If
 
         H05803.Text = StrConv(H05803.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05803.Text) Then
+        If Not Decimal.TryParse(H05803.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05803.Text = 0
             If Not Focus Then
                 Focus = True
@@ -537,7 +537,7 @@ Partial Public Class 基023F1画
         End If
 
         H05903.Text = StrConv(H05903.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05903.Text) Then
+        If Not Decimal.TryParse(H05903.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05903.Text = 0
             If Not Focus Then
                 Focus = True
@@ -550,7 +550,7 @@ Partial Public Class 基023F1画
 
         ' The fourth and last group follows the same rules, with the 04 suffix.
         H01104.Text = StrConv(H01104.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01104.Text) Then
+        If Not Decimal.TryParse(H01104.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01104.Text = 0
             If Not Focus Then
                 Focus = True
@@ -561,7 +561,7 @@ Partial Public Class 基023F1画
         End If
 
         H01204.Text = StrConv(H01204.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01204.Text) Then
+        If Not Decimal.TryParse(H01204.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01204.Text = 0
             If Not Focus Then
                 Focus = True
@@ -572,7 +572,7 @@ Partial Public Class 基023F1画
         End If
 
         H01304.Text = StrConv(H01304.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01304.Text) Then
+        If Not Decimal.TryParse(H01304.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01304.Text = 0
             If Not Focus Then
                 Focus = True
@@ -583,7 +583,7 @@ Partial Public Class 基023F1画
         End If
 
         H01404.Text = StrConv(H01404.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01404.Text) Then
+        If Not Decimal.TryParse(H01404.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01404.Text = 0
             If Not Focus Then
                 Focus = True
@@ -594,7 +594,7 @@ Partial Public Class 基023F1画
         End If
 
         H01504.Text = StrConv(H01504.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01504.Text) Then
+        If Not Decimal.TryParse(H01504.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01504.Text = 0
             If Not Focus Then
                 Focus = True
@@ -605,7 +605,7 @@ Partial Public Class 基023F1画
         End If
 
         H01704.Text = StrConv(H01704.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01704.Text) Then
+        If Not Decimal.TryParse(H01704.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01704.Text = 0
             If Not Focus Then
                 Focus = True
@@ -616,7 +616,7 @@ Partial Public Class 基023F1画
         End If
 
         H01804.Text = StrConv(H01804.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01804.Text) Then
+        If Not Decimal.TryParse(H01804.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01804.Text = 0
             If Not Focus Then
                 Focus = True
@@ -627,7 +627,7 @@ Partial Public Class 基023F1画
         End If
 
         H01904.Text = StrConv(H01904.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01904.Text) Then
+        If Not Decimal.TryParse(H01904.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01904.Text = 0
             If Not Focus Then
                 Focus = True
@@ -638,7 +638,7 @@ Partial Public Class 基023F1画
         End If
 
         H04104.Text = StrConv(H04104.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H04104.Text) Then
+        If Not Decimal.TryParse(H04104.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H04104.Text = 0
             If Not Focus Then
                 Focus = True
@@ -649,7 +649,7 @@ Partial Public Class 基023F1画
         End If
 
         H05304.Text = StrConv(H05304.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05304.Text) Then
+        If Not Decimal.TryParse(H05304.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05304.Text = 0
             If Not Focus Then
                 Focus = True
@@ -660,7 +660,7 @@ Partial Public Class 基023F1画
         End If
 
         H05404.Text = StrConv(H05404.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05404.Text) Then
+        If Not Decimal.TryParse(H05404.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05404.Text = 0
             If Not Focus Then
                 Focus = True
@@ -671,7 +671,7 @@ Partial Public Class 基023F1画
         End If
 
         H05504.Text = StrConv(H05504.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05504.Text) Then
+        If Not Decimal.TryParse(H05504.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05504.Text = 0
             If Not Focus Then
                 Focus = True
@@ -682,7 +682,7 @@ Partial Public Class 基023F1画
         End If
 
         H05704.Text = StrConv(H05704.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05704.Text) Then
+        If Not Decimal.TryParse(H05704.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05704.Text = 0
             If Not Focus Then
                 Focus = True
@@ -693,7 +693,7 @@ Partial Public Class 基023F1画
         End If
 
         H05804.Text = StrConv(H05804.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05804.Text) Then
+        If Not Decimal.TryParse(H05804.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05804.Text = 0
             If Not Focus Then
                 Focus = True
@@ -704,7 +704,7 @@ Partial Public Class 基023F1画
         End If
 
         H05904.Text = StrConv(H05904.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05904.Text) Then
+        If Not Decimal.TryParse(H05904.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05904.Text = 0
             If Not Focus Then
                 Focus = True

@@ -49,8 +49,8 @@ Partial Public Class 基menu1
         Dim 帳票名 As String = ""
         Dim 様式名称 As String = ""
 
-        ' The session values are copied into hidden fields so the next Button3 postback can
-        ' rebuild the export from the posted form alone.
+        ' The session values are copied into hidden fields; the Button3 postback's export
+        ' takes them from the session again, not from the posted form.
         CSVFILE_NAME_SET = False
         userid.Value = guserid
         menu.Value = gmenu
@@ -180,9 +180,9 @@ Partial Public Class 基menu1
         ' Only the last path segment of the posted name is kept, so the CSV lands directly in the
         ' new folder: "..\a.csv" becomes "a.csv".
         CSV.Value = Path.GetFileName(CSV.Value)
-        年度 = 年度_SV.Value
-        都道府県番号 = CStr(Val(TCD_SV.Value))
-        保険者番号 = CStr(Val(HCD_SV.Value))
+        年度 = gﾈﾝﾄﾞ.ToString("yyyy/MM/dd")
+        都道府県番号 = CStr(gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ)
+        保険者番号 = CStr(gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ)
         Dim Workpath As String = System.Configuration.ConfigurationManager.AppSettings("WorkPath")
         ' Each export gets its own folder. The prefecture and insurer numbers are joined without a
         ' separator, then come the date, the time and three millisecond digits. For example, TCD

@@ -158,9 +158,9 @@ Partial Public Class 基menu2
 
         CSV出力処理 = False
 
-        WNENDO = 年度_SV.Value
-        WTODOFUKEN = Val(TCD_SV.Value)
-        WHOKENJYA = Val(HCD_SV.Value)
+        WNENDO = gﾈﾝﾄﾞ.ToString("yyyy/MM/dd")
+        WTODOFUKEN = gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ
+        WHOKENJYA = gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ
 
         '出力先ディレクトリ名
         Dim folderPath As String = ConfigurationManager.AppSettings("WorkPath")

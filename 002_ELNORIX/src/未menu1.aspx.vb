@@ -1280,11 +1280,11 @@ Partial Public Class 未menu1
         CSV出力処理 = False
 
         '処理年月をセット（H28/10/01）
-        wnendo = 年度_SV.Value
+        wnendo = gﾈﾝﾄﾞ.ToString("yyyy/MM/dd")
         '都道府県番号をセット
-        todouhu = Val(TCD_SV.Value)
+        todouhu = gﾄﾄﾞｳﾌｹﾝﾊﾞﾝｺﾞｳ
         '保険者番号をセット
-        hokensha = Val(HCD_SV.Value)
+        hokensha = gﾎｹﾝｼｬﾊﾞﾝｺﾞｳ
 
         Dim strOutputPath As String = ConfigurationManager.AppSettings("WorkPath")
         Dim strOutputFolder As String = "OUT_" + todouhu + hokensha + "_" + DateTime.Now.ToString("yyyyMMdd") + "_" + DateTime.Now.ToString("HHmmss") + DateTime.Now.Millisecond.ToString("000")
