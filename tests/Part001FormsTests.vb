@@ -127,12 +127,19 @@ Public Class Part001FormsTests
         Assert.Equal("1,000", a.Value("H05601"))
 
         ' An amount too long for a number is refused like any other non-number: the box goes back to 0, with the warning.
-        For Each form In {"様02_2F1N", "様02_3F1"}
+        ' (様式2-1..2-4 without their 附表 and 様式2-5 with 入力フラグ take their amounts from the screen.)
+        SiteFixture.Execute("kl001", "UPDATE 基様式選択表 SET y021f = 0, y022f = 0, y024f = 0 WHERE " & Key & "; UPDATE 様式24h SET 入力フラグ = 1 WHERE " & FormKey & ";")
+        For Each box In {"様02_1F1:H01101", "様02_1F1N:H01101", "様02_1F2:H001", "様02_1F2N:H05601", "様02_1F3:H07101", "様02_1F3N:H07101", "様02_1:H011",
+                         "様02_2F1:H01101", "様02_2F1N:H01301", "様02_2F2:H001", "様02_2F2N:H05601", "様02_2F3:H07101", "様02_2F3N:H07101", "様02_2:H011",
+                         "様02_3F1:H01301", "様02_3F1N:H01101", "様02_3F2:H05601", "様02_3F2N:H05601", "様02_3F3:H07101", "様02_3F3N:H07101", "様02_3:H011",
+                         "様02_4F1:H01101", "様02_4F1N:H01101", "様02_4F2:H001", "様02_4F2N:H05601", "様02_4F3:H07101", "様02_4F3N:H07101", "様02_4:H011",
+                         "様02_5:H016", "様03:H036"}
+            Dim form = box.Split(":"c)
             a.Post(Nothing, "戻るボタン")
-            OpenForm(a, form)
-            a.Post(New Dictionary(Of String, String) From {{"H01301", "100000000000000000000000000000"}}, "登録ボタン")
-            Assert.Contains("入力内容を確認して下さい", Alerts(a))
-            Assert.Equal("0", a.Value("H01301"))
+            OpenForm(a, form(0))
+            a.Post(New Dictionary(Of String, String) From {{form(1), "100000000000000000000000000000"}}, "登録ボタン")
+            Assert.True(Alerts(a).Contains("入力内容を確認して下さい"), box & " " & Page(a) & ": " & Alerts(a))
+            Assert.Equal("0", a.Value(form(1)))
         Next
     End Sub
 

@@ -91,6 +91,10 @@ Public Class Part002Tests
         s.Post(F("M011", "100", "M012", "50", "M013", "30", "M014", "20", "M021", "10", "M022", "5", "M023", "3", "M024", "2"), "登録ボタン")
         Assert.Contains("入力したデータを登録しました。", s.Html)
         Assert.Equal("200,90,45,27,18,90", SiteFixture.Scalar("kl001", "SELECT m015 || ',' || m031 || ',' || m032 || ',' || m033 || ',' || m034 || ',' || m035 FROM 繰入金額 WHERE 保険者番号 = 1"))
+        ' An amount too long for a number is refused like any other non-number: the box goes back to 0, with the warning.
+        s.Post(F("M011", "100000000000000000000000000000"), "登録ボタン")
+        Assert.Contains("入力内容を確認して下さい。", s.Html)
+        Assert.Equal("0", s.Value("M011"))
 
         s.Post(Nothing, "戻るボタン")
         s.Post(F("処理区分", "処理2"), "様07")
@@ -99,6 +103,9 @@ Public Class Part002Tests
         Assert.Equal("90", s.Value("M036"))
         s.Post(F("M013", "2024/07/31", "M031", "2024/08/31"), "登録ボタン")
         Assert.Equal("180,90,90,0", Q("kl001", "SELECT m034 || ',' || m035 || ',' || m036 || ',' || m037 FROM 様式7M WHERE 保険者番号 = 1"))
+        s.Post(F("M036", "100000000000000000000000000000"), "登録ボタン")
+        Assert.Contains("入力内容を確認して下さい。", s.Html)
+        Assert.Equal("0", s.Value("M036"))
     End Sub
 
     <Fact>

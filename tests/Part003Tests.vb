@@ -69,6 +69,10 @@ Public Class Part003Tests
         s.Post(F("S011", "10", "S012", "20", "S014", "5", "S015", "9", "S021", "1", "S022", "6", "S024", "1", "S025", "2"), "登録ボタン")
         Assert.Contains("入力したデータを登録しました。", s.Html)
         Assert.Equal("9,14,24,36,18", Q("SELECT s031::int || ',' || s032::int || ',' || s033::int || ',' || s041::int || ',' || s051::int FROM 繰入金額S WHERE 保険者番号 = 1"))
+        ' An amount too long for a number is refused like any other non-number: the box goes back to 0, with the warning.
+        s.Post(F("S011", "100000000000000000000000000000"), "登録ボタン")
+        Assert.Contains("入力内容を確認して下さい。", s.Html)
+        Assert.Equal("0", s.Value("S011"))
         s.Post(Nothing, "戻るボタン")
 
         s.Post(F("処理", "処理2"), "様02")
@@ -83,6 +87,9 @@ Public Class Part003Tests
         Assert.Equal("18", s.Value("S036"))
         s.Post(F("S013", "2024/06/01", "S031", "2024/07/01"), "登録ボタン")
         Assert.Equal("36,18,18,0", Q("SELECT s034::int || ',' || s035 || ',' || s036 || ',' || s037 FROM 様式7S WHERE 保険者番号 = 1"))
+        s.Post(F("S036", "100000000000000000000000000000"), "登録ボタン")
+        Assert.Contains("入力内容を確認して下さい。", s.Html)
+        Assert.Equal("0", s.Value("S036"))
     End Sub
 
     <Fact>

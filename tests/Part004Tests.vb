@@ -294,4 +294,29 @@ Public Class Part004Tests
             SiteFixture.Execute("kl000", "DELETE FROM 保険者マスタ WHERE hcd = 300; DELETE FROM 状況F WHERE div = 'K';")
         End Try
     End Sub
+
+    ''' <summary>給付率 (給付率2): 終了 saves the typed rate into 基礎率; a rate that is not a number is refused: the box goes back to 0 and the page stays.</summary>
+    <Fact>
+    Public Sub Rates_SavesTheTypedRate_RefusesANonNumber()
+        Dim s = Hojyo("hoken001", "pass001")
+        s.Post(Nothing, "給付率")
+        s.Post(New Dictionary(Of String, String) From {{"率01", "1e5"}}, "終了")
+        Assert.Equal("0", s.Value("率01"))
+        s.Post(New Dictionary(Of String, String) From {{"率01", "0.5"}}, "終了")
+        Assert.EndsWith("/補助MENU.aspx", Uri.UnescapeDataString(s.Url.AbsolutePath))
+        Assert.Equal("0.500000000", SiteFixture.Scalar("kl001", "SELECT 率 FROM 基礎率 WHERE 年度 = '2024-01-01' AND 区分コード = 1"))
+    End Sub
+
+    ''' <summary>賦課限度額 (賦課限度画): 登録終了 saves the typed limit into 賦課限度額表; an amount too long for a number is refused: the box goes back to 0 and the page stays.</summary>
+    <Fact>
+    Public Sub Limits_SavesTheTypedLimit_RefusesANonNumber()
+        SiteFixture.Execute("kl001", "DELETE FROM 賦課限度額表; INSERT INTO 賦課限度額表 (nendo, div, 限度額) VALUES ('2024-01-01', 1, 0);")
+        Dim s = Hojyo("hoken001", "pass001")
+        s.Post(Nothing, "賦課限度額")
+        s.Post(New Dictionary(Of String, String) From {{"限度額01", "100000000000000000000000000000"}}, "登録終了")
+        Assert.Equal("0", s.Value("限度額01"))
+        s.Post(New Dictionary(Of String, String) From {{"限度額01", "650,000"}}, "登録終了")
+        Assert.EndsWith("/補助MENU.aspx", Uri.UnescapeDataString(s.Url.AbsolutePath))
+        Assert.Equal("650000", SiteFixture.Scalar("kl001", "SELECT 限度額 FROM 賦課限度額表 WHERE div = 1"))
+    End Sub
 End Class

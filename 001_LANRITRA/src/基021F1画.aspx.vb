@@ -31,7 +31,7 @@ Partial Public Class 基021F1画
         ' numbers and fractions pass, because only the form is checked, not the range. Text
         ' already grouped by an earlier run, such as "1,234", still passes, so running the check
         ' again on the same page gives the same result.
-        If IsNumeric(H01301.Text) = False Then
+        If Decimal.TryParse(H01301.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             ' The integer 0 is converted to the text "0" on assignment. The user's bad input is
             ' replaced, not kept, so the field shows 0 when the warning appears.
             H01301.Text = 0
@@ -55,7 +55,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H01401.Text = StrConv(H01401.Text, VbStrConv.Narrow)
-        If IsNumeric(H01401.Text) = False Then
+        If Decimal.TryParse(H01401.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01401.Text = 0
             If blnError = False Then
                 blnError = True
@@ -66,7 +66,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H01501.Text = StrConv(H01501.Text, VbStrConv.Narrow)
-        If IsNumeric(H01501.Text) = False Then
+        If Decimal.TryParse(H01501.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01501.Text = 0
             If blnError = False Then
                 blnError = True
@@ -77,7 +77,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H01101.Text = StrConv(H01101.Text, VbStrConv.Narrow)
-        If IsNumeric(H01101.Text) = False Then
+        If Decimal.TryParse(H01101.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01101.Text = 0
             If blnError = False Then
                 blnError = True
@@ -88,7 +88,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H01201.Text = StrConv(H01201.Text, VbStrConv.Narrow)
-        If IsNumeric(H01201.Text) = False Then
+        If Decimal.TryParse(H01201.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01201.Text = 0
             If blnError = False Then
                 blnError = True
@@ -99,7 +99,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H01701.Text = StrConv(H01701.Text, VbStrConv.Narrow)
-        If IsNumeric(H01701.Text) = False Then
+        If Decimal.TryParse(H01701.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01701.Text = 0
             If blnError = False Then
                 blnError = True
@@ -110,7 +110,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H01801.Text = StrConv(H01801.Text, VbStrConv.Narrow)
-        If IsNumeric(H01801.Text) = False Then
+        If Decimal.TryParse(H01801.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01801.Text = 0
             If blnError = False Then
                 blnError = True
@@ -121,7 +121,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H01901.Text = StrConv(H01901.Text, VbStrConv.Narrow)
-        If IsNumeric(H01901.Text) = False Then
+        If Decimal.TryParse(H01901.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01901.Text = 0
             If blnError = False Then
                 blnError = True
@@ -132,7 +132,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H02301.Text = StrConv(H02301.Text, VbStrConv.Narrow)
-        If IsNumeric(H02301.Text) = False Then
+        If Decimal.TryParse(H02301.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H02301.Text = 0
             If blnError = False Then
                 blnError = True
@@ -143,7 +143,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H02401.Text = StrConv(H02401.Text, VbStrConv.Narrow)
-        If IsNumeric(H02401.Text) = False Then
+        If Decimal.TryParse(H02401.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H02401.Text = 0
             If blnError = False Then
                 blnError = True
@@ -154,7 +154,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H02501.Text = StrConv(H02501.Text, VbStrConv.Narrow)
-        If IsNumeric(H02501.Text) = False Then
+        If Decimal.TryParse(H02501.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H02501.Text = 0
             If blnError = False Then
                 blnError = True
@@ -165,7 +165,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H09301.Text = StrConv(H09301.Text, VbStrConv.Narrow)
-        If IsNumeric(H09301.Text) = False Then
+        If Decimal.TryParse(H09301.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09301.Text = 0
             If blnError = False Then
                 blnError = True
@@ -176,7 +176,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H09401.Text = StrConv(H09401.Text, VbStrConv.Narrow)
-        If IsNumeric(H09401.Text) = False Then
+        If Decimal.TryParse(H09401.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09401.Text = 0
             If blnError = False Then
                 blnError = True
@@ -187,7 +187,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H09501.Text = StrConv(H09501.Text, VbStrConv.Narrow)
-        If IsNumeric(H09501.Text) = False Then
+        If Decimal.TryParse(H09501.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09501.Text = 0
             If blnError = False Then
                 blnError = True
@@ -198,7 +198,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H05301.Text = StrConv(H05301.Text, VbStrConv.Narrow)
-        If IsNumeric(H05301.Text) = False Then
+        If Decimal.TryParse(H05301.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05301.Text = 0
             If blnError = False Then
                 blnError = True
@@ -209,7 +209,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H05401.Text = StrConv(H05401.Text, VbStrConv.Narrow)
-        If IsNumeric(H05401.Text) = False Then
+        If Decimal.TryParse(H05401.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05401.Text = 0
             If blnError = False Then
                 blnError = True
@@ -220,7 +220,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H05501.Text = StrConv(H05501.Text, VbStrConv.Narrow)
-        If IsNumeric(H05501.Text) = False Then
+        If Decimal.TryParse(H05501.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05501.Text = 0
             If blnError = False Then
                 blnError = True
@@ -231,7 +231,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H04101.Text = StrConv(H04101.Text, VbStrConv.Narrow)
-        If IsNumeric(H04101.Text) = False Then
+        If Decimal.TryParse(H04101.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H04101.Text = 0
             If blnError = False Then
                 blnError = True
@@ -245,7 +245,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H06301.Text = StrConv(H06301.Text, VbStrConv.Narrow)
-        If IsNumeric(H06301.Text) = False Then
+        If Decimal.TryParse(H06301.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H06301.Text = 0
             If blnError = False Then
                 blnError = True
@@ -256,7 +256,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H06401.Text = StrConv(H06401.Text, VbStrConv.Narrow)
-        If IsNumeric(H06401.Text) = False Then
+        If Decimal.TryParse(H06401.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H06401.Text = 0
             If blnError = False Then
                 blnError = True
@@ -267,7 +267,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H06501.Text = StrConv(H06501.Text, VbStrConv.Narrow)
-        If IsNumeric(H06501.Text) = False Then
+        If Decimal.TryParse(H06501.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H06501.Text = 0
             If blnError = False Then
                 blnError = True
@@ -278,7 +278,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H05701.Text = StrConv(H05701.Text, VbStrConv.Narrow)
-        If IsNumeric(H05701.Text) = False Then
+        If Decimal.TryParse(H05701.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05701.Text = 0
             If blnError = False Then
                 blnError = True
@@ -289,7 +289,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H05801.Text = StrConv(H05801.Text, VbStrConv.Narrow)
-        If IsNumeric(H05801.Text) = False Then
+        If Decimal.TryParse(H05801.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05801.Text = 0
             If blnError = False Then
                 blnError = True
@@ -300,7 +300,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H05901.Text = StrConv(H05901.Text, VbStrConv.Narrow)
-        If IsNumeric(H05901.Text) = False Then
+        If Decimal.TryParse(H05901.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05901.Text = 0
             If blnError = False Then
                 blnError = True
@@ -311,7 +311,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H11301.Text = StrConv(H11301.Text, VbStrConv.Narrow)
-        If IsNumeric(H11301.Text) = False Then
+        If Decimal.TryParse(H11301.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H11301.Text = 0
             If blnError = False Then
                 blnError = True
@@ -322,7 +322,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H11401.Text = StrConv(H11401.Text, VbStrConv.Narrow)
-        If IsNumeric(H11401.Text) = False Then
+        If Decimal.TryParse(H11401.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H11401.Text = 0
             If blnError = False Then
                 blnError = True
@@ -333,7 +333,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H11501.Text = StrConv(H11501.Text, VbStrConv.Narrow)
-        If IsNumeric(H11501.Text) = False Then
+        If Decimal.TryParse(H11501.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H11501.Text = 0
             If blnError = False Then
                 blnError = True
@@ -346,7 +346,7 @@ Partial Public Class 基021F1画
         H01302.Text = StrConv(H01302.Text, VbStrConv.Narrow)
         ' The second column starts here. It uses the same field order as the first, so the rule
         ' for which field gets focus works the same way in every column.
-        If IsNumeric(H01302.Text) = False Then
+        If Decimal.TryParse(H01302.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01302.Text = 0
             If blnError = False Then
                 blnError = True
@@ -357,7 +357,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H01402.Text = StrConv(H01402.Text, VbStrConv.Narrow)
-        If IsNumeric(H01402.Text) = False Then
+        If Decimal.TryParse(H01402.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01402.Text = 0
             If blnError = False Then
                 blnError = True
@@ -368,7 +368,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H01502.Text = StrConv(H01502.Text, VbStrConv.Narrow)
-        If IsNumeric(H01502.Text) = False Then
+        If Decimal.TryParse(H01502.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01502.Text = 0
             If blnError = False Then
                 blnError = True
@@ -379,7 +379,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H01102.Text = StrConv(H01102.Text, VbStrConv.Narrow)
-        If IsNumeric(H01102.Text) = False Then
+        If Decimal.TryParse(H01102.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01102.Text = 0
             If blnError = False Then
                 blnError = True
@@ -390,7 +390,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H01202.Text = StrConv(H01202.Text, VbStrConv.Narrow)
-        If IsNumeric(H01202.Text) = False Then
+        If Decimal.TryParse(H01202.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01202.Text = 0
             If blnError = False Then
                 blnError = True
@@ -401,7 +401,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H01702.Text = StrConv(H01702.Text, VbStrConv.Narrow)
-        If IsNumeric(H01702.Text) = False Then
+        If Decimal.TryParse(H01702.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01702.Text = 0
             If blnError = False Then
                 blnError = True
@@ -412,7 +412,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H01802.Text = StrConv(H01802.Text, VbStrConv.Narrow)
-        If IsNumeric(H01802.Text) = False Then
+        If Decimal.TryParse(H01802.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01802.Text = 0
             If blnError = False Then
                 blnError = True
@@ -423,7 +423,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H01902.Text = StrConv(H01902.Text, VbStrConv.Narrow)
-        If IsNumeric(H01902.Text) = False Then
+        If Decimal.TryParse(H01902.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01902.Text = 0
             If blnError = False Then
                 blnError = True
@@ -434,7 +434,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H02302.Text = StrConv(H02302.Text, VbStrConv.Narrow)
-        If IsNumeric(H02302.Text) = False Then
+        If Decimal.TryParse(H02302.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H02302.Text = 0
             If blnError = False Then
                 blnError = True
@@ -445,7 +445,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H02402.Text = StrConv(H02402.Text, VbStrConv.Narrow)
-        If IsNumeric(H02402.Text) = False Then
+        If Decimal.TryParse(H02402.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H02402.Text = 0
             If blnError = False Then
                 blnError = True
@@ -456,7 +456,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H02502.Text = StrConv(H02502.Text, VbStrConv.Narrow)
-        If IsNumeric(H02502.Text) = False Then
+        If Decimal.TryParse(H02502.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H02502.Text = 0
             If blnError = False Then
                 blnError = True
@@ -467,7 +467,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H09302.Text = StrConv(H09302.Text, VbStrConv.Narrow)
-        If IsNumeric(H09302.Text) = False Then
+        If Decimal.TryParse(H09302.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09302.Text = 0
             If blnError = False Then
                 blnError = True
@@ -478,7 +478,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H09402.Text = StrConv(H09402.Text, VbStrConv.Narrow)
-        If IsNumeric(H09402.Text) = False Then
+        If Decimal.TryParse(H09402.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09402.Text = 0
             If blnError = False Then
                 blnError = True
@@ -489,7 +489,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H09502.Text = StrConv(H09502.Text, VbStrConv.Narrow)
-        If IsNumeric(H09502.Text) = False Then
+        If Decimal.TryParse(H09502.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09502.Text = 0
             If blnError = False Then
                 blnError = True
@@ -500,7 +500,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H05302.Text = StrConv(H05302.Text, VbStrConv.Narrow)
-        If IsNumeric(H05302.Text) = False Then
+        If Decimal.TryParse(H05302.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05302.Text = 0
             If blnError = False Then
                 blnError = True
@@ -511,7 +511,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H05402.Text = StrConv(H05402.Text, VbStrConv.Narrow)
-        If IsNumeric(H05402.Text) = False Then
+        If Decimal.TryParse(H05402.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05402.Text = 0
             If blnError = False Then
                 blnError = True
@@ -522,7 +522,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H05502.Text = StrConv(H05502.Text, VbStrConv.Narrow)
-        If IsNumeric(H05502.Text) = False Then
+        If Decimal.TryParse(H05502.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05502.Text = 0
             If blnError = False Then
                 blnError = True
@@ -533,7 +533,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H04102.Text = StrConv(H04102.Text, VbStrConv.Narrow)
-        If IsNumeric(H04102.Text) = False Then
+        If Decimal.TryParse(H04102.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H04102.Text = 0
             If blnError = False Then
                 blnError = True
@@ -546,7 +546,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H06302.Text = StrConv(H06302.Text, VbStrConv.Narrow)
-        If IsNumeric(H06302.Text) = False Then
+        If Decimal.TryParse(H06302.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H06302.Text = 0
             If blnError = False Then
                 blnError = True
@@ -557,7 +557,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H06402.Text = StrConv(H06402.Text, VbStrConv.Narrow)
-        If IsNumeric(H06402.Text) = False Then
+        If Decimal.TryParse(H06402.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H06402.Text = 0
             If blnError = False Then
                 blnError = True
@@ -568,7 +568,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H06502.Text = StrConv(H06502.Text, VbStrConv.Narrow)
-        If IsNumeric(H06502.Text) = False Then
+        If Decimal.TryParse(H06502.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H06502.Text = 0
             If blnError = False Then
                 blnError = True
@@ -579,7 +579,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H05702.Text = StrConv(H05702.Text, VbStrConv.Narrow)
-        If IsNumeric(H05702.Text) = False Then
+        If Decimal.TryParse(H05702.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05702.Text = 0
             If blnError = False Then
                 blnError = True
@@ -590,7 +590,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H05802.Text = StrConv(H05802.Text, VbStrConv.Narrow)
-        If IsNumeric(H05802.Text) = False Then
+        If Decimal.TryParse(H05802.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05802.Text = 0
             If blnError = False Then
                 blnError = True
@@ -601,7 +601,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H05902.Text = StrConv(H05902.Text, VbStrConv.Narrow)
-        If IsNumeric(H05902.Text) = False Then
+        If Decimal.TryParse(H05902.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05902.Text = 0
             If blnError = False Then
                 blnError = True
@@ -612,7 +612,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H11302.Text = StrConv(H11302.Text, VbStrConv.Narrow)
-        If IsNumeric(H11302.Text) = False Then
+        If Decimal.TryParse(H11302.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H11302.Text = 0
             If blnError = False Then
                 blnError = True
@@ -623,7 +623,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H11402.Text = StrConv(H11402.Text, VbStrConv.Narrow)
-        If IsNumeric(H11402.Text) = False Then
+        If Decimal.TryParse(H11402.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H11402.Text = 0
             If blnError = False Then
                 blnError = True
@@ -634,7 +634,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H11502.Text = StrConv(H11502.Text, VbStrConv.Narrow)
-        If IsNumeric(H11502.Text) = False Then
+        If Decimal.TryParse(H11502.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H11502.Text = 0
             If blnError = False Then
                 blnError = True
@@ -648,7 +648,7 @@ Partial Public Class 基021F1画
         ' The third column starts here, in the same field order as the first two. It is reached
         ' only after all of columns 01 and 02 have been checked. So a failure here gets focus only
         ' if nothing earlier failed.
-        If IsNumeric(H01303.Text) = False Then
+        If Decimal.TryParse(H01303.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01303.Text = 0
             If blnError = False Then
                 blnError = True
@@ -659,7 +659,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H01403.Text = StrConv(H01403.Text, VbStrConv.Narrow)
-        If IsNumeric(H01403.Text) = False Then
+        If Decimal.TryParse(H01403.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01403.Text = 0
             If blnError = False Then
                 blnError = True
@@ -670,7 +670,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H01503.Text = StrConv(H01503.Text, VbStrConv.Narrow)
-        If IsNumeric(H01503.Text) = False Then
+        If Decimal.TryParse(H01503.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01503.Text = 0
             If blnError = False Then
                 blnError = True
@@ -681,7 +681,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H01103.Text = StrConv(H01103.Text, VbStrConv.Narrow)
-        If IsNumeric(H01103.Text) = False Then
+        If Decimal.TryParse(H01103.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01103.Text = 0
             If blnError = False Then
                 blnError = True
@@ -692,7 +692,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H01203.Text = StrConv(H01203.Text, VbStrConv.Narrow)
-        If IsNumeric(H01203.Text) = False Then
+        If Decimal.TryParse(H01203.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01203.Text = 0
             If blnError = False Then
                 blnError = True
@@ -703,7 +703,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H01703.Text = StrConv(H01703.Text, VbStrConv.Narrow)
-        If IsNumeric(H01703.Text) = False Then
+        If Decimal.TryParse(H01703.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01703.Text = 0
             If blnError = False Then
                 blnError = True
@@ -714,7 +714,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H01803.Text = StrConv(H01803.Text, VbStrConv.Narrow)
-        If IsNumeric(H01803.Text) = False Then
+        If Decimal.TryParse(H01803.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01803.Text = 0
             If blnError = False Then
                 blnError = True
@@ -725,7 +725,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H01903.Text = StrConv(H01903.Text, VbStrConv.Narrow)
-        If IsNumeric(H01903.Text) = False Then
+        If Decimal.TryParse(H01903.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01903.Text = 0
             If blnError = False Then
                 blnError = True
@@ -736,7 +736,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H02303.Text = StrConv(H02303.Text, VbStrConv.Narrow)
-        If IsNumeric(H02303.Text) = False Then
+        If Decimal.TryParse(H02303.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H02303.Text = 0
             If blnError = False Then
                 blnError = True
@@ -747,7 +747,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H02403.Text = StrConv(H02403.Text, VbStrConv.Narrow)
-        If IsNumeric(H02403.Text) = False Then
+        If Decimal.TryParse(H02403.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H02403.Text = 0
             If blnError = False Then
                 blnError = True
@@ -758,7 +758,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H02503.Text = StrConv(H02503.Text, VbStrConv.Narrow)
-        If IsNumeric(H02503.Text) = False Then
+        If Decimal.TryParse(H02503.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H02503.Text = 0
             If blnError = False Then
                 blnError = True
@@ -769,7 +769,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H09303.Text = StrConv(H09303.Text, VbStrConv.Narrow)
-        If IsNumeric(H09303.Text) = False Then
+        If Decimal.TryParse(H09303.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09303.Text = 0
             If blnError = False Then
                 blnError = True
@@ -780,7 +780,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H09403.Text = StrConv(H09403.Text, VbStrConv.Narrow)
-        If IsNumeric(H09403.Text) = False Then
+        If Decimal.TryParse(H09403.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09403.Text = 0
             If blnError = False Then
                 blnError = True
@@ -791,7 +791,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H09503.Text = StrConv(H09503.Text, VbStrConv.Narrow)
-        If IsNumeric(H09503.Text) = False Then
+        If Decimal.TryParse(H09503.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09503.Text = 0
             If blnError = False Then
                 blnError = True
@@ -802,7 +802,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H05303.Text = StrConv(H05303.Text, VbStrConv.Narrow)
-        If IsNumeric(H05303.Text) = False Then
+        If Decimal.TryParse(H05303.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05303.Text = 0
             If blnError = False Then
                 blnError = True
@@ -813,7 +813,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H05403.Text = StrConv(H05403.Text, VbStrConv.Narrow)
-        If IsNumeric(H05403.Text) = False Then
+        If Decimal.TryParse(H05403.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05403.Text = 0
             If blnError = False Then
                 blnError = True
@@ -824,7 +824,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H05503.Text = StrConv(H05503.Text, VbStrConv.Narrow)
-        If IsNumeric(H05503.Text) = False Then
+        If Decimal.TryParse(H05503.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05503.Text = 0
             If blnError = False Then
                 blnError = True
@@ -835,7 +835,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H04103.Text = StrConv(H04103.Text, VbStrConv.Narrow)
-        If IsNumeric(H04103.Text) = False Then
+        If Decimal.TryParse(H04103.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H04103.Text = 0
             If blnError = False Then
                 blnError = True
@@ -848,7 +848,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H06303.Text = StrConv(H06303.Text, VbStrConv.Narrow)
-        If IsNumeric(H06303.Text) = False Then
+        If Decimal.TryParse(H06303.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H06303.Text = 0
             If blnError = False Then
                 blnError = True
@@ -859,7 +859,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H06403.Text = StrConv(H06403.Text, VbStrConv.Narrow)
-        If IsNumeric(H06403.Text) = False Then
+        If Decimal.TryParse(H06403.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H06403.Text = 0
             If blnError = False Then
                 blnError = True
@@ -870,7 +870,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H06503.Text = StrConv(H06503.Text, VbStrConv.Narrow)
-        If IsNumeric(H06503.Text) = False Then
+        If Decimal.TryParse(H06503.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H06503.Text = 0
             If blnError = False Then
                 blnError = True
@@ -881,7 +881,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H05703.Text = StrConv(H05703.Text, VbStrConv.Narrow)
-        If IsNumeric(H05703.Text) = False Then
+        If Decimal.TryParse(H05703.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05703.Text = 0
             If blnError = False Then
                 blnError = True
@@ -892,7 +892,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H05803.Text = StrConv(H05803.Text, VbStrConv.Narrow)
-        If IsNumeric(H05803.Text) = False Then
+        If Decimal.TryParse(H05803.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05803.Text = 0
             If blnError = False Then
                 blnError = True
@@ -903,7 +903,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H05903.Text = StrConv(H05903.Text, VbStrConv.Narrow)
-        If IsNumeric(H05903.Text) = False Then
+        If Decimal.TryParse(H05903.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05903.Text = 0
             If blnError = False Then
                 blnError = True
@@ -914,7 +914,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H11303.Text = StrConv(H11303.Text, VbStrConv.Narrow)
-        If IsNumeric(H11303.Text) = False Then
+        If Decimal.TryParse(H11303.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H11303.Text = 0
             If blnError = False Then
                 blnError = True
@@ -925,7 +925,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H11403.Text = StrConv(H11403.Text, VbStrConv.Narrow)
-        If IsNumeric(H11403.Text) = False Then
+        If Decimal.TryParse(H11403.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H11403.Text = 0
             If blnError = False Then
                 blnError = True
@@ -936,7 +936,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H11503.Text = StrConv(H11503.Text, VbStrConv.Narrow)
-        If IsNumeric(H11503.Text) = False Then
+        If Decimal.TryParse(H11503.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H11503.Text = 0
             If blnError = False Then
                 blnError = True
@@ -949,7 +949,7 @@ Partial Public Class 基021F1画
         H01304.Text = StrConv(H01304.Text, VbStrConv.Narrow)
         ' The fourth and last column starts here, in the same order. A failure in this column gets
         ' focus only when all three earlier columns passed.
-        If IsNumeric(H01304.Text) = False Then
+        If Decimal.TryParse(H01304.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01304.Text = 0
             If blnError = False Then
                 blnError = True
@@ -960,7 +960,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H01404.Text = StrConv(H01404.Text, VbStrConv.Narrow)
-        If IsNumeric(H01404.Text) = False Then
+        If Decimal.TryParse(H01404.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01404.Text = 0
             If blnError = False Then
                 blnError = True
@@ -971,7 +971,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H01504.Text = StrConv(H01504.Text, VbStrConv.Narrow)
-        If IsNumeric(H01504.Text) = False Then
+        If Decimal.TryParse(H01504.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01504.Text = 0
             If blnError = False Then
                 blnError = True
@@ -982,7 +982,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H01104.Text = StrConv(H01104.Text, VbStrConv.Narrow)
-        If IsNumeric(H01104.Text) = False Then
+        If Decimal.TryParse(H01104.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01104.Text = 0
             If blnError = False Then
                 blnError = True
@@ -993,7 +993,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H01204.Text = StrConv(H01204.Text, VbStrConv.Narrow)
-        If IsNumeric(H01204.Text) = False Then
+        If Decimal.TryParse(H01204.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01204.Text = 0
             If blnError = False Then
                 blnError = True
@@ -1004,7 +1004,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H01704.Text = StrConv(H01704.Text, VbStrConv.Narrow)
-        If IsNumeric(H01704.Text) = False Then
+        If Decimal.TryParse(H01704.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01704.Text = 0
             If blnError = False Then
                 blnError = True
@@ -1015,7 +1015,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H01804.Text = StrConv(H01804.Text, VbStrConv.Narrow)
-        If IsNumeric(H01804.Text) = False Then
+        If Decimal.TryParse(H01804.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01804.Text = 0
             If blnError = False Then
                 blnError = True
@@ -1026,7 +1026,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H01904.Text = StrConv(H01904.Text, VbStrConv.Narrow)
-        If IsNumeric(H01904.Text) = False Then
+        If Decimal.TryParse(H01904.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01904.Text = 0
             If blnError = False Then
                 blnError = True
@@ -1037,7 +1037,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H02304.Text = StrConv(H02304.Text, VbStrConv.Narrow)
-        If IsNumeric(H02304.Text) = False Then
+        If Decimal.TryParse(H02304.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H02304.Text = 0
             If blnError = False Then
                 blnError = True
@@ -1048,7 +1048,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H02404.Text = StrConv(H02404.Text, VbStrConv.Narrow)
-        If IsNumeric(H02404.Text) = False Then
+        If Decimal.TryParse(H02404.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H02404.Text = 0
             If blnError = False Then
                 blnError = True
@@ -1059,7 +1059,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H02504.Text = StrConv(H02504.Text, VbStrConv.Narrow)
-        If IsNumeric(H02504.Text) = False Then
+        If Decimal.TryParse(H02504.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H02504.Text = 0
             If blnError = False Then
                 blnError = True
@@ -1070,7 +1070,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H09304.Text = StrConv(H09304.Text, VbStrConv.Narrow)
-        If IsNumeric(H09304.Text) = False Then
+        If Decimal.TryParse(H09304.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09304.Text = 0
             If blnError = False Then
                 blnError = True
@@ -1081,7 +1081,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H09404.Text = StrConv(H09404.Text, VbStrConv.Narrow)
-        If IsNumeric(H09404.Text) = False Then
+        If Decimal.TryParse(H09404.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09404.Text = 0
             If blnError = False Then
                 blnError = True
@@ -1092,7 +1092,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H09504.Text = StrConv(H09504.Text, VbStrConv.Narrow)
-        If IsNumeric(H09504.Text) = False Then
+        If Decimal.TryParse(H09504.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09504.Text = 0
             If blnError = False Then
                 blnError = True
@@ -1103,7 +1103,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H05304.Text = StrConv(H05304.Text, VbStrConv.Narrow)
-        If IsNumeric(H05304.Text) = False Then
+        If Decimal.TryParse(H05304.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05304.Text = 0
             If blnError = False Then
                 blnError = True
@@ -1114,7 +1114,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H05404.Text = StrConv(H05404.Text, VbStrConv.Narrow)
-        If IsNumeric(H05404.Text) = False Then
+        If Decimal.TryParse(H05404.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05404.Text = 0
             If blnError = False Then
                 blnError = True
@@ -1125,7 +1125,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H05504.Text = StrConv(H05504.Text, VbStrConv.Narrow)
-        If IsNumeric(H05504.Text) = False Then
+        If Decimal.TryParse(H05504.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05504.Text = 0
             If blnError = False Then
                 blnError = True
@@ -1136,7 +1136,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H04104.Text = StrConv(H04104.Text, VbStrConv.Narrow)
-        If IsNumeric(H04104.Text) = False Then
+        If Decimal.TryParse(H04104.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H04104.Text = 0
             If blnError = False Then
                 blnError = True
@@ -1149,7 +1149,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H06304.Text = StrConv(H06304.Text, VbStrConv.Narrow)
-        If IsNumeric(H06304.Text) = False Then
+        If Decimal.TryParse(H06304.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H06304.Text = 0
             If blnError = False Then
                 blnError = True
@@ -1160,7 +1160,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H06404.Text = StrConv(H06404.Text, VbStrConv.Narrow)
-        If IsNumeric(H06404.Text) = False Then
+        If Decimal.TryParse(H06404.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H06404.Text = 0
             If blnError = False Then
                 blnError = True
@@ -1171,7 +1171,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H06504.Text = StrConv(H06504.Text, VbStrConv.Narrow)
-        If IsNumeric(H06504.Text) = False Then
+        If Decimal.TryParse(H06504.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H06504.Text = 0
             If blnError = False Then
                 blnError = True
@@ -1182,7 +1182,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H05704.Text = StrConv(H05704.Text, VbStrConv.Narrow)
-        If IsNumeric(H05704.Text) = False Then
+        If Decimal.TryParse(H05704.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05704.Text = 0
             If blnError = False Then
                 blnError = True
@@ -1193,7 +1193,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H05804.Text = StrConv(H05804.Text, VbStrConv.Narrow)
-        If IsNumeric(H05804.Text) = False Then
+        If Decimal.TryParse(H05804.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05804.Text = 0
             If blnError = False Then
                 blnError = True
@@ -1204,7 +1204,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H05904.Text = StrConv(H05904.Text, VbStrConv.Narrow)
-        If IsNumeric(H05904.Text) = False Then
+        If Decimal.TryParse(H05904.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05904.Text = 0
             If blnError = False Then
                 blnError = True
@@ -1215,7 +1215,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H11304.Text = StrConv(H11304.Text, VbStrConv.Narrow)
-        If IsNumeric(H11304.Text) = False Then
+        If Decimal.TryParse(H11304.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H11304.Text = 0
             If blnError = False Then
                 blnError = True
@@ -1226,7 +1226,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H11404.Text = StrConv(H11404.Text, VbStrConv.Narrow)
-        If IsNumeric(H11404.Text) = False Then
+        If Decimal.TryParse(H11404.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H11404.Text = 0
             If blnError = False Then
                 blnError = True
@@ -1237,7 +1237,7 @@ Partial Public Class 基021F1画
         End If
         '科目
         H11504.Text = StrConv(H11504.Text, VbStrConv.Narrow)
-        If IsNumeric(H11504.Text) = False Then
+        If Decimal.TryParse(H11504.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H11504.Text = 0
             If blnError = False Then
                 blnError = True

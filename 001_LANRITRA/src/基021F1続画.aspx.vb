@@ -26,11 +26,11 @@ Partial Public Class 基021F1続画
 
         '＜入力チェック＞
         H01301.Text = StrConv(H01301.Text, VbStrConv.Narrow, 0)
-        ' The width conversion on the line above runs before this check, so IsNumeric and
+        ' The width conversion on the line above runs before this check, so Decimal.TryParse and
         ' Decimal.Parse see half-width characters: "１２３４" is checked as "1234". The converted text
         ' is written back to the field before the check.
-        If IsNumeric(H01301.Text) = False Then
-            ' An empty field also fails IsNumeric, so a blank entry becomes "0" and counts as an
+        If Decimal.TryParse(H01301.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
+            ' An empty field also fails Decimal.TryParse, so a blank entry becomes "0" and counts as an
             ' error. The typed text is discarded here, and the user sees 0 in its place. The
             ' Integer 0 is converted implicitly to the string "0".
             H01301.Text = 0
@@ -47,12 +47,12 @@ Partial Public Class 基021F1続画
             ' in the format, the value is rounded to a whole number. Examples: 1234567 gives
             ' "1,234,567", 1234.6 gives "1,235", 0 gives "0", -1500 gives "-1,500". 12345678901
             ' gives "12,345,678,901", because digits beyond the placeholders are still printed.
-            ' IsNumeric and Decimal.Parse both accept group separators, so text already formatted
+            ' Decimal.TryParse and Decimal.Parse both accept group separators, so text already formatted
             ' as "1,234,567" by an earlier call passes again and comes out unchanged.
             H01301.Text = String.Format("{0:#,###,###,##0}", CDec(H01301.Text))
         End If
         H01401.Text = StrConv(H01401.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H01401.Text) = False Then
+        If Decimal.TryParse(H01401.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01401.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -62,7 +62,7 @@ Partial Public Class 基021F1続画
             H01401.Text = String.Format("{0:#,###,###,##0}", CDec(H01401.Text))
         End If
         H01501.Text = StrConv(H01501.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H01501.Text) = False Then
+        If Decimal.TryParse(H01501.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01501.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -72,7 +72,7 @@ Partial Public Class 基021F1続画
             H01501.Text = String.Format("{0:#,###,###,##0}", CDec(H01501.Text))
         End If
         H01101.Text = StrConv(H01101.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H01101.Text) = False Then
+        If Decimal.TryParse(H01101.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01101.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -82,7 +82,7 @@ Partial Public Class 基021F1続画
             H01101.Text = String.Format("{0:#,###,###,##0}", CDec(H01101.Text))
         End If
         H01201.Text = StrConv(H01201.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H01201.Text) = False Then
+        If Decimal.TryParse(H01201.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01201.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -92,7 +92,7 @@ Partial Public Class 基021F1続画
             H01201.Text = String.Format("{0:#,###,###,##0}", CDec(H01201.Text))
         End If
         H01701.Text = StrConv(H01701.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H01701.Text) = False Then
+        If Decimal.TryParse(H01701.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01701.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -102,7 +102,7 @@ Partial Public Class 基021F1続画
             H01701.Text = String.Format("{0:#,###,###,##0}", CDec(H01701.Text))
         End If
         H01801.Text = StrConv(H01801.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H01801.Text) = False Then
+        If Decimal.TryParse(H01801.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01801.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -112,7 +112,7 @@ Partial Public Class 基021F1続画
             H01801.Text = String.Format("{0:#,###,###,##0}", CDec(H01801.Text))
         End If
         H01901.Text = StrConv(H01901.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H01901.Text) = False Then
+        If Decimal.TryParse(H01901.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01901.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -122,7 +122,7 @@ Partial Public Class 基021F1続画
             H01901.Text = String.Format("{0:#,###,###,##0}", CDec(H01901.Text))
         End If
         H02301.Text = StrConv(H02301.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H02301.Text) = False Then
+        If Decimal.TryParse(H02301.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H02301.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -132,7 +132,7 @@ Partial Public Class 基021F1続画
             H02301.Text = String.Format("{0:#,###,###,##0}", CDec(H02301.Text))
         End If
         H02401.Text = StrConv(H02401.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H02401.Text) = False Then
+        If Decimal.TryParse(H02401.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H02401.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -142,7 +142,7 @@ Partial Public Class 基021F1続画
             H02401.Text = String.Format("{0:#,###,###,##0}", CDec(H02401.Text))
         End If
         H02501.Text = StrConv(H02501.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H02501.Text) = False Then
+        If Decimal.TryParse(H02501.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H02501.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -152,7 +152,7 @@ Partial Public Class 基021F1続画
             H02501.Text = String.Format("{0:#,###,###,##0}", CDec(H02501.Text))
         End If
         H09301.Text = StrConv(H09301.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H09301.Text) = False Then
+        If Decimal.TryParse(H09301.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09301.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -162,7 +162,7 @@ Partial Public Class 基021F1続画
             H09301.Text = String.Format("{0:#,###,###,##0}", CDec(H09301.Text))
         End If
         H09401.Text = StrConv(H09401.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H09401.Text) = False Then
+        If Decimal.TryParse(H09401.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09401.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -172,7 +172,7 @@ Partial Public Class 基021F1続画
             H09401.Text = String.Format("{0:#,###,###,##0}", CDec(H09401.Text))
         End If
         H09501.Text = StrConv(H09501.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H09501.Text) = False Then
+        If Decimal.TryParse(H09501.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09501.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -182,7 +182,7 @@ Partial Public Class 基021F1続画
             H09501.Text = String.Format("{0:#,###,###,##0}", CDec(H09501.Text))
         End If
         H05301.Text = StrConv(H05301.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H05301.Text) = False Then
+        If Decimal.TryParse(H05301.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05301.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -192,7 +192,7 @@ Partial Public Class 基021F1続画
             H05301.Text = String.Format("{0:#,###,###,##0}", CDec(H05301.Text))
         End If
         H05401.Text = StrConv(H05401.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H05401.Text) = False Then
+        If Decimal.TryParse(H05401.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05401.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -202,7 +202,7 @@ Partial Public Class 基021F1続画
             H05401.Text = String.Format("{0:#,###,###,##0}", CDec(H05401.Text))
         End If
         H05501.Text = StrConv(H05501.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H05501.Text) = False Then
+        If Decimal.TryParse(H05501.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05501.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -212,7 +212,7 @@ Partial Public Class 基021F1続画
             H05501.Text = String.Format("{0:#,###,###,##0}", CDec(H05501.Text))
         End If
         H04101.Text = StrConv(H04101.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H04101.Text) = False Then
+        If Decimal.TryParse(H04101.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H04101.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -226,7 +226,7 @@ Partial Public Class 基021F1続画
             H04101.Text = String.Format("{0:0}", CDec(H04101.Text))
         End If
         H06301.Text = StrConv(H06301.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H06301.Text) = False Then
+        If Decimal.TryParse(H06301.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H06301.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -236,7 +236,7 @@ Partial Public Class 基021F1続画
             H06301.Text = String.Format("{0:#,###,###,##0}", CDec(H06301.Text))
         End If
         H06401.Text = StrConv(H06401.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H06401.Text) = False Then
+        If Decimal.TryParse(H06401.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H06401.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -246,7 +246,7 @@ Partial Public Class 基021F1続画
             H06401.Text = String.Format("{0:#,###,###,##0}", CDec(H06401.Text))
         End If
         H06501.Text = StrConv(H06501.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H06501.Text) = False Then
+        If Decimal.TryParse(H06501.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H06501.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -256,7 +256,7 @@ Partial Public Class 基021F1続画
             H06501.Text = String.Format("{0:#,###,###,##0}", CDec(H06501.Text))
         End If
         H05701.Text = StrConv(H05701.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H05701.Text) = False Then
+        If Decimal.TryParse(H05701.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05701.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -266,7 +266,7 @@ Partial Public Class 基021F1続画
             H05701.Text = String.Format("{0:#,###,###,##0}", CDec(H05701.Text))
         End If
         H05801.Text = StrConv(H05801.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H05801.Text) = False Then
+        If Decimal.TryParse(H05801.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05801.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -276,7 +276,7 @@ Partial Public Class 基021F1続画
             H05801.Text = String.Format("{0:#,###,###,##0}", CDec(H05801.Text))
         End If
         H05901.Text = StrConv(H05901.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H05901.Text) = False Then
+        If Decimal.TryParse(H05901.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05901.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -286,7 +286,7 @@ Partial Public Class 基021F1続画
             H05901.Text = String.Format("{0:#,###,###,##0}", CDec(H05901.Text))
         End If
         H11301.Text = StrConv(H11301.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H11301.Text) = False Then
+        If Decimal.TryParse(H11301.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H11301.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -296,7 +296,7 @@ Partial Public Class 基021F1続画
             H11301.Text = String.Format("{0:#,###,###,##0}", CDec(H11301.Text))
         End If
         H11401.Text = StrConv(H11401.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H11401.Text) = False Then
+        If Decimal.TryParse(H11401.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H11401.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -306,7 +306,7 @@ Partial Public Class 基021F1続画
             H11401.Text = String.Format("{0:#,###,###,##0}", CDec(H11401.Text))
         End If
         H11501.Text = StrConv(H11501.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H11501.Text) = False Then
+        If Decimal.TryParse(H11501.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H11501.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -319,7 +319,7 @@ Partial Public Class 基021F1続画
         ' four sets share one ErrFlg, so a failure in the 01 set keeps focus ahead of any failure
         ' from here on.
         H01302.Text = StrConv(H01302.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H01302.Text) = False Then
+        If Decimal.TryParse(H01302.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01302.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -329,7 +329,7 @@ Partial Public Class 基021F1続画
             H01302.Text = String.Format("{0:#,###,###,##0}", CDec(H01302.Text))
         End If
         H01402.Text = StrConv(H01402.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H01402.Text) = False Then
+        If Decimal.TryParse(H01402.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01402.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -339,7 +339,7 @@ Partial Public Class 基021F1続画
             H01402.Text = String.Format("{0:#,###,###,##0}", CDec(H01402.Text))
         End If
         H01502.Text = StrConv(H01502.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H01502.Text) = False Then
+        If Decimal.TryParse(H01502.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01502.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -349,7 +349,7 @@ Partial Public Class 基021F1続画
             H01502.Text = String.Format("{0:#,###,###,##0}", CDec(H01502.Text))
         End If
         H01102.Text = StrConv(H01102.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H01102.Text) = False Then
+        If Decimal.TryParse(H01102.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01102.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -359,7 +359,7 @@ Partial Public Class 基021F1続画
             H01102.Text = String.Format("{0:#,###,###,##0}", CDec(H01102.Text))
         End If
         H01202.Text = StrConv(H01202.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H01202.Text) = False Then
+        If Decimal.TryParse(H01202.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01202.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -369,7 +369,7 @@ Partial Public Class 基021F1続画
             H01202.Text = String.Format("{0:#,###,###,##0}", CDec(H01202.Text))
         End If
         H01702.Text = StrConv(H01702.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H01702.Text) = False Then
+        If Decimal.TryParse(H01702.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01702.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -379,7 +379,7 @@ Partial Public Class 基021F1続画
             H01702.Text = String.Format("{0:#,###,###,##0}", CDec(H01702.Text))
         End If
         H01802.Text = StrConv(H01802.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H01802.Text) = False Then
+        If Decimal.TryParse(H01802.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01802.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -389,7 +389,7 @@ Partial Public Class 基021F1続画
             H01802.Text = String.Format("{0:#,###,###,##0}", CDec(H01802.Text))
         End If
         H01902.Text = StrConv(H01902.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H01902.Text) = False Then
+        If Decimal.TryParse(H01902.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01902.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -399,7 +399,7 @@ Partial Public Class 基021F1続画
             H01902.Text = String.Format("{0:#,###,###,##0}", CDec(H01902.Text))
         End If
         H02302.Text = StrConv(H02302.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H02302.Text) = False Then
+        If Decimal.TryParse(H02302.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H02302.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -409,7 +409,7 @@ Partial Public Class 基021F1続画
             H02302.Text = String.Format("{0:#,###,###,##0}", CDec(H02302.Text))
         End If
         H02402.Text = StrConv(H02402.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H02402.Text) = False Then
+        If Decimal.TryParse(H02402.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H02402.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -419,7 +419,7 @@ Partial Public Class 基021F1続画
             H02402.Text = String.Format("{0:#,###,###,##0}", CDec(H02402.Text))
         End If
         H02502.Text = StrConv(H02502.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H02502.Text) = False Then
+        If Decimal.TryParse(H02502.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H02502.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -429,7 +429,7 @@ Partial Public Class 基021F1続画
             H02502.Text = String.Format("{0:#,###,###,##0}", CDec(H02502.Text))
         End If
         H09302.Text = StrConv(H09302.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H09302.Text) = False Then
+        If Decimal.TryParse(H09302.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09302.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -439,7 +439,7 @@ Partial Public Class 基021F1続画
             H09302.Text = String.Format("{0:#,###,###,##0}", CDec(H09302.Text))
         End If
         H09402.Text = StrConv(H09402.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H09402.Text) = False Then
+        If Decimal.TryParse(H09402.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09402.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -449,7 +449,7 @@ Partial Public Class 基021F1続画
             H09402.Text = String.Format("{0:#,###,###,##0}", CDec(H09402.Text))
         End If
         H09502.Text = StrConv(H09502.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H09502.Text) = False Then
+        If Decimal.TryParse(H09502.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09502.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -459,7 +459,7 @@ Partial Public Class 基021F1続画
             H09502.Text = String.Format("{0:#,###,###,##0}", CDec(H09502.Text))
         End If
         H05302.Text = StrConv(H05302.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H05302.Text) = False Then
+        If Decimal.TryParse(H05302.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05302.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -469,7 +469,7 @@ Partial Public Class 基021F1続画
             H05302.Text = String.Format("{0:#,###,###,##0}", CDec(H05302.Text))
         End If
         H05402.Text = StrConv(H05402.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H05402.Text) = False Then
+        If Decimal.TryParse(H05402.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05402.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -479,7 +479,7 @@ Partial Public Class 基021F1続画
             H05402.Text = String.Format("{0:#,###,###,##0}", CDec(H05402.Text))
         End If
         H05502.Text = StrConv(H05502.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H05502.Text) = False Then
+        If Decimal.TryParse(H05502.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05502.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -489,7 +489,7 @@ Partial Public Class 基021F1続画
             H05502.Text = String.Format("{0:#,###,###,##0}", CDec(H05502.Text))
         End If
         H04102.Text = StrConv(H04102.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H04102.Text) = False Then
+        If Decimal.TryParse(H04102.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H04102.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -501,7 +501,7 @@ Partial Public Class 基021F1続画
             H04102.Text = String.Format("{0:0}", CDec(H04102.Text))
         End If
         H06302.Text = StrConv(H06302.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H06302.Text) = False Then
+        If Decimal.TryParse(H06302.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H06302.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -511,7 +511,7 @@ Partial Public Class 基021F1続画
             H06302.Text = String.Format("{0:#,###,###,##0}", CDec(H06302.Text))
         End If
         H06402.Text = StrConv(H06402.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H06402.Text) = False Then
+        If Decimal.TryParse(H06402.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H06402.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -521,7 +521,7 @@ Partial Public Class 基021F1続画
             H06402.Text = String.Format("{0:#,###,###,##0}", CDec(H06402.Text))
         End If
         H06502.Text = StrConv(H06502.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H06502.Text) = False Then
+        If Decimal.TryParse(H06502.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H06502.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -531,7 +531,7 @@ Partial Public Class 基021F1続画
             H06502.Text = String.Format("{0:#,###,###,##0}", CDec(H06502.Text))
         End If
         H05702.Text = StrConv(H05702.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H05702.Text) = False Then
+        If Decimal.TryParse(H05702.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05702.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -541,7 +541,7 @@ Partial Public Class 基021F1続画
             H05702.Text = String.Format("{0:#,###,###,##0}", CDec(H05702.Text))
         End If
         H05802.Text = StrConv(H05802.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H05802.Text) = False Then
+        If Decimal.TryParse(H05802.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05802.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -551,7 +551,7 @@ Partial Public Class 基021F1続画
             H05802.Text = String.Format("{0:#,###,###,##0}", CDec(H05802.Text))
         End If
         H05902.Text = StrConv(H05902.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H05902.Text) = False Then
+        If Decimal.TryParse(H05902.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05902.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -561,7 +561,7 @@ Partial Public Class 基021F1続画
             H05902.Text = String.Format("{0:#,###,###,##0}", CDec(H05902.Text))
         End If
         H11302.Text = StrConv(H11302.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H11302.Text) = False Then
+        If Decimal.TryParse(H11302.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H11302.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -571,7 +571,7 @@ Partial Public Class 基021F1続画
             H11302.Text = String.Format("{0:#,###,###,##0}", CDec(H11302.Text))
         End If
         H11402.Text = StrConv(H11402.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H11402.Text) = False Then
+        If Decimal.TryParse(H11402.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H11402.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -581,7 +581,7 @@ Partial Public Class 基021F1続画
             H11402.Text = String.Format("{0:#,###,###,##0}", CDec(H11402.Text))
         End If
         H11502.Text = StrConv(H11502.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H11502.Text) = False Then
+        If Decimal.TryParse(H11502.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H11502.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -592,7 +592,7 @@ Partial Public Class 基021F1続画
         End If
         ' The 03 set, with the same field sequence and formats as the 01 set.
         H01303.Text = StrConv(H01303.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H01303.Text) = False Then
+        If Decimal.TryParse(H01303.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01303.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -602,7 +602,7 @@ Partial Public Class 基021F1続画
             H01303.Text = String.Format("{0:#,###,###,##0}", CDec(H01303.Text))
         End If
         H01403.Text = StrConv(H01403.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H01403.Text) = False Then
+        If Decimal.TryParse(H01403.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01403.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -612,7 +612,7 @@ Partial Public Class 基021F1続画
             H01403.Text = String.Format("{0:#,###,###,##0}", CDec(H01403.Text))
         End If
         H01503.Text = StrConv(H01503.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H01503.Text) = False Then
+        If Decimal.TryParse(H01503.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01503.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -622,7 +622,7 @@ Partial Public Class 基021F1続画
             H01503.Text = String.Format("{0:#,###,###,##0}", CDec(H01503.Text))
         End If
         H01103.Text = StrConv(H01103.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H01103.Text) = False Then
+        If Decimal.TryParse(H01103.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01103.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -632,7 +632,7 @@ Partial Public Class 基021F1続画
             H01103.Text = String.Format("{0:#,###,###,##0}", CDec(H01103.Text))
         End If
         H01203.Text = StrConv(H01203.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H01203.Text) = False Then
+        If Decimal.TryParse(H01203.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01203.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -642,7 +642,7 @@ Partial Public Class 基021F1続画
             H01203.Text = String.Format("{0:#,###,###,##0}", CDec(H01203.Text))
         End If
         H01703.Text = StrConv(H01703.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H01703.Text) = False Then
+        If Decimal.TryParse(H01703.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01703.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -652,7 +652,7 @@ Partial Public Class 基021F1続画
             H01703.Text = String.Format("{0:#,###,###,##0}", CDec(H01703.Text))
         End If
         H01803.Text = StrConv(H01803.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H01803.Text) = False Then
+        If Decimal.TryParse(H01803.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01803.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -662,7 +662,7 @@ Partial Public Class 基021F1続画
             H01803.Text = String.Format("{0:#,###,###,##0}", CDec(H01803.Text))
         End If
         H01903.Text = StrConv(H01903.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H01903.Text) = False Then
+        If Decimal.TryParse(H01903.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01903.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -672,7 +672,7 @@ Partial Public Class 基021F1続画
             H01903.Text = String.Format("{0:#,###,###,##0}", CDec(H01903.Text))
         End If
         H02303.Text = StrConv(H02303.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H02303.Text) = False Then
+        If Decimal.TryParse(H02303.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H02303.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -682,7 +682,7 @@ Partial Public Class 基021F1続画
             H02303.Text = String.Format("{0:#,###,###,##0}", CDec(H02303.Text))
         End If
         H02403.Text = StrConv(H02403.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H02403.Text) = False Then
+        If Decimal.TryParse(H02403.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H02403.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -692,7 +692,7 @@ Partial Public Class 基021F1続画
             H02403.Text = String.Format("{0:#,###,###,##0}", CDec(H02403.Text))
         End If
         H02503.Text = StrConv(H02503.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H02503.Text) = False Then
+        If Decimal.TryParse(H02503.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H02503.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -702,7 +702,7 @@ Partial Public Class 基021F1続画
             H02503.Text = String.Format("{0:#,###,###,##0}", CDec(H02503.Text))
         End If
         H09303.Text = StrConv(H09303.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H09303.Text) = False Then
+        If Decimal.TryParse(H09303.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09303.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -712,7 +712,7 @@ Partial Public Class 基021F1続画
             H09303.Text = String.Format("{0:#,###,###,##0}", CDec(H09303.Text))
         End If
         H09403.Text = StrConv(H09403.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H09403.Text) = False Then
+        If Decimal.TryParse(H09403.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09403.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -722,7 +722,7 @@ Partial Public Class 基021F1続画
             H09403.Text = String.Format("{0:#,###,###,##0}", CDec(H09403.Text))
         End If
         H09503.Text = StrConv(H09503.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H09503.Text) = False Then
+        If Decimal.TryParse(H09503.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09503.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -732,7 +732,7 @@ Partial Public Class 基021F1続画
             H09503.Text = String.Format("{0:#,###,###,##0}", CDec(H09503.Text))
         End If
         H05303.Text = StrConv(H05303.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H05303.Text) = False Then
+        If Decimal.TryParse(H05303.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05303.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -742,7 +742,7 @@ Partial Public Class 基021F1続画
             H05303.Text = String.Format("{0:#,###,###,##0}", CDec(H05303.Text))
         End If
         H05403.Text = StrConv(H05403.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H05403.Text) = False Then
+        If Decimal.TryParse(H05403.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05403.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -752,7 +752,7 @@ Partial Public Class 基021F1続画
             H05403.Text = String.Format("{0:#,###,###,##0}", CDec(H05403.Text))
         End If
         H05503.Text = StrConv(H05503.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H05503.Text) = False Then
+        If Decimal.TryParse(H05503.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05503.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -762,7 +762,7 @@ Partial Public Class 基021F1続画
             H05503.Text = String.Format("{0:#,###,###,##0}", CDec(H05503.Text))
         End If
         H04103.Text = StrConv(H04103.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H04103.Text) = False Then
+        If Decimal.TryParse(H04103.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H04103.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -774,7 +774,7 @@ Partial Public Class 基021F1続画
             H04103.Text = String.Format("{0:0}", CDec(H04103.Text))
         End If
         H06303.Text = StrConv(H06303.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H06303.Text) = False Then
+        If Decimal.TryParse(H06303.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H06303.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -784,7 +784,7 @@ Partial Public Class 基021F1続画
             H06303.Text = String.Format("{0:#,###,###,##0}", CDec(H06303.Text))
         End If
         H06403.Text = StrConv(H06403.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H06403.Text) = False Then
+        If Decimal.TryParse(H06403.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H06403.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -794,7 +794,7 @@ Partial Public Class 基021F1続画
             H06403.Text = String.Format("{0:#,###,###,##0}", CDec(H06403.Text))
         End If
         H06503.Text = StrConv(H06503.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H06503.Text) = False Then
+        If Decimal.TryParse(H06503.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H06503.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -804,7 +804,7 @@ Partial Public Class 基021F1続画
             H06503.Text = String.Format("{0:#,###,###,##0}", CDec(H06503.Text))
         End If
         H05703.Text = StrConv(H05703.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H05703.Text) = False Then
+        If Decimal.TryParse(H05703.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05703.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -814,7 +814,7 @@ Partial Public Class 基021F1続画
             H05703.Text = String.Format("{0:#,###,###,##0}", CDec(H05703.Text))
         End If
         H05803.Text = StrConv(H05803.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H05803.Text) = False Then
+        If Decimal.TryParse(H05803.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05803.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -824,7 +824,7 @@ Partial Public Class 基021F1続画
             H05803.Text = String.Format("{0:#,###,###,##0}", CDec(H05803.Text))
         End If
         H05903.Text = StrConv(H05903.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H05903.Text) = False Then
+        If Decimal.TryParse(H05903.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05903.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -834,7 +834,7 @@ Partial Public Class 基021F1続画
             H05903.Text = String.Format("{0:#,###,###,##0}", CDec(H05903.Text))
         End If
         H11303.Text = StrConv(H11303.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H11303.Text) = False Then
+        If Decimal.TryParse(H11303.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H11303.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -844,7 +844,7 @@ Partial Public Class 基021F1続画
             H11303.Text = String.Format("{0:#,###,###,##0}", CDec(H11303.Text))
         End If
         H11403.Text = StrConv(H11403.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H11403.Text) = False Then
+        If Decimal.TryParse(H11403.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H11403.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -854,7 +854,7 @@ Partial Public Class 基021F1続画
             H11403.Text = String.Format("{0:#,###,###,##0}", CDec(H11403.Text))
         End If
         H11503.Text = StrConv(H11503.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H11503.Text) = False Then
+        If Decimal.TryParse(H11503.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H11503.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -866,7 +866,7 @@ Partial Public Class 基021F1続画
         ' The 04 set is checked last. A failure here gets focus only if every field in the earlier
         ' sets passed.
         H01304.Text = StrConv(H01304.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H01304.Text) = False Then
+        If Decimal.TryParse(H01304.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01304.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -876,7 +876,7 @@ Partial Public Class 基021F1続画
             H01304.Text = String.Format("{0:#,###,###,##0}", CDec(H01304.Text))
         End If
         H01404.Text = StrConv(H01404.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H01404.Text) = False Then
+        If Decimal.TryParse(H01404.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01404.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -886,7 +886,7 @@ Partial Public Class 基021F1続画
             H01404.Text = String.Format("{0:#,###,###,##0}", CDec(H01404.Text))
         End If
         H01504.Text = StrConv(H01504.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H01504.Text) = False Then
+        If Decimal.TryParse(H01504.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01504.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -896,7 +896,7 @@ Partial Public Class 基021F1続画
             H01504.Text = String.Format("{0:#,###,###,##0}", CDec(H01504.Text))
         End If
         H01104.Text = StrConv(H01104.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H01104.Text) = False Then
+        If Decimal.TryParse(H01104.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01104.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -906,7 +906,7 @@ Partial Public Class 基021F1続画
             H01104.Text = String.Format("{0:#,###,###,##0}", CDec(H01104.Text))
         End If
         H01204.Text = StrConv(H01204.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H01204.Text) = False Then
+        If Decimal.TryParse(H01204.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01204.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -916,7 +916,7 @@ Partial Public Class 基021F1続画
             H01204.Text = String.Format("{0:#,###,###,##0}", CDec(H01204.Text))
         End If
         H01704.Text = StrConv(H01704.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H01704.Text) = False Then
+        If Decimal.TryParse(H01704.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01704.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -926,7 +926,7 @@ Partial Public Class 基021F1続画
             H01704.Text = String.Format("{0:#,###,###,##0}", CDec(H01704.Text))
         End If
         H01804.Text = StrConv(H01804.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H01804.Text) = False Then
+        If Decimal.TryParse(H01804.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01804.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -936,7 +936,7 @@ Partial Public Class 基021F1続画
             H01804.Text = String.Format("{0:#,###,###,##0}", CDec(H01804.Text))
         End If
         H01904.Text = StrConv(H01904.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H01904.Text) = False Then
+        If Decimal.TryParse(H01904.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01904.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -946,7 +946,7 @@ Partial Public Class 基021F1続画
             H01904.Text = String.Format("{0:#,###,###,##0}", CDec(H01904.Text))
         End If
         H02304.Text = StrConv(H02304.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H02304.Text) = False Then
+        If Decimal.TryParse(H02304.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H02304.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -956,7 +956,7 @@ Partial Public Class 基021F1続画
             H02304.Text = String.Format("{0:#,###,###,##0}", CDec(H02304.Text))
         End If
         H02404.Text = StrConv(H02404.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H02404.Text) = False Then
+        If Decimal.TryParse(H02404.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H02404.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -966,7 +966,7 @@ Partial Public Class 基021F1続画
             H02404.Text = String.Format("{0:#,###,###,##0}", CDec(H02404.Text))
         End If
         H02504.Text = StrConv(H02504.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H02504.Text) = False Then
+        If Decimal.TryParse(H02504.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H02504.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -976,7 +976,7 @@ Partial Public Class 基021F1続画
             H02504.Text = String.Format("{0:#,###,###,##0}", CDec(H02504.Text))
         End If
         H09304.Text = StrConv(H09304.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H09304.Text) = False Then
+        If Decimal.TryParse(H09304.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09304.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -986,7 +986,7 @@ Partial Public Class 基021F1続画
             H09304.Text = String.Format("{0:#,###,###,##0}", CDec(H09304.Text))
         End If
         H09404.Text = StrConv(H09404.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H09404.Text) = False Then
+        If Decimal.TryParse(H09404.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09404.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -996,7 +996,7 @@ Partial Public Class 基021F1続画
             H09404.Text = String.Format("{0:#,###,###,##0}", CDec(H09404.Text))
         End If
         H09504.Text = StrConv(H09504.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H09504.Text) = False Then
+        If Decimal.TryParse(H09504.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09504.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -1006,7 +1006,7 @@ Partial Public Class 基021F1続画
             H09504.Text = String.Format("{0:#,###,###,##0}", CDec(H09504.Text))
         End If
         H05304.Text = StrConv(H05304.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H05304.Text) = False Then
+        If Decimal.TryParse(H05304.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05304.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -1016,7 +1016,7 @@ Partial Public Class 基021F1続画
             H05304.Text = String.Format("{0:#,###,###,##0}", CDec(H05304.Text))
         End If
         H05404.Text = StrConv(H05404.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H05404.Text) = False Then
+        If Decimal.TryParse(H05404.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05404.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -1026,7 +1026,7 @@ Partial Public Class 基021F1続画
             H05404.Text = String.Format("{0:#,###,###,##0}", CDec(H05404.Text))
         End If
         H05504.Text = StrConv(H05504.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H05504.Text) = False Then
+        If Decimal.TryParse(H05504.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05504.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -1036,7 +1036,7 @@ Partial Public Class 基021F1続画
             H05504.Text = String.Format("{0:#,###,###,##0}", CDec(H05504.Text))
         End If
         H04104.Text = StrConv(H04104.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H04104.Text) = False Then
+        If Decimal.TryParse(H04104.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H04104.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -1048,7 +1048,7 @@ Partial Public Class 基021F1続画
             H04104.Text = String.Format("{0:0}", CDec(H04104.Text))
         End If
         H06304.Text = StrConv(H06304.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H06304.Text) = False Then
+        If Decimal.TryParse(H06304.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H06304.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -1058,7 +1058,7 @@ Partial Public Class 基021F1続画
             H06304.Text = String.Format("{0:#,###,###,##0}", CDec(H06304.Text))
         End If
         H06404.Text = StrConv(H06404.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H06404.Text) = False Then
+        If Decimal.TryParse(H06404.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H06404.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -1068,7 +1068,7 @@ Partial Public Class 基021F1続画
             H06404.Text = String.Format("{0:#,###,###,##0}", CDec(H06404.Text))
         End If
         H06504.Text = StrConv(H06504.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H06504.Text) = False Then
+        If Decimal.TryParse(H06504.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H06504.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -1078,7 +1078,7 @@ Partial Public Class 基021F1続画
             H06504.Text = String.Format("{0:#,###,###,##0}", CDec(H06504.Text))
         End If
         H05704.Text = StrConv(H05704.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H05704.Text) = False Then
+        If Decimal.TryParse(H05704.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05704.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -1088,7 +1088,7 @@ Partial Public Class 基021F1続画
             H05704.Text = String.Format("{0:#,###,###,##0}", CDec(H05704.Text))
         End If
         H05804.Text = StrConv(H05804.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H05804.Text) = False Then
+        If Decimal.TryParse(H05804.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05804.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -1098,7 +1098,7 @@ Partial Public Class 基021F1続画
             H05804.Text = String.Format("{0:#,###,###,##0}", CDec(H05804.Text))
         End If
         H05904.Text = StrConv(H05904.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H05904.Text) = False Then
+        If Decimal.TryParse(H05904.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05904.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -1108,7 +1108,7 @@ Partial Public Class 基021F1続画
             H05904.Text = String.Format("{0:#,###,###,##0}", CDec(H05904.Text))
         End If
         H11304.Text = StrConv(H11304.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H11304.Text) = False Then
+        If Decimal.TryParse(H11304.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H11304.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -1118,7 +1118,7 @@ Partial Public Class 基021F1続画
             H11304.Text = String.Format("{0:#,###,###,##0}", CDec(H11304.Text))
         End If
         H11404.Text = StrConv(H11404.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H11404.Text) = False Then
+        If Decimal.TryParse(H11404.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H11404.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -1128,7 +1128,7 @@ Partial Public Class 基021F1続画
             H11404.Text = String.Format("{0:#,###,###,##0}", CDec(H11404.Text))
         End If
         H11504.Text = StrConv(H11504.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H11504.Text) = False Then
+        If Decimal.TryParse(H11504.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H11504.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True

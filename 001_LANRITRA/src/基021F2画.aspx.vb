@@ -449,7 +449,7 @@ Public Class 基021F2画
         H001.Text = StrConv(H001.Text, VbStrConv.Narrow)
         ' A non-numeric field is reset to 0, and only the first bad field gets focus. Every field
         ' is still normalised, and False is returned after the message.
-        If IsNumeric(H001.Text) = False Then
+        If Decimal.TryParse(H001.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H001.Text = 0
             If FF = False Then
                 FF = True
@@ -465,7 +465,7 @@ Public Class 基021F2画
         H01001.Text = cm.StrCut(H01001.Text, H01001.MaxLength)
 
         H05601.Text = StrConv(H05601.Text, VbStrConv.Narrow)
-        If IsNumeric(H05601.Text) = False Then
+        If Decimal.TryParse(H05601.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05601.Text = 0
             If FF = False Then
                 FF = True
@@ -475,7 +475,7 @@ Public Class 基021F2画
             H05601.Text = String.Format("{0:###,###,###,##0}", (CDec(H05601.Text)))
         End If
         H05701.Text = StrConv(H05701.Text, VbStrConv.Narrow)
-        If IsNumeric(H05701.Text) = False Then
+        If Decimal.TryParse(H05701.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05701.Text = 0
             If FF = False Then
                 FF = True
@@ -485,7 +485,7 @@ Public Class 基021F2画
             H05701.Text = String.Format("{0:###,###,###,##0}", (CDec(H05701.Text)))
         End If
         H05801.Text = StrConv(H05801.Text, VbStrConv.Narrow)
-        If IsNumeric(H05801.Text) = False Then
+        If Decimal.TryParse(H05801.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05801.Text = 0
             If FF = False Then
                 FF = True
@@ -495,7 +495,7 @@ Public Class 基021F2画
             H05801.Text = String.Format("{0:###,###,###,##0}", (CDec(H05801.Text)))
         End If
         H05901.Text = StrConv(H05901.Text, VbStrConv.Narrow)
-        If IsNumeric(H05901.Text) = False Then
+        If Decimal.TryParse(H05901.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05901.Text = 0
             If FF = False Then
                 FF = True
@@ -505,7 +505,7 @@ Public Class 基021F2画
             H05901.Text = String.Format("{0:###,###,###,##0}", (CDec(H05901.Text)))
         End If
         H06001.Text = StrConv(H06001.Text, VbStrConv.Narrow)
-        If IsNumeric(H06001.Text) = False Then
+        If Decimal.TryParse(H06001.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H06001.Text = 0
             If FF = False Then
                 FF = True
@@ -518,7 +518,7 @@ Public Class 基021F2画
         H01002.Text = cm.StrCut(H01002.Text, H01002.MaxLength)
 
         H05602.Text = StrConv(H05602.Text, VbStrConv.Narrow)
-        If IsNumeric(H05602.Text) = False Then
+        If Decimal.TryParse(H05602.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05602.Text = 0
             If FF = False Then
                 FF = True
@@ -528,7 +528,7 @@ Public Class 基021F2画
             H05602.Text = String.Format("{0:###,###,###,##0}", (CDec(H05602.Text)))
         End If
         H05702.Text = StrConv(H05702.Text, VbStrConv.Narrow)
-        If IsNumeric(H05702.Text) = False Then
+        If Decimal.TryParse(H05702.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05702.Text = 0
             If FF = False Then
                 FF = True
@@ -538,7 +538,7 @@ Public Class 基021F2画
             H05702.Text = String.Format("{0:###,###,###,##0}", (CDec(H05702.Text)))
         End If
         H05802.Text = StrConv(H05802.Text, VbStrConv.Narrow)
-        If IsNumeric(H05802.Text) = False Then
+        If Decimal.TryParse(H05802.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05802.Text = 0
             If FF = False Then
                 FF = True
@@ -548,7 +548,7 @@ Public Class 基021F2画
             H05802.Text = String.Format("{0:###,###,###,##0}", (CDec(H05802.Text)))
         End If
         H05902.Text = StrConv(H05902.Text, VbStrConv.Narrow)
-        If IsNumeric(H05902.Text) = False Then
+        If Decimal.TryParse(H05902.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05902.Text = 0
             If FF = False Then
                 FF = True
@@ -558,7 +558,7 @@ Public Class 基021F2画
             H05902.Text = String.Format("{0:###,###,###,##0}", (CDec(H05902.Text)))
         End If
         H06002.Text = StrConv(H06002.Text, VbStrConv.Narrow)
-        If IsNumeric(H06002.Text) = False Then
+        If Decimal.TryParse(H06002.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H06002.Text = 0
             If FF = False Then
                 FF = True
@@ -571,7 +571,7 @@ Public Class 基021F2画
         H01003.Text = cm.StrCut(H01003.Text, H01003.MaxLength)
 
         H05603.Text = StrConv(H05603.Text, VbStrConv.Narrow)
-        If IsNumeric(H05603.Text) = False Then
+        If Decimal.TryParse(H05603.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05603.Text = 0
             If FF = False Then
                 FF = True
@@ -581,7 +581,7 @@ Public Class 基021F2画
             H05603.Text = String.Format("{0:###,###,###,##0}", (CDec(H05603.Text)))
         End If
         H05703.Text = StrConv(H05703.Text, VbStrConv.Narrow)
-        If IsNumeric(H05703.Text) = False Then
+        If Decimal.TryParse(H05703.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05703.Text = 0
             If FF = False Then
                 FF = True
@@ -591,7 +591,7 @@ Public Class 基021F2画
             H05703.Text = String.Format("{0:###,###,###,##0}", (CDec(H05703.Text)))
         End If
         H05803.Text = StrConv(H05803.Text, VbStrConv.Narrow)
-        If IsNumeric(H05803.Text) = False Then
+        If Decimal.TryParse(H05803.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05803.Text = 0
             If FF = False Then
                 FF = True
@@ -601,7 +601,7 @@ Public Class 基021F2画
             H05803.Text = String.Format("{0:###,###,###,##0}", (CDec(H05803.Text)))
         End If
         H05903.Text = StrConv(H05903.Text, VbStrConv.Narrow)
-        If IsNumeric(H05903.Text) = False Then
+        If Decimal.TryParse(H05903.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05903.Text = 0
             If FF = False Then
                 FF = True
@@ -611,7 +611,7 @@ Public Class 基021F2画
             H05903.Text = String.Format("{0:###,###,###,##0}", (CDec(H05903.Text)))
         End If
         H06003.Text = StrConv(H06003.Text, VbStrConv.Narrow)
-        If IsNumeric(H06003.Text) = False Then
+        If Decimal.TryParse(H06003.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H06003.Text = 0
             If FF = False Then
                 FF = True
@@ -623,7 +623,7 @@ Public Class 基021F2画
         H01004.Text = cm.StrCut(H01004.Text, H01004.MaxLength)
 
         H05604.Text = StrConv(H05604.Text, VbStrConv.Narrow)
-        If IsNumeric(H05604.Text) = False Then
+        If Decimal.TryParse(H05604.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05604.Text = 0
             If FF = False Then
                 FF = True
@@ -633,7 +633,7 @@ Public Class 基021F2画
             H05604.Text = String.Format("{0:###,###,###,##0}", (CDec(H05604.Text)))
         End If
         H05704.Text = StrConv(H05704.Text, VbStrConv.Narrow)
-        If IsNumeric(H05704.Text) = False Then
+        If Decimal.TryParse(H05704.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05704.Text = 0
             If FF = False Then
                 FF = True
@@ -643,7 +643,7 @@ Public Class 基021F2画
             H05704.Text = String.Format("{0:###,###,###,##0}", (CDec(H05704.Text)))
         End If
         H05804.Text = StrConv(H05804.Text, VbStrConv.Narrow)
-        If IsNumeric(H05804.Text) = False Then
+        If Decimal.TryParse(H05804.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05804.Text = 0
             If FF = False Then
                 FF = True
@@ -653,7 +653,7 @@ Public Class 基021F2画
             H05804.Text = String.Format("{0:###,###,###,##0}", (CDec(H05804.Text)))
         End If
         H05904.Text = StrConv(H05904.Text, VbStrConv.Narrow)
-        If IsNumeric(H05904.Text) = False Then
+        If Decimal.TryParse(H05904.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05904.Text = 0
             If FF = False Then
                 FF = True
@@ -663,7 +663,7 @@ Public Class 基021F2画
             H05904.Text = String.Format("{0:###,###,###,##0}", (CDec(H05904.Text)))
         End If
         H06004.Text = StrConv(H06004.Text, VbStrConv.Narrow)
-        If IsNumeric(H06004.Text) = False Then
+        If Decimal.TryParse(H06004.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H06004.Text = 0
             If FF = False Then
                 FF = True

@@ -417,12 +417,12 @@ Partial Public Class 基021F2続画
         ' Text fields are cut to the control's MaxLength before saving rather than being rejected.
         H01001.Text = cm.StrCut(H01001.Text, H01001.MaxLength)
 
-        ' Full-width input is narrowed before IsNumeric, so "１２３４５" is accepted and shown as
+        ' Full-width input is narrowed before Decimal.TryParse, so "１２３４５" is accepted and shown as
         ' "12,345". The "##0" format rounds to a whole number, so "1234.6" becomes "1,235".
         H05601.Text = StrConv(H05601.Text, VbStrConv.Narrow)
         ' A non-numeric value is replaced by 0, and checking goes on through all fields. Only the
         ' first failing field receives focus.
-        If Not IsNumeric(H05601.Text) Then
+        If Not Decimal.TryParse(H05601.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05601.Text = "0"
             If errFlag = False Then
                 errFlag = True
@@ -433,7 +433,7 @@ Partial Public Class 基021F2続画
         End If
 
         H05701.Text = StrConv(H05701.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05701.Text) Then
+        If Not Decimal.TryParse(H05701.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05701.Text = "0"
             If errFlag = False Then
                 errFlag = True
@@ -444,7 +444,7 @@ Partial Public Class 基021F2続画
         End If
 
         H05801.Text = StrConv(H05801.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05801.Text) Then
+        If Not Decimal.TryParse(H05801.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05801.Text = "0"
             If errFlag = False Then
                 errFlag = True
@@ -455,7 +455,7 @@ Partial Public Class 基021F2続画
         End If
 
         H05901.Text = StrConv(H05901.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05901.Text) Then
+        If Not Decimal.TryParse(H05901.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05901.Text = "0"
             If errFlag = False Then
                 errFlag = True
@@ -466,7 +466,7 @@ Partial Public Class 基021F2続画
         End If
 
         H06001.Text = StrConv(H06001.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H06001.Text) Then
+        If Not Decimal.TryParse(H06001.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H06001.Text = "0"
             If errFlag = False Then
                 errFlag = True
@@ -479,7 +479,7 @@ Partial Public Class 基021F2続画
         H01002.Text = cm.StrCut(H01002.Text, H01002.MaxLength)
 
         H05602.Text = StrConv(H05602.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05602.Text) Then
+        If Not Decimal.TryParse(H05602.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05602.Text = "0"
             If errFlag = False Then
                 errFlag = True
@@ -490,7 +490,7 @@ Partial Public Class 基021F2続画
         End If
 
         H05702.Text = StrConv(H05702.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05702.Text) Then
+        If Not Decimal.TryParse(H05702.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05702.Text = "0"
             If errFlag = False Then
                 errFlag = True
@@ -501,7 +501,7 @@ Partial Public Class 基021F2続画
         End If
 
         H05802.Text = StrConv(H05802.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05802.Text) Then
+        If Not Decimal.TryParse(H05802.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05802.Text = "0"
             If errFlag = False Then
                 errFlag = True
@@ -512,7 +512,7 @@ Partial Public Class 基021F2続画
         End If
 
         H05902.Text = StrConv(H05902.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05902.Text) Then
+        If Not Decimal.TryParse(H05902.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05902.Text = "0"
             If errFlag = False Then
                 errFlag = True
@@ -523,7 +523,7 @@ Partial Public Class 基021F2続画
         End If
 
         H06002.Text = StrConv(H06002.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H06002.Text) Then
+        If Not Decimal.TryParse(H06002.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H06002.Text = "0"
             If errFlag = False Then
                 errFlag = True
@@ -536,7 +536,7 @@ Partial Public Class 基021F2続画
         H01003.Text = cm.StrCut(H01003.Text, H01003.MaxLength)
 
         H05603.Text = StrConv(H05603.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05603.Text) Then
+        If Not Decimal.TryParse(H05603.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05603.Text = "0"
             If errFlag = False Then
                 errFlag = True
@@ -547,7 +547,7 @@ Partial Public Class 基021F2続画
         End If
 
         H05703.Text = StrConv(H05703.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05703.Text) Then
+        If Not Decimal.TryParse(H05703.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05703.Text = "0"
             If errFlag = False Then
                 errFlag = True
@@ -558,7 +558,7 @@ Partial Public Class 基021F2続画
         End If
 
         H05803.Text = StrConv(H05803.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05803.Text) Then
+        If Not Decimal.TryParse(H05803.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05803.Text = "0"
             If errFlag = False Then
                 errFlag = True
@@ -569,7 +569,7 @@ Partial Public Class 基021F2続画
         End If
 
         H05903.Text = StrConv(H05903.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05903.Text) Then
+        If Not Decimal.TryParse(H05903.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05903.Text = "0"
             If errFlag = False Then
                 errFlag = True
@@ -580,7 +580,7 @@ Partial Public Class 基021F2続画
         End If
 
         H06003.Text = StrConv(H06003.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H06003.Text) Then
+        If Not Decimal.TryParse(H06003.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H06003.Text = "0"
             If errFlag = False Then
                 errFlag = True
@@ -593,7 +593,7 @@ Partial Public Class 基021F2続画
         H01004.Text = cm.StrCut(H01004.Text, H01004.MaxLength)
 
         H05604.Text = StrConv(H05604.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05604.Text) Then
+        If Not Decimal.TryParse(H05604.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05604.Text = "0"
             If errFlag = False Then
                 errFlag = True
@@ -604,7 +604,7 @@ Partial Public Class 基021F2続画
         End If
 
         H05704.Text = StrConv(H05704.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05704.Text) Then
+        If Not Decimal.TryParse(H05704.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05704.Text = "0"
             If errFlag = False Then
                 errFlag = True
@@ -615,7 +615,7 @@ Partial Public Class 基021F2続画
         End If
 
         H05804.Text = StrConv(H05804.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05804.Text) Then
+        If Not Decimal.TryParse(H05804.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05804.Text = "0"
             If errFlag = False Then
                 errFlag = True
@@ -626,7 +626,7 @@ Partial Public Class 基021F2続画
         End If
 
         H05904.Text = StrConv(H05904.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05904.Text) Then
+        If Not Decimal.TryParse(H05904.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05904.Text = "0"
             If errFlag = False Then
                 errFlag = True
@@ -637,7 +637,7 @@ Partial Public Class 基021F2続画
         End If
 
         H06004.Text = StrConv(H06004.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H06004.Text) Then
+        If Not Decimal.TryParse(H06004.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H06004.Text = "0"
             If errFlag = False Then
                 errFlag = True

@@ -728,7 +728,7 @@ Public Class 基021F3画
         Dim tControl As TextBox = Nothing
 
         H07101.Text = StrConv(H07101.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H07101.Text) = False Then
+        If Decimal.TryParse(H07101.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             ' The box shows 0 after the alert, but the save itself is stopped by returning False.
             H07101.Text = 0
             If bSet = False Then
@@ -743,7 +743,7 @@ Public Class 基021F3画
         End If
 
         H07801.Text = StrConv(H07801.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H07801.Text) = False Then
+        If Decimal.TryParse(H07801.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H07801.Text = 0
             If bSet = False Then
                 bSet = True
@@ -754,7 +754,7 @@ Public Class 基021F3画
         End If
 
         H07901.Text = StrConv(H07901.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H07901.Text) = False Then
+        If Decimal.TryParse(H07901.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H07901.Text = 0
             If bSet = False Then
                 bSet = True
@@ -765,7 +765,7 @@ Public Class 基021F3画
         End If
 
         H08001.Text = StrConv(H08001.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H08001.Text) = False Then
+        If Decimal.TryParse(H08001.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H08001.Text = 0
             If bSet = False Then
                 bSet = True
@@ -776,7 +776,7 @@ Public Class 基021F3画
         End If
 
         H08101.Text = StrConv(H08101.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H08101.Text) = False Then
+        If Decimal.TryParse(H08101.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H08101.Text = 0
             If bSet = False Then
                 bSet = True
@@ -787,7 +787,7 @@ Public Class 基021F3画
         End If
 
         H08801.Text = StrConv(H08801.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H08801.Text) = False Then
+        If Decimal.TryParse(H08801.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H08801.Text = 0
             If bSet = False Then
                 bSet = True
@@ -798,7 +798,7 @@ Public Class 基021F3画
         End If
 
         H08901.Text = StrConv(H08901.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H08901.Text) = False Then
+        If Decimal.TryParse(H08901.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H08901.Text = 0
             If bSet = False Then
                 bSet = True
@@ -809,7 +809,7 @@ Public Class 基021F3画
         End If
 
         H09001.Text = StrConv(H09001.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H09001.Text) = False Then
+        If Decimal.TryParse(H09001.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09001.Text = 0
             If bSet = False Then
                 bSet = True
@@ -820,7 +820,7 @@ Public Class 基021F3画
         End If
 
         H09101.Text = StrConv(H09101.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H09101.Text) = False Then
+        If Decimal.TryParse(H09101.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09101.Text = 0
             If bSet = False Then
                 bSet = True
@@ -831,7 +831,7 @@ Public Class 基021F3画
         End If
 
         H09801.Text = StrConv(H09801.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H09801.Text) = False Then
+        If Decimal.TryParse(H09801.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09801.Text = 0
             If bSet = False Then
                 bSet = True
@@ -842,7 +842,7 @@ Public Class 基021F3画
         End If
 
         H09901.Text = StrConv(H09901.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H09901.Text) = False Then
+        If Decimal.TryParse(H09901.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09901.Text = 0
             If bSet = False Then
                 bSet = True
@@ -853,7 +853,7 @@ Public Class 基021F3画
         End If
 
         H10001.Text = StrConv(H10001.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H10001.Text) = False Then
+        If Decimal.TryParse(H10001.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H10001.Text = 0
             If bSet = False Then
                 bSet = True
@@ -864,7 +864,7 @@ Public Class 基021F3画
         End If
 
         H10101.Text = StrConv(H10101.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H10101.Text) = False Then
+        If Decimal.TryParse(H10101.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H10101.Text = 0
             If bSet = False Then
                 bSet = True
@@ -875,7 +875,7 @@ Public Class 基021F3画
         End If
 
         H10801.Text = StrConv(H10801.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H10801.Text) = False Then
+        If Decimal.TryParse(H10801.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H10801.Text = 0
             If bSet = False Then
                 bSet = True
@@ -886,7 +886,7 @@ Public Class 基021F3画
         End If
 
         H10901.Text = StrConv(H10901.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H10901.Text) = False Then
+        If Decimal.TryParse(H10901.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H10901.Text = 0
             If bSet = False Then
                 bSet = True
@@ -897,7 +897,7 @@ Public Class 基021F3画
         End If
 
         H11001.Text = StrConv(H11001.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H11001.Text) = False Then
+        If Decimal.TryParse(H11001.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H11001.Text = 0
             If bSet = False Then
                 bSet = True
@@ -909,7 +909,7 @@ Public Class 基021F3画
 
 
         H07102.Text = StrConv(H07102.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H07102.Text) = False Then
+        If Decimal.TryParse(H07102.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H07102.Text = 0
             If bSet = False Then
                 bSet = True
@@ -920,7 +920,7 @@ Public Class 基021F3画
         End If
 
         H07802.Text = StrConv(H07802.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H07802.Text) = False Then
+        If Decimal.TryParse(H07802.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H07802.Text = 0
             If bSet = False Then
                 bSet = True
@@ -931,7 +931,7 @@ Public Class 基021F3画
         End If
 
         H07902.Text = StrConv(H07902.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H07902.Text) = False Then
+        If Decimal.TryParse(H07902.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H07902.Text = 0
             If bSet = False Then
                 bSet = True
@@ -942,7 +942,7 @@ Public Class 基021F3画
         End If
 
         H08002.Text = StrConv(H08002.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H08002.Text) = False Then
+        If Decimal.TryParse(H08002.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H08002.Text = 0
             If bSet = False Then
                 bSet = True
@@ -953,7 +953,7 @@ Public Class 基021F3画
         End If
 
         H08102.Text = StrConv(H08102.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H08102.Text) = False Then
+        If Decimal.TryParse(H08102.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H08102.Text = 0
             If bSet = False Then
                 bSet = True
@@ -964,7 +964,7 @@ Public Class 基021F3画
         End If
 
         H08802.Text = StrConv(H08802.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H08802.Text) = False Then
+        If Decimal.TryParse(H08802.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H08802.Text = 0
             If bSet = False Then
                 bSet = True
@@ -975,7 +975,7 @@ Public Class 基021F3画
         End If
 
         H08902.Text = StrConv(H08902.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H08902.Text) = False Then
+        If Decimal.TryParse(H08902.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H08902.Text = 0
             If bSet = False Then
                 bSet = True
@@ -986,7 +986,7 @@ Public Class 基021F3画
         End If
 
         H09002.Text = StrConv(H09002.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H09002.Text) = False Then
+        If Decimal.TryParse(H09002.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09002.Text = 0
             If bSet = False Then
                 bSet = True
@@ -997,7 +997,7 @@ Public Class 基021F3画
         End If
 
         H09102.Text = StrConv(H09102.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H09102.Text) = False Then
+        If Decimal.TryParse(H09102.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09102.Text = 0
             If bSet = False Then
                 bSet = True
@@ -1008,7 +1008,7 @@ Public Class 基021F3画
         End If
 
         H09802.Text = StrConv(H09802.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H09802.Text) = False Then
+        If Decimal.TryParse(H09802.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09802.Text = 0
             If bSet = False Then
                 bSet = True
@@ -1019,7 +1019,7 @@ Public Class 基021F3画
         End If
 
         H09902.Text = StrConv(H09902.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H09902.Text) = False Then
+        If Decimal.TryParse(H09902.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09902.Text = 0
             If bSet = False Then
                 bSet = True
@@ -1030,7 +1030,7 @@ Public Class 基021F3画
         End If
 
         H10002.Text = StrConv(H10002.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H10002.Text) = False Then
+        If Decimal.TryParse(H10002.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H10002.Text = 0
             If bSet = False Then
                 bSet = True
@@ -1041,7 +1041,7 @@ Public Class 基021F3画
         End If
 
         H10102.Text = StrConv(H10102.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H10102.Text) = False Then
+        If Decimal.TryParse(H10102.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H10102.Text = 0
             If bSet = False Then
                 bSet = True
@@ -1052,7 +1052,7 @@ Public Class 基021F3画
         End If
 
         H10802.Text = StrConv(H10802.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H10802.Text) = False Then
+        If Decimal.TryParse(H10802.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H10802.Text = 0
             If bSet = False Then
                 bSet = True
@@ -1063,7 +1063,7 @@ Public Class 基021F3画
         End If
 
         H10902.Text = StrConv(H10902.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H10902.Text) = False Then
+        If Decimal.TryParse(H10902.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H10902.Text = 0
             If bSet = False Then
                 bSet = True
@@ -1074,7 +1074,7 @@ Public Class 基021F3画
         End If
 
         H11002.Text = StrConv(H11002.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H11002.Text) = False Then
+        If Decimal.TryParse(H11002.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H11002.Text = 0
             If bSet = False Then
                 bSet = True
@@ -1086,7 +1086,7 @@ Public Class 基021F3画
 
 
         H07103.Text = StrConv(H07103.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H07103.Text) = False Then
+        If Decimal.TryParse(H07103.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H07103.Text = 0
             If bSet = False Then
                 bSet = True
@@ -1097,7 +1097,7 @@ Public Class 基021F3画
         End If
 
         H07803.Text = StrConv(H07803.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H07803.Text) = False Then
+        If Decimal.TryParse(H07803.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H07803.Text = 0
             If bSet = False Then
                 bSet = True
@@ -1108,7 +1108,7 @@ Public Class 基021F3画
         End If
 
         H07903.Text = StrConv(H07903.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H07903.Text) = False Then
+        If Decimal.TryParse(H07903.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H07903.Text = 0
             If bSet = False Then
                 bSet = True
@@ -1119,7 +1119,7 @@ Public Class 基021F3画
         End If
 
         H08003.Text = StrConv(H08003.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H08003.Text) = False Then
+        If Decimal.TryParse(H08003.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H08003.Text = 0
             If bSet = False Then
                 bSet = True
@@ -1130,7 +1130,7 @@ Public Class 基021F3画
         End If
 
         H08103.Text = StrConv(H08103.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H08103.Text) = False Then
+        If Decimal.TryParse(H08103.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H08103.Text = 0
             If bSet = False Then
                 bSet = True
@@ -1141,7 +1141,7 @@ Public Class 基021F3画
         End If
 
         H08803.Text = StrConv(H08803.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H08803.Text) = False Then
+        If Decimal.TryParse(H08803.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H08803.Text = 0
             If bSet = False Then
                 bSet = True
@@ -1152,7 +1152,7 @@ Public Class 基021F3画
         End If
 
         H08903.Text = StrConv(H08903.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H08903.Text) = False Then
+        If Decimal.TryParse(H08903.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H08903.Text = 0
             If bSet = False Then
                 bSet = True
@@ -1163,7 +1163,7 @@ Public Class 基021F3画
         End If
 
         H09003.Text = StrConv(H09003.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H09003.Text) = False Then
+        If Decimal.TryParse(H09003.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09003.Text = 0
             If bSet = False Then
                 bSet = True
@@ -1174,7 +1174,7 @@ Public Class 基021F3画
         End If
 
         H09103.Text = StrConv(H09103.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H09103.Text) = False Then
+        If Decimal.TryParse(H09103.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09103.Text = 0
             If bSet = False Then
                 bSet = True
@@ -1185,7 +1185,7 @@ Public Class 基021F3画
         End If
 
         H09803.Text = StrConv(H09803.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H09803.Text) = False Then
+        If Decimal.TryParse(H09803.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09803.Text = 0
             If bSet = False Then
                 bSet = True
@@ -1196,7 +1196,7 @@ Public Class 基021F3画
         End If
 
         H09903.Text = StrConv(H09903.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H09903.Text) = False Then
+        If Decimal.TryParse(H09903.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09903.Text = 0
             If bSet = False Then
                 bSet = True
@@ -1207,7 +1207,7 @@ Public Class 基021F3画
         End If
 
         H10003.Text = StrConv(H10003.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H10003.Text) = False Then
+        If Decimal.TryParse(H10003.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H10003.Text = 0
             If bSet = False Then
                 bSet = True
@@ -1218,7 +1218,7 @@ Public Class 基021F3画
         End If
 
         H10103.Text = StrConv(H10103.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H10103.Text) = False Then
+        If Decimal.TryParse(H10103.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H10103.Text = 0
             If bSet = False Then
                 bSet = True
@@ -1229,7 +1229,7 @@ Public Class 基021F3画
         End If
 
         H10803.Text = StrConv(H10803.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H10803.Text) = False Then
+        If Decimal.TryParse(H10803.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H10803.Text = 0
             If bSet = False Then
                 bSet = True
@@ -1240,7 +1240,7 @@ Public Class 基021F3画
         End If
 
         H10903.Text = StrConv(H10903.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H10903.Text) = False Then
+        If Decimal.TryParse(H10903.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H10903.Text = 0
             If bSet = False Then
                 bSet = True
@@ -1251,7 +1251,7 @@ Public Class 基021F3画
         End If
 
         H11003.Text = StrConv(H11003.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H11003.Text) = False Then
+        If Decimal.TryParse(H11003.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H11003.Text = 0
             If bSet = False Then
                 bSet = True
@@ -1263,7 +1263,7 @@ Public Class 基021F3画
 
 
         H07104.Text = StrConv(H07104.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H07104.Text) = False Then
+        If Decimal.TryParse(H07104.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H07104.Text = 0
             If bSet = False Then
                 bSet = True
@@ -1274,7 +1274,7 @@ Public Class 基021F3画
         End If
 
         H07804.Text = StrConv(H07804.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H07804.Text) = False Then
+        If Decimal.TryParse(H07804.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H07804.Text = 0
             If bSet = False Then
                 bSet = True
@@ -1285,7 +1285,7 @@ Public Class 基021F3画
         End If
 
         H07904.Text = StrConv(H07904.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H07904.Text) = False Then
+        If Decimal.TryParse(H07904.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H07904.Text = 0
             If bSet = False Then
                 bSet = True
@@ -1296,7 +1296,7 @@ Public Class 基021F3画
         End If
 
         H08004.Text = StrConv(H08004.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H08004.Text) = False Then
+        If Decimal.TryParse(H08004.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H08004.Text = 0
             If bSet = False Then
                 bSet = True
@@ -1307,7 +1307,7 @@ Public Class 基021F3画
         End If
 
         H08104.Text = StrConv(H08104.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H08104.Text) = False Then
+        If Decimal.TryParse(H08104.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H08104.Text = 0
             If bSet = False Then
                 bSet = True
@@ -1318,7 +1318,7 @@ Public Class 基021F3画
         End If
 
         H08804.Text = StrConv(H08804.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H08804.Text) = False Then
+        If Decimal.TryParse(H08804.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H08804.Text = 0
             If bSet = False Then
                 bSet = True
@@ -1329,7 +1329,7 @@ Public Class 基021F3画
         End If
 
         H08904.Text = StrConv(H08904.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H08904.Text) = False Then
+        If Decimal.TryParse(H08904.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H08904.Text = 0
             If bSet = False Then
                 bSet = True
@@ -1340,7 +1340,7 @@ Public Class 基021F3画
         End If
 
         H09004.Text = StrConv(H09004.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H09004.Text) = False Then
+        If Decimal.TryParse(H09004.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09004.Text = 0
             If bSet = False Then
                 bSet = True
@@ -1351,7 +1351,7 @@ Public Class 基021F3画
         End If
 
         H09104.Text = StrConv(H09104.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H09104.Text) = False Then
+        If Decimal.TryParse(H09104.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09104.Text = 0
             If bSet = False Then
                 bSet = True
@@ -1362,7 +1362,7 @@ Public Class 基021F3画
         End If
 
         H09804.Text = StrConv(H09804.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H09804.Text) = False Then
+        If Decimal.TryParse(H09804.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09804.Text = 0
             If bSet = False Then
                 bSet = True
@@ -1373,7 +1373,7 @@ Public Class 基021F3画
         End If
 
         H09904.Text = StrConv(H09904.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H09904.Text) = False Then
+        If Decimal.TryParse(H09904.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09904.Text = 0
             If bSet = False Then
                 bSet = True
@@ -1384,7 +1384,7 @@ Public Class 基021F3画
         End If
 
         H10004.Text = StrConv(H10004.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H10004.Text) = False Then
+        If Decimal.TryParse(H10004.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H10004.Text = 0
             If bSet = False Then
                 bSet = True
@@ -1395,7 +1395,7 @@ Public Class 基021F3画
         End If
 
         H10104.Text = StrConv(H10104.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H10104.Text) = False Then
+        If Decimal.TryParse(H10104.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H10104.Text = 0
             If bSet = False Then
                 bSet = True
@@ -1406,7 +1406,7 @@ Public Class 基021F3画
         End If
 
         H10804.Text = StrConv(H10804.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H10804.Text) = False Then
+        If Decimal.TryParse(H10804.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H10804.Text = 0
             If bSet = False Then
                 bSet = True
@@ -1417,7 +1417,7 @@ Public Class 基021F3画
         End If
 
         H10904.Text = StrConv(H10904.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H10904.Text) = False Then
+        If Decimal.TryParse(H10904.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H10904.Text = 0
             If bSet = False Then
                 bSet = True
@@ -1428,7 +1428,7 @@ Public Class 基021F3画
         End If
 
         H11004.Text = StrConv(H11004.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H11004.Text) = False Then
+        If Decimal.TryParse(H11004.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H11004.Text = 0
             If bSet = False Then
                 bSet = True

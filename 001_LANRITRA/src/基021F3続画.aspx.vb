@@ -669,7 +669,7 @@ Public Class 基021F3続画
         H07101.Text = StrConv(H07101.Text, VbStrConv.Narrow, 0)
         ' Each box is first narrowed to half-width, so full-width "１２３" is tested as "123". A
         ' rejected value is replaced on screen by "0", so the user sees 0 where the bad entry was.
-        If IsNumeric(H07101.Text) = False Then
+        If Decimal.TryParse(H07101.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H07101.Text = 0
             If blnFlag = False Then
                 blnFlag = True
@@ -682,7 +682,7 @@ Public Class 基021F3続画
             H07101.Text = String.Format("{0:###,###,###,##0}", CDec(H07101.Text))
         End If
         H07801.Text = StrConv(H07801.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H07801.Text) = False Then
+        If Decimal.TryParse(H07801.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H07801.Text = 0
             If blnFlag = False Then
                 blnFlag = True
@@ -692,7 +692,7 @@ Public Class 基021F3続画
             H07801.Text = String.Format("{0:###,###,###,##0}", CDec(H07801.Text))
         End If
         H07901.Text = StrConv(H07901.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H07901.Text) = False Then
+        If Decimal.TryParse(H07901.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H07901.Text = 0
             If blnFlag = False Then
                 blnFlag = True
@@ -702,7 +702,7 @@ Public Class 基021F3続画
             H07901.Text = String.Format("{0:###,###,###,##0}", CDec(H07901.Text))
         End If
         H08001.Text = StrConv(H08001.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H08001.Text) = False Then
+        If Decimal.TryParse(H08001.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H08001.Text = 0
             If blnFlag = False Then
                 blnFlag = True
@@ -712,7 +712,7 @@ Public Class 基021F3続画
             H08001.Text = String.Format("{0:###,###,###,##0}", CDec(H08001.Text))
         End If
         H08101.Text = StrConv(H08101.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H08101.Text) = False Then
+        If Decimal.TryParse(H08101.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H08101.Text = 0
             If blnFlag = False Then
                 blnFlag = True
@@ -722,7 +722,7 @@ Public Class 基021F3続画
             H08101.Text = String.Format("{0:###,###,###,##0}", CDec(H08101.Text))
         End If
         H08801.Text = StrConv(H08801.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H08801.Text) = False Then
+        If Decimal.TryParse(H08801.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H08801.Text = 0
             If blnFlag = False Then
                 blnFlag = True
@@ -732,7 +732,7 @@ Public Class 基021F3続画
             H08801.Text = String.Format("{0:###,###,###,##0}", CDec(H08801.Text))
         End If
         H08901.Text = StrConv(H08901.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H08901.Text) = False Then
+        If Decimal.TryParse(H08901.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H08901.Text = 0
             If blnFlag = False Then
                 blnFlag = True
@@ -742,7 +742,7 @@ Public Class 基021F3続画
             H08901.Text = String.Format("{0:###,###,###,##0}", CDec(H08901.Text))
         End If
         H09001.Text = StrConv(H09001.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H09001.Text) = False Then
+        If Decimal.TryParse(H09001.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09001.Text = 0
             If blnFlag = False Then
                 blnFlag = True
@@ -752,7 +752,7 @@ Public Class 基021F3続画
             H09001.Text = String.Format("{0:###,###,###,##0}", CDec(H09001.Text))
         End If
         H09101.Text = StrConv(H09101.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H09101.Text) = False Then
+        If Decimal.TryParse(H09101.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09101.Text = 0
             If blnFlag = False Then
                 blnFlag = True
@@ -762,7 +762,7 @@ Public Class 基021F3続画
             H09101.Text = String.Format("{0:###,###,###,##0}", CDec(H09101.Text))
         End If
         H09801.Text = StrConv(H09801.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H09801.Text) = False Then
+        If Decimal.TryParse(H09801.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09801.Text = 0
             If blnFlag = False Then
                 blnFlag = True
@@ -772,7 +772,7 @@ Public Class 基021F3続画
             H09801.Text = String.Format("{0:###,###,###,##0}", CDec(H09801.Text))
         End If
         H09901.Text = StrConv(H09901.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H09901.Text) = False Then
+        If Decimal.TryParse(H09901.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09901.Text = 0
             If blnFlag = False Then
                 blnFlag = True
@@ -782,7 +782,7 @@ Public Class 基021F3続画
             H09901.Text = String.Format("{0:###,###,###,##0}", CDec(H09901.Text))
         End If
         H10001.Text = StrConv(H10001.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H10001.Text) = False Then
+        If Decimal.TryParse(H10001.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H10001.Text = 0
             If blnFlag = False Then
                 blnFlag = True
@@ -792,7 +792,7 @@ Public Class 基021F3続画
             H10001.Text = String.Format("{0:###,###,###,##0}", CDec(H10001.Text))
         End If
         H10101.Text = StrConv(H10101.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H10101.Text) = False Then
+        If Decimal.TryParse(H10101.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H10101.Text = 0
             If blnFlag = False Then
                 blnFlag = True
@@ -802,7 +802,7 @@ Public Class 基021F3続画
             H10101.Text = String.Format("{0:###,###,###,##0}", CDec(H10101.Text))
         End If
         H10801.Text = StrConv(H10801.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H10801.Text) = False Then
+        If Decimal.TryParse(H10801.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H10801.Text = 0
             If blnFlag = False Then
                 blnFlag = True
@@ -812,7 +812,7 @@ Public Class 基021F3続画
             H10801.Text = String.Format("{0:###,###,###,##0}", CDec(H10801.Text))
         End If
         H10901.Text = StrConv(H10901.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H10901.Text) = False Then
+        If Decimal.TryParse(H10901.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H10901.Text = 0
             If blnFlag = False Then
                 blnFlag = True
@@ -822,7 +822,7 @@ Public Class 基021F3続画
             H10901.Text = String.Format("{0:###,###,###,##0}", CDec(H10901.Text))
         End If
         H11001.Text = StrConv(H11001.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H11001.Text) = False Then
+        If Decimal.TryParse(H11001.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H11001.Text = 0
             If blnFlag = False Then
                 blnFlag = True
@@ -832,7 +832,7 @@ Public Class 基021F3続画
             H11001.Text = String.Format("{0:###,###,###,##0}", CDec(H11001.Text))
         End If
         H07102.Text = StrConv(H07102.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H07102.Text) = False Then
+        If Decimal.TryParse(H07102.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H07102.Text = 0
             If blnFlag = False Then
                 blnFlag = True
@@ -842,7 +842,7 @@ Public Class 基021F3続画
             H07102.Text = String.Format("{0:###,###,###,##0}", CDec(H07102.Text))
         End If
         H07802.Text = StrConv(H07802.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H07802.Text) = False Then
+        If Decimal.TryParse(H07802.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H07802.Text = 0
             If blnFlag = False Then
                 blnFlag = True
@@ -852,7 +852,7 @@ Public Class 基021F3続画
             H07802.Text = String.Format("{0:###,###,###,##0}", CDec(H07802.Text))
         End If
         H07902.Text = StrConv(H07902.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H07902.Text) = False Then
+        If Decimal.TryParse(H07902.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H07902.Text = 0
             If blnFlag = False Then
                 blnFlag = True
@@ -862,7 +862,7 @@ Public Class 基021F3続画
             H07902.Text = String.Format("{0:###,###,###,##0}", CDec(H07902.Text))
         End If
         H08002.Text = StrConv(H08002.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H08002.Text) = False Then
+        If Decimal.TryParse(H08002.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H08002.Text = 0
             If blnFlag = False Then
                 blnFlag = True
@@ -872,7 +872,7 @@ Public Class 基021F3続画
             H08002.Text = String.Format("{0:###,###,###,##0}", CDec(H08002.Text))
         End If
         H08102.Text = StrConv(H08102.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H08102.Text) = False Then
+        If Decimal.TryParse(H08102.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H08102.Text = 0
             If blnFlag = False Then
                 blnFlag = True
@@ -882,7 +882,7 @@ Public Class 基021F3続画
             H08102.Text = String.Format("{0:###,###,###,##0}", CDec(H08102.Text))
         End If
         H08802.Text = StrConv(H08802.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H08802.Text) = False Then
+        If Decimal.TryParse(H08802.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H08802.Text = 0
             If blnFlag = False Then
                 blnFlag = True
@@ -892,7 +892,7 @@ Public Class 基021F3続画
             H08802.Text = String.Format("{0:###,###,###,##0}", CDec(H08802.Text))
         End If
         H08902.Text = StrConv(H08902.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H08902.Text) = False Then
+        If Decimal.TryParse(H08902.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H08902.Text = 0
             If blnFlag = False Then
                 blnFlag = True
@@ -902,7 +902,7 @@ Public Class 基021F3続画
             H08902.Text = String.Format("{0:###,###,###,##0}", CDec(H08902.Text))
         End If
         H09002.Text = StrConv(H09002.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H09002.Text) = False Then
+        If Decimal.TryParse(H09002.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09002.Text = 0
             If blnFlag = False Then
                 blnFlag = True
@@ -912,7 +912,7 @@ Public Class 基021F3続画
             H09002.Text = String.Format("{0:###,###,###,##0}", CDec(H09002.Text))
         End If
         H09102.Text = StrConv(H09102.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H09102.Text) = False Then
+        If Decimal.TryParse(H09102.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09102.Text = 0
             If blnFlag = False Then
                 blnFlag = True
@@ -922,7 +922,7 @@ Public Class 基021F3続画
             H09102.Text = String.Format("{0:###,###,###,##0}", CDec(H09102.Text))
         End If
         H09802.Text = StrConv(H09802.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H09802.Text) = False Then
+        If Decimal.TryParse(H09802.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09802.Text = 0
             If blnFlag = False Then
                 blnFlag = True
@@ -932,7 +932,7 @@ Public Class 基021F3続画
             H09802.Text = String.Format("{0:###,###,###,##0}", CDec(H09802.Text))
         End If
         H09902.Text = StrConv(H09902.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H09902.Text) = False Then
+        If Decimal.TryParse(H09902.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09902.Text = 0
             If blnFlag = False Then
                 blnFlag = True
@@ -942,7 +942,7 @@ Public Class 基021F3続画
             H09902.Text = String.Format("{0:###,###,###,##0}", CDec(H09902.Text))
         End If
         H10002.Text = StrConv(H10002.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H10002.Text) = False Then
+        If Decimal.TryParse(H10002.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H10002.Text = 0
             If blnFlag = False Then
                 blnFlag = True
@@ -952,7 +952,7 @@ Public Class 基021F3続画
             H10002.Text = String.Format("{0:###,###,###,##0}", CDec(H10002.Text))
         End If
         H10102.Text = StrConv(H10102.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H10102.Text) = False Then
+        If Decimal.TryParse(H10102.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H10102.Text = 0
             If blnFlag = False Then
                 blnFlag = True
@@ -962,7 +962,7 @@ Public Class 基021F3続画
             H10102.Text = String.Format("{0:###,###,###,##0}", CDec(H10102.Text))
         End If
         H10802.Text = StrConv(H10802.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H10802.Text) = False Then
+        If Decimal.TryParse(H10802.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H10802.Text = 0
             If blnFlag = False Then
                 blnFlag = True
@@ -972,7 +972,7 @@ Public Class 基021F3続画
             H10802.Text = String.Format("{0:###,###,###,##0}", CDec(H10802.Text))
         End If
         H10902.Text = StrConv(H10902.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H10902.Text) = False Then
+        If Decimal.TryParse(H10902.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H10902.Text = 0
             If blnFlag = False Then
                 blnFlag = True
@@ -982,7 +982,7 @@ Public Class 基021F3続画
             H10902.Text = String.Format("{0:###,###,###,##0}", CDec(H10902.Text))
         End If
         H11002.Text = StrConv(H11002.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H11002.Text) = False Then
+        If Decimal.TryParse(H11002.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H11002.Text = 0
             If blnFlag = False Then
                 blnFlag = True
@@ -992,7 +992,7 @@ Public Class 基021F3続画
             H11002.Text = String.Format("{0:###,###,###,##0}", CDec(H11002.Text))
         End If
         H07103.Text = StrConv(H07103.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H07103.Text) = False Then
+        If Decimal.TryParse(H07103.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H07103.Text = 0
             If blnFlag = False Then
                 blnFlag = True
@@ -1002,7 +1002,7 @@ Public Class 基021F3続画
             H07103.Text = String.Format("{0:###,###,###,##0}", CDec(H07103.Text))
         End If
         H07803.Text = StrConv(H07803.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H07803.Text) = False Then
+        If Decimal.TryParse(H07803.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H07803.Text = 0
             If blnFlag = False Then
                 blnFlag = True
@@ -1012,7 +1012,7 @@ Public Class 基021F3続画
             H07803.Text = String.Format("{0:###,###,###,##0}", CDec(H07803.Text))
         End If
         H07903.Text = StrConv(H07903.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H07903.Text) = False Then
+        If Decimal.TryParse(H07903.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H07903.Text = 0
             If blnFlag = False Then
                 blnFlag = True
@@ -1022,7 +1022,7 @@ Public Class 基021F3続画
             H07903.Text = String.Format("{0:###,###,###,##0}", CDec(H07903.Text))
         End If
         H08003.Text = StrConv(H08003.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H08003.Text) = False Then
+        If Decimal.TryParse(H08003.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H08003.Text = 0
             If blnFlag = False Then
                 blnFlag = True
@@ -1032,7 +1032,7 @@ Public Class 基021F3続画
             H08003.Text = String.Format("{0:###,###,###,##0}", CDec(H08003.Text))
         End If
         H08103.Text = StrConv(H08103.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H08103.Text) = False Then
+        If Decimal.TryParse(H08103.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H08103.Text = 0
             If blnFlag = False Then
                 blnFlag = True
@@ -1042,7 +1042,7 @@ Public Class 基021F3続画
             H08103.Text = String.Format("{0:###,###,###,##0}", CDec(H08103.Text))
         End If
         H08803.Text = StrConv(H08803.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H08803.Text) = False Then
+        If Decimal.TryParse(H08803.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H08803.Text = 0
             If blnFlag = False Then
                 blnFlag = True
@@ -1052,7 +1052,7 @@ Public Class 基021F3続画
             H08803.Text = String.Format("{0:###,###,###,##0}", CDec(H08803.Text))
         End If
         H08903.Text = StrConv(H08903.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H08903.Text) = False Then
+        If Decimal.TryParse(H08903.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H08903.Text = 0
             If blnFlag = False Then
                 blnFlag = True
@@ -1062,7 +1062,7 @@ Public Class 基021F3続画
             H08903.Text = String.Format("{0:###,###,###,##0}", CDec(H08903.Text))
         End If
         H09003.Text = StrConv(H09003.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H09003.Text) = False Then
+        If Decimal.TryParse(H09003.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09003.Text = 0
             If blnFlag = False Then
                 blnFlag = True
@@ -1072,7 +1072,7 @@ Public Class 基021F3続画
             H09003.Text = String.Format("{0:###,###,###,##0}", CDec(H09003.Text))
         End If
         H09103.Text = StrConv(H09103.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H09103.Text) = False Then
+        If Decimal.TryParse(H09103.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09103.Text = 0
             If blnFlag = False Then
                 blnFlag = True
@@ -1082,7 +1082,7 @@ Public Class 基021F3続画
             H09103.Text = String.Format("{0:###,###,###,##0}", CDec(H09103.Text))
         End If
         H09803.Text = StrConv(H09803.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H09803.Text) = False Then
+        If Decimal.TryParse(H09803.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09803.Text = 0
             If blnFlag = False Then
                 blnFlag = True
@@ -1092,7 +1092,7 @@ Public Class 基021F3続画
             H09803.Text = String.Format("{0:###,###,###,##0}", CDec(H09803.Text))
         End If
         H09903.Text = StrConv(H09903.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H09903.Text) = False Then
+        If Decimal.TryParse(H09903.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09903.Text = 0
             If blnFlag = False Then
                 blnFlag = True
@@ -1102,7 +1102,7 @@ Public Class 基021F3続画
             H09903.Text = String.Format("{0:###,###,###,##0}", CDec(H09903.Text))
         End If
         H10003.Text = StrConv(H10003.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H10003.Text) = False Then
+        If Decimal.TryParse(H10003.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H10003.Text = 0
             If blnFlag = False Then
                 blnFlag = True
@@ -1112,7 +1112,7 @@ Public Class 基021F3続画
             H10003.Text = String.Format("{0:###,###,###,##0}", CDec(H10003.Text))
         End If
         H10103.Text = StrConv(H10103.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H10103.Text) = False Then
+        If Decimal.TryParse(H10103.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H10103.Text = 0
             If blnFlag = False Then
                 blnFlag = True
@@ -1122,7 +1122,7 @@ Public Class 基021F3続画
             H10103.Text = String.Format("{0:###,###,###,##0}", CDec(H10103.Text))
         End If
         H10803.Text = StrConv(H10803.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H10803.Text) = False Then
+        If Decimal.TryParse(H10803.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H10803.Text = 0
             If blnFlag = False Then
                 blnFlag = True
@@ -1132,7 +1132,7 @@ Public Class 基021F3続画
             H10803.Text = String.Format("{0:###,###,###,##0}", CDec(H10803.Text))
         End If
         H10903.Text = StrConv(H10903.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H10903.Text) = False Then
+        If Decimal.TryParse(H10903.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H10903.Text = 0
             If blnFlag = False Then
                 blnFlag = True
@@ -1142,7 +1142,7 @@ Public Class 基021F3続画
             H10903.Text = String.Format("{0:###,###,###,##0}", CDec(H10903.Text))
         End If
         H11003.Text = StrConv(H11003.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H11003.Text) = False Then
+        If Decimal.TryParse(H11003.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H11003.Text = 0
             If blnFlag = False Then
                 blnFlag = True
@@ -1152,7 +1152,7 @@ Public Class 基021F3続画
             H11003.Text = String.Format("{0:###,###,###,##0}", CDec(H11003.Text))
         End If
         H07104.Text = StrConv(H07104.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H07104.Text) = False Then
+        If Decimal.TryParse(H07104.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H07104.Text = 0
             If blnFlag = False Then
                 blnFlag = True
@@ -1162,7 +1162,7 @@ Public Class 基021F3続画
             H07104.Text = String.Format("{0:###,###,###,##0}", CDec(H07104.Text))
         End If
         H07804.Text = StrConv(H07804.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H07804.Text) = False Then
+        If Decimal.TryParse(H07804.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H07804.Text = 0
             If blnFlag = False Then
                 blnFlag = True
@@ -1172,7 +1172,7 @@ Public Class 基021F3続画
             H07804.Text = String.Format("{0:###,###,###,##0}", CDec(H07804.Text))
         End If
         H07904.Text = StrConv(H07904.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H07904.Text) = False Then
+        If Decimal.TryParse(H07904.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H07904.Text = 0
             If blnFlag = False Then
                 blnFlag = True
@@ -1182,7 +1182,7 @@ Public Class 基021F3続画
             H07904.Text = String.Format("{0:###,###,###,##0}", CDec(H07904.Text))
         End If
         H08004.Text = StrConv(H08004.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H08004.Text) = False Then
+        If Decimal.TryParse(H08004.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H08004.Text = 0
             If blnFlag = False Then
                 blnFlag = True
@@ -1192,7 +1192,7 @@ Public Class 基021F3続画
             H08004.Text = String.Format("{0:###,###,###,##0}", CDec(H08004.Text))
         End If
         H08104.Text = StrConv(H08104.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H08104.Text) = False Then
+        If Decimal.TryParse(H08104.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H08104.Text = 0
             If blnFlag = False Then
                 blnFlag = True
@@ -1202,7 +1202,7 @@ Public Class 基021F3続画
             H08104.Text = String.Format("{0:###,###,###,##0}", CDec(H08104.Text))
         End If
         H08804.Text = StrConv(H08804.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H08804.Text) = False Then
+        If Decimal.TryParse(H08804.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H08804.Text = 0
             If blnFlag = False Then
                 blnFlag = True
@@ -1212,7 +1212,7 @@ Public Class 基021F3続画
             H08804.Text = String.Format("{0:###,###,###,##0}", CDec(H08804.Text))
         End If
         H08904.Text = StrConv(H08904.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H08904.Text) = False Then
+        If Decimal.TryParse(H08904.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H08904.Text = 0
             If blnFlag = False Then
                 blnFlag = True
@@ -1222,7 +1222,7 @@ Public Class 基021F3続画
             H08904.Text = String.Format("{0:###,###,###,##0}", CDec(H08904.Text))
         End If
         H09004.Text = StrConv(H09004.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H09004.Text) = False Then
+        If Decimal.TryParse(H09004.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09004.Text = 0
             If blnFlag = False Then
                 blnFlag = True
@@ -1232,7 +1232,7 @@ Public Class 基021F3続画
             H09004.Text = String.Format("{0:###,###,###,##0}", CDec(H09004.Text))
         End If
         H09104.Text = StrConv(H09104.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H09104.Text) = False Then
+        If Decimal.TryParse(H09104.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09104.Text = 0
             If blnFlag = False Then
                 blnFlag = True
@@ -1242,7 +1242,7 @@ Public Class 基021F3続画
             H09104.Text = String.Format("{0:###,###,###,##0}", CDec(H09104.Text))
         End If
         H09804.Text = StrConv(H09804.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H09804.Text) = False Then
+        If Decimal.TryParse(H09804.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09804.Text = 0
             If blnFlag = False Then
                 blnFlag = True
@@ -1252,7 +1252,7 @@ Public Class 基021F3続画
             H09804.Text = String.Format("{0:###,###,###,##0}", CDec(H09804.Text))
         End If
         H09904.Text = StrConv(H09904.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H09904.Text) = False Then
+        If Decimal.TryParse(H09904.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09904.Text = 0
             If blnFlag = False Then
                 blnFlag = True
@@ -1262,7 +1262,7 @@ Public Class 基021F3続画
             H09904.Text = String.Format("{0:###,###,###,##0}", CDec(H09904.Text))
         End If
         H10004.Text = StrConv(H10004.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H10004.Text) = False Then
+        If Decimal.TryParse(H10004.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H10004.Text = 0
             If blnFlag = False Then
                 blnFlag = True
@@ -1272,7 +1272,7 @@ Public Class 基021F3続画
             H10004.Text = String.Format("{0:###,###,###,##0}", CDec(H10004.Text))
         End If
         H10104.Text = StrConv(H10104.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H10104.Text) = False Then
+        If Decimal.TryParse(H10104.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H10104.Text = 0
             If blnFlag = False Then
                 blnFlag = True
@@ -1282,7 +1282,7 @@ Public Class 基021F3続画
             H10104.Text = String.Format("{0:###,###,###,##0}", CDec(H10104.Text))
         End If
         H10804.Text = StrConv(H10804.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H10804.Text) = False Then
+        If Decimal.TryParse(H10804.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H10804.Text = 0
             If blnFlag = False Then
                 blnFlag = True
@@ -1292,7 +1292,7 @@ Public Class 基021F3続画
             H10804.Text = String.Format("{0:###,###,###,##0}", CDec(H10804.Text))
         End If
         H10904.Text = StrConv(H10904.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H10904.Text) = False Then
+        If Decimal.TryParse(H10904.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H10904.Text = 0
             If blnFlag = False Then
                 blnFlag = True
@@ -1302,7 +1302,7 @@ Public Class 基021F3続画
             H10904.Text = String.Format("{0:###,###,###,##0}", CDec(H10904.Text))
         End If
         H11004.Text = StrConv(H11004.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H11004.Text) = False Then
+        If Decimal.TryParse(H11004.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H11004.Text = 0
             If blnFlag = False Then
                 blnFlag = True

@@ -27,8 +27,8 @@ Partial Public Class 基021画
         ' reach Decimal.Parse as half-width characters. The narrowed text is written back, so the
         ' box shows the half-width form even when the check fails.
         H013.Text = StrConv(H013.Text, VbStrConv.Narrow, 0)
-        If Not IsNumeric(H013.Text) Then
-            ' The integer 0 is stored as the text "0". An empty entry also fails IsNumeric, so a
+        If Not Decimal.TryParse(H013.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
+            ' The integer 0 is stored as the text "0". An empty entry also fails Decimal.TryParse, so a
             ' blank field counts as an error and comes back as 0. Whatever was typed is lost.
             H013.Text = 0
             ' Only the first failing field takes the focus. Later failures are still reset to 0
@@ -49,7 +49,7 @@ Partial Public Class 基021画
         End If
 
         H014.Text = StrConv(H014.Text, VbStrConv.Narrow, 0)
-        If Not IsNumeric(H014.Text) Then
+        If Not Decimal.TryParse(H014.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H014.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -60,7 +60,7 @@ Partial Public Class 基021画
         End If
 
         H015.Text = StrConv(H015.Text, VbStrConv.Narrow, 0)
-        If Not IsNumeric(H015.Text) Then
+        If Not Decimal.TryParse(H015.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H015.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -73,7 +73,7 @@ Partial Public Class 基021画
         ' These blocks are not in the numeric order of the names. H013 to H015 are checked before
         ' H011 and H012, so a failing H013 takes the focus ahead of a failing H011.
         H011.Text = StrConv(H011.Text, VbStrConv.Narrow, 0)
-        If Not IsNumeric(H011.Text) Then
+        If Not Decimal.TryParse(H011.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H011.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -84,7 +84,7 @@ Partial Public Class 基021画
         End If
 
         H012.Text = StrConv(H012.Text, VbStrConv.Narrow, 0)
-        If Not IsNumeric(H012.Text) Then
+        If Not Decimal.TryParse(H012.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H012.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -95,7 +95,7 @@ Partial Public Class 基021画
         End If
 
         H013A.Text = StrConv(H013A.Text, VbStrConv.Narrow, 0)
-        If Not IsNumeric(H013A.Text) Then
+        If Not Decimal.TryParse(H013A.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H013A.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -106,7 +106,7 @@ Partial Public Class 基021画
         End If
 
         H014A.Text = StrConv(H014A.Text, VbStrConv.Narrow, 0)
-        If Not IsNumeric(H014A.Text) Then
+        If Not Decimal.TryParse(H014A.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H014A.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -117,7 +117,7 @@ Partial Public Class 基021画
         End If
 
         H015A.Text = StrConv(H015A.Text, VbStrConv.Narrow, 0)
-        If Not IsNumeric(H015A.Text) Then
+        If Not Decimal.TryParse(H015A.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H015A.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -128,7 +128,7 @@ Partial Public Class 基021画
         End If
 
         H017.Text = StrConv(H017.Text, VbStrConv.Narrow, 0)
-        If Not IsNumeric(H017.Text) Then
+        If Not Decimal.TryParse(H017.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H017.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -139,7 +139,7 @@ Partial Public Class 基021画
         End If
 
         H018.Text = StrConv(H018.Text, VbStrConv.Narrow, 0)
-        If Not IsNumeric(H018.Text) Then
+        If Not Decimal.TryParse(H018.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H018.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -150,7 +150,7 @@ Partial Public Class 基021画
         End If
 
         H019.Text = StrConv(H019.Text, VbStrConv.Narrow, 0)
-        If Not IsNumeric(H019.Text) Then
+        If Not Decimal.TryParse(H019.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H019.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -161,7 +161,7 @@ Partial Public Class 基021画
         End If
 
         H013B.Text = StrConv(H013B.Text, VbStrConv.Narrow, 0)
-        If Not IsNumeric(H013B.Text) Then
+        If Not Decimal.TryParse(H013B.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H013B.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -172,7 +172,7 @@ Partial Public Class 基021画
         End If
 
         H014B.Text = StrConv(H014B.Text, VbStrConv.Narrow, 0)
-        If Not IsNumeric(H014B.Text) Then
+        If Not Decimal.TryParse(H014B.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H014B.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -183,7 +183,7 @@ Partial Public Class 基021画
         End If
 
         H015B.Text = StrConv(H015B.Text, VbStrConv.Narrow, 0)
-        If Not IsNumeric(H015B.Text) Then
+        If Not Decimal.TryParse(H015B.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H015B.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -196,7 +196,7 @@ Partial Public Class 基021画
         ' H041 is the only field with a range rule and the only one shown without group
         ' separators.
         H041.Text = StrConv(H041.Text, VbStrConv.Narrow, 0)
-        If Not IsNumeric(H041.Text) Then
+        If Not Decimal.TryParse(H041.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H041.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -221,7 +221,7 @@ Partial Public Class 基021画
         End If
 
         H023.Text = StrConv(H023.Text, VbStrConv.Narrow, 0)
-        If Not IsNumeric(H023.Text) Then
+        If Not Decimal.TryParse(H023.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H023.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -232,7 +232,7 @@ Partial Public Class 基021画
         End If
 
         H024.Text = StrConv(H024.Text, VbStrConv.Narrow, 0)
-        If Not IsNumeric(H024.Text) Then
+        If Not Decimal.TryParse(H024.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H024.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -242,7 +242,7 @@ Partial Public Class 基021画
             H024.Text = String.Format("{0:#,###,###,##0}", CDec(H024.Text))
         End If
         H025.Text = StrConv(H025.Text, VbStrConv.Narrow, 0)
-        If Not IsNumeric(H025.Text) Then
+        If Not Decimal.TryParse(H025.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H025.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -254,7 +254,7 @@ Partial Public Class 基021画
 
 
         H023A.Text = StrConv(H023A.Text, VbStrConv.Narrow, 0)
-        If Not IsNumeric(H023A.Text) Then
+        If Not Decimal.TryParse(H023A.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H023A.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -264,7 +264,7 @@ Partial Public Class 基021画
             H023A.Text = String.Format("{0:#,###,###,##0}", CDec(H023A.Text))
         End If
         H024A.Text = StrConv(H024A.Text, VbStrConv.Narrow, 0)
-        If Not IsNumeric(H024A.Text) Then
+        If Not Decimal.TryParse(H024A.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H024A.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -274,7 +274,7 @@ Partial Public Class 基021画
             H024A.Text = String.Format("{0:#,###,###,##0}", CDec(H024A.Text))
         End If
         H025A.Text = StrConv(H025A.Text, VbStrConv.Narrow, 0)
-        If Not IsNumeric(H025A.Text) Then
+        If Not Decimal.TryParse(H025A.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H025A.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -286,7 +286,7 @@ Partial Public Class 基021画
 
 
         H027.Text = StrConv(H027.Text, VbStrConv.Narrow, 0)
-        If Not IsNumeric(H027.Text) Then
+        If Not Decimal.TryParse(H027.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H027.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -297,7 +297,7 @@ Partial Public Class 基021画
         End If
 
         H028.Text = StrConv(H028.Text, VbStrConv.Narrow, 0)
-        If Not IsNumeric(H028.Text) Then
+        If Not Decimal.TryParse(H028.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H028.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -307,7 +307,7 @@ Partial Public Class 基021画
             H028.Text = String.Format("{0:#,###,###,##0}", CDec(H028.Text))
         End If
         H029.Text = StrConv(H029.Text, VbStrConv.Narrow, 0)
-        If Not IsNumeric(H029.Text) Then
+        If Not Decimal.TryParse(H029.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H029.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -318,7 +318,7 @@ Partial Public Class 基021画
         End If
 
         H023B.Text = StrConv(H023B.Text, VbStrConv.Narrow, 0)
-        If Not IsNumeric(H023B.Text) Then
+        If Not Decimal.TryParse(H023B.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H023B.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -328,7 +328,7 @@ Partial Public Class 基021画
             H023B.Text = String.Format("{0:#,###,###,##0}", CDec(H023B.Text))
         End If
         H024B.Text = StrConv(H024B.Text, VbStrConv.Narrow, 0)
-        If Not IsNumeric(H024B.Text) Then
+        If Not Decimal.TryParse(H024B.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H024B.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -338,7 +338,7 @@ Partial Public Class 基021画
             H024B.Text = String.Format("{0:#,###,###,##0}", CDec(H024B.Text))
         End If
         H025B.Text = StrConv(H025B.Text, VbStrConv.Narrow, 0)
-        If Not IsNumeric(H025B.Text) Then
+        If Not Decimal.TryParse(H025B.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H025B.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -349,7 +349,7 @@ Partial Public Class 基021画
         End If
 
         H056.Text = StrConv(H056.Text, VbStrConv.Narrow, 0)
-        If Not IsNumeric(H056.Text) Then
+        If Not Decimal.TryParse(H056.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H056.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -361,7 +361,7 @@ Partial Public Class 基021画
             H056.Text = String.Format("{0:###,###,###,##0}", CDec(H056.Text))
         End If
         H057.Text = StrConv(H057.Text, VbStrConv.Narrow, 0)
-        If Not IsNumeric(H057.Text) Then
+        If Not Decimal.TryParse(H057.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H057.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -371,7 +371,7 @@ Partial Public Class 基021画
             H057.Text = String.Format("{0:###,###,###,##0}", CDec(H057.Text))
         End If
         H058.Text = StrConv(H058.Text, VbStrConv.Narrow, 0)
-        If Not IsNumeric(H058.Text) Then
+        If Not Decimal.TryParse(H058.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H058.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -381,7 +381,7 @@ Partial Public Class 基021画
             H058.Text = String.Format("{0:###,###,###,##0}", CDec(H058.Text))
         End If
         H059.Text = StrConv(H059.Text, VbStrConv.Narrow, 0)
-        If Not IsNumeric(H059.Text) Then
+        If Not Decimal.TryParse(H059.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H059.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -391,7 +391,7 @@ Partial Public Class 基021画
             H059.Text = String.Format("{0:###,###,###,##0}", CDec(H059.Text))
         End If
         H060.Text = StrConv(H060.Text, VbStrConv.Narrow, 0)
-        If Not IsNumeric(H060.Text) Then
+        If Not Decimal.TryParse(H060.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H060.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -402,7 +402,7 @@ Partial Public Class 基021画
         End If
 
         H071.Text = StrConv(H071.Text, VbStrConv.Narrow, 0)
-        If Not IsNumeric(H071.Text) Then
+        If Not Decimal.TryParse(H071.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H071.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -413,7 +413,7 @@ Partial Public Class 基021画
         End If
 
         H078.Text = StrConv(H078.Text, VbStrConv.Narrow, 0)
-        If Not IsNumeric(H078.Text) Then
+        If Not Decimal.TryParse(H078.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H078.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -423,7 +423,7 @@ Partial Public Class 基021画
             H078.Text = String.Format("{0:###,###,###,##0}", CDec(H078.Text))
         End If
         H079.Text = StrConv(H079.Text, VbStrConv.Narrow, 0)
-        If Not IsNumeric(H079.Text) Then
+        If Not Decimal.TryParse(H079.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H079.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -433,7 +433,7 @@ Partial Public Class 基021画
             H079.Text = String.Format("{0:###,###,###,##0}", CDec(H079.Text))
         End If
         H080.Text = StrConv(H080.Text, VbStrConv.Narrow, 0)
-        If Not IsNumeric(H080.Text) Then
+        If Not Decimal.TryParse(H080.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H080.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -443,7 +443,7 @@ Partial Public Class 基021画
             H080.Text = String.Format("{0:###,###,###,##0}", CDec(H080.Text))
         End If
         H081.Text = StrConv(H081.Text, VbStrConv.Narrow, 0)
-        If Not IsNumeric(H081.Text) Then
+        If Not Decimal.TryParse(H081.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H081.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -454,7 +454,7 @@ Partial Public Class 基021画
         End If
 
         H088.Text = StrConv(H088.Text, VbStrConv.Narrow, 0)
-        If Not IsNumeric(H088.Text) Then
+        If Not Decimal.TryParse(H088.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H088.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -464,7 +464,7 @@ Partial Public Class 基021画
             H088.Text = String.Format("{0:###,###,###,##0}", CDec(H088.Text))
         End If
         H089.Text = StrConv(H089.Text, VbStrConv.Narrow, 0)
-        If Not IsNumeric(H089.Text) Then
+        If Not Decimal.TryParse(H089.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H089.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -474,7 +474,7 @@ Partial Public Class 基021画
             H089.Text = String.Format("{0:###,###,###,##0}", CDec(H089.Text))
         End If
         H090.Text = StrConv(H090.Text, VbStrConv.Narrow, 0)
-        If Not IsNumeric(H090.Text) Then
+        If Not Decimal.TryParse(H090.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H090.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -485,7 +485,7 @@ Partial Public Class 基021画
         End If
 
         H081A.Text = StrConv(H081A.Text, VbStrConv.Narrow, 0)
-        If Not IsNumeric(H081A.Text) Then
+        If Not Decimal.TryParse(H081A.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H081A.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -495,7 +495,7 @@ Partial Public Class 基021画
             H081A.Text = String.Format("{0:###,###,###,##0}", CDec(H081A.Text))
         End If
         H088A.Text = StrConv(H088A.Text, VbStrConv.Narrow, 0)
-        If Not IsNumeric(H088A.Text) Then
+        If Not Decimal.TryParse(H088A.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H088A.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -505,7 +505,7 @@ Partial Public Class 基021画
             H088A.Text = String.Format("{0:###,###,###,##0}", CDec(H088A.Text))
         End If
         H089A.Text = StrConv(H089A.Text, VbStrConv.Narrow, 0)
-        If Not IsNumeric(H089A.Text) Then
+        If Not Decimal.TryParse(H089A.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H089A.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -515,7 +515,7 @@ Partial Public Class 基021画
             H089A.Text = String.Format("{0:###,###,###,##0}", CDec(H089A.Text))
         End If
         H090A.Text = StrConv(H090A.Text, VbStrConv.Narrow, 0)
-        If Not IsNumeric(H090A.Text) Then
+        If Not Decimal.TryParse(H090A.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H090A.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -526,7 +526,7 @@ Partial Public Class 基021画
         End If
 
         H081B.Text = StrConv(H081B.Text, VbStrConv.Narrow, 0)
-        If Not IsNumeric(H081B.Text) Then
+        If Not Decimal.TryParse(H081B.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H081B.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -536,7 +536,7 @@ Partial Public Class 基021画
             H081B.Text = String.Format("{0:###,###,###,##0}", CDec(H081B.Text))
         End If
         H088B.Text = StrConv(H088B.Text, VbStrConv.Narrow, 0)
-        If Not IsNumeric(H088B.Text) Then
+        If Not Decimal.TryParse(H088B.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H088B.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -546,7 +546,7 @@ Partial Public Class 基021画
             H088B.Text = String.Format("{0:###,###,###,##0}", CDec(H088B.Text))
         End If
         H089B.Text = StrConv(H089B.Text, VbStrConv.Narrow, 0)
-        If Not IsNumeric(H089B.Text) Then
+        If Not Decimal.TryParse(H089B.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H089B.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -556,7 +556,7 @@ Partial Public Class 基021画
             H089B.Text = String.Format("{0:###,###,###,##0}", CDec(H089B.Text))
         End If
         H090B.Text = StrConv(H090B.Text, VbStrConv.Narrow, 0)
-        If Not IsNumeric(H090B.Text) Then
+        If Not Decimal.TryParse(H090B.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H090B.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -566,7 +566,7 @@ Partial Public Class 基021画
             H090B.Text = String.Format("{0:###,###,###,##0}", CDec(H090B.Text))
         End If
         H091.Text = StrConv(H091.Text, VbStrConv.Narrow, 0)
-        If Not IsNumeric(H091.Text) Then
+        If Not Decimal.TryParse(H091.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H091.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -576,7 +576,7 @@ Partial Public Class 基021画
             H091.Text = String.Format("{0:###,###,###,##0}", CDec(H091.Text))
         End If
         H092.Text = StrConv(H092.Text, VbStrConv.Narrow, 0)
-        If Not IsNumeric(H092.Text) Then
+        If Not Decimal.TryParse(H092.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H092.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -586,7 +586,7 @@ Partial Public Class 基021画
             H092.Text = String.Format("{0:###,###,###,##0}", CDec(H092.Text))
         End If
         H092A.Text = StrConv(H092A.Text, VbStrConv.Narrow, 0)
-        If Not IsNumeric(H092A.Text) Then
+        If Not Decimal.TryParse(H092A.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H092A.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -596,7 +596,7 @@ Partial Public Class 基021画
             H092A.Text = String.Format("{0:###,###,###,##0}", CDec(H092A.Text))
         End If
         H092B.Text = StrConv(H092B.Text, VbStrConv.Narrow, 0)
-        If Not IsNumeric(H092B.Text) Then
+        If Not Decimal.TryParse(H092B.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H092B.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -607,7 +607,7 @@ Partial Public Class 基021画
         End If
 
         H094.Text = StrConv(H094.Text, VbStrConv.Narrow, 0)
-        If Not IsNumeric(H094.Text) Then
+        If Not Decimal.TryParse(H094.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H094.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -617,7 +617,7 @@ Partial Public Class 基021画
             H094.Text = String.Format("{0:###,###,###,##0}", CDec(H094.Text))
         End If
         H095.Text = StrConv(H095.Text, VbStrConv.Narrow, 0)
-        If Not IsNumeric(H095.Text) Then
+        If Not Decimal.TryParse(H095.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H095.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -627,7 +627,7 @@ Partial Public Class 基021画
             H095.Text = String.Format("{0:###,###,###,##0}", CDec(H095.Text))
         End If
         H095A.Text = StrConv(H095A.Text, VbStrConv.Narrow, 0)
-        If Not IsNumeric(H095A.Text) Then
+        If Not Decimal.TryParse(H095A.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H095A.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -637,7 +637,7 @@ Partial Public Class 基021画
             H095A.Text = String.Format("{0:###,###,###,##0}", CDec(H095A.Text))
         End If
         H095B.Text = StrConv(H095B.Text, VbStrConv.Narrow, 0)
-        If Not IsNumeric(H095B.Text) Then
+        If Not Decimal.TryParse(H095B.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H095B.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -648,7 +648,7 @@ Partial Public Class 基021画
         End If
 
         H097.Text = StrConv(H097.Text, VbStrConv.Narrow, 0)
-        If Not IsNumeric(H097.Text) Then
+        If Not Decimal.TryParse(H097.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H097.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -658,7 +658,7 @@ Partial Public Class 基021画
             H097.Text = String.Format("{0:###,###,###,##0}", CDec(H097.Text))
         End If
         H098.Text = StrConv(H098.Text, VbStrConv.Narrow, 0)
-        If Not IsNumeric(H098.Text) Then
+        If Not Decimal.TryParse(H098.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H098.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -668,7 +668,7 @@ Partial Public Class 基021画
             H098.Text = String.Format("{0:###,###,###,##0}", CDec(H098.Text))
         End If
         H098A.Text = StrConv(H098A.Text, VbStrConv.Narrow, 0)
-        If Not IsNumeric(H098A.Text) Then
+        If Not Decimal.TryParse(H098A.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H098A.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -678,7 +678,7 @@ Partial Public Class 基021画
             H098A.Text = String.Format("{0:###,###,###,##0}", CDec(H098A.Text))
         End If
         H098B.Text = StrConv(H098B.Text, VbStrConv.Narrow, 0)
-        If Not IsNumeric(H098B.Text) Then
+        If Not Decimal.TryParse(H098B.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H098B.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -688,7 +688,7 @@ Partial Public Class 基021画
             H098B.Text = String.Format("{0:###,###,###,##0}", CDec(H098B.Text))
         End If
         H111.Text = StrConv(H111.Text, VbStrConv.Narrow, 0)
-        If Not IsNumeric(H111.Text) Then
+        If Not Decimal.TryParse(H111.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H111.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -698,7 +698,7 @@ Partial Public Class 基021画
             H111.Text = String.Format("{0:###,###,###,##0}", CDec(H111.Text))
         End If
         H112.Text = StrConv(H112.Text, VbStrConv.Narrow, 0)
-        If Not IsNumeric(H112.Text) Then
+        If Not Decimal.TryParse(H112.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H112.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -708,7 +708,7 @@ Partial Public Class 基021画
             H112.Text = String.Format("{0:###,###,###,##0}", CDec(H112.Text))
         End If
         H112A.Text = StrConv(H112A.Text, VbStrConv.Narrow, 0)
-        If Not IsNumeric(H112A.Text) Then
+        If Not Decimal.TryParse(H112A.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H112A.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -718,7 +718,7 @@ Partial Public Class 基021画
             H112A.Text = String.Format("{0:###,###,###,##0}", CDec(H112A.Text))
         End If
         H112B.Text = StrConv(H112B.Text, VbStrConv.Narrow, 0)
-        If Not IsNumeric(H112B.Text) Then
+        If Not Decimal.TryParse(H112B.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H112B.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -729,7 +729,7 @@ Partial Public Class 基021画
         End If
 
         H114.Text = StrConv(H114.Text, VbStrConv.Narrow, 0)
-        If Not IsNumeric(H114.Text) Then
+        If Not Decimal.TryParse(H114.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H114.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -739,7 +739,7 @@ Partial Public Class 基021画
             H114.Text = String.Format("{0:###,###,###,##0}", CDec(H114.Text))
         End If
         H115.Text = StrConv(H115.Text, VbStrConv.Narrow, 0)
-        If Not IsNumeric(H115.Text) Then
+        If Not Decimal.TryParse(H115.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H115.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -749,7 +749,7 @@ Partial Public Class 基021画
             H115.Text = String.Format("{0:###,###,###,##0}", CDec(H115.Text))
         End If
         H115A.Text = StrConv(H115A.Text, VbStrConv.Narrow, 0)
-        If Not IsNumeric(H115A.Text) Then
+        If Not Decimal.TryParse(H115A.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H115A.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -759,7 +759,7 @@ Partial Public Class 基021画
             H115A.Text = String.Format("{0:###,###,###,##0}", CDec(H115A.Text))
         End If
         H115B.Text = StrConv(H115B.Text, VbStrConv.Narrow, 0)
-        If Not IsNumeric(H115B.Text) Then
+        If Not Decimal.TryParse(H115B.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H115B.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -770,7 +770,7 @@ Partial Public Class 基021画
         End If
 
         H117.Text = StrConv(H117.Text, VbStrConv.Narrow, 0)
-        If Not IsNumeric(H117.Text) Then
+        If Not Decimal.TryParse(H117.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H117.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -780,7 +780,7 @@ Partial Public Class 基021画
             H117.Text = String.Format("{0:###,###,###,##0}", CDec(H117.Text))
         End If
         H118.Text = StrConv(H118.Text, VbStrConv.Narrow, 0)
-        If Not IsNumeric(H118.Text) Then
+        If Not Decimal.TryParse(H118.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H118.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -790,7 +790,7 @@ Partial Public Class 基021画
             H118.Text = String.Format("{0:###,###,###,##0}", CDec(H118.Text))
         End If
         H118A.Text = StrConv(H118A.Text, VbStrConv.Narrow, 0)
-        If Not IsNumeric(H118A.Text) Then
+        If Not Decimal.TryParse(H118A.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H118A.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True
@@ -800,7 +800,7 @@ Partial Public Class 基021画
             H118A.Text = String.Format("{0:###,###,###,##0}", CDec(H118A.Text))
         End If
         H118B.Text = StrConv(H118B.Text, VbStrConv.Narrow, 0)
-        If Not IsNumeric(H118B.Text) Then
+        If Not Decimal.TryParse(H118B.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H118B.Text = 0
             If ErrFlg = False Then
                 ErrFlg = True

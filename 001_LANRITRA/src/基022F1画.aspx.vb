@@ -11,7 +11,7 @@ Partial Public Class 基022F1画
     Private Function Gamen_Check() As Boolean
         ' Checks every amount field on the page and normalises it in place. There are 27 item
         ' codes, each in four sets (suffixes 01 to 04), so 108 fields in all. Each field is
-        ' narrowed to half-width and tested with IsNumeric. A numeric field is rewritten in its
+        ' narrowed to half-width and tested with Decimal.TryParse. A numeric field is rewritten in its
         ' display format; a failing one is reset to "0". Returns False if any field failed, after
         ' warning the user and focusing the first failing field.
         Dim ret As Boolean
@@ -30,10 +30,10 @@ Partial Public Class 基022F1画
         ' The test runs on the text just narrowed to half-width, so the test and Decimal.Parse
         ' below both see the converted characters. The narrowed text is written back to the field
         ' before the test, so the conversion stays even when the value then fails and is replaced.
-        If IsNumeric(H01301.Text) = False Then
+        If Decimal.TryParse(H01301.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             ' Assigning the integer 0 to Text stores the string "0". The text the user typed is
             ' thrown away, not kept for correction, and the field shows 0 when it gets focus.
-            ' IsNumeric is False for an empty string, so a blank field is also reset to "0" and
+            ' Decimal.TryParse is False for an empty string, so a blank field is also reset to "0" and
             ' counts as an error.
             H01301.Text = 0
             ' Only the first failing field is recorded here. Later failures find err_flg already
@@ -56,7 +56,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 01-40-1-02 機関内合計（01-40-1-①）
         H01401.Text = StrConv(H01401.Text, VbStrConv.Narrow)
-        If IsNumeric(H01401.Text) = False Then
+        If Decimal.TryParse(H01401.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01401.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -67,7 +67,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 01-50-1-02 機関内合計（01-50-1-①）
         H01501.Text = StrConv(H01501.Text, VbStrConv.Narrow)
-        If IsNumeric(H01501.Text) = False Then
+        If Decimal.TryParse(H01501.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01501.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -81,7 +81,7 @@ Partial Public Class 基022F1画
         ' 01-10 and 01-20 are checked after 01-50, not in item-code order. The order of the checks
         ' in this method, not the item numbers, decides which field receives focus when several
         ' are wrong.
-        If IsNumeric(H01101.Text) = False Then
+        If Decimal.TryParse(H01101.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01101.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -92,7 +92,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 01-20-1-02 機関内合計（01-20-1-①）
         H01201.Text = StrConv(H01201.Text, VbStrConv.Narrow)
-        If IsNumeric(H01201.Text) = False Then
+        If Decimal.TryParse(H01201.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01201.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -103,7 +103,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 01-70-1-02 機関内合計（01-70-1-①）
         H01701.Text = StrConv(H01701.Text, VbStrConv.Narrow)
-        If IsNumeric(H01701.Text) = False Then
+        If Decimal.TryParse(H01701.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01701.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -114,7 +114,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 01-80-1-02 機関内合計（01-80-1-①）
         H01801.Text = StrConv(H01801.Text, VbStrConv.Narrow)
-        If IsNumeric(H01801.Text) = False Then
+        If Decimal.TryParse(H01801.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01801.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -125,7 +125,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 01-90-1-02 機関内合計（01-90-1-①）
         H01901.Text = StrConv(H01901.Text, VbStrConv.Narrow)
-        If IsNumeric(H01901.Text) = False Then
+        If Decimal.TryParse(H01901.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01901.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -136,7 +136,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 02-30-1-02 機関内合計（02-30-1-①）
         H02301.Text = StrConv(H02301.Text, VbStrConv.Narrow)
-        If IsNumeric(H02301.Text) = False Then
+        If Decimal.TryParse(H02301.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H02301.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -147,7 +147,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 02-40-1-02 機関内合計（02-40-1-①）
         H02401.Text = StrConv(H02401.Text, VbStrConv.Narrow)
-        If IsNumeric(H02401.Text) = False Then
+        If Decimal.TryParse(H02401.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H02401.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -158,7 +158,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 02-50-1-02 機関内合計（02-50-1-①）
         H02501.Text = StrConv(H02501.Text, VbStrConv.Narrow)
-        If IsNumeric(H02501.Text) = False Then
+        If Decimal.TryParse(H02501.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H02501.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -169,7 +169,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 09-30-1-02 機関内合計（09-30-1-①）
         H09301.Text = StrConv(H09301.Text, VbStrConv.Narrow)
-        If IsNumeric(H09301.Text) = False Then
+        If Decimal.TryParse(H09301.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09301.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -180,7 +180,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 09-40-1-02 機関内合計（09-40-1-①）
         H09401.Text = StrConv(H09401.Text, VbStrConv.Narrow)
-        If IsNumeric(H09401.Text) = False Then
+        If Decimal.TryParse(H09401.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09401.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -191,7 +191,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 09-50-1-02 機関内合計（09-50-1-①）
         H09501.Text = StrConv(H09501.Text, VbStrConv.Narrow)
-        If IsNumeric(H09501.Text) = False Then
+        If Decimal.TryParse(H09501.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09501.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -205,7 +205,7 @@ Partial Public Class 基022F1画
         ' In each set the 09 items come before the 05 items. 04-10 sits between 05-50 and 06-30,
         ' and 05-70 to 05-90 follow the 06 items. Moving a block changes which bad field is
         ' reported first.
-        If IsNumeric(H05301.Text) = False Then
+        If Decimal.TryParse(H05301.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05301.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -216,7 +216,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 05-40-1-02 機関内合計（05-40-1-①）
         H05401.Text = StrConv(H05401.Text, VbStrConv.Narrow)
-        If IsNumeric(H05401.Text) = False Then
+        If Decimal.TryParse(H05401.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05401.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -227,7 +227,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 05-50-1-02 機関内合計（05-50-1-①）
         H05501.Text = StrConv(H05501.Text, VbStrConv.Narrow)
-        If IsNumeric(H05501.Text) = False Then
+        If Decimal.TryParse(H05501.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05501.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -239,7 +239,7 @@ Partial Public Class 基022F1画
         '売上高 04-10-1-02 機関内合計（04-10-1-①）
         H04101.Text = StrConv(H04101.Text, VbStrConv.Narrow)
         ' The check for 04-10 is the same as for the others. Only the format on success differs.
-        If IsNumeric(H04101.Text) = False Then
+        If Decimal.TryParse(H04101.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H04101.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -253,7 +253,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 06-30-1-02 機関内合計（06-30-1-①）
         H06301.Text = StrConv(H06301.Text, VbStrConv.Narrow)
-        If IsNumeric(H06301.Text) = False Then
+        If Decimal.TryParse(H06301.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H06301.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -264,7 +264,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 06-40-1-02 機関内合計（06-40-1-①）
         H06401.Text = StrConv(H06401.Text, VbStrConv.Narrow)
-        If IsNumeric(H06401.Text) = False Then
+        If Decimal.TryParse(H06401.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H06401.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -275,7 +275,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 06-50-1-02 機関内合計（06-50-1-①）
         H06501.Text = StrConv(H06501.Text, VbStrConv.Narrow)
-        If IsNumeric(H06501.Text) = False Then
+        If Decimal.TryParse(H06501.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H06501.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -286,7 +286,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 05-70-1-02 機関内合計（05-70-1-①）
         H05701.Text = StrConv(H05701.Text, VbStrConv.Narrow)
-        If IsNumeric(H05701.Text) = False Then
+        If Decimal.TryParse(H05701.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05701.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -297,7 +297,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 05-80-1-02 機関内合計（05-80-1-①）
         H05801.Text = StrConv(H05801.Text, VbStrConv.Narrow)
-        If IsNumeric(H05801.Text) = False Then
+        If Decimal.TryParse(H05801.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05801.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -308,7 +308,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 05-90-1-02 機関内合計（05-90-1-①）
         H05901.Text = StrConv(H05901.Text, VbStrConv.Narrow)
-        If IsNumeric(H05901.Text) = False Then
+        If Decimal.TryParse(H05901.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05901.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -319,7 +319,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 11-30-1-02 機関内合計（11-30-1-①）
         H11301.Text = StrConv(H11301.Text, VbStrConv.Narrow)
-        If IsNumeric(H11301.Text) = False Then
+        If Decimal.TryParse(H11301.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H11301.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -330,7 +330,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 11-40-1-02 機関内合計（11-40-1-①）
         H11401.Text = StrConv(H11401.Text, VbStrConv.Narrow)
-        If IsNumeric(H11401.Text) = False Then
+        If Decimal.TryParse(H11401.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H11401.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -341,7 +341,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 11-50-1-02 機関内合計（11-50-1-①）
         H11501.Text = StrConv(H11501.Text, VbStrConv.Narrow)
-        If IsNumeric(H11501.Text) = False Then
+        If Decimal.TryParse(H11501.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H11501.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -354,7 +354,7 @@ Partial Public Class 基022F1画
         H01302.Text = StrConv(H01302.Text, VbStrConv.Narrow)
         ' The second set repeats the same 27 item codes in the same order as the first. A failure
         ' in an earlier set always wins the focus over any failure in this one.
-        If IsNumeric(H01302.Text) = False Then
+        If Decimal.TryParse(H01302.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01302.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -365,7 +365,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 01-40-1-03 機関内合計（01-40-1-②）
         H01402.Text = StrConv(H01402.Text, VbStrConv.Narrow)
-        If IsNumeric(H01402.Text) = False Then
+        If Decimal.TryParse(H01402.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01402.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -376,7 +376,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 01-50-1-03 機関内合計（01-50-1-②）
         H01502.Text = StrConv(H01502.Text, VbStrConv.Narrow)
-        If IsNumeric(H01502.Text) = False Then
+        If Decimal.TryParse(H01502.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01502.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -387,7 +387,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 01-10-1-03 機関内合計（01-10-1-②）
         H01102.Text = StrConv(H01102.Text, VbStrConv.Narrow)
-        If IsNumeric(H01102.Text) = False Then
+        If Decimal.TryParse(H01102.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01102.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -398,7 +398,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 01-20-1-03 機関内合計（01-20-1-②）
         H01202.Text = StrConv(H01202.Text, VbStrConv.Narrow)
-        If IsNumeric(H01202.Text) = False Then
+        If Decimal.TryParse(H01202.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01202.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -409,7 +409,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 01-70-1-03 機関内合計（01-70-1-②）
         H01702.Text = StrConv(H01702.Text, VbStrConv.Narrow)
-        If IsNumeric(H01702.Text) = False Then
+        If Decimal.TryParse(H01702.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01702.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -420,7 +420,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 01-80-1-03 機関内合計（01-80-1-②）
         H01802.Text = StrConv(H01802.Text, VbStrConv.Narrow)
-        If IsNumeric(H01802.Text) = False Then
+        If Decimal.TryParse(H01802.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01802.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -431,7 +431,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 01-90-1-03 機関内合計（01-90-1-②）
         H01902.Text = StrConv(H01902.Text, VbStrConv.Narrow)
-        If IsNumeric(H01902.Text) = False Then
+        If Decimal.TryParse(H01902.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01902.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -442,7 +442,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 02-30-1-03 機関内合計（02-30-1-②）
         H02302.Text = StrConv(H02302.Text, VbStrConv.Narrow)
-        If IsNumeric(H02302.Text) = False Then
+        If Decimal.TryParse(H02302.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H02302.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -453,7 +453,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 02-40-1-03 機関内合計（02-40-1-②）
         H02402.Text = StrConv(H02402.Text, VbStrConv.Narrow)
-        If IsNumeric(H02402.Text) = False Then
+        If Decimal.TryParse(H02402.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H02402.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -464,7 +464,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 02-50-1-03 機関内合計（02-50-1-②）
         H02502.Text = StrConv(H02502.Text, VbStrConv.Narrow)
-        If IsNumeric(H02502.Text) = False Then
+        If Decimal.TryParse(H02502.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H02502.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -475,7 +475,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 09-30-1-03 機関内合計（09-30-1-②）
         H09302.Text = StrConv(H09302.Text, VbStrConv.Narrow)
-        If IsNumeric(H09302.Text) = False Then
+        If Decimal.TryParse(H09302.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09302.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -486,7 +486,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 09-40-1-03 機関内合計（09-40-1-②）
         H09402.Text = StrConv(H09402.Text, VbStrConv.Narrow)
-        If IsNumeric(H09402.Text) = False Then
+        If Decimal.TryParse(H09402.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09402.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -497,7 +497,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 09-50-1-03 機関内合計（09-50-1-②）
         H09502.Text = StrConv(H09502.Text, VbStrConv.Narrow)
-        If IsNumeric(H09502.Text) = False Then
+        If Decimal.TryParse(H09502.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09502.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -508,7 +508,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 05-30-1-03 機関内合計（05-30-1-②）
         H05302.Text = StrConv(H05302.Text, VbStrConv.Narrow)
-        If IsNumeric(H05302.Text) = False Then
+        If Decimal.TryParse(H05302.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05302.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -519,7 +519,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 05-40-1-03 機関内合計（05-40-1-②）
         H05402.Text = StrConv(H05402.Text, VbStrConv.Narrow)
-        If IsNumeric(H05402.Text) = False Then
+        If Decimal.TryParse(H05402.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05402.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -530,7 +530,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 05-50-1-03 機関内合計（05-50-1-②）
         H05502.Text = StrConv(H05502.Text, VbStrConv.Narrow)
-        If IsNumeric(H05502.Text) = False Then
+        If Decimal.TryParse(H05502.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05502.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -541,7 +541,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 04-10-1-03 機関内合計（04-10-1-②）
         H04102.Text = StrConv(H04102.Text, VbStrConv.Narrow)
-        If IsNumeric(H04102.Text) = False Then
+        If Decimal.TryParse(H04102.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H04102.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -554,7 +554,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 06-30-1-03 機関内合計（06-30-1-②）
         H06302.Text = StrConv(H06302.Text, VbStrConv.Narrow)
-        If IsNumeric(H06302.Text) = False Then
+        If Decimal.TryParse(H06302.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H06302.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -565,7 +565,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 06-40-1-03 機関内合計（06-40-1-②）
         H06402.Text = StrConv(H06402.Text, VbStrConv.Narrow)
-        If IsNumeric(H06402.Text) = False Then
+        If Decimal.TryParse(H06402.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H06402.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -576,7 +576,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 06-50-1-03 機関内合計（06-50-1-②）
         H06502.Text = StrConv(H06502.Text, VbStrConv.Narrow)
-        If IsNumeric(H06502.Text) = False Then
+        If Decimal.TryParse(H06502.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H06502.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -587,7 +587,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 05-70-1-03 機関内合計（05-70-1-②）
         H05702.Text = StrConv(H05702.Text, VbStrConv.Narrow)
-        If IsNumeric(H05702.Text) = False Then
+        If Decimal.TryParse(H05702.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05702.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -598,7 +598,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 05-80-1-03 機関内合計（05-80-1-②）
         H05802.Text = StrConv(H05802.Text, VbStrConv.Narrow)
-        If IsNumeric(H05802.Text) = False Then
+        If Decimal.TryParse(H05802.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05802.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -609,7 +609,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 05-90-1-03 機関内合計（05-90-1-②）
         H05902.Text = StrConv(H05902.Text, VbStrConv.Narrow)
-        If IsNumeric(H05902.Text) = False Then
+        If Decimal.TryParse(H05902.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05902.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -620,7 +620,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 11-30-1-03 機関内合計（11-30-1-②）
         H11302.Text = StrConv(H11302.Text, VbStrConv.Narrow)
-        If IsNumeric(H11302.Text) = False Then
+        If Decimal.TryParse(H11302.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H11302.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -631,7 +631,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 11-40-1-03 機関内合計（11-40-1-②）
         H11402.Text = StrConv(H11402.Text, VbStrConv.Narrow)
-        If IsNumeric(H11402.Text) = False Then
+        If Decimal.TryParse(H11402.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H11402.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -642,7 +642,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 11-50-1-03 機関内合計（11-50-1-②）
         H11502.Text = StrConv(H11502.Text, VbStrConv.Narrow)
-        If IsNumeric(H11502.Text) = False Then
+        If Decimal.TryParse(H11502.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H11502.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -655,7 +655,7 @@ Partial Public Class 基022F1画
         H01303.Text = StrConv(H01303.Text, VbStrConv.Narrow)
         ' Third set, with the same 27 item codes and order. Its errors take focus only when the
         ' first two sets are all numeric.
-        If IsNumeric(H01303.Text) = False Then
+        If Decimal.TryParse(H01303.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01303.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -666,7 +666,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 01-40-1-04 機関内合計（01-40-1-③）
         H01403.Text = StrConv(H01403.Text, VbStrConv.Narrow)
-        If IsNumeric(H01403.Text) = False Then
+        If Decimal.TryParse(H01403.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01403.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -677,7 +677,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 01-50-1-04 機関内合計（01-50-1-③）
         H01503.Text = StrConv(H01503.Text, VbStrConv.Narrow)
-        If IsNumeric(H01503.Text) = False Then
+        If Decimal.TryParse(H01503.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01503.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -688,7 +688,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 01-10-1-04 機関内合計（01-10-1-③）
         H01103.Text = StrConv(H01103.Text, VbStrConv.Narrow)
-        If IsNumeric(H01103.Text) = False Then
+        If Decimal.TryParse(H01103.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01103.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -699,7 +699,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 01-20-1-04 機関内合計（01-20-1-③）
         H01203.Text = StrConv(H01203.Text, VbStrConv.Narrow)
-        If IsNumeric(H01203.Text) = False Then
+        If Decimal.TryParse(H01203.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01203.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -710,7 +710,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 01-70-1-04 機関内合計（01-70-1-③）
         H01703.Text = StrConv(H01703.Text, VbStrConv.Narrow)
-        If IsNumeric(H01703.Text) = False Then
+        If Decimal.TryParse(H01703.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01703.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -721,7 +721,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 01-80-1-04 機関内合計（01-80-1-③）
         H01803.Text = StrConv(H01803.Text, VbStrConv.Narrow)
-        If IsNumeric(H01803.Text) = False Then
+        If Decimal.TryParse(H01803.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01803.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -732,7 +732,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 01-90-1-04 機関内合計（01-90-1-③）
         H01903.Text = StrConv(H01903.Text, VbStrConv.Narrow)
-        If IsNumeric(H01903.Text) = False Then
+        If Decimal.TryParse(H01903.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01903.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -743,7 +743,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 02-30-1-04 機関内合計（02-30-1-③）
         H02303.Text = StrConv(H02303.Text, VbStrConv.Narrow)
-        If IsNumeric(H02303.Text) = False Then
+        If Decimal.TryParse(H02303.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H02303.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -754,7 +754,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 02-40-1-04 機関内合計（02-40-1-③）
         H02403.Text = StrConv(H02403.Text, VbStrConv.Narrow)
-        If IsNumeric(H02403.Text) = False Then
+        If Decimal.TryParse(H02403.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H02403.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -765,7 +765,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 02-50-1-04 機関内合計（02-50-1-③）
         H02503.Text = StrConv(H02503.Text, VbStrConv.Narrow)
-        If IsNumeric(H02503.Text) = False Then
+        If Decimal.TryParse(H02503.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H02503.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -776,7 +776,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 09-30-1-04 機関内合計（09-30-1-③）
         H09303.Text = StrConv(H09303.Text, VbStrConv.Narrow)
-        If IsNumeric(H09303.Text) = False Then
+        If Decimal.TryParse(H09303.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09303.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -787,7 +787,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 09-40-1-04 機関内合計（09-40-1-③）
         H09403.Text = StrConv(H09403.Text, VbStrConv.Narrow)
-        If IsNumeric(H09403.Text) = False Then
+        If Decimal.TryParse(H09403.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09403.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -798,7 +798,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 09-50-1-04 機関内合計（09-50-1-③）
         H09503.Text = StrConv(H09503.Text, VbStrConv.Narrow)
-        If IsNumeric(H09503.Text) = False Then
+        If Decimal.TryParse(H09503.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09503.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -809,7 +809,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 05-30-1-04 機関内合計（05-30-1-③）
         H05303.Text = StrConv(H05303.Text, VbStrConv.Narrow)
-        If IsNumeric(H05303.Text) = False Then
+        If Decimal.TryParse(H05303.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05303.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -820,7 +820,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 05-40-1-04 機関内合計（05-40-1-③）
         H05403.Text = StrConv(H05403.Text, VbStrConv.Narrow)
-        If IsNumeric(H05403.Text) = False Then
+        If Decimal.TryParse(H05403.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05403.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -831,7 +831,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 05-50-1-04 機関内合計（05-50-1-③）
         H05503.Text = StrConv(H05503.Text, VbStrConv.Narrow)
-        If IsNumeric(H05503.Text) = False Then
+        If Decimal.TryParse(H05503.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05503.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -842,7 +842,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 04-10-1-04 機関内合計（04-10-1-③）
         H04103.Text = StrConv(H04103.Text, VbStrConv.Narrow)
-        If IsNumeric(H04103.Text) = False Then
+        If Decimal.TryParse(H04103.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H04103.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -854,7 +854,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 06-30-1-04 機関内合計（06-30-1-③）
         H06303.Text = StrConv(H06303.Text, VbStrConv.Narrow)
-        If IsNumeric(H06303.Text) = False Then
+        If Decimal.TryParse(H06303.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H06303.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -865,7 +865,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 06-40-1-04 機関内合計（06-40-1-③）
         H06403.Text = StrConv(H06403.Text, VbStrConv.Narrow)
-        If IsNumeric(H06403.Text) = False Then
+        If Decimal.TryParse(H06403.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H06403.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -876,7 +876,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 06-50-1-04 機関内合計（06-50-1-③）
         H06503.Text = StrConv(H06503.Text, VbStrConv.Narrow)
-        If IsNumeric(H06503.Text) = False Then
+        If Decimal.TryParse(H06503.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H06503.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -887,7 +887,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 05-70-1-04 機関内合計（05-70-1-③）
         H05703.Text = StrConv(H05703.Text, VbStrConv.Narrow)
-        If IsNumeric(H05703.Text) = False Then
+        If Decimal.TryParse(H05703.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05703.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -898,7 +898,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 05-80-1-04 機関内合計（05-80-1-③）
         H05803.Text = StrConv(H05803.Text, VbStrConv.Narrow)
-        If IsNumeric(H05803.Text) = False Then
+        If Decimal.TryParse(H05803.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05803.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -909,7 +909,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 05-90-1-04 機関内合計（05-90-1-③）
         H05903.Text = StrConv(H05903.Text, VbStrConv.Narrow)
-        If IsNumeric(H05903.Text) = False Then
+        If Decimal.TryParse(H05903.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05903.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -920,7 +920,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 11-30-1-04 機関内合計（11-30-1-③）
         H11303.Text = StrConv(H11303.Text, VbStrConv.Narrow)
-        If IsNumeric(H11303.Text) = False Then
+        If Decimal.TryParse(H11303.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H11303.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -931,7 +931,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 11-40-1-04 機関内合計（11-40-1-③）
         H11403.Text = StrConv(H11403.Text, VbStrConv.Narrow)
-        If IsNumeric(H11403.Text) = False Then
+        If Decimal.TryParse(H11403.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H11403.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -942,7 +942,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 11-50-1-04 機関内合計（11-50-1-③）
         H11503.Text = StrConv(H11503.Text, VbStrConv.Narrow)
-        If IsNumeric(H11503.Text) = False Then
+        If Decimal.TryParse(H11503.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H11503.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -955,7 +955,7 @@ Partial Public Class 基022F1画
         H01304.Text = StrConv(H01304.Text, VbStrConv.Narrow)
         ' Fourth and last set, with the same 27 item codes and order. Its errors take focus only
         ' when the first three sets are all numeric.
-        If IsNumeric(H01304.Text) = False Then
+        If Decimal.TryParse(H01304.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01304.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -966,7 +966,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 01-40-1-05 機関内合計（01-40-1-④）
         H01404.Text = StrConv(H01404.Text, VbStrConv.Narrow)
-        If IsNumeric(H01404.Text) = False Then
+        If Decimal.TryParse(H01404.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01404.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -977,7 +977,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 01-50-1-05 機関内合計（01-50-1-④）
         H01504.Text = StrConv(H01504.Text, VbStrConv.Narrow)
-        If IsNumeric(H01504.Text) = False Then
+        If Decimal.TryParse(H01504.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01504.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -988,7 +988,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 01-10-1-05 機関内合計（01-10-1-④）
         H01104.Text = StrConv(H01104.Text, VbStrConv.Narrow)
-        If IsNumeric(H01104.Text) = False Then
+        If Decimal.TryParse(H01104.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01104.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -999,7 +999,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 01-20-1-05 機関内合計（01-20-1-④）
         H01204.Text = StrConv(H01204.Text, VbStrConv.Narrow)
-        If IsNumeric(H01204.Text) = False Then
+        If Decimal.TryParse(H01204.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01204.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -1010,7 +1010,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 01-70-1-05 機関内合計（01-70-1-④）
         H01704.Text = StrConv(H01704.Text, VbStrConv.Narrow)
-        If IsNumeric(H01704.Text) = False Then
+        If Decimal.TryParse(H01704.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01704.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -1021,7 +1021,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 01-80-1-05 機関内合計（01-80-1-④）
         H01804.Text = StrConv(H01804.Text, VbStrConv.Narrow)
-        If IsNumeric(H01804.Text) = False Then
+        If Decimal.TryParse(H01804.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01804.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -1032,7 +1032,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 01-90-1-05 機関内合計（01-90-1-④）
         H01904.Text = StrConv(H01904.Text, VbStrConv.Narrow)
-        If IsNumeric(H01904.Text) = False Then
+        If Decimal.TryParse(H01904.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H01904.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -1043,7 +1043,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 02-30-1-05 機関内合計（02-30-1-④）
         H02304.Text = StrConv(H02304.Text, VbStrConv.Narrow)
-        If IsNumeric(H02304.Text) = False Then
+        If Decimal.TryParse(H02304.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H02304.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -1054,7 +1054,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 02-40-1-05 機関内合計（02-40-1-④）
         H02404.Text = StrConv(H02404.Text, VbStrConv.Narrow)
-        If IsNumeric(H02404.Text) = False Then
+        If Decimal.TryParse(H02404.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H02404.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -1065,7 +1065,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 02-50-1-05 機関内合計（02-50-1-④）
         H02504.Text = StrConv(H02504.Text, VbStrConv.Narrow)
-        If IsNumeric(H02504.Text) = False Then
+        If Decimal.TryParse(H02504.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H02504.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -1076,7 +1076,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 09-30-1-05 機関内合計（09-30-1-④）
         H09304.Text = StrConv(H09304.Text, VbStrConv.Narrow)
-        If IsNumeric(H09304.Text) = False Then
+        If Decimal.TryParse(H09304.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09304.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -1087,7 +1087,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 09-40-1-05 機関内合計（09-40-1-④）
         H09404.Text = StrConv(H09404.Text, VbStrConv.Narrow)
-        If IsNumeric(H09404.Text) = False Then
+        If Decimal.TryParse(H09404.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09404.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -1098,7 +1098,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 09-50-1-05 機関内合計（09-50-1-④）
         H09504.Text = StrConv(H09504.Text, VbStrConv.Narrow)
-        If IsNumeric(H09504.Text) = False Then
+        If Decimal.TryParse(H09504.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09504.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -1109,7 +1109,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 05-30-1-05 機関内合計（05-30-1-④）
         H05304.Text = StrConv(H05304.Text, VbStrConv.Narrow)
-        If IsNumeric(H05304.Text) = False Then
+        If Decimal.TryParse(H05304.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05304.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -1120,7 +1120,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 05-40-1-05 機関内合計（05-40-1-④）
         H05404.Text = StrConv(H05404.Text, VbStrConv.Narrow)
-        If IsNumeric(H05404.Text) = False Then
+        If Decimal.TryParse(H05404.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05404.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -1131,7 +1131,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 05-50-1-05 機関内合計（05-50-1-④）
         H05504.Text = StrConv(H05504.Text, VbStrConv.Narrow)
-        If IsNumeric(H05504.Text) = False Then
+        If Decimal.TryParse(H05504.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05504.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -1142,7 +1142,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 04-10-1-05 機関内合計（04-10-1-④）
         H04104.Text = StrConv(H04104.Text, VbStrConv.Narrow)
-        If IsNumeric(H04104.Text) = False Then
+        If Decimal.TryParse(H04104.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H04104.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -1154,7 +1154,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 06-30-1-05 機関内合計（06-30-1-④）
         H06304.Text = StrConv(H06304.Text, VbStrConv.Narrow)
-        If IsNumeric(H06304.Text) = False Then
+        If Decimal.TryParse(H06304.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H06304.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -1165,7 +1165,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 06-40-1-05 機関内合計（06-40-1-④）
         H06404.Text = StrConv(H06404.Text, VbStrConv.Narrow)
-        If IsNumeric(H06404.Text) = False Then
+        If Decimal.TryParse(H06404.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H06404.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -1176,7 +1176,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 06-50-1-05 機関内合計（06-50-1-④）
         H06504.Text = StrConv(H06504.Text, VbStrConv.Narrow)
-        If IsNumeric(H06504.Text) = False Then
+        If Decimal.TryParse(H06504.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H06504.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -1187,7 +1187,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 05-70-1-05 機関内合計（05-70-1-④）
         H05704.Text = StrConv(H05704.Text, VbStrConv.Narrow)
-        If IsNumeric(H05704.Text) = False Then
+        If Decimal.TryParse(H05704.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05704.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -1198,7 +1198,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 05-80-1-05 機関内合計（05-80-1-④）
         H05804.Text = StrConv(H05804.Text, VbStrConv.Narrow)
-        If IsNumeric(H05804.Text) = False Then
+        If Decimal.TryParse(H05804.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05804.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -1209,7 +1209,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 05-90-1-05 機関内合計（05-90-1-④）
         H05904.Text = StrConv(H05904.Text, VbStrConv.Narrow)
-        If IsNumeric(H05904.Text) = False Then
+        If Decimal.TryParse(H05904.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05904.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -1220,7 +1220,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 11-30-1-05 機関内合計（11-30-1-④）
         H11304.Text = StrConv(H11304.Text, VbStrConv.Narrow)
-        If IsNumeric(H11304.Text) = False Then
+        If Decimal.TryParse(H11304.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H11304.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -1231,7 +1231,7 @@ Partial Public Class 基022F1画
         End If
         '売上高 11-40-1-05 機関内合計（11-40-1-④）
         H11404.Text = StrConv(H11404.Text, VbStrConv.Narrow)
-        If IsNumeric(H11404.Text) = False Then
+        If Decimal.TryParse(H11404.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H11404.Text = 0
             If err_flg = False Then
                 err_flg = True
@@ -1244,7 +1244,7 @@ Partial Public Class 基022F1画
         H11504.Text = StrConv(H11504.Text, VbStrConv.Narrow)
         ' This is the last field checked. It becomes the focus target only when every earlier
         ' field passed.
-        If IsNumeric(H11504.Text) = False Then
+        If Decimal.TryParse(H11504.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H11504.Text = 0
             If err_flg = False Then
                 err_flg = True

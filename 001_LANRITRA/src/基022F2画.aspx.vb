@@ -408,12 +408,12 @@ Public Class 基022F2画
         Dim fError As Boolean = False
         Dim s As System.Web.UI.WebControls.TextBox = Nothing
         ' StrConv with vbNarrow turns full-width digits into half-width ones, so they pass
-        ' IsNumeric.
+        ' Decimal.TryParse.
         H001.Text = StrConv(H001.Text, vbNarrow)
 
         ' Bad input is replaced by 0 and checking continues, so every field is normalized. s keeps
         ' only the first bad field, which receives the focus.
-        If Not IsNumeric(H001.Text) Then
+        If Not Decimal.TryParse(H001.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H001.Text = 0
             If fError = False Then
                 fError = True
@@ -429,7 +429,7 @@ Public Class 基022F2画
 
         H05601.Text = StrConv(H05601.Text, vbNarrow)
 
-        If Not IsNumeric(H05601.Text) Then
+        If Not Decimal.TryParse(H05601.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05601.Text = 0
             If fError = False Then
                 fError = True
@@ -442,7 +442,7 @@ Public Class 基022F2画
         End If
         H05701.Text = StrConv(H05701.Text, vbNarrow)
 
-        If Not IsNumeric(H05701.Text) Then
+        If Not Decimal.TryParse(H05701.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05701.Text = 0
             If fError = False Then
                 fError = True
@@ -453,7 +453,7 @@ Public Class 基022F2画
         End If
         H05801.Text = StrConv(H05801.Text, vbNarrow)
 
-        If Not IsNumeric(H05801.Text) Then
+        If Not Decimal.TryParse(H05801.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05801.Text = 0
             If fError = False Then
                 fError = True
@@ -464,7 +464,7 @@ Public Class 基022F2画
         End If
         H05901.Text = StrConv(H05901.Text, vbNarrow)
 
-        If Not IsNumeric(H05901.Text) Then
+        If Not Decimal.TryParse(H05901.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05901.Text = 0
             If fError = False Then
                 fError = True
@@ -475,7 +475,7 @@ Public Class 基022F2画
         End If
         H06001.Text = StrConv(H06001.Text, vbNarrow)
 
-        If Not IsNumeric(H06001.Text) Then
+        If Not Decimal.TryParse(H06001.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H06001.Text = 0
             If fError = False Then
                 fError = True
@@ -488,7 +488,7 @@ Public Class 基022F2画
 
         H05602.Text = StrConv(H05602.Text, vbNarrow)
 
-        If Not IsNumeric(H05602.Text) Then
+        If Not Decimal.TryParse(H05602.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05602.Text = 0
             If fError = False Then
                 fError = True
@@ -499,7 +499,7 @@ Public Class 基022F2画
         End If
         H05702.Text = StrConv(H05702.Text, vbNarrow)
 
-        If Not IsNumeric(H05702.Text) Then
+        If Not Decimal.TryParse(H05702.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05702.Text = 0
             If fError = False Then
                 fError = True
@@ -510,7 +510,7 @@ Public Class 基022F2画
         End If
         H05802.Text = StrConv(H05802.Text, vbNarrow)
 
-        If Not IsNumeric(H05802.Text) Then
+        If Not Decimal.TryParse(H05802.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05802.Text = 0
             If fError = False Then
                 fError = True
@@ -521,7 +521,7 @@ Public Class 基022F2画
         End If
         H05902.Text = StrConv(H05902.Text, vbNarrow)
 
-        If Not IsNumeric(H05902.Text) Then
+        If Not Decimal.TryParse(H05902.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05902.Text = 0
             If fError = False Then
                 fError = True
@@ -532,7 +532,7 @@ Public Class 基022F2画
         End If
         H06002.Text = StrConv(H06002.Text, vbNarrow)
 
-        If Not IsNumeric(H06002.Text) Then
+        If Not Decimal.TryParse(H06002.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H06002.Text = 0
             If fError = False Then
                 fError = True
@@ -545,7 +545,7 @@ Public Class 基022F2画
 
         H05603.Text = StrConv(H05603.Text, vbNarrow)
 
-        If Not IsNumeric(H05603.Text) Then
+        If Not Decimal.TryParse(H05603.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05603.Text = 0
             If fError = False Then
                 fError = True
@@ -556,7 +556,7 @@ Public Class 基022F2画
         End If
         H05703.Text = StrConv(H05703.Text, vbNarrow)
 
-        If Not IsNumeric(H05703.Text) Then
+        If Not Decimal.TryParse(H05703.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05703.Text = 0
             If fError = False Then
                 fError = True
@@ -567,7 +567,7 @@ Public Class 基022F2画
         End If
         H05803.Text = StrConv(H05803.Text, vbNarrow)
 
-        If Not IsNumeric(H05803.Text) Then
+        If Not Decimal.TryParse(H05803.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05803.Text = 0
             If fError = False Then
                 fError = True
@@ -578,7 +578,7 @@ Public Class 基022F2画
         End If
         H05903.Text = StrConv(H05903.Text, vbNarrow)
 
-        If Not IsNumeric(H05903.Text) Then
+        If Not Decimal.TryParse(H05903.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05903.Text = 0
             If fError = False Then
                 fError = True
@@ -589,7 +589,7 @@ Public Class 基022F2画
         End If
         H06003.Text = StrConv(H06003.Text, vbNarrow)
 
-        If Not IsNumeric(H06003.Text) Then
+        If Not Decimal.TryParse(H06003.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H06003.Text = 0
             If fError = False Then
                 fError = True
@@ -602,7 +602,7 @@ Public Class 基022F2画
 
         H05604.Text = StrConv(H05604.Text, vbNarrow)
 
-        If Not IsNumeric(H05604.Text) Then
+        If Not Decimal.TryParse(H05604.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05604.Text = 0
             If fError = False Then
                 fError = True
@@ -613,7 +613,7 @@ Public Class 基022F2画
         End If
         H05704.Text = StrConv(H05704.Text, vbNarrow)
 
-        If Not IsNumeric(H05704.Text) Then
+        If Not Decimal.TryParse(H05704.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05704.Text = 0
             If fError = False Then
                 fError = True
@@ -624,7 +624,7 @@ Public Class 基022F2画
         End If
         H05804.Text = StrConv(H05804.Text, vbNarrow)
 
-        If Not IsNumeric(H05804.Text) Then
+        If Not Decimal.TryParse(H05804.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05804.Text = 0
             If fError = False Then
                 fError = True
@@ -635,7 +635,7 @@ Public Class 基022F2画
         End If
         H05904.Text = StrConv(H05904.Text, vbNarrow)
 
-        If Not IsNumeric(H05904.Text) Then
+        If Not Decimal.TryParse(H05904.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05904.Text = 0
             If fError = False Then
                 fError = True
@@ -646,7 +646,7 @@ Public Class 基022F2画
         End If
         H06004.Text = StrConv(H06004.Text, vbNarrow)
 
-        If Not IsNumeric(H06004.Text) Then
+        If Not Decimal.TryParse(H06004.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H06004.Text = 0
             If fError = False Then
                 fError = True

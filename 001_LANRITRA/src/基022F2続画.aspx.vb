@@ -487,9 +487,9 @@ Public Class 基022F2続画
         H01001.Text = cm.StrCut(H01001.Text, H01001.MaxLength)
 
         ' Full-width digits and signs typed with a Japanese IME are narrowed first. Without this,
-        ' IsNumeric would reject them.
+        ' Decimal.TryParse would reject them.
         H05601.Text = StrConv(H05601.Text, VbStrConv.Narrow)      '半角変換
-        If IsNumeric(H05601.Text) = False Then                                   '数値ﾁｪｯｸ
+        If Decimal.TryParse(H05601.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then                                   '数値ﾁｪｯｸ
             ' Bad input is replaced with 0, but checking continues so every field is normalised in
             ' one pass. Only the first bad box receives focus.
             H05601.Text = 0
@@ -503,7 +503,7 @@ Public Class 基022F2続画
             H05601.Text = String.Format("{0:###,###,###,##0}", CDec(H05601.Text))
         End If
         H05701.Text = StrConv(H05701.Text, VbStrConv.Narrow)      '半角変換
-        If IsNumeric(H05701.Text) = False Then                                   '数値ﾁｪｯｸ
+        If Decimal.TryParse(H05701.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then                                   '数値ﾁｪｯｸ
             H05701.Text = 0
             If Not bRtn Then
                 bRtn = True
@@ -513,7 +513,7 @@ Public Class 基022F2続画
             H05701.Text = String.Format("{0:###,###,###,##0}", CDec(H05701.Text))
         End If
         H05801.Text = StrConv(H05801.Text, VbStrConv.Narrow)      '半角変換
-        If IsNumeric(H05801.Text) = False Then                                   '数値ﾁｪｯｸ
+        If Decimal.TryParse(H05801.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then                                   '数値ﾁｪｯｸ
             H05801.Text = 0
             If Not bRtn Then
                 bRtn = True
@@ -523,7 +523,7 @@ Public Class 基022F2続画
             H05801.Text = String.Format("{0:###,###,###,##0}", CDec(H05801.Text))
         End If
         H05901.Text = StrConv(H05901.Text, VbStrConv.Narrow)      '半角変換
-        If IsNumeric(H05901.Text) = False Then                                   '数値ﾁｪｯｸ
+        If Decimal.TryParse(H05901.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then                                   '数値ﾁｪｯｸ
             H05901.Text = 0
             If Not bRtn Then
                 bRtn = True
@@ -533,7 +533,7 @@ Public Class 基022F2続画
             H05901.Text = String.Format("{0:###,###,###,##0}", CDec(H05901.Text))
         End If
         H06001.Text = StrConv(H06001.Text, VbStrConv.Narrow)      '半角変換
-        If IsNumeric(H06001.Text) = False Then                                   '数値ﾁｪｯｸ
+        If Decimal.TryParse(H06001.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then                                   '数値ﾁｪｯｸ
             H06001.Text = 0
             If Not bRtn Then
                 bRtn = True
@@ -545,7 +545,7 @@ Public Class 基022F2続画
         H01002.Text = cm.StrCut(H01002.Text, H01002.MaxLength)
 
         H05602.Text = StrConv(H05602.Text, VbStrConv.Narrow)      '半角変換
-        If IsNumeric(H05602.Text) = False Then                                   '数値ﾁｪｯｸ
+        If Decimal.TryParse(H05602.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then                                   '数値ﾁｪｯｸ
             H05602.Text = 0
             If Not bRtn Then
                 bRtn = True
@@ -555,7 +555,7 @@ Public Class 基022F2続画
             H05602.Text = String.Format("{0:###,###,###,##0}", CDec(H05602.Text))
         End If
         H05702.Text = StrConv(H05702.Text, VbStrConv.Narrow)      '半角変換
-        If IsNumeric(H05702.Text) = False Then                                   '数値ﾁｪｯｸ
+        If Decimal.TryParse(H05702.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then                                   '数値ﾁｪｯｸ
             H05702.Text = 0
             If Not bRtn Then
                 bRtn = True
@@ -565,7 +565,7 @@ Public Class 基022F2続画
             H05702.Text = String.Format("{0:###,###,###,##0}", CDec(H05702.Text))
         End If
         H05802.Text = StrConv(H05802.Text, VbStrConv.Narrow)      '半角変換
-        If IsNumeric(H05802.Text) = False Then                                   '数値ﾁｪｯｸ
+        If Decimal.TryParse(H05802.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then                                   '数値ﾁｪｯｸ
             H05802.Text = 0
             If Not bRtn Then
                 bRtn = True
@@ -575,7 +575,7 @@ Public Class 基022F2続画
             H05802.Text = String.Format("{0:###,###,###,##0}", CDec(H05802.Text))
         End If
         H05902.Text = StrConv(H05902.Text, VbStrConv.Narrow)      '半角変換
-        If IsNumeric(H05902.Text) = False Then                                   '数値ﾁｪｯｸ
+        If Decimal.TryParse(H05902.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then                                   '数値ﾁｪｯｸ
             H05902.Text = 0
             If Not bRtn Then
                 bRtn = True
@@ -585,7 +585,7 @@ Public Class 基022F2続画
             H05902.Text = String.Format("{0:###,###,###,##0}", CDec(H05902.Text))
         End If
         H06002.Text = StrConv(H06002.Text, VbStrConv.Narrow)      '半角変換
-        If IsNumeric(H06002.Text) = False Then                                   '数値ﾁｪｯｸ
+        If Decimal.TryParse(H06002.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then                                   '数値ﾁｪｯｸ
             H06002.Text = 0
             If Not bRtn Then
                 bRtn = True
@@ -597,7 +597,7 @@ Public Class 基022F2続画
         H01003.Text = cm.StrCut(H01003.Text, H01003.MaxLength)
 
         H05603.Text = StrConv(H05603.Text, VbStrConv.Narrow)      '半角変換
-        If IsNumeric(H05603.Text) = False Then                                   '数値ﾁｪｯｸ
+        If Decimal.TryParse(H05603.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then                                   '数値ﾁｪｯｸ
             H05603.Text = 0
             If Not bRtn Then
                 bRtn = True
@@ -607,7 +607,7 @@ Public Class 基022F2続画
             H05603.Text = String.Format("{0:###,###,###,##0}", CDec(H05603.Text))
         End If
         H05703.Text = StrConv(H05703.Text, VbStrConv.Narrow)      '半角変換
-        If IsNumeric(H05703.Text) = False Then                                   '数値ﾁｪｯｸ
+        If Decimal.TryParse(H05703.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then                                   '数値ﾁｪｯｸ
             H05703.Text = 0
             If Not bRtn Then
                 bRtn = True
@@ -617,7 +617,7 @@ Public Class 基022F2続画
             H05703.Text = String.Format("{0:###,###,###,##0}", CDec(H05703.Text))
         End If
         H05803.Text = StrConv(H05803.Text, VbStrConv.Narrow)      '半角変換
-        If IsNumeric(H05803.Text) = False Then                                   '数値ﾁｪｯｸ
+        If Decimal.TryParse(H05803.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then                                   '数値ﾁｪｯｸ
             H05803.Text = 0
             If Not bRtn Then
                 bRtn = True
@@ -627,7 +627,7 @@ Public Class 基022F2続画
             H05803.Text = String.Format("{0:###,###,###,##0}", CDec(H05803.Text))
         End If
         H05903.Text = StrConv(H05903.Text, VbStrConv.Narrow)      '半角変換
-        If IsNumeric(H05903.Text) = False Then                                   '数値ﾁｪｯｸ
+        If Decimal.TryParse(H05903.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then                                   '数値ﾁｪｯｸ
             H05903.Text = 0
             If Not bRtn Then
                 bRtn = True
@@ -637,7 +637,7 @@ Public Class 基022F2続画
             H05903.Text = String.Format("{0:###,###,###,##0}", CDec(H05903.Text))
         End If
         H06003.Text = StrConv(H06003.Text, VbStrConv.Narrow)      '半角変換
-        If IsNumeric(H06003.Text) = False Then                                   '数値ﾁｪｯｸ
+        If Decimal.TryParse(H06003.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then                                   '数値ﾁｪｯｸ
             H06003.Text = 0
             If Not bRtn Then
                 bRtn = True
@@ -649,7 +649,7 @@ Public Class 基022F2続画
         H01004.Text = cm.StrCut(H01004.Text, H01004.MaxLength)
 
         H05604.Text = StrConv(H05604.Text, VbStrConv.Narrow)      '半角変換
-        If IsNumeric(H05604.Text) = False Then                                   '数値ﾁｪｯｸ
+        If Decimal.TryParse(H05604.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then                                   '数値ﾁｪｯｸ
             H05604.Text = 0
             If Not bRtn Then
                 bRtn = True
@@ -659,7 +659,7 @@ Public Class 基022F2続画
             H05604.Text = String.Format("{0:###,###,###,##0}", CDec(H05604.Text))
         End If
         H05704.Text = StrConv(H05704.Text, VbStrConv.Narrow)      '半角変換
-        If IsNumeric(H05704.Text) = False Then                                   '数値ﾁｪｯｸ
+        If Decimal.TryParse(H05704.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then                                   '数値ﾁｪｯｸ
             H05704.Text = 0
             If Not bRtn Then
                 bRtn = True
@@ -669,7 +669,7 @@ Public Class 基022F2続画
             H05704.Text = String.Format("{0:###,###,###,##0}", CDec(H05704.Text))
         End If
         H05804.Text = StrConv(H05804.Text, VbStrConv.Narrow)      '半角変換
-        If IsNumeric(H05804.Text) = False Then                                   '数値ﾁｪｯｸ
+        If Decimal.TryParse(H05804.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then                                   '数値ﾁｪｯｸ
             H05804.Text = 0
             If Not bRtn Then
                 bRtn = True
@@ -679,7 +679,7 @@ Public Class 基022F2続画
             H05804.Text = String.Format("{0:###,###,###,##0}", CDec(H05804.Text))
         End If
         H05904.Text = StrConv(H05904.Text, VbStrConv.Narrow)      '半角変換
-        If IsNumeric(H05904.Text) = False Then                                   '数値ﾁｪｯｸ
+        If Decimal.TryParse(H05904.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then                                   '数値ﾁｪｯｸ
             H05904.Text = 0
             If Not bRtn Then
                 bRtn = True
@@ -689,7 +689,7 @@ Public Class 基022F2続画
             H05904.Text = String.Format("{0:###,###,###,##0}", CDec(H05904.Text))
         End If
         H06004.Text = StrConv(H06004.Text, VbStrConv.Narrow)      '半角変換
-        If IsNumeric(H06004.Text) = False Then                                   '数値ﾁｪｯｸ
+        If Decimal.TryParse(H06004.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then                                   '数値ﾁｪｯｸ
             H06004.Text = 0
             If Not bRtn Then
                 bRtn = True

@@ -677,7 +677,7 @@ Public Class 基022F3画
         'データチェック
         '金額項目
         H07101.Text = StrConv(H07101.Text, VbStrConv.Narrow)
-        If IsNumeric(H07101.Text) = False Then
+        If Decimal.TryParse(H07101.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H07101.Text = 0 : If bolErr = False Then bolErr = True : focusItem = H07101
         Else
             ' A valid entry is written back with thousands separators and no decimals. For
@@ -686,94 +686,94 @@ Public Class 基022F3画
             H07101.Text = String.Format("{0:###,###,###,##0}", CDec(H07101.Text))
         End If
         H07801.Text = StrConv(H07801.Text, VbStrConv.Narrow)
-        If IsNumeric(H07801.Text) = False Then
+        If Decimal.TryParse(H07801.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H07801.Text = 0 : If bolErr = False Then bolErr = True : focusItem = H07801
         Else
             H07801.Text = String.Format("{0:###,###,###,##0}", CDec(H07801.Text))
         End If
         H07901.Text = StrConv(H07901.Text, VbStrConv.Narrow)
-        If IsNumeric(H07901.Text) = False Then
+        If Decimal.TryParse(H07901.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H07901.Text = 0 : If bolErr = False Then bolErr = True : focusItem = H07901
         Else
             H07901.Text = String.Format("{0:###,###,###,##0}", CDec(H07901.Text))
         End If
         H08001.Text = StrConv(H08001.Text, VbStrConv.Narrow)
-        If IsNumeric(H08001.Text) = False Then
+        If Decimal.TryParse(H08001.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H08001.Text = 0 : If bolErr = False Then bolErr = True : focusItem = H08001
         Else
             H08001.Text = String.Format("{0:###,###,###,##0}", CDec(H08001.Text))
         End If
 
         H08101.Text = StrConv(H08101.Text, VbStrConv.Narrow)
-        If IsNumeric(H08101.Text) = False Then
+        If Decimal.TryParse(H08101.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H08101.Text = 0 : If bolErr = False Then bolErr = True : focusItem = H08101
         Else
             H08101.Text = String.Format("{0:###,###,###,##0}", CDec(H08101.Text))
         End If
         H08801.Text = StrConv(H08801.Text, VbStrConv.Narrow)
-        If IsNumeric(H08801.Text) = False Then
+        If Decimal.TryParse(H08801.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H08801.Text = 0 : If bolErr = False Then bolErr = True : focusItem = H08801
         Else
             H08801.Text = String.Format("{0:###,###,###,##0}", CDec(H08801.Text))
         End If
         H08901.Text = StrConv(H08901.Text, VbStrConv.Narrow)
-        If IsNumeric(H08901.Text) = False Then
+        If Decimal.TryParse(H08901.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H08901.Text = 0 : If bolErr = False Then bolErr = True : focusItem = H08901
         Else
             H08901.Text = String.Format("{0:###,###,###,##0}", CDec(H08901.Text))
         End If
         H09001.Text = StrConv(H09001.Text, VbStrConv.Narrow)
-        If IsNumeric(H09001.Text) = False Then
+        If Decimal.TryParse(H09001.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09001.Text = 0 : If bolErr = False Then bolErr = True : focusItem = H09001
         Else
             H09001.Text = String.Format("{0:###,###,###,##0}", CDec(H09001.Text))
         End If
 
         H09101.Text = StrConv(H09101.Text, VbStrConv.Narrow)
-        If IsNumeric(H09101.Text) = False Then
+        If Decimal.TryParse(H09101.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09101.Text = 0 : If bolErr = False Then bolErr = True : focusItem = H09101
         Else
             H09101.Text = String.Format("{0:###,###,###,##0}", CDec(H09101.Text))
         End If
         H09801.Text = StrConv(H09801.Text, VbStrConv.Narrow)
-        If IsNumeric(H09801.Text) = False Then
+        If Decimal.TryParse(H09801.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09801.Text = 0 : If bolErr = False Then bolErr = True : focusItem = H09801
         Else
             H09801.Text = String.Format("{0:###,###,###,##0}", CDec(H09801.Text))
         End If
         H09901.Text = StrConv(H09901.Text, VbStrConv.Narrow)
-        If IsNumeric(H09901.Text) = False Then
+        If Decimal.TryParse(H09901.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09901.Text = 0 : If bolErr = False Then bolErr = True : focusItem = H09901
         Else
             H09901.Text = String.Format("{0:###,###,###,##0}", CDec(H09901.Text))
         End If
         H10001.Text = StrConv(H10001.Text, VbStrConv.Narrow)
-        If IsNumeric(H10001.Text) = False Then
+        If Decimal.TryParse(H10001.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H10001.Text = 0 : If bolErr = False Then bolErr = True : focusItem = H10001
         Else
             H10001.Text = String.Format("{0:###,###,###,##0}", CDec(H10001.Text))
         End If
 
         H10101.Text = StrConv(H10101.Text, VbStrConv.Narrow)
-        If IsNumeric(H10101.Text) = False Then
+        If Decimal.TryParse(H10101.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H10101.Text = 0 : If bolErr = False Then bolErr = True : focusItem = H10101
         Else
             H10101.Text = String.Format("{0:###,###,###,##0}", CDec(H10101.Text))
         End If
         H10801.Text = StrConv(H10801.Text, VbStrConv.Narrow)
-        If IsNumeric(H10801.Text) = False Then
+        If Decimal.TryParse(H10801.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H10801.Text = 0 : If bolErr = False Then bolErr = True : focusItem = H10801
         Else
             H10801.Text = String.Format("{0:###,###,###,##0}", CDec(H10801.Text))
         End If
         H10901.Text = StrConv(H10901.Text, VbStrConv.Narrow)
-        If IsNumeric(H10901.Text) = False Then
+        If Decimal.TryParse(H10901.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H10901.Text = 0 : If bolErr = False Then bolErr = True : focusItem = H10901
         Else
             H10901.Text = String.Format("{0:###,###,###,##0}", CDec(H10901.Text))
         End If
         H11001.Text = StrConv(H11001.Text, VbStrConv.Narrow)
-        If IsNumeric(H11001.Text) = False Then
+        If Decimal.TryParse(H11001.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H11001.Text = 0 : If bolErr = False Then bolErr = True : focusItem = H11001
         Else
             H11001.Text = String.Format("{0:###,###,###,##0}", CDec(H11001.Text))
@@ -781,100 +781,100 @@ Public Class 基022F3画
 
         '----H11
         H07102.Text = StrConv(H07102.Text, VbStrConv.Narrow)
-        If IsNumeric(H07102.Text) = False Then
+        If Decimal.TryParse(H07102.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H07102.Text = 0 : If bolErr = False Then bolErr = True : focusItem = H07102
         Else
             H07102.Text = String.Format("{0:###,###,###,##0}", CDec(H07102.Text))
         End If
         H07802.Text = StrConv(H07802.Text, VbStrConv.Narrow)
-        If IsNumeric(H07802.Text) = False Then
+        If Decimal.TryParse(H07802.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H07802.Text = 0 : If bolErr = False Then bolErr = True : focusItem = H07802
         Else
             H07802.Text = String.Format("{0:###,###,###,##0}", CDec(H07802.Text))
         End If
         H07902.Text = StrConv(H07902.Text, VbStrConv.Narrow)
-        If IsNumeric(H07902.Text) = False Then
+        If Decimal.TryParse(H07902.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H07902.Text = 0 : If bolErr = False Then bolErr = True : focusItem = H07902
         Else
             H07902.Text = String.Format("{0:###,###,###,##0}", CDec(H07902.Text))
         End If
         H08002.Text = StrConv(H08002.Text, VbStrConv.Narrow)
-        If IsNumeric(H08002.Text) = False Then
+        If Decimal.TryParse(H08002.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H08002.Text = 0 : If bolErr = False Then bolErr = True : focusItem = H08002
         Else
             H08002.Text = String.Format("{0:###,###,###,##0}", CDec(H08002.Text))
         End If
 
         H08102.Text = StrConv(H08102.Text, VbStrConv.Narrow)
-        If IsNumeric(H08102.Text) = False Then
+        If Decimal.TryParse(H08102.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H08102.Text = 0 : If bolErr = False Then bolErr = True : focusItem = H08102
         Else
             H08102.Text = String.Format("{0:###,###,###,##0}", CDec(H08102.Text))
         End If
         H08802.Text = StrConv(H08802.Text, VbStrConv.Narrow)
-        If IsNumeric(H08802.Text) = False Then
+        If Decimal.TryParse(H08802.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H08802.Text = 0 : If bolErr = False Then bolErr = True : focusItem = H08802
         Else
             H08802.Text = String.Format("{0:###,###,###,##0}", CDec(H08802.Text))
         End If
         H08902.Text = StrConv(H08902.Text, VbStrConv.Narrow)
-        If IsNumeric(H08902.Text) = False Then
+        If Decimal.TryParse(H08902.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H08902.Text = 0 : If bolErr = False Then bolErr = True : focusItem = H08902
         Else
             H08902.Text = String.Format("{0:###,###,###,##0}", CDec(H08902.Text))
         End If
         H09002.Text = StrConv(H09002.Text, VbStrConv.Narrow)
-        If IsNumeric(H09002.Text) = False Then
+        If Decimal.TryParse(H09002.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09002.Text = 0 : If bolErr = False Then bolErr = True : focusItem = H09002
         Else
             H09002.Text = String.Format("{0:###,###,###,##0}", CDec(H09002.Text))
         End If
 
         H09102.Text = StrConv(H09102.Text, VbStrConv.Narrow)
-        If IsNumeric(H09102.Text) = False Then
+        If Decimal.TryParse(H09102.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09102.Text = 0 : If bolErr = False Then bolErr = True : focusItem = H09102
         Else
             H09102.Text = String.Format("{0:###,###,###,##0}", CDec(H09102.Text))
         End If
         H09802.Text = StrConv(H09802.Text, VbStrConv.Narrow)
-        If IsNumeric(H09802.Text) = False Then
+        If Decimal.TryParse(H09802.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09802.Text = 0 : If bolErr = False Then bolErr = True : focusItem = H09802
         Else
             H09802.Text = String.Format("{0:###,###,###,##0}", CDec(H09802.Text))
         End If
         H09902.Text = StrConv(H09902.Text, VbStrConv.Narrow)
-        If IsNumeric(H09902.Text) = False Then
+        If Decimal.TryParse(H09902.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09902.Text = 0 : If bolErr = False Then bolErr = True : focusItem = H09902
         Else
             H09902.Text = String.Format("{0:###,###,###,##0}", CDec(H09902.Text))
         End If
         H10002.Text = StrConv(H10002.Text, VbStrConv.Narrow)
-        If IsNumeric(H10002.Text) = False Then
+        If Decimal.TryParse(H10002.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H10002.Text = 0 : If bolErr = False Then bolErr = True : focusItem = H10002
         Else
             H10002.Text = String.Format("{0:###,###,###,##0}", CDec(H10002.Text))
         End If
 
         H10102.Text = StrConv(H10102.Text, VbStrConv.Narrow)
-        If IsNumeric(H10102.Text) = False Then
+        If Decimal.TryParse(H10102.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H10102.Text = 0 : If bolErr = False Then bolErr = True : focusItem = H10102
         Else
             H10102.Text = String.Format("{0:###,###,###,##0}", CDec(H10102.Text))
         End If
         H10802.Text = StrConv(H10802.Text, VbStrConv.Narrow)
-        If IsNumeric(H10802.Text) = False Then
+        If Decimal.TryParse(H10802.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H10802.Text = 0 : If bolErr = False Then bolErr = True : focusItem = H10802
         Else
             H10802.Text = String.Format("{0:###,###,###,##0}", CDec(H10802.Text))
         End If
         H10902.Text = StrConv(H10902.Text, VbStrConv.Narrow)
-        If IsNumeric(H10902.Text) = False Then
+        If Decimal.TryParse(H10902.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H10902.Text = 0 : If bolErr = False Then bolErr = True : focusItem = H10902
         Else
             H10902.Text = String.Format("{0:###,###,###,##0}", CDec(H10902.Text))
         End If
         H11002.Text = StrConv(H11002.Text, VbStrConv.Narrow)
-        If IsNumeric(H11002.Text) = False Then
+        If Decimal.TryParse(H11002.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H11002.Text = 0 : If bolErr = False Then bolErr = True : focusItem = H11002
         Else
             H11002.Text = String.Format("{0:###,###,###,##0}", CDec(H11002.Text))
@@ -882,100 +882,100 @@ Public Class 基022F3画
 
         'H13
         H07103.Text = StrConv(H07103.Text, VbStrConv.Narrow)
-        If IsNumeric(H07103.Text) = False Then
+        If Decimal.TryParse(H07103.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H07103.Text = 0 : If bolErr = False Then bolErr = True : focusItem = H07103
         Else
             H07103.Text = String.Format("{0:###,###,###,##0}", CDec(H07103.Text))
         End If
         H07803.Text = StrConv(H07803.Text, VbStrConv.Narrow)
-        If IsNumeric(H07803.Text) = False Then
+        If Decimal.TryParse(H07803.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H07803.Text = 0 : If bolErr = False Then bolErr = True : focusItem = H07803
         Else
             H07803.Text = String.Format("{0:###,###,###,##0}", CDec(H07803.Text))
         End If
         H07903.Text = StrConv(H07903.Text, VbStrConv.Narrow)
-        If IsNumeric(H07903.Text) = False Then
+        If Decimal.TryParse(H07903.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H07903.Text = 0 : If bolErr = False Then bolErr = True : focusItem = H07903
         Else
             H07903.Text = String.Format("{0:###,###,###,##0}", CDec(H07903.Text))
         End If
         H08003.Text = StrConv(H08003.Text, VbStrConv.Narrow)
-        If IsNumeric(H08003.Text) = False Then
+        If Decimal.TryParse(H08003.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H08003.Text = 0 : If bolErr = False Then bolErr = True : focusItem = H08003
         Else
             H08003.Text = String.Format("{0:###,###,###,##0}", CDec(H08003.Text))
         End If
 
         H08103.Text = StrConv(H08103.Text, VbStrConv.Narrow)
-        If IsNumeric(H08103.Text) = False Then
+        If Decimal.TryParse(H08103.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H08103.Text = 0 : If bolErr = False Then bolErr = True : focusItem = H08103
         Else
             H08103.Text = String.Format("{0:###,###,###,##0}", CDec(H08103.Text))
         End If
         H08803.Text = StrConv(H08803.Text, VbStrConv.Narrow)
-        If IsNumeric(H08803.Text) = False Then
+        If Decimal.TryParse(H08803.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H08803.Text = 0 : If bolErr = False Then bolErr = True : focusItem = H08803
         Else
             H08803.Text = String.Format("{0:###,###,###,##0}", CDec(H08803.Text))
         End If
         H08903.Text = StrConv(H08903.Text, VbStrConv.Narrow)
-        If IsNumeric(H08903.Text) = False Then
+        If Decimal.TryParse(H08903.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H08903.Text = 0 : If bolErr = False Then bolErr = True : focusItem = H08903
         Else
             H08903.Text = String.Format("{0:###,###,###,##0}", CDec(H08903.Text))
         End If
         H09003.Text = StrConv(H09003.Text, VbStrConv.Narrow)
-        If IsNumeric(H09003.Text) = False Then
+        If Decimal.TryParse(H09003.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09003.Text = 0 : If bolErr = False Then bolErr = True : focusItem = H09003
         Else
             H09003.Text = String.Format("{0:###,###,###,##0}", CDec(H09003.Text))
         End If
 
         H09103.Text = StrConv(H09103.Text, VbStrConv.Narrow)
-        If IsNumeric(H09103.Text) = False Then
+        If Decimal.TryParse(H09103.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09103.Text = 0 : If bolErr = False Then bolErr = True : focusItem = H09103
         Else
             H09103.Text = String.Format("{0:###,###,###,##0}", CDec(H09103.Text))
         End If
         H09803.Text = StrConv(H09803.Text, VbStrConv.Narrow)
-        If IsNumeric(H09803.Text) = False Then
+        If Decimal.TryParse(H09803.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09803.Text = 0 : If bolErr = False Then bolErr = True : focusItem = H09803
         Else
             H09803.Text = String.Format("{0:###,###,###,##0}", CDec(H09803.Text))
         End If
         H09903.Text = StrConv(H09903.Text, VbStrConv.Narrow)
-        If IsNumeric(H09903.Text) = False Then
+        If Decimal.TryParse(H09903.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09903.Text = 0 : If bolErr = False Then bolErr = True : focusItem = H09903
         Else
             H09903.Text = String.Format("{0:###,###,###,##0}", CDec(H09903.Text))
         End If
         H10003.Text = StrConv(H10003.Text, VbStrConv.Narrow)
-        If IsNumeric(H10003.Text) = False Then
+        If Decimal.TryParse(H10003.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H10003.Text = 0 : If bolErr = False Then bolErr = True : focusItem = H10003
         Else
             H10003.Text = String.Format("{0:###,###,###,##0}", CDec(H10003.Text))
         End If
 
         H10103.Text = StrConv(H10103.Text, VbStrConv.Narrow)
-        If IsNumeric(H10103.Text) = False Then
+        If Decimal.TryParse(H10103.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H10103.Text = 0 : If bolErr = False Then bolErr = True : focusItem = H10103
         Else
             H10103.Text = String.Format("{0:###,###,###,##0}", CDec(H10103.Text))
         End If
         H10803.Text = StrConv(H10803.Text, VbStrConv.Narrow)
-        If IsNumeric(H10803.Text) = False Then
+        If Decimal.TryParse(H10803.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H10803.Text = 0 : If bolErr = False Then bolErr = True : focusItem = H10803
         Else
             H10803.Text = String.Format("{0:###,###,###,##0}", CDec(H10803.Text))
         End If
         H10903.Text = StrConv(H10903.Text, VbStrConv.Narrow)
-        If IsNumeric(H10903.Text) = False Then
+        If Decimal.TryParse(H10903.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H10903.Text = 0 : If bolErr = False Then bolErr = True : focusItem = H10903
         Else
             H10903.Text = String.Format("{0:###,###,###,##0}", CDec(H10903.Text))
         End If
         H11003.Text = StrConv(H11003.Text, VbStrConv.Narrow)
-        If IsNumeric(H11003.Text) = False Then
+        If Decimal.TryParse(H11003.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H11003.Text = 0 : If bolErr = False Then bolErr = True : focusItem = H11003
         Else
             H11003.Text = String.Format("{0:###,###,###,##0}", CDec(H11003.Text))
@@ -983,100 +983,100 @@ Public Class 基022F3画
 
         'H14
         H07104.Text = StrConv(H07104.Text, VbStrConv.Narrow)
-        If IsNumeric(H07104.Text) = False Then
+        If Decimal.TryParse(H07104.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H07104.Text = 0 : If bolErr = False Then bolErr = True : focusItem = H07104
         Else
             H07104.Text = String.Format("{0:###,###,###,##0}", CDec(H07104.Text))
         End If
         H07804.Text = StrConv(H07804.Text, VbStrConv.Narrow)
-        If IsNumeric(H07804.Text) = False Then
+        If Decimal.TryParse(H07804.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H07804.Text = 0 : If bolErr = False Then bolErr = True : focusItem = H07804
         Else
             H07804.Text = String.Format("{0:###,###,###,##0}", CDec(H07804.Text))
         End If
         H07904.Text = StrConv(H07904.Text, VbStrConv.Narrow)
-        If IsNumeric(H07904.Text) = False Then
+        If Decimal.TryParse(H07904.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H07904.Text = 0 : If bolErr = False Then bolErr = True : focusItem = H07904
         Else
             H07904.Text = String.Format("{0:###,###,###,##0}", CDec(H07904.Text))
         End If
         H08004.Text = StrConv(H08004.Text, VbStrConv.Narrow)
-        If IsNumeric(H08004.Text) = False Then
+        If Decimal.TryParse(H08004.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H08004.Text = 0 : If bolErr = False Then bolErr = True : focusItem = H08004
         Else
             H08004.Text = String.Format("{0:###,###,###,##0}", CDec(H08004.Text))
         End If
 
         H08104.Text = StrConv(H08104.Text, VbStrConv.Narrow)
-        If IsNumeric(H08104.Text) = False Then
+        If Decimal.TryParse(H08104.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H08104.Text = 0 : If bolErr = False Then bolErr = True : focusItem = H08104
         Else
             H08104.Text = String.Format("{0:###,###,###,##0}", CDec(H08104.Text))
         End If
         H08804.Text = StrConv(H08804.Text, VbStrConv.Narrow)
-        If IsNumeric(H08804.Text) = False Then
+        If Decimal.TryParse(H08804.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H08804.Text = 0 : If bolErr = False Then bolErr = True : focusItem = H08804
         Else
             H08804.Text = String.Format("{0:###,###,###,##0}", CDec(H08804.Text))
         End If
         H08904.Text = StrConv(H08904.Text, VbStrConv.Narrow)
-        If IsNumeric(H08904.Text) = False Then
+        If Decimal.TryParse(H08904.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H08904.Text = 0 : If bolErr = False Then bolErr = True : focusItem = H08904
         Else
             H08904.Text = String.Format("{0:###,###,###,##0}", CDec(H08904.Text))
         End If
         H09004.Text = StrConv(H09004.Text, VbStrConv.Narrow)
-        If IsNumeric(H09004.Text) = False Then
+        If Decimal.TryParse(H09004.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09004.Text = 0 : If bolErr = False Then bolErr = True : focusItem = H09004
         Else
             H09004.Text = String.Format("{0:###,###,###,##0}", CDec(H09004.Text))
         End If
 
         H09104.Text = StrConv(H09104.Text, VbStrConv.Narrow)
-        If IsNumeric(H09104.Text) = False Then
+        If Decimal.TryParse(H09104.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09104.Text = 0 : If bolErr = False Then bolErr = True : focusItem = H09104
         Else
             H09104.Text = String.Format("{0:###,###,###,##0}", CDec(H09104.Text))
         End If
         H09804.Text = StrConv(H09804.Text, VbStrConv.Narrow)
-        If IsNumeric(H09804.Text) = False Then
+        If Decimal.TryParse(H09804.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09804.Text = 0 : If bolErr = False Then bolErr = True : focusItem = H09804
         Else
             H09804.Text = String.Format("{0:###,###,###,##0}", CDec(H09804.Text))
         End If
         H09904.Text = StrConv(H09904.Text, VbStrConv.Narrow)
-        If IsNumeric(H09904.Text) = False Then
+        If Decimal.TryParse(H09904.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09904.Text = 0 : If bolErr = False Then bolErr = True : focusItem = H09904
         Else
             H09904.Text = String.Format("{0:###,###,###,##0}", CDec(H09904.Text))
         End If
         H10004.Text = StrConv(H10004.Text, VbStrConv.Narrow)
-        If IsNumeric(H10004.Text) = False Then
+        If Decimal.TryParse(H10004.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H10004.Text = 0 : If bolErr = False Then bolErr = True : focusItem = H10004
         Else
             H10004.Text = String.Format("{0:###,###,###,##0}", CDec(H10004.Text))
         End If
 
         H10104.Text = StrConv(H10104.Text, VbStrConv.Narrow)
-        If IsNumeric(H10104.Text) = False Then
+        If Decimal.TryParse(H10104.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H10104.Text = 0 : If bolErr = False Then bolErr = True : focusItem = H10104
         Else
             H10104.Text = String.Format("{0:###,###,###,##0}", CDec(H10104.Text))
         End If
         H10804.Text = StrConv(H10804.Text, VbStrConv.Narrow)
-        If IsNumeric(H10804.Text) = False Then
+        If Decimal.TryParse(H10804.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H10804.Text = 0 : If bolErr = False Then bolErr = True : focusItem = H10804
         Else
             H10804.Text = String.Format("{0:###,###,###,##0}", CDec(H10804.Text))
         End If
         H10904.Text = StrConv(H10904.Text, VbStrConv.Narrow)
-        If IsNumeric(H10904.Text) = False Then
+        If Decimal.TryParse(H10904.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H10904.Text = 0 : If bolErr = False Then bolErr = True : focusItem = H10904
         Else
             H10904.Text = String.Format("{0:###,###,###,##0}", CDec(H10904.Text))
         End If
         H11004.Text = StrConv(H11004.Text, VbStrConv.Narrow)
-        If IsNumeric(H11004.Text) = False Then
+        If Decimal.TryParse(H11004.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H11004.Text = 0 : If bolErr = False Then bolErr = True : focusItem = H11004
         Else
             H11004.Text = String.Format("{0:###,###,###,##0}", CDec(H11004.Text))

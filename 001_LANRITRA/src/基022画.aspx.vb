@@ -32,7 +32,7 @@ Partial Public Class 基022画
         ' Narrowing first means full-width digits typed through a Japanese input method are tested
         ' and stored as ordinary digits. An empty box is not numeric, so a blank field counts as
         ' an error and is set to 0.
-        If Not IsNumeric(H013.Text) Then
+        If Not Decimal.TryParse(H013.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             ' The bad text is replaced, not kept, so the box that gets the focus shows 0 and the
             ' original entry is gone. With Option Strict Off the integer 0 is implicitly converted
             ' to the text "0".
@@ -55,7 +55,7 @@ Partial Public Class 基022画
         ' then reset and record on failure or reformat on success. A new field needs its own
         ' block, placed at the position its focus priority should have.
         H014.Text = StrConv(H014.Text, VbStrConv.Narrow) '半角に統一
-        If Not IsNumeric(H014.Text) Then
+        If Not Decimal.TryParse(H014.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H014.Text = 0
             If FirstFlg = False Then
                 FirstFlg = True
@@ -66,7 +66,7 @@ Partial Public Class 基022画
         End If
 
         H015.Text = StrConv(H015.Text, VbStrConv.Narrow) '半角に統一
-        If Not IsNumeric(H015.Text) Then
+        If Not Decimal.TryParse(H015.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H015.Text = 0
             If FirstFlg = False Then
                 FirstFlg = True
@@ -77,7 +77,7 @@ Partial Public Class 基022画
         End If
 
         H011.Text = StrConv(H011.Text, VbStrConv.Narrow) '半角に統一
-        If Not IsNumeric(H011.Text) Then
+        If Not Decimal.TryParse(H011.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H011.Text = 0
             If FirstFlg = False Then
                 FirstFlg = True
@@ -88,7 +88,7 @@ Partial Public Class 基022画
         End If
 
         H012.Text = StrConv(H012.Text, VbStrConv.Narrow) '半角に統一
-        If Not IsNumeric(H012.Text) Then
+        If Not Decimal.TryParse(H012.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H012.Text = 0
             If FirstFlg = False Then
                 FirstFlg = True
@@ -99,7 +99,7 @@ Partial Public Class 基022画
         End If
 
         H013A.Text = StrConv(H013A.Text, VbStrConv.Narrow) '半角に統一
-        If Not IsNumeric(H013A.Text) Then
+        If Not Decimal.TryParse(H013A.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H013A.Text = 0
             If FirstFlg = False Then
                 FirstFlg = True
@@ -110,7 +110,7 @@ Partial Public Class 基022画
         End If
 
         H014A.Text = StrConv(H014A.Text, VbStrConv.Narrow) '半角に統一
-        If Not IsNumeric(H014A.Text) Then
+        If Not Decimal.TryParse(H014A.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H014A.Text = 0
             If FirstFlg = False Then
                 FirstFlg = True
@@ -121,7 +121,7 @@ Partial Public Class 基022画
         End If
 
         H015A.Text = StrConv(H015A.Text, VbStrConv.Narrow) '半角に統一
-        If Not IsNumeric(H015A.Text) Then
+        If Not Decimal.TryParse(H015A.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H015A.Text = 0
             If FirstFlg = False Then
                 FirstFlg = True
@@ -132,7 +132,7 @@ Partial Public Class 基022画
         End If
 
         H017.Text = StrConv(H017.Text, VbStrConv.Narrow) '半角に統一
-        If Not IsNumeric(H017.Text) Then
+        If Not Decimal.TryParse(H017.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H017.Text = 0
             If FirstFlg = False Then
                 FirstFlg = True
@@ -143,7 +143,7 @@ Partial Public Class 基022画
         End If
 
         H018.Text = StrConv(H018.Text, VbStrConv.Narrow) '半角に統一
-        If Not IsNumeric(H018.Text) Then
+        If Not Decimal.TryParse(H018.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H018.Text = 0
             If FirstFlg = False Then
                 FirstFlg = True
@@ -154,7 +154,7 @@ Partial Public Class 基022画
         End If
 
         H019.Text = StrConv(H019.Text, VbStrConv.Narrow) '半角に統一
-        If Not IsNumeric(H019.Text) Then
+        If Not Decimal.TryParse(H019.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H019.Text = 0
             If FirstFlg = False Then
                 FirstFlg = True
@@ -165,7 +165,7 @@ Partial Public Class 基022画
         End If
 
         H013B.Text = StrConv(H013B.Text, VbStrConv.Narrow) '半角に統一
-        If Not IsNumeric(H013B.Text) Then
+        If Not Decimal.TryParse(H013B.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H013B.Text = 0
             If FirstFlg = False Then
                 FirstFlg = True
@@ -176,7 +176,7 @@ Partial Public Class 基022画
         End If
 
         H014B.Text = StrConv(H014B.Text, VbStrConv.Narrow) '半角に統一
-        If Not IsNumeric(H014B.Text) Then
+        If Not Decimal.TryParse(H014B.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H014B.Text = 0
             If FirstFlg = False Then
                 FirstFlg = True
@@ -187,7 +187,7 @@ Partial Public Class 基022画
         End If
 
         H015B.Text = StrConv(H015B.Text, VbStrConv.Narrow) '半角に統一
-        If Not IsNumeric(H015B.Text) Then
+        If Not Decimal.TryParse(H015B.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H015B.Text = 0
             If FirstFlg = False Then
                 FirstFlg = True
@@ -200,7 +200,7 @@ Partial Public Class 基022画
         ' H041 is the one code field here. It must be numeric and also lie between 1 and 3, not
         ' just be a number.
         H041.Text = StrConv(H041.Text, VbStrConv.Narrow) '半角に統一
-        If Not IsNumeric(H041.Text) Then
+        If Not Decimal.TryParse(H041.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H041.Text = 0
             If FirstFlg = False Then
                 FirstFlg = True
@@ -225,7 +225,7 @@ Partial Public Class 基022画
         End If
 
         H023.Text = StrConv(H023.Text, VbStrConv.Narrow) '半角に統一
-        If Not IsNumeric(H023.Text) Then
+        If Not Decimal.TryParse(H023.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H023.Text = 0
             If FirstFlg = False Then
                 FirstFlg = True
@@ -236,7 +236,7 @@ Partial Public Class 基022画
         End If
 
         H024.Text = StrConv(H024.Text, VbStrConv.Narrow) '半角に統一
-        If Not IsNumeric(H024.Text) Then
+        If Not Decimal.TryParse(H024.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H024.Text = 0
             If FirstFlg = False Then
                 FirstFlg = True
@@ -247,7 +247,7 @@ Partial Public Class 基022画
         End If
 
         H025.Text = StrConv(H025.Text, VbStrConv.Narrow) '半角に統一
-        If Not IsNumeric(H025.Text) Then
+        If Not Decimal.TryParse(H025.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H025.Text = 0
             If FirstFlg = False Then
                 FirstFlg = True
@@ -258,7 +258,7 @@ Partial Public Class 基022画
         End If
 
         H023A.Text = StrConv(H023A.Text, VbStrConv.Narrow) '半角に統一
-        If Not IsNumeric(H023A.Text) Then
+        If Not Decimal.TryParse(H023A.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H023A.Text = 0
             If FirstFlg = False Then
                 FirstFlg = True
@@ -269,7 +269,7 @@ Partial Public Class 基022画
         End If
 
         H024A.Text = StrConv(H024A.Text, VbStrConv.Narrow) '半角に統一
-        If Not IsNumeric(H024A.Text) Then
+        If Not Decimal.TryParse(H024A.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H024A.Text = 0
             If FirstFlg = False Then
                 FirstFlg = True
@@ -280,7 +280,7 @@ Partial Public Class 基022画
         End If
 
         H025A.Text = StrConv(H025A.Text, VbStrConv.Narrow) '半角に統一
-        If Not IsNumeric(H025A.Text) Then
+        If Not Decimal.TryParse(H025A.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H025A.Text = 0
             If FirstFlg = False Then
                 FirstFlg = True
@@ -291,7 +291,7 @@ Partial Public Class 基022画
         End If
 
         H027.Text = StrConv(H027.Text, VbStrConv.Narrow) '半角に統一
-        If Not IsNumeric(H027.Text) Then
+        If Not Decimal.TryParse(H027.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H027.Text = 0
             If FirstFlg = False Then
                 FirstFlg = True
@@ -302,7 +302,7 @@ Partial Public Class 基022画
         End If
 
         H028.Text = StrConv(H028.Text, VbStrConv.Narrow) '半角に統一
-        If Not IsNumeric(H028.Text) Then
+        If Not Decimal.TryParse(H028.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H028.Text = 0
             If FirstFlg = False Then
                 FirstFlg = True
@@ -313,7 +313,7 @@ Partial Public Class 基022画
         End If
 
         H029.Text = StrConv(H029.Text, VbStrConv.Narrow) '半角に統一
-        If Not IsNumeric(H029.Text) Then
+        If Not Decimal.TryParse(H029.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H029.Text = 0
             If FirstFlg = False Then
                 FirstFlg = True
@@ -324,7 +324,7 @@ Partial Public Class 基022画
         End If
 
         H023B.Text = StrConv(H023B.Text, VbStrConv.Narrow) '半角に統一
-        If Not IsNumeric(H023B.Text) Then
+        If Not Decimal.TryParse(H023B.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H023B.Text = 0
             If FirstFlg = False Then
                 FirstFlg = True
@@ -335,7 +335,7 @@ Partial Public Class 基022画
         End If
 
         H024B.Text = StrConv(H024B.Text, VbStrConv.Narrow) '半角に統一
-        If Not IsNumeric(H024B.Text) Then
+        If Not Decimal.TryParse(H024B.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H024B.Text = 0
             If FirstFlg = False Then
                 FirstFlg = True
@@ -346,7 +346,7 @@ Partial Public Class 基022画
         End If
 
         H025B.Text = StrConv(H025B.Text, VbStrConv.Narrow) '半角に統一
-        If Not IsNumeric(H025B.Text) Then
+        If Not Decimal.TryParse(H025B.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H025B.Text = 0
             If FirstFlg = False Then
                 FirstFlg = True
@@ -360,7 +360,7 @@ Partial Public Class 基022画
         ' cap nor pad the integer part, so both patterns give the same text. For example,
         ' 12345678901 becomes "12,345,678,901" under either one.
         H056.Text = StrConv(H056.Text, VbStrConv.Narrow) '半角に統一
-        If Not IsNumeric(H056.Text) Then
+        If Not Decimal.TryParse(H056.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H056.Text = 0
             If FirstFlg = False Then
                 FirstFlg = True
@@ -371,7 +371,7 @@ Partial Public Class 基022画
         End If
 
         H057.Text = StrConv(H057.Text, VbStrConv.Narrow) '半角に統一
-        If Not IsNumeric(H057.Text) Then
+        If Not Decimal.TryParse(H057.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H057.Text = 0
             If FirstFlg = False Then
                 FirstFlg = True
@@ -382,7 +382,7 @@ Partial Public Class 基022画
         End If
 
         H058.Text = StrConv(H058.Text, VbStrConv.Narrow) '半角に統一
-        If Not IsNumeric(H058.Text) Then
+        If Not Decimal.TryParse(H058.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H058.Text = 0
             If FirstFlg = False Then
                 FirstFlg = True
@@ -393,7 +393,7 @@ Partial Public Class 基022画
         End If
 
         H059.Text = StrConv(H059.Text, VbStrConv.Narrow) '半角に統一
-        If Not IsNumeric(H059.Text) Then
+        If Not Decimal.TryParse(H059.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H059.Text = 0
             If FirstFlg = False Then
                 FirstFlg = True
@@ -404,7 +404,7 @@ Partial Public Class 基022画
         End If
 
         H060.Text = StrConv(H060.Text, VbStrConv.Narrow) '半角に統一
-        If Not IsNumeric(H060.Text) Then
+        If Not Decimal.TryParse(H060.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H060.Text = 0
             If FirstFlg = False Then
                 FirstFlg = True
@@ -415,7 +415,7 @@ Partial Public Class 基022画
         End If
 
         H071.Text = StrConv(H071.Text, VbStrConv.Narrow) '半角に統一
-        If Not IsNumeric(H071.Text) Then
+        If Not Decimal.TryParse(H071.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H071.Text = 0
             If FirstFlg = False Then
                 FirstFlg = True
@@ -426,7 +426,7 @@ Partial Public Class 基022画
         End If
 
         H078.Text = StrConv(H078.Text, VbStrConv.Narrow) '半角に統一
-        If Not IsNumeric(H078.Text) Then
+        If Not Decimal.TryParse(H078.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H078.Text = 0
             If FirstFlg = False Then
                 FirstFlg = True
@@ -437,7 +437,7 @@ Partial Public Class 基022画
         End If
 
         H079.Text = StrConv(H079.Text, VbStrConv.Narrow) '半角に統一
-        If Not IsNumeric(H079.Text) Then
+        If Not Decimal.TryParse(H079.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H079.Text = 0
             If FirstFlg = False Then
                 FirstFlg = True
@@ -448,7 +448,7 @@ Partial Public Class 基022画
         End If
 
         H080.Text = StrConv(H080.Text, VbStrConv.Narrow) '半角に統一
-        If Not IsNumeric(H080.Text) Then
+        If Not Decimal.TryParse(H080.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H080.Text = 0
             If FirstFlg = False Then
                 FirstFlg = True
@@ -459,7 +459,7 @@ Partial Public Class 基022画
         End If
 
         H081.Text = StrConv(H081.Text, VbStrConv.Narrow) '半角に統一
-        If Not IsNumeric(H081.Text) Then
+        If Not Decimal.TryParse(H081.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H081.Text = 0
             If FirstFlg = False Then
                 FirstFlg = True
@@ -470,7 +470,7 @@ Partial Public Class 基022画
         End If
 
         H088.Text = StrConv(H088.Text, VbStrConv.Narrow) '半角に統一
-        If Not IsNumeric(H088.Text) Then
+        If Not Decimal.TryParse(H088.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H088.Text = 0
             If FirstFlg = False Then
                 FirstFlg = True
@@ -481,7 +481,7 @@ Partial Public Class 基022画
         End If
 
         H089.Text = StrConv(H089.Text, VbStrConv.Narrow) '半角に統一
-        If Not IsNumeric(H089.Text) Then
+        If Not Decimal.TryParse(H089.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H089.Text = 0
             If FirstFlg = False Then
                 FirstFlg = True
@@ -492,7 +492,7 @@ Partial Public Class 基022画
         End If
 
         H090.Text = StrConv(H090.Text, VbStrConv.Narrow) '半角に統一
-        If Not IsNumeric(H090.Text) Then
+        If Not Decimal.TryParse(H090.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H090.Text = 0
             If FirstFlg = False Then
                 FirstFlg = True
@@ -503,7 +503,7 @@ Partial Public Class 基022画
         End If
 
         H081A.Text = StrConv(H081A.Text, VbStrConv.Narrow) '半角に統一
-        If Not IsNumeric(H081A.Text) Then
+        If Not Decimal.TryParse(H081A.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H081A.Text = 0
             If FirstFlg = False Then
                 FirstFlg = True
@@ -514,7 +514,7 @@ Partial Public Class 基022画
         End If
 
         H088A.Text = StrConv(H088A.Text, VbStrConv.Narrow) '半角に統一
-        If Not IsNumeric(H088A.Text) Then
+        If Not Decimal.TryParse(H088A.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H088A.Text = 0
             If FirstFlg = False Then
                 FirstFlg = True
@@ -525,7 +525,7 @@ Partial Public Class 基022画
         End If
 
         H089A.Text = StrConv(H089A.Text, VbStrConv.Narrow) '半角に統一
-        If Not IsNumeric(H089A.Text) Then
+        If Not Decimal.TryParse(H089A.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H089A.Text = 0
             If FirstFlg = False Then
                 FirstFlg = True
@@ -536,7 +536,7 @@ Partial Public Class 基022画
         End If
 
         H090A.Text = StrConv(H090A.Text, VbStrConv.Narrow) '半角に統一
-        If Not IsNumeric(H090A.Text) Then
+        If Not Decimal.TryParse(H090A.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H090A.Text = 0
             If FirstFlg = False Then
                 FirstFlg = True
@@ -547,7 +547,7 @@ Partial Public Class 基022画
         End If
 
         H081B.Text = StrConv(H081B.Text, VbStrConv.Narrow) '半角に統一
-        If Not IsNumeric(H081B.Text) Then
+        If Not Decimal.TryParse(H081B.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H081B.Text = 0
             If FirstFlg = False Then
                 FirstFlg = True
@@ -558,7 +558,7 @@ Partial Public Class 基022画
         End If
 
         H088B.Text = StrConv(H088B.Text, VbStrConv.Narrow) '半角に統一
-        If Not IsNumeric(H088B.Text) Then
+        If Not Decimal.TryParse(H088B.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H088B.Text = 0
             If FirstFlg = False Then
                 FirstFlg = True
@@ -569,7 +569,7 @@ Partial Public Class 基022画
         End If
 
         H089B.Text = StrConv(H089B.Text, VbStrConv.Narrow) '半角に統一
-        If Not IsNumeric(H089B.Text) Then
+        If Not Decimal.TryParse(H089B.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H089B.Text = 0
             If FirstFlg = False Then
                 FirstFlg = True
@@ -580,7 +580,7 @@ Partial Public Class 基022画
         End If
 
         H090B.Text = StrConv(H090B.Text, VbStrConv.Narrow) '半角に統一
-        If Not IsNumeric(H090B.Text) Then
+        If Not Decimal.TryParse(H090B.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H090B.Text = 0
             If FirstFlg = False Then
                 FirstFlg = True
@@ -591,7 +591,7 @@ Partial Public Class 基022画
         End If
 
         H091.Text = StrConv(H091.Text, VbStrConv.Narrow) '半角に統一
-        If Not IsNumeric(H091.Text) Then
+        If Not Decimal.TryParse(H091.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H091.Text = 0
             If FirstFlg = False Then
                 FirstFlg = True
@@ -602,7 +602,7 @@ Partial Public Class 基022画
         End If
 
         H092.Text = StrConv(H092.Text, VbStrConv.Narrow) '半角に統一
-        If Not IsNumeric(H092.Text) Then
+        If Not Decimal.TryParse(H092.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H092.Text = 0
             If FirstFlg = False Then
                 FirstFlg = True
@@ -613,7 +613,7 @@ Partial Public Class 基022画
         End If
 
         H092A.Text = StrConv(H092A.Text, VbStrConv.Narrow) '半角に統一
-        If Not IsNumeric(H092A.Text) Then
+        If Not Decimal.TryParse(H092A.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H092A.Text = 0
             If FirstFlg = False Then
                 FirstFlg = True
@@ -624,7 +624,7 @@ Partial Public Class 基022画
         End If
 
         H092B.Text = StrConv(H092B.Text, VbStrConv.Narrow) '半角に統一
-        If Not IsNumeric(H092B.Text) Then
+        If Not Decimal.TryParse(H092B.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H092B.Text = 0
             If FirstFlg = False Then
                 FirstFlg = True
@@ -635,7 +635,7 @@ Partial Public Class 基022画
         End If
 
         H094.Text = StrConv(H094.Text, VbStrConv.Narrow) '半角に統一
-        If Not IsNumeric(H094.Text) Then
+        If Not Decimal.TryParse(H094.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H094.Text = 0
             If FirstFlg = False Then
                 FirstFlg = True
@@ -646,7 +646,7 @@ Partial Public Class 基022画
         End If
 
         H095.Text = StrConv(H095.Text, VbStrConv.Narrow) '半角に統一
-        If Not IsNumeric(H095.Text) Then
+        If Not Decimal.TryParse(H095.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H095.Text = 0
             If FirstFlg = False Then
                 FirstFlg = True
@@ -657,7 +657,7 @@ Partial Public Class 基022画
         End If
 
         H095A.Text = StrConv(H095A.Text, VbStrConv.Narrow) '半角に統一
-        If Not IsNumeric(H095A.Text) Then
+        If Not Decimal.TryParse(H095A.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H095A.Text = 0
             If FirstFlg = False Then
                 FirstFlg = True
@@ -668,7 +668,7 @@ Partial Public Class 基022画
         End If
 
         H095B.Text = StrConv(H095B.Text, VbStrConv.Narrow) '半角に統一
-        If Not IsNumeric(H095B.Text) Then
+        If Not Decimal.TryParse(H095B.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H095B.Text = 0
             If FirstFlg = False Then
                 FirstFlg = True
@@ -679,7 +679,7 @@ Partial Public Class 基022画
         End If
 
         H097.Text = StrConv(H097.Text, VbStrConv.Narrow) '半角に統一
-        If Not IsNumeric(H097.Text) Then
+        If Not Decimal.TryParse(H097.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H097.Text = 0
             If FirstFlg = False Then
                 FirstFlg = True
@@ -690,7 +690,7 @@ Partial Public Class 基022画
         End If
 
         H098.Text = StrConv(H098.Text, VbStrConv.Narrow) '半角に統一
-        If Not IsNumeric(H098.Text) Then
+        If Not Decimal.TryParse(H098.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H098.Text = 0
             If FirstFlg = False Then
                 FirstFlg = True
@@ -701,7 +701,7 @@ Partial Public Class 基022画
         End If
 
         H098A.Text = StrConv(H098A.Text, VbStrConv.Narrow) '半角に統一
-        If Not IsNumeric(H098A.Text) Then
+        If Not Decimal.TryParse(H098A.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H098A.Text = 0
             If FirstFlg = False Then
                 FirstFlg = True
@@ -712,7 +712,7 @@ Partial Public Class 基022画
         End If
 
         H098B.Text = StrConv(H098B.Text, VbStrConv.Narrow) '半角に統一
-        If Not IsNumeric(H098B.Text) Then
+        If Not Decimal.TryParse(H098B.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H098B.Text = 0
             If FirstFlg = False Then
                 FirstFlg = True
@@ -723,7 +723,7 @@ Partial Public Class 基022画
         End If
 
         H111.Text = StrConv(H111.Text, VbStrConv.Narrow) '半角に統一
-        If Not IsNumeric(H111.Text) Then
+        If Not Decimal.TryParse(H111.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H111.Text = 0
             If FirstFlg = False Then
                 FirstFlg = True
@@ -734,7 +734,7 @@ Partial Public Class 基022画
         End If
 
         H112.Text = StrConv(H112.Text, VbStrConv.Narrow) '半角に統一
-        If Not IsNumeric(H112.Text) Then
+        If Not Decimal.TryParse(H112.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H112.Text = 0
             If FirstFlg = False Then
                 FirstFlg = True
@@ -745,7 +745,7 @@ Partial Public Class 基022画
         End If
 
         H112A.Text = StrConv(H112A.Text, VbStrConv.Narrow) '半角に統一
-        If Not IsNumeric(H112A.Text) Then
+        If Not Decimal.TryParse(H112A.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H112A.Text = 0
             If FirstFlg = False Then
                 FirstFlg = True
@@ -756,7 +756,7 @@ Partial Public Class 基022画
         End If
 
         H112B.Text = StrConv(H112B.Text, VbStrConv.Narrow) '半角に統一
-        If Not IsNumeric(H112B.Text) Then
+        If Not Decimal.TryParse(H112B.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H112B.Text = 0
             If FirstFlg = False Then
                 FirstFlg = True
@@ -767,7 +767,7 @@ Partial Public Class 基022画
         End If
 
         H114.Text = StrConv(H114.Text, VbStrConv.Narrow) '半角に統一
-        If Not IsNumeric(H114.Text) Then
+        If Not Decimal.TryParse(H114.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H114.Text = 0
             If FirstFlg = False Then
                 FirstFlg = True
@@ -778,7 +778,7 @@ Partial Public Class 基022画
         End If
 
         H115.Text = StrConv(H115.Text, VbStrConv.Narrow) '半角に統一
-        If Not IsNumeric(H115.Text) Then
+        If Not Decimal.TryParse(H115.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H115.Text = 0
             If FirstFlg = False Then
                 FirstFlg = True
@@ -789,7 +789,7 @@ Partial Public Class 基022画
         End If
 
         H115A.Text = StrConv(H115A.Text, VbStrConv.Narrow) '半角に統一
-        If Not IsNumeric(H115A.Text) Then
+        If Not Decimal.TryParse(H115A.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H115A.Text = 0
             If FirstFlg = False Then
                 FirstFlg = True
@@ -800,7 +800,7 @@ Partial Public Class 基022画
         End If
 
         H115B.Text = StrConv(H115B.Text, VbStrConv.Narrow) '半角に統一
-        If Not IsNumeric(H115B.Text) Then
+        If Not Decimal.TryParse(H115B.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H115B.Text = 0
             If FirstFlg = False Then
                 FirstFlg = True
@@ -811,7 +811,7 @@ Partial Public Class 基022画
         End If
 
         H117.Text = StrConv(H117.Text, VbStrConv.Narrow) '半角に統一
-        If Not IsNumeric(H117.Text) Then
+        If Not Decimal.TryParse(H117.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H117.Text = 0
             If FirstFlg = False Then
                 FirstFlg = True
@@ -822,7 +822,7 @@ Partial Public Class 基022画
         End If
 
         H118.Text = StrConv(H118.Text, VbStrConv.Narrow) '半角に統一
-        If Not IsNumeric(H118.Text) Then
+        If Not Decimal.TryParse(H118.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H118.Text = 0
             If FirstFlg = False Then
                 FirstFlg = True
@@ -833,7 +833,7 @@ Partial Public Class 基022画
         End If
 
         H118A.Text = StrConv(H118A.Text, VbStrConv.Narrow) '半角に統一
-        If Not IsNumeric(H118A.Text) Then
+        If Not Decimal.TryParse(H118A.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H118A.Text = 0
             If FirstFlg = False Then
                 FirstFlg = True
@@ -844,7 +844,7 @@ Partial Public Class 基022画
         End If
 
         H118B.Text = StrConv(H118B.Text, VbStrConv.Narrow) '半角に統一
-        If Not IsNumeric(H118B.Text) Then
+        If Not Decimal.TryParse(H118B.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H118B.Text = 0
             If FirstFlg = False Then
                 FirstFlg = True

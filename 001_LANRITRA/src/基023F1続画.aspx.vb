@@ -26,10 +26,10 @@ Partial Public Class 基023F1続画
         '正の整数
         '記入欄
         H01101.Text = StrConv(H01101.Text, VbStrConv.Narrow)
-        ' The text was narrowed just above, so full-width input such as "１２３" reaches IsNumeric as
+        ' The text was narrowed just above, so full-width input such as "１２３" reaches Decimal.TryParse as
         ' "123". A blank or whitespace-only field is not numeric and counts as an error here, so
         ' it comes back as 0.
-        If Not IsNumeric(H01101.Text) Then
+        If Not Decimal.TryParse(H01101.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             ' A rejected entry is overwritten with "0" rather than kept. After the warning the
             ' user sees 0 in that field, not what was typed.
             H01101.Text = "0"
@@ -42,7 +42,7 @@ Partial Public Class 基023F1続画
         Else
             ' Reformats with thousands separators and no decimals. 1234567 becomes "1,234,567", 0
             ' stays "0", and 1234.5 is rounded to "1,235". The pattern does not cap the length, so
-            ' 12345678901 becomes "12,345,678,901". IsNumeric and Decimal.Parse both accept group
+            ' 12345678901 becomes "12,345,678,901". Decimal.TryParse and Decimal.Parse both accept group
             ' separators under the current culture, so text already formatted by an earlier pass
             ' is accepted again and comes out unchanged.
             H01101.Text = String.Format("{0:#,###,###,##0}", CDec(H01101.Text))
@@ -50,7 +50,7 @@ Partial Public Class 基023F1続画
 
 
         H01201.Text = StrConv(H01201.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01201.Text) Then
+        If Not Decimal.TryParse(H01201.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01201.Text = "0"
             If Not have_error Then
                 have_error = True
@@ -62,7 +62,7 @@ Partial Public Class 基023F1続画
 
 
         H01301.Text = StrConv(H01301.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01301.Text) Then
+        If Not Decimal.TryParse(H01301.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01301.Text = "0"
             If Not have_error Then
                 have_error = True
@@ -74,7 +74,7 @@ Partial Public Class 基023F1続画
 
 
         H01401.Text = StrConv(H01401.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01401.Text) Then
+        If Not Decimal.TryParse(H01401.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01401.Text = "0"
             If Not have_error Then
                 have_error = True
@@ -86,7 +86,7 @@ Partial Public Class 基023F1続画
 
 
         H01501.Text = StrConv(H01501.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01501.Text) Then
+        If Not Decimal.TryParse(H01501.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01501.Text = "0"
             If Not have_error Then
                 have_error = True
@@ -97,7 +97,7 @@ Partial Public Class 基023F1続画
         End If
 
         H01701.Text = StrConv(H01701.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01701.Text) Then
+        If Not Decimal.TryParse(H01701.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01701.Text = "0"
             If Not have_error Then
                 have_error = True
@@ -108,7 +108,7 @@ Partial Public Class 基023F1続画
         End If
 
         H01801.Text = StrConv(H01801.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01801.Text) Then
+        If Not Decimal.TryParse(H01801.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01801.Text = "0"
             If Not have_error Then
                 have_error = True
@@ -119,7 +119,7 @@ Partial Public Class 基023F1続画
         End If
 
         H01901.Text = StrConv(H01901.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01901.Text) Then
+        If Not Decimal.TryParse(H01901.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01901.Text = "0"
             If Not have_error Then
                 have_error = True
@@ -130,7 +130,7 @@ Partial Public Class 基023F1続画
         End If
 
         H04101.Text = StrConv(H04101.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H04101.Text) Then
+        If Not Decimal.TryParse(H04101.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H04101.Text = "0"
             If Not have_error Then
                 have_error = True
@@ -144,7 +144,7 @@ Partial Public Class 基023F1続画
         End If
 
         H05301.Text = StrConv(H05301.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05301.Text) Then
+        If Not Decimal.TryParse(H05301.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05301.Text = "0"
             If Not have_error Then
                 have_error = True
@@ -155,7 +155,7 @@ Partial Public Class 基023F1続画
         End If
 
         H05401.Text = StrConv(H05401.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05401.Text) Then
+        If Not Decimal.TryParse(H05401.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05401.Text = "0"
             If Not have_error Then
                 have_error = True
@@ -166,7 +166,7 @@ Partial Public Class 基023F1続画
         End If
 
         H05501.Text = StrConv(H05501.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05501.Text) Then
+        If Not Decimal.TryParse(H05501.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05501.Text = "0"
             If Not have_error Then
                 have_error = True
@@ -177,7 +177,7 @@ Partial Public Class 基023F1続画
         End If
 
         H05701.Text = StrConv(H05701.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05701.Text) Then
+        If Not Decimal.TryParse(H05701.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05701.Text = "0"
             If Not have_error Then
                 have_error = True
@@ -188,7 +188,7 @@ Partial Public Class 基023F1続画
         End If
 
         H05801.Text = StrConv(H05801.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05801.Text) Then
+        If Not Decimal.TryParse(H05801.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05801.Text = "0"
             If Not have_error Then
                 have_error = True
@@ -199,7 +199,7 @@ Partial Public Class 基023F1続画
         End If
 
         H05901.Text = StrConv(H05901.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05901.Text) Then
+        If Not Decimal.TryParse(H05901.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05901.Text = "0"
             If Not have_error Then
                 have_error = True
@@ -213,7 +213,7 @@ Partial Public Class 基023F1続画
         ' first column runs before this one. A bad field here only gets the focus when the first
         ' column had no errors.
         H01102.Text = StrConv(H01102.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01102.Text) Then
+        If Not Decimal.TryParse(H01102.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01102.Text = "0"
             If Not have_error Then
                 have_error = True
@@ -225,7 +225,7 @@ Partial Public Class 基023F1続画
 
 
         H01202.Text = StrConv(H01202.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01202.Text) Then
+        If Not Decimal.TryParse(H01202.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01202.Text = "0"
             If Not have_error Then
                 have_error = True
@@ -237,7 +237,7 @@ Partial Public Class 基023F1続画
 
 
         H01302.Text = StrConv(H01302.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01302.Text) Then
+        If Not Decimal.TryParse(H01302.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01302.Text = "0"
             If Not have_error Then
                 have_error = True
@@ -249,7 +249,7 @@ Partial Public Class 基023F1続画
 
 
         H01402.Text = StrConv(H01402.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01402.Text) Then
+        If Not Decimal.TryParse(H01402.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01402.Text = "0"
             If Not have_error Then
                 have_error = True
@@ -261,7 +261,7 @@ Partial Public Class 基023F1続画
 
 
         H01502.Text = StrConv(H01502.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01502.Text) Then
+        If Not Decimal.TryParse(H01502.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01502.Text = "0"
             If Not have_error Then
                 have_error = True
@@ -272,7 +272,7 @@ Partial Public Class 基023F1続画
         End If
 
         H01702.Text = StrConv(H01702.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01702.Text) Then
+        If Not Decimal.TryParse(H01702.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01702.Text = "0"
             If Not have_error Then
                 have_error = True
@@ -283,7 +283,7 @@ Partial Public Class 基023F1続画
         End If
 
         H01802.Text = StrConv(H01802.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01802.Text) Then
+        If Not Decimal.TryParse(H01802.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01802.Text = "0"
             If Not have_error Then
                 have_error = True
@@ -294,7 +294,7 @@ Partial Public Class 基023F1続画
         End If
 
         H01902.Text = StrConv(H01902.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01902.Text) Then
+        If Not Decimal.TryParse(H01902.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01902.Text = "0"
             If Not have_error Then
                 have_error = True
@@ -305,7 +305,7 @@ Partial Public Class 基023F1続画
         End If
 
         H04102.Text = StrConv(H04102.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H04102.Text) Then
+        If Not Decimal.TryParse(H04102.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H04102.Text = "0"
             If Not have_error Then
                 have_error = True
@@ -316,7 +316,7 @@ Partial Public Class 基023F1続画
         End If
 
         H05302.Text = StrConv(H05302.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05302.Text) Then
+        If Not Decimal.TryParse(H05302.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05302.Text = "0"
             If Not have_error Then
                 have_error = True
@@ -327,7 +327,7 @@ Partial Public Class 基023F1続画
         End If
 
         H05402.Text = StrConv(H05402.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05402.Text) Then
+        If Not Decimal.TryParse(H05402.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05402.Text = "0"
             If Not have_error Then
                 have_error = True
@@ -338,7 +338,7 @@ Partial Public Class 基023F1続画
         End If
 
         H05502.Text = StrConv(H05502.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05502.Text) Then
+        If Not Decimal.TryParse(H05502.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05502.Text = "0"
             If Not have_error Then
                 have_error = True
@@ -349,7 +349,7 @@ Partial Public Class 基023F1続画
         End If
 
         H05702.Text = StrConv(H05702.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05702.Text) Then
+        If Not Decimal.TryParse(H05702.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05702.Text = "0"
             If Not have_error Then
                 have_error = True
@@ -360,7 +360,7 @@ Partial Public Class 基023F1続画
         End If
 
         H05802.Text = StrConv(H05802.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05802.Text) Then
+        If Not Decimal.TryParse(H05802.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05802.Text = "0"
             If Not have_error Then
                 have_error = True
@@ -371,7 +371,7 @@ Partial Public Class 基023F1続画
         End If
 
         H05902.Text = StrConv(H05902.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05902.Text) Then
+        If Not Decimal.TryParse(H05902.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05902.Text = "0"
             If Not have_error Then
                 have_error = True
@@ -385,7 +385,7 @@ Partial Public Class 基023F1続画
         H01103.Text = StrConv(H01103.Text, VbStrConv.Narrow)
         ' Third column, same row order. Focus reaches this column only when the first two columns
         ' were clean.
-        If Not IsNumeric(H01103.Text) Then
+        If Not Decimal.TryParse(H01103.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01103.Text = "0"
             If Not have_error Then
                 have_error = True
@@ -395,7 +395,7 @@ Partial Public Class 基023F1続画
             H01103.Text = String.Format("{0:#,###,###,##0}", CDec(H01103.Text))
         End If
         H01203.Text = StrConv(H01203.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01203.Text) Then
+        If Not Decimal.TryParse(H01203.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01203.Text = "0"
             If Not have_error Then
                 have_error = True
@@ -405,7 +405,7 @@ Partial Public Class 基023F1続画
             H01203.Text = String.Format("{0:#,###,###,##0}", CDec(H01203.Text))
         End If
         H01303.Text = StrConv(H01303.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01303.Text) Then
+        If Not Decimal.TryParse(H01303.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01303.Text = "0"
             If Not have_error Then
                 have_error = True
@@ -415,7 +415,7 @@ Partial Public Class 基023F1続画
             H01303.Text = String.Format("{0:#,###,###,##0}", CDec(H01303.Text))
         End If
         H01403.Text = StrConv(H01403.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01403.Text) Then
+        If Not Decimal.TryParse(H01403.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01403.Text = "0"
             If Not have_error Then
                 have_error = True
@@ -425,7 +425,7 @@ Partial Public Class 基023F1続画
             H01403.Text = String.Format("{0:#,###,###,##0}", CDec(H01403.Text))
         End If
         H01503.Text = StrConv(H01503.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01503.Text) Then
+        If Not Decimal.TryParse(H01503.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01503.Text = "0"
             If Not have_error Then
                 have_error = True
@@ -435,7 +435,7 @@ Partial Public Class 基023F1続画
             H01503.Text = String.Format("{0:#,###,###,##0}", CDec(H01503.Text))
         End If
         H01703.Text = StrConv(H01703.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01703.Text) Then
+        If Not Decimal.TryParse(H01703.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01703.Text = "0"
             If Not have_error Then
                 have_error = True
@@ -445,7 +445,7 @@ Partial Public Class 基023F1続画
             H01703.Text = String.Format("{0:#,###,###,##0}", CDec(H01703.Text))
         End If
         H01803.Text = StrConv(H01803.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01803.Text) Then
+        If Not Decimal.TryParse(H01803.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01803.Text = "0"
             If Not have_error Then
                 have_error = True
@@ -455,7 +455,7 @@ Partial Public Class 基023F1続画
             H01803.Text = String.Format("{0:#,###,###,##0}", CDec(H01803.Text))
         End If
         H01903.Text = StrConv(H01903.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01903.Text) Then
+        If Not Decimal.TryParse(H01903.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01903.Text = "0"
             If Not have_error Then
                 have_error = True
@@ -465,7 +465,7 @@ Partial Public Class 基023F1続画
             H01903.Text = String.Format("{0:#,###,###,##0}", CDec(H01903.Text))
         End If
         H04103.Text = StrConv(H04103.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H04103.Text) Then
+        If Not Decimal.TryParse(H04103.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H04103.Text = "0"
             If Not have_error Then
                 have_error = True
@@ -476,7 +476,7 @@ Partial Public Class 基023F1続画
         End If
 
         H05303.Text = StrConv(H05303.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05303.Text) Then
+        If Not Decimal.TryParse(H05303.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05303.Text = "0"
             If Not have_error Then
                 have_error = True
@@ -487,7 +487,7 @@ Partial Public Class 基023F1続画
         End If
 
         H05403.Text = StrConv(H05403.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05403.Text) Then
+        If Not Decimal.TryParse(H05403.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05403.Text = "0"
             If Not have_error Then
                 have_error = True
@@ -498,7 +498,7 @@ Partial Public Class 基023F1続画
         End If
 
         H05503.Text = StrConv(H05503.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05503.Text) Then
+        If Not Decimal.TryParse(H05503.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05503.Text = "0"
             If Not have_error Then
                 have_error = True
@@ -509,7 +509,7 @@ Partial Public Class 基023F1続画
         End If
 
         H05703.Text = StrConv(H05703.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05703.Text) Then
+        If Not Decimal.TryParse(H05703.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05703.Text = "0"
             If Not have_error Then
                 have_error = True
@@ -520,7 +520,7 @@ Partial Public Class 基023F1続画
         End If
 
         H05803.Text = StrConv(H05803.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05803.Text) Then
+        If Not Decimal.TryParse(H05803.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05803.Text = "0"
             If Not have_error Then
                 have_error = True
@@ -531,7 +531,7 @@ Partial Public Class 基023F1続画
         End If
 
         H05903.Text = StrConv(H05903.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05903.Text) Then
+        If Not Decimal.TryParse(H05903.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05903.Text = "0"
             If Not have_error Then
                 have_error = True
@@ -545,7 +545,7 @@ Partial Public Class 基023F1続画
         H01104.Text = StrConv(H01104.Text, VbStrConv.Narrow)
         ' Fourth column, same row order. The "{0:0}" row is again the one exception to the
         ' separator format.
-        If Not IsNumeric(H01104.Text) Then
+        If Not Decimal.TryParse(H01104.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01104.Text = "0"
             If Not have_error Then
                 have_error = True
@@ -555,7 +555,7 @@ Partial Public Class 基023F1続画
             H01104.Text = String.Format("{0:#,###,###,##0}", CDec(H01104.Text))
         End If
         H01204.Text = StrConv(H01204.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01204.Text) Then
+        If Not Decimal.TryParse(H01204.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01204.Text = "0"
             If Not have_error Then
                 have_error = True
@@ -565,7 +565,7 @@ Partial Public Class 基023F1続画
             H01204.Text = String.Format("{0:#,###,###,##0}", CDec(H01204.Text))
         End If
         H01304.Text = StrConv(H01304.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01304.Text) Then
+        If Not Decimal.TryParse(H01304.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01304.Text = "0"
             If Not have_error Then
                 have_error = True
@@ -575,7 +575,7 @@ Partial Public Class 基023F1続画
             H01304.Text = String.Format("{0:#,###,###,##0}", CDec(H01304.Text))
         End If
         H01404.Text = StrConv(H01404.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01404.Text) Then
+        If Not Decimal.TryParse(H01404.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01404.Text = "0"
             If Not have_error Then
                 have_error = True
@@ -585,7 +585,7 @@ Partial Public Class 基023F1続画
             H01404.Text = String.Format("{0:#,###,###,##0}", CDec(H01404.Text))
         End If
         H01504.Text = StrConv(H01504.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01504.Text) Then
+        If Not Decimal.TryParse(H01504.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01504.Text = "0"
             If Not have_error Then
                 have_error = True
@@ -595,7 +595,7 @@ Partial Public Class 基023F1続画
             H01504.Text = String.Format("{0:#,###,###,##0}", CDec(H01504.Text))
         End If
         H01704.Text = StrConv(H01704.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01704.Text) Then
+        If Not Decimal.TryParse(H01704.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01704.Text = "0"
             If Not have_error Then
                 have_error = True
@@ -605,7 +605,7 @@ Partial Public Class 基023F1続画
             H01704.Text = String.Format("{0:#,###,###,##0}", CDec(H01704.Text))
         End If
         H01804.Text = StrConv(H01804.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01804.Text) Then
+        If Not Decimal.TryParse(H01804.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01804.Text = "0"
             If Not have_error Then
                 have_error = True
@@ -615,7 +615,7 @@ Partial Public Class 基023F1続画
             H01804.Text = String.Format("{0:#,###,###,##0}", CDec(H01804.Text))
         End If
         H01904.Text = StrConv(H01904.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01904.Text) Then
+        If Not Decimal.TryParse(H01904.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01904.Text = "0"
             If Not have_error Then
                 have_error = True
@@ -625,7 +625,7 @@ Partial Public Class 基023F1続画
             H01904.Text = String.Format("{0:#,###,###,##0}", CDec(H01904.Text))
         End If
         H04104.Text = StrConv(H04104.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H04104.Text) Then
+        If Not Decimal.TryParse(H04104.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H04104.Text = "0"
             If Not have_error Then
                 have_error = True
@@ -637,7 +637,7 @@ Partial Public Class 基023F1続画
 
 
         H05304.Text = StrConv(H05304.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05304.Text) Then
+        If Not Decimal.TryParse(H05304.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05304.Text = "0"
             If Not have_error Then
                 have_error = True
@@ -648,7 +648,7 @@ Partial Public Class 基023F1続画
         End If
 
         H05404.Text = StrConv(H05404.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05404.Text) Then
+        If Not Decimal.TryParse(H05404.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05404.Text = "0"
             If Not have_error Then
                 have_error = True
@@ -659,7 +659,7 @@ Partial Public Class 基023F1続画
         End If
 
         H05504.Text = StrConv(H05504.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05504.Text) Then
+        If Not Decimal.TryParse(H05504.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05504.Text = "0"
             If Not have_error Then
                 have_error = True
@@ -670,7 +670,7 @@ Partial Public Class 基023F1続画
         End If
 
         H05704.Text = StrConv(H05704.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05704.Text) Then
+        If Not Decimal.TryParse(H05704.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05704.Text = "0"
             If Not have_error Then
                 have_error = True
@@ -681,7 +681,7 @@ Partial Public Class 基023F1続画
         End If
 
         H05804.Text = StrConv(H05804.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05804.Text) Then
+        If Not Decimal.TryParse(H05804.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05804.Text = "0"
             If Not have_error Then
                 have_error = True
@@ -692,7 +692,7 @@ Partial Public Class 基023F1続画
         End If
 
         H05904.Text = StrConv(H05904.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05904.Text) Then
+        If Not Decimal.TryParse(H05904.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05904.Text = "0"
             If Not have_error Then
                 have_error = True

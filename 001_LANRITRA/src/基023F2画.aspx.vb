@@ -416,7 +416,7 @@ Public Class 基023F2画
 
         H01001.Text = cm.StrCut(H01001.Text, H01001.MaxLength)
         H05601.Text = StrConv(H05601.Text, VbStrConv.Narrow)
-        If Not (IsNumeric(H05601.Text)) Then
+        If Not (Decimal.TryParse(H05601.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H05601.Text = 0
             If Not blnGamenCheck Then
                 blnGamenCheck = True : objTB = H05601
@@ -425,7 +425,7 @@ Public Class 基023F2画
             H05601.Text = String.Format("{0:###,###,###,##0}", CDec(H05601.Text))
         End If
         H05701.Text = StrConv(H05701.Text, VbStrConv.Narrow)
-        If Not (IsNumeric(H05701.Text)) Then
+        If Not (Decimal.TryParse(H05701.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H05701.Text = 0
             If Not blnGamenCheck Then
                 blnGamenCheck = True : objTB = H05701
@@ -434,7 +434,7 @@ Public Class 基023F2画
             H05701.Text = String.Format("{0:###,###,###,##0}", CDec(H05701.Text))
         End If
         H05801.Text = StrConv(H05801.Text, VbStrConv.Narrow)
-        If Not (IsNumeric(H05801.Text)) Then
+        If Not (Decimal.TryParse(H05801.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H05801.Text = 0
             If Not blnGamenCheck Then
                 blnGamenCheck = True : objTB = H05801
@@ -443,7 +443,7 @@ Public Class 基023F2画
             H05801.Text = String.Format("{0:###,###,###,##0}", CDec(H05801.Text))
         End If
         H05901.Text = StrConv(H05901.Text, VbStrConv.Narrow)
-        If Not (IsNumeric(H05901.Text)) Then
+        If Not (Decimal.TryParse(H05901.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H05901.Text = 0
             If Not blnGamenCheck Then
                 blnGamenCheck = True : objTB = H05901
@@ -452,7 +452,7 @@ Public Class 基023F2画
             H05901.Text = String.Format("{0:###,###,###,##0}", CDec(H05901.Text))
         End If
         H06001.Text = StrConv(H06001.Text, VbStrConv.Narrow)
-        If Not (IsNumeric(H06001.Text)) Then
+        If Not (Decimal.TryParse(H06001.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H06001.Text = 0
             If Not blnGamenCheck Then
                 blnGamenCheck = True : objTB = H06001
@@ -463,7 +463,7 @@ Public Class 基023F2画
 
         H01002.Text = cm.StrCut(H01002.Text, H01002.MaxLength)
         H05602.Text = StrConv(H05602.Text, VbStrConv.Narrow)
-        If Not (IsNumeric(H05602.Text)) Then
+        If Not (Decimal.TryParse(H05602.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H05602.Text = 0
             If Not blnGamenCheck Then
                 blnGamenCheck = True : objTB = H05602
@@ -472,7 +472,7 @@ Public Class 基023F2画
             H05602.Text = String.Format("{0:###,###,###,##0}", CDec(H05602.Text))
         End If
         H05702.Text = StrConv(H05702.Text, VbStrConv.Narrow)
-        If Not (IsNumeric(H05702.Text)) Then
+        If Not (Decimal.TryParse(H05702.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H05702.Text = 0
             If Not blnGamenCheck Then
                 blnGamenCheck = True : objTB = H05702
@@ -481,7 +481,7 @@ Public Class 基023F2画
             H05702.Text = String.Format("{0:###,###,###,##0}", CDec(H05702.Text))
         End If
         H05802.Text = StrConv(H05802.Text, VbStrConv.Narrow)
-        If Not (IsNumeric(H05802.Text)) Then
+        If Not (Decimal.TryParse(H05802.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H05802.Text = 0
             If Not blnGamenCheck Then
                 blnGamenCheck = True : objTB = H05802
@@ -490,7 +490,7 @@ Public Class 基023F2画
             H05802.Text = String.Format("{0:###,###,###,##0}", CDec(H05802.Text))
         End If
         H05902.Text = StrConv(H05902.Text, VbStrConv.Narrow)
-        If Not (IsNumeric(H05902.Text)) Then
+        If Not (Decimal.TryParse(H05902.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H05902.Text = 0
             If Not blnGamenCheck Then
                 blnGamenCheck = True : objTB = H05902
@@ -499,7 +499,7 @@ Public Class 基023F2画
             H05902.Text = String.Format("{0:###,###,###,##0}", CDec(H05902.Text))
         End If
         H06002.Text = StrConv(H06002.Text, VbStrConv.Narrow)
-        If Not (IsNumeric(H06002.Text)) Then
+        If Not (Decimal.TryParse(H06002.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H06002.Text = 0
             If Not blnGamenCheck Then
                 blnGamenCheck = True : objTB = H06002
@@ -510,7 +510,7 @@ Public Class 基023F2画
 
         H01003.Text = cm.StrCut(H01003.Text, H01003.MaxLength)
         H05603.Text = StrConv(H05603.Text, VbStrConv.Narrow)
-        If Not (IsNumeric(H05603.Text)) Then
+        If Not (Decimal.TryParse(H05603.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H05603.Text = 0
             If Not blnGamenCheck Then
                 blnGamenCheck = True : objTB = H05603
@@ -519,7 +519,7 @@ Public Class 基023F2画
             H05603.Text = String.Format("{0:###,###,###,##0}", CDec(H05603.Text))
         End If
         H05703.Text = StrConv(H05703.Text, VbStrConv.Narrow)
-        If Not (IsNumeric(H05703.Text)) Then
+        If Not (Decimal.TryParse(H05703.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H05703.Text = 0
             If Not blnGamenCheck Then
                 blnGamenCheck = True : objTB = H05703
@@ -528,7 +528,7 @@ Public Class 基023F2画
             H05703.Text = String.Format("{0:###,###,###,##0}", CDec(H05703.Text))
         End If
         H05803.Text = StrConv(H05803.Text, VbStrConv.Narrow)
-        If Not (IsNumeric(H05803.Text)) Then
+        If Not (Decimal.TryParse(H05803.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H05803.Text = 0
             If Not blnGamenCheck Then
                 blnGamenCheck = True : objTB = H05803
@@ -537,7 +537,7 @@ Public Class 基023F2画
             H05803.Text = String.Format("{0:###,###,###,##0}", CDec(H05803.Text))
         End If
         H05903.Text = StrConv(H05903.Text, VbStrConv.Narrow)
-        If Not (IsNumeric(H05903.Text)) Then
+        If Not (Decimal.TryParse(H05903.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H05903.Text = 0
             If Not blnGamenCheck Then
                 blnGamenCheck = True : objTB = H05903
@@ -546,7 +546,7 @@ Public Class 基023F2画
             H05903.Text = String.Format("{0:###,###,###,##0}", CDec(H05903.Text))
         End If
         H06003.Text = StrConv(H06003.Text, VbStrConv.Narrow)
-        If Not (IsNumeric(H06003.Text)) Then
+        If Not (Decimal.TryParse(H06003.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H06003.Text = 0
             If Not blnGamenCheck Then
                 blnGamenCheck = True : objTB = H06003
@@ -557,7 +557,7 @@ Public Class 基023F2画
 
         H01004.Text = cm.StrCut(H01004.Text, H01004.MaxLength)
         H05604.Text = StrConv(H05604.Text, VbStrConv.Narrow)
-        If Not (IsNumeric(H05604.Text)) Then
+        If Not (Decimal.TryParse(H05604.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H05604.Text = 0
             If Not blnGamenCheck Then
                 blnGamenCheck = True : objTB = H05604
@@ -566,7 +566,7 @@ Public Class 基023F2画
             H05604.Text = String.Format("{0:###,###,###,##0}", CDec(H05604.Text))
         End If
         H05704.Text = StrConv(H05704.Text, VbStrConv.Narrow)
-        If Not (IsNumeric(H05704.Text)) Then
+        If Not (Decimal.TryParse(H05704.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H05704.Text = 0
             If Not blnGamenCheck Then
                 blnGamenCheck = True : objTB = H05704
@@ -575,7 +575,7 @@ Public Class 基023F2画
             H05704.Text = String.Format("{0:###,###,###,##0}", CDec(H05704.Text))
         End If
         H05804.Text = StrConv(H05804.Text, VbStrConv.Narrow)
-        If Not (IsNumeric(H05804.Text)) Then
+        If Not (Decimal.TryParse(H05804.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H05804.Text = 0
             If Not blnGamenCheck Then
                 blnGamenCheck = True : objTB = H05804
@@ -584,7 +584,7 @@ Public Class 基023F2画
             H05804.Text = String.Format("{0:###,###,###,##0}", CDec(H05804.Text))
         End If
         H05904.Text = StrConv(H05904.Text, VbStrConv.Narrow)
-        If Not (IsNumeric(H05904.Text)) Then
+        If Not (Decimal.TryParse(H05904.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H05904.Text = 0
             If Not blnGamenCheck Then
                 blnGamenCheck = True : objTB = H05904
@@ -593,7 +593,7 @@ Public Class 基023F2画
             H05904.Text = String.Format("{0:###,###,###,##0}", CDec(H05904.Text))
         End If
         H06004.Text = StrConv(H06004.Text, VbStrConv.Narrow)
-        If Not (IsNumeric(H06004.Text)) Then
+        If Not (Decimal.TryParse(H06004.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H06004.Text = 0
             If Not blnGamenCheck Then
                 blnGamenCheck = True : objTB = H06004

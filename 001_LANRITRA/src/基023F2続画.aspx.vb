@@ -419,7 +419,7 @@ Public Class 基023F2続画
 
         H01001.Text = cm.StrCut(H01001.Text, H01001.MaxLength)
         H05601.Text = StrConv(H05601.Text, VbStrConv.Narrow)
-        If Not (IsNumeric(H05601.Text)) Then
+        If Not (Decimal.TryParse(H05601.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H05601.Text = 0
             If Not blnGamenCheck Then
                 blnGamenCheck = True : objTB = H05601
@@ -428,7 +428,7 @@ Public Class 基023F2続画
             H05601.Text = String.Format("{0:###,###,###,##0}", CDec(H05601.Text))
         End If
         H05701.Text = StrConv(H05701.Text, VbStrConv.Narrow)
-        If Not (IsNumeric(H05701.Text)) Then
+        If Not (Decimal.TryParse(H05701.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H05701.Text = 0
             If Not blnGamenCheck Then
                 blnGamenCheck = True : objTB = H05701
@@ -437,7 +437,7 @@ Public Class 基023F2続画
             H05701.Text = String.Format("{0:###,###,###,##0}", CDec(H05701.Text))
         End If
         H05801.Text = StrConv(H05801.Text, VbStrConv.Narrow)
-        If Not (IsNumeric(H05801.Text)) Then
+        If Not (Decimal.TryParse(H05801.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H05801.Text = 0
             If Not blnGamenCheck Then
                 blnGamenCheck = True : objTB = H05801
@@ -446,7 +446,7 @@ Public Class 基023F2続画
             H05801.Text = String.Format("{0:###,###,###,##0}", CDec(H05801.Text))
         End If
         H05901.Text = StrConv(H05901.Text, VbStrConv.Narrow)
-        If Not (IsNumeric(H05901.Text)) Then
+        If Not (Decimal.TryParse(H05901.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H05901.Text = 0
             If Not blnGamenCheck Then
                 blnGamenCheck = True : objTB = H05901
@@ -455,7 +455,7 @@ Public Class 基023F2続画
             H05901.Text = String.Format("{0:###,###,###,##0}", CDec(H05901.Text))
         End If
         H06001.Text = StrConv(H06001.Text, VbStrConv.Narrow)
-        If Not (IsNumeric(H06001.Text)) Then
+        If Not (Decimal.TryParse(H06001.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H06001.Text = 0
             If Not blnGamenCheck Then
                 blnGamenCheck = True : objTB = H06001
@@ -466,7 +466,7 @@ Public Class 基023F2続画
 
         H01002.Text = cm.StrCut(H01002.Text, H01002.MaxLength)
         H05602.Text = StrConv(H05602.Text, VbStrConv.Narrow)
-        If Not (IsNumeric(H05602.Text)) Then
+        If Not (Decimal.TryParse(H05602.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H05602.Text = 0
             If Not blnGamenCheck Then
                 blnGamenCheck = True : objTB = H05602
@@ -475,7 +475,7 @@ Public Class 基023F2続画
             H05602.Text = String.Format("{0:###,###,###,##0}", CDec(H05602.Text))
         End If
         H05702.Text = StrConv(H05702.Text, VbStrConv.Narrow)
-        If Not (IsNumeric(H05702.Text)) Then
+        If Not (Decimal.TryParse(H05702.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H05702.Text = 0
             If Not blnGamenCheck Then
                 blnGamenCheck = True : objTB = H05702
@@ -484,7 +484,7 @@ Public Class 基023F2続画
             H05702.Text = String.Format("{0:###,###,###,##0}", CDec(H05702.Text))
         End If
         H05802.Text = StrConv(H05802.Text, VbStrConv.Narrow)
-        If Not (IsNumeric(H05802.Text)) Then
+        If Not (Decimal.TryParse(H05802.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H05802.Text = 0
             If Not blnGamenCheck Then
                 blnGamenCheck = True : objTB = H05802
@@ -493,7 +493,7 @@ Public Class 基023F2続画
             H05802.Text = String.Format("{0:###,###,###,##0}", CDec(H05802.Text))
         End If
         H05902.Text = StrConv(H05902.Text, VbStrConv.Narrow)
-        If Not (IsNumeric(H05902.Text)) Then
+        If Not (Decimal.TryParse(H05902.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H05902.Text = 0
             If Not blnGamenCheck Then
                 blnGamenCheck = True : objTB = H05902
@@ -502,7 +502,7 @@ Public Class 基023F2続画
             H05902.Text = String.Format("{0:###,###,###,##0}", CDec(H05902.Text))
         End If
         H06002.Text = StrConv(H06002.Text, VbStrConv.Narrow)
-        If Not (IsNumeric(H06002.Text)) Then
+        If Not (Decimal.TryParse(H06002.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H06002.Text = 0
             If Not blnGamenCheck Then
                 blnGamenCheck = True : objTB = H06002
@@ -513,7 +513,7 @@ Public Class 基023F2続画
 
         H01003.Text = cm.StrCut(H01003.Text, H01003.MaxLength)
         H05603.Text = StrConv(H05603.Text, VbStrConv.Narrow)
-        If Not (IsNumeric(H05603.Text)) Then
+        If Not (Decimal.TryParse(H05603.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H05603.Text = 0
             If Not blnGamenCheck Then
                 blnGamenCheck = True : objTB = H05603
@@ -522,7 +522,7 @@ Public Class 基023F2続画
             H05603.Text = String.Format("{0:###,###,###,##0}", CDec(H05603.Text))
         End If
         H05703.Text = StrConv(H05703.Text, VbStrConv.Narrow)
-        If Not (IsNumeric(H05703.Text)) Then
+        If Not (Decimal.TryParse(H05703.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H05703.Text = 0
             If Not blnGamenCheck Then
                 blnGamenCheck = True : objTB = H05703
@@ -531,7 +531,7 @@ Public Class 基023F2続画
             H05703.Text = String.Format("{0:###,###,###,##0}", CDec(H05703.Text))
         End If
         H05803.Text = StrConv(H05803.Text, VbStrConv.Narrow)
-        If Not (IsNumeric(H05803.Text)) Then
+        If Not (Decimal.TryParse(H05803.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H05803.Text = 0
             If Not blnGamenCheck Then
                 blnGamenCheck = True : objTB = H05803
@@ -540,7 +540,7 @@ Public Class 基023F2続画
             H05803.Text = String.Format("{0:###,###,###,##0}", CDec(H05803.Text))
         End If
         H05903.Text = StrConv(H05903.Text, VbStrConv.Narrow)
-        If Not (IsNumeric(H05903.Text)) Then
+        If Not (Decimal.TryParse(H05903.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H05903.Text = 0
             If Not blnGamenCheck Then
                 blnGamenCheck = True : objTB = H05903
@@ -549,7 +549,7 @@ Public Class 基023F2続画
             H05903.Text = String.Format("{0:###,###,###,##0}", CDec(H05903.Text))
         End If
         H06003.Text = StrConv(H06003.Text, VbStrConv.Narrow)
-        If Not (IsNumeric(H06003.Text)) Then
+        If Not (Decimal.TryParse(H06003.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H06003.Text = 0
             If Not blnGamenCheck Then
                 blnGamenCheck = True : objTB = H06003
@@ -560,7 +560,7 @@ Public Class 基023F2続画
 
         H01004.Text = cm.StrCut(H01004.Text, H01004.MaxLength)
         H05604.Text = StrConv(H05604.Text, VbStrConv.Narrow)
-        If Not (IsNumeric(H05604.Text)) Then
+        If Not (Decimal.TryParse(H05604.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H05604.Text = 0
             If Not blnGamenCheck Then
                 blnGamenCheck = True : objTB = H05604
@@ -569,7 +569,7 @@ Public Class 基023F2続画
             H05604.Text = String.Format("{0:###,###,###,##0}", CDec(H05604.Text))
         End If
         H05704.Text = StrConv(H05704.Text, VbStrConv.Narrow)
-        If Not (IsNumeric(H05704.Text)) Then
+        If Not (Decimal.TryParse(H05704.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H05704.Text = 0
             If Not blnGamenCheck Then
                 blnGamenCheck = True : objTB = H05704
@@ -578,7 +578,7 @@ Public Class 基023F2続画
             H05704.Text = String.Format("{0:###,###,###,##0}", CDec(H05704.Text))
         End If
         H05804.Text = StrConv(H05804.Text, VbStrConv.Narrow)
-        If Not (IsNumeric(H05804.Text)) Then
+        If Not (Decimal.TryParse(H05804.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H05804.Text = 0
             If Not blnGamenCheck Then
                 blnGamenCheck = True : objTB = H05804
@@ -587,7 +587,7 @@ Public Class 基023F2続画
             H05804.Text = String.Format("{0:###,###,###,##0}", CDec(H05804.Text))
         End If
         H05904.Text = StrConv(H05904.Text, VbStrConv.Narrow)
-        If Not (IsNumeric(H05904.Text)) Then
+        If Not (Decimal.TryParse(H05904.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H05904.Text = 0
             If Not blnGamenCheck Then
                 blnGamenCheck = True : objTB = H05904
@@ -596,7 +596,7 @@ Public Class 基023F2続画
             H05904.Text = String.Format("{0:###,###,###,##0}", CDec(H05904.Text))
         End If
         H06004.Text = StrConv(H06004.Text, VbStrConv.Narrow)
-        If Not (IsNumeric(H06004.Text)) Then
+        If Not (Decimal.TryParse(H06004.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H06004.Text = 0
             If Not blnGamenCheck Then
                 blnGamenCheck = True : objTB = H06004

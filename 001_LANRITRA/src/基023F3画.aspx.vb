@@ -545,7 +545,7 @@ Public Class 基023F3画
         H07101.Text = StrConv(H07101.Text, VbStrConv.Narrow, 0)    'ナロー（半角）に変換
         ' On a bad entry the field is reset to 0, but checking continues, so every bad field is
         ' zeroed. Focus goes only to the first one.
-        If Not IsNumeric(H07101.Text) Then
+        If Not Decimal.TryParse(H07101.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) Then
             H07101.Text = 0
             If errChk = False Then
                 errChk = True
@@ -558,7 +558,7 @@ Public Class 基023F3画
         End If
 
         H07801.Text = StrConv(H07801.Text, VbStrConv.Narrow, 0)    'ナロー（半角）に変換
-        If Not IsNumeric(H07801.Text) Then
+        If Not Decimal.TryParse(H07801.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) Then
             H07801.Text = 0
             If errChk = False Then
                 errChk = True
@@ -569,7 +569,7 @@ Public Class 基023F3画
         End If
 
         H07901.Text = StrConv(H07901.Text, VbStrConv.Narrow, 0)    'ナロー（半角）に変換
-        If Not IsNumeric(H07901.Text) Then
+        If Not Decimal.TryParse(H07901.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) Then
             H07901.Text = 0
             If errChk = False Then
                 errChk = True
@@ -580,7 +580,7 @@ Public Class 基023F3画
         End If
 
         H08001.Text = StrConv(H08001.Text, VbStrConv.Narrow, 0)    'ナロー（半角）に変換
-        If Not IsNumeric(H08001.Text) Then
+        If Not Decimal.TryParse(H08001.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) Then
             H08001.Text = 0
             If errChk = False Then
                 errChk = True
@@ -591,7 +591,7 @@ Public Class 基023F3画
         End If
 
         H08101.Text = StrConv(H08101.Text, VbStrConv.Narrow, 0)    'ナロー（半角）に変換
-        If Not IsNumeric(H08101.Text) Then
+        If Not Decimal.TryParse(H08101.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) Then
             H08101.Text = 0
             If errChk = False Then
                 errChk = True
@@ -602,7 +602,7 @@ Public Class 基023F3画
         End If
 
         H08801.Text = StrConv(H08801.Text, VbStrConv.Narrow, 0)    'ナロー（半角）に変換
-        If Not IsNumeric(H08801.Text) Then
+        If Not Decimal.TryParse(H08801.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) Then
             H08801.Text = 0
             If errChk = False Then
                 errChk = True
@@ -613,7 +613,7 @@ Public Class 基023F3画
         End If
 
         H08901.Text = StrConv(H08901.Text, VbStrConv.Narrow, 0)    'ナロー（半角）に変換
-        If Not IsNumeric(H08901.Text) Then
+        If Not Decimal.TryParse(H08901.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) Then
             H08901.Text = 0
             If errChk = False Then
                 errChk = True
@@ -624,7 +624,7 @@ Public Class 基023F3画
         End If
 
         H09001.Text = StrConv(H09001.Text, VbStrConv.Narrow, 0)    'ナロー（半角）に変換
-        If Not IsNumeric(H09001.Text) Then
+        If Not Decimal.TryParse(H09001.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) Then
             H09001.Text = 0
             If errChk = False Then
                 errChk = True
@@ -635,7 +635,7 @@ Public Class 基023F3画
         End If
 
         H07102.Text = StrConv(H07102.Text, VbStrConv.Narrow, 0)    'ナロー（半角）に変換
-        If Not IsNumeric(H07102.Text) Then
+        If Not Decimal.TryParse(H07102.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) Then
             H07102.Text = 0
             If errChk = False Then
                 errChk = True
@@ -646,7 +646,7 @@ Public Class 基023F3画
         End If
 
         H07802.Text = StrConv(H07802.Text, VbStrConv.Narrow, 0)    'ナロー（半角）に変換
-        If Not IsNumeric(H07802.Text) Then
+        If Not Decimal.TryParse(H07802.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) Then
             H07802.Text = 0
             If errChk = False Then
                 errChk = True
@@ -657,7 +657,7 @@ Public Class 基023F3画
         End If
 
         H07902.Text = StrConv(H07902.Text, VbStrConv.Narrow, 0)    'ナロー（半角）に変換
-        If Not IsNumeric(H07902.Text) Then
+        If Not Decimal.TryParse(H07902.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) Then
             H07902.Text = 0
             If errChk = False Then
                 errChk = True
@@ -668,7 +668,7 @@ Public Class 基023F3画
         End If
 
         H08002.Text = StrConv(H08002.Text, VbStrConv.Narrow, 0)    'ナロー（半角）に変換
-        If Not IsNumeric(H08002.Text) Then
+        If Not Decimal.TryParse(H08002.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) Then
             H08002.Text = 0
             If errChk = False Then
                 errChk = True
@@ -679,7 +679,7 @@ Public Class 基023F3画
         End If
 
         H08102.Text = StrConv(H08102.Text, VbStrConv.Narrow, 0)    'ナロー（半角）に変換
-        If Not IsNumeric(H08102.Text) Then
+        If Not Decimal.TryParse(H08102.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) Then
             H08102.Text = 0
             If errChk = False Then
                 errChk = True
@@ -690,7 +690,7 @@ Public Class 基023F3画
         End If
 
         H08802.Text = StrConv(H08802.Text, VbStrConv.Narrow, 0)    'ナロー（半角）に変換
-        If Not IsNumeric(H08802.Text) Then
+        If Not Decimal.TryParse(H08802.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) Then
             H08802.Text = 0
             If errChk = False Then
                 errChk = True
@@ -701,7 +701,7 @@ Public Class 基023F3画
         End If
 
         H08902.Text = StrConv(H08902.Text, VbStrConv.Narrow, 0)    'ナロー（半角）に変換
-        If Not IsNumeric(H08902.Text) Then
+        If Not Decimal.TryParse(H08902.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) Then
             H08902.Text = 0
             If errChk = False Then
                 errChk = True
@@ -712,7 +712,7 @@ Public Class 基023F3画
         End If
 
         H09002.Text = StrConv(H09002.Text, VbStrConv.Narrow, 0)    'ナロー（半角）に変換
-        If Not IsNumeric(H09002.Text) Then
+        If Not Decimal.TryParse(H09002.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) Then
             H09002.Text = 0
             If errChk = False Then
                 errChk = True
@@ -723,7 +723,7 @@ Public Class 基023F3画
         End If
 
         H07103.Text = StrConv(H07103.Text, VbStrConv.Narrow, 0)    'ナロー（半角）に変換
-        If Not IsNumeric(H07103.Text) Then
+        If Not Decimal.TryParse(H07103.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) Then
             H07103.Text = 0
             If errChk = False Then
                 errChk = True
@@ -734,7 +734,7 @@ Public Class 基023F3画
         End If
 
         H07803.Text = StrConv(H07803.Text, VbStrConv.Narrow, 0)    'ナロー（半角）に変換
-        If Not IsNumeric(H07803.Text) Then
+        If Not Decimal.TryParse(H07803.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) Then
             H07803.Text = 0
             If errChk = False Then
                 errChk = True
@@ -745,7 +745,7 @@ Public Class 基023F3画
         End If
 
         H07903.Text = StrConv(H07903.Text, VbStrConv.Narrow, 0)    'ナロー（半角）に変換
-        If Not IsNumeric(H07903.Text) Then
+        If Not Decimal.TryParse(H07903.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) Then
             H07903.Text = 0
             If errChk = False Then
                 errChk = True
@@ -756,7 +756,7 @@ Public Class 基023F3画
         End If
 
         H08003.Text = StrConv(H08003.Text, VbStrConv.Narrow, 0)    'ナロー（半角）に変換
-        If Not IsNumeric(H08003.Text) Then
+        If Not Decimal.TryParse(H08003.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) Then
             H08003.Text = 0
             If errChk = False Then
                 errChk = True
@@ -767,7 +767,7 @@ Public Class 基023F3画
         End If
 
         H08103.Text = StrConv(H08103.Text, VbStrConv.Narrow, 0)    'ナロー（半角）に変換
-        If Not IsNumeric(H08103.Text) Then
+        If Not Decimal.TryParse(H08103.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) Then
             H08103.Text = 0
             If errChk = False Then
                 errChk = True
@@ -778,7 +778,7 @@ Public Class 基023F3画
         End If
 
         H08803.Text = StrConv(H08803.Text, VbStrConv.Narrow, 0)    'ナロー（半角）に変換
-        If Not IsNumeric(H08803.Text) Then
+        If Not Decimal.TryParse(H08803.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) Then
             H08803.Text = 0
             If errChk = False Then
                 errChk = True
@@ -789,7 +789,7 @@ Public Class 基023F3画
         End If
 
         H08903.Text = StrConv(H08903.Text, VbStrConv.Narrow, 0)    'ナロー（半角）に変換
-        If Not IsNumeric(H08903.Text) Then
+        If Not Decimal.TryParse(H08903.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) Then
             H08903.Text = 0
             If errChk = False Then
                 errChk = True
@@ -800,7 +800,7 @@ Public Class 基023F3画
         End If
 
         H09003.Text = StrConv(H09003.Text, VbStrConv.Narrow, 0)    'ナロー（半角）に変換
-        If Not IsNumeric(H09003.Text) Then
+        If Not Decimal.TryParse(H09003.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) Then
             H09003.Text = 0
             If errChk = False Then
                 errChk = True
@@ -811,7 +811,7 @@ Public Class 基023F3画
         End If
 
         H07104.Text = StrConv(H07104.Text, VbStrConv.Narrow, 0)    'ナロー（半角）に変換
-        If Not IsNumeric(H07104.Text) Then
+        If Not Decimal.TryParse(H07104.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) Then
             H07104.Text = 0
             If errChk = False Then
                 errChk = True
@@ -822,7 +822,7 @@ Public Class 基023F3画
         End If
 
         H07804.Text = StrConv(H07804.Text, VbStrConv.Narrow, 0)    'ナロー（半角）に変換
-        If Not IsNumeric(H07804.Text) Then
+        If Not Decimal.TryParse(H07804.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) Then
             H07804.Text = 0
             If errChk = False Then
                 errChk = True
@@ -833,7 +833,7 @@ Public Class 基023F3画
         End If
 
         H07904.Text = StrConv(H07904.Text, VbStrConv.Narrow, 0)    'ナロー（半角）に変換
-        If Not IsNumeric(H07904.Text) Then
+        If Not Decimal.TryParse(H07904.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) Then
             H07904.Text = 0
             If errChk = False Then
                 errChk = True
@@ -844,7 +844,7 @@ Public Class 基023F3画
         End If
 
         H08004.Text = StrConv(H08004.Text, VbStrConv.Narrow, 0)    'ナロー（半角）に変換
-        If Not IsNumeric(H08004.Text) Then
+        If Not Decimal.TryParse(H08004.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) Then
             H08004.Text = 0
             If errChk = False Then
                 errChk = True
@@ -855,7 +855,7 @@ Public Class 基023F3画
         End If
 
         H08104.Text = StrConv(H08104.Text, VbStrConv.Narrow, 0)    'ナロー（半角）に変換
-        If Not IsNumeric(H08104.Text) Then
+        If Not Decimal.TryParse(H08104.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) Then
             H08104.Text = 0
             If errChk = False Then
                 errChk = True
@@ -866,7 +866,7 @@ Public Class 基023F3画
         End If
 
         H08804.Text = StrConv(H08804.Text, VbStrConv.Narrow, 0)    'ナロー（半角）に変換
-        If Not IsNumeric(H08804.Text) Then
+        If Not Decimal.TryParse(H08804.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) Then
             H08804.Text = 0
             If errChk = False Then
                 errChk = True
@@ -877,7 +877,7 @@ Public Class 基023F3画
         End If
 
         H08904.Text = StrConv(H08904.Text, VbStrConv.Narrow, 0)    'ナロー（半角）に変換
-        If Not IsNumeric(H08904.Text) Then
+        If Not Decimal.TryParse(H08904.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) Then
             H08904.Text = 0
             If errChk = False Then
                 errChk = True
@@ -888,7 +888,7 @@ Public Class 基023F3画
         End If
 
         H09004.Text = StrConv(H09004.Text, VbStrConv.Narrow, 0)    'ナロー（半角）に変換
-        If Not IsNumeric(H09004.Text) Then
+        If Not Decimal.TryParse(H09004.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) Then
             H09004.Text = 0
             If errChk = False Then
                 errChk = True

@@ -622,7 +622,7 @@ Public Class 基023F3続画
         '--1段目
         'H101
         H07101.Text = StrConv(H07101.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H07101.Text) = False Then
+        If Decimal.TryParse(H07101.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H07101.Text = 0
             If flg = False Then
                 flg = True
@@ -635,7 +635,7 @@ Public Class 基023F3続画
         End If
         'H201
         H07801.Text = StrConv(H07801.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H07801.Text) = False Then
+        If Decimal.TryParse(H07801.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H07801.Text = 0
             If flg = False Then
                 flg = True
@@ -646,7 +646,7 @@ Public Class 基023F3続画
         End If
         'H301
         H07901.Text = StrConv(H07901.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H07901.Text) = False Then
+        If Decimal.TryParse(H07901.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H07901.Text = 0
             If flg = False Then
                 flg = True
@@ -657,7 +657,7 @@ Public Class 基023F3続画
         End If
         'H401
         H08001.Text = StrConv(H08001.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H08001.Text) = False Then
+        If Decimal.TryParse(H08001.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H08001.Text = 0
             If flg = False Then
                 flg = True
@@ -669,7 +669,7 @@ Public Class 基023F3続画
 
         'H111
         H08101.Text = StrConv(H08101.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H08101.Text) = False Then
+        If Decimal.TryParse(H08101.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H08101.Text = 0
             If flg = False Then
                 flg = True
@@ -681,7 +681,7 @@ Public Class 基023F3続画
 
         'H211
         H08801.Text = StrConv(H08801.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H08801.Text) = False Then
+        If Decimal.TryParse(H08801.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H08801.Text = 0
             If flg = False Then
                 flg = True
@@ -692,7 +692,7 @@ Public Class 基023F3続画
         End If
         'H311
         H08901.Text = StrConv(H08901.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H08901.Text) = False Then
+        If Decimal.TryParse(H08901.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H08901.Text = 0
             If flg = False Then
                 flg = True
@@ -703,7 +703,7 @@ Public Class 基023F3続画
         End If
         'H411
         H09001.Text = StrConv(H09001.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H09001.Text) = False Then
+        If Decimal.TryParse(H09001.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09001.Text = 0
             If flg = False Then
                 flg = True
@@ -716,7 +716,7 @@ Public Class 基023F3続画
         '----2段目('--国保年間調定額(一般)保険料税総額(保険)
         'H102
         H07102.Text = StrConv(H07102.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H07102.Text) = False Then
+        If Decimal.TryParse(H07102.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H07102.Text = 0
             If flg = False Then
                 flg = True
@@ -727,7 +727,7 @@ Public Class 基023F3続画
         End If
         'H202
         H07802.Text = StrConv(H07802.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H07802.Text) = False Then
+        If Decimal.TryParse(H07802.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H07802.Text = 0
             If flg = False Then
                 flg = True
@@ -738,7 +738,7 @@ Public Class 基023F3続画
         End If
         'H302
         H07902.Text = StrConv(H07902.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H07902.Text) = False Then
+        If Decimal.TryParse(H07902.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H07902.Text = 0
             If flg = False Then
                 flg = True
@@ -749,7 +749,7 @@ Public Class 基023F3続画
         End If
         'H402
         H08002.Text = StrConv(H08002.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H08002.Text) = False Then
+        If Decimal.TryParse(H08002.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H08002.Text = 0
             If flg = False Then
                 flg = True
@@ -761,7 +761,7 @@ Public Class 基023F3続画
 
         'H112
         H08102.Text = StrConv(H08102.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H08102.Text) = False Then
+        If Decimal.TryParse(H08102.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H08102.Text = 0
             If flg = False Then
                 flg = True
@@ -772,7 +772,7 @@ Public Class 基023F3続画
         End If
         'H212
         H08802.Text = StrConv(H08802.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H08802.Text) = False Then
+        If Decimal.TryParse(H08802.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H08802.Text = 0
             If flg = False Then
                 flg = True
@@ -783,7 +783,7 @@ Public Class 基023F3続画
         End If
         'H312
         H08902.Text = StrConv(H08902.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H08902.Text) = False Then
+        If Decimal.TryParse(H08902.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H08902.Text = 0
             If flg = False Then
                 flg = True
@@ -794,7 +794,7 @@ Public Class 基023F3続画
         End If
         'H412
         H09002.Text = StrConv(H09002.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H09002.Text) = False Then
+        If Decimal.TryParse(H09002.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09002.Text = 0
             If flg = False Then
                 flg = True
@@ -807,7 +807,7 @@ Public Class 基023F3続画
         '----3段目
         'H103
         H07103.Text = StrConv(H07103.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H07103.Text) = False Then
+        If Decimal.TryParse(H07103.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H07103.Text = 0
             If flg = False Then
                 flg = True
@@ -818,7 +818,7 @@ Public Class 基023F3続画
         End If
         'H203
         H07803.Text = StrConv(H07803.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H07803.Text) = False Then
+        If Decimal.TryParse(H07803.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H07803.Text = 0
             If flg = False Then
                 flg = True
@@ -829,7 +829,7 @@ Public Class 基023F3続画
         End If
         'H303
         H07903.Text = StrConv(H07903.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H07903.Text) = False Then
+        If Decimal.TryParse(H07903.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H07903.Text = 0
             If flg = False Then
                 flg = True
@@ -840,7 +840,7 @@ Public Class 基023F3続画
         End If
         'H403
         H08003.Text = StrConv(H08003.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H08003.Text) = False Then
+        If Decimal.TryParse(H08003.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H08003.Text = 0
             If flg = False Then
                 flg = True
@@ -852,7 +852,7 @@ Public Class 基023F3続画
 
         'H113
         H08103.Text = StrConv(H08103.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H08103.Text) = False Then
+        If Decimal.TryParse(H08103.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H08103.Text = 0
             If flg = False Then
                 flg = True
@@ -863,7 +863,7 @@ Public Class 基023F3続画
         End If
         'H213
         H08803.Text = StrConv(H08803.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H08803.Text) = False Then
+        If Decimal.TryParse(H08803.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H08803.Text = 0
             If flg = False Then
                 flg = True
@@ -874,7 +874,7 @@ Public Class 基023F3続画
         End If
         'H313
         H08903.Text = StrConv(H08903.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H08903.Text) = False Then
+        If Decimal.TryParse(H08903.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H08903.Text = 0
             If flg = False Then
                 flg = True
@@ -885,7 +885,7 @@ Public Class 基023F3続画
         End If
         'H413
         H09003.Text = StrConv(H09003.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H09003.Text) = False Then
+        If Decimal.TryParse(H09003.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09003.Text = 0
             If flg = False Then
                 flg = True
@@ -897,7 +897,7 @@ Public Class 基023F3続画
         '----4段目
         'H104
         H07104.Text = StrConv(H07104.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H07104.Text) = False Then
+        If Decimal.TryParse(H07104.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H07104.Text = 0
             If flg = False Then
                 flg = True
@@ -908,7 +908,7 @@ Public Class 基023F3続画
         End If
         'H204
         H07804.Text = StrConv(H07804.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H07804.Text) = False Then
+        If Decimal.TryParse(H07804.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H07804.Text = 0
             If flg = False Then
                 flg = True
@@ -919,7 +919,7 @@ Public Class 基023F3続画
         End If
         'H304
         H07904.Text = StrConv(H07904.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H07904.Text) = False Then
+        If Decimal.TryParse(H07904.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H07904.Text = 0
             If flg = False Then
                 flg = True
@@ -930,7 +930,7 @@ Public Class 基023F3続画
         End If
         'H404
         H08004.Text = StrConv(H08004.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H08004.Text) = False Then
+        If Decimal.TryParse(H08004.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H08004.Text = 0
             If flg = False Then
                 flg = True
@@ -942,7 +942,7 @@ Public Class 基023F3続画
 
         'H114
         H08104.Text = StrConv(H08104.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H08104.Text) = False Then
+        If Decimal.TryParse(H08104.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H08104.Text = 0
             If flg = False Then
                 flg = True
@@ -953,7 +953,7 @@ Public Class 基023F3続画
         End If
         'H214
         H08804.Text = StrConv(H08804.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H08804.Text) = False Then
+        If Decimal.TryParse(H08804.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H08804.Text = 0
             If flg = False Then
                 flg = True
@@ -964,7 +964,7 @@ Public Class 基023F3続画
         End If
         'H314
         H08904.Text = StrConv(H08904.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H08904.Text) = False Then
+        If Decimal.TryParse(H08904.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H08904.Text = 0
             If flg = False Then
                 flg = True
@@ -975,7 +975,7 @@ Public Class 基023F3続画
         End If
         'H414
         H09004.Text = StrConv(H09004.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H09004.Text) = False Then
+        If Decimal.TryParse(H09004.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H09004.Text = 0
             If flg = False Then
                 flg = True

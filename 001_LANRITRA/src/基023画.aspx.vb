@@ -742,7 +742,7 @@ Public Class 基023画
         H011.Text = StrConv(H011.Text, VbStrConv.Narrow)
         ' A field that is not numeric is reset to 0, and the first such field in this order gets
         ' focus. Checking continues, so every bad field is reset in one pass.
-        If IsNumeric(H011.Text) = False Then
+        If Decimal.TryParse(H011.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             ' Assigning the integer 0 to Text relies on implicit conversion to "0".
             H011.Text = 0
             If focus_flag = False Then
@@ -757,7 +757,7 @@ Public Class 基023画
         End If
 
         H012.Text = StrConv(H012.Text, VbStrConv.Narrow)
-        If IsNumeric(H012.Text) = False Then
+        If Decimal.TryParse(H012.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H012.Text = 0
             If focus_flag = False Then
                 focus_flag = True
@@ -768,7 +768,7 @@ Public Class 基023画
             H012.Text = String.Format("{0:#,###,###,##0}", CDec(H012.Text))
         End If
         H013.Text = StrConv(H013.Text, VbStrConv.Narrow)
-        If IsNumeric(H013.Text) = False Then
+        If Decimal.TryParse(H013.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H013.Text = 0
             If focus_flag = False Then
                 focus_flag = True
@@ -779,7 +779,7 @@ Public Class 基023画
             H013.Text = String.Format("{0:#,###,###,##0}", CDec(H013.Text))
         End If
         H014.Text = StrConv(H014.Text, VbStrConv.Narrow)
-        If IsNumeric(H014.Text) = False Then
+        If Decimal.TryParse(H014.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H014.Text = 0
             If focus_flag = False Then
                 focus_flag = True
@@ -791,7 +791,7 @@ Public Class 基023画
         End If
 
         H015.Text = StrConv(H015.Text, VbStrConv.Narrow)
-        If IsNumeric(H015.Text) = False Then
+        If Decimal.TryParse(H015.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H015.Text = 0
             If focus_flag = False Then
                 focus_flag = True
@@ -802,7 +802,7 @@ Public Class 基023画
         End If
 
         H017.Text = StrConv(H017.Text, VbStrConv.Narrow)
-        If IsNumeric(H017.Text) = False Then
+        If Decimal.TryParse(H017.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H017.Text = 0
             If focus_flag = False Then
                 focus_flag = True
@@ -813,7 +813,7 @@ Public Class 基023画
             H017.Text = String.Format("{0:#,###,###,##0}", CDec(H017.Text))
         End If
         H018.Text = StrConv(H018.Text, VbStrConv.Narrow)
-        If IsNumeric(H018.Text) = False Then
+        If Decimal.TryParse(H018.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H018.Text = 0
             If focus_flag = False Then
                 focus_flag = True
@@ -824,7 +824,7 @@ Public Class 基023画
             H018.Text = String.Format("{0:#,###,###,##0}", CDec(H018.Text))
         End If
         H019.Text = StrConv(H019.Text, VbStrConv.Narrow)
-        If IsNumeric(H019.Text) = False Then
+        If Decimal.TryParse(H019.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H019.Text = 0
             If focus_flag = False Then
                 focus_flag = True
@@ -835,7 +835,7 @@ Public Class 基023画
             H019.Text = String.Format("{0:#,###,###,##0}", CDec(H019.Text))
         End If
         H041.Text = StrConv(H041.Text, VbStrConv.Narrow)
-        If IsNumeric(H041.Text) = False Then
+        If Decimal.TryParse(H041.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H041.Text = 0
             If focus_flag = False Then
                 focus_flag = True
@@ -854,7 +854,7 @@ Public Class 基023画
             H041.Text = String.Format("{0:0}", CDec(H041.Text))
         End If
         H023.Text = StrConv(H023.Text, VbStrConv.Narrow)
-        If IsNumeric(H023.Text) = False Then
+        If Decimal.TryParse(H023.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H023.Text = 0
             If focus_flag = False Then
                 focus_flag = True
@@ -865,7 +865,7 @@ Public Class 基023画
             H023.Text = String.Format("{0:#,###,###,##0}", CDec(H023.Text))
         End If
         H024.Text = StrConv(H024.Text, VbStrConv.Narrow)
-        If IsNumeric(H024.Text) = False Then
+        If Decimal.TryParse(H024.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H024.Text = 0
             If focus_flag = False Then
                 focus_flag = True
@@ -876,7 +876,7 @@ Public Class 基023画
             H024.Text = String.Format("{0:#,###,###,##0}", CDec(H024.Text))
         End If
         H025.Text = StrConv(H025.Text, VbStrConv.Narrow)
-        If IsNumeric(H025.Text) = False Then
+        If Decimal.TryParse(H025.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H025.Text = 0
             If focus_flag = False Then
                 focus_flag = True
@@ -888,7 +888,7 @@ Public Class 基023画
         End If
 
         H027.Text = StrConv(H027.Text, VbStrConv.Narrow)
-        If IsNumeric(H027.Text) = False Then
+        If Decimal.TryParse(H027.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             If focus_flag = False Then
                 focus_flag = True
                 focus_ctl = H027
@@ -900,7 +900,7 @@ Public Class 基023画
         End If
 
         H028.Text = StrConv(H028.Text, VbStrConv.Narrow)
-        If IsNumeric(H028.Text) = False Then
+        If Decimal.TryParse(H028.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             If focus_flag = False Then
                 focus_flag = True
                 focus_ctl = H028
@@ -912,7 +912,7 @@ Public Class 基023画
         End If
 
         H029.Text = StrConv(H029.Text, VbStrConv.Narrow)
-        If IsNumeric(H029.Text) = False Then
+        If Decimal.TryParse(H029.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             If focus_flag = False Then
                 focus_flag = True
                 focus_ctl = H029
@@ -924,7 +924,7 @@ Public Class 基023画
         End If
 
         H056.Text = StrConv(H056.Text, VbStrConv.Narrow)
-        If IsNumeric(H056.Text) = False Then
+        If Decimal.TryParse(H056.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             If focus_flag = False Then
                 focus_flag = True
                 focus_ctl = H056
@@ -937,7 +937,7 @@ Public Class 基023画
             H056.Text = String.Format("{0:###,###,###,##0}", CDec(H056.Text))
         End If
         H057.Text = StrConv(H057.Text, VbStrConv.Narrow)
-        If IsNumeric(H057.Text) = False Then
+        If Decimal.TryParse(H057.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             If focus_flag = False Then
                 focus_flag = True
                 focus_ctl = H057
@@ -948,7 +948,7 @@ Public Class 基023画
             H057.Text = String.Format("{0:###,###,###,##0}", CDec(H057.Text))
         End If
         H058.Text = StrConv(H058.Text, VbStrConv.Narrow)
-        If IsNumeric(H058.Text) = False Then
+        If Decimal.TryParse(H058.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             If focus_flag = False Then
                 focus_flag = True
                 focus_ctl = H058
@@ -959,7 +959,7 @@ Public Class 基023画
             H058.Text = String.Format("{0:###,###,###,##0}", CDec(H058.Text))
         End If
         H059.Text = StrConv(H059.Text, VbStrConv.Narrow)
-        If IsNumeric(H059.Text) = False Then
+        If Decimal.TryParse(H059.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             If focus_flag = False Then
                 focus_flag = True
                 focus_ctl = H059
@@ -970,7 +970,7 @@ Public Class 基023画
             H059.Text = String.Format("{0:###,###,###,##0}", CDec(H059.Text))
         End If
         H060.Text = StrConv(H060.Text, VbStrConv.Narrow)
-        If IsNumeric(H060.Text) = False Then
+        If Decimal.TryParse(H060.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             If focus_flag = False Then
                 focus_flag = True
                 focus_ctl = H060
@@ -981,7 +981,7 @@ Public Class 基023画
             H060.Text = String.Format("{0:###,###,###,##0}", CDec(H060.Text))
         End If
         H071.Text = StrConv(H071.Text, VbStrConv.Narrow)
-        If IsNumeric(H071.Text) = False Then
+        If Decimal.TryParse(H071.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             If focus_flag = False Then
                 focus_flag = True
                 focus_ctl = H071
@@ -992,7 +992,7 @@ Public Class 基023画
             H071.Text = String.Format("{0:###,###,###,##0}", CDec(H071.Text))
         End If
         H078.Text = StrConv(H078.Text, VbStrConv.Narrow)
-        If IsNumeric(H078.Text) = False Then
+        If Decimal.TryParse(H078.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             If focus_flag = False Then
                 focus_flag = True
                 focus_ctl = H078
@@ -1003,7 +1003,7 @@ Public Class 基023画
             H078.Text = String.Format("{0:###,###,###,##0}", CDec(H078.Text))
         End If
         H079.Text = StrConv(H079.Text, VbStrConv.Narrow)
-        If IsNumeric(H079.Text) = False Then
+        If Decimal.TryParse(H079.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             If focus_flag = False Then
                 focus_flag = True
                 focus_ctl = H079
@@ -1014,7 +1014,7 @@ Public Class 基023画
             H079.Text = String.Format("{0:###,###,###,##0}", CDec(H079.Text))
         End If
         H080.Text = StrConv(H080.Text, VbStrConv.Narrow)
-        If IsNumeric(H080.Text) = False Then
+        If Decimal.TryParse(H080.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             If focus_flag = False Then
                 focus_flag = True
                 focus_ctl = H080
@@ -1025,7 +1025,7 @@ Public Class 基023画
             H080.Text = String.Format("{0:###,###,###,##0}", CDec(H080.Text))
         End If
         H081.Text = StrConv(H081.Text, VbStrConv.Narrow)
-        If IsNumeric(H081.Text) = False Then
+        If Decimal.TryParse(H081.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             If focus_flag = False Then
                 focus_flag = True
                 focus_ctl = H081
@@ -1036,7 +1036,7 @@ Public Class 基023画
             H081.Text = String.Format("{0:###,###,###,##0}", CDec(H081.Text))
         End If
         H088.Text = StrConv(H088.Text, VbStrConv.Narrow)
-        If IsNumeric(H088.Text) = False Then
+        If Decimal.TryParse(H088.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             If focus_flag = False Then
                 focus_flag = True
                 focus_ctl = H088
@@ -1047,7 +1047,7 @@ Public Class 基023画
             H088.Text = String.Format("{0:###,###,###,##0}", CDec(H088.Text))
         End If
         H089.Text = StrConv(H089.Text, VbStrConv.Narrow)
-        If IsNumeric(H089.Text) = False Then
+        If Decimal.TryParse(H089.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             If focus_flag = False Then
                 focus_flag = True
                 focus_ctl = H089
@@ -1058,7 +1058,7 @@ Public Class 基023画
             H089.Text = String.Format("{0:###,###,###,##0}", CDec(H089.Text))
         End If
         H090.Text = StrConv(H090.Text, VbStrConv.Narrow)
-        If IsNumeric(H090.Text) = False Then
+        If Decimal.TryParse(H090.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             If focus_flag = False Then
                 focus_flag = True
                 focus_ctl = H090
@@ -1070,7 +1070,7 @@ Public Class 基023画
         End If
 
         H091.Text = StrConv(H091.Text, VbStrConv.Narrow)
-        If IsNumeric(H091.Text) = False Then
+        If Decimal.TryParse(H091.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             If focus_flag = False Then
                 focus_flag = True
                 focus_ctl = H091
@@ -1081,7 +1081,7 @@ Public Class 基023画
             H091.Text = String.Format("{0:###,###,###,##0}", CDec(H091.Text))
         End If
         H092.Text = StrConv(H092.Text, VbStrConv.Narrow)
-        If IsNumeric(H092.Text) = False Then
+        If Decimal.TryParse(H092.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             If focus_flag = False Then
                 focus_flag = True
                 focus_ctl = H092
@@ -1092,7 +1092,7 @@ Public Class 基023画
             H092.Text = String.Format("{0:###,###,###,##0}", CDec(H092.Text))
         End If
         H094.Text = StrConv(H094.Text, VbStrConv.Narrow)
-        If IsNumeric(H094.Text) = False Then
+        If Decimal.TryParse(H094.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             If focus_flag = False Then
                 focus_flag = True
                 focus_ctl = H094
@@ -1103,7 +1103,7 @@ Public Class 基023画
             H094.Text = String.Format("{0:###,###,###,##0}", CDec(H094.Text))
         End If
         H095.Text = StrConv(H095.Text, VbStrConv.Narrow)
-        If IsNumeric(H095.Text) = False Then
+        If Decimal.TryParse(H095.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             If focus_flag = False Then
                 focus_flag = True
                 focus_ctl = H095
@@ -1114,7 +1114,7 @@ Public Class 基023画
             H095.Text = String.Format("{0:###,###,###,##0}", CDec(H095.Text))
         End If
         H097.Text = StrConv(H097.Text, VbStrConv.Narrow)
-        If IsNumeric(H097.Text) = False Then
+        If Decimal.TryParse(H097.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             If focus_flag = False Then
                 focus_flag = True
                 focus_ctl = H097
@@ -1125,7 +1125,7 @@ Public Class 基023画
             H097.Text = String.Format("{0:###,###,###,##0}", CDec(H097.Text))
         End If
         H098.Text = StrConv(H098.Text, VbStrConv.Narrow)
-        If IsNumeric(H098.Text) = False Then
+        If Decimal.TryParse(H098.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             If focus_flag = False Then
                 focus_flag = True
                 focus_ctl = H098
@@ -1136,7 +1136,7 @@ Public Class 基023画
             H098.Text = String.Format("{0:###,###,###,##0}", CDec(H098.Text))
         End If
         H111.Text = StrConv(H111.Text, VbStrConv.Narrow)
-        If IsNumeric(H111.Text) = False Then
+        If Decimal.TryParse(H111.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             If focus_flag = False Then
                 focus_flag = True
                 focus_ctl = H111
@@ -1147,7 +1147,7 @@ Public Class 基023画
             H111.Text = String.Format("{0:###,###,###,##0}", CDec(H111.Text))
         End If
         H112.Text = StrConv(H112.Text, VbStrConv.Narrow)
-        If IsNumeric(H112.Text) = False Then
+        If Decimal.TryParse(H112.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             If focus_flag = False Then
                 focus_flag = True
                 focus_ctl = H112
@@ -1158,7 +1158,7 @@ Public Class 基023画
             H112.Text = String.Format("{0:###,###,###,##0}", CDec(H112.Text))
         End If
         H114.Text = StrConv(H114.Text, VbStrConv.Narrow)
-        If IsNumeric(H114.Text) = False Then
+        If Decimal.TryParse(H114.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             If focus_flag = False Then
                 focus_flag = True
                 focus_ctl = H114
@@ -1169,7 +1169,7 @@ Public Class 基023画
             H114.Text = String.Format("{0:###,###,###,##0}", CDec(H114.Text))
         End If
         H115.Text = StrConv(H115.Text, VbStrConv.Narrow)
-        If IsNumeric(H115.Text) = False Then
+        If Decimal.TryParse(H115.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             If focus_flag = False Then
                 focus_flag = True
                 focus_ctl = H115
@@ -1180,7 +1180,7 @@ Public Class 基023画
             H115.Text = String.Format("{0:###,###,###,##0}", CDec(H115.Text))
         End If
         H117.Text = StrConv(H117.Text, VbStrConv.Narrow)
-        If IsNumeric(H117.Text) = False Then
+        If Decimal.TryParse(H117.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             If focus_flag = False Then
                 focus_flag = True
                 focus_ctl = H117
@@ -1191,7 +1191,7 @@ Public Class 基023画
             H117.Text = String.Format("{0:###,###,###,##0}", CDec(H117.Text))
         End If
         H118.Text = StrConv(H118.Text, VbStrConv.Narrow)
-        If IsNumeric(H118.Text) = False Then
+        If Decimal.TryParse(H118.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             If focus_flag = False Then
                 focus_flag = True
                 focus_ctl = H118

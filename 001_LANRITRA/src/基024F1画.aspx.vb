@@ -26,14 +26,14 @@ Partial Public Class 基024F1画
 
         '01301 金額
         H01301.Text = StrConv(H01301.Text, VbStrConv.Narrow)
-        ' Narrowing runs before the check so that IsNumeric and Decimal.Parse both see half-width
+        ' Narrowing runs before the check so that Decimal.TryParse and Decimal.Parse both see half-width
         ' text. A value typed with full-width digits, minus sign or comma is then judged and
         ' parsed exactly like its half-width form. The narrowed text is always overwritten below,
         ' by the formatted number or by 0, so it never stays in the box on its own.
-        If Not IsNumeric(H01301.Text) Then
+        If Not Decimal.TryParse(H01301.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             ' An Integer 0 is assigned to the String property, so the box shows the text 0 and the
             ' user's entry is discarded; it has to be typed again. A blank box also lands here,
-            ' because IsNumeric of an empty string is False. Leaving a field empty therefore
+            ' because Decimal.TryParse of an empty string is False. Leaving a field empty therefore
             ' counts as an error, not as zero.
             H01301.Text = 0
             ' Only the first failing field in this check order is kept for focus. Later failures
@@ -48,17 +48,17 @@ Partial Public Class 基024F1画
                 objErrCtrl = H01301
             End If
         Else
-            ' Decimal.Parse runs only after IsNumeric has accepted the text. The mask always keeps
+            ' Decimal.Parse runs only after Decimal.TryParse has accepted the text. The mask always keeps
             ' at least one digit, groups by three with the current culture's separator and shows
             ' no decimals. So 1234567 becomes 1,234,567, 0 stays 0, -1500 becomes -1,500, and
             ' 1234.6 becomes 1,235 because the fraction is rounded, not cut off. Decimal.Parse
             ' accepts group separators, so a box that already shows 1,234 reads back as 1234 once
-            ' it passes IsNumeric, and the same text comes out again.
+            ' it passes Decimal.TryParse, and the same text comes out again.
             H01301.Text = String.Format("{0:#,###,###,##0}", CDec(H01301.Text))
         End If
         '01401 金額
         H01401.Text = StrConv(H01401.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01401.Text) Then
+        If Not Decimal.TryParse(H01401.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01401.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -69,7 +69,7 @@ Partial Public Class 基024F1画
         End If
         '01501 金額
         H01501.Text = StrConv(H01501.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01501.Text) Then
+        If Not Decimal.TryParse(H01501.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01501.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -80,7 +80,7 @@ Partial Public Class 基024F1画
         End If
         '01701 金額
         H01701.Text = StrConv(H01701.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01701.Text) Then
+        If Not Decimal.TryParse(H01701.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01701.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -91,7 +91,7 @@ Partial Public Class 基024F1画
         End If
         '01801 金額
         H01801.Text = StrConv(H01801.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01801.Text) Then
+        If Not Decimal.TryParse(H01801.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01801.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -102,7 +102,7 @@ Partial Public Class 基024F1画
         End If
         '01901 金額
         H01901.Text = StrConv(H01901.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01901.Text) Then
+        If Not Decimal.TryParse(H01901.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01901.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -116,7 +116,7 @@ Partial Public Class 基024F1画
         ' 01101 and 01201 are checked after 01901, not before 01301. A failure in any of 01301 to
         ' 01901 therefore takes focus ahead of a failure here. The same order repeats in each
         ' suffix group below.
-        If Not IsNumeric(H01101.Text) Then
+        If Not Decimal.TryParse(H01101.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01101.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -127,7 +127,7 @@ Partial Public Class 基024F1画
         End If
         '01201 金額
         H01201.Text = StrConv(H01201.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01201.Text) Then
+        If Not Decimal.TryParse(H01201.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01201.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -138,7 +138,7 @@ Partial Public Class 基024F1画
         End If
         '02301 金額
         H02301.Text = StrConv(H02301.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H02301.Text) Then
+        If Not Decimal.TryParse(H02301.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H02301.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -149,7 +149,7 @@ Partial Public Class 基024F1画
         End If
         '02401 金額
         H02401.Text = StrConv(H02401.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H02401.Text) Then
+        If Not Decimal.TryParse(H02401.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H02401.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -160,7 +160,7 @@ Partial Public Class 基024F1画
         End If
         '02501 金額
         H02501.Text = StrConv(H02501.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H02501.Text) Then
+        If Not Decimal.TryParse(H02501.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H02501.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -171,7 +171,7 @@ Partial Public Class 基024F1画
         End If
         '03701 金額
         H03701.Text = StrConv(H03701.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H03701.Text) Then
+        If Not Decimal.TryParse(H03701.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H03701.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -182,7 +182,7 @@ Partial Public Class 基024F1画
         End If
         '03801 金額
         H03801.Text = StrConv(H03801.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H03801.Text) Then
+        If Not Decimal.TryParse(H03801.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H03801.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -193,7 +193,7 @@ Partial Public Class 基024F1画
         End If
         '03901 金額
         H03901.Text = StrConv(H03901.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H03901.Text) Then
+        If Not Decimal.TryParse(H03901.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H03901.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -204,7 +204,7 @@ Partial Public Class 基024F1画
         End If
         '09301 金額
         H09301.Text = StrConv(H09301.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H09301.Text) Then
+        If Not Decimal.TryParse(H09301.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H09301.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -215,7 +215,7 @@ Partial Public Class 基024F1画
         End If
         '09401 金額
         H09401.Text = StrConv(H09401.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H09401.Text) Then
+        If Not Decimal.TryParse(H09401.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H09401.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -226,7 +226,7 @@ Partial Public Class 基024F1画
         End If
         '09501 金額
         H09501.Text = StrConv(H09501.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H09501.Text) Then
+        If Not Decimal.TryParse(H09501.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H09501.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -237,7 +237,7 @@ Partial Public Class 基024F1画
         End If
         '05301 金額
         H05301.Text = StrConv(H05301.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05301.Text) Then
+        If Not Decimal.TryParse(H05301.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05301.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -248,7 +248,7 @@ Partial Public Class 基024F1画
         End If
         '05401 金額
         H05401.Text = StrConv(H05401.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05401.Text) Then
+        If Not Decimal.TryParse(H05401.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05401.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -259,7 +259,7 @@ Partial Public Class 基024F1画
         End If
         '05501 金額
         H05501.Text = StrConv(H05501.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05501.Text) Then
+        If Not Decimal.TryParse(H05501.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05501.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -270,7 +270,7 @@ Partial Public Class 基024F1画
         End If
         '05701 金額
         H05701.Text = StrConv(H05701.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05701.Text) Then
+        If Not Decimal.TryParse(H05701.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05701.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -281,7 +281,7 @@ Partial Public Class 基024F1画
         End If
         '05801 金額
         H05801.Text = StrConv(H05801.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05801.Text) Then
+        If Not Decimal.TryParse(H05801.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05801.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -292,7 +292,7 @@ Partial Public Class 基024F1画
         End If
         '05901 金額
         H05901.Text = StrConv(H05901.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05901.Text) Then
+        If Not Decimal.TryParse(H05901.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05901.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -306,7 +306,7 @@ Partial Public Class 基024F1画
         H04101.Text = StrConv(H04101.Text, VbStrConv.Narrow)
         ' The narrowing, the check and the reset to 0 match the amount fields. Only the output
         ' format in the Else branch differs.
-        If Not IsNumeric(H04101.Text) Then
+        If Not Decimal.TryParse(H04101.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H04101.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -320,7 +320,7 @@ Partial Public Class 基024F1画
         End If
         '06301 金額
         H06301.Text = StrConv(H06301.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H06301.Text) Then
+        If Not Decimal.TryParse(H06301.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H06301.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -332,7 +332,7 @@ Partial Public Class 基024F1画
 
         '06401 金額
         H06401.Text = StrConv(H06401.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H06401.Text) Then
+        If Not Decimal.TryParse(H06401.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H06401.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -343,7 +343,7 @@ Partial Public Class 基024F1画
         End If
         '06501 金額
         H06501.Text = StrConv(H06501.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H06501.Text) Then
+        If Not Decimal.TryParse(H06501.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H06501.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -354,7 +354,7 @@ Partial Public Class 基024F1画
         End If
         '07701 金額
         H07701.Text = StrConv(H07701.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H07701.Text) Then
+        If Not Decimal.TryParse(H07701.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H07701.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -365,7 +365,7 @@ Partial Public Class 基024F1画
         End If
         '07801 金額
         H07801.Text = StrConv(H07801.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H07801.Text) Then
+        If Not Decimal.TryParse(H07801.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H07801.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -376,7 +376,7 @@ Partial Public Class 基024F1画
         End If
         '07901 金額
         H07901.Text = StrConv(H07901.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H07901.Text) Then
+        If Not Decimal.TryParse(H07901.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H07901.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -387,7 +387,7 @@ Partial Public Class 基024F1画
         End If
         '11301 金額
         H11301.Text = StrConv(H11301.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H11301.Text) Then
+        If Not Decimal.TryParse(H11301.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H11301.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -399,7 +399,7 @@ Partial Public Class 基024F1画
 
         '11401 金額
         H11401.Text = StrConv(H11401.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H11401.Text) Then
+        If Not Decimal.TryParse(H11401.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H11401.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -411,7 +411,7 @@ Partial Public Class 基024F1画
 
         '11501 金額
         H11501.Text = StrConv(H11501.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H11501.Text) Then
+        If Not Decimal.TryParse(H11501.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H11501.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -425,7 +425,7 @@ Partial Public Class 基024F1画
         ' Blocks ending in 02 repeat the 01 set in the same field order, including the
         ' plain-format 041 field. The 03 and 04 groups follow the same pattern, so any field added
         ' to one group has to be added to all four at the same position.
-        If Not IsNumeric(H01302.Text) Then
+        If Not Decimal.TryParse(H01302.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01302.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -436,7 +436,7 @@ Partial Public Class 基024F1画
         End If
         '01402 金額
         H01402.Text = StrConv(H01402.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01402.Text) Then
+        If Not Decimal.TryParse(H01402.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01402.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -447,7 +447,7 @@ Partial Public Class 基024F1画
         End If
         '01502 金額
         H01502.Text = StrConv(H01502.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01502.Text) Then
+        If Not Decimal.TryParse(H01502.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01502.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -458,7 +458,7 @@ Partial Public Class 基024F1画
         End If
         '01702 金額
         H01702.Text = StrConv(H01702.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01702.Text) Then
+        If Not Decimal.TryParse(H01702.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01702.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -469,7 +469,7 @@ Partial Public Class 基024F1画
         End If
         '01802 金額
         H01802.Text = StrConv(H01802.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01802.Text) Then
+        If Not Decimal.TryParse(H01802.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01802.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -480,7 +480,7 @@ Partial Public Class 基024F1画
         End If
         '01902 金額
         H01902.Text = StrConv(H01902.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01902.Text) Then
+        If Not Decimal.TryParse(H01902.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01902.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -491,7 +491,7 @@ Partial Public Class 基024F1画
         End If
         '01102 金額
         H01102.Text = StrConv(H01102.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01102.Text) Then
+        If Not Decimal.TryParse(H01102.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01102.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -502,7 +502,7 @@ Partial Public Class 基024F1画
         End If
         '01202 金額
         H01202.Text = StrConv(H01202.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01202.Text) Then
+        If Not Decimal.TryParse(H01202.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01202.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -513,7 +513,7 @@ Partial Public Class 基024F1画
         End If
         '02302 金額
         H02302.Text = StrConv(H02302.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H02302.Text) Then
+        If Not Decimal.TryParse(H02302.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H02302.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -524,7 +524,7 @@ Partial Public Class 基024F1画
         End If
         '02402 金額
         H02402.Text = StrConv(H02402.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H02402.Text) Then
+        If Not Decimal.TryParse(H02402.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H02402.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -535,7 +535,7 @@ Partial Public Class 基024F1画
         End If
         '02502 金額
         H02502.Text = StrConv(H02502.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H02502.Text) Then
+        If Not Decimal.TryParse(H02502.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H02502.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -546,7 +546,7 @@ Partial Public Class 基024F1画
         End If
         '03702 金額
         H03702.Text = StrConv(H03702.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H03702.Text) Then
+        If Not Decimal.TryParse(H03702.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H03702.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -557,7 +557,7 @@ Partial Public Class 基024F1画
         End If
         '03802 金額
         H03802.Text = StrConv(H03802.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H03802.Text) Then
+        If Not Decimal.TryParse(H03802.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H03802.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -568,7 +568,7 @@ Partial Public Class 基024F1画
         End If
         '03902 金額
         H03902.Text = StrConv(H03902.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H03902.Text) Then
+        If Not Decimal.TryParse(H03902.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H03902.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -579,7 +579,7 @@ Partial Public Class 基024F1画
         End If
         '09302 金額
         H09302.Text = StrConv(H09302.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H09302.Text) Then
+        If Not Decimal.TryParse(H09302.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H09302.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -590,7 +590,7 @@ Partial Public Class 基024F1画
         End If
         '09402 金額
         H09402.Text = StrConv(H09402.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H09402.Text) Then
+        If Not Decimal.TryParse(H09402.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H09402.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -601,7 +601,7 @@ Partial Public Class 基024F1画
         End If
         '09502 金額
         H09502.Text = StrConv(H09502.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H09502.Text) Then
+        If Not Decimal.TryParse(H09502.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H09502.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -612,7 +612,7 @@ Partial Public Class 基024F1画
         End If
         '05302 金額
         H05302.Text = StrConv(H05302.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05302.Text) Then
+        If Not Decimal.TryParse(H05302.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05302.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -623,7 +623,7 @@ Partial Public Class 基024F1画
         End If
         '05402 金額
         H05402.Text = StrConv(H05402.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05402.Text) Then
+        If Not Decimal.TryParse(H05402.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05402.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -634,7 +634,7 @@ Partial Public Class 基024F1画
         End If
         '05502 金額
         H05502.Text = StrConv(H05502.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05502.Text) Then
+        If Not Decimal.TryParse(H05502.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05502.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -645,7 +645,7 @@ Partial Public Class 基024F1画
         End If
         '05702 金額
         H05702.Text = StrConv(H05702.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05702.Text) Then
+        If Not Decimal.TryParse(H05702.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05702.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -656,7 +656,7 @@ Partial Public Class 基024F1画
         End If
         '05802 金額
         H05802.Text = StrConv(H05802.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05802.Text) Then
+        If Not Decimal.TryParse(H05802.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05802.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -667,7 +667,7 @@ Partial Public Class 基024F1画
         End If
         '05902 金額
         H05902.Text = StrConv(H05902.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05902.Text) Then
+        If Not Decimal.TryParse(H05902.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05902.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -679,7 +679,7 @@ Partial Public Class 基024F1画
 
         '04102 金額
         H04102.Text = StrConv(H04102.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H04102.Text) Then
+        If Not Decimal.TryParse(H04102.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H04102.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -692,7 +692,7 @@ Partial Public Class 基024F1画
         End If
         '06302 金額
         H06302.Text = StrConv(H06302.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H06302.Text) Then
+        If Not Decimal.TryParse(H06302.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H06302.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -704,7 +704,7 @@ Partial Public Class 基024F1画
 
         '06402 金額
         H06402.Text = StrConv(H06402.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H06402.Text) Then
+        If Not Decimal.TryParse(H06402.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H06402.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -715,7 +715,7 @@ Partial Public Class 基024F1画
         End If
         '06502 金額
         H06502.Text = StrConv(H06502.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H06502.Text) Then
+        If Not Decimal.TryParse(H06502.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H06502.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -726,7 +726,7 @@ Partial Public Class 基024F1画
         End If
         '07702 金額
         H07702.Text = StrConv(H07702.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H07702.Text) Then
+        If Not Decimal.TryParse(H07702.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H07702.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -737,7 +737,7 @@ Partial Public Class 基024F1画
         End If
         '07802 金額
         H07802.Text = StrConv(H07802.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H07802.Text) Then
+        If Not Decimal.TryParse(H07802.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H07802.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -748,7 +748,7 @@ Partial Public Class 基024F1画
         End If
         '07902 金額
         H07902.Text = StrConv(H07902.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H07902.Text) Then
+        If Not Decimal.TryParse(H07902.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H07902.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -759,7 +759,7 @@ Partial Public Class 基024F1画
         End If
         '11302 金額
         H11302.Text = StrConv(H11302.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H11302.Text) Then
+        If Not Decimal.TryParse(H11302.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H11302.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -770,7 +770,7 @@ Partial Public Class 基024F1画
         End If
         '11402 金額
         H11402.Text = StrConv(H11402.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H11402.Text) Then
+        If Not Decimal.TryParse(H11402.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H11402.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -781,7 +781,7 @@ Partial Public Class 基024F1画
         End If
         '11502 金額
         H11502.Text = StrConv(H11502.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H11502.Text) Then
+        If Not Decimal.TryParse(H11502.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H11502.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -794,7 +794,7 @@ Partial Public Class 基024F1画
         H01303.Text = StrConv(H01303.Text, VbStrConv.Narrow)
         ' The 03 group starts here, in the same field order as the 01 and 02 groups. Any of its
         ' failures ranks behind every failure in the 01 and 02 groups for focus.
-        If Not IsNumeric(H01303.Text) Then
+        If Not Decimal.TryParse(H01303.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01303.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -805,7 +805,7 @@ Partial Public Class 基024F1画
         End If
         '01403 金額
         H01403.Text = StrConv(H01403.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01403.Text) Then
+        If Not Decimal.TryParse(H01403.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01403.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -816,7 +816,7 @@ Partial Public Class 基024F1画
         End If
         '01503 金額
         H01503.Text = StrConv(H01503.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01503.Text) Then
+        If Not Decimal.TryParse(H01503.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01503.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -827,7 +827,7 @@ Partial Public Class 基024F1画
         End If
         '01703 金額
         H01703.Text = StrConv(H01703.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01703.Text) Then
+        If Not Decimal.TryParse(H01703.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01703.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -838,7 +838,7 @@ Partial Public Class 基024F1画
         End If
         '01803 金額
         H01803.Text = StrConv(H01803.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01803.Text) Then
+        If Not Decimal.TryParse(H01803.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01803.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -849,7 +849,7 @@ Partial Public Class 基024F1画
         End If
         '01903 金額
         H01903.Text = StrConv(H01903.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01903.Text) Then
+        If Not Decimal.TryParse(H01903.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01903.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -860,7 +860,7 @@ Partial Public Class 基024F1画
         End If
         '01103 金額
         H01103.Text = StrConv(H01103.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01103.Text) Then
+        If Not Decimal.TryParse(H01103.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01103.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -871,7 +871,7 @@ Partial Public Class 基024F1画
         End If
         '01203 金額
         H01203.Text = StrConv(H01203.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01203.Text) Then
+        If Not Decimal.TryParse(H01203.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01203.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -882,7 +882,7 @@ Partial Public Class 基024F1画
         End If
         '02303 金額
         H02303.Text = StrConv(H02303.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H02303.Text) Then
+        If Not Decimal.TryParse(H02303.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H02303.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -893,7 +893,7 @@ Partial Public Class 基024F1画
         End If
         '02403 金額
         H02403.Text = StrConv(H02403.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H02403.Text) Then
+        If Not Decimal.TryParse(H02403.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H02403.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -904,7 +904,7 @@ Partial Public Class 基024F1画
         End If
         '02503 金額
         H02503.Text = StrConv(H02503.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H02503.Text) Then
+        If Not Decimal.TryParse(H02503.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H02503.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -915,7 +915,7 @@ Partial Public Class 基024F1画
         End If
         '03703 金額
         H03703.Text = StrConv(H03703.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H03703.Text) Then
+        If Not Decimal.TryParse(H03703.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H03703.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -926,7 +926,7 @@ Partial Public Class 基024F1画
         End If
         '03803 金額
         H03803.Text = StrConv(H03803.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H03803.Text) Then
+        If Not Decimal.TryParse(H03803.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H03803.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -937,7 +937,7 @@ Partial Public Class 基024F1画
         End If
         '03903 金額
         H03903.Text = StrConv(H03903.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H03903.Text) Then
+        If Not Decimal.TryParse(H03903.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H03903.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -948,7 +948,7 @@ Partial Public Class 基024F1画
         End If
         '09303 金額
         H09303.Text = StrConv(H09303.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H09303.Text) Then
+        If Not Decimal.TryParse(H09303.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H09303.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -959,7 +959,7 @@ Partial Public Class 基024F1画
         End If
         '09403 金額
         H09403.Text = StrConv(H09403.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H09403.Text) Then
+        If Not Decimal.TryParse(H09403.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H09403.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -970,7 +970,7 @@ Partial Public Class 基024F1画
         End If
         '09503 金額
         H09503.Text = StrConv(H09503.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H09503.Text) Then
+        If Not Decimal.TryParse(H09503.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H09503.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -981,7 +981,7 @@ Partial Public Class 基024F1画
         End If
         '05303 金額
         H05303.Text = StrConv(H05303.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05303.Text) Then
+        If Not Decimal.TryParse(H05303.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05303.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -992,7 +992,7 @@ Partial Public Class 基024F1画
         End If
         '05403 金額
         H05403.Text = StrConv(H05403.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05403.Text) Then
+        If Not Decimal.TryParse(H05403.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05403.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -1003,7 +1003,7 @@ Partial Public Class 基024F1画
         End If
         '05503 金額
         H05503.Text = StrConv(H05503.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05503.Text) Then
+        If Not Decimal.TryParse(H05503.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05503.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -1014,7 +1014,7 @@ Partial Public Class 基024F1画
         End If
         '05703 金額
         H05703.Text = StrConv(H05703.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05703.Text) Then
+        If Not Decimal.TryParse(H05703.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05703.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -1025,7 +1025,7 @@ Partial Public Class 基024F1画
         End If
         '05803 金額
         H05803.Text = StrConv(H05803.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05803.Text) Then
+        If Not Decimal.TryParse(H05803.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05803.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -1036,7 +1036,7 @@ Partial Public Class 基024F1画
         End If
         '05903 金額
         H05903.Text = StrConv(H05903.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05903.Text) Then
+        If Not Decimal.TryParse(H05903.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05903.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -1047,7 +1047,7 @@ Partial Public Class 基024F1画
         End If
         '04103 金額
         H04103.Text = StrConv(H04103.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H04103.Text) Then
+        If Not Decimal.TryParse(H04103.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H04103.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -1060,7 +1060,7 @@ Partial Public Class 基024F1画
         End If
         '06303 金額
         H06303.Text = StrConv(H06303.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H06303.Text) Then
+        If Not Decimal.TryParse(H06303.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H06303.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -1071,7 +1071,7 @@ Partial Public Class 基024F1画
         End If
         '06403 金額
         H06403.Text = StrConv(H06403.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H06403.Text) Then
+        If Not Decimal.TryParse(H06403.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H06403.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -1082,7 +1082,7 @@ Partial Public Class 基024F1画
         End If
         '06503 金額
         H06503.Text = StrConv(H06503.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H06503.Text) Then
+        If Not Decimal.TryParse(H06503.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H06503.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -1093,7 +1093,7 @@ Partial Public Class 基024F1画
         End If
         '07703 金額
         H07703.Text = StrConv(H07703.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H07703.Text) Then
+        If Not Decimal.TryParse(H07703.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H07703.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -1104,7 +1104,7 @@ Partial Public Class 基024F1画
         End If
         '07803 金額
         H07803.Text = StrConv(H07803.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H07803.Text) Then
+        If Not Decimal.TryParse(H07803.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H07803.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -1115,7 +1115,7 @@ Partial Public Class 基024F1画
         End If
         '07903 金額
         H07903.Text = StrConv(H07903.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H07903.Text) Then
+        If Not Decimal.TryParse(H07903.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H07903.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -1126,7 +1126,7 @@ Partial Public Class 基024F1画
         End If
         '11303 金額
         H11303.Text = StrConv(H11303.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H11303.Text) Then
+        If Not Decimal.TryParse(H11303.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H11303.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -1137,7 +1137,7 @@ Partial Public Class 基024F1画
         End If
         '11403 金額
         H11403.Text = StrConv(H11403.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H11403.Text) Then
+        If Not Decimal.TryParse(H11403.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H11403.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -1148,7 +1148,7 @@ Partial Public Class 基024F1画
         End If
         '11503 金額
         H11503.Text = StrConv(H11503.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H11503.Text) Then
+        If Not Decimal.TryParse(H11503.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H11503.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -1161,7 +1161,7 @@ Partial Public Class 基024F1画
         H01304.Text = StrConv(H01304.Text, VbStrConv.Narrow)
         ' The 04 group starts here and is checked last. Its failures get focus only when no field
         ' in the 01 to 03 groups failed.
-        If Not IsNumeric(H01304.Text) Then
+        If Not Decimal.TryParse(H01304.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01304.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -1172,7 +1172,7 @@ Partial Public Class 基024F1画
         End If
         '01404 金額
         H01404.Text = StrConv(H01404.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01404.Text) Then
+        If Not Decimal.TryParse(H01404.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01404.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -1183,7 +1183,7 @@ Partial Public Class 基024F1画
         End If
         '01504 金額
         H01504.Text = StrConv(H01504.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01504.Text) Then
+        If Not Decimal.TryParse(H01504.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01504.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -1194,7 +1194,7 @@ Partial Public Class 基024F1画
         End If
         '01704 金額
         H01704.Text = StrConv(H01704.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01704.Text) Then
+        If Not Decimal.TryParse(H01704.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01704.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -1205,7 +1205,7 @@ Partial Public Class 基024F1画
         End If
         '01804 金額
         H01804.Text = StrConv(H01804.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01804.Text) Then
+        If Not Decimal.TryParse(H01804.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01804.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -1216,7 +1216,7 @@ Partial Public Class 基024F1画
         End If
         '01904 金額
         H01904.Text = StrConv(H01904.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01904.Text) Then
+        If Not Decimal.TryParse(H01904.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01904.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -1227,7 +1227,7 @@ Partial Public Class 基024F1画
         End If
         '01104 金額
         H01104.Text = StrConv(H01104.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01104.Text) Then
+        If Not Decimal.TryParse(H01104.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01104.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -1238,7 +1238,7 @@ Partial Public Class 基024F1画
         End If
         '01204 金額
         H01204.Text = StrConv(H01204.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H01204.Text) Then
+        If Not Decimal.TryParse(H01204.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H01204.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -1249,7 +1249,7 @@ Partial Public Class 基024F1画
         End If
         '02304 金額
         H02304.Text = StrConv(H02304.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H02304.Text) Then
+        If Not Decimal.TryParse(H02304.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H02304.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -1260,7 +1260,7 @@ Partial Public Class 基024F1画
         End If
         '02404 金額
         H02404.Text = StrConv(H02404.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H02404.Text) Then
+        If Not Decimal.TryParse(H02404.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H02404.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -1271,7 +1271,7 @@ Partial Public Class 基024F1画
         End If
         '02504 金額
         H02504.Text = StrConv(H02504.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H02504.Text) Then
+        If Not Decimal.TryParse(H02504.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H02504.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -1282,7 +1282,7 @@ Partial Public Class 基024F1画
         End If
         '03704 金額
         H03704.Text = StrConv(H03704.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H03704.Text) Then
+        If Not Decimal.TryParse(H03704.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H03704.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -1293,7 +1293,7 @@ Partial Public Class 基024F1画
         End If
         '03804 金額
         H03804.Text = StrConv(H03804.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H03804.Text) Then
+        If Not Decimal.TryParse(H03804.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H03804.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -1304,7 +1304,7 @@ Partial Public Class 基024F1画
         End If
         '03904 金額
         H03904.Text = StrConv(H03904.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H03904.Text) Then
+        If Not Decimal.TryParse(H03904.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H03904.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -1315,7 +1315,7 @@ Partial Public Class 基024F1画
         End If
         '09304 金額
         H09304.Text = StrConv(H09304.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H09304.Text) Then
+        If Not Decimal.TryParse(H09304.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H09304.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -1326,7 +1326,7 @@ Partial Public Class 基024F1画
         End If
         '09404 金額
         H09404.Text = StrConv(H09404.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H09404.Text) Then
+        If Not Decimal.TryParse(H09404.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H09404.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -1337,7 +1337,7 @@ Partial Public Class 基024F1画
         End If
         '09504 金額
         H09504.Text = StrConv(H09504.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H09504.Text) Then
+        If Not Decimal.TryParse(H09504.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H09504.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -1348,7 +1348,7 @@ Partial Public Class 基024F1画
         End If
         '05304 金額
         H05304.Text = StrConv(H05304.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05304.Text) Then
+        If Not Decimal.TryParse(H05304.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05304.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -1359,7 +1359,7 @@ Partial Public Class 基024F1画
         End If
         '05404 金額
         H05404.Text = StrConv(H05404.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05404.Text) Then
+        If Not Decimal.TryParse(H05404.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05404.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -1370,7 +1370,7 @@ Partial Public Class 基024F1画
         End If
         '05504 金額
         H05504.Text = StrConv(H05504.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05504.Text) Then
+        If Not Decimal.TryParse(H05504.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05504.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -1381,7 +1381,7 @@ Partial Public Class 基024F1画
         End If
         '05704 金額
         H05704.Text = StrConv(H05704.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05704.Text) Then
+        If Not Decimal.TryParse(H05704.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05704.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -1392,7 +1392,7 @@ Partial Public Class 基024F1画
         End If
         '05804 金額
         H05804.Text = StrConv(H05804.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05804.Text) Then
+        If Not Decimal.TryParse(H05804.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05804.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -1403,7 +1403,7 @@ Partial Public Class 基024F1画
         End If
         '05904 金額
         H05904.Text = StrConv(H05904.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H05904.Text) Then
+        If Not Decimal.TryParse(H05904.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H05904.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -1415,7 +1415,7 @@ Partial Public Class 基024F1画
 
         '04104 金額
         H04104.Text = StrConv(H04104.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H04104.Text) Then
+        If Not Decimal.TryParse(H04104.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H04104.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -1428,7 +1428,7 @@ Partial Public Class 基024F1画
         End If
         '06304 金額
         H06304.Text = StrConv(H06304.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H06304.Text) Then
+        If Not Decimal.TryParse(H06304.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H06304.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -1439,7 +1439,7 @@ Partial Public Class 基024F1画
         End If
         '06404 金額
         H06404.Text = StrConv(H06404.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H06404.Text) Then
+        If Not Decimal.TryParse(H06404.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H06404.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -1450,7 +1450,7 @@ Partial Public Class 基024F1画
         End If
         '06504 金額
         H06504.Text = StrConv(H06504.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H06504.Text) Then
+        If Not Decimal.TryParse(H06504.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H06504.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -1461,7 +1461,7 @@ Partial Public Class 基024F1画
         End If
         '07704 金額
         H07704.Text = StrConv(H07704.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H07704.Text) Then
+        If Not Decimal.TryParse(H07704.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H07704.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -1472,7 +1472,7 @@ Partial Public Class 基024F1画
         End If
         '07804 金額
         H07804.Text = StrConv(H07804.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H07804.Text) Then
+        If Not Decimal.TryParse(H07804.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H07804.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -1483,7 +1483,7 @@ Partial Public Class 基024F1画
         End If
         '07904 金額
         H07904.Text = StrConv(H07904.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H07904.Text) Then
+        If Not Decimal.TryParse(H07904.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H07904.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -1494,7 +1494,7 @@ Partial Public Class 基024F1画
         End If
         '11304 金額
         H11304.Text = StrConv(H11304.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H11304.Text) Then
+        If Not Decimal.TryParse(H11304.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H11304.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -1505,7 +1505,7 @@ Partial Public Class 基024F1画
         End If
         '11404 金額
         H11404.Text = StrConv(H11404.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H11404.Text) Then
+        If Not Decimal.TryParse(H11404.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H11404.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -1516,7 +1516,7 @@ Partial Public Class 基024F1画
         End If
         '11504 金額
         H11504.Text = StrConv(H11504.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H11504.Text) Then
+        If Not Decimal.TryParse(H11504.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H11504.Text = 0
             If Not ErrFlg Then
                 ErrFlg = True
@@ -1543,7 +1543,7 @@ Partial Public Class 基024F1画
         ' Reached only when no block set ErrFlg, so every box now holds formatted, parsed text.
         ShoriKekka = True
 
-        ' True here means every box passed IsNumeric and was reformatted in this call.
+        ' True here means every box passed Decimal.TryParse and was reformatted in this call.
         Gamen_Check = ShoriKekka
     End Function
 

@@ -19,7 +19,7 @@ Partial Public Class 基024F1続画
         ' Narrowing has to come before this test and before Decimal.Parse, which reads only ASCII
         ' digits; "１，２３４" is turned into "1,234" first. An empty box fails this test, so a blank
         ' field is treated as bad input rather than as zero.
-        If Not (IsNumeric(H01301.Text)) Then
+        If Not (Decimal.TryParse(H01301.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             ' The Integer 0 is stored as the text "0" through implicit conversion. That is the
             ' same text the formatter produces for zero, so the field passes unchanged when it is
             ' checked again. The user's original entry is discarded here, not kept for correction.
@@ -37,7 +37,7 @@ Partial Public Class 基024F1続画
             ' "0" because the last placeholder is a required digit. The commas in the pattern only
             ' switch grouping on and do not cap the length, so "123456789012" still becomes
             ' "123,456,789,012". Any fraction is rounded off, so "1234.4" is shown as "1,234". The
-            ' result has to stay acceptable to IsNumeric and Decimal.Parse, because the same text
+            ' result has to stay acceptable to Decimal.TryParse and Decimal.Parse, because the same text
             ' is checked again on the next postback. Both accept the grouping commas as long as
             ' the culture is the same on both requests.
             H01301.Text = String.Format("{0:#,###,###,##0}", CDec(H01301.Text))
@@ -45,7 +45,7 @@ Partial Public Class 基024F1続画
 
         '01401 事業活動支出合計 ************************
         H01401.Text = StrConv(H01401.Text, vbNarrow)
-        If Not (IsNumeric(H01401.Text)) Then
+        If Not (Decimal.TryParse(H01401.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H01401.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -57,7 +57,7 @@ Partial Public Class 基024F1続画
 
         '01501 うち役員報酬 ************************
         H01501.Text = StrConv(H01501.Text, vbNarrow)
-        If Not (IsNumeric(H01501.Text)) Then
+        If Not (Decimal.TryParse(H01501.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H01501.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -69,7 +69,7 @@ Partial Public Class 基024F1続画
 
         '01701 うち非常勤職員給与 ************************
         H01701.Text = StrConv(H01701.Text, vbNarrow)
-        If Not (IsNumeric(H01701.Text)) Then
+        If Not (Decimal.TryParse(H01701.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H01701.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -81,7 +81,7 @@ Partial Public Class 基024F1続画
 
         '01801 うち短時間勤務職員給与 ************************
         H01801.Text = StrConv(H01801.Text, vbNarrow)
-        If Not (IsNumeric(H01801.Text)) Then
+        If Not (Decimal.TryParse(H01801.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H01801.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -93,7 +93,7 @@ Partial Public Class 基024F1続画
 
         '01901 うち期間業務職員給与 ************************
         H01901.Text = StrConv(H01901.Text, vbNarrow)
-        If Not (IsNumeric(H01901.Text)) Then
+        If Not (Decimal.TryParse(H01901.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H01901.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -105,7 +105,7 @@ Partial Public Class 基024F1続画
 
         '01101 人件費計（再計算） ************************
         H01101.Text = StrConv(H01101.Text, vbNarrow)
-        If Not (IsNumeric(H01101.Text)) Then
+        If Not (Decimal.TryParse(H01101.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H01101.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -119,7 +119,7 @@ Partial Public Class 基024F1続画
 
         '01201 減価償却額 ************************
         H01201.Text = StrConv(H01201.Text, vbNarrow)
-        If Not (IsNumeric(H01201.Text)) Then
+        If Not (Decimal.TryParse(H01201.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H01201.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -131,7 +131,7 @@ Partial Public Class 基024F1続画
 
         '02301 支払地代家賃 ************************
         H02301.Text = StrConv(H02301.Text, vbNarrow)
-        If Not (IsNumeric(H02301.Text)) Then
+        If Not (Decimal.TryParse(H02301.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H02301.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -143,7 +143,7 @@ Partial Public Class 基024F1続画
 
         '02401 福利厚生費 ************************
         H02401.Text = StrConv(H02401.Text, vbNarrow)
-        If Not (IsNumeric(H02401.Text)) Then
+        If Not (Decimal.TryParse(H02401.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H02401.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -155,7 +155,7 @@ Partial Public Class 基024F1続画
 
         '02501 通信運搬費 ************************
         H02501.Text = StrConv(H02501.Text, vbNarrow)
-        If Not (IsNumeric(H02501.Text)) Then
+        If Not (Decimal.TryParse(H02501.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H02501.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -168,7 +168,7 @@ Partial Public Class 基024F1続画
 
         '03701 交際費 ************************
         H03701.Text = StrConv(H03701.Text, vbNarrow)
-        If Not (IsNumeric(H03701.Text)) Then
+        If Not (Decimal.TryParse(H03701.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H03701.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -180,7 +180,7 @@ Partial Public Class 基024F1続画
 
         '03801 雑費 ************************
         H03801.Text = StrConv(H03801.Text, vbNarrow)
-        If Not (IsNumeric(H03801.Text)) Then
+        If Not (Decimal.TryParse(H03801.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H03801.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -192,7 +192,7 @@ Partial Public Class 基024F1続画
 
         '03901 特別支出 ************************
         H03901.Text = StrConv(H03901.Text, vbNarrow)
-        If Not (IsNumeric(H03901.Text)) Then
+        If Not (Decimal.TryParse(H03901.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H03901.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -204,7 +204,7 @@ Partial Public Class 基024F1続画
 
         '09301 事業費 ************************
         H09301.Text = StrConv(H09301.Text, vbNarrow)
-        If Not (IsNumeric(H09301.Text)) Then
+        If Not (Decimal.TryParse(H09301.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H09301.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -216,7 +216,7 @@ Partial Public Class 基024F1続画
 
         '09401 管理費 ************************
         H09401.Text = StrConv(H09401.Text, vbNarrow)
-        If Not (IsNumeric(H09401.Text)) Then
+        If Not (Decimal.TryParse(H09401.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H09401.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -228,7 +228,7 @@ Partial Public Class 基024F1続画
 
         '09501 事業費・管理費計（再計算） ************************
         H09501.Text = StrConv(H09501.Text, vbNarrow)
-        If Not (IsNumeric(H09501.Text)) Then
+        If Not (Decimal.TryParse(H09501.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H09501.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -240,7 +240,7 @@ Partial Public Class 基024F1続画
 
         '05301 就労支援事業収入合計（再計算） ************************
         H05301.Text = StrConv(H05301.Text, vbNarrow)
-        If Not (IsNumeric(H05301.Text)) Then
+        If Not (Decimal.TryParse(H05301.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H05301.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -252,7 +252,7 @@ Partial Public Class 基024F1続画
 
         '05401 就労支援事業支出合計 ************************
         H05401.Text = StrConv(H05401.Text, vbNarrow)
-        If Not (IsNumeric(H05401.Text)) Then
+        If Not (Decimal.TryParse(H05401.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H05401.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -266,7 +266,7 @@ Partial Public Class 基024F1続画
         H05501.Text = StrConv(H05501.Text, vbNarrow)
         ' This balance can be negative. The minus sign survives formatting, so "-12000" becomes
         ' "-12,000" and still passes the next check.
-        If Not (IsNumeric(H05501.Text)) Then
+        If Not (Decimal.TryParse(H05501.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H05501.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -280,7 +280,7 @@ Partial Public Class 基024F1続画
         H05701.Text = StrConv(H05701.Text, vbNarrow)
         ' The format rounds the shown average to whole units, so "15234.6" becomes "15,235". The
         ' field is only checked for numeric form here and is not recomputed from C and B.
-        If Not (IsNumeric(H05701.Text)) Then
+        If Not (Decimal.TryParse(H05701.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H05701.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -292,7 +292,7 @@ Partial Public Class 基024F1続画
 
         '05801 加算額 ************************
         H05801.Text = StrConv(H05801.Text, vbNarrow)
-        If Not (IsNumeric(H05801.Text)) Then
+        If Not (Decimal.TryParse(H05801.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H05801.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -304,7 +304,7 @@ Partial Public Class 基024F1続画
 
         '05901 工賃変更加算額 ************************
         H05901.Text = StrConv(H05901.Text, vbNarrow)
-        If Not (IsNumeric(H05901.Text)) Then
+        If Not (Decimal.TryParse(H05901.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H05901.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -316,7 +316,7 @@ Partial Public Class 基024F1続画
 
         '04101 開始月 ************************
         H04101.Text = StrConv(H04101.Text, vbNarrow)
-        If Not (IsNumeric(H04101.Text)) Then
+        If Not (Decimal.TryParse(H04101.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H04101.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -332,7 +332,7 @@ Partial Public Class 基024F1続画
 
         '06301 期間計 合計（再計算） ************************
         H06301.Text = StrConv(H06301.Text, vbNarrow)
-        If Not (IsNumeric(H06301.Text)) Then
+        If Not (Decimal.TryParse(H06301.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H06301.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -344,7 +344,7 @@ Partial Public Class 基024F1続画
 
         '06401 期間計 加算額から工賃変更加算額を除いた額 ************************
         H06401.Text = StrConv(H06401.Text, vbNarrow)
-        If Not (IsNumeric(H06401.Text)) Then
+        If Not (Decimal.TryParse(H06401.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H06401.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -356,7 +356,7 @@ Partial Public Class 基024F1続画
 
         '06501 期間計 工賃変更加算額 ************************
         H06501.Text = StrConv(H06501.Text, vbNarrow)
-        If Not (IsNumeric(H06501.Text)) Then
+        If Not (Decimal.TryParse(H06501.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H06501.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -368,7 +368,7 @@ Partial Public Class 基024F1続画
 
         '07701 借入金利息補助理念分（再計算） ************************
         H07701.Text = StrConv(H07701.Text, vbNarrow)
-        If Not (IsNumeric(H07701.Text)) Then
+        If Not (Decimal.TryParse(H07701.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H07701.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -380,7 +380,7 @@ Partial Public Class 基024F1続画
 
         '07801 経常経費補助金額（再計算） ************************
         H07801.Text = StrConv(H07801.Text, vbNarrow)
-        If Not (IsNumeric(H07801.Text)) Then
+        If Not (Decimal.TryParse(H07801.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H07801.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -392,7 +392,7 @@ Partial Public Class 基024F1続画
 
         '07901 補助金額計（再計算） ************************
         H07901.Text = StrConv(H07901.Text, vbNarrow)
-        If Not (IsNumeric(H07901.Text)) Then
+        If Not (Decimal.TryParse(H07901.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H07901.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -406,7 +406,7 @@ Partial Public Class 基024F1続画
         H11301.Text = StrConv(H11301.Text, vbNarrow)
         ' Only numeric form is checked. This method does not compare the value with the sum of
         ' H01301 and H05301.
-        If Not (IsNumeric(H11301.Text)) Then
+        If Not (Decimal.TryParse(H11301.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H11301.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -418,7 +418,7 @@ Partial Public Class 基024F1続画
 
         '11401 合計(H01401+H05401) ************************
         H11401.Text = StrConv(H11401.Text, vbNarrow)
-        If Not (IsNumeric(H11401.Text)) Then
+        If Not (Decimal.TryParse(H11401.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H11401.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -430,7 +430,7 @@ Partial Public Class 基024F1続画
 
         '11501 合計(H01501+H05501) ************************
         H11501.Text = StrConv(H11501.Text, vbNarrow)
-        If Not (IsNumeric(H11501.Text)) Then
+        If Not (Decimal.TryParse(H11501.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H11501.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -444,7 +444,7 @@ Partial Public Class 基024F1続画
         H01302.Text = StrConv(H01302.Text, vbNarrow)
         ' The ...02 fields repeat the first column's checks item for item. Because they run after
         ' every ...01 field, a bad ...01 entry takes focus ahead of any bad ...02 entry.
-        If Not (IsNumeric(H01302.Text)) Then
+        If Not (Decimal.TryParse(H01302.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H01302.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -456,7 +456,7 @@ Partial Public Class 基024F1続画
 
         '01402 うち本部（事務局）繰入額 ************************
         H01402.Text = StrConv(H01402.Text, vbNarrow)
-        If Not (IsNumeric(H01402.Text)) Then
+        If Not (Decimal.TryParse(H01402.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H01402.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -468,7 +468,7 @@ Partial Public Class 基024F1続画
 
         '01502 うち本部（事務局）繰入額 ************************
         H01502.Text = StrConv(H01502.Text, vbNarrow)
-        If Not (IsNumeric(H01502.Text)) Then
+        If Not (Decimal.TryParse(H01502.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H01502.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -480,7 +480,7 @@ Partial Public Class 基024F1続画
 
         '01702 うち本部（事務局）繰入額 ************************
         H01702.Text = StrConv(H01702.Text, vbNarrow)
-        If Not (IsNumeric(H01702.Text)) Then
+        If Not (Decimal.TryParse(H01702.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H01702.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -492,7 +492,7 @@ Partial Public Class 基024F1続画
 
         '01802 うち本部（事務局）繰入額 ************************
         H01802.Text = StrConv(H01802.Text, vbNarrow)
-        If Not (IsNumeric(H01802.Text)) Then
+        If Not (Decimal.TryParse(H01802.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H01802.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -504,7 +504,7 @@ Partial Public Class 基024F1続画
 
         '01902 うち本部（事務局）繰入額 ************************
         H01902.Text = StrConv(H01902.Text, vbNarrow)
-        If Not (IsNumeric(H01902.Text)) Then
+        If Not (Decimal.TryParse(H01902.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H01902.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -516,7 +516,7 @@ Partial Public Class 基024F1続画
 
         '01102 人件費支出小計 ************************
         H01102.Text = StrConv(H01102.Text, vbNarrow)
-        If Not (IsNumeric(H01102.Text)) Then
+        If Not (Decimal.TryParse(H01102.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H01102.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -528,7 +528,7 @@ Partial Public Class 基024F1続画
 
         '01202 減価償却額 ************************
         H01202.Text = StrConv(H01202.Text, vbNarrow)
-        If Not (IsNumeric(H01202.Text)) Then
+        If Not (Decimal.TryParse(H01202.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H01202.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -540,7 +540,7 @@ Partial Public Class 基024F1続画
 
         '02302 支払地代家賃 ************************
         H02302.Text = StrConv(H02302.Text, vbNarrow)
-        If Not (IsNumeric(H02302.Text)) Then
+        If Not (Decimal.TryParse(H02302.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H02302.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -552,7 +552,7 @@ Partial Public Class 基024F1続画
 
         '02402 福利厚生費 ************************
         H02402.Text = StrConv(H02402.Text, vbNarrow)
-        If Not (IsNumeric(H02402.Text)) Then
+        If Not (Decimal.TryParse(H02402.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H02402.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -564,7 +564,7 @@ Partial Public Class 基024F1続画
 
         '02502 通信運搬費 ************************
         H02502.Text = StrConv(H02502.Text, vbNarrow)
-        If Not (IsNumeric(H02502.Text)) Then
+        If Not (Decimal.TryParse(H02502.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H02502.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -577,7 +577,7 @@ Partial Public Class 基024F1続画
 
         '03702 交際費 ************************
         H03702.Text = StrConv(H03702.Text, vbNarrow)
-        If Not (IsNumeric(H03702.Text)) Then
+        If Not (Decimal.TryParse(H03702.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H03702.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -589,7 +589,7 @@ Partial Public Class 基024F1続画
 
         '03802 雑費 ************************
         H03802.Text = StrConv(H03802.Text, vbNarrow)
-        If Not (IsNumeric(H03802.Text)) Then
+        If Not (Decimal.TryParse(H03802.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H03802.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -601,7 +601,7 @@ Partial Public Class 基024F1続画
 
         '03902 特別支出 ************************
         H03902.Text = StrConv(H03902.Text, vbNarrow)
-        If Not (IsNumeric(H03902.Text)) Then
+        If Not (Decimal.TryParse(H03902.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H03902.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -613,7 +613,7 @@ Partial Public Class 基024F1続画
 
         '09302 事業費 ************************
         H09302.Text = StrConv(H09302.Text, vbNarrow)
-        If Not (IsNumeric(H09302.Text)) Then
+        If Not (Decimal.TryParse(H09302.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H09302.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -625,7 +625,7 @@ Partial Public Class 基024F1続画
 
         '09402 管理費 ************************
         H09402.Text = StrConv(H09402.Text, vbNarrow)
-        If Not (IsNumeric(H09402.Text)) Then
+        If Not (Decimal.TryParse(H09402.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H09402.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -637,7 +637,7 @@ Partial Public Class 基024F1続画
 
         '09502 事業費・管理費計 ************************
         H09502.Text = StrConv(H09502.Text, vbNarrow)
-        If Not (IsNumeric(H09502.Text)) Then
+        If Not (Decimal.TryParse(H09502.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H09502.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -649,7 +649,7 @@ Partial Public Class 基024F1続画
 
         '05302 就労支援事業収入合計 ************************
         H05302.Text = StrConv(H05302.Text, vbNarrow)
-        If Not (IsNumeric(H05302.Text)) Then
+        If Not (Decimal.TryParse(H05302.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H05302.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -661,7 +661,7 @@ Partial Public Class 基024F1続画
 
         '05402 就労支援事業支出合計 ************************
         H05402.Text = StrConv(H05402.Text, vbNarrow)
-        If Not (IsNumeric(H05402.Text)) Then
+        If Not (Decimal.TryParse(H05402.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H05402.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -673,7 +673,7 @@ Partial Public Class 基024F1続画
 
         '05502 就労支援事業収支差額 ************************
         H05502.Text = StrConv(H05502.Text, vbNarrow)
-        If Not (IsNumeric(H05502.Text)) Then
+        If Not (Decimal.TryParse(H05502.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H05502.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -685,7 +685,7 @@ Partial Public Class 基024F1続画
 
         '05702 平均工賃月額　＝　Ｃ÷Ｂ ************************
         H05702.Text = StrConv(H05702.Text, vbNarrow)
-        If Not (IsNumeric(H05702.Text)) Then
+        If Not (Decimal.TryParse(H05702.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H05702.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -697,7 +697,7 @@ Partial Public Class 基024F1続画
 
         '05802 加算額 ************************
         H05802.Text = StrConv(H05802.Text, vbNarrow)
-        If Not (IsNumeric(H05802.Text)) Then
+        If Not (Decimal.TryParse(H05802.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H05802.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -709,7 +709,7 @@ Partial Public Class 基024F1続画
 
         '05902 工賃変更加算額 ************************
         H05902.Text = StrConv(H05902.Text, vbNarrow)
-        If Not (IsNumeric(H05902.Text)) Then
+        If Not (Decimal.TryParse(H05902.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H05902.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -721,7 +721,7 @@ Partial Public Class 基024F1続画
 
         '04102 開始月 ************************
         H04102.Text = StrConv(H04102.Text, vbNarrow)
-        If Not (IsNumeric(H04102.Text)) Then
+        If Not (Decimal.TryParse(H04102.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H04102.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -734,7 +734,7 @@ Partial Public Class 基024F1続画
 
         '06302 期間計 合計 ************************
         H06302.Text = StrConv(H06302.Text, vbNarrow)
-        If Not (IsNumeric(H06302.Text)) Then
+        If Not (Decimal.TryParse(H06302.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H06302.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -746,7 +746,7 @@ Partial Public Class 基024F1続画
 
         '06402 期間計 加算額から工賃変更加算額を除いた額 ************************
         H06402.Text = StrConv(H06402.Text, vbNarrow)
-        If Not (IsNumeric(H06402.Text)) Then
+        If Not (Decimal.TryParse(H06402.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H06402.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -758,7 +758,7 @@ Partial Public Class 基024F1続画
 
         '06502 期間計 工賃変更加算額 ************************
         H06502.Text = StrConv(H06502.Text, vbNarrow)
-        If Not (IsNumeric(H06502.Text)) Then
+        If Not (Decimal.TryParse(H06502.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H06502.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -770,7 +770,7 @@ Partial Public Class 基024F1続画
 
         '07702 借入金利息補助理念分 ************************
         H07702.Text = StrConv(H07702.Text, vbNarrow)
-        If Not (IsNumeric(H07702.Text)) Then
+        If Not (Decimal.TryParse(H07702.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H07702.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -782,7 +782,7 @@ Partial Public Class 基024F1続画
 
         '07802 経常経費補助金額 ************************
         H07802.Text = StrConv(H07802.Text, vbNarrow)
-        If Not (IsNumeric(H07802.Text)) Then
+        If Not (Decimal.TryParse(H07802.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H07802.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -794,7 +794,7 @@ Partial Public Class 基024F1続画
 
         '07902 補助金額計 ************************
         H07902.Text = StrConv(H07902.Text, vbNarrow)
-        If Not (IsNumeric(H07902.Text)) Then
+        If Not (Decimal.TryParse(H07902.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H07902.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -806,7 +806,7 @@ Partial Public Class 基024F1続画
 
         '11302 合計(H01302+H05302) ************************
         H11302.Text = StrConv(H11302.Text, vbNarrow)
-        If Not (IsNumeric(H11302.Text)) Then
+        If Not (Decimal.TryParse(H11302.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H11302.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -819,7 +819,7 @@ Partial Public Class 基024F1続画
 
         '11402 合計(H01402+H05402) ************************
         H11402.Text = StrConv(H11402.Text, vbNarrow)
-        If Not (IsNumeric(H11402.Text)) Then
+        If Not (Decimal.TryParse(H11402.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H11402.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -831,7 +831,7 @@ Partial Public Class 基024F1続画
 
         '11502 合計(H01502+H05502) ************************
         H11502.Text = StrConv(H11502.Text, vbNarrow)
-        If Not (IsNumeric(H11502.Text)) Then
+        If Not (Decimal.TryParse(H11502.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H11502.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -846,7 +846,7 @@ Partial Public Class 基024F1続画
         ' The ...03 fields repeat the same checks. Any failure in the ...01 or ...02 fields above
         ' already holds the focus target, so a bad ...03 entry gets focus only when those all
         ' passed.
-        If Not (IsNumeric(H01303.Text)) Then
+        If Not (Decimal.TryParse(H01303.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H01303.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -858,7 +858,7 @@ Partial Public Class 基024F1続画
 
         '01403 うち本部（事務局）繰入額 ************************
         H01403.Text = StrConv(H01403.Text, vbNarrow)
-        If Not (IsNumeric(H01403.Text)) Then
+        If Not (Decimal.TryParse(H01403.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H01403.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -870,7 +870,7 @@ Partial Public Class 基024F1続画
 
         '01503 うち本部（事務局）繰入額 ************************
         H01503.Text = StrConv(H01503.Text, vbNarrow)
-        If Not (IsNumeric(H01503.Text)) Then
+        If Not (Decimal.TryParse(H01503.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H01503.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -882,7 +882,7 @@ Partial Public Class 基024F1続画
 
         '01703 うち本部（事務局）繰入額 ************************
         H01703.Text = StrConv(H01703.Text, vbNarrow)
-        If Not (IsNumeric(H01703.Text)) Then
+        If Not (Decimal.TryParse(H01703.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H01703.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -894,7 +894,7 @@ Partial Public Class 基024F1続画
 
         '01803 うち本部（事務局）繰入額 ************************
         H01803.Text = StrConv(H01803.Text, vbNarrow)
-        If Not (IsNumeric(H01803.Text)) Then
+        If Not (Decimal.TryParse(H01803.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H01803.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -906,7 +906,7 @@ Partial Public Class 基024F1続画
 
         '01903 うち本部（事務局）繰入額 ************************
         H01903.Text = StrConv(H01903.Text, vbNarrow)
-        If Not (IsNumeric(H01903.Text)) Then
+        If Not (Decimal.TryParse(H01903.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H01903.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -918,7 +918,7 @@ Partial Public Class 基024F1続画
 
         '01103 人件費支出小計 ************************
         H01103.Text = StrConv(H01103.Text, vbNarrow)
-        If Not (IsNumeric(H01103.Text)) Then
+        If Not (Decimal.TryParse(H01103.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H01103.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -930,7 +930,7 @@ Partial Public Class 基024F1続画
 
         '01203 減価償却額 ************************
         H01203.Text = StrConv(H01203.Text, vbNarrow)
-        If Not (IsNumeric(H01203.Text)) Then
+        If Not (Decimal.TryParse(H01203.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H01203.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -942,7 +942,7 @@ Partial Public Class 基024F1続画
 
         '02303 支払地代家賃 ************************
         H02303.Text = StrConv(H02303.Text, vbNarrow)
-        If Not (IsNumeric(H02303.Text)) Then
+        If Not (Decimal.TryParse(H02303.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H02303.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -954,7 +954,7 @@ Partial Public Class 基024F1続画
 
         '02403 福利厚生費 ************************
         H02403.Text = StrConv(H02403.Text, vbNarrow)
-        If Not (IsNumeric(H02403.Text)) Then
+        If Not (Decimal.TryParse(H02403.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H02403.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -966,7 +966,7 @@ Partial Public Class 基024F1続画
 
         '02503 通信運搬費 ************************
         H02503.Text = StrConv(H02503.Text, vbNarrow)
-        If Not (IsNumeric(H02503.Text)) Then
+        If Not (Decimal.TryParse(H02503.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H02503.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -978,7 +978,7 @@ Partial Public Class 基024F1続画
 
         '03703 交際費 ************************
         H03703.Text = StrConv(H03703.Text, vbNarrow)
-        If Not (IsNumeric(H03703.Text)) Then
+        If Not (Decimal.TryParse(H03703.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H03703.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -990,7 +990,7 @@ Partial Public Class 基024F1続画
 
         '03803 雑費 ************************
         H03803.Text = StrConv(H03803.Text, vbNarrow)
-        If Not (IsNumeric(H03803.Text)) Then
+        If Not (Decimal.TryParse(H03803.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H03803.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -1002,7 +1002,7 @@ Partial Public Class 基024F1続画
 
         '03903 特別支出 ************************
         H03903.Text = StrConv(H03903.Text, vbNarrow)
-        If Not (IsNumeric(H03903.Text)) Then
+        If Not (Decimal.TryParse(H03903.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H03903.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -1014,7 +1014,7 @@ Partial Public Class 基024F1続画
 
         '09303 事業費 ************************
         H09303.Text = StrConv(H09303.Text, vbNarrow)
-        If Not (IsNumeric(H09303.Text)) Then
+        If Not (Decimal.TryParse(H09303.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H09303.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -1026,7 +1026,7 @@ Partial Public Class 基024F1続画
 
         '09403 管理費 ************************
         H09403.Text = StrConv(H09403.Text, vbNarrow)
-        If Not (IsNumeric(H09403.Text)) Then
+        If Not (Decimal.TryParse(H09403.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H09403.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -1038,7 +1038,7 @@ Partial Public Class 基024F1続画
 
         '09503 事業費・管理費計 ************************
         H09503.Text = StrConv(H09503.Text, vbNarrow)
-        If Not (IsNumeric(H09503.Text)) Then
+        If Not (Decimal.TryParse(H09503.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H09503.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -1050,7 +1050,7 @@ Partial Public Class 基024F1続画
 
         '05303 就労支援事業収入合計 ************************
         H05303.Text = StrConv(H05303.Text, vbNarrow)
-        If Not (IsNumeric(H05303.Text)) Then
+        If Not (Decimal.TryParse(H05303.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H05303.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -1062,7 +1062,7 @@ Partial Public Class 基024F1続画
 
         '05403 就労支援事業支出合計 ************************
         H05403.Text = StrConv(H05403.Text, vbNarrow)
-        If Not (IsNumeric(H05403.Text)) Then
+        If Not (Decimal.TryParse(H05403.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H05403.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -1074,7 +1074,7 @@ Partial Public Class 基024F1続画
 
         '05503 就労支援事業収支差額 ************************
         H05503.Text = StrConv(H05503.Text, vbNarrow)
-        If Not (IsNumeric(H05503.Text)) Then
+        If Not (Decimal.TryParse(H05503.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H05503.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -1086,7 +1086,7 @@ Partial Public Class 基024F1続画
 
         '05703 平均工賃月額　＝　Ｃ÷Ｂ ************************
         H05703.Text = StrConv(H05703.Text, vbNarrow)
-        If Not (IsNumeric(H05703.Text)) Then
+        If Not (Decimal.TryParse(H05703.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H05703.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -1098,7 +1098,7 @@ Partial Public Class 基024F1続画
 
         '05803 加算額 ************************
         H05803.Text = StrConv(H05803.Text, vbNarrow)
-        If Not (IsNumeric(H05803.Text)) Then
+        If Not (Decimal.TryParse(H05803.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H05803.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -1110,7 +1110,7 @@ Partial Public Class 基024F1続画
 
         '05903 工賃変更加算額 ************************
         H05903.Text = StrConv(H05903.Text, vbNarrow)
-        If Not (IsNumeric(H05903.Text)) Then
+        If Not (Decimal.TryParse(H05903.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H05903.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -1122,7 +1122,7 @@ Partial Public Class 基024F1続画
 
         '04103 開始月 ************************
         H04103.Text = StrConv(H04103.Text, vbNarrow)
-        If Not (IsNumeric(H04103.Text)) Then
+        If Not (Decimal.TryParse(H04103.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H04103.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -1135,7 +1135,7 @@ Partial Public Class 基024F1続画
 
         '06303 期間計 合計 ************************
         H06303.Text = StrConv(H06303.Text, vbNarrow)
-        If Not (IsNumeric(H06303.Text)) Then
+        If Not (Decimal.TryParse(H06303.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H06303.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -1147,7 +1147,7 @@ Partial Public Class 基024F1続画
 
         '06403 期間計 加算額から工賃変更加算額を除いた額 ************************
         H06403.Text = StrConv(H06403.Text, vbNarrow)
-        If Not (IsNumeric(H06403.Text)) Then
+        If Not (Decimal.TryParse(H06403.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H06403.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -1159,7 +1159,7 @@ Partial Public Class 基024F1続画
 
         '06503 期間計 工賃変更加算額 ************************
         H06503.Text = StrConv(H06503.Text, vbNarrow)
-        If Not (IsNumeric(H06503.Text)) Then
+        If Not (Decimal.TryParse(H06503.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H06503.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -1171,7 +1171,7 @@ Partial Public Class 基024F1続画
 
         '07703 借入金利息補助理念分 ************************
         H07703.Text = StrConv(H07703.Text, vbNarrow)
-        If Not (IsNumeric(H07703.Text)) Then
+        If Not (Decimal.TryParse(H07703.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H07703.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -1183,7 +1183,7 @@ Partial Public Class 基024F1続画
 
         '07803 経常経費補助金額 ************************
         H07803.Text = StrConv(H07803.Text, vbNarrow)
-        If Not (IsNumeric(H07803.Text)) Then
+        If Not (Decimal.TryParse(H07803.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H07803.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -1195,7 +1195,7 @@ Partial Public Class 基024F1続画
 
         '07903 補助金額計 ************************
         H07903.Text = StrConv(H07903.Text, vbNarrow)
-        If Not (IsNumeric(H07903.Text)) Then
+        If Not (Decimal.TryParse(H07903.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H07903.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -1207,7 +1207,7 @@ Partial Public Class 基024F1続画
 
         '11303 合計(H01303+H05303) ************************
         H11303.Text = StrConv(H11303.Text, vbNarrow)
-        If Not (IsNumeric(H11303.Text)) Then
+        If Not (Decimal.TryParse(H11303.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H11303.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -1219,7 +1219,7 @@ Partial Public Class 基024F1続画
 
         '11403 合計(H01403+H05403) ************************
         H11403.Text = StrConv(H11403.Text, vbNarrow)
-        If Not (IsNumeric(H11403.Text)) Then
+        If Not (Decimal.TryParse(H11403.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H11403.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -1231,7 +1231,7 @@ Partial Public Class 基024F1続画
 
         '11503 合計(H01503+H05503) ************************
         H11503.Text = StrConv(H11503.Text, vbNarrow)
-        If Not (IsNumeric(H11503.Text)) Then
+        If Not (Decimal.TryParse(H11503.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H11503.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -1245,7 +1245,7 @@ Partial Public Class 基024F1続画
         H01304.Text = StrConv(H01304.Text, vbNarrow)
         ' The ...04 fields repeat the same checks and come last, so a bad ...04 entry gets focus
         ' only when every earlier field passed.
-        If Not (IsNumeric(H01304.Text)) Then
+        If Not (Decimal.TryParse(H01304.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H01304.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -1258,7 +1258,7 @@ Partial Public Class 基024F1続画
 
         '01404 うち本部（事務局）繰入額 ************************
         H01404.Text = StrConv(H01404.Text, vbNarrow)
-        If Not (IsNumeric(H01404.Text)) Then
+        If Not (Decimal.TryParse(H01404.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H01404.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -1270,7 +1270,7 @@ Partial Public Class 基024F1続画
 
         '01504 うち本部（事務局）繰入額 ************************
         H01504.Text = StrConv(H01504.Text, vbNarrow)
-        If Not (IsNumeric(H01504.Text)) Then
+        If Not (Decimal.TryParse(H01504.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H01504.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -1282,7 +1282,7 @@ Partial Public Class 基024F1続画
 
         '01704 うち本部（事務局）繰入額 ************************
         H01704.Text = StrConv(H01704.Text, vbNarrow)
-        If Not (IsNumeric(H01704.Text)) Then
+        If Not (Decimal.TryParse(H01704.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H01704.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -1294,7 +1294,7 @@ Partial Public Class 基024F1続画
 
         '01804 うち本部（事務局）繰入額 ************************
         H01804.Text = StrConv(H01804.Text, vbNarrow)
-        If Not (IsNumeric(H01804.Text)) Then
+        If Not (Decimal.TryParse(H01804.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H01804.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -1306,7 +1306,7 @@ Partial Public Class 基024F1続画
 
         '01904 うち本部（事務局）繰入額 ************************
         H01904.Text = StrConv(H01904.Text, vbNarrow)
-        If Not (IsNumeric(H01904.Text)) Then
+        If Not (Decimal.TryParse(H01904.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H01904.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -1318,7 +1318,7 @@ Partial Public Class 基024F1続画
 
         '01104 人件費支出小計 ************************
         H01104.Text = StrConv(H01104.Text, vbNarrow)
-        If Not (IsNumeric(H01104.Text)) Then
+        If Not (Decimal.TryParse(H01104.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H01104.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -1330,7 +1330,7 @@ Partial Public Class 基024F1続画
 
         '01204 減価償却額 ************************
         H01204.Text = StrConv(H01204.Text, vbNarrow)
-        If Not (IsNumeric(H01204.Text)) Then
+        If Not (Decimal.TryParse(H01204.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H01204.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -1342,7 +1342,7 @@ Partial Public Class 基024F1続画
 
         '02304 支払地代家賃 ************************
         H02304.Text = StrConv(H02304.Text, vbNarrow)
-        If Not (IsNumeric(H02304.Text)) Then
+        If Not (Decimal.TryParse(H02304.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H02304.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -1354,7 +1354,7 @@ Partial Public Class 基024F1続画
 
         '02404 福利厚生費 ************************
         H02404.Text = StrConv(H02404.Text, vbNarrow)
-        If Not (IsNumeric(H02404.Text)) Then
+        If Not (Decimal.TryParse(H02404.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H02404.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -1366,7 +1366,7 @@ Partial Public Class 基024F1続画
 
         '02504 通信運搬費 ************************
         H02504.Text = StrConv(H02504.Text, vbNarrow)
-        If Not (IsNumeric(H02504.Text)) Then
+        If Not (Decimal.TryParse(H02504.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H02504.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -1378,7 +1378,7 @@ Partial Public Class 基024F1続画
 
         '03704 交際費 ************************
         H03704.Text = StrConv(H03704.Text, vbNarrow)
-        If Not (IsNumeric(H03704.Text)) Then
+        If Not (Decimal.TryParse(H03704.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H03704.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -1390,7 +1390,7 @@ Partial Public Class 基024F1続画
 
         '03804 雑費 ************************
         H03804.Text = StrConv(H03804.Text, vbNarrow)
-        If Not (IsNumeric(H03804.Text)) Then
+        If Not (Decimal.TryParse(H03804.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H03804.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -1402,7 +1402,7 @@ Partial Public Class 基024F1続画
 
         '03904 特別支出 ************************
         H03904.Text = StrConv(H03904.Text, vbNarrow)
-        If Not (IsNumeric(H03904.Text)) Then
+        If Not (Decimal.TryParse(H03904.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H03904.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -1414,7 +1414,7 @@ Partial Public Class 基024F1続画
 
         '09304 事業費 ************************
         H09304.Text = StrConv(H09304.Text, vbNarrow)
-        If Not (IsNumeric(H09304.Text)) Then
+        If Not (Decimal.TryParse(H09304.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H09304.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -1426,7 +1426,7 @@ Partial Public Class 基024F1続画
 
         '09404 管理費 ************************
         H09404.Text = StrConv(H09404.Text, vbNarrow)
-        If Not (IsNumeric(H09404.Text)) Then
+        If Not (Decimal.TryParse(H09404.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H09404.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -1438,7 +1438,7 @@ Partial Public Class 基024F1続画
 
         '09504 事業費・管理費計 ************************
         H09504.Text = StrConv(H09504.Text, vbNarrow)
-        If Not (IsNumeric(H09504.Text)) Then
+        If Not (Decimal.TryParse(H09504.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H09504.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -1450,7 +1450,7 @@ Partial Public Class 基024F1続画
 
         '05304 就労支援事業収入合計 ************************
         H05304.Text = StrConv(H05304.Text, vbNarrow)
-        If Not (IsNumeric(H05304.Text)) Then
+        If Not (Decimal.TryParse(H05304.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H05304.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -1462,7 +1462,7 @@ Partial Public Class 基024F1続画
 
         '05404 就労支援事業支出合計 ************************
         H05404.Text = StrConv(H05404.Text, vbNarrow)
-        If Not (IsNumeric(H05404.Text)) Then
+        If Not (Decimal.TryParse(H05404.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H05404.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -1474,7 +1474,7 @@ Partial Public Class 基024F1続画
 
         '05504 就労支援事業収支差額 ************************
         H05504.Text = StrConv(H05504.Text, vbNarrow)
-        If Not (IsNumeric(H05504.Text)) Then
+        If Not (Decimal.TryParse(H05504.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H05504.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -1486,7 +1486,7 @@ Partial Public Class 基024F1続画
 
         '05704 平均工賃月額　＝　Ｃ÷Ｂ ************************
         H05704.Text = StrConv(H05704.Text, vbNarrow)
-        If Not (IsNumeric(H05704.Text)) Then
+        If Not (Decimal.TryParse(H05704.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H05704.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -1498,7 +1498,7 @@ Partial Public Class 基024F1続画
 
         '05804 加算額 ************************
         H05804.Text = StrConv(H05804.Text, vbNarrow)
-        If Not (IsNumeric(H05804.Text)) Then
+        If Not (Decimal.TryParse(H05804.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H05804.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -1510,7 +1510,7 @@ Partial Public Class 基024F1続画
 
         '05904 工賃変更加算額 ************************
         H05904.Text = StrConv(H05904.Text, vbNarrow)
-        If Not (IsNumeric(H05904.Text)) Then
+        If Not (Decimal.TryParse(H05904.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H05904.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -1522,7 +1522,7 @@ Partial Public Class 基024F1続画
 
         '04104 開始月 ************************
         H04104.Text = StrConv(H04104.Text, vbNarrow)
-        If Not (IsNumeric(H04104.Text)) Then
+        If Not (Decimal.TryParse(H04104.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H04104.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -1535,7 +1535,7 @@ Partial Public Class 基024F1続画
 
         '06304 期間計 合計 ************************
         H06304.Text = StrConv(H06304.Text, vbNarrow)
-        If Not (IsNumeric(H06304.Text)) Then
+        If Not (Decimal.TryParse(H06304.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H06304.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -1547,7 +1547,7 @@ Partial Public Class 基024F1続画
 
         '06404 期間計 加算額から工賃変更加算額を除いた額 ************************
         H06404.Text = StrConv(H06404.Text, vbNarrow)
-        If Not (IsNumeric(H06404.Text)) Then
+        If Not (Decimal.TryParse(H06404.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H06404.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -1559,7 +1559,7 @@ Partial Public Class 基024F1続画
 
         '06504 期間計 工賃変更加算額 ************************
         H06504.Text = StrConv(H06504.Text, vbNarrow)
-        If Not (IsNumeric(H06504.Text)) Then
+        If Not (Decimal.TryParse(H06504.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H06504.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -1571,7 +1571,7 @@ Partial Public Class 基024F1続画
 
         '07704 借入金利息補助理念分 ************************
         H07704.Text = StrConv(H07704.Text, vbNarrow)
-        If Not (IsNumeric(H07704.Text)) Then
+        If Not (Decimal.TryParse(H07704.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H07704.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -1583,7 +1583,7 @@ Partial Public Class 基024F1続画
 
         '07804 経常経費補助金額 ************************
         H07804.Text = StrConv(H07804.Text, vbNarrow)
-        If Not (IsNumeric(H07804.Text)) Then
+        If Not (Decimal.TryParse(H07804.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H07804.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -1595,7 +1595,7 @@ Partial Public Class 基024F1続画
 
         '07904 補助金額計 ************************
         H07904.Text = StrConv(H07904.Text, vbNarrow)
-        If Not (IsNumeric(H07904.Text)) Then
+        If Not (Decimal.TryParse(H07904.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H07904.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -1607,7 +1607,7 @@ Partial Public Class 基024F1続画
 
         '11304 合計(H01304+H05304) ************************
         H11304.Text = StrConv(H11304.Text, vbNarrow)
-        If Not (IsNumeric(H11304.Text)) Then
+        If Not (Decimal.TryParse(H11304.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H11304.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -1619,7 +1619,7 @@ Partial Public Class 基024F1続画
 
         '11404 合計(H01404+H05404) ************************
         H11404.Text = StrConv(H11404.Text, vbNarrow)
-        If Not (IsNumeric(H11404.Text)) Then
+        If Not (Decimal.TryParse(H11404.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H11404.Text = 0
             If (strTG) = False Then
                 strTG = True
@@ -1631,7 +1631,7 @@ Partial Public Class 基024F1続画
 
         '11504 合計(H01504+H05504) ************************
         H11504.Text = StrConv(H11504.Text, vbNarrow)
-        If Not (IsNumeric(H11504.Text)) Then
+        If Not (Decimal.TryParse(H11504.Text, Globalization.NumberStyles.Any, Nothing, 0D)) Then
             H11504.Text = 0
             If (strTG) = False Then
                 strTG = True

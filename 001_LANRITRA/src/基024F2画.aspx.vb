@@ -477,10 +477,10 @@ Partial Public Class 基024F2画
         Dim ErrFlg As Boolean = False
         Dim ErrCtl As TextBox = Nothing
 
-        ' StrConv to narrow turns full-width input such as "１２３" into "123", so IsNumeric and
+        ' StrConv to narrow turns full-width input such as "１２３" into "123", so Decimal.TryParse and
         ' CDec accept it.
         H001.Text = StrConv(H001.Text, vbNarrow)
-        If IsNumeric(H001.Text) = False Then
+        If Decimal.TryParse(H001.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H001.Text = "0"
 
             If ErrFlg = False Then
@@ -496,7 +496,7 @@ Partial Public Class 基024F2画
         H01001.Text = cm.StrCut(H01001.Text, H01001.MaxLength)
 
         H05601.Text = StrConv(H05601.Text, vbNarrow)
-        If IsNumeric(H05601.Text) = False Then
+        If Decimal.TryParse(H05601.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05601.Text = "0"
 
             If ErrFlg = False Then
@@ -510,7 +510,7 @@ Partial Public Class 基024F2画
         End If
 
         H06601.Text = StrConv(H06601.Text, vbNarrow)
-        If IsNumeric(H06601.Text) = False Then
+        If Decimal.TryParse(H06601.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H06601.Text = "0"
 
             If ErrFlg = False Then
@@ -522,7 +522,7 @@ Partial Public Class 基024F2画
         End If
 
         H05701.Text = StrConv(H05701.Text, vbNarrow)
-        If IsNumeric(H05701.Text) = False Then
+        If Decimal.TryParse(H05701.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05701.Text = "0"
 
             If ErrFlg = False Then
@@ -534,7 +534,7 @@ Partial Public Class 基024F2画
         End If
 
         H05801.Text = StrConv(H05801.Text, vbNarrow)
-        If IsNumeric(H05801.Text) = False Then
+        If Decimal.TryParse(H05801.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05801.Text = "0"
 
             If ErrFlg = False Then
@@ -546,7 +546,7 @@ Partial Public Class 基024F2画
         End If
 
         H05901.Text = StrConv(H05901.Text, vbNarrow)
-        If IsNumeric(H05901.Text) = False Then
+        If Decimal.TryParse(H05901.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05901.Text = "0"
 
             If ErrFlg = False Then
@@ -558,7 +558,7 @@ Partial Public Class 基024F2画
         End If
 
         H06001.Text = StrConv(H06001.Text, vbNarrow)
-        If IsNumeric(H06001.Text) = False Then
+        If Decimal.TryParse(H06001.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H06001.Text = "0"
 
             If ErrFlg = False Then
@@ -572,7 +572,7 @@ Partial Public Class 基024F2画
         H01002.Text = cm.StrCut(H01002.Text, H01002.MaxLength)
 
         H05602.Text = StrConv(H05602.Text, vbNarrow)
-        If IsNumeric(H05602.Text) = False Then
+        If Decimal.TryParse(H05602.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05602.Text = "0"
 
             If ErrFlg = False Then
@@ -584,7 +584,7 @@ Partial Public Class 基024F2画
         End If
 
         H06602.Text = StrConv(H06602.Text, vbNarrow)
-        If IsNumeric(H06602.Text) = False Then
+        If Decimal.TryParse(H06602.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H06602.Text = "0"
 
             If ErrFlg = False Then
@@ -596,7 +596,7 @@ Partial Public Class 基024F2画
         End If
 
         H05702.Text = StrConv(H05702.Text, vbNarrow)
-        If IsNumeric(H05702.Text) = False Then
+        If Decimal.TryParse(H05702.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05702.Text = "0"
 
             If ErrFlg = False Then
@@ -608,7 +608,7 @@ Partial Public Class 基024F2画
         End If
 
         H05802.Text = StrConv(H05802.Text, vbNarrow)
-        If IsNumeric(H05802.Text) = False Then
+        If Decimal.TryParse(H05802.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05802.Text = "0"
 
             If ErrFlg = False Then
@@ -620,7 +620,7 @@ Partial Public Class 基024F2画
         End If
 
         H05902.Text = StrConv(H05902.Text, vbNarrow)
-        If IsNumeric(H05902.Text) = False Then
+        If Decimal.TryParse(H05902.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05902.Text = "0"
 
             If ErrFlg = False Then
@@ -632,7 +632,7 @@ Partial Public Class 基024F2画
         End If
 
         H06002.Text = StrConv(H06002.Text, vbNarrow)
-        If IsNumeric(H06002.Text) = False Then
+        If Decimal.TryParse(H06002.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H06002.Text = "0"
 
             If ErrFlg = False Then
@@ -646,7 +646,7 @@ Partial Public Class 基024F2画
         H01003.Text = cm.StrCut(H01003.Text, H01003.MaxLength)
 
         H05603.Text = StrConv(H05603.Text, vbNarrow)
-        If IsNumeric(H05603.Text) = False Then
+        If Decimal.TryParse(H05603.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05603.Text = "0"
 
             If ErrFlg = False Then
@@ -658,7 +658,7 @@ Partial Public Class 基024F2画
         End If
 
         H06603.Text = StrConv(H06603.Text, vbNarrow)
-        If IsNumeric(H06603.Text) = False Then
+        If Decimal.TryParse(H06603.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H06603.Text = "0"
 
             If ErrFlg = False Then
@@ -670,7 +670,7 @@ Partial Public Class 基024F2画
         End If
 
         H05703.Text = StrConv(H05703.Text, vbNarrow)
-        If IsNumeric(H05703.Text) = False Then
+        If Decimal.TryParse(H05703.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05703.Text = "0"
 
             If ErrFlg = False Then
@@ -682,7 +682,7 @@ Partial Public Class 基024F2画
         End If
 
         H05803.Text = StrConv(H05803.Text, vbNarrow)
-        If IsNumeric(H05803.Text) = False Then
+        If Decimal.TryParse(H05803.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05803.Text = "0"
 
             If ErrFlg = False Then
@@ -694,7 +694,7 @@ Partial Public Class 基024F2画
         End If
 
         H05903.Text = StrConv(H05903.Text, vbNarrow)
-        If IsNumeric(H05903.Text) = False Then
+        If Decimal.TryParse(H05903.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05903.Text = "0"
 
             If ErrFlg = False Then
@@ -706,7 +706,7 @@ Partial Public Class 基024F2画
         End If
 
         H06003.Text = StrConv(H06003.Text, vbNarrow)
-        If IsNumeric(H06003.Text) = False Then
+        If Decimal.TryParse(H06003.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H06003.Text = "0"
 
             If ErrFlg = False Then
@@ -720,7 +720,7 @@ Partial Public Class 基024F2画
         H01004.Text = cm.StrCut(H01004.Text, H01004.MaxLength)
 
         H05604.Text = StrConv(H05604.Text, vbNarrow)
-        If IsNumeric(H05604.Text) = False Then
+        If Decimal.TryParse(H05604.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05604.Text = "0"
 
             If ErrFlg = False Then
@@ -732,7 +732,7 @@ Partial Public Class 基024F2画
         End If
 
         H06604.Text = StrConv(H06604.Text, vbNarrow)
-        If IsNumeric(H06604.Text) = False Then
+        If Decimal.TryParse(H06604.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H06604.Text = "0"
 
             If ErrFlg = False Then
@@ -744,7 +744,7 @@ Partial Public Class 基024F2画
         End If
 
         H05704.Text = StrConv(H05704.Text, vbNarrow)
-        If IsNumeric(H05704.Text) = False Then
+        If Decimal.TryParse(H05704.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05704.Text = "0"
 
             If ErrFlg = False Then
@@ -756,7 +756,7 @@ Partial Public Class 基024F2画
         End If
 
         H05804.Text = StrConv(H05804.Text, vbNarrow)
-        If IsNumeric(H05804.Text) = False Then
+        If Decimal.TryParse(H05804.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05804.Text = "0"
 
             If ErrFlg = False Then
@@ -768,7 +768,7 @@ Partial Public Class 基024F2画
         End If
 
         H05904.Text = StrConv(H05904.Text, vbNarrow)
-        If IsNumeric(H05904.Text) = False Then
+        If Decimal.TryParse(H05904.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05904.Text = "0"
 
             If ErrFlg = False Then
@@ -780,7 +780,7 @@ Partial Public Class 基024F2画
         End If
 
         H06004.Text = StrConv(H06004.Text, vbNarrow)
-        If IsNumeric(H06004.Text) = False Then
+        If Decimal.TryParse(H06004.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H06004.Text = "0"
 
             If ErrFlg = False Then

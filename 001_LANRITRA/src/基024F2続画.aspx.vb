@@ -584,7 +584,7 @@ Public Class 基024F2続画
         H05601.Text = StrConv(H05601.Text, VbStrConv.Narrow, 0)
         ' An empty or non-numeric entry is reset to 0 and fails the whole check. Only the first
         ' failing field receives focus.
-        If IsNumeric(H05601.Text) = False Then
+        If Decimal.TryParse(H05601.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05601.Text = 0
             If chk = False Then
                 chk = True
@@ -596,7 +596,7 @@ Public Class 基024F2続画
             H05601.Text = String.Format("{0:###,###,###,##0}", CDec(H05601.Text))
         End If
         H06601.Text = StrConv(H06601.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H06601.Text) = False Then
+        If Decimal.TryParse(H06601.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H06601.Text = 0
             If chk = False Then
                 chk = True
@@ -606,7 +606,7 @@ Public Class 基024F2続画
             H06601.Text = String.Format("{0:###,###,###,##0}", CDec(H06601.Text))
         End If
         H05701.Text = StrConv(H05701.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H05701.Text) = False Then
+        If Decimal.TryParse(H05701.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05701.Text = 0
             If chk = False Then
                 chk = True
@@ -616,7 +616,7 @@ Public Class 基024F2続画
             H05701.Text = String.Format("{0:###,###,###,##0}", CDec(H05701.Text))
         End If
         H05801.Text = StrConv(H05801.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H05801.Text) = False Then
+        If Decimal.TryParse(H05801.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05801.Text = 0
             If chk = False Then
                 chk = True
@@ -626,7 +626,7 @@ Public Class 基024F2続画
             H05801.Text = String.Format("{0:###,###,###,##0}", CDec(H05801.Text))
         End If
         H05901.Text = StrConv(H05901.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H05901.Text) = False Then
+        If Decimal.TryParse(H05901.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05901.Text = 0
             If chk = False Then
                 chk = True
@@ -636,7 +636,7 @@ Public Class 基024F2続画
             H05901.Text = String.Format("{0:###,###,###,##0}", CDec(H05901.Text))
         End If
         H06001.Text = StrConv(H06001.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H06001.Text) = False Then
+        If Decimal.TryParse(H06001.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H06001.Text = 0
             If chk = False Then
                 chk = True
@@ -647,7 +647,7 @@ Public Class 基024F2続画
         End If
         H01002.Text = cm.StrCut(H01002.Text, H01002.MaxLength)
         H05602.Text = StrConv(H05602.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H05602.Text) = False Then
+        If Decimal.TryParse(H05602.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05602.Text = 0
             If chk = False Then
                 chk = True
@@ -657,7 +657,7 @@ Public Class 基024F2続画
             H05602.Text = String.Format("{0:###,###,###,##0}", CDec(H05602.Text))
         End If
         H06602.Text = StrConv(H06602.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H06602.Text) = False Then
+        If Decimal.TryParse(H06602.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H06602.Text = 0
             If chk = False Then
                 chk = True
@@ -667,7 +667,7 @@ Public Class 基024F2続画
             H06602.Text = String.Format("{0:###,###,###,##0}", CDec(H06602.Text))
         End If
         H05702.Text = StrConv(H05702.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H05702.Text) = False Then
+        If Decimal.TryParse(H05702.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05702.Text = 0
             If chk = False Then
                 chk = True
@@ -677,7 +677,7 @@ Public Class 基024F2続画
             H05702.Text = String.Format("{0:###,###,###,##0}", CDec(H05702.Text))
         End If
         H05802.Text = StrConv(H05802.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H05802.Text) = False Then
+        If Decimal.TryParse(H05802.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05802.Text = 0
             If chk = False Then
                 chk = True
@@ -687,7 +687,7 @@ Public Class 基024F2続画
             H05802.Text = String.Format("{0:###,###,###,##0}", CDec(H05802.Text))
         End If
         H05902.Text = StrConv(H05902.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H05902.Text) = False Then
+        If Decimal.TryParse(H05902.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05902.Text = 0
             If chk = False Then
                 chk = True
@@ -697,7 +697,7 @@ Public Class 基024F2続画
             H05902.Text = String.Format("{0:###,###,###,##0}", CDec(H05902.Text))
         End If
         H06002.Text = StrConv(H06002.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H06002.Text) = False Then
+        If Decimal.TryParse(H06002.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H06002.Text = 0
             If chk = False Then
                 chk = True
@@ -708,7 +708,7 @@ Public Class 基024F2続画
         End If
         H01003.Text = cm.StrCut(H01003.Text, H01003.MaxLength)
         H05603.Text = StrConv(H05603.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H05603.Text) = False Then
+        If Decimal.TryParse(H05603.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05603.Text = 0
             If chk = False Then
                 chk = True
@@ -718,7 +718,7 @@ Public Class 基024F2続画
             H05603.Text = String.Format("{0:###,###,###,##0}", CDec(H05603.Text))
         End If
         H06603.Text = StrConv(H06603.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H06603.Text) = False Then
+        If Decimal.TryParse(H06603.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H06603.Text = 0
             If chk = False Then
                 chk = True
@@ -728,7 +728,7 @@ Public Class 基024F2続画
             H06603.Text = String.Format("{0:###,###,###,##0}", CDec(H06603.Text))
         End If
         H05703.Text = StrConv(H05703.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H05703.Text) = False Then
+        If Decimal.TryParse(H05703.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05703.Text = 0
             If chk = False Then
                 chk = True
@@ -738,7 +738,7 @@ Public Class 基024F2続画
             H05703.Text = String.Format("{0:###,###,###,##0}", CDec(H05703.Text))
         End If
         H05803.Text = StrConv(H05803.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H05803.Text) = False Then
+        If Decimal.TryParse(H05803.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05803.Text = 0
             If chk = False Then
                 chk = True
@@ -748,7 +748,7 @@ Public Class 基024F2続画
             H05803.Text = String.Format("{0:###,###,###,##0}", CDec(H05803.Text))
         End If
         H05903.Text = StrConv(H05903.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H05903.Text) = False Then
+        If Decimal.TryParse(H05903.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05903.Text = 0
             If chk = False Then
                 chk = True
@@ -758,7 +758,7 @@ Public Class 基024F2続画
             H05903.Text = String.Format("{0:###,###,###,##0}", CDec(H05903.Text))
         End If
         H06003.Text = StrConv(H06003.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H06003.Text) = False Then
+        If Decimal.TryParse(H06003.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H06003.Text = 0
             If chk = False Then
                 chk = True
@@ -769,7 +769,7 @@ Public Class 基024F2続画
         End If
         H01004.Text = cm.StrCut(H01004.Text, H01004.MaxLength)
         H05604.Text = StrConv(H05604.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H05604.Text) = False Then
+        If Decimal.TryParse(H05604.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05604.Text = 0
             If chk = False Then
                 chk = True
@@ -779,7 +779,7 @@ Public Class 基024F2続画
             H05604.Text = String.Format("{0:###,###,###,##0}", CDec(H05604.Text))
         End If
         H06604.Text = StrConv(H06604.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H06604.Text) = False Then
+        If Decimal.TryParse(H06604.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H06604.Text = 0
             If chk = False Then
                 chk = True
@@ -789,7 +789,7 @@ Public Class 基024F2続画
             H06604.Text = String.Format("{0:###,###,###,##0}", CDec(H06604.Text))
         End If
         H05704.Text = StrConv(H05704.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H05704.Text) = False Then
+        If Decimal.TryParse(H05704.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05704.Text = 0
             If chk = False Then
                 chk = True
@@ -799,7 +799,7 @@ Public Class 基024F2続画
             H05704.Text = String.Format("{0:###,###,###,##0}", CDec(H05704.Text))
         End If
         H05804.Text = StrConv(H05804.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H05804.Text) = False Then
+        If Decimal.TryParse(H05804.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05804.Text = 0
             If chk = False Then
                 chk = True
@@ -809,7 +809,7 @@ Public Class 基024F2続画
             H05804.Text = String.Format("{0:###,###,###,##0}", CDec(H05804.Text))
         End If
         H05904.Text = StrConv(H05904.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H05904.Text) = False Then
+        If Decimal.TryParse(H05904.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H05904.Text = 0
             If chk = False Then
                 chk = True
@@ -819,7 +819,7 @@ Public Class 基024F2続画
             H05904.Text = String.Format("{0:###,###,###,##0}", CDec(H05904.Text))
         End If
         H06004.Text = StrConv(H06004.Text, VbStrConv.Narrow, 0)
-        If IsNumeric(H06004.Text) = False Then
+        If Decimal.TryParse(H06004.Text, Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H06004.Text = 0
             If chk = False Then
                 chk = True

@@ -7,7 +7,7 @@ Partial Public Class 基024F3画
     ''' <summary>
     ''' Normalizes and checks every amount field in one pass and reports whether all of them held
     ''' numbers. Each field goes through the same steps: full-width characters are narrowed, the
-    ''' text is tested with IsNumeric, and then it is either replaced with 0 or rewritten as a whole
+    ''' text is tested with Decimal.TryParse, and then it is either replaced with 0 or rewritten as a whole
     ''' number with group separators. The pass does not stop at the first bad field, so afterwards
     ''' every field shows either a formatted number or 0. Returns True only when no field was
     ''' replaced.
@@ -25,10 +25,10 @@ Partial Public Class 基024F3画
         ' form, such as "１２３", are tested and stored as "123". If the order were swapped, the
         ' check and the parse would see the full-width text.
         H07101.Text = StrConv(H07101.Text, VbStrConv.Narrow)
-        ' IsNumeric, Decimal.Parse and String.Format all use the current thread culture, so the
+        ' Decimal.TryParse, Decimal.Parse and String.Format all use the current thread culture, so the
         ' accepted decimal and group separators follow that culture.
-        If Not IsNumeric(H07101.Text) Then
-            ' An empty or blank field also fails IsNumeric, so it is set to 0 and counted as an
+        If Not Decimal.TryParse(H07101.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
+            ' An empty or blank field also fails Decimal.TryParse, so it is set to 0 and counted as an
             ' error, the same as text containing letters. The user's original entry is overwritten
             ' here and is not kept anywhere. Assigning the Integer 0 to Text relies on Option
             ' Strict Off and stores the string "0".
@@ -47,7 +47,7 @@ Partial Public Class 基024F3画
             ' culture's group separator, so "1234567" becomes "1,234,567" and "12.4" becomes "12".
             ' Integer digits beyond the eleven placeholders still print in full with grouping
             ' continued, so "123456789012" becomes "123,456,789,012". The trailing 0 placeholder
-            ' makes a zero value show as "0" instead of an empty string. IsNumeric and
+            ' makes a zero value show as "0" instead of an empty string. Decimal.TryParse and
             ' Decimal.Parse both accept group separators, so text already formatted by an earlier
             ' call passes again and comes out the same.
             H07101.Text = String.Format("{0:###,###,###,##0}", CDec(H07101.Text))
@@ -57,7 +57,7 @@ Partial Public Class 基024F3画
         ' bCancel and objControl, so a field can be added or removed by copying or deleting a
         ' whole block, as long as all of its references name the same control.
         H07801.Text = StrConv(H07801.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H07801.Text) Then
+        If Not Decimal.TryParse(H07801.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H07801.Text = 0
             If bCancel = False Then
                 objControl = Me.H07801
@@ -68,7 +68,7 @@ Partial Public Class 基024F3画
         End If
 
         H07901.Text = StrConv(H07901.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H07901.Text) Then
+        If Not Decimal.TryParse(H07901.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H07901.Text = 0
             If bCancel = False Then
                 objControl = Me.H07901
@@ -79,7 +79,7 @@ Partial Public Class 基024F3画
         End If
 
         H08001.Text = StrConv(H08001.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H08001.Text) Then
+        If Not Decimal.TryParse(H08001.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H08001.Text = 0
             If bCancel = False Then
                 objControl = Me.H08001
@@ -90,7 +90,7 @@ Partial Public Class 基024F3画
         End If
 
         H11101.Text = StrConv(H11101.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H11101.Text) Then
+        If Not Decimal.TryParse(H11101.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H11101.Text = 0
             If bCancel = False Then
                 objControl = Me.H11101
@@ -101,7 +101,7 @@ Partial Public Class 基024F3画
         End If
 
         H11801.Text = StrConv(H11801.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H11801.Text) Then
+        If Not Decimal.TryParse(H11801.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H11801.Text = 0
             If bCancel = False Then
                 objControl = Me.H11801
@@ -112,7 +112,7 @@ Partial Public Class 基024F3画
         End If
 
         H11901.Text = StrConv(H11901.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H11901.Text) Then
+        If Not Decimal.TryParse(H11901.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H11901.Text = 0
             If bCancel = False Then
                 objControl = Me.H11901
@@ -123,7 +123,7 @@ Partial Public Class 基024F3画
         End If
 
         H12001.Text = StrConv(H12001.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H12001.Text) Then
+        If Not Decimal.TryParse(H12001.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H12001.Text = 0
             If bCancel = False Then
                 objControl = Me.H12001
@@ -136,7 +136,7 @@ Partial Public Class 基024F3画
         ' The written order is not numeric here: 120 is followed by 081. Focus priority follows
         ' this written order, not the field codes.
         H08101.Text = StrConv(H08101.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H08101.Text) Then
+        If Not Decimal.TryParse(H08101.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H08101.Text = 0
             If bCancel = False Then
                 objControl = Me.H08101
@@ -147,7 +147,7 @@ Partial Public Class 基024F3画
         End If
 
         H08801.Text = StrConv(H08801.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H08801.Text) Then
+        If Not Decimal.TryParse(H08801.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H08801.Text = 0
             If bCancel = False Then
                 objControl = Me.H08801
@@ -158,7 +158,7 @@ Partial Public Class 基024F3画
         End If
 
         H08901.Text = StrConv(H08901.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H08901.Text) Then
+        If Not Decimal.TryParse(H08901.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H08901.Text = 0
             If bCancel = False Then
                 objControl = Me.H08901
@@ -169,7 +169,7 @@ Partial Public Class 基024F3画
         End If
 
         H09001.Text = StrConv(H09001.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H09001.Text) Then
+        If Not Decimal.TryParse(H09001.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H09001.Text = 0
             If bCancel = False Then
                 objControl = Me.H09001
@@ -180,7 +180,7 @@ Partial Public Class 基024F3画
         End If
 
         H09101.Text = StrConv(H09101.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H09101.Text) Then
+        If Not Decimal.TryParse(H09101.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H09101.Text = 0
             If bCancel = False Then
                 objControl = Me.H09101
@@ -191,7 +191,7 @@ Partial Public Class 基024F3画
         End If
 
         H09801.Text = StrConv(H09801.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H09801.Text) Then
+        If Not Decimal.TryParse(H09801.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H09801.Text = 0
             If bCancel = False Then
                 objControl = Me.H09801
@@ -202,7 +202,7 @@ Partial Public Class 基024F3画
         End If
 
         H09901.Text = StrConv(H09901.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H09901.Text) Then
+        If Not Decimal.TryParse(H09901.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H09901.Text = 0
             If bCancel = False Then
                 objControl = Me.H09901
@@ -213,7 +213,7 @@ Partial Public Class 基024F3画
         End If
 
         H10001.Text = StrConv(H10001.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H10001.Text) Then
+        If Not Decimal.TryParse(H10001.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H10001.Text = 0
             If bCancel = False Then
                 objControl = Me.H10001
@@ -224,7 +224,7 @@ Partial Public Class 基024F3画
         End If
 
         H10101.Text = StrConv(H10101.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H10101.Text) Then
+        If Not Decimal.TryParse(H10101.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H10101.Text = 0
             If bCancel = False Then
                 objControl = Me.H10101
@@ -235,7 +235,7 @@ Partial Public Class 基024F3画
         End If
 
         H10801.Text = StrConv(H10801.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H10801.Text) Then
+        If Not Decimal.TryParse(H10801.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H10801.Text = 0
             If bCancel = False Then
                 objControl = Me.H10801
@@ -246,7 +246,7 @@ Partial Public Class 基024F3画
         End If
 
         H10901.Text = StrConv(H10901.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H10901.Text) Then
+        If Not Decimal.TryParse(H10901.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H10901.Text = 0
             If bCancel = False Then
                 objControl = Me.H10901
@@ -257,7 +257,7 @@ Partial Public Class 基024F3画
         End If
 
         H11001.Text = StrConv(H11001.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H11001.Text) Then
+        If Not Decimal.TryParse(H11001.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H11001.Text = 0
             If bCancel = False Then
                 objControl = Me.H11001
@@ -270,7 +270,7 @@ Partial Public Class 基024F3画
         ' Fields with suffix 02 follow in the same code sequence as the 01 set. An error in any 01
         ' field takes focus before any error from here on.
         H07102.Text = StrConv(H07102.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H07102.Text) Then
+        If Not Decimal.TryParse(H07102.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H07102.Text = 0
             If bCancel = False Then
                 objControl = Me.H07102
@@ -281,7 +281,7 @@ Partial Public Class 基024F3画
         End If
 
         H07802.Text = StrConv(H07802.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H07802.Text) Then
+        If Not Decimal.TryParse(H07802.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H07802.Text = 0
             If bCancel = False Then
                 objControl = Me.H07802
@@ -292,7 +292,7 @@ Partial Public Class 基024F3画
         End If
 
         H07902.Text = StrConv(H07902.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H07902.Text) Then
+        If Not Decimal.TryParse(H07902.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H07902.Text = 0
             If bCancel = False Then
                 objControl = Me.H07902
@@ -303,7 +303,7 @@ Partial Public Class 基024F3画
         End If
 
         H08002.Text = StrConv(H08002.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H08002.Text) Then
+        If Not Decimal.TryParse(H08002.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H08002.Text = 0
             If bCancel = False Then
                 objControl = Me.H08002
@@ -314,7 +314,7 @@ Partial Public Class 基024F3画
         End If
 
         H11102.Text = StrConv(H11102.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H11102.Text) Then
+        If Not Decimal.TryParse(H11102.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H11102.Text = 0
             If bCancel = False Then
                 objControl = Me.H11102
@@ -325,7 +325,7 @@ Partial Public Class 基024F3画
         End If
 
         H11802.Text = StrConv(H11802.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H11802.Text) Then
+        If Not Decimal.TryParse(H11802.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H11802.Text = 0
             If bCancel = False Then
                 objControl = Me.H11802
@@ -336,7 +336,7 @@ Partial Public Class 基024F3画
         End If
 
         H11902.Text = StrConv(H11902.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H11902.Text) Then
+        If Not Decimal.TryParse(H11902.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H11902.Text = 0
             If bCancel = False Then
                 objControl = Me.H11902
@@ -347,7 +347,7 @@ Partial Public Class 基024F3画
         End If
 
         H12002.Text = StrConv(H12002.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H12002.Text) Then
+        If Not Decimal.TryParse(H12002.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H12002.Text = 0
             If bCancel = False Then
                 objControl = Me.H12002
@@ -358,7 +358,7 @@ Partial Public Class 基024F3画
         End If
 
         H08102.Text = StrConv(H08102.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H08102.Text) Then
+        If Not Decimal.TryParse(H08102.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H08102.Text = 0
             If bCancel = False Then
                 objControl = Me.H08102
@@ -369,7 +369,7 @@ Partial Public Class 基024F3画
         End If
 
         H08802.Text = StrConv(H08802.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H08802.Text) Then
+        If Not Decimal.TryParse(H08802.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H08802.Text = 0
             If bCancel = False Then
                 objControl = Me.H08802
@@ -380,7 +380,7 @@ Partial Public Class 基024F3画
         End If
 
         H08902.Text = StrConv(H08902.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H08902.Text) Then
+        If Not Decimal.TryParse(H08902.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H08902.Text = 0
             If bCancel = False Then
                 objControl = Me.H08902
@@ -391,7 +391,7 @@ Partial Public Class 基024F3画
         End If
 
         H09002.Text = StrConv(H09002.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H09002.Text) Then
+        If Not Decimal.TryParse(H09002.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H09002.Text = 0
             If bCancel = False Then
                 objControl = Me.H09002
@@ -402,7 +402,7 @@ Partial Public Class 基024F3画
         End If
 
         H09102.Text = StrConv(H09102.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H09102.Text) Then
+        If Not Decimal.TryParse(H09102.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H09102.Text = 0
             If bCancel = False Then
                 objControl = Me.H09102
@@ -413,7 +413,7 @@ Partial Public Class 基024F3画
         End If
 
         H09802.Text = StrConv(H09802.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H09802.Text) Then
+        If Not Decimal.TryParse(H09802.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H09802.Text = 0
             If bCancel = False Then
                 objControl = Me.H09802
@@ -424,7 +424,7 @@ Partial Public Class 基024F3画
         End If
 
         H09902.Text = StrConv(H09902.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H09902.Text) Then
+        If Not Decimal.TryParse(H09902.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H09902.Text = 0
             If bCancel = False Then
                 objControl = Me.H09902
@@ -435,7 +435,7 @@ Partial Public Class 基024F3画
         End If
 
         H10002.Text = StrConv(H10002.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H10002.Text) Then
+        If Not Decimal.TryParse(H10002.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H10002.Text = 0
             If bCancel = False Then
                 objControl = Me.H10002
@@ -446,7 +446,7 @@ Partial Public Class 基024F3画
         End If
 
         H10102.Text = StrConv(H10102.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H10102.Text) Then
+        If Not Decimal.TryParse(H10102.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H10102.Text = 0
             If bCancel = False Then
                 objControl = Me.H10102
@@ -457,7 +457,7 @@ Partial Public Class 基024F3画
         End If
 
         H10802.Text = StrConv(H10802.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H10802.Text) Then
+        If Not Decimal.TryParse(H10802.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H10802.Text = 0
             If bCancel = False Then
                 objControl = Me.H10802
@@ -468,7 +468,7 @@ Partial Public Class 基024F3画
         End If
 
         H10902.Text = StrConv(H10902.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H10902.Text) Then
+        If Not Decimal.TryParse(H10902.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H10902.Text = 0
             If bCancel = False Then
                 objControl = Me.H10902
@@ -479,7 +479,7 @@ Partial Public Class 基024F3画
         End If
 
         H11002.Text = StrConv(H11002.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H11002.Text) Then
+        If Not Decimal.TryParse(H11002.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H11002.Text = 0
             If bCancel = False Then
                 objControl = Me.H11002
@@ -492,7 +492,7 @@ Partial Public Class 基024F3画
         ' The 03 set repeats the same code sequence. Its errors get focus only when no 01 or 02
         ' field failed.
         H07103.Text = StrConv(H07103.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H07103.Text) Then
+        If Not Decimal.TryParse(H07103.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H07103.Text = 0
             If bCancel = False Then
                 objControl = Me.H07103
@@ -503,7 +503,7 @@ Partial Public Class 基024F3画
         End If
 
         H07803.Text = StrConv(H07803.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H07803.Text) Then
+        If Not Decimal.TryParse(H07803.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H07803.Text = 0
             If bCancel = False Then
                 objControl = Me.H07803
@@ -514,7 +514,7 @@ Partial Public Class 基024F3画
         End If
 
         H07903.Text = StrConv(H07903.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H07903.Text) Then
+        If Not Decimal.TryParse(H07903.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H07903.Text = 0
             If bCancel = False Then
                 objControl = Me.H07903
@@ -525,7 +525,7 @@ Partial Public Class 基024F3画
         End If
 
         H08003.Text = StrConv(H08003.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H08003.Text) Then
+        If Not Decimal.TryParse(H08003.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H08003.Text = 0
             If bCancel = False Then
                 objControl = Me.H08003
@@ -536,7 +536,7 @@ Partial Public Class 基024F3画
         End If
 
         H11103.Text = StrConv(H11103.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H11103.Text) Then
+        If Not Decimal.TryParse(H11103.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H11103.Text = 0
             If bCancel = False Then
                 objControl = Me.H11103
@@ -547,7 +547,7 @@ Partial Public Class 基024F3画
         End If
 
         H11803.Text = StrConv(H11803.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H11803.Text) Then
+        If Not Decimal.TryParse(H11803.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H11803.Text = 0
             If bCancel = False Then
                 objControl = Me.H11803
@@ -558,7 +558,7 @@ Partial Public Class 基024F3画
         End If
 
         H11903.Text = StrConv(H11903.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H11903.Text) Then
+        If Not Decimal.TryParse(H11903.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H11903.Text = 0
             If bCancel = False Then
                 objControl = Me.H11903
@@ -569,7 +569,7 @@ Partial Public Class 基024F3画
         End If
 
         H12003.Text = StrConv(H12003.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H12003.Text) Then
+        If Not Decimal.TryParse(H12003.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H12003.Text = 0
             If bCancel = False Then
                 objControl = Me.H12003
@@ -580,7 +580,7 @@ Partial Public Class 基024F3画
         End If
 
         H08103.Text = StrConv(H08103.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H08103.Text) Then
+        If Not Decimal.TryParse(H08103.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H08103.Text = 0
             If bCancel = False Then
                 objControl = Me.H08103
@@ -591,7 +591,7 @@ Partial Public Class 基024F3画
         End If
 
         H08803.Text = StrConv(H08803.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H08803.Text) Then
+        If Not Decimal.TryParse(H08803.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H08803.Text = 0
             If bCancel = False Then
                 objControl = Me.H08803
@@ -602,7 +602,7 @@ Partial Public Class 基024F3画
         End If
 
         H08903.Text = StrConv(H08903.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H08903.Text) Then
+        If Not Decimal.TryParse(H08903.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H08903.Text = 0
             If bCancel = False Then
                 objControl = Me.H08903
@@ -613,7 +613,7 @@ Partial Public Class 基024F3画
         End If
 
         H09003.Text = StrConv(H09003.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H09003.Text) Then
+        If Not Decimal.TryParse(H09003.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H09003.Text = 0
             If bCancel = False Then
                 objControl = Me.H09003
@@ -624,7 +624,7 @@ Partial Public Class 基024F3画
         End If
 
         H09103.Text = StrConv(H09103.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H09103.Text) Then
+        If Not Decimal.TryParse(H09103.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H09103.Text = 0
             If bCancel = False Then
                 objControl = Me.H09103
@@ -635,7 +635,7 @@ Partial Public Class 基024F3画
         End If
 
         H09803.Text = StrConv(H09803.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H09803.Text) Then
+        If Not Decimal.TryParse(H09803.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H09803.Text = 0
             If bCancel = False Then
                 objControl = Me.H09803
@@ -646,7 +646,7 @@ Partial Public Class 基024F3画
         End If
 
         H09903.Text = StrConv(H09903.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H09903.Text) Then
+        If Not Decimal.TryParse(H09903.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H09903.Text = 0
             If bCancel = False Then
                 objControl = Me.H09903
@@ -657,7 +657,7 @@ Partial Public Class 基024F3画
         End If
 
         H10003.Text = StrConv(H10003.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H10003.Text) Then
+        If Not Decimal.TryParse(H10003.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H10003.Text = 0
             If bCancel = False Then
                 objControl = Me.H10003
@@ -668,7 +668,7 @@ Partial Public Class 基024F3画
         End If
 
         H10103.Text = StrConv(H10103.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H10103.Text) Then
+        If Not Decimal.TryParse(H10103.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H10103.Text = 0
             If bCancel = False Then
                 objControl = Me.H10103
@@ -679,7 +679,7 @@ Partial Public Class 基024F3画
         End If
 
         H10803.Text = StrConv(H10803.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H10803.Text) Then
+        If Not Decimal.TryParse(H10803.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H10803.Text = 0
             If bCancel = False Then
                 objControl = Me.H10803
@@ -690,7 +690,7 @@ Partial Public Class 基024F3画
         End If
 
         H10903.Text = StrConv(H10903.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H10903.Text) Then
+        If Not Decimal.TryParse(H10903.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H10903.Text = 0
             If bCancel = False Then
                 objControl = Me.H10903
@@ -701,7 +701,7 @@ Partial Public Class 基024F3画
         End If
 
         H11003.Text = StrConv(H11003.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H11003.Text) Then
+        If Not Decimal.TryParse(H11003.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H11003.Text = 0
             If bCancel = False Then
                 objControl = Me.H11003
@@ -714,7 +714,7 @@ Partial Public Class 基024F3画
         ' The 04 set is processed last, so one of its fields gets focus only when every earlier
         ' field passed.
         H07104.Text = StrConv(H07104.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H07104.Text) Then
+        If Not Decimal.TryParse(H07104.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H07104.Text = 0
             If bCancel = False Then
                 objControl = Me.H07104
@@ -725,7 +725,7 @@ Partial Public Class 基024F3画
         End If
 
         H07804.Text = StrConv(H07804.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H07804.Text) Then
+        If Not Decimal.TryParse(H07804.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H07804.Text = 0
             If bCancel = False Then
                 objControl = Me.H07804
@@ -736,7 +736,7 @@ Partial Public Class 基024F3画
         End If
 
         H07904.Text = StrConv(H07904.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H07904.Text) Then
+        If Not Decimal.TryParse(H07904.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H07904.Text = 0
             If bCancel = False Then
                 objControl = Me.H07904
@@ -747,7 +747,7 @@ Partial Public Class 基024F3画
         End If
 
         H08004.Text = StrConv(H08004.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H08004.Text) Then
+        If Not Decimal.TryParse(H08004.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H08004.Text = 0
             If bCancel = False Then
                 objControl = Me.H08004
@@ -758,7 +758,7 @@ Partial Public Class 基024F3画
         End If
 
         H11104.Text = StrConv(H11104.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H11104.Text) Then
+        If Not Decimal.TryParse(H11104.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H11104.Text = 0
             If bCancel = False Then
                 objControl = Me.H11104
@@ -769,7 +769,7 @@ Partial Public Class 基024F3画
         End If
 
         H11804.Text = StrConv(H11804.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H11804.Text) Then
+        If Not Decimal.TryParse(H11804.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H11804.Text = 0
             If bCancel = False Then
                 objControl = Me.H11804
@@ -780,7 +780,7 @@ Partial Public Class 基024F3画
         End If
 
         H11904.Text = StrConv(H11904.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H11904.Text) Then
+        If Not Decimal.TryParse(H11904.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H11904.Text = 0
             If bCancel = False Then
                 objControl = Me.H11904
@@ -791,7 +791,7 @@ Partial Public Class 基024F3画
         End If
 
         H12004.Text = StrConv(H12004.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H12004.Text) Then
+        If Not Decimal.TryParse(H12004.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H12004.Text = 0
             If bCancel = False Then
                 objControl = Me.H12004
@@ -802,7 +802,7 @@ Partial Public Class 基024F3画
         End If
 
         H08104.Text = StrConv(H08104.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H08104.Text) Then
+        If Not Decimal.TryParse(H08104.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H08104.Text = 0
             If bCancel = False Then
                 objControl = Me.H08104
@@ -813,7 +813,7 @@ Partial Public Class 基024F3画
         End If
 
         H08804.Text = StrConv(H08804.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H08804.Text) Then
+        If Not Decimal.TryParse(H08804.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H08804.Text = 0
             If bCancel = False Then
                 objControl = Me.H08804
@@ -824,7 +824,7 @@ Partial Public Class 基024F3画
         End If
 
         H08904.Text = StrConv(H08904.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H08904.Text) Then
+        If Not Decimal.TryParse(H08904.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H08904.Text = 0
             If bCancel = False Then
                 objControl = Me.H08904
@@ -835,7 +835,7 @@ Partial Public Class 基024F3画
         End If
 
         H09004.Text = StrConv(H09004.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H09004.Text) Then
+        If Not Decimal.TryParse(H09004.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H09004.Text = 0
             If bCancel = False Then
                 objControl = Me.H09004
@@ -846,7 +846,7 @@ Partial Public Class 基024F3画
         End If
 
         H09104.Text = StrConv(H09104.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H09104.Text) Then
+        If Not Decimal.TryParse(H09104.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H09104.Text = 0
             If bCancel = False Then
                 objControl = Me.H09104
@@ -857,7 +857,7 @@ Partial Public Class 基024F3画
         End If
 
         H09804.Text = StrConv(H09804.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H09804.Text) Then
+        If Not Decimal.TryParse(H09804.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H09804.Text = 0
             If bCancel = False Then
                 objControl = Me.H09804
@@ -868,7 +868,7 @@ Partial Public Class 基024F3画
         End If
 
         H09904.Text = StrConv(H09904.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H09904.Text) Then
+        If Not Decimal.TryParse(H09904.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H09904.Text = 0
             If bCancel = False Then
                 objControl = Me.H09904
@@ -879,7 +879,7 @@ Partial Public Class 基024F3画
         End If
 
         H10004.Text = StrConv(H10004.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H10004.Text) Then
+        If Not Decimal.TryParse(H10004.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H10004.Text = 0
             If bCancel = False Then
                 objControl = Me.H10004
@@ -890,7 +890,7 @@ Partial Public Class 基024F3画
         End If
 
         H10104.Text = StrConv(H10104.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H10104.Text) Then
+        If Not Decimal.TryParse(H10104.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H10104.Text = 0
             If bCancel = False Then
                 objControl = Me.H10104
@@ -901,7 +901,7 @@ Partial Public Class 基024F3画
         End If
 
         H10804.Text = StrConv(H10804.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H10804.Text) Then
+        If Not Decimal.TryParse(H10804.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H10804.Text = 0
             If bCancel = False Then
                 objControl = Me.H10804
@@ -912,7 +912,7 @@ Partial Public Class 基024F3画
         End If
 
         H10904.Text = StrConv(H10904.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H10904.Text) Then
+        If Not Decimal.TryParse(H10904.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H10904.Text = 0
             If bCancel = False Then
                 objControl = Me.H10904
@@ -923,7 +923,7 @@ Partial Public Class 基024F3画
         End If
 
         H11004.Text = StrConv(H11004.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H11004.Text) Then
+        If Not Decimal.TryParse(H11004.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H11004.Text = 0
             If bCancel = False Then
                 objControl = Me.H11004

@@ -24,7 +24,7 @@ Partial Public Class 基024F3続画
         H07101.Text = StrConv(H07101.Text, VbStrConv.Narrow)
         ' An empty or blank field is not numeric, so leaving a field empty raises the message and
         ' resets that field to 0.
-        If Not IsNumeric(H07101.Text) Then
+        If Not Decimal.TryParse(H07101.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             ' The integer becomes the text "0" on assignment. That zero passes this check on the
             ' next submit, so resubmitting without edits returns True with 0 in the field.
             H07101.Text = 0
@@ -40,12 +40,12 @@ Partial Public Class 基024F3続画
             ' Rounds to whole units and inserts group separators: "1234567" becomes "1,234,567"
             ' and "12.6" becomes "13". The trailing 0 placeholder makes a zero value show as "0"
             ' rather than empty. Values longer than the twelve placeholders still show all their
-            ' digits. The separated text passes IsNumeric and Decimal.Parse again, so running the
+            ' digits. The separated text passes Decimal.TryParse and Decimal.Parse again, so running the
             ' check twice leaves a valid value unchanged.
             H07101.Text = String.Format("{0:###,###,###,##0}", CDec(H07101.Text))
         End If
         H07801.Text = StrConv(H07801.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H07801.Text) Then
+        If Not Decimal.TryParse(H07801.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H07801.Text = 0
             If Not _umuError Then
                 _umuError = True
@@ -55,7 +55,7 @@ Partial Public Class 基024F3続画
             H07801.Text = String.Format("{0:###,###,###,##0}", CDec(H07801.Text))
         End If
         H07901.Text = StrConv(H07901.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H07901.Text) Then
+        If Not Decimal.TryParse(H07901.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H07901.Text = 0
             If Not _umuError Then
                 _umuError = True
@@ -65,7 +65,7 @@ Partial Public Class 基024F3続画
             H07901.Text = String.Format("{0:###,###,###,##0}", CDec(H07901.Text))
         End If
         H08001.Text = StrConv(H08001.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H08001.Text) Then
+        If Not Decimal.TryParse(H08001.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H08001.Text = 0
             If Not _umuError Then
                 _umuError = True
@@ -75,7 +75,7 @@ Partial Public Class 基024F3続画
             H08001.Text = String.Format("{0:###,###,###,##0}", CDec(H08001.Text))
         End If
         H11101.Text = StrConv(H11101.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H11101.Text) Then
+        If Not Decimal.TryParse(H11101.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H11101.Text = 0
             If Not _umuError Then
                 _umuError = True
@@ -85,7 +85,7 @@ Partial Public Class 基024F3続画
             H11101.Text = String.Format("{0:###,###,###,##0}", CDec(H11101.Text))
         End If
         H11801.Text = StrConv(H11801.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H11801.Text) Then
+        If Not Decimal.TryParse(H11801.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H11801.Text = 0
             If Not _umuError Then
                 _umuError = True
@@ -95,7 +95,7 @@ Partial Public Class 基024F3続画
             H11801.Text = String.Format("{0:###,###,###,##0}", CDec(H11801.Text))
         End If
         H11901.Text = StrConv(H11901.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H11901.Text) Then
+        If Not Decimal.TryParse(H11901.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H11901.Text = 0
             If Not _umuError Then
                 _umuError = True
@@ -105,7 +105,7 @@ Partial Public Class 基024F3続画
             H11901.Text = String.Format("{0:###,###,###,##0}", CDec(H11901.Text))
         End If
         H12001.Text = StrConv(H12001.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H12001.Text) Then
+        If Not Decimal.TryParse(H12001.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H12001.Text = 0
             If Not _umuError Then
                 _umuError = True
@@ -115,7 +115,7 @@ Partial Public Class 基024F3続画
             H12001.Text = String.Format("{0:###,###,###,##0}", CDec(H12001.Text))
         End If
         H08101.Text = StrConv(H08101.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H08101.Text) Then
+        If Not Decimal.TryParse(H08101.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H08101.Text = 0
             If Not _umuError Then
                 _umuError = True
@@ -125,7 +125,7 @@ Partial Public Class 基024F3続画
             H08101.Text = String.Format("{0:###,###,###,##0}", CDec(H08101.Text))
         End If
         H08801.Text = StrConv(H08801.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H08801.Text) Then
+        If Not Decimal.TryParse(H08801.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H08801.Text = 0
             If Not _umuError Then
                 _umuError = True
@@ -135,7 +135,7 @@ Partial Public Class 基024F3続画
             H08801.Text = String.Format("{0:###,###,###,##0}", CDec(H08801.Text))
         End If
         H08901.Text = StrConv(H08901.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H08901.Text) Then
+        If Not Decimal.TryParse(H08901.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H08901.Text = 0
             If Not _umuError Then
                 _umuError = True
@@ -145,7 +145,7 @@ Partial Public Class 基024F3続画
             H08901.Text = String.Format("{0:###,###,###,##0}", CDec(H08901.Text))
         End If
         H09001.Text = StrConv(H09001.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H09001.Text) Then
+        If Not Decimal.TryParse(H09001.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H09001.Text = 0
             If Not _umuError Then
                 _umuError = True
@@ -155,7 +155,7 @@ Partial Public Class 基024F3続画
             H09001.Text = String.Format("{0:###,###,###,##0}", CDec(H09001.Text))
         End If
         H09101.Text = StrConv(H09101.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H09101.Text) Then
+        If Not Decimal.TryParse(H09101.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H09101.Text = 0
             If Not _umuError Then
                 _umuError = True
@@ -165,7 +165,7 @@ Partial Public Class 基024F3続画
             H09101.Text = String.Format("{0:###,###,###,##0}", CDec(H09101.Text))
         End If
         H09801.Text = StrConv(H09801.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H09801.Text) Then
+        If Not Decimal.TryParse(H09801.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H09801.Text = 0
             If Not _umuError Then
                 _umuError = True
@@ -175,7 +175,7 @@ Partial Public Class 基024F3続画
             H09801.Text = String.Format("{0:###,###,###,##0}", CDec(H09801.Text))
         End If
         H09901.Text = StrConv(H09901.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H09901.Text) Then
+        If Not Decimal.TryParse(H09901.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H09901.Text = 0
             If Not _umuError Then
                 _umuError = True
@@ -185,7 +185,7 @@ Partial Public Class 基024F3続画
             H09901.Text = String.Format("{0:###,###,###,##0}", CDec(H09901.Text))
         End If
         H10001.Text = StrConv(H10001.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H10001.Text) Then
+        If Not Decimal.TryParse(H10001.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H10001.Text = 0
             If Not _umuError Then
                 _umuError = True
@@ -195,7 +195,7 @@ Partial Public Class 基024F3続画
             H10001.Text = String.Format("{0:###,###,###,##0}", CDec(H10001.Text))
         End If
         H10101.Text = StrConv(H10101.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H10101.Text) Then
+        If Not Decimal.TryParse(H10101.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H10101.Text = 0
             If Not _umuError Then
                 _umuError = True
@@ -205,7 +205,7 @@ Partial Public Class 基024F3続画
             H10101.Text = String.Format("{0:###,###,###,##0}", CDec(H10101.Text))
         End If
         H10801.Text = StrConv(H10801.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H10801.Text) Then
+        If Not Decimal.TryParse(H10801.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H10801.Text = 0
             If Not _umuError Then
                 _umuError = True
@@ -215,7 +215,7 @@ Partial Public Class 基024F3続画
             H10801.Text = String.Format("{0:###,###,###,##0}", CDec(H10801.Text))
         End If
         H10901.Text = StrConv(H10901.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H10901.Text) Then
+        If Not Decimal.TryParse(H10901.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H10901.Text = 0
             If Not _umuError Then
                 _umuError = True
@@ -225,7 +225,7 @@ Partial Public Class 基024F3続画
             H10901.Text = String.Format("{0:###,###,###,##0}", CDec(H10901.Text))
         End If
         H11001.Text = StrConv(H11001.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H11001.Text) Then
+        If Not Decimal.TryParse(H11001.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H11001.Text = 0
             If Not _umuError Then
                 _umuError = True
@@ -238,7 +238,7 @@ Partial Public Class 基024F3続画
         '2月
         H07102.Text = StrConv(H07102.Text, VbStrConv.Narrow)
         ' Same steps as the first month; only the field suffix differs.
-        If Not IsNumeric(H07102.Text) Then
+        If Not Decimal.TryParse(H07102.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H07102.Text = 0
             If Not _umuError Then
                 _umuError = True
@@ -248,7 +248,7 @@ Partial Public Class 基024F3続画
             H07102.Text = String.Format("{0:###,###,###,##0}", CDec(H07102.Text))
         End If
         H07802.Text = StrConv(H07802.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H07802.Text) Then
+        If Not Decimal.TryParse(H07802.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H07802.Text = 0
             If Not _umuError Then
                 _umuError = True
@@ -258,7 +258,7 @@ Partial Public Class 基024F3続画
             H07802.Text = String.Format("{0:###,###,###,##0}", CDec(H07802.Text))
         End If
         H07902.Text = StrConv(H07902.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H07902.Text) Then
+        If Not Decimal.TryParse(H07902.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H07902.Text = 0
             If Not _umuError Then
                 _umuError = True
@@ -268,7 +268,7 @@ Partial Public Class 基024F3続画
             H07902.Text = String.Format("{0:###,###,###,##0}", CDec(H07902.Text))
         End If
         H08002.Text = StrConv(H08002.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H08002.Text) Then
+        If Not Decimal.TryParse(H08002.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H08002.Text = 0
             If Not _umuError Then
                 _umuError = True
@@ -278,7 +278,7 @@ Partial Public Class 基024F3続画
             H08002.Text = String.Format("{0:###,###,###,##0}", CDec(H08002.Text))
         End If
         H11102.Text = StrConv(H11102.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H11102.Text) Then
+        If Not Decimal.TryParse(H11102.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H11102.Text = 0
             If Not _umuError Then
                 _umuError = True
@@ -288,7 +288,7 @@ Partial Public Class 基024F3続画
             H11102.Text = String.Format("{0:###,###,###,##0}", CDec(H11102.Text))
         End If
         H11802.Text = StrConv(H11802.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H11802.Text) Then
+        If Not Decimal.TryParse(H11802.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H11802.Text = 0
             If Not _umuError Then
                 _umuError = True
@@ -298,7 +298,7 @@ Partial Public Class 基024F3続画
             H11802.Text = String.Format("{0:###,###,###,##0}", CDec(H11802.Text))
         End If
         H11902.Text = StrConv(H11902.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H11902.Text) Then
+        If Not Decimal.TryParse(H11902.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H11902.Text = 0
             If Not _umuError Then
                 _umuError = True
@@ -308,7 +308,7 @@ Partial Public Class 基024F3続画
             H11902.Text = String.Format("{0:###,###,###,##0}", CDec(H11902.Text))
         End If
         H12002.Text = StrConv(H12002.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H12002.Text) Then
+        If Not Decimal.TryParse(H12002.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H12002.Text = 0
             If Not _umuError Then
                 _umuError = True
@@ -318,7 +318,7 @@ Partial Public Class 基024F3続画
             H12002.Text = String.Format("{0:###,###,###,##0}", CDec(H12002.Text))
         End If
         H08102.Text = StrConv(H08102.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H08102.Text) Then
+        If Not Decimal.TryParse(H08102.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H08102.Text = 0
             If Not _umuError Then
                 _umuError = True
@@ -328,7 +328,7 @@ Partial Public Class 基024F3続画
             H08102.Text = String.Format("{0:###,###,###,##0}", CDec(H08102.Text))
         End If
         H08802.Text = StrConv(H08802.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H08802.Text) Then
+        If Not Decimal.TryParse(H08802.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H08802.Text = 0
             If Not _umuError Then
                 _umuError = True
@@ -338,7 +338,7 @@ Partial Public Class 基024F3続画
             H08802.Text = String.Format("{0:###,###,###,##0}", CDec(H08802.Text))
         End If
         H08902.Text = StrConv(H08902.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H08902.Text) Then
+        If Not Decimal.TryParse(H08902.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H08902.Text = 0
             If Not _umuError Then
                 _umuError = True
@@ -348,7 +348,7 @@ Partial Public Class 基024F3続画
             H08902.Text = String.Format("{0:###,###,###,##0}", CDec(H08902.Text))
         End If
         H09002.Text = StrConv(H09002.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H09002.Text) Then
+        If Not Decimal.TryParse(H09002.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H09002.Text = 0
             If Not _umuError Then
                 _umuError = True
@@ -358,7 +358,7 @@ Partial Public Class 基024F3続画
             H09002.Text = String.Format("{0:###,###,###,##0}", CDec(H09002.Text))
         End If
         H09102.Text = StrConv(H09102.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H09102.Text) Then
+        If Not Decimal.TryParse(H09102.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H09102.Text = 0
             If Not _umuError Then
                 _umuError = True
@@ -368,7 +368,7 @@ Partial Public Class 基024F3続画
             H09102.Text = String.Format("{0:###,###,###,##0}", CDec(H09102.Text))
         End If
         H09802.Text = StrConv(H09802.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H09802.Text) Then
+        If Not Decimal.TryParse(H09802.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H09802.Text = 0
             If Not _umuError Then
                 _umuError = True
@@ -378,7 +378,7 @@ Partial Public Class 基024F3続画
             H09802.Text = String.Format("{0:###,###,###,##0}", CDec(H09802.Text))
         End If
         H09902.Text = StrConv(H09902.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H09902.Text) Then
+        If Not Decimal.TryParse(H09902.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H09902.Text = 0
             If Not _umuError Then
                 _umuError = True
@@ -388,7 +388,7 @@ Partial Public Class 基024F3続画
             H09902.Text = String.Format("{0:###,###,###,##0}", CDec(H09902.Text))
         End If
         H10002.Text = StrConv(H10002.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H10002.Text) Then
+        If Not Decimal.TryParse(H10002.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H10002.Text = 0
             If Not _umuError Then
                 _umuError = True
@@ -398,7 +398,7 @@ Partial Public Class 基024F3続画
             H10002.Text = String.Format("{0:###,###,###,##0}", CDec(H10002.Text))
         End If
         H10102.Text = StrConv(H10102.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H10102.Text) Then
+        If Not Decimal.TryParse(H10102.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H10102.Text = 0
             If Not _umuError Then
                 _umuError = True
@@ -408,7 +408,7 @@ Partial Public Class 基024F3続画
             H10102.Text = String.Format("{0:###,###,###,##0}", CDec(H10102.Text))
         End If
         H10802.Text = StrConv(H10802.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H10802.Text) Then
+        If Not Decimal.TryParse(H10802.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H10802.Text = 0
             If Not _umuError Then
                 _umuError = True
@@ -418,7 +418,7 @@ Partial Public Class 基024F3続画
             H10802.Text = String.Format("{0:###,###,###,##0}", CDec(H10802.Text))
         End If
         H10902.Text = StrConv(H10902.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H10902.Text) Then
+        If Not Decimal.TryParse(H10902.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H10902.Text = 0
             If Not _umuError Then
                 _umuError = True
@@ -428,7 +428,7 @@ Partial Public Class 基024F3続画
             H10902.Text = String.Format("{0:###,###,###,##0}", CDec(H10902.Text))
         End If
         H11002.Text = StrConv(H11002.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H11002.Text) Then
+        If Not Decimal.TryParse(H11002.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H11002.Text = 0
             If Not _umuError Then
                 _umuError = True
@@ -440,7 +440,7 @@ Partial Public Class 基024F3続画
 
         '3月
         H07103.Text = StrConv(H07103.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H07103.Text) Then
+        If Not Decimal.TryParse(H07103.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H07103.Text = 0
             If Not _umuError Then
                 _umuError = True
@@ -450,7 +450,7 @@ Partial Public Class 基024F3続画
             H07103.Text = String.Format("{0:###,###,###,##0}", CDec(H07103.Text))
         End If
         H07803.Text = StrConv(H07803.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H07803.Text) Then
+        If Not Decimal.TryParse(H07803.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H07803.Text = 0
             If Not _umuError Then
                 _umuError = True
@@ -460,7 +460,7 @@ Partial Public Class 基024F3続画
             H07803.Text = String.Format("{0:###,###,###,##0}", CDec(H07803.Text))
         End If
         H07903.Text = StrConv(H07903.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H07903.Text) Then
+        If Not Decimal.TryParse(H07903.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H07903.Text = 0
             If Not _umuError Then
                 _umuError = True
@@ -470,7 +470,7 @@ Partial Public Class 基024F3続画
             H07903.Text = String.Format("{0:###,###,###,##0}", CDec(H07903.Text))
         End If
         H08003.Text = StrConv(H08003.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H08003.Text) Then
+        If Not Decimal.TryParse(H08003.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H08003.Text = 0
             If Not _umuError Then
                 _umuError = True
@@ -480,7 +480,7 @@ Partial Public Class 基024F3続画
             H08003.Text = String.Format("{0:###,###,###,##0}", CDec(H08003.Text))
         End If
         H11103.Text = StrConv(H11103.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H11103.Text) Then
+        If Not Decimal.TryParse(H11103.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H11103.Text = 0
             If Not _umuError Then
                 _umuError = True
@@ -490,7 +490,7 @@ Partial Public Class 基024F3続画
             H11103.Text = String.Format("{0:###,###,###,##0}", CDec(H11103.Text))
         End If
         H11803.Text = StrConv(H11803.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H11803.Text) Then
+        If Not Decimal.TryParse(H11803.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H11803.Text = 0
             If Not _umuError Then
                 _umuError = True
@@ -500,7 +500,7 @@ Partial Public Class 基024F3続画
             H11803.Text = String.Format("{0:###,###,###,##0}", CDec(H11803.Text))
         End If
         H11903.Text = StrConv(H11903.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H11903.Text) Then
+        If Not Decimal.TryParse(H11903.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H11903.Text = 0
             If Not _umuError Then
                 _umuError = True
@@ -510,7 +510,7 @@ Partial Public Class 基024F3続画
             H11903.Text = String.Format("{0:###,###,###,##0}", CDec(H11903.Text))
         End If
         H12003.Text = StrConv(H12003.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H12003.Text) Then
+        If Not Decimal.TryParse(H12003.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H12003.Text = 0
             If Not _umuError Then
                 _umuError = True
@@ -520,7 +520,7 @@ Partial Public Class 基024F3続画
             H12003.Text = String.Format("{0:###,###,###,##0}", CDec(H12003.Text))
         End If
         H08103.Text = StrConv(H08103.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H08103.Text) Then
+        If Not Decimal.TryParse(H08103.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H08103.Text = 0
             If Not _umuError Then
                 _umuError = True
@@ -530,7 +530,7 @@ Partial Public Class 基024F3続画
             H08103.Text = String.Format("{0:###,###,###,##0}", CDec(H08103.Text))
         End If
         H08803.Text = StrConv(H08803.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H08803.Text) Then
+        If Not Decimal.TryParse(H08803.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H08803.Text = 0
             If Not _umuError Then
                 _umuError = True
@@ -540,7 +540,7 @@ Partial Public Class 基024F3続画
             H08803.Text = String.Format("{0:###,###,###,##0}", CDec(H08803.Text))
         End If
         H08903.Text = StrConv(H08903.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H08903.Text) Then
+        If Not Decimal.TryParse(H08903.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H08903.Text = 0
             If Not _umuError Then
                 _umuError = True
@@ -550,7 +550,7 @@ Partial Public Class 基024F3続画
             H08903.Text = String.Format("{0:###,###,###,##0}", CDec(H08903.Text))
         End If
         H09003.Text = StrConv(H09003.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H09003.Text) Then
+        If Not Decimal.TryParse(H09003.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H09003.Text = 0
             If Not _umuError Then
                 _umuError = True
@@ -560,7 +560,7 @@ Partial Public Class 基024F3続画
             H09003.Text = String.Format("{0:###,###,###,##0}", CDec(H09003.Text))
         End If
         H09103.Text = StrConv(H09103.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H09103.Text) Then
+        If Not Decimal.TryParse(H09103.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H09103.Text = 0
             If Not _umuError Then
                 _umuError = True
@@ -570,7 +570,7 @@ Partial Public Class 基024F3続画
             H09103.Text = String.Format("{0:###,###,###,##0}", CDec(H09103.Text))
         End If
         H09803.Text = StrConv(H09803.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H09803.Text) Then
+        If Not Decimal.TryParse(H09803.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H09803.Text = 0
             If Not _umuError Then
                 _umuError = True
@@ -580,7 +580,7 @@ Partial Public Class 基024F3続画
             H09803.Text = String.Format("{0:###,###,###,##0}", CDec(H09803.Text))
         End If
         H09903.Text = StrConv(H09903.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H09903.Text) Then
+        If Not Decimal.TryParse(H09903.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H09903.Text = 0
             If Not _umuError Then
                 _umuError = True
@@ -590,7 +590,7 @@ Partial Public Class 基024F3続画
             H09903.Text = String.Format("{0:###,###,###,##0}", CDec(H09903.Text))
         End If
         H10003.Text = StrConv(H10003.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H10003.Text) Then
+        If Not Decimal.TryParse(H10003.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H10003.Text = 0
             If Not _umuError Then
                 _umuError = True
@@ -600,7 +600,7 @@ Partial Public Class 基024F3続画
             H10003.Text = String.Format("{0:###,###,###,##0}", CDec(H10003.Text))
         End If
         H10103.Text = StrConv(H10103.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H10103.Text) Then
+        If Not Decimal.TryParse(H10103.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H10103.Text = 0
             If Not _umuError Then
                 _umuError = True
@@ -610,7 +610,7 @@ Partial Public Class 基024F3続画
             H10103.Text = String.Format("{0:###,###,###,##0}", CDec(H10103.Text))
         End If
         H10803.Text = StrConv(H10803.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H10803.Text) Then
+        If Not Decimal.TryParse(H10803.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H10803.Text = 0
             If Not _umuError Then
                 _umuError = True
@@ -620,7 +620,7 @@ Partial Public Class 基024F3続画
             H10803.Text = String.Format("{0:###,###,###,##0}", CDec(H10803.Text))
         End If
         H10903.Text = StrConv(H10903.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H10903.Text) Then
+        If Not Decimal.TryParse(H10903.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H10903.Text = 0
             If Not _umuError Then
                 _umuError = True
@@ -630,7 +630,7 @@ Partial Public Class 基024F3続画
             H10903.Text = String.Format("{0:###,###,###,##0}", CDec(H10903.Text))
         End If
         H11003.Text = StrConv(H11003.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H11003.Text) Then
+        If Not Decimal.TryParse(H11003.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H11003.Text = 0
             If Not _umuError Then
                 _umuError = True
@@ -642,7 +642,7 @@ Partial Public Class 基024F3続画
 
         '4月
         H07104.Text = StrConv(H07104.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H07104.Text) Then
+        If Not Decimal.TryParse(H07104.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H07104.Text = 0
             If Not _umuError Then
                 _umuError = True
@@ -652,7 +652,7 @@ Partial Public Class 基024F3続画
             H07104.Text = String.Format("{0:###,###,###,##0}", CDec(H07104.Text))
         End If
         H07804.Text = StrConv(H07804.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H07804.Text) Then
+        If Not Decimal.TryParse(H07804.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H07804.Text = 0
             If Not _umuError Then
                 _umuError = True
@@ -662,7 +662,7 @@ Partial Public Class 基024F3続画
             H07804.Text = String.Format("{0:###,###,###,##0}", CDec(H07804.Text))
         End If
         H07904.Text = StrConv(H07904.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H07904.Text) Then
+        If Not Decimal.TryParse(H07904.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H07904.Text = 0
             If Not _umuError Then
                 _umuError = True
@@ -672,7 +672,7 @@ Partial Public Class 基024F3続画
             H07904.Text = String.Format("{0:###,###,###,##0}", CDec(H07904.Text))
         End If
         H08004.Text = StrConv(H08004.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H08004.Text) Then
+        If Not Decimal.TryParse(H08004.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H08004.Text = 0
             If Not _umuError Then
                 _umuError = True
@@ -682,7 +682,7 @@ Partial Public Class 基024F3続画
             H08004.Text = String.Format("{0:###,###,###,##0}", CDec(H08004.Text))
         End If
         H11104.Text = StrConv(H11104.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H11104.Text) Then
+        If Not Decimal.TryParse(H11104.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H11104.Text = 0
             If Not _umuError Then
                 _umuError = True
@@ -692,7 +692,7 @@ Partial Public Class 基024F3続画
             H11104.Text = String.Format("{0:###,###,###,##0}", CDec(H11104.Text))
         End If
         H11804.Text = StrConv(H11804.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H11804.Text) Then
+        If Not Decimal.TryParse(H11804.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H11804.Text = 0
             If Not _umuError Then
                 _umuError = True
@@ -702,7 +702,7 @@ Partial Public Class 基024F3続画
             H11804.Text = String.Format("{0:###,###,###,##0}", CDec(H11804.Text))
         End If
         H11904.Text = StrConv(H11904.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H11904.Text) Then
+        If Not Decimal.TryParse(H11904.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H11904.Text = 0
             If Not _umuError Then
                 _umuError = True
@@ -712,7 +712,7 @@ Partial Public Class 基024F3続画
             H11904.Text = String.Format("{0:###,###,###,##0}", CDec(H11904.Text))
         End If
         H12004.Text = StrConv(H12004.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H12004.Text) Then
+        If Not Decimal.TryParse(H12004.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H12004.Text = 0
             If Not _umuError Then
                 _umuError = True
@@ -722,7 +722,7 @@ Partial Public Class 基024F3続画
             H12004.Text = String.Format("{0:###,###,###,##0}", CDec(H12004.Text))
         End If
         H08104.Text = StrConv(H08104.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H08104.Text) Then
+        If Not Decimal.TryParse(H08104.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H08104.Text = 0
             If Not _umuError Then
                 _umuError = True
@@ -732,7 +732,7 @@ Partial Public Class 基024F3続画
             H08104.Text = String.Format("{0:###,###,###,##0}", CDec(H08104.Text))
         End If
         H08804.Text = StrConv(H08804.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H08804.Text) Then
+        If Not Decimal.TryParse(H08804.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H08804.Text = 0
             If Not _umuError Then
                 _umuError = True
@@ -742,7 +742,7 @@ Partial Public Class 基024F3続画
             H08804.Text = String.Format("{0:###,###,###,##0}", CDec(H08804.Text))
         End If
         H08904.Text = StrConv(H08904.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H08904.Text) Then
+        If Not Decimal.TryParse(H08904.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H08904.Text = 0
             If Not _umuError Then
                 _umuError = True
@@ -752,7 +752,7 @@ Partial Public Class 基024F3続画
             H08904.Text = String.Format("{0:###,###,###,##0}", CDec(H08904.Text))
         End If
         H09004.Text = StrConv(H09004.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H09004.Text) Then
+        If Not Decimal.TryParse(H09004.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H09004.Text = 0
             If Not _umuError Then
                 _umuError = True
@@ -762,7 +762,7 @@ Partial Public Class 基024F3続画
             H09004.Text = String.Format("{0:###,###,###,##0}", CDec(H09004.Text))
         End If
         H09104.Text = StrConv(H09104.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H09104.Text) Then
+        If Not Decimal.TryParse(H09104.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H09104.Text = 0
             If Not _umuError Then
                 _umuError = True
@@ -772,7 +772,7 @@ Partial Public Class 基024F3続画
             H09104.Text = String.Format("{0:###,###,###,##0}", CDec(H09104.Text))
         End If
         H09804.Text = StrConv(H09804.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H09804.Text) Then
+        If Not Decimal.TryParse(H09804.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H09804.Text = 0
             If Not _umuError Then
                 _umuError = True
@@ -782,7 +782,7 @@ Partial Public Class 基024F3続画
             H09804.Text = String.Format("{0:###,###,###,##0}", CDec(H09804.Text))
         End If
         H09904.Text = StrConv(H09904.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H09904.Text) Then
+        If Not Decimal.TryParse(H09904.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H09904.Text = 0
             If Not _umuError Then
                 _umuError = True
@@ -792,7 +792,7 @@ Partial Public Class 基024F3続画
             H09904.Text = String.Format("{0:###,###,###,##0}", CDec(H09904.Text))
         End If
         H10004.Text = StrConv(H10004.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H10004.Text) Then
+        If Not Decimal.TryParse(H10004.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H10004.Text = 0
             If Not _umuError Then
                 _umuError = True
@@ -802,7 +802,7 @@ Partial Public Class 基024F3続画
             H10004.Text = String.Format("{0:###,###,###,##0}", CDec(H10004.Text))
         End If
         H10104.Text = StrConv(H10104.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H10104.Text) Then
+        If Not Decimal.TryParse(H10104.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H10104.Text = 0
             If Not _umuError Then
                 _umuError = True
@@ -812,7 +812,7 @@ Partial Public Class 基024F3続画
             H10104.Text = String.Format("{0:###,###,###,##0}", CDec(H10104.Text))
         End If
         H10804.Text = StrConv(H10804.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H10804.Text) Then
+        If Not Decimal.TryParse(H10804.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H10804.Text = 0
             If Not _umuError Then
                 _umuError = True
@@ -822,7 +822,7 @@ Partial Public Class 基024F3続画
             H10804.Text = String.Format("{0:###,###,###,##0}", CDec(H10804.Text))
         End If
         H10904.Text = StrConv(H10904.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H10904.Text) Then
+        If Not Decimal.TryParse(H10904.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H10904.Text = 0
             If Not _umuError Then
                 _umuError = True
@@ -832,7 +832,7 @@ Partial Public Class 基024F3続画
             H10904.Text = String.Format("{0:###,###,###,##0}", CDec(H10904.Text))
         End If
         H11004.Text = StrConv(H11004.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H11004.Text) Then
+        If Not Decimal.TryParse(H11004.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H11004.Text = 0
             If Not _umuError Then
                 _umuError = True

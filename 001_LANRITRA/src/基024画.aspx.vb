@@ -24,9 +24,9 @@ Partial Public Class 基024画
         H013.Text = StrConv(H013.Text, vbNarrow)
         ' Every box follows the same pattern. The text is first narrowed with StrConv(vbNarrow)
         ' and written back, so full-width digits, signs and commas typed in Japanese input mode
-        ' are both judged and stored as half-width characters. An empty box fails IsNumeric, so a
+        ' are both judged and stored as half-width characters. An empty box fails Decimal.TryParse, so a
         ' blank amount counts as an error and is reset to "0" rather than being skipped.
-        If IsNumeric(H013.Text) = False Then
+        If Decimal.TryParse(H013.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             ' The Integer 0 is converted to the string "0" on assignment. The rejected entry is
             ' discarded, so when the warning appears the box shows "0" instead of what was typed.
             H013.Text = 0
@@ -40,18 +40,18 @@ Partial Public Class 基024画
                 objErrObj = H013
             End If
         Else
-            ' Text that passed IsNumeric is parsed and rewritten with the current culture's group
+            ' Text that passed Decimal.TryParse is parsed and rewritten with the current culture's group
             ' separators and no decimals. For example, "１２３４５６７" becomes "1234567" after StrConv
             ' and then "1,234,567". "0" stays "0" because the last placeholder is 0. A fraction is
             ' rounded to a whole number, so "1234.6" is shown as "1,235". "-500" stays "-500". The
-            ' output still passes IsNumeric and Decimal.Parse, so running the check again on an
+            ' output still passes Decimal.TryParse and Decimal.Parse, so running the check again on an
             ' already formatted box gives the same text.
             H013.Text = String.Format("{0:#,###,###,##0}", CDec(H013.Text))
         End If
 
         '短期大学等の所得の金額の特別控除額の計算（163）
         H014.Text = StrConv(H014.Text, vbNarrow)
-        If IsNumeric(H014.Text) = False Then
+        If Decimal.TryParse(H014.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H014.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -63,7 +63,7 @@ Partial Public Class 基024画
 
         '法人税額を課される場合の税額控除額の計算（164）
         H015.Text = StrConv(H015.Text, vbNarrow)
-        If IsNumeric(H015.Text) = False Then
+        If Decimal.TryParse(H015.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H015.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -75,7 +75,7 @@ Partial Public Class 基024画
 
         '差引所得に対する法人税額（165)
         H017.Text = StrConv(H017.Text, vbNarrow)
-        If IsNumeric(H017.Text) = False Then
+        If Decimal.TryParse(H017.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H017.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -87,7 +87,7 @@ Partial Public Class 基024画
 
         '控除税額(166)
         H018.Text = StrConv(H018.Text, vbNarrow)
-        If IsNumeric(H018.Text) = False Then
+        If Decimal.TryParse(H018.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H018.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -99,7 +99,7 @@ Partial Public Class 基024画
 
         '中間申告分の法人税額(167)
         H019.Text = StrConv(H019.Text, vbNarrow)
-        If IsNumeric(H019.Text) = False Then
+        If Decimal.TryParse(H019.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H019.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -114,7 +114,7 @@ Partial Public Class 基024画
         ' The order of these blocks, not the item numbers in the headers, decides which box
         ' receives focus. H011 and H012 are checked after H013 through H019, so a bad H011 is
         ' focused only when those six boxes are all numeric.
-        If IsNumeric(H011.Text) = False Then
+        If Decimal.TryParse(H011.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H011.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -126,7 +126,7 @@ Partial Public Class 基024画
 
         '課税留保金額(170)
         H012.Text = StrConv(H012.Text, vbNarrow)
-        If IsNumeric(H012.Text) = False Then
+        If Decimal.TryParse(H012.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H012.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -141,7 +141,7 @@ Partial Public Class 基024画
         ' H013A, H014A and H015A share the single header above. Each is still checked and
         ' formatted on its own, in this order, and the first bad one among them is the one
         ' focused.
-        If IsNumeric(H013A.Text) = False Then
+        If Decimal.TryParse(H013A.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H013A.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -151,7 +151,7 @@ Partial Public Class 基024画
             H013A.Text = String.Format("{0:#,###,###,##0}", CDec(H013A.Text))
         End If
         H014A.Text = StrConv(H014A.Text, vbNarrow)
-        If IsNumeric(H014A.Text) = False Then
+        If Decimal.TryParse(H014A.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H014A.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -161,7 +161,7 @@ Partial Public Class 基024画
             H014A.Text = String.Format("{0:#,###,###,##0}", CDec(H014A.Text))
         End If
         H015A.Text = StrConv(H015A.Text, vbNarrow)
-        If IsNumeric(H015A.Text) = False Then
+        If Decimal.TryParse(H015A.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H015A.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -173,7 +173,7 @@ Partial Public Class 基024画
 
         '使途秘匿金の支出額(179)
         H037.Text = StrConv(H037.Text, vbNarrow)
-        If IsNumeric(H037.Text) = False Then
+        If Decimal.TryParse(H037.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H037.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -184,7 +184,7 @@ Partial Public Class 基024画
         End If
         '同上に対する税額((定率税率)
         H038.Text = StrConv(H038.Text, vbNarrow)
-        If IsNumeric(H038.Text) = False Then
+        If Decimal.TryParse(H038.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H038.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -195,7 +195,7 @@ Partial Public Class 基024画
         End If
         '同上に対する税額((加算税率).1-1
         H039.Text = StrConv(H039.Text, vbNarrow)
-        If IsNumeric(H039.Text) = False Then
+        If Decimal.TryParse(H039.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H039.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -206,7 +206,7 @@ Partial Public Class 基024画
         End If
         '彩票（180）(181)(182)
         H013B.Text = StrConv(H013B.Text, vbNarrow)
-        If IsNumeric(H013B.Text) = False Then
+        If Decimal.TryParse(H013B.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H013B.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -216,7 +216,7 @@ Partial Public Class 基024画
             H013B.Text = String.Format("{0:#,###,###,##0}", CDec(H013B.Text))
         End If
         H014B.Text = StrConv(H014B.Text, vbNarrow)
-        If IsNumeric(H014B.Text) = False Then
+        If Decimal.TryParse(H014B.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H014B.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -226,7 +226,7 @@ Partial Public Class 基024画
             H014B.Text = String.Format("{0:#,###,###,##0}", CDec(H014B.Text))
         End If
         H015B.Text = StrConv(H015B.Text, vbNarrow)
-        If IsNumeric(H015B.Text) = False Then
+        If Decimal.TryParse(H015B.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H015B.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -239,7 +239,7 @@ Partial Public Class 基024画
 
         '課税所得金額又は留保所得金額(183)
         H023.Text = StrConv(H023.Text, vbNarrow)
-        If IsNumeric(H023.Text) = False Then
+        If Decimal.TryParse(H023.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H023.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -251,7 +251,7 @@ Partial Public Class 基024画
 
         '納付税額又は還付所得金額(184)
         H024.Text = StrConv(H024.Text, vbNarrow)
-        If IsNumeric(H024.Text) = False Then
+        If Decimal.TryParse(H024.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H024.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -263,7 +263,7 @@ Partial Public Class 基024画
 
         '(外国子会社合算税額を含む)(185)
         H025.Text = StrConv(H025.Text, vbNarrow)
-        If IsNumeric(H025.Text) = False Then
+        If Decimal.TryParse(H025.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H025.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -275,7 +275,7 @@ Partial Public Class 基024画
 
         '欠損金又は災害損失金等を控除する前の所得金額或は清算所得金額(186)
         H027.Text = StrConv(H027.Text, vbNarrow)
-        If IsNumeric(H027.Text) = False Then
+        If Decimal.TryParse(H027.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H027.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -287,7 +287,7 @@ Partial Public Class 基024画
 
         '欠損金又は災害損失金等の当期控除額(187)
         H028.Text = StrConv(H028.Text, vbNarrow)
-        If IsNumeric(H028.Text) = False Then
+        If Decimal.TryParse(H028.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H028.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -299,7 +299,7 @@ Partial Public Class 基024画
 
         '所得金額又は欠損金額(188)
         H029.Text = StrConv(H029.Text, vbNarrow)
-        If IsNumeric(H029.Text) = False Then
+        If Decimal.TryParse(H029.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H029.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -311,7 +311,7 @@ Partial Public Class 基024画
 
         '仮装経理に基づく過大申告の場合の更正に伴う控除税額(189)
         H041.Text = StrConv(H041.Text, vbNarrow)
-        If IsNumeric(H041.Text) = False Then
+        If Decimal.TryParse(H041.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H041.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -326,7 +326,7 @@ Partial Public Class 基024画
 
         '分配時調整外国税相当額又は収益事業に属する前5年内事業年度の… (189-1)(189-2)(189-3)
         H023A.Text = StrConv(H023A.Text, vbNarrow)
-        If IsNumeric(H023A.Text) = False Then
+        If Decimal.TryParse(H023A.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H023A.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -338,7 +338,7 @@ Partial Public Class 基024画
             H023A.Text = String.Format("{0:#,###,###,##0}", CDec(H023A.Text))
         End If
         H024A.Text = StrConv(H024A.Text, vbNarrow)
-        If IsNumeric(H024A.Text) = False Then
+        If Decimal.TryParse(H024A.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H024A.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -348,7 +348,7 @@ Partial Public Class 基024画
             H024A.Text = String.Format("{0:#,###,###,##0}", CDec(H024A.Text))
         End If
         H025A.Text = StrConv(H025A.Text, vbNarrow)
-        If IsNumeric(H025A.Text) = False Then
+        If Decimal.TryParse(H025A.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H025A.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -360,7 +360,7 @@ Partial Public Class 基024画
 
         '欠損金額(190)
         H047.Text = StrConv(H047.Text, vbNarrow)
-        If IsNumeric(H047.Text) = False Then
+        If Decimal.TryParse(H047.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H047.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -372,7 +372,7 @@ Partial Public Class 基024画
 
         '当期控除不足額(191)
         H048.Text = StrConv(H048.Text, vbNarrow)
-        If IsNumeric(H048.Text) = False Then
+        If Decimal.TryParse(H048.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H048.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -384,7 +384,7 @@ Partial Public Class 基024画
 
         '災害損失(192)
         H049.Text = StrConv(H049.Text, vbNarrow)
-        If IsNumeric(H049.Text) = False Then
+        If Decimal.TryParse(H049.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H049.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -396,7 +396,7 @@ Partial Public Class 基024画
 
         '欠損金額(193)
         H023B.Text = StrConv(H023B.Text, vbNarrow)
-        If IsNumeric(H023B.Text) = False Then
+        If Decimal.TryParse(H023B.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H023B.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -408,7 +408,7 @@ Partial Public Class 基024画
 
         '当期控除不足額(194)
         H024B.Text = StrConv(H024B.Text, vbNarrow)
-        If IsNumeric(H024B.Text) = False Then
+        If Decimal.TryParse(H024B.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H024B.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -420,7 +420,7 @@ Partial Public Class 基024画
 
         '災害損失(195)
         H025B.Text = StrConv(H025B.Text, vbNarrow)
-        If IsNumeric(H025B.Text) = False Then
+        If Decimal.TryParse(H025B.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H025B.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -433,7 +433,7 @@ Partial Public Class 基024画
 
         '控除所得税額(196)
         H056.Text = StrConv(H056.Text, vbNarrow)
-        If IsNumeric(H056.Text) = False Then
+        If Decimal.TryParse(H056.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H056.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -448,7 +448,7 @@ Partial Public Class 基024画
 
         '所得税額等の計算明細（別表六（一））の額(196-1)(196-2)(196-3)
         H056A.Text = StrConv(H056A.Text, vbNarrow)
-        If IsNumeric(H056A.Text) = False Then
+        If Decimal.TryParse(H056A.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H056A.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -458,7 +458,7 @@ Partial Public Class 基024画
             H056A.Text = String.Format("{0:###,###,###,##0}", CDec(H056A.Text))
         End If
         H057.Text = StrConv(H057.Text, vbNarrow)
-        If IsNumeric(H057.Text) = False Then
+        If Decimal.TryParse(H057.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H057.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -468,7 +468,7 @@ Partial Public Class 基024画
             H057.Text = String.Format("{0:###,###,###,##0}", CDec(H057.Text))
         End If
         H058.Text = StrConv(H058.Text, vbNarrow)
-        If IsNumeric(H058.Text) = False Then
+        If Decimal.TryParse(H058.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H058.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -478,7 +478,7 @@ Partial Public Class 基024画
             H058.Text = String.Format("{0:###,###,###,##0}", CDec(H058.Text))
         End If
         H059.Text = StrConv(H059.Text, vbNarrow)
-        If IsNumeric(H059.Text) = False Then
+        If Decimal.TryParse(H059.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H059.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -488,7 +488,7 @@ Partial Public Class 基024画
             H059.Text = String.Format("{0:###,###,###,##0}", CDec(H059.Text))
         End If
         H060.Text = StrConv(H060.Text, vbNarrow)
-        If IsNumeric(H060.Text) = False Then
+        If Decimal.TryParse(H060.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H060.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -500,7 +500,7 @@ Partial Public Class 基024画
 
         '所得税額の控除額(197)
         H071.Text = StrConv(H071.Text, vbNarrow)
-        If IsNumeric(H071.Text) = False Then
+        If Decimal.TryParse(H071.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H071.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -512,7 +512,7 @@ Partial Public Class 基024画
 
         '所得税額等の計算明細（別表六（一）付表）の額(198)(199)(200)
         H078.Text = StrConv(H078.Text, vbNarrow)
-        If IsNumeric(H078.Text) = False Then
+        If Decimal.TryParse(H078.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H078.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -522,7 +522,7 @@ Partial Public Class 基024画
             H078.Text = String.Format("{0:###,###,###,##0}", CDec(H078.Text))
         End If
         H079.Text = StrConv(H079.Text, vbNarrow)
-        If IsNumeric(H079.Text) = False Then
+        If Decimal.TryParse(H079.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H079.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -532,7 +532,7 @@ Partial Public Class 基024画
             H079.Text = String.Format("{0:###,###,###,##0}", CDec(H079.Text))
         End If
         H080.Text = StrConv(H080.Text, vbNarrow)
-        If IsNumeric(H080.Text) = False Then
+        If Decimal.TryParse(H080.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H080.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -546,7 +546,7 @@ Partial Public Class 基024画
 
         '外国税額の控除額(201)(202)(203)
         H071A.Text = StrConv(H071A.Text, vbNarrow)
-        If IsNumeric(H071A.Text) = False Then
+        If Decimal.TryParse(H071A.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H071A.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -556,7 +556,7 @@ Partial Public Class 基024画
             H071A.Text = String.Format("{0:###,###,###,##0}", CDec(H071A.Text))
         End If
         H078A.Text = StrConv(H078A.Text, vbNarrow)
-        If IsNumeric(H078A.Text) = False Then
+        If Decimal.TryParse(H078A.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H078A.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -566,7 +566,7 @@ Partial Public Class 基024画
             H078A.Text = String.Format("{0:###,###,###,##0}", CDec(H078A.Text))
         End If
         H079A.Text = StrConv(H079A.Text, vbNarrow)
-        If IsNumeric(H079A.Text) = False Then
+        If Decimal.TryParse(H079A.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H079A.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -576,7 +576,7 @@ Partial Public Class 基024画
             H079A.Text = String.Format("{0:###,###,###,##0}", CDec(H079A.Text))
         End If
         H080A.Text = StrConv(H080A.Text, vbNarrow)
-        If IsNumeric(H080A.Text) = False Then
+        If Decimal.TryParse(H080A.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H080A.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -590,7 +590,7 @@ Partial Public Class 基024画
 
         '公益信託寄附金等特別控除額(204)
         H081.Text = StrConv(H081.Text, vbNarrow)
-        If IsNumeric(H081.Text) = False Then
+        If Decimal.TryParse(H081.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H081.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -602,7 +602,7 @@ Partial Public Class 基024画
 
         '所得税額等の計算明細（別表六（四））の額(205)(206)(207)
         H088.Text = StrConv(H088.Text, vbNarrow)
-        If IsNumeric(H088.Text) = False Then
+        If Decimal.TryParse(H088.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H088.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -612,7 +612,7 @@ Partial Public Class 基024画
             H088.Text = String.Format("{0:###,###,###,##0}", CDec(H088.Text))
         End If
         H089.Text = StrConv(H089.Text, vbNarrow)
-        If IsNumeric(H089.Text) = False Then
+        If Decimal.TryParse(H089.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H089.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -622,7 +622,7 @@ Partial Public Class 基024画
             H089.Text = String.Format("{0:###,###,###,##0}", CDec(H089.Text))
         End If
         H090.Text = StrConv(H090.Text, vbNarrow)
-        If IsNumeric(H090.Text) = False Then
+        If Decimal.TryParse(H090.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H090.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -634,7 +634,7 @@ Partial Public Class 基024画
 
         '当期控除未済額(208)(209)(210)
         H081A.Text = StrConv(H081A.Text, vbNarrow)
-        If IsNumeric(H081A.Text) = False Then
+        If Decimal.TryParse(H081A.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H081A.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -644,7 +644,7 @@ Partial Public Class 基024画
             H081A.Text = String.Format("{0:###,###,###,##0}", CDec(H081A.Text))
         End If
         H088A.Text = StrConv(H088A.Text, vbNarrow)
-        If IsNumeric(H088A.Text) = False Then
+        If Decimal.TryParse(H088A.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H088A.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -654,7 +654,7 @@ Partial Public Class 基024画
             H088A.Text = String.Format("{0:###,###,###,##0}", CDec(H088A.Text))
         End If
         H089A.Text = StrConv(H089A.Text, vbNarrow)
-        If IsNumeric(H089A.Text) = False Then
+        If Decimal.TryParse(H089A.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H089A.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -664,7 +664,7 @@ Partial Public Class 基024画
             H089A.Text = String.Format("{0:###,###,###,##0}", CDec(H089A.Text))
         End If
         H090A.Text = StrConv(H090A.Text, vbNarrow)
-        If IsNumeric(H090A.Text) = False Then
+        If Decimal.TryParse(H090A.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H090A.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -677,7 +677,7 @@ Partial Public Class 基024画
 
         '当期控除未済今年度分(204)(211)(212)(213)
         H081B.Text = StrConv(H081B.Text, vbNarrow)
-        If IsNumeric(H081B.Text) = False Then
+        If Decimal.TryParse(H081B.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H081B.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -687,7 +687,7 @@ Partial Public Class 基024画
             H081B.Text = String.Format("{0:###,###,###,##0}", CDec(H081B.Text))
         End If
         H088B.Text = StrConv(H088B.Text, vbNarrow)
-        If IsNumeric(H088B.Text) = False Then
+        If Decimal.TryParse(H088B.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H088B.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -697,7 +697,7 @@ Partial Public Class 基024画
             H088B.Text = String.Format("{0:###,###,###,##0}", CDec(H088B.Text))
         End If
         H089B.Text = StrConv(H089B.Text, vbNarrow)
-        If IsNumeric(H089B.Text) = False Then
+        If Decimal.TryParse(H089B.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H089B.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -708,7 +708,7 @@ Partial Public Class 基024画
             H089B.Text = String.Format("{0:###,###,###,##0}", CDec(H089B.Text))
         End If
         H090B.Text = StrConv(H090B.Text, vbNarrow)
-        If IsNumeric(H090B.Text) = False Then
+        If Decimal.TryParse(H090B.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H090B.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -722,7 +722,7 @@ Partial Public Class 基024画
 
         '（旧）認定特定非営利活動法人等寄附金特別控除額(214)
         H095.Text = StrConv(H095.Text, vbNarrow)
-        If IsNumeric(H095.Text) = False Then
+        If Decimal.TryParse(H095.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H095.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -734,7 +734,7 @@ Partial Public Class 基024画
 
         '（旧）試験研究費とがある場合の法人税額の特別控除額(215)
         H092.Text = StrConv(H092.Text, vbNarrow)
-        If IsNumeric(H092.Text) = False Then
+        If Decimal.TryParse(H092.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H092.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -746,7 +746,7 @@ Partial Public Class 基024画
 
         '（旧）特定用途減価償却資産を取得等した場合の特別償却又は法定…(216)
         H098.Text = StrConv(H098.Text, vbNarrow)
-        If IsNumeric(H098.Text) = False Then
+        If Decimal.TryParse(H098.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H098.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -758,7 +758,7 @@ Partial Public Class 基024画
 
         '税額控除額計(217)(218)(219)
         H091.Text = StrConv(H091.Text, vbNarrow)
-        If IsNumeric(H091.Text) = False Then
+        If Decimal.TryParse(H091.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H091.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -768,7 +768,7 @@ Partial Public Class 基024画
             H091.Text = String.Format("{0:###,###,###,##0}", CDec(H091.Text))
         End If
         H091A.Text = StrConv(H091A.Text, vbNarrow)
-        If IsNumeric(H091A.Text) = False Then
+        If Decimal.TryParse(H091A.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H091A.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -778,7 +778,7 @@ Partial Public Class 基024画
             H091A.Text = String.Format("{0:###,###,###,##0}", CDec(H091A.Text))
         End If
         H092A.Text = StrConv(H092A.Text, vbNarrow)
-        If IsNumeric(H092A.Text) = False Then
+        If Decimal.TryParse(H092A.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H092A.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -790,7 +790,7 @@ Partial Public Class 基024画
 
         '当期控除額(220)(221)(222)
         H094.Text = StrConv(H094.Text, vbNarrow)
-        If IsNumeric(H094.Text) = False Then
+        If Decimal.TryParse(H094.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H094.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -800,7 +800,7 @@ Partial Public Class 基024画
             H094.Text = String.Format("{0:###,###,###,##0}", CDec(H094.Text))
         End If
         H094A.Text = StrConv(H094A.Text, vbNarrow)
-        If IsNumeric(H094A.Text) = False Then
+        If Decimal.TryParse(H094A.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H094A.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -810,7 +810,7 @@ Partial Public Class 基024画
             H094A.Text = String.Format("{0:###,###,###,##0}", CDec(H094A.Text))
         End If
         H097.Text = StrConv(H097.Text, vbNarrow)
-        If IsNumeric(H097.Text) = False Then
+        If Decimal.TryParse(H097.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H097.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -822,7 +822,7 @@ Partial Public Class 基024画
 
         '前期以前の控除不足額(223)(224)(225)
         H097A.Text = StrConv(H097A.Text, vbNarrow)
-        If IsNumeric(H097A.Text) = False Then
+        If Decimal.TryParse(H097A.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H097A.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -832,7 +832,7 @@ Partial Public Class 基024画
             H097A.Text = String.Format("{0:###,###,###,##0}", CDec(H097A.Text))
         End If
         H095A.Text = StrConv(H095A.Text, vbNarrow)
-        If IsNumeric(H095A.Text) = False Then
+        If Decimal.TryParse(H095A.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H095A.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -842,7 +842,7 @@ Partial Public Class 基024画
             H095A.Text = String.Format("{0:###,###,###,##0}", CDec(H095A.Text))
         End If
         H098A.Text = StrConv(H098A.Text, vbNarrow)
-        If IsNumeric(H098A.Text) = False Then
+        If Decimal.TryParse(H098A.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H098A.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -854,7 +854,7 @@ Partial Public Class 基024画
 
         '当期控除不足額(当期分)(226)(227)(228)
         H092B.Text = StrConv(H092B.Text, vbNarrow)
-        If IsNumeric(H092B.Text) = False Then
+        If Decimal.TryParse(H092B.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H092B.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -864,7 +864,7 @@ Partial Public Class 基024画
             H092B.Text = String.Format("{0:###,###,###,##0}", CDec(H092B.Text))
         End If
         H095B.Text = StrConv(H095B.Text, vbNarrow)
-        If IsNumeric(H095B.Text) = False Then
+        If Decimal.TryParse(H095B.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H095B.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -874,7 +874,7 @@ Partial Public Class 基024画
             H095B.Text = String.Format("{0:###,###,###,##0}", CDec(H095B.Text))
         End If
         H098B.Text = StrConv(H098B.Text, vbNarrow)
-        If IsNumeric(H098B.Text) = False Then
+        If Decimal.TryParse(H098B.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H098B.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -886,7 +886,7 @@ Partial Public Class 基024画
 
         '控除留保税額(229)
         H112.Text = StrConv(H112.Text, vbNarrow)
-        If IsNumeric(H112.Text) = False Then
+        If Decimal.TryParse(H112.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H112.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -898,7 +898,7 @@ Partial Public Class 基024画
 
         '仮装経理に基づく過大申告の場合の更正に伴って増加する意外の控除税額(230)
         H115.Text = StrConv(H115.Text, vbNarrow)
-        If IsNumeric(H115.Text) = False Then
+        If Decimal.TryParse(H115.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H115.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -910,7 +910,7 @@ Partial Public Class 基024画
 
         '仮装経理に基づく過大申告の場合の更正に伴って増加する意外の控除税額(231)
         H118.Text = StrConv(H118.Text, vbNarrow)
-        If IsNumeric(H118.Text) = False Then
+        If Decimal.TryParse(H118.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H118.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -922,7 +922,7 @@ Partial Public Class 基024画
 
         '   外国税額の元，利子，配当等又は貸付金利子に係る控除対象所得税(232)(233)(234)
         H111.Text = StrConv(H111.Text, vbNarrow)
-        If IsNumeric(H111.Text) = False Then
+        If Decimal.TryParse(H111.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H111.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -932,7 +932,7 @@ Partial Public Class 基024画
             H111.Text = String.Format("{0:###,###,###,##0}", CDec(H111.Text))
         End If
         H111A.Text = StrConv(H111A.Text, vbNarrow)
-        If IsNumeric(H111A.Text) = False Then
+        If Decimal.TryParse(H111A.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H111A.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -942,7 +942,7 @@ Partial Public Class 基024画
             H111A.Text = String.Format("{0:###,###,###,##0}", CDec(H111A.Text))
         End If
         H114.Text = StrConv(H114.Text, vbNarrow)
-        If IsNumeric(H114.Text) = False Then
+        If Decimal.TryParse(H114.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H114.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -954,7 +954,7 @@ Partial Public Class 基024画
 
         '   外国法人税の規定による控除対象外国法人税額(235)(236)(237)
         H114A.Text = StrConv(H114A.Text, vbNarrow)
-        If IsNumeric(H114A.Text) = False Then
+        If Decimal.TryParse(H114A.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H114A.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -964,7 +964,7 @@ Partial Public Class 基024画
             H114A.Text = String.Format("{0:###,###,###,##0}", CDec(H114A.Text))
         End If
         H117.Text = StrConv(H117.Text, vbNarrow)
-        If IsNumeric(H117.Text) = False Then
+        If Decimal.TryParse(H117.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H117.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -974,7 +974,7 @@ Partial Public Class 基024画
             H117.Text = String.Format("{0:###,###,###,##0}", CDec(H117.Text))
         End If
         H117A.Text = StrConv(H117A.Text, vbNarrow)
-        If IsNumeric(H117A.Text) = False Then
+        If Decimal.TryParse(H117A.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H117A.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -986,7 +986,7 @@ Partial Public Class 基024画
 
         '   外国税額の元，確定申告書，修正申告書又は更正請求書の提出により納付すべきこととなった控除対象所得税額(238)(239)(240)(241)
         H112A.Text = StrConv(H112A.Text, vbNarrow)
-        If IsNumeric(H112A.Text) = False Then
+        If Decimal.TryParse(H112A.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H112A.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -996,7 +996,7 @@ Partial Public Class 基024画
             H112A.Text = String.Format("{0:###,###,###,##0}", CDec(H112A.Text))
         End If
         H115A.Text = StrConv(H115A.Text, vbNarrow)
-        If IsNumeric(H115A.Text) = False Then
+        If Decimal.TryParse(H115A.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H115A.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -1006,7 +1006,7 @@ Partial Public Class 基024画
             H115A.Text = String.Format("{0:###,###,###,##0}", CDec(H115A.Text))
         End If
         H118A.Text = StrConv(H118A.Text, vbNarrow)
-        If IsNumeric(H118A.Text) = False Then
+        If Decimal.TryParse(H118A.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H118A.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -1019,7 +1019,7 @@ Partial Public Class 基024画
 
         '  翌期繰越控除対象外国法人税の額の計算に関する明細書の額(242)(243)(244)
         H112B.Text = StrConv(H112B.Text, vbNarrow)
-        If IsNumeric(H112B.Text) = False Then
+        If Decimal.TryParse(H112B.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H112B.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -1029,7 +1029,7 @@ Partial Public Class 基024画
             H112B.Text = String.Format("{0:###,###,###,##0}", CDec(H112B.Text))
         End If
         H115B.Text = StrConv(H115B.Text, vbNarrow)
-        If IsNumeric(H115B.Text) = False Then
+        If Decimal.TryParse(H115B.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H115B.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -1040,7 +1040,7 @@ Partial Public Class 基024画
             H115B.Text = String.Format("{0:###,###,###,##0}", CDec(H115B.Text))
         End If
         H118B.Text = StrConv(H118B.Text, vbNarrow)
-        If IsNumeric(H118B.Text) = False Then
+        If Decimal.TryParse(H118B.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
             H118B.Text = 0
             If sErrFlg = False Then
                 sErrFlg = True
@@ -1069,7 +1069,7 @@ Partial Public Class 基024画
             ' than the entered text.
             Gamen_Check = False
         Else
-            ' True only when every box passed IsNumeric. All of them now hold whole-number text,
+            ' True only when every box passed Decimal.TryParse. All of them now hold whole-number text,
             ' with group separators everywhere except H041.
             Gamen_Check = True
         End If

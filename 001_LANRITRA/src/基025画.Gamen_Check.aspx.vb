@@ -21,7 +21,7 @@ Partial Public Class 基025画
         ' 1234567 becomes 1,234,567, and 0 stays 0 because of the trailing 0 in the format. A
         ' rejected field therefore holds 0 when shown again, and resubmitting without editing it
         ' passes the check with a zero amount.
-        If Not IsNumeric(H016.Text) Then
+        If Not Decimal.TryParse(H016.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H016.Text = 0
             ' Only the first failing field is recorded, because bln is already True for later
             ' ones. Focus goes to the earliest bad field in this order, so keep the checks in the
@@ -34,7 +34,7 @@ Partial Public Class 基025画
         '項目チェック
         '（１）保健医療経費総額
         H026.Text = StrConv(H026.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H026.Text) Then
+        If Not Decimal.TryParse(H026.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H026.Text = 0
             If bln = False Then bln = True : txt = H026
         Else
@@ -43,7 +43,7 @@ Partial Public Class 基025画
         '項目チェック
         '（２）反映額(総額)
         H176.Text = StrConv(H176.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H176.Text) Then
+        If Not Decimal.TryParse(H176.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H176.Text = 0
             If bln = False Then bln = True : txt = H176
         Else
@@ -52,7 +52,7 @@ Partial Public Class 基025画
         '項目チェック
         '（１）サーバー等利用料
         H116.Text = StrConv(H116.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H116.Text) Then
+        If Not Decimal.TryParse(H116.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H116.Text = 0
             If bln = False Then bln = True : txt = H116
         Else
@@ -61,7 +61,7 @@ Partial Public Class 基025画
         '項目チェック
         '（２）委託料
         H126.Text = StrConv(H126.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H126.Text) Then
+        If Not Decimal.TryParse(H126.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H126.Text = 0
             If bln = False Then bln = True : txt = H126
         Else
@@ -70,7 +70,7 @@ Partial Public Class 基025画
         '項目チェック
         '（３）賃借料
         H186.Text = StrConv(H186.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H186.Text) Then
+        If Not Decimal.TryParse(H186.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H186.Text = 0
             If bln = False Then bln = True : txt = H186
         Else
@@ -79,7 +79,7 @@ Partial Public Class 基025画
         '項目チェック
         '（３）計
         H086.Text = StrConv(H086.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H086.Text) Then
+        If Not Decimal.TryParse(H086.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H086.Text = 0
             If bln = False Then bln = True : txt = H086
         Else
@@ -88,7 +88,7 @@ Partial Public Class 基025画
         '項目チェック
         '（１）サーバー等利用料
         H096.Text = StrConv(H096.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H096.Text) Then
+        If Not Decimal.TryParse(H096.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H096.Text = 0
             If bln = False Then bln = True : txt = H096
         Else
@@ -97,7 +97,7 @@ Partial Public Class 基025画
         '項目チェック
         '（２）委託料
         H196.Text = StrConv(H196.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H196.Text) Then
+        If Not Decimal.TryParse(H196.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H196.Text = 0
             If bln = False Then bln = True : txt = H196
         Else
@@ -106,7 +106,7 @@ Partial Public Class 基025画
         '項目チェック
         '（３）賃借料
         H136.Text = StrConv(H136.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H136.Text) Then
+        If Not Decimal.TryParse(H136.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H136.Text = 0
             If bln = False Then bln = True : txt = H136
         Else
@@ -115,7 +115,7 @@ Partial Public Class 基025画
         '項目チェック
         '（３）計
         H146.Text = StrConv(H146.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H146.Text) Then
+        If Not Decimal.TryParse(H146.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H146.Text = 0
             If bln = False Then bln = True : txt = H146
         Else
@@ -124,7 +124,7 @@ Partial Public Class 基025画
         '項目チェック
         '（１）サーバー等利用料
         H206.Text = StrConv(H206.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H206.Text) Then
+        If Not Decimal.TryParse(H206.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H206.Text = 0
             If bln = False Then bln = True : txt = H206
         Else
@@ -134,7 +134,7 @@ Partial Public Class 基025画
         '項目チェック
         '（ｂ）保険者努力支援制度による特別給付
         H046.Text = StrConv(H046.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H046.Text) Then
+        If Not Decimal.TryParse(H046.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H046.Text = 0
             If bln = False Then bln = True : txt = H046
         Else
@@ -142,77 +142,77 @@ Partial Public Class 基025画
         End If
         ' The blocks from here to H286 have no heading comment but follow the same rule.
         H056.Text = StrConv(H056.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H056.Text) Then
+        If Not Decimal.TryParse(H056.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H056.Text = 0
             If bln = False Then bln = True : txt = H056
         Else
             H056.Text = String.Format("{0:###,###,###,##0}", CDec(H056.Text))
         End If
         H216.Text = StrConv(H216.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H216.Text) Then
+        If Not Decimal.TryParse(H216.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H216.Text = 0
             If bln = False Then bln = True : txt = H216
         Else
             H216.Text = String.Format("{0:###,###,###,##0}", CDec(H216.Text))
         End If
         H156.Text = StrConv(H156.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H156.Text) Then
+        If Not Decimal.TryParse(H156.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H156.Text = 0
             If bln = False Then bln = True : txt = H156
         Else
             H156.Text = String.Format("{0:###,###,###,##0}", CDec(H156.Text))
         End If
         H166.Text = StrConv(H166.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H166.Text) Then
+        If Not Decimal.TryParse(H166.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H166.Text = 0
             If bln = False Then bln = True : txt = H166
         Else
             H166.Text = String.Format("{0:###,###,###,##0}", CDec(H166.Text))
         End If
         H226.Text = StrConv(H226.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H226.Text) Then
+        If Not Decimal.TryParse(H226.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H226.Text = 0
             If bln = False Then bln = True : txt = H226
         Else
             H226.Text = String.Format("{0:###,###,###,##0}", CDec(H226.Text))
         End If
         H236.Text = StrConv(H236.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H236.Text) Then
+        If Not Decimal.TryParse(H236.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H236.Text = 0
             If bln = False Then bln = True : txt = H236
         Else
             H236.Text = String.Format("{0:###,###,###,##0}", CDec(H236.Text))
         End If
         H246.Text = StrConv(H246.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H246.Text) Then
+        If Not Decimal.TryParse(H246.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H246.Text = 0
             If bln = False Then bln = True : txt = H246
         Else
             H246.Text = String.Format("{0:###,###,###,##0}", CDec(H246.Text))
         End If
         H256.Text = StrConv(H256.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H256.Text) Then
+        If Not Decimal.TryParse(H256.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H256.Text = 0
             If bln = False Then bln = True : txt = H256
         Else
             H256.Text = String.Format("{0:###,###,###,##0}", CDec(H256.Text))
         End If
         H266.Text = StrConv(H266.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H266.Text) Then
+        If Not Decimal.TryParse(H266.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H266.Text = 0
             If bln = False Then bln = True : txt = H266
         Else
             H266.Text = String.Format("{0:###,###,###,##0}", CDec(H266.Text))
         End If
         H276.Text = StrConv(H276.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H276.Text) Then
+        If Not Decimal.TryParse(H276.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H276.Text = 0
             If bln = False Then bln = True : txt = H276
         Else
             H276.Text = String.Format("{0:###,###,###,##0}", CDec(H276.Text))
         End If
         H286.Text = StrConv(H286.Text, VbStrConv.Narrow)
-        If Not IsNumeric(H286.Text) Then
+        If Not Decimal.TryParse(H286.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H286.Text = 0
             If bln = False Then bln = True : txt = H286
         Else

@@ -442,7 +442,7 @@ Public Class 基03画
         '24内訳計画立案等に要する費用
         H036.Text = StrConv(H036.Text, VbStrConv.Narrow)
         ' H036 is the only field checked as a number. A bad value is reset to 0 and gets focus.
-        If Not IsNumeric(H036.Text) Then
+        If Not Decimal.TryParse(H036.Text, Globalization.NumberStyles.Any, Nothing, 0D) Then
             H036.Text = 0
             If Not blnError Then
                 blnError = True

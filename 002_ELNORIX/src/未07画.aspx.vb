@@ -449,7 +449,7 @@ Public Class 未07画
         ' "1234" and is shown again as "1,234".
         M036.Text = StrConv(M036.Text, VbStrConv.Narrow, 0)
 
-        If Not IsNumeric(M036.Text) Then
+        If Not Decimal.TryParse(M036.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) Then
             ' A non-numeric entry is replaced by 0 and blocks the save. Only M036 is tested here;
             ' M013 and M031 are neither cut nor tested.
             M036.Text = 0

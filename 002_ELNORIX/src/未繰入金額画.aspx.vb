@@ -456,7 +456,7 @@ Partial Public Class 未繰入金額画
         ' Narrow conversion turns full-width digits into half-width ones first, so "１２３" is
         ' accepted. Empty or non-numeric input is replaced by 0, and the first such field gets
         ' focus.
-        If Not IsNumeric(M011.Text) Then
+        If Not Decimal.TryParse(M011.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) Then
             M011.Text = 0
             If flg = False Then
                 flg = True
@@ -470,7 +470,7 @@ Partial Public Class 未繰入金額画
         End If
 
         M012.Text = StrConv(M012.Text, VbStrConv.Narrow)
-        If Not IsNumeric(M012.Text) Then
+        If Not Decimal.TryParse(M012.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) Then
             M012.Text = 0
             If flg = False Then
                 flg = True
@@ -482,7 +482,7 @@ Partial Public Class 未繰入金額画
         End If
 
         M013.Text = StrConv(M013.Text, VbStrConv.Narrow)
-        If Not IsNumeric(M013.Text) Then
+        If Not Decimal.TryParse(M013.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) Then
             M013.Text = 0
             If flg = False Then
                 flg = True
@@ -494,7 +494,7 @@ Partial Public Class 未繰入金額画
         End If
 
         M014.Text = StrConv(M014.Text, VbStrConv.Narrow)
-        If Not IsNumeric(M014.Text) Then
+        If Not Decimal.TryParse(M014.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) Then
             M014.Text = 0
             If flg = False Then
                 flg = True
@@ -506,7 +506,7 @@ Partial Public Class 未繰入金額画
         End If
 
         M021.Text = StrConv(M021.Text, VbStrConv.Narrow)
-        If Not IsNumeric(M021.Text) Then
+        If Not Decimal.TryParse(M021.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) Then
             M021.Text = 0
             If flg = False Then
                 flg = True
@@ -518,7 +518,7 @@ Partial Public Class 未繰入金額画
         End If
 
         M022.Text = StrConv(M022.Text, VbStrConv.Narrow)
-        If Not IsNumeric(M022.Text) Then
+        If Not Decimal.TryParse(M022.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) Then
             M022.Text = 0
             If flg = False Then
                 flg = True
@@ -530,7 +530,7 @@ Partial Public Class 未繰入金額画
         End If
 
         M023.Text = StrConv(M023.Text, VbStrConv.Narrow)
-        If Not IsNumeric(M023.Text) Then
+        If Not Decimal.TryParse(M023.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) Then
             M023.Text = 0
             If flg = False Then
                 flg = True
@@ -542,7 +542,7 @@ Partial Public Class 未繰入金額画
         End If
 
         M024.Text = StrConv(M024.Text, VbStrConv.Narrow)
-        If Not IsNumeric(M024.Text) Then
+        If Not Decimal.TryParse(M024.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) Then
             M024.Text = 0
             If flg = False Then
                 flg = True

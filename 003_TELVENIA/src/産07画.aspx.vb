@@ -356,7 +356,7 @@ Partial Class 産07画
         S021.Text = cm.StrCut(S021.Text, S021.MaxLength)
 
         S036.Text = StrConv(S036.Text, vbNarrow) '半角変換
-        If Not IsNumeric(S036.Text) Then
+        If Not Decimal.TryParse(S036.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) Then
             S036.Text = 0
             If ErrFlg = False Then ErrFlg = True : wkTarget = S036
         Else

@@ -402,7 +402,7 @@ Public Class 産繰入金額画
 #Region "チェック関数"
     ''' <summary>
     ''' Validates only the editable amounts S011 to S028. Full-width digits are narrowed first, so
-    ''' they pass IsNumeric. An invalid box is set to 0, the first invalid box gets focus, and False
+    ''' they pass Decimal.TryParse. An invalid box is set to 0, the first invalid box gets focus, and False
     ''' is returned. Valid boxes are reformatted with thousands separators.
     ''' </summary>
     Private Function Gamen_Check() As Boolean
@@ -414,7 +414,7 @@ Public Class 産繰入金額画
         'Text in textbox convert.(zenkaku text to hankaku text)
         S011.Text = StrConv(S011.Text, VbStrConv.Narrow)
         'Text in textbox is number or not.
-        If Not IsNumeric(S011.Text) Then
+        If Not Decimal.TryParse(S011.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) Then
             'Is not number.
             S011.Text = 0
             If hasErr = False Then
@@ -427,7 +427,7 @@ Public Class 産繰入金額画
         'Text in textbox convert.(zenkaku text to hankaku text)
         S012.Text = StrConv(S012.Text, VbStrConv.Narrow)
         'Text in textbox is number or not.
-        If Not IsNumeric(S012.Text) Then
+        If Not Decimal.TryParse(S012.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) Then
             'Is not number.
             S012.Text = 0
             If hasErr = False Then
@@ -440,7 +440,7 @@ Public Class 産繰入金額画
         'Text in textbox convert.(zenkaku text to hankaku text)
         S014.Text = StrConv(S014.Text, VbStrConv.Narrow)
         'Text in textbox is number or not.
-        If Not IsNumeric(S014.Text) Then
+        If Not Decimal.TryParse(S014.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) Then
             'Is not number.
             S014.Text = 0
             If hasErr = False Then
@@ -453,7 +453,7 @@ Public Class 産繰入金額画
         'Text in textbox convert.(zenkaku text to hankaku text)
         S015.Text = StrConv(S015.Text, VbStrConv.Narrow)
         'Text in textbox is number or not.
-        If Not IsNumeric(S015.Text) Then
+        If Not Decimal.TryParse(S015.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) Then
             'Is not number.
             S015.Text = 0
             If hasErr = False Then
@@ -466,7 +466,7 @@ Public Class 産繰入金額画
         'Text in textbox convert.(zenkaku text to hankaku text)
         S017.Text = StrConv(S017.Text, VbStrConv.Narrow)
         'Text in textbox is number or not.
-        If Not IsNumeric(S017.Text) Then
+        If Not Decimal.TryParse(S017.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) Then
             'Is not number.
             S017.Text = 0
             If hasErr = False Then
@@ -479,7 +479,7 @@ Public Class 産繰入金額画
         'Text in textbox convert.(zenkaku text to hankaku text)
         S018.Text = StrConv(S018.Text, VbStrConv.Narrow)
         'Text in textbox is number or not.
-        If Not IsNumeric(S018.Text) Then
+        If Not Decimal.TryParse(S018.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) Then
             'Is not number.
             S018.Text = 0
             If hasErr = False Then
@@ -492,7 +492,7 @@ Public Class 産繰入金額画
         'Text in textbox convert.(zenkaku text to hankaku text)
         S021.Text = StrConv(S021.Text, VbStrConv.Narrow)
         'Text in textbox is number or not.
-        If Not IsNumeric(S021.Text) Then
+        If Not Decimal.TryParse(S021.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) Then
             'Is not number.
             S021.Text = 0
             If hasErr = False Then
@@ -505,7 +505,7 @@ Public Class 産繰入金額画
         'Text in textbox convert.(zenkaku text to hankaku text)
         S022.Text = StrConv(S022.Text, VbStrConv.Narrow)
         'Text in textbox is number or not.
-        If Not IsNumeric(S022.Text) Then
+        If Not Decimal.TryParse(S022.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) Then
             'Is not number.
             S022.Text = 0
             If hasErr = False Then
@@ -518,7 +518,7 @@ Public Class 産繰入金額画
         'Text in textbox convert.(zenkaku text to hankaku text)
         S024.Text = StrConv(S024.Text, VbStrConv.Narrow)
         'Text in textbox is number or not.
-        If Not IsNumeric(S024.Text) Then
+        If Not Decimal.TryParse(S024.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) Then
             'Is not number.
             S024.Text = 0
             If hasErr = False Then
@@ -531,7 +531,7 @@ Public Class 産繰入金額画
         'Text in textbox convert.(zenkaku text to hankaku text)
         S025.Text = StrConv(S025.Text, VbStrConv.Narrow)
         'Text in textbox is number or not.
-        If Not IsNumeric(S025.Text) Then
+        If Not Decimal.TryParse(S025.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) Then
             'Is not number.
             S025.Text = 0
             If hasErr = False Then
@@ -544,7 +544,7 @@ Public Class 産繰入金額画
         'Text in textbox convert.(zenkaku text to hankaku text)
         S027.Text = StrConv(S027.Text, VbStrConv.Narrow)
         'Text in textbox is number or not.
-        If Not IsNumeric(S027.Text) Then
+        If Not Decimal.TryParse(S027.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) Then
             'Is not number.
             S027.Text = 0
             If hasErr = False Then
@@ -557,7 +557,7 @@ Public Class 産繰入金額画
         'Text in textbox convert.(zenkaku text to hankaku text)
         S028.Text = StrConv(S028.Text, VbStrConv.Narrow)
         'Text in textbox is number or not.
-        If Not IsNumeric(S028.Text) Then
+        If Not Decimal.TryParse(S028.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) Then
             'Is not number.
             S028.Text = 0
             If hasErr = False Then

@@ -263,7 +263,7 @@ Partial Public Class 給付率2
 
         '率01    
         率01.Text = StrConv(率01.Text, 8)
-        If IsNumeric(率01.Text) = False Then
+        If Decimal.TryParse(率01.Text, 0D) = False Then
             率01.Text = 0
             If wErrFlg = False Then
                 wErrFlg = True
@@ -275,7 +275,7 @@ Partial Public Class 給付率2
 
         '率02    
         率02.Text = StrConv(率02.Text, 8)
-        If IsNumeric(率02.Text) = False Then
+        If Decimal.TryParse(率02.Text, 0D) = False Then
             率02.Text = 0
             If wErrFlg = False Then
                 wErrFlg = True
@@ -287,7 +287,7 @@ Partial Public Class 給付率2
 
         '率03    
         率03.Text = StrConv(率03.Text, 8)
-        If IsNumeric(率03.Text) = False Then
+        If Decimal.TryParse(率03.Text, 0D) = False Then
             率03.Text = 0
             If wErrFlg = False Then
                 wErrFlg = True
@@ -299,7 +299,7 @@ Partial Public Class 給付率2
 
         '率04    
         率04.Text = StrConv(率04.Text, 8)
-        If IsNumeric(率04.Text) = False Then
+        If Decimal.TryParse(率04.Text, 0D) = False Then
             率04.Text = 0
             If wErrFlg = False Then
                 wErrFlg = True
@@ -311,7 +311,7 @@ Partial Public Class 給付率2
 
         '率05    
         率05.Text = StrConv(率05.Text, 8)
-        If IsNumeric(率05.Text) = False Then
+        If Decimal.TryParse(率05.Text, 0D) = False Then
             率05.Text = 0
             If wErrFlg = False Then
                 wErrFlg = True
@@ -323,7 +323,7 @@ Partial Public Class 給付率2
 
         '率06    
         率06.Text = StrConv(率06.Text, 8)
-        If IsNumeric(率06.Text) = False Then
+        If Decimal.TryParse(率06.Text, 0D) = False Then
             率06.Text = 0
             If wErrFlg = False Then
                 wErrFlg = True
@@ -335,7 +335,7 @@ Partial Public Class 給付率2
 
         '率07    
         率07.Text = StrConv(率07.Text, 8)
-        If IsNumeric(率07.Text) = False Then
+        If Decimal.TryParse(率07.Text, 0D) = False Then
             率07.Text = 0
             If wErrFlg = False Then
                 wErrFlg = True
@@ -347,7 +347,7 @@ Partial Public Class 給付率2
 
         '率08    
         率08.Text = StrConv(率08.Text, 8)
-        If IsNumeric(率08.Text) = False Then
+        If Decimal.TryParse(率08.Text, 0D) = False Then
             率08.Text = 0
             If wErrFlg = False Then
                 wErrFlg = True
@@ -359,7 +359,7 @@ Partial Public Class 給付率2
 
         '率09    
         率09.Text = StrConv(率09.Text, 8)
-        If IsNumeric(率09.Text) = False Then
+        If Decimal.TryParse(率09.Text, 0D) = False Then
             率09.Text = 0
             If wErrFlg = False Then
                 wErrFlg = True
@@ -371,7 +371,7 @@ Partial Public Class 給付率2
 
         '率10    
         率10.Text = StrConv(率10.Text, 8)
-        If IsNumeric(率10.Text) = False Then
+        If Decimal.TryParse(率10.Text, 0D) = False Then
             率10.Text = 0
             If wErrFlg = False Then
                 wErrFlg = True
@@ -383,7 +383,7 @@ Partial Public Class 給付率2
 
         '率11    
         率11.Text = StrConv(率11.Text, 8)
-        If IsNumeric(率11.Text) = False Then
+        If Decimal.TryParse(率11.Text, 0D) = False Then
             率11.Text = 0
             If wErrFlg = False Then
                 wErrFlg = True
@@ -395,7 +395,7 @@ Partial Public Class 給付率2
 
         '率12    
         率12.Text = StrConv(率12.Text, 8)
-        If IsNumeric(率12.Text) = False Then
+        If Decimal.TryParse(率12.Text, 0D) = False Then
             率12.Text = 0
             If wErrFlg = False Then
                 wErrFlg = True
@@ -407,7 +407,7 @@ Partial Public Class 給付率2
 
         '率13    
         率13.Text = StrConv(率13.Text, 8)
-        If IsNumeric(率13.Text) = False Then
+        If Decimal.TryParse(率13.Text, 0D) = False Then
             率13.Text = 0
             If wErrFlg = False Then
                 wErrFlg = True
@@ -419,7 +419,7 @@ Partial Public Class 給付率2
 
         '率14    
         率14.Text = StrConv(率14.Text, 8)
-        If IsNumeric(率14.Text) = False Then
+        If Decimal.TryParse(率14.Text, 0D) = False Then
             率14.Text = 0
             If wErrFlg = False Then
                 wErrFlg = True
@@ -431,7 +431,7 @@ Partial Public Class 給付率2
 
         '率15    
         率15.Text = StrConv(率15.Text, 8)
-        If IsNumeric(率15.Text) = False Then
+        If Decimal.TryParse(率15.Text, 0D) = False Then
             率15.Text = 0
             If wErrFlg = False Then
                 wErrFlg = True
@@ -443,7 +443,7 @@ Partial Public Class 給付率2
 
         '率16    
         率16.Text = StrConv(率16.Text, 8)
-        If IsNumeric(率16.Text) = False Then
+        If Decimal.TryParse(率16.Text, 0D) = False Then
             率16.Text = 0
             If wErrFlg = False Then
                 wErrFlg = True
@@ -455,7 +455,7 @@ Partial Public Class 給付率2
 
         '率17    
         率17.Text = StrConv(率17.Text, 8)
-        If IsNumeric(率17.Text) = False Then
+        If Decimal.TryParse(率17.Text, 0D) = False Then
             率17.Text = 0
             If wErrFlg = False Then
                 wErrFlg = True
@@ -467,7 +467,7 @@ Partial Public Class 給付率2
 
         '率18    
         率18.Text = StrConv(率18.Text, 8)
-        If IsNumeric(率18.Text) = False Then
+        If Decimal.TryParse(率18.Text, 0D) = False Then
             率18.Text = 0
             If wErrFlg = False Then
                 wErrFlg = True
@@ -479,7 +479,7 @@ Partial Public Class 給付率2
 
         '率19    
         率19.Text = StrConv(率19.Text, 8)
-        If IsNumeric(率19.Text) = False Then
+        If Decimal.TryParse(率19.Text, 0D) = False Then
             率19.Text = 0
             If wErrFlg = False Then
                 wErrFlg = True
@@ -491,7 +491,7 @@ Partial Public Class 給付率2
 
         '率20    
         率20.Text = StrConv(率20.Text, 8)
-        If IsNumeric(率20.Text) = False Then
+        If Decimal.TryParse(率20.Text, 0D) = False Then
             率20.Text = 0
             If wErrFlg = False Then
                 wErrFlg = True
@@ -503,7 +503,7 @@ Partial Public Class 給付率2
 
         '率21    
         率21.Text = StrConv(率21.Text, 8)
-        If IsNumeric(率21.Text) = False Then
+        If Decimal.TryParse(率21.Text, 0D) = False Then
             率21.Text = 0
             If wErrFlg = False Then
                 wErrFlg = True

@@ -317,7 +317,7 @@ Public Class 賦課限度画
             obj = CType(Page.FindControl(String.Format("DIV{0:00}", i)), TextBox)
             obj.Text = StrConv(obj.Text, VbStrConv.Narrow)
             If String.IsNullOrEmpty(obj.Text) = False Then
-                If IsNumeric(obj.Text) = False Then
+                If Decimal.TryParse(obj.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
                     obj.Text = CStr(0)
                     If blnError = False Then
                         blnError = True
@@ -332,7 +332,7 @@ Public Class 賦課限度画
             obj = CType(Page.FindControl(String.Format("限度額{0:00}", i)), TextBox)
             obj.Text = StrConv(obj.Text, VbStrConv.Narrow)
             If String.IsNullOrEmpty(obj.Text) = False Then
-                If IsNumeric(obj.Text) = False Then
+                If Decimal.TryParse(obj.Text, System.Globalization.NumberStyles.Any, Nothing, 0D) = False Then
                     obj.Text = CStr(0)
                     If blnError = False Then
                         blnError = True
